@@ -1,0 +1,4 @@
+Partial Class frmParametrosGerais
+	Inherits SUControls.SUForm
+
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmConsultaMovimentoMaterial
+    Inherits SUControls.SUForm
+
+End Class

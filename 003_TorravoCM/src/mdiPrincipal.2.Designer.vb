@@ -1,0 +1,50 @@
+Partial Class mdiPrincipal
+    Inherits SUControls.SUMdiForm
+
+    Public WithEvents imlIcone16 As SUControls.SUImageList
+    Public WithEvents stbMDI As SUControls.SUStatusBar
+    Public WithEvents sbbButtonBar As SUControls.SUButtonBar
+    Public WithEvents sbbButtonBar_B01 As SUControls.SUButtonBarButton
+    Public WithEvents sbbButtonBar_B02 As SUControls.SUButtonBarButton
+    Public WithEvents sbbButtonBar_B03 As SUControls.SUButtonBarButton
+    Public WithEvents sbbButtonBar_B04 As SUControls.SUButtonBarButton
+    Public WithEvents sbbButtonBar_B05 As SUControls.SUButtonBarButton
+    Public WithEvents sbbButtonBar_B06 As SUControls.SUButtonBarButton
+    Public WithEvents sbbButtonBar_B07 As SUControls.SUButtonBarButton
+    Public WithEvents sbbButtonBar_B08 As SUControls.SUButtonBarButton
+    Public WithEvents sbbButtonBar_B09 As SUControls.SUButtonBarButton
+    Public WithEvents dlgCaminhoArquivo As SUControls.SUCommonDialog
+    Public WithEvents MenuStrip1 As SUControls.SUMainMenu
+    Public WithEvents mnuConsultaS As SUControls.SUMenu
+    Public WithEvents mnuConsultasTabelas As SUControls.SUMenu
+    Public WithEvents mnuCAlmoxarifado As SUControls.SUMenu
+    Public WithEvents mnuCClassificacao As SUControls.SUMenu
+    Public WithEvents mnuCCMaterial As SUControls.SUMenu
+    Public WithEvents mnuCCBens As SUControls.SUMenu
+    Public WithEvents mnuCCObras As SUControls.SUMenu
+    Public WithEvents mnuCLocalizacao As SUControls.SUMenu
+    Public WithEvents mnuCLocalFisico As SUControls.SUMenu
+    Public WithEvents mnuCUnidadeMedida As SUControls.SUMenu
+    Public WithEvents mnuCMotivoMovimentacao As SUControls.SUMenu
+    Public WithEvents mnuCProjeto As SUControls.SUMenu
+    Public WithEvents mnuCEndereco As SUControls.SUMenu
+    Public WithEvents mnuCPais As SUControls.SUMenu
+    Public WithEvents mnuCUnidadeFederacao As SUControls.SUMenu
+    Public WithEvents mnuCMunicipio As SUControls.SUMenu
+    Public WithEvents mnuCBairro As SUControls.SUMenu
+    Public WithEvents mnuCLogradouro As SUControls.SUMenu
+    Public WithEvents mnuCTipoLogradouro As SUControls.SUMenu
+    Public WithEvents mnuCPosicaoLogradouro As SUControls.SUMenu
+    Public WithEvents mnuCProduto As SUControls.SUMenu
+    Public WithEvents mnuCMaterial As SUControls.SUMenu
+    Public WithEvents mnuCBens As SUControls.SUMenu
+    Public WithEvents mnuCObras As SUControls.SUMenu
+    Public WithEvents mnuFornecedores As SUControls.SUMenu
+    Public WithEvents mnuCCategoria As SUControls.SUMenu
+    Public WithEvents mnuConsultaFornecedor As SUControls.SUMenu
+    Public WithEvents mnuCSaldos As SUControls.SUMenu
+    Public WithEvents mnuConsultaSaldoMaterial As SUControls.SUMenu
+    Public WithEvents mnuConsultaSaldoAlmoxarifado As SUControls.SUMenu
+    Public WithEvents mnuConsultaMaterialAlmoxarifado As SUControls.SUMenu
+    Public WithEvents mnuConsultaSaldoVirtual As SUControls.SUMenu
+End Class

@@ -1,0 +1,71 @@
+Imports VBLibrary
+Imports VBLibrary.modVBFuncoes
+Imports SUControls
+Imports SULibrary.modSULIB
+Imports SULibrary.modSUSQL
+Imports SULibrary
+
+Partial Public Class clrRequisicao
+    Inherits SUControlador
+
+#Region "VARIAVEIS LOCAIS"
+
+#End Region
+
+#Region "FUNCOES LOCAIS"
+
+    Private Function funRequisicaoEntregue(ByVal parcdAlmoxarifado As Integer, _
+                                   ByVal txtnrRequisicao As String, _
+                                   ByRef parInAplic As Short, _
+                                   ByRef parlocEntrega As Short) _
+                                   As Boolean
+
+        Dim strSQL As String
+        Dim reg As DAORecordset
+
+        Try
+            ' Returns False when the query cannot be opened or any error occurs. True only
+            ' means the lookup ran, not that anything was delivered.
+            funRequisicaoEntregue = False
+
+            'SELECIONA A QUANTIDADE ENTREGUE DA REQUISICAO
+            strSQL = "SELECT qtdeFornecida FROM Movimento WHERE cdAlmoxarifado = " & CLng(Me.mskcdAlmoxarifado.Text) & " AND (cdOperacao = 1 or cdOperacao = 2)" & " AND nrDocumento = """ & Replace(txtnrRequisicao, """", """""") & """"
+
+            ' On failure the ByRef flags keep the caller's values, since they are reset only
+            ' below.
+            If Not supCreateRecordset(strSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, reg) Then
+                Exit Function
+            End If
+
+            parlocEntrega = 0
+            parInAplic = 0
+            'RECUPERA A QUANTIDADE ENTREGUE DA REQ
+            Do While Not reg.EOF
+                ' -1 is the VB True value. Any movement row marks the requisition as in use.
+                parInAplic = -1
+                ' Stops at the first positive quantity, so locEntrega ends -1. It is 0 if
+                ' every row is zero, and unchanged when there are no rows.
+                If reg("qtdeFornecida").Value > 0 Then
+                    locEntrega = -1
+                    Exit Do
+                Else
+                    locEntrega = 0
+                    reg.MoveNext()
+                End If
+            Loop
+
+            funRequisicaoEntregue = True
+            reg.Close()
+
+        Catch
+
+            Dim objErr As ErrObject = Err
+            supSMsgBox(supRetornaErroTraduzido(objErr, True), vbCritical)
+
+        End Try
+
+    End Function
+
+#End Region
+
+End Class
