@@ -12,16 +12,7 @@ Partial Public Class clrNotaBens
 #End Region
 
 #Region "Declaração de Controles"
-    Public Property mskcdFornecedor As ISUMask
-    Public Property mskdtMovimento As ISUMask
-    Public Property msknrNota As ISUMask
-    Public Property txtnrSerie As ISUMask
-    Public Property mskdtEmissao As ISUMask
     Public WithEvents chkCarregaItens As ISUCheckBox
-    Public Property txtnrPedido As ISUMask
-    Public Property mskcdMaterial As ISUMask
-    Public Property txtqtdeMaterial As ISUMask
-    Public Property txtvlTotalProduto As ISUMask
     Public Property txtvlDesconto As ISUMask
     Public Property txtvlIPI As ISUMask
     Public Property txtvlFrete As ISUMask
@@ -29,13 +20,6 @@ Partial Public Class clrNotaBens
     Public Property txtvlTotalNota As ISUMask
     Public Property txtvlBaseDesconto As ISUMask
     Public Property txtvlBaseIPI As ISUMask
-    Public Property txtPerIPI As ISUMask
-    Public Property sbbButtonBar As ISUButtonBar
-    Public Property tabAbas As ISUSSTab
-    Public Property mskcdCFOP As ISUMask
-    Public Property mskNrAutorizacao As ISUMask
-    Public Property mskcdUnidadeGestora As ISUMask
-    Public Property mskNrNFe As ISUMask
 #End Region
 
 #Region "Situações Especiais dos Controles"

@@ -27,10 +27,6 @@ Partial Public Class clrGerenciaNFE
     Public WithEvents mskDtProcessamento1 As ISUMask
     Public WithEvents mskDtEmissao0 As ISUMask
     Public WithEvents mskDtEmissao1 As ISUMask
-    Public Property mskDtImportacao1 As ISUMask
-    Public Property mskDtImportacao0 As ISUMask
-    Public Property mskDtRecebimentoArquivo0 As ISUMask
-    Public Property mskDtRecebimentoArquivo1 As ISUMask
 #End Region
 #Region "Funções Específicas da Aplicação"
     Private Sub subImprimeNFSE()

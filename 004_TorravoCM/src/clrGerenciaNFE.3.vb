@@ -30,10 +30,6 @@ Partial Public Class clrGerenciaNFE
     Public WithEvents optTpDocPesqEmitente3 As ISUOptionButton
     Public WithEvents optTpDocumento0 As ISUOptionButton
 
-    Public Property mskDtImportacao1 As ISUMask
-    Public Property mskDtImportacao0 As ISUMask
-    Public Property mskDtRecebimentoArquivo0 As ISUMask
-    Public Property mskDtRecebimentoArquivo1 As ISUMask
 
     Public Sub cboSituacao_Click()
 

@@ -30,10 +30,6 @@ Partial Public Class clrGerenciaNFE
     ''' These are properties, not WithEvents fields, so Handles clauses cannot bind to their events;
     ''' handlers must be attached with AddHandler.
     ''' </summary>
-    Public Property mskDtImportacao1() As ISUMask
-    Public Property mskDtImportacao0() As ISUMask
-    Public Property mskDtRecebimentoArquivo0() As ISUMask
-    Public Property mskDtRecebimentoArquivo1() As ISUMask
     Public Property SSTabNota_TabPage0() As ISUControl
         Set(ByVal value As ISUControl)
             Me._SSTabNota_TabPage0 = value

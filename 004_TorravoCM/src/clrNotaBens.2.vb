@@ -507,17 +507,9 @@ Partial Public Class clrNotaBens
 
 #Region "Propriedades de Tela"
 
-    Public Property mskcdFornecedor As SUControls.ISUMask
-    Public Property mskdtMovimento As SUControls.ISUMask
-    Public Property msknrNota As SUControls.ISUMask
-    Public Property txtnrSerie As SUControls.ISUMask
     Public Property mskdtEmissao As SUControls.ISUMask
-    Public Property txtnrPedido As SUControls.ISUMask
-    Public Property txtnrEmpenho As SUControls.ISUMask
     Public Property txtvlTotalProduto As SUControls.ISUMask
     Public Property tabAbas As SUControls.ISUSSTab
-    Public Property mskNrAutorizacao As SUControls.ISUMask
-    Public Property mskcdUnidadeGestora As SUControls.ISUMask
     Public Property mskNrNFe As SUControls.ISUMask
 
 #End Region

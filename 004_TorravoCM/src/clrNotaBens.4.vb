@@ -10,25 +10,10 @@ Partial Public Class clrNotaBens
 
 #Region " Controles "
 
-    Public Property mskcdFornecedor As SUControls.ISUMask
-    Public Property mskdtMovimento As SUControls.ISUMask
-    Public Property msknrNota As SUControls.ISUMask
-    Public Property mskdtEmissao As SUControls.ISUMask
 
-    Public Property txtnrPedido As SUControls.ISUMask
-    Public Property mskcdMaterial As SUControls.ISUMask
-    Public Property txtnrEmpenho As SUControls.ISUMask
-    Public Property txtqtdeMaterial As SUControls.ISUMask
-    Public Property txtvlPrecoUnitario As SUControls.ISUMask
-    Public Property chkinDesconto As SUControls.ISUCheckBox
 
-    Public Property txtPerIPI As SUControls.ISUMask
-    Public Property txtsgUnidade As SUControls.ISUMask
 
-    Public Property tabAbas As SUControls.ISUSSTab
 
-    Public Property mskcdCFOP As SUControls.ISUMask
-    Public Property mskcdUnidadeGestora As SUControls.ISUMask
 
 #End Region
 

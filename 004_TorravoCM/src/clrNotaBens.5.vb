@@ -13,14 +13,6 @@ Imports VBLibrary.VBRUN
 Partial Public Class clrNotaBens
 	Inherits SULibrary.SUControlador
 
-	Public Property mskcdFornecedor As SUControls.ISUMask
-	Public Property mskdtMovimento As SUControls.ISUMask
-	Public Property msknrNota As SUControls.ISUMask
-	Public Property txtnrSerie As SUControls.ISUMask
-	Public Property txtnrPedido As SUControls.ISUMask
-	Public Property txtnrEmpenho As SUControls.ISUMask
-	Public Property tabAbas As SUControls.ISUSSTab
-	Public Property mskNrAutorizacao As SUControls.ISUMask
 
 	Public Sub txtnrPedido_Leave()
 

@@ -18,23 +18,8 @@ Partial Public Class clrNotaBens
     Private locPedido As New List(Of clsPedido)
     Private locEmpenhoMaterial As New List(Of clsEmpenhoMaterial)
 #Region " Controles"
-    Public Property mskcdFornecedor As ISUMask
 
-    Public Property mskcdMaterial As ISUMask
-    Public Property txtnrEmpenho As ISUMask
-    Public Property txtqtdeMaterial As ISUMask
-    Public Property txtvlPrecoUnitario As ISUMask
-    Public Property txtvlTotalProduto As ISUMask
-    Public Property txtvlDesconto As ISUMask
-    Public Property txtvlIPI As ISUMask
-    Public Property txtvlFrete As ISUMask
-    Public Property txtvlDespesa As ISUMask
-    Public Property txtvlTotalNota As ISUMask
-    Public Property txtvlBaseDesconto As ISUMask
-    Public Property txtvlBaseIPI As ISUMask
-    Public Property txtPerIPI As ISUMask
     Public Property txtVlArredondamentoNota As ISUMask
-    Public Property tabAbas As ISUSSTab
 #End Region
 
     Public Sub New(parForm As ISUForm)

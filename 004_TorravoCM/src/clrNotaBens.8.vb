@@ -12,33 +12,6 @@ Partial Public Class clrNotaBens
       Aba_Totais = 2
    End Enum
 
-    Public Property mskdtMovimento As SUControls.ISUMask
-    Public Property msknrNota As SUControls.ISUMask
-    Public Property txtnrSerie As SUControls.ISUMask
-    Public Property mskdtEmissao As SUControls.ISUMask
-    Public Property txtnrPedido As SUControls.ISUMask
-    Public Property mskcdMaterial As SUControls.ISUMask
-    Public Property txtnrEmpenho As SUControls.ISUMask
-    Public Property txtqtdeMaterial As SUControls.ISUMask
-    Public Property txtvlPrecoUnitario As SUControls.ISUMask
-    Public Property chkinDesconto As SUControls.ISUCheckBox
-    Public Property txtvlTotalProduto As SUControls.ISUMask
-    Public Property txtvlDesconto As SUControls.ISUMask
-    Public Property txtvlIPI As SUControls.ISUMask
-    Public Property txtvlFrete As SUControls.ISUMask
-    Public Property txtvlDespesa As SUControls.ISUMask
-    Public Property txtvlTotalNota As SUControls.ISUMask
-    Public Property txtvlBaseDesconto As SUControls.ISUMask
-    Public Property txtvlBaseIPI As SUControls.ISUMask
-    Public Property txtPerIPI As SUControls.ISUMask
-    Public Property txtVlArredondamentoNota As SUControls.ISUMask
-    Public Property txtsgUnidade As SUControls.ISUMask
-    Public Property sbbButtonBar As SUControls.ISUButtonBar
-    Public Property tabAbas As SUControls.ISUSSTab
-    Public Property mskcdCFOP As SUControls.ISUMask
-    Public Property mskNrAutorizacao As SUControls.ISUMask
-    Public Property mskcdUnidadeGestora As SUControls.ISUMask
-    Public Property mskNrNFe As SUControls.ISUMask
     Public Property cmdCadFornecedor As SUControls.ISUCommandButton
 
 

@@ -26,20 +26,7 @@ Partial Public Class clrNotaObras
 
     '#129891
 
-    Public Property mskcdFornecedor As ISUMask
-    Public Property mskdtMovimento As ISUMask
-    Public Property msknrNota As ISUMask
-    Public Property txtnrSerie As ISUMask
-    Public Property mskdtEmissao As ISUMask
-    Public Property txtnrPedido As ISUMask
-    Public Property mskcdMaterial As ISUMask
-    Public Property txtnrEmpenho As ISUMask
-    Public Property txtvlTotalProduto As ISUMask
-    Public Property mskNrAutorizacao As ISUMask
-    Public Property mskcdCFOP As ISUMask
-    Public Property mskNrNFSe As ISUMask
 
-    Public Property tabAbas As ISUSSTab
 
     Private Function ValidaCdCFOP() As Boolean
         Dim snpCFOP As DAORecordset

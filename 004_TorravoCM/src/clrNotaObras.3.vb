@@ -7,17 +7,6 @@ Imports VBLibrary
 Partial Public Class clrNotaObras
     Inherits SUControlador
 
-    Public Property mskcdFornecedor As ISUMask
-    Public Property mskdtMovimento As ISUMask
-    Public Property msknrNota As ISUMask
-    Public Property txtnrSerie As ISUMask
-    Public Property txtnrPedido As ISUMask
-    Public Property mskcdMaterial As ISUMask
-    Public Property txtnrEmpenho As ISUMask
-    Public Property txtqtdeMaterial As ISUMask
-    Public Property txtvlPrecoUnitario As ISUMask
-    Public Property mskNrNFSe As ISUMask
-    Public Property sbbButtonBar As ISUButtonBar
 
     Public Sub trgMaterial_RowDelete(Row As Integer)
 

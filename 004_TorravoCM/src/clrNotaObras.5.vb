@@ -10,22 +10,6 @@ Partial Public Class clrNotaObras
 
     'variáveis manipulação base dados
 
-    Public Property mskcdFornecedor As ISUMask
-    Public Property mskdtMovimento As ISUMask
-    Public Property msknrNota As ISUMask
-    Public Property mskdtEmissao As ISUMask
-    Public Property mskcdMaterial As ISUMask
-    Public Property txtqtdeMaterial As ISUMask
-    Public Property txtvlPrecoUnitario As ISUMask
-    Public Property chkinDesconto As ISUCheckBox
-    Public Property txtvlTotalProduto As ISUMask
-    Public Property txtPerIPI As ISUMask
-    Public Property txtsgUnidade As ISUMask
-    Public Property mskNrAutorizacao As ISUMask
-    Public Property mskcdCFOP As ISUMask
-    Public Property sbbButtonBar As ISUButtonBar
-    Public Property tabAbas As ISUSSTab
-    Public Property cmdCadFornecedor As ISUCommandButton
 
 #Region " Form_Load "
     Public Sub sbbButtonBar_Limpa()

@@ -9,19 +9,6 @@ Imports CM.Comum
 Partial Public Class clrNotaObras
     Inherits SUControlador
 
-    Public Property mskcdFornecedor As ISUMask
-    Public Property mskdtMovimento As ISUMask
-    Public Property mskdtEmissao As ISUMask
-    Public Property txtnrPedido As ISUMask
-    Public Property mskcdMaterial As ISUMask
-    Public Property txtnrEmpenho As ISUMask
-    Public Property txtqtdeMaterial As ISUMask
-    Public Property txtvlPrecoUnitario As ISUMask
-    Public Property chkinDesconto As ISUCheckBox
-    Public Property txtPerIPI As ISUMask
-    Public Property txtsgUnidade As ISUMask
-    Public Property mskNrAutorizacao As ISUMask
-    Public Property tabAbas As ISUSSTab
 
 
     Public Sub trgMaterial_DblClick()

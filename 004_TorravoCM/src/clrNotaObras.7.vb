@@ -9,28 +9,6 @@ Imports VBLibrary
 Partial Public Class clrNotaObras
     Inherits SULibrary.SUControlador
 
-	Public Property mskcdFornecedor As ISUMask
-	Public Property mskdtMovimento As ISUMask
-	Public Property msknrNota As ISUMask
-	Public Property txtnrSerie As ISUMask
-	Public Property mskdtEmissao As ISUMask
-	Public Property txtnrPedido As ISUMask
-	Public Property mskcdMaterial As ISUMask
-	Public Property txtqtdeMaterial As ISUMask
-	Public Property txtvlTotalProduto As ISUMask
-	Public Property txtvlDesconto As ISUMask
-	Public Property txtvlIPI As ISUMask
-	Public Property txtvlFrete As ISUMask
-	Public Property txtvlDespesa As ISUMask
-	Public Property txtvlTotalNota As ISUMask
-	Public Property txtvlBaseDesconto As ISUMask
-	Public Property txtvlBaseIPI As ISUMask
-	Public Property txtPerIPI As ISUMask
-	Public Property mskNrAutorizacao As ISUMask
-	Public Property mskcdCFOP As ISUMask
-	Public Property mskNrNFSe As ISUMask
-	Public Property sbbButtonBar As ISUButtonBar
-	Public Property tabAbas As ISUSSTab
 
     Private Function ValidaNrSerie(ByVal parSaidaCampo As Boolean, ByRef parRecordSet As DAORecordset) As Boolean
         Dim sql As New Text.StringBuilder()

@@ -21,19 +21,6 @@ Imports VBLibrary.VB6ArrayMethods
 Partial Public Class clrNotaObras
     Inherits SULibrary.SUControlador
 
-    Public Property mskdtEmissao As SUControls.ISUMask
-    Public Property txtvlPrecoUnitario As SUControls.ISUMask
-    Public Property txtvlTotalProduto As SUControls.ISUMask
-    Public Property txtvlDesconto As SUControls.ISUMask
-    Public Property txtvlIPI As SUControls.ISUMask
-    Public Property txtvlFrete As SUControls.ISUMask
-    Public Property txtvlDespesa As SUControls.ISUMask
-    Public Property txtvlTotalNota As SUControls.ISUMask
-    Public Property txtvlBaseDesconto As SUControls.ISUMask
-    Public Property txtvlBaseIPI As SUControls.ISUMask
-    Public Property txtVlArredondamentoNota As SUControls.ISUMask
-    Public Property sbbButtonBar As SUControls.ISUButtonBar
-    Public Property tabAbas As SUControls.ISUSSTab
 
 
     'Object: txtvlBaseDesconto

@@ -12,7 +12,6 @@ Imports [AS].CFOP
 Partial Public Class clrNotaObras
     Inherits SUControlador
 
-    Public Property txtnrPedido As SUControls.ISUMask
 
     Friend Enum Enum_Aba
         Pedido = 0
