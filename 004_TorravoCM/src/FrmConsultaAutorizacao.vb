@@ -61,7 +61,7 @@ Friend Class FrmConsultaAutorizacao
             Controlador.glfAno = vNovoValor
         End Set
     End Property
-    Function CriaAssociaControlador() As clrConsultaAutorizacao
+    Function CriaAssociaControlador() As clrConsultaAutorizacao Implements SULibrary.ISUFormControlado(Of clrConsultaAutorizacao).CriaAssociaControlador
         ' The controller works only on the control references copied here; a control left out
         ' stays unset inside it.
         Dim R As New clrConsultaAutorizacao(Me)

@@ -48,7 +48,7 @@ Partial Class frmAcertoDataValidade
     ''' </remarks>
     ''' -------------------------------------------------------------------------------
     '''
-    Public Function CriaAssociaControlador() As clrAcertoDataValidade
+    Public Function CriaAssociaControlador() As clrAcertoDataValidade Implements SULibrary.ISUFormControlado(Of clrAcertoDataValidade).CriaAssociaControlador
         'Cria instância do controlador do formulário
         Dim clfNovo As New clrAcertoDataValidade(Me)
         'Associação da propriedade mskcdMaterial

@@ -27,7 +27,7 @@ Partial Friend Class frmEntregaMaterialAF
     ''' <summary>
     ''' Cria o controlador associado ao formulário
     ''' </summary>
-    Public Function CriaAssociaControlador() As clrEntregaMaterialAF
+    Public Function CriaAssociaControlador() As clrEntregaMaterialAF Implements SULibrary.ISUFormControlado(Of clrEntregaMaterialAF).CriaAssociaControlador
         ' Cria controlador para efetuar alterações
         Dim clrControlador As New clrEntregaMaterialAF(Me)
 

@@ -27,7 +27,7 @@ Partial Friend Class frmInventario
     ''' copies the control references as they are at call time, so any field still Nothing stays
     ''' Nothing inside the controller.
     ''' </summary>
-    Public Function CriaAssociaControlador() As clrInventario
+    Public Function CriaAssociaControlador() As clrInventario Implements SULibrary.ISUFormControlado(Of clrInventario).CriaAssociaControlador
         Return New clrInventario(Me) With {
             .mskcdInventario = mskcdInventario,
             .msknrLivro = msknrLivro,

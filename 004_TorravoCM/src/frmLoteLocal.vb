@@ -23,7 +23,7 @@ Partial Class frmLoteLocal
         End Set
     End Property
 
-    Public Function CriaAssociaControlador() As clrLoteLocal
+    Public Function CriaAssociaControlador() As clrLoteLocal Implements SULibrary.ISUFormControlado(Of clrLoteLocal).CriaAssociaControlador
         ' The controller holds references to this form's controls, not copies of their values. Any
         ' control it uses must be listed here.
         Return New clrLoteLocal(Me) With { _

@@ -22,7 +22,7 @@ Partial Friend Class frmPedidoBens
     ''' Every event handler below goes through this property, so whichever event fires first creates
     ''' the controller.
     ''' </summary>
-    Public ReadOnly Property Controlador() As clrPedidoBens
+    Public ReadOnly Property Controlador() As clrPedidoBens Implements SULibrary.ISUFormControlado(Of clrPedidoBens).Controlador
         Get
             ' The controller is created once and then reused, so state it keeps lasts for the life
             ' of the form.

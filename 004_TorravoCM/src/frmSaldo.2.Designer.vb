@@ -298,6 +298,7 @@ Partial Class frmSaldo
     Public WithEvents txtqtdeMaterial As SUControls.SUMask
     Public WithEvents mskdtMovimento As SUControls.SUMask
     Public WithEvents mskcdAlmoxarifado As SUControls.SUMask
+    Public WithEvents sbbButtonBar As SUControls.SUButtonBar
     Public WithEvents sbbButtonBar_B01 As SUControls.SUButtonBarButton
     Public WithEvents sbbButtonBar_B02 As SUControls.SUButtonBarButton
     Public WithEvents sbbButtonBar_B03 As SUControls.SUButtonBarButton

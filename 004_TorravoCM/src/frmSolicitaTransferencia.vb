@@ -13,7 +13,7 @@ Partial Friend Class frmSolicitaTransferencia
     ''' The controller is created on first access, so this property must not be read before
     ''' InitializeComponent has created the controls it receives.
     ''' </summary>
-    Public Overloads ReadOnly Property Controlador As clrSolicitaTransferencia
+    Public Overloads ReadOnly Property Controlador As clrSolicitaTransferencia Implements SULibrary.ISUFormControlado(Of clrSolicitaTransferencia).Controlador
         Get
             If glfControlador Is Nothing Then
                 glfControlador = CriaAssociaControlador()

@@ -22,7 +22,7 @@ Partial Friend Class frmTermoDiario
 
     Private glfControlador As clrTermoDiario
 
-    Public Function CriaAssociaControlador() As clrTermoDiario
+    Public Function CriaAssociaControlador() As clrTermoDiario Implements SULibrary.ISUFormControlado(Of clrTermoDiario).CriaAssociaControlador
 
 
         ' Each call builds a new controller; only the Controlador property caches it. The

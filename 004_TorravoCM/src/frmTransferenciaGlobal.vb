@@ -17,7 +17,7 @@ Partial Class frmTransferenciaGlobal
     ''' read before InitializeComponent runs, the control fields are still Nothing, and the
     ''' controller keeps those Nothing references for good.
     ''' </summary>
-    Public ReadOnly Property Controlador() As clrTransferenciaGlobal
+    Public ReadOnly Property Controlador() As clrTransferenciaGlobal Implements SULibrary.ISUFormControlado(Of clrTransferenciaGlobal).Controlador
         Get
             If glfControlador Is Nothing Then
                 glfControlador = CriaAssociaControlador()
