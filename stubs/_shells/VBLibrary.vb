@@ -3,12 +3,4 @@
 Namespace Global.VBLibrary
     Public Class DAORecordset
     End Class
-    Public Class VB6BorderStyleConstants
-    End Class
-    Public Class VB6ControlArray
-    End Class
-    Public Class VB6FixedString
-    End Class
-    Public Class VB6PictureBox
-    End Class
 End Namespace

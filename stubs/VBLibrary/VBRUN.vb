@@ -1,0 +1,130 @@
+' Stands in for VBLibrary.VBRUN: the VB6 runtime constant groups (VBRUN type library) that the
+' converted forms assign to control properties (Align, BorderStyle, FillStyle, MousePointer ...).
+' Values are those of VB6.
+Namespace Global.VBLibrary.VBRUN
+
+    Public Enum MousePointerConstants
+        vbDefault = 0
+        vbArrow = 1
+        vbIbeam = 3
+        vbHourglass = 11
+    End Enum
+
+    Public Enum AlignConstants
+        vbAlignNone = 0
+        None = 0
+        vbAlignTop = 1
+        Top = 1
+        alTop = 1
+        VB6_Align_Top = 1
+        vbAlignBottom = 2
+    End Enum
+
+    Public Enum FormBorderStyleConstants
+        vbBSNone = 0
+        vbFixedSingle = 1
+        FixedSingle = 1
+        VB6_FixedSingle = 1
+        Fixed3DSingle = 1
+        vbSizable = 2
+        vbFixedDialog = 3
+        vbSizableToolWindow = 5
+    End Enum
+
+    Public Enum BorderStyleConstants
+        vbBSNone = 0
+        vbFixedSingle = 1
+    End Enum
+
+    Public Enum BackStyleConstants
+        vbTransparent = 0
+        vbOpaque = 1
+    End Enum
+
+    Public Enum FillStyleConstants
+        vbFSSolid = 0
+        Solid = 0
+        vbSolid = 0
+        VB6_Solid = 0
+        vbFSTransparent = 1
+    End Enum
+
+    Public Enum CheckBoxConstants
+        vbUnchecked = 0
+        vbChecked = 1
+        vbGrayed = 2
+    End Enum
+
+    Public Enum ButtonConstants
+        vbButtonStandard = 0
+        vbButtonGraphical = 1
+    End Enum
+
+    Public Enum ComboBoxConstants
+        vbComboDropdown = 0
+        vbComboSimple = 1
+        vbComboDropdownList = 2
+        ddlDropDownList = 2
+    End Enum
+
+    Public Enum StartUpPositionConstants
+        vbStartUpManual = 0
+        Manual = 0
+        vbStartUpOwner = 1
+        vbStartUpScreen = 2
+        vbStartUpWindowsDefault = 3
+    End Enum
+
+    Public Enum ScrollBarConstants
+        vbSBNone = 0
+        vbHorizontal = 1
+        vbVertical = 2
+        vbBoth = 3
+    End Enum
+
+    Public Enum ScaleModeConstants
+        vbUser = 0
+        vbTwips = 1
+        vbPixels = 3
+    End Enum
+
+    Public Enum DragConstants
+        vbCancel = 0
+        vbBeginDrag = 1
+        vbEndDrag = 2
+    End Enum
+
+    ''' <summary>Flags of VB6PictureBox.Line: a plain line, or a box filled with the colour (VB6 "BF").</summary>
+    <Flags>
+    Public Enum GraphicsOptions
+        Line = 0
+        BoxFilled = 8
+    End Enum
+
+    Public Enum MsgBoxStyle
+        vbOKOnly = 0
+        vbOKCancel = 1
+        vbYesNoCancel = 3
+        vbYesNo = 4
+        vbCritical = 16
+        vbQuestion = 32
+        vbExclamation = 48
+        vbInformation = 64
+    End Enum
+
+    Public Enum FileAttribute
+        vbNormal = 0
+        vbReadOnly = 1
+        vbHidden = 2
+        vbSystem = 4
+        vbDirectory = 16
+        vbArchive = 32
+    End Enum
+
+    ''' <summary>Message box styles reached as VBRUN.vbCritical / VBRUN.vbExclamation.</summary>
+    Public Module VBRUNGlobals
+        Public Const vbCritical As Microsoft.VisualBasic.MsgBoxStyle = Microsoft.VisualBasic.MsgBoxStyle.Critical
+        Public Const vbExclamation As Microsoft.VisualBasic.MsgBoxStyle = Microsoft.VisualBasic.MsgBoxStyle.Exclamation
+    End Module
+
+End Namespace
