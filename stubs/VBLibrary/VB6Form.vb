@@ -1,0 +1,59 @@
+' Stands in for VBLibrary.VB6Form: the base of the converted forms, a Windows Forms Form with
+' the VB6 Form members the code calls through it (hWnd, Show Modal/OwnerForm, the VB6 Controls
+' collection that also holds the menu items).
+Namespace Global.VBLibrary
+
+    Public Class VB6Form
+        Inherits Form
+
+        ''' <summary>VB6 hWnd: the window handle as a number.</summary>
+        Public ReadOnly Property hWnd As Integer
+            Get
+                Return Handle.ToInt32()
+            End Get
+        End Property
+
+        ''' <summary>VB6 Show: Modal 1 (vbModal) shows the form as a dialog, 0 shows it and returns.</summary>
+        Public Overloads Sub Show(ByVal Modal As Integer, Optional ByVal OwnerForm As Object = Nothing)
+            Dim owner As IWin32Window = TryCast(OwnerForm, IWin32Window)
+            If Modal = 1 Then
+                If owner Is Nothing Then ShowDialog() Else ShowDialog(owner)
+            ElseIf owner Is Nothing Then
+                Show()
+            Else
+                Show(owner)
+            End If
+        End Sub
+
+        ''' <summary>
+        ''' VB6 Controls: every control of the form, nested ones too, and every menu item of its
+        ''' menu strips, as VB6 counts menus among a form's controls.
+        ''' </summary>
+        Public ReadOnly Property Controls6 As List(Of Object)
+            Get
+                Dim all As New List(Of Object)
+                AddControls(Me, all)
+                Return all
+            End Get
+        End Property
+
+        Private Shared Sub AddControls(ByVal parent As Control, ByVal all As List(Of Object))
+            For Each c As Control In parent.Controls
+                all.Add(c)
+                Dim strip As ToolStrip = TryCast(c, ToolStrip)
+                If strip IsNot Nothing Then AddItems(strip.Items, all)
+                AddControls(c, all)
+            Next
+        End Sub
+
+        Private Shared Sub AddItems(ByVal items As ToolStripItemCollection, ByVal all As List(Of Object))
+            For Each item As ToolStripItem In items
+                all.Add(item)
+                Dim dropDown As ToolStripDropDownItem = TryCast(item, ToolStripDropDownItem)
+                If dropDown IsNot Nothing Then AddItems(dropDown.DropDownItems, all)
+            Next
+        End Sub
+
+    End Class
+
+End Namespace
