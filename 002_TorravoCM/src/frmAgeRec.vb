@@ -17,7 +17,7 @@ Partial Class frmAgeRec
     ''' Each call builds a new controller that is not stored. Go through Controlador so every
     ''' handler shares one instance.
     ''' </summary>
-    Public Function CriaAssociaControlador() As clrAgeRec
+    Public Function CriaAssociaControlador() As clrAgeRec Implements SULibrary.ISUFormControlado(Of clrAgeRec).CriaAssociaControlador
         Return New clrAgeRec(Me) With {.sbbButtonBar = sbbButtonBar,
                                        .txtHistorico = txtHistorico,
                                        .optDiario = optDiario,

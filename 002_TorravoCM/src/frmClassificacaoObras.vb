@@ -17,7 +17,7 @@ Partial Class frmClassificacaoObras
     ''' Must run after InitializeComponent: before it the control fields are Nothing, and the
     ''' controller would keep those Nothing references.
     ''' </summary>
-    Public Function CriaAssociaControlador() As clrClassificacaoObras
+    Public Function CriaAssociaControlador() As clrClassificacaoObras Implements SULibrary.ISUFormControlado(Of clrClassificacaoObras).CriaAssociaControlador
         Return New clrClassificacaoObras(Me) With {
                                                 .TxtCdClassificacao = TxtCdClassificacao,
                                                 .TxtDsClassificacao = TxtDsClassificacao,

@@ -29,7 +29,7 @@ Partial Class frmCopiaParametros
     ''' Needs InitializeComponent to have run first, or the controller receives Nothing for each
     ''' control.
     ''' </summary>
-    Public Function CriaAssociaControlador() As clrCopiaParametros
+    Public Function CriaAssociaControlador() As clrCopiaParametros Implements SULibrary.ISUFormControlado(Of clrCopiaParametros).CriaAssociaControlador
         Return New clrCopiaParametros(Me) With {
                                                .cmdCancelar = cmdCancelar,
                                                .cmdOK = cmdOK,

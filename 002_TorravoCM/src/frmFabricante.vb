@@ -11,7 +11,7 @@ Partial Class frmFabricante
             Return glfControlador
         End Get
     End Property : Private glfControlador As clrFabricante
-    Public Function CriaAssociaControlador() As clrFabricante
+    Public Function CriaAssociaControlador() As clrFabricante Implements SULibrary.ISUFormControlado(Of clrFabricante).CriaAssociaControlador
         ' Calling this directly makes a second controller that is not stored in glfControlador and
         ' receives no form events.
         CriaAssociaControlador = New clrFabricante(Me)

@@ -21,7 +21,7 @@ Partial Friend Class frmUsuarioOrgao
     ''' Each call builds a new controller. Only the one stored by Controlador receives the form's
     ''' events.
     ''' </summary>
-    Public Function CriaAssociaControlador() As clrUsuarioOrgao
+    Public Function CriaAssociaControlador() As clrUsuarioOrgao Implements SULibrary.ISUFormControlado(Of clrUsuarioOrgao).CriaAssociaControlador
         Dim loFormControlador As clrUsuarioOrgao
         loFormControlador = New clrUsuarioOrgao(Me)
         ' The controller is given the form's own control instances, so whatever it changes on them
