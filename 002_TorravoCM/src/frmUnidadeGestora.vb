@@ -92,12 +92,16 @@ Friend Class frmUnidadeGestora
         Me.sbbButtonBar.Size = New System.Drawing.Size(536, 39)
         Me.mskcdUG.Caption = "Código:"
         Me.mskcdUG.HelpButton = True
+        Me.mskcdUG.DataType = SUControls.SUMaskDataType.Numero
+        Me.mskcdUG.Mask = "####"
         Me.mskcdUG.Location = New System.Drawing.Point(40, 47)
         Me.mskcdUG.Size = New System.Drawing.Size(130, 20)
         Me.mskcdUG.Name = "mskcdUG"
         Me.mskcdUG.TabIndex = 1
         Me.mskExercicio.Caption = "Vigência:"
         Me.mskExercicio.HelpButton = True
+        Me.mskExercicio.DataType = SUControls.SUMaskDataType.Data
+        Me.mskExercicio.Mask = "DD/MM/YYYY"
         Me.mskExercicio.Location = New System.Drawing.Point(220, 47)
         Me.mskExercicio.Size = New System.Drawing.Size(160, 20)
         Me.mskExercicio.Name = "mskExercicio"
