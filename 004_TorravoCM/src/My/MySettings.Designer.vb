@@ -8,6 +8,7 @@ Namespace My
         Private Shared defaultInstance As MySettings = CType(Global.System.Configuration.ApplicationSettingsBase.Synchronized(New MySettings()), MySettings)
 
 #Region "My.Settings Auto-Save Functionality"
+#If _MyType = "WindowsForms" Then
         Private Shared addedHandler As Boolean
 
         Private Shared addedHandlerLockObject As New Object
@@ -18,10 +19,12 @@ Namespace My
                 My.Settings.Save()
             End If
         End Sub
+#End If
 #End Region
 
         Public Shared ReadOnly Property [Default]() As MySettings
             Get
+#If _MyType = "WindowsForms" Then
                 If Not addedHandler Then
                     SyncLock addedHandlerLockObject
                         If Not addedHandler Then
@@ -30,8 +33,19 @@ Namespace My
                         End If
                     End SyncLock
                 End If
+#End If
                 Return defaultInstance
             End Get
         End Property
     End Class
+
+    ' My.Settings
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+    Friend Module MySettingsProperty
+        Friend ReadOnly Property Settings() As Global.Torravo.CM.My.MySettings
+            Get
+                Return Global.Torravo.CM.My.MySettings.Default
+            End Get
+        End Property
+    End Module
 End Namespace
