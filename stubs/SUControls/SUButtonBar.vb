@@ -1,0 +1,200 @@
+' Stands in for SUControls.SUButtonBar / SUButtonBarButton / ISUButtonBar: the bar of action
+' buttons at the top of each screen. A click on a button raises the bar's event of the same name
+' (Grava, Limpa, Exclui, Imprime, Consulta), any other button raises OutrosEventos(its Text).
+' Alt+AccessKey clicks a button. As the form's CancelButton, Esc closes the form.
+Namespace Global.SUControls
+    Public Interface ISUButtonBar
+        ReadOnly Property Buttons() As SUButtonBarButtons
+        ReadOnly Property Menu() As SUMenu
+        Property Enabled() As Boolean
+        Property Visible() As Boolean
+    End Interface
+
+    Public Class SUButtonBarButton
+        Inherits Button
+
+        Public Property AccessKey() As String = ""
+        Public Property [Default]() As Boolean
+        Public Property SeparatorAfter() As Boolean
+
+        Public Property Picture() As Image
+            Get
+                Return Image
+            End Get
+            Set(ByVal value As Image)
+                Image = value
+            End Set
+        End Property
+
+        Public Sub New()
+            TextImageRelation = TextImageRelation.ImageAboveText
+            FlatStyle = FlatStyle.Standard
+            UseVisualStyleBackColor = True
+        End Sub
+    End Class
+
+    ' The bar's buttons, by position (0-based) or by Text.
+    Public Class SUButtonBarButtons
+        Inherits System.Collections.ObjectModel.Collection(Of SUButtonBarButton)
+
+        Private ReadOnly mBar As SUButtonBar
+
+        Friend Sub New(ByVal bar As SUButtonBar)
+            mBar = bar
+        End Sub
+
+        Default Public Overloads ReadOnly Property Item(ByVal key As String) As SUButtonBarButton
+            Get
+                For Each b As SUButtonBarButton In Me
+                    If String.Equals(b.Text, key, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(b.Name, key, StringComparison.OrdinalIgnoreCase) Then Return b
+                Next
+                Throw New ArgumentException("Botão inexistente: " & key)
+            End Get
+        End Property
+
+        Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As SUButtonBarButton)
+            MyBase.InsertItem(index, item)
+            mBar.Attach(item)
+        End Sub
+    End Class
+
+    Public Class SUButtonBar
+        Inherits UserControl
+        Implements ISUButtonBar, IButtonControl, System.ComponentModel.ISupportInitialize
+
+        Private ReadOnly mButtons As SUButtonBarButtons
+        Private mAlign As Integer
+
+        Public Event Grava As EventHandler
+        Public Event Limpa As EventHandler
+        Public Event Exclui As EventHandler
+        Public Event Imprime As EventHandler
+        Public Event Consulta As EventHandler
+        Public Event OutrosEventos(ByVal parEvento As String)
+
+        Public Sub New()
+            mButtons = New SUButtonBarButtons(Me)
+        End Sub
+
+        Public ReadOnly Property Buttons() As SUButtonBarButtons Implements ISUButtonBar.Buttons
+            Get
+                Return mButtons
+            End Get
+        End Property
+
+        ' The menu entry the screen was opened from.
+        Public ReadOnly Property Menu() As SUMenu Implements ISUButtonBar.Menu
+            Get
+                Dim f As SUForm = TryCast(FindForm(), SUForm)
+                If f IsNot Nothing AndAlso f.Menu IsNot Nothing Then Return f.Menu
+                Return SUMenu.LastClicked
+            End Get
+        End Property
+
+        ' VB6 Align: 0 none, 1 top, 2 bottom, 3 left, 4 right.
+        Public Property Align() As Integer
+            Get
+                Return mAlign
+            End Get
+            Set(ByVal value As Integer)
+                mAlign = value
+                Select Case value
+                    Case 1 : Dock = DockStyle.Top
+                    Case 2 : Dock = DockStyle.Bottom
+                    Case 3 : Dock = DockStyle.Left
+                    Case 4 : Dock = DockStyle.Right
+                    Case Else : Dock = DockStyle.None
+                End Select
+            End Set
+        End Property
+
+        Public Property KeyPreview() As Boolean
+        Public Property DialogResult() As DialogResult Implements IButtonControl.DialogResult
+        Public Property CenterForm() As Boolean
+        Public Property ClosingMessage() As String = ""
+        Public Property BorderColor() As Color
+        Public Shadows Property BorderStyle() As Integer
+        Public Property OnClickAguardaFoco() As Boolean
+        Public Property AtivoBarraInferior() As Boolean
+        Public Property HelpContextID() As Integer
+
+        Private Property ISUButtonBar_Enabled() As Boolean Implements ISUButtonBar.Enabled
+            Get
+                Return Enabled
+            End Get
+            Set(ByVal value As Boolean)
+                Enabled = value
+            End Set
+        End Property
+
+        Private Property ISUButtonBar_Visible() As Boolean Implements ISUButtonBar.Visible
+            Get
+                Return Visible
+            End Get
+            Set(ByVal value As Boolean)
+                Visible = value
+            End Set
+        End Property
+
+        Friend Sub Attach(ByVal b As SUButtonBarButton)
+            AddHandler b.Click, AddressOf ButtonClicked
+            Controls.Add(b)
+            PerformLayout()
+        End Sub
+
+        Protected Overrides Sub OnLayout(ByVal e As LayoutEventArgs)
+            MyBase.OnLayout(e)
+            Dim x As Integer = 2
+            For Each b As SUButtonBarButton In mButtons
+                If Not b.Visible AndAlso b.Parent Is Me AndAlso Me.Visible Then Continue For
+                Dim w As Integer = Math.Max(56, TextRenderer.MeasureText(b.Text, Font).Width + 12)
+                b.SetBounds(x, 2, w, Math.Max(20, ClientSize.Height - 4))
+                x += w + If(b.SeparatorAfter, 8, 2)
+            Next
+        End Sub
+
+        Private Sub ButtonClicked(ByVal sender As Object, ByVal e As EventArgs)
+            Dim b As SUButtonBarButton = DirectCast(sender, SUButtonBarButton)
+            If Not b.Enabled Then Return
+            Select Case b.Text.ToLowerInvariant()
+                Case "grava" : RaiseEvent Grava(Me, EventArgs.Empty)
+                Case "limpa" : RaiseEvent Limpa(Me, EventArgs.Empty)
+                Case "exclui" : RaiseEvent Exclui(Me, EventArgs.Empty)
+                Case "imprime" : RaiseEvent Imprime(Me, EventArgs.Empty)
+                Case "consulta" : RaiseEvent Consulta(Me, EventArgs.Empty)
+                Case Else : RaiseEvent OutrosEventos(b.Text)
+            End Select
+        End Sub
+
+        ' Alt+AccessKey clicks the enabled visible button with that key.
+        Protected Overrides Function ProcessMnemonic(ByVal charCode As Char) As Boolean
+            If (Control.ModifierKeys And Keys.Alt) = Keys.Alt Then
+                For Each b As SUButtonBarButton In mButtons
+                    If b.Enabled AndAlso b.Visible AndAlso Not String.IsNullOrEmpty(b.AccessKey) AndAlso
+                       Char.ToUpperInvariant(b.AccessKey(0)) = Char.ToUpperInvariant(charCode) Then
+                        b.Focus()
+                        b.PerformClick()
+                        Return True
+                    End If
+                Next
+            End If
+            Return MyBase.ProcessMnemonic(charCode)
+        End Function
+
+        Public Sub NotifyDefault(ByVal value As Boolean) Implements IButtonControl.NotifyDefault
+        End Sub
+
+        ' Esc on the form: close it.
+        Public Sub PerformClick() Implements IButtonControl.PerformClick
+            Dim f As Form = FindForm()
+            If f IsNot Nothing Then f.Close()
+        End Sub
+
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+            PerformLayout()
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,88 @@
+' Stands in for SUControls.SUCommandButton / ISUCommandButton, SUFocuslessButton and
+' SUFocusButton: push buttons with the VB6 Style/Picture properties and VB6 KeyDown.
+Namespace Global.SUControls
+    Public Interface ISUCommandButton
+        Property Enabled() As Boolean
+        Property Visible() As Boolean
+        Property Text() As String
+    End Interface
+
+    Public Class SUCommandButton
+        Inherits Button
+        Implements ISUCommandButton
+
+        Public Shadows Event KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
+
+        Public Property HelpContextID() As Integer
+        ' VB6 Style: 0 standard, 1 graphical.
+        Public Property Style() As Integer
+        Public Property MaskColor() As Color
+        Public Property UseMaskColor() As Boolean
+
+        Public Property Picture() As Image
+            Get
+                Return Image
+            End Get
+            Set(ByVal value As Image)
+                Image = value
+            End Set
+        End Property
+
+        Public Property Caption() As String
+            Get
+                Return Text
+            End Get
+            Set(ByVal value As String)
+                Text = value
+            End Set
+        End Property
+
+        Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
+            MyBase.OnKeyDown(e)
+            Dim k As Short = CShort(e.KeyCode), s As Short = SUVB6.ShiftMask(e.Modifiers)
+            RaiseEvent KeyDown(k, s)
+            If k = 0 Then e.Handled = True
+        End Sub
+
+        Private Property ISUCommandButton_Enabled() As Boolean Implements ISUCommandButton.Enabled
+            Get
+                Return Enabled
+            End Get
+            Set(ByVal value As Boolean)
+                Enabled = value
+            End Set
+        End Property
+
+        Private Property ISUCommandButton_Visible() As Boolean Implements ISUCommandButton.Visible
+            Get
+                Return Visible
+            End Get
+            Set(ByVal value As Boolean)
+                Visible = value
+            End Set
+        End Property
+
+        Private Property ISUCommandButton_Text() As String Implements ISUCommandButton.Text
+            Get
+                Return Text
+            End Get
+            Set(ByVal value As String)
+                Text = value
+            End Set
+        End Property
+    End Class
+
+    ' A button that does not take the focus when clicked.
+    Public Class SUFocuslessButton
+        Inherits SUCommandButton
+
+        Public Sub New()
+            SetStyle(ControlStyles.Selectable, False)
+            TabStop = False
+        End Sub
+    End Class
+
+    Public Class SUFocusButton
+        Inherits SUCommandButton
+    End Class
+End Namespace

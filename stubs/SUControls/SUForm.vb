@@ -1,0 +1,400 @@
+' Stands in for SUControls.SUForm: the base of every screen. A Windows Form with the VB6-style
+' surface the forms were written against: InitializeComponents called by the constructor,
+' VB6 properties (BorderStyle, MaxButton, MDIChild, HelpContextID ...), Show(modal, owner),
+' the Unload(Cancel) event and VB6 key/mouse events, and the Form_<Event> subs of a form
+' (Form_Load, Form_Paint, Form_Unload ...) called by name when the form does not wire them itself.
+Imports System.Reflection
+
+Namespace Global.SUControls
+    Public Class SUForm
+        Inherits Form
+        Implements ISUForm
+
+        Private mWired As New List(Of [Delegate])
+        Private mInitialized As Boolean
+        Private mObjectIsInitializing As Boolean
+        Private mBorderStyle As Integer = 2
+        Private mMDIChild As Boolean
+        Private mModal As Boolean
+
+        Public Shadows Event KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
+        Public Shadows Event KeyPress(ByRef KeyAscii As Short)
+        Public Shadows Event MouseMove(ByRef Button As Short, ByRef Shift As Short, ByRef x As Single, ByRef Y As Single)
+        Public Event Unload(ByRef Cancel As Short)
+        Public Event FormLoad As EventHandler
+
+        Public Sub New()
+            MyBase.New()
+            InitializeComponents()
+        End Sub
+
+        ' Overridden by each form's designer part to build its controls.
+        Protected Overridable Sub InitializeComponents()
+        End Sub
+
+        ' Set True/False around InitializeComponent by the designer part. A second initialization
+        ' (a form that calls InitializeComponents again from its own constructor) starts from an
+        ' empty form instead of stacking a second set of controls.
+        Public Property ObjectIsInitializing() As Boolean
+            Get
+                Return mObjectIsInitializing
+            End Get
+            Set(ByVal value As Boolean)
+                If value AndAlso mInitialized Then
+                    For Each c As Control In Controls.Cast(Of Control)().ToList()
+                        If Not TypeOf c Is MdiClient Then Controls.Remove(c) : c.Dispose()
+                    Next
+                End If
+                If Not value Then mInitialized = True
+                mObjectIsInitializing = value
+            End Set
+        End Property
+
+        Public Property HelpContextID() As Integer Implements ISUForm.HelpContextID
+
+        ' The menu entry the screen was opened from (taken when it loads).
+        Public Shadows Property Menu() As SUMenu
+
+        Private Property ISUForm_Text() As String Implements ISUForm.Text
+            Get
+                Return Text
+            End Get
+            Set(ByVal value As String)
+                Text = value
+            End Set
+        End Property
+
+        Private Property ISUForm_Enabled() As Boolean Implements ISUForm.Enabled
+            Get
+                Return Enabled
+            End Get
+            Set(ByVal value As Boolean)
+                Enabled = value
+            End Set
+        End Property
+
+        Private Property ISUForm_Visible() As Boolean Implements ISUForm.Visible
+            Get
+                Return Visible
+            End Get
+            Set(ByVal value As Boolean)
+                Visible = value
+            End Set
+        End Property
+
+        Private Property ISUForm_Tag() As Object Implements ISUForm.Tag
+            Get
+                Return Tag
+            End Get
+            Set(ByVal value As Object)
+                Tag = value
+            End Set
+        End Property
+
+        Private Sub ISUForm_Close() Implements ISUForm.Close
+            Close()
+        End Sub
+
+        Private Sub ISUForm_Hide() Implements ISUForm.Hide
+            Hide()
+        End Sub
+
+        Private Sub ISUForm_Refresh() Implements ISUForm.Refresh
+            Refresh()
+        End Sub
+
+        Private Function ISUForm_Focus() As Boolean Implements ISUForm.Focus
+            Return Focus()
+        End Function
+
+        ' VB6 BorderStyle: 0 none, 1 fixed single, 2 sizable, 3 fixed dialog, 4 fixed tool window,
+        ' 5 sizable tool window.
+        Public Shadows Property BorderStyle() As Integer
+            Get
+                Return mBorderStyle
+            End Get
+            Set(ByVal value As Integer)
+                mBorderStyle = value
+                Select Case value
+                    Case 0 : FormBorderStyle = FormBorderStyle.None
+                    Case 1 : FormBorderStyle = FormBorderStyle.FixedSingle
+                    Case 3 : FormBorderStyle = FormBorderStyle.FixedDialog
+                    Case 4 : FormBorderStyle = FormBorderStyle.FixedToolWindow
+                    Case 5 : FormBorderStyle = FormBorderStyle.SizableToolWindow
+                    Case Else : FormBorderStyle = FormBorderStyle.Sizable
+                End Select
+            End Set
+        End Property
+
+        Public Property MaxButton() As Boolean
+            Get
+                Return MaximizeBox
+            End Get
+            Set(ByVal value As Boolean)
+                MaximizeBox = value
+            End Set
+        End Property
+
+        Public Property MinButton() As Boolean
+            Get
+                Return MinimizeBox
+            End Get
+            Set(ByVal value As Boolean)
+                MinimizeBox = value
+            End Set
+        End Property
+
+        ' A child of the application's MDI form when shown modeless.
+        Public Property MDIChild() As Boolean
+            Get
+                Return mMDIChild
+            End Get
+            Set(ByVal value As Boolean)
+                mMDIChild = value
+            End Set
+        End Property
+
+        ' VB6 StartUpPosition: 0 manual, 1 centre owner, 2 centre screen, 3 windows default.
+        Public Property StartUpPosition() As Integer
+            Get
+                Select Case StartPosition
+                    Case FormStartPosition.Manual : Return 0
+                    Case FormStartPosition.CenterParent : Return 1
+                    Case FormStartPosition.CenterScreen : Return 2
+                    Case Else : Return 3
+                End Select
+            End Get
+            Set(ByVal value As Integer)
+                Select Case value
+                    Case 0 : StartPosition = FormStartPosition.Manual
+                    Case 1 : StartPosition = FormStartPosition.CenterParent
+                    Case 2 : StartPosition = FormStartPosition.CenterScreen
+                    Case Else : StartPosition = FormStartPosition.WindowsDefaultLocation
+                End Select
+            End Set
+        End Property
+
+        ' VB6 Show: Modal 1 shows the form modally, 0 modeless.
+        Public Overloads Sub Show(ByVal Modal As Integer, Optional ByVal OwnerForm As Object = Nothing)
+            If Modal <> 0 Then
+                mModal = True
+                Try
+                    If TypeOf OwnerForm Is IWin32Window Then
+                        ShowDialog(DirectCast(OwnerForm, IWin32Window))
+                    Else
+                        ShowDialog()
+                    End If
+                Finally
+                    mModal = False
+                End Try
+            Else
+                If TypeOf OwnerForm Is Form AndAlso Not mMDIChild Then Owner = DirectCast(OwnerForm, Form)
+                Show()
+            End If
+        End Sub
+
+        Public Shadows Function ShowDialog() As DialogResult
+            mModal = True
+            Try
+                Return MyBase.ShowDialog()
+            Finally
+                mModal = False
+            End Try
+        End Function
+
+        Public Shadows Function ShowDialog(ByVal owner As IWin32Window) As DialogResult
+            mModal = True
+            Try
+                Return MyBase.ShowDialog(owner)
+            Finally
+                mModal = False
+            End Try
+        End Function
+
+        Protected Overrides Sub SetVisibleCore(ByVal value As Boolean)
+            If value AndAlso mMDIChild AndAlso Not mModal AndAlso MdiParent Is Nothing AndAlso Not IsMdiContainer Then
+                For Each f As Form In Application.OpenForms
+                    If f.IsMdiContainer AndAlso f IsNot Me Then MdiParent = f : Exit For
+                Next
+            End If
+            MyBase.SetVisibleCore(value)
+        End Sub
+
+#Region "Events recorded so that Form_<Event> subs wired with Handles are not called twice"
+        Public Shadows Custom Event Load As EventHandler
+            AddHandler(ByVal value As EventHandler)
+                mWired.Add(value) : AddHandler MyBase.Load, value
+            End AddHandler
+            RemoveHandler(ByVal value As EventHandler)
+                mWired.Remove(value) : RemoveHandler MyBase.Load, value
+            End RemoveHandler
+            RaiseEvent(ByVal sender As Object, ByVal e As EventArgs)
+            End RaiseEvent
+        End Event
+
+        Public Shadows Custom Event Paint As PaintEventHandler
+            AddHandler(ByVal value As PaintEventHandler)
+                mWired.Add(value) : AddHandler MyBase.Paint, value
+            End AddHandler
+            RemoveHandler(ByVal value As PaintEventHandler)
+                mWired.Remove(value) : RemoveHandler MyBase.Paint, value
+            End RemoveHandler
+            RaiseEvent(ByVal sender As Object, ByVal e As PaintEventArgs)
+            End RaiseEvent
+        End Event
+
+        Public Shadows Custom Event Shown As EventHandler
+            AddHandler(ByVal value As EventHandler)
+                mWired.Add(value) : AddHandler MyBase.Shown, value
+            End AddHandler
+            RemoveHandler(ByVal value As EventHandler)
+                mWired.Remove(value) : RemoveHandler MyBase.Shown, value
+            End RemoveHandler
+            RaiseEvent(ByVal sender As Object, ByVal e As EventArgs)
+            End RaiseEvent
+        End Event
+
+        Public Shadows Custom Event Resize As EventHandler
+            AddHandler(ByVal value As EventHandler)
+                mWired.Add(value) : AddHandler MyBase.Resize, value
+            End AddHandler
+            RemoveHandler(ByVal value As EventHandler)
+                mWired.Remove(value) : RemoveHandler MyBase.Resize, value
+            End RemoveHandler
+            RaiseEvent(ByVal sender As Object, ByVal e As EventArgs)
+            End RaiseEvent
+        End Event
+
+        Public Shadows Custom Event Leave As EventHandler
+            AddHandler(ByVal value As EventHandler)
+                mWired.Add(value) : AddHandler MyBase.Leave, value
+            End AddHandler
+            RemoveHandler(ByVal value As EventHandler)
+                mWired.Remove(value) : RemoveHandler MyBase.Leave, value
+            End RemoveHandler
+            RaiseEvent(ByVal sender As Object, ByVal e As EventArgs)
+            End RaiseEvent
+        End Event
+
+        Public Shadows Custom Event Closing As System.ComponentModel.CancelEventHandler
+            AddHandler(ByVal value As System.ComponentModel.CancelEventHandler)
+                mWired.Add(value) : AddHandler MyBase.Closing, value
+            End AddHandler
+            RemoveHandler(ByVal value As System.ComponentModel.CancelEventHandler)
+                mWired.Remove(value) : RemoveHandler MyBase.Closing, value
+            End RemoveHandler
+            RaiseEvent(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+            End RaiseEvent
+        End Event
+#End Region
+
+        Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+            If Menu Is Nothing Then Menu = SUMenu.LastClicked
+            MyBase.OnLoad(e)
+            CallFormSub("Form_Load")
+            RaiseEvent FormLoad(Me, e)
+        End Sub
+
+        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+            MyBase.OnPaint(e)
+            CallFormSub("Form_Paint")
+        End Sub
+
+        Protected Overrides Sub OnShown(ByVal e As EventArgs)
+            MyBase.OnShown(e)
+            CallFormSub("Form_Shown", Me, e)
+        End Sub
+
+        Protected Overrides Sub OnResize(ByVal e As EventArgs)
+            MyBase.OnResize(e)
+            If mInitialized Then CallFormSub("Form_Resize")
+        End Sub
+
+        Protected Overrides Sub OnLeave(ByVal e As EventArgs)
+            MyBase.OnLeave(e)
+            CallFormSub("Form_Leave")
+        End Sub
+
+        Protected Overrides Sub OnFormClosing(ByVal e As FormClosingEventArgs)
+            MyBase.OnFormClosing(e)
+            If e.Cancel Then Return
+            Dim Cancel As Short = 0
+            RaiseEvent Unload(Cancel)
+            Dim args() As Object = {Cancel}
+            If CallFormSub("Form_Unload", args) Then Cancel = CShort(args(0))
+            e.Cancel = (Cancel <> 0)
+        End Sub
+
+        Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
+            MyBase.OnKeyDown(e)
+            Dim KeyCode As Short = CShort(e.KeyCode)
+            Dim Shift As Short = SUVB6.ShiftMask(e.Modifiers)
+            RaiseEvent KeyDown(KeyCode, Shift)
+            Dim args() As Object = {KeyCode, Shift}
+            If CallFormSub("Form_KeyDown", args) Then KeyCode = CShort(args(0))
+            If KeyCode = 0 Then e.Handled = True : e.SuppressKeyPress = True
+        End Sub
+
+        Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)
+            MyBase.OnKeyPress(e)
+            Dim KeyAscii As Short = CShort(AscW(e.KeyChar))
+            RaiseEvent KeyPress(KeyAscii)
+            Dim args() As Object = {KeyAscii}
+            If CallFormSub("Form_KeyPress", args) Then KeyAscii = CShort(args(0))
+            If KeyAscii = 0 Then
+                e.Handled = True
+            ElseIf KeyAscii <> AscW(e.KeyChar) Then
+                e.KeyChar = ChrW(KeyAscii)
+            End If
+        End Sub
+
+        Protected Overrides Sub OnMouseMove(ByVal e As MouseEventArgs)
+            MyBase.OnMouseMove(e)
+            Dim Button As Short = SUVB6.ButtonMask(e.Button)
+            Dim Shift As Short = SUVB6.ShiftMask(Control.ModifierKeys)
+            Dim x As Single = e.X, y As Single = e.Y
+            RaiseEvent MouseMove(Button, Shift, x, y)
+            CallFormSub("Form_MouseMove", Button, Shift, x, y)
+        End Sub
+
+        ' Calls the form's own sub of that name (private ones too) unless a Handles clause already
+        ' wired it to one of the events above. ByRef arguments come back in args.
+        Private Function CallFormSub(ByVal name As String, ByVal ParamArray args() As Object) As Boolean
+            Dim m As MethodInfo = Nothing
+            For Each mi As MethodInfo In Me.GetType().GetMethods(BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic)
+                If String.Equals(mi.Name, name, StringComparison.OrdinalIgnoreCase) AndAlso mi.GetParameters().Length = args.Length Then m = mi : Exit For
+            Next
+            If m Is Nothing OrElse IsWired(m) Then Return False
+            m.Invoke(Me, args)
+            Return True
+        End Function
+
+        Private Function IsWired(ByVal m As MethodInfo) As Boolean
+            Dim own() As [Delegate] = {UnloadEvent, KeyDownEvent, KeyPressEvent, MouseMoveEvent, FormLoadEvent}
+            For Each d As [Delegate] In mWired.Concat(own.Where(Function(x) x IsNot Nothing))
+                For Each h As [Delegate] In d.GetInvocationList()
+                    If h.Method = m OrElse CallsMethod(h.Method, m) Then Return True
+                Next
+            Next
+            Return False
+        End Function
+
+        ' A handler whose parameters differ from the event's is reached through a small
+        ' compiler-made stub; look into the stub's IL for a call to the method.
+        Private Shared Function CallsMethod(ByVal stub As MethodInfo, ByVal target As MethodInfo) As Boolean
+            Dim body As MethodBody = stub.GetMethodBody()
+            If body Is Nothing Then Return False
+            Dim il() As Byte = body.GetILAsByteArray()
+            For i As Integer = 0 To il.Length - 5
+                If il(i) = &H28 OrElse il(i) = &H6F Then
+                    Try
+                        Dim mb As MethodBase = stub.Module.ResolveMethod(BitConverter.ToInt32(il, i + 1))
+                        If mb = target OrElse (mb.Name = target.Name AndAlso mb.DeclaringType = target.DeclaringType) Then Return True
+                    Catch ex As Exception
+                    End Try
+                End If
+            Next
+            Return False
+        End Function
+    End Class
+End Namespace

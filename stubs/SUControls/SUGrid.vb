@@ -1,0 +1,437 @@
+' Stands in for SUControls.SUGrid / ISUGrid: the data grid of the screens. The program holds the
+' data; the grid asks for each cell's text through Fetch(Row, Col, Value) when refreshed, reports
+' an edited cell through CellValidate(Row, Col, Value, Cancel) and CellChange, a new line
+' (Insert key, or Enter/Down past the last line) through RowInsert(Row) and a removed one
+' (Shift+Delete / Ctrl+Delete) through RowDelete(Row); the handlers then set Rows and call
+' Refresh. Rows, RowIndex and ColumnIndex count from 1. Columns come from the active layout.
+Namespace Global.SUControls
+    Public Interface ISUGrid
+        Event Fetch(ByRef Row As Integer, ByRef Col As Short, ByRef Value As String)
+        Event CellValidate(ByRef Row As Integer, ByRef Col As Short, ByRef Value As String, ByRef Cancel As Boolean)
+        Event RowInsert(ByVal Row As Integer)
+        Event RowDelete(ByVal Row As Integer)
+        Property Rows() As Integer
+        Property RowIndex() As Integer
+        Property ColumnIndex() As Integer
+        Property ColumnText(ByVal Col As Integer) As String
+        ReadOnly Property Column(ByVal Col As Integer) As SUGridColumn
+        Property Enabled() As Boolean
+        Property Editable() As Boolean
+        Sub Refresh(Optional ByVal Row As Integer = 0)
+        Sub Clear()
+        Function Focus() As Boolean
+    End Interface
+
+    Public Class SUGrid
+        Inherits UserControl
+        Implements ISUGrid, System.ComponentModel.ISupportInitialize
+
+        Private WithEvents dgv As New DataGridView
+        Private ReadOnly mLayouts As New List(Of SUGridLayout)
+        Private mUserLayout As Integer = 1
+        Private mRows As Integer
+        Private mBuilt As Boolean
+        Private mFilling As Boolean
+
+        Public Event Fetch(ByRef Row As Integer, ByRef Col As Short, ByRef Value As String) Implements ISUGrid.Fetch
+        Public Event FetchUnBound(ByRef Row As Integer, ByRef Col As Short, ByRef Bookmark As Object, ByRef Value As String)
+        Public Event FetchToolTip(ByVal Row As Integer, ByVal Col As Short, ByVal ColumnText As String, ByRef Value As String)
+        Public Event FetchPicture(ByVal Row As Integer, ByVal Col As Short, ByRef wPicture As Image)
+        Public Event CellValidate(ByRef Row As Integer, ByRef Col As Short, ByRef Value As String, ByRef Cancel As Boolean) Implements ISUGrid.CellValidate
+        Public Event CellWillChange(ByRef Row As Integer, ByRef Col As Short, ByRef GoNext As Boolean, ByRef Cancel As Boolean)
+        Public Event CellChange As EventHandler
+        Public Event CellDrag(ByVal Row As Integer, ByVal Col As Short)
+        Public Event RowInsert(ByVal Row As Integer) Implements ISUGrid.RowInsert
+        Public Event RowDelete(ByVal Row As Integer) Implements ISUGrid.RowDelete
+        Public Event RowChange As EventHandler
+        Public Event RowInfo(ByVal Row As Integer)
+        Public Event ColumnChange As EventHandler
+        Public Event ButtonClick As EventHandler
+        Public Event ButtonClickExt(ByVal Col As Short)
+        Public Event ClickOnPoint(ByVal Row As Integer, ByVal Col As Short, ByVal Button As Short, ByRef Cancel As Boolean)
+        Public Event DblClick As EventHandler
+        Public Event DblClickExt(ByVal Row As Integer, ByVal Col As Short, ByVal Button As Short)
+        Public Event ItemMenuClick(ByVal Value As Short)
+        Public Shadows Event KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
+        Public Shadows Event KeyPress(ByRef KeyAscii As Short)
+
+        Public Sub New()
+            dgv.Dock = DockStyle.Fill
+            dgv.AllowUserToAddRows = False
+            dgv.AllowUserToDeleteRows = False
+            dgv.AllowUserToResizeRows = False
+            dgv.RowHeadersWidth = 24
+            dgv.SelectionMode = DataGridViewSelectionMode.CellSelect
+            dgv.MultiSelect = False
+            dgv.EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2
+            dgv.ShowCellToolTips = True
+            Controls.Add(dgv)
+        End Sub
+
+#Region "Layout"
+        Public ReadOnly Property Layouts() As List(Of SUGridLayout)
+            Get
+                Return mLayouts
+            End Get
+        End Property
+
+        ' The active layout, counted from 1.
+        Public Property UserLayout() As Integer
+            Get
+                Return mUserLayout
+            End Get
+            Set(ByVal value As Integer)
+                mUserLayout = Math.Max(1, value)
+                BuildColumns()
+            End Set
+        End Property
+
+        Private ReadOnly Property Cols() As List(Of SUGridColumn)
+            Get
+                If mLayouts.Count = 0 Then mLayouts.Add(New SUGridLayout)
+                Return mLayouts(Math.Min(mUserLayout, mLayouts.Count) - 1).Columns
+            End Get
+        End Property
+
+        Public ReadOnly Property Column(ByVal Col As Integer) As SUGridColumn Implements ISUGrid.Column
+            Get
+                Return Cols(Col - 1)
+            End Get
+        End Property
+
+        Friend Function IndexOfColumn(ByVal c As SUGridColumn) As Integer
+            Return Cols.IndexOf(c) + 1
+        End Function
+
+        Public Property ColumnVisible(ByVal Col As Integer) As Boolean
+            Get
+                Return Cols(Col - 1).Visible
+            End Get
+            Set(ByVal value As Boolean)
+                Cols(Col - 1).Visible = value
+                If Col <= dgv.ColumnCount Then dgv.Columns(Col - 1).Visible = value
+            End Set
+        End Property
+
+        Private ReadOnly mColumnStyle As New Dictionary(Of Integer, SUGridStyle)
+
+        Public Property ColumnStyle(ByVal Col As Integer) As SUGridStyle
+            Get
+                Dim v As SUGridStyle = Nothing
+                mColumnStyle.TryGetValue(Col, v)
+                Return v
+            End Get
+            Set(ByVal value As SUGridStyle)
+                mColumnStyle(Col) = value
+            End Set
+        End Property
+
+        Private Sub BuildColumns()
+            mBuilt = True
+            dgv.Rows.Clear()
+            dgv.Columns.Clear()
+            Dim cw As Integer = TextRenderer.MeasureText("X", Font).Width
+            For Each c As SUGridColumn In Cols
+                c.Grid = Me
+                Dim dc As New DataGridViewTextBoxColumn
+                dc.HeaderText = c.Header
+                dc.Width = Math.Max(16, c.Width * cw + 6)
+                dc.Visible = c.Visible
+                dc.SortMode = DataGridViewColumnSortMode.NotSortable
+                dc.DefaultCellStyle.Alignment = CellAlign(c.Alignment)
+                dc.HeaderCell.Style.Alignment = CellAlign(c.HeaderAlign)
+                If c.Length > 0 Then dc.MaxInputLength = c.Length
+                dgv.Columns.Add(dc)
+            Next
+            SetRowCount(mRows)
+            ApplyEditable()
+        End Sub
+
+        Private Shared Function CellAlign(ByVal a As SUGridAlignment) As DataGridViewContentAlignment
+            Select Case CInt(a)
+                Case 1 : Return DataGridViewContentAlignment.MiddleRight
+                Case 2 : Return DataGridViewContentAlignment.MiddleCenter
+                Case Else : Return DataGridViewContentAlignment.MiddleLeft
+            End Select
+        End Function
+#End Region
+
+#Region "Rows and cells"
+        Public Property Rows() As Integer Implements ISUGrid.Rows
+            Get
+                Return mRows
+            End Get
+            Set(ByVal value As Integer)
+                mRows = Math.Max(0, value)
+                SetRowCount(mRows)
+            End Set
+        End Property
+
+        Private Sub SetRowCount(ByVal n As Integer)
+            If Not mBuilt OrElse dgv.ColumnCount = 0 Then Return
+            mFilling = True
+            Try
+                If dgv.IsCurrentCellInEditMode Then dgv.CancelEdit()
+                While dgv.RowCount > n
+                    dgv.Rows.RemoveAt(dgv.RowCount - 1)
+                End While
+                If dgv.RowCount < n Then dgv.Rows.Add(n - dgv.RowCount)
+            Finally
+                mFilling = False
+            End Try
+        End Sub
+
+        ' The current line, from 1; 0 when the grid has none.
+        Public Property RowIndex() As Integer Implements ISUGrid.RowIndex
+            Get
+                If dgv.CurrentCell Is Nothing Then Return If(mRows > 0, 1, 0)
+                Return dgv.CurrentCell.RowIndex + 1
+            End Get
+            Set(ByVal value As Integer)
+                If value < 1 OrElse value > dgv.RowCount Then Return
+                MoveTo(value, ColumnIndex)
+            End Set
+        End Property
+
+        Public Property ColumnIndex() As Integer Implements ISUGrid.ColumnIndex
+            Get
+                If dgv.CurrentCell Is Nothing Then Return 1
+                Return dgv.CurrentCell.ColumnIndex + 1
+            End Get
+            Set(ByVal value As Integer)
+                If value < 1 OrElse value > dgv.ColumnCount Then Return
+                MoveTo(RowIndex, value)
+            End Set
+        End Property
+
+        Private Sub MoveTo(ByVal row As Integer, ByVal col As Integer)
+            If row < 1 OrElse row > dgv.RowCount OrElse col < 1 OrElse col > dgv.ColumnCount Then Return
+            If Not dgv.Columns(col - 1).Visible Then Return
+            mFilling = True
+            Try
+                dgv.CurrentCell = dgv.Rows(row - 1).Cells(col - 1)
+            Finally
+                mFilling = False
+            End Try
+        End Sub
+
+        ' The text of a column in the current line.
+        Public Property ColumnText(ByVal Col As Integer) As String Implements ISUGrid.ColumnText
+            Get
+                Dim r As Integer = RowIndex
+                If r < 1 OrElse r > dgv.RowCount OrElse Col < 1 OrElse Col > dgv.ColumnCount Then Return FetchText(r, Col)
+                If dgv.IsCurrentCellInEditMode AndAlso dgv.CurrentCell.ColumnIndex = Col - 1 AndAlso dgv.EditingControl IsNot Nothing Then Return dgv.EditingControl.Text
+                Return CStr(If(dgv.Rows(r - 1).Cells(Col - 1).Value, ""))
+            End Get
+            Set(ByVal value As String)
+                Dim r As Integer = RowIndex
+                If r < 1 OrElse r > dgv.RowCount OrElse Col < 1 OrElse Col > dgv.ColumnCount Then Return
+                dgv.Rows(r - 1).Cells(Col - 1).Value = If(value, "")
+                If dgv.IsCurrentCellInEditMode AndAlso dgv.CurrentCell.ColumnIndex = Col - 1 AndAlso dgv.EditingControl IsNot Nothing Then dgv.EditingControl.Text = If(value, "")
+            End Set
+        End Property
+
+        Private Function FetchText(ByVal row As Integer, ByVal col As Integer) As String
+            Dim v As String = ""
+            Dim r As Integer = row
+            Dim c As Short = CShort(col)
+            RaiseEvent Fetch(r, c, v)
+            Return If(v, "")
+        End Function
+
+        ' Asks the program again for the cells of one line, or of all lines when Row is 0.
+        Public Overloads Sub Refresh(Optional ByVal Row As Integer = 0) Implements ISUGrid.Refresh
+            If Not mBuilt Then BuildColumns()
+            If dgv.RowCount <> mRows Then SetRowCount(mRows)
+            mFilling = True
+            Try
+                For r As Integer = If(Row = 0, 1, Row) To If(Row = 0, dgv.RowCount, Math.Min(Row, dgv.RowCount))
+                    For c As Integer = 1 To dgv.ColumnCount
+                        dgv.Rows(r - 1).Cells(c - 1).Value = FetchText(r, c)
+                    Next
+                Next
+            Finally
+                mFilling = False
+            End Try
+            dgv.Invalidate()
+        End Sub
+
+        Public Overrides Sub Refresh()
+            Refresh(0)
+        End Sub
+
+        ' Empties the grid.
+        Public Sub Clear() Implements ISUGrid.Clear
+            Rows = 0
+        End Sub
+#End Region
+
+#Region "Properties set by the designer"
+        Public Property Editable() As Boolean Implements ISUGrid.Editable
+            Get
+                Return mEditable
+            End Get
+            Set(ByVal value As Boolean)
+                mEditable = value
+                ApplyEditable()
+            End Set
+        End Property
+        Private mEditable As Boolean
+
+        Private Sub ApplyEditable()
+            dgv.ReadOnly = Not mEditable
+            If Not mEditable Then Return
+            Dim i As Integer = 0
+            For Each c As SUGridColumn In Cols
+                If i < dgv.ColumnCount Then dgv.Columns(i).ReadOnly = Not c.Editable OrElse c.Locked
+                i += 1
+            Next
+        End Sub
+
+        Public Property AutoRedraw() As Boolean
+        Public Property FillStyle() As Integer
+        Public Property KeyPreview() As Boolean
+        Public Property HelpContextID() As Integer
+        Public Property LineInsertType() As SUGridLineInsertType
+        Public Property RemoveEmptyRowOnExit() As Boolean
+        Public Property InsertEmptyRowOnEnter() As Boolean
+        Public Property DataMode() As SUGridDataMode
+        Public Property ExitMode() As SUGridSelectionExitMode
+        Public Property MarqueeStyle() As SUGridMarqueeStyle
+        Public Property AllowTabs() As Boolean
+        Public Property HasPopUpMenu() As Boolean
+        Public Property HorzScrollBar() As Boolean
+        Public Property Header() As String = ""
+        Public Property HeaderAlign() As SUGridAlignment
+        Public Property HeaderBackColor() As Color
+        Public Property HeaderForeColor() As Color
+        Public Property SelectedBackColor() As Color
+        Public Property SelectedForeColor() As Color
+        Public Property DragIcon() As Image
+        Public Property Align() As Integer
+        Public Property Recordset() As Object
+
+        Private Property ISUGrid_Enabled() As Boolean Implements ISUGrid.Enabled
+            Get
+                Return Enabled
+            End Get
+            Set(ByVal value As Boolean)
+                Enabled = value
+            End Set
+        End Property
+
+        Private Function ISUGrid_Focus() As Boolean Implements ISUGrid.Focus
+            Return Focus()
+        End Function
+
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+            BuildColumns()
+        End Sub
+#End Region
+
+#Region "User actions"
+        Private Sub dgv_CellValidating(ByVal sender As Object, ByVal e As DataGridViewCellValidatingEventArgs) Handles dgv.CellValidating
+            If mFilling OrElse Not dgv.IsCurrentCellInEditMode Then Return
+            Dim Row As Integer = e.RowIndex + 1
+            Dim Col As Short = CShort(e.ColumnIndex + 1)
+            Dim Value As String = CStr(If(e.FormattedValue, ""))
+            Dim Cancel As Boolean = False
+            RaiseEvent CellValidate(Row, Col, Value, Cancel)
+            If Cancel Then
+                e.Cancel = True
+            ElseIf dgv.EditingControl IsNot Nothing Then
+                dgv.EditingControl.Text = Value
+            End If
+        End Sub
+
+        Private Sub dgv_CellValueChanged(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgv.CellValueChanged
+            If mFilling OrElse e.RowIndex < 0 Then Return
+            RaiseEvent CellChange(Me, EventArgs.Empty)
+        End Sub
+
+        Private mLastRow As Integer = -1
+        Private mLastCol As Integer = -1
+
+        Private Sub dgv_CurrentCellChanged(ByVal sender As Object, ByVal e As EventArgs) Handles dgv.CurrentCellChanged
+            If dgv.CurrentCell Is Nothing Then Return
+            If dgv.CurrentCell.RowIndex <> mLastRow Then
+                mLastRow = dgv.CurrentCell.RowIndex
+                If Not mFilling Then RaiseEvent RowChange(Me, EventArgs.Empty)
+            End If
+            If dgv.CurrentCell.ColumnIndex <> mLastCol Then
+                mLastCol = dgv.CurrentCell.ColumnIndex
+                If Not mFilling Then RaiseEvent ColumnChange(Me, EventArgs.Empty)
+            End If
+        End Sub
+
+        Private Sub dgv_CellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgv.CellClick
+            If e.RowIndex < 0 Then Return
+            OnClick(EventArgs.Empty)
+        End Sub
+
+        Private Sub dgv_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgv.CellDoubleClick
+            If e.RowIndex < 0 Then Return
+            RaiseEvent DblClick(Me, EventArgs.Empty)
+            RaiseEvent DblClickExt(e.RowIndex + 1, CShort(e.ColumnIndex + 1), 1S)
+            OnDoubleClick(EventArgs.Empty)
+        End Sub
+
+        Private Sub dgv_CellMouseDown(ByVal sender As Object, ByVal e As DataGridViewCellMouseEventArgs) Handles dgv.CellMouseDown
+            If e.RowIndex < 0 Then Return
+            Dim Cancel As Boolean = False
+            RaiseEvent ClickOnPoint(e.RowIndex + 1, CShort(e.ColumnIndex + 1), SUVB6.ButtonMask(e.Button), Cancel)
+        End Sub
+
+        Private Sub dgv_CellToolTipTextNeeded(ByVal sender As Object, ByVal e As DataGridViewCellToolTipTextNeededEventArgs) Handles dgv.CellToolTipTextNeeded
+            If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
+            Dim v As String = ""
+            RaiseEvent FetchToolTip(e.RowIndex + 1, CShort(e.ColumnIndex + 1), CStr(If(dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value, "")), v)
+            If v <> "" Then e.ToolTipText = v
+        End Sub
+
+        Private Sub dgv_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles dgv.KeyDown
+            Dim KeyCode As Short = CShort(e.KeyCode)
+            Dim Shift As Short = SUVB6.ShiftMask(e.Modifiers)
+            RaiseEvent KeyDown(KeyCode, Shift)
+            If KeyCode = 0 Then e.Handled = True : e.SuppressKeyPress = True : Return
+            If Not mEditable Then Return
+            If e.KeyCode = Keys.Insert AndAlso e.Modifiers = Keys.None Then
+                e.Handled = True
+                InsertLine(If(mRows = 0, 1, RowIndex + 1))
+            ElseIf e.KeyCode = Keys.Delete AndAlso (e.Shift OrElse e.Control) AndAlso mRows > 0 Then
+                e.Handled = True
+                RaiseEvent RowDelete(RowIndex)
+            ElseIf e.KeyCode = Keys.Down AndAlso e.Modifiers = Keys.None AndAlso RowIndex = mRows AndAlso InsertEmptyRowOnEnter Then
+                e.Handled = True
+                InsertLine(mRows + 1)
+            End If
+        End Sub
+
+        Private Sub InsertLine(ByVal row As Integer)
+            RaiseEvent RowInsert(row)
+            If row <= mRows Then MoveTo(row, FirstEditableColumn())
+        End Sub
+
+        Private Function FirstEditableColumn() As Integer
+            For i As Integer = 0 To dgv.ColumnCount - 1
+                If dgv.Columns(i).Visible AndAlso Not dgv.Columns(i).ReadOnly Then Return i + 1
+            Next
+            Return 1
+        End Function
+
+        Private Sub dgv_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles dgv.KeyPress
+            Dim KeyAscii As Short = CShort(AscW(e.KeyChar))
+            RaiseEvent KeyPress(KeyAscii)
+            If KeyAscii = 0 Then e.Handled = True Else e.KeyChar = ChrW(KeyAscii)
+        End Sub
+
+        Protected Overrides Sub OnGotFocus(ByVal e As EventArgs)
+            MyBase.OnGotFocus(e)
+            dgv.Focus()
+        End Sub
+#End Region
+    End Class
+End Namespace

@@ -1,0 +1,67 @@
+' Stands in for SUControls.SUGridColumn / SUGridLayout / SUGridVListItem: the column
+' definitions of an SUGrid (header, width and length in characters, alignment, mask, data type,
+' editability), grouped in layouts, and the value-list items a column may carry.
+Namespace Global.SUControls
+    Public Class SUGridVListItem
+        Public Property Text() As String = ""
+        Public Property Data() As String = ""
+        Public Property Picture() As Image
+    End Class
+
+    Public Class SUGridColumn
+        Public Property Header() As String = ""
+        Public Property HeaderAlign() As SUGridAlignment
+        Public Property HeaderFontStyle() As SUGridFontStyle
+        Public Property Alignment() As SUGridAlignment
+        ' Width and Length are counted in characters.
+        Public Property Width() As Integer = 10
+        Public Property Length() As Integer
+        Public Property Mask() As String = ""
+        Public Property DataType() As SUGridColumnDataType
+        Public Property ColumnType() As SUGridColumnType
+        Public Property Editable() As Boolean
+        Public Property Locked() As Boolean
+        Public Property Visible() As Boolean = True
+        Public Property Field() As String = ""
+        Public Property FetchAttributes() As Boolean
+        Public Property FontStyle() As SUGridFontStyle
+        Public Property HelpButton() As Boolean
+        Public Property HelpContextID() As Integer
+        Public Property LeaveIfEmpty() As Boolean
+        Public Property LeaveIfZero() As Boolean
+        Public Property Required() As Boolean
+        Public Property Scrollbar() As SUGridScrollBar
+        Public Property ThousandDelimiter() As Boolean
+        Public Property ToolTipType() As SUGridToolTipType
+        Public Property TryParseInteger() As Boolean
+        Public Property VListCycle() As Boolean
+        Public Property VListDefault() As Integer
+        Public Property VListStyle() As SUGridVListStyle
+        Public Property VListTranslate() As Boolean
+        Public Property VListType() As SUGridVListType
+        Public Property ZeroIsValid() As Boolean
+        Public ReadOnly Property VList() As New List(Of SUGridVListItem)
+        ' The text of this column in the grid's current row.
+        Public Property Value() As String
+            Get
+                If Grid Is Nothing Then Return ""
+                Return Grid.ColumnText(Grid.IndexOfColumn(Me))
+            End Get
+            Set(ByVal value As String)
+                If Grid IsNot Nothing Then Grid.ColumnText(Grid.IndexOfColumn(Me)) = value
+            End Set
+        End Property
+
+        Public ReadOnly Property Text() As String
+            Get
+                Return Value
+            End Get
+        End Property
+
+        Friend Property Grid() As SUGrid
+    End Class
+
+    Public Class SUGridLayout
+        Public ReadOnly Property Columns() As New List(Of SUGridColumn)
+    End Class
+End Namespace

@@ -1,0 +1,98 @@
+' Stands in for SUControls.SULabel / ISULabel: a label with the VB6 properties the screens set
+' (Caption, BackStyle, BorderStyle, Appearance) and the VB6 Change and MouseMove events.
+Namespace Global.SUControls
+    Public Interface ISULabel
+        Property Caption() As String
+        Property Text() As String
+        Property Enabled() As Boolean
+        Property Visible() As Boolean
+        Property Tag() As Object
+    End Interface
+
+    Public Class SULabel
+        Inherits Label
+        Implements ISULabel
+
+        Public Event Change As EventHandler
+        Public Shadows Event MouseMove(ByRef Button As Short, ByRef Shift As Short, ByRef x As Single, ByRef Y As Single)
+
+        Public Property Caption() As String Implements ISULabel.Caption
+            Get
+                Return Text
+            End Get
+            Set(ByVal value As String)
+                Text = value
+            End Set
+        End Property
+
+        ' VB6 BackStyle: 0 transparent, 1 opaque.
+        Public Property BackStyle() As Integer
+            Get
+                Return If(BackColor = Color.Transparent, 0, 1)
+            End Get
+            Set(ByVal value As Integer)
+                If value = 0 Then BackColor = Color.Transparent
+            End Set
+        End Property
+
+        ' VB6 BorderStyle: 0 none, 1 fixed single.
+        Public Shadows Property BorderStyle() As Integer
+            Get
+                Return If(MyBase.BorderStyle = Windows.Forms.BorderStyle.None, 0, 1)
+            End Get
+            Set(ByVal value As Integer)
+                MyBase.BorderStyle = If(value = 0, Windows.Forms.BorderStyle.None, Windows.Forms.BorderStyle.FixedSingle)
+            End Set
+        End Property
+
+        Public Property Appearance() As Integer
+
+        Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
+            MyBase.OnTextChanged(e)
+            RaiseEvent Change(Me, e)
+        End Sub
+
+        Protected Overrides Sub OnMouseMove(ByVal e As MouseEventArgs)
+            MyBase.OnMouseMove(e)
+            Dim b As Short = SUVB6.ButtonMask(e.Button), s As Short = SUVB6.ShiftMask(Control.ModifierKeys)
+            Dim x As Single = e.X, y As Single = e.Y
+            RaiseEvent MouseMove(b, s, x, y)
+        End Sub
+
+        Private Property ISULabel_Text() As String Implements ISULabel.Text
+            Get
+                Return Text
+            End Get
+            Set(ByVal value As String)
+                Text = value
+            End Set
+        End Property
+
+        Private Property ISULabel_Enabled() As Boolean Implements ISULabel.Enabled
+            Get
+                Return Enabled
+            End Get
+            Set(ByVal value As Boolean)
+                Enabled = value
+            End Set
+        End Property
+
+        Private Property ISULabel_Visible() As Boolean Implements ISULabel.Visible
+            Get
+                Return Visible
+            End Get
+            Set(ByVal value As Boolean)
+                Visible = value
+            End Set
+        End Property
+
+        Private Property ISULabel_Tag() As Object Implements ISULabel.Tag
+            Get
+                Return Tag
+            End Get
+            Set(ByVal value As Object)
+                Tag = value
+            End Set
+        End Property
+    End Class
+End Namespace

@@ -1,0 +1,82 @@
+' Stands in for SUControls.SUOptionButton / ISUOptionButton: a VB6 OptionButton (radio button)
+' with Value; Click is raised when it becomes selected, by the user or by code, as VB6 does.
+Namespace Global.SUControls
+    Public Interface ISUOptionButton
+        Event Click As EventHandler
+        Event Leave As EventHandler
+        Property Value() As Boolean
+        Property Enabled() As Boolean
+        Property Visible() As Boolean
+        Property Text() As String
+    End Interface
+
+    Public Class SUOptionButton
+        Inherits RadioButton
+        Implements ISUOptionButton
+
+        Public Shadows Event Click As EventHandler Implements ISUOptionButton.Click
+
+        Public Shadows Custom Event Leave As EventHandler Implements ISUOptionButton.Leave
+            AddHandler(ByVal value As EventHandler)
+                AddHandler MyBase.Leave, value
+            End AddHandler
+            RemoveHandler(ByVal value As EventHandler)
+                RemoveHandler MyBase.Leave, value
+            End RemoveHandler
+            RaiseEvent(ByVal sender As Object, ByVal e As EventArgs)
+            End RaiseEvent
+        End Event
+
+        Public Property HelpContextID() As Integer
+
+        Public Property Caption() As String
+            Get
+                Return Text
+            End Get
+            Set(ByVal value As String)
+                Text = value
+            End Set
+        End Property
+
+        Public Property Value() As Boolean Implements ISUOptionButton.Value
+            Get
+                Return Checked
+            End Get
+            Set(ByVal value As Boolean)
+                Checked = value
+            End Set
+        End Property
+
+        Protected Overrides Sub OnCheckedChanged(ByVal e As EventArgs)
+            MyBase.OnCheckedChanged(e)
+            If Checked Then RaiseEvent Click(Me, e)
+        End Sub
+
+        Private Property ISUOptionButton_Enabled() As Boolean Implements ISUOptionButton.Enabled
+            Get
+                Return Enabled
+            End Get
+            Set(ByVal value As Boolean)
+                Enabled = value
+            End Set
+        End Property
+
+        Private Property ISUOptionButton_Visible() As Boolean Implements ISUOptionButton.Visible
+            Get
+                Return Visible
+            End Get
+            Set(ByVal value As Boolean)
+                Visible = value
+            End Set
+        End Property
+
+        Private Property ISUOptionButton_Text() As String Implements ISUOptionButton.Text
+            Get
+                Return Text
+            End Get
+            Set(ByVal value As String)
+                Text = value
+            End Set
+        End Property
+    End Class
+End Namespace
