@@ -14,7 +14,6 @@ Partial Public Class clrBalancete
 
 #Region "Constantes"
 
-    Private Const locLinhaSaldoSinteticoClassTodosNiveis As String = "                                                              SALDO ANTERIOR          ENTRADAS            SAIDAS       SALDO ATUAL"
 
 
 #End Region

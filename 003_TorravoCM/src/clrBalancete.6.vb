@@ -10,7 +10,6 @@ Imports CM.Comum
 Partial Public Class clrBalancete
     Inherits SULibrary.SUControlador
 
-    Private Const locLinhaMaterial As String = "        DATA   OPERACAO       N.DOCTO         REQUIS/FORNECEDOR             QUANTIDADE CUSTO UNITÁRIO   VALOR OPERAÇÃO            SALDO"
 
 
     ''' <summary>

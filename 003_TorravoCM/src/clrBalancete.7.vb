@@ -27,10 +27,6 @@ Partial Public Class clrBalancete
     End Enum
 
     'CONSTANTES SUPER CHEFE
-    ''' <summary>
-    ''' Printed as a column header in the analytic mode of the period subtotal.
-    ''' </summary>
-    Private Const locLinhaMaterial As String = "        DATA   OPERACAO       N.DOCTO         REQUIS/FORNECEDOR             QUANTIDADE CUSTO UNITÁRIO   VALOR OPERAÇÃO            SALDO"
 
     'VARIÁVEIS GLOBAIS DE ÂMBITO INTERNO DO FORM
     'VETORES DE ARMAZENAMENTO GLOBAIS DO FORM

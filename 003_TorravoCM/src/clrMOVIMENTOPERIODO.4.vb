@@ -13,7 +13,6 @@ Imports [AS].Comum.modXDefinicoesComuns
 Partial Public Class clrMovimentoPeriodo
 	Inherits SULibrary.SUControlador
 	
-	Public Property ChkExibir_Ajuste_Saldo_Lotes As SUControls.ISUCheckBox
 	
 	'==============================================================================================
 	'VARIAVEIS DO RELATORIO GERENCIAL

@@ -11,28 +11,6 @@ Partial Public Class clrMovimentoPeriodo
 
 #Region " Controls "
 
-    Public Property mskcdAlmoxarifado As SUControls.ISUMask
-    Public Property mskcdMaterial As SUControls.ISUMask
-    Public Property mskdtInicial As SUControls.ISUMask
-    Public Property mskdtFinal As SUControls.ISUMask
-    Public Property chkTodas As SUControls.ISUCheckBox
-    Public Property chkImplantacaoSaldo As SUControls.ISUCheckBox
-    Public Property chkDevRequisicao As SUControls.ISUCheckBox
-    Public Property chkTransferenciaEntrada As SUControls.ISUCheckBox
-    Public Property chkNota As SUControls.ISUCheckBox
-    Public Property chkAcertoEntrada As SUControls.ISUCheckBox
-    Public Property chkRequisicao As SUControls.ISUCheckBox
-    Public Property chkAplicacaoImediata As SUControls.ISUCheckBox
-    Public Property chkDevNota As SUControls.ISUCheckBox
-    Public Property chkTransferenciaSaida As SUControls.ISUCheckBox
-    Public Property chkAcertoSaida As SUControls.ISUCheckBox
-    Public Property mskcdClasseReduzido As SUControls.ISUMask
-    Public Property chkNotaDoacao As SUControls.ISUCheckBox
-    Public Property chkBaixaInserviveis As SUControls.ISUCheckBox
-    Public Property chkImprimeNrNFe As SUControls.ISUCheckBox
-    Public Property mskUnidadeGestora As SUControls.ISUMask
-    Public Property chkexibir_total_08_casas_decimais As SUControls.ISUCheckBox
-    Public Property ChkExibir_Ajuste_Saldo_Lotes As SUControls.ISUCheckBox
 
 #End Region
 

@@ -15,7 +15,6 @@ Imports [AS].Comum.modPROCURA
 Partial Public Class clrMovimentoPeriodo
     Inherits SULibrary.SUControlador
 
-    Public Property chkImprimeNrNFe As SUControls.ISUCheckBox
 
     ''' <summary>
     ''' Prints one movement row of a purchase invoice. Depending on what changed since the previous

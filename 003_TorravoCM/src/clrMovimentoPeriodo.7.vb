@@ -9,20 +9,6 @@ Imports [AS].Comum.modXLIB
 Partial Public Class clrMovimentoPeriodo
     Inherits SUControlador
 
-    ''' <summary>
-    ''' Each operation label fills a 30-character slot read with Mid(locLinhaOperacao, code * 30 +
-    ''' 1, 30), so code 0 starts at character 1 and code 3 at character 91. Changing any label's
-    ''' length shifts every label after it.
-    ''' </summary>
-    Private Const locLinhaOperacao As String = "(A) IMPLANTACAO DE SALDO .....(B) REQUISIÇÃO ...............(C) APLICAÇÃO IMEDIATA .......(D) DEVOLUÇÃO DE REQUISIÇÃO ..(E) DEVOLUÇÃO DE NOTA ........(F) TRANSFERÊNCIA SAÍDA ......(G) TRANSFERÊNCIA ENTRADA ....(H) NOTA - COMPRA.............(I) ACERTO ENTRADA ...........(J) ACERTO SAÍDA .............(H) NOTA - DOAÇÃO.............(L) AJUSTE SALDO ENTRE LOTES..                                                                                          (K) BAIXA DE INSERVÍVEL......."
-''' <summary>
-''' The letters match codes 0, 3, 6, 7 and 8. Code 10, the second (H), is also summed as an entry.
-''' </summary>
-Private Const locLinhaTotalEntrada As String = "                  ENTRADAS (A + D + G + H + I) ......."
-Private Const locLinhaTotalSaida As String = "                  SAIDAS   (B + C + E + F + J + K) ..."
-    Public Property chkImprimeNrNFe As ISUCheckBox
-    Public Property chkexibir_total_08_casas_decimais As ISUCheckBox
-    Public Property ChkExibir_Ajuste_Saldo_Lotes As ISUCheckBox
 
     Private Sub subQuebraAlmoxarifado()
 

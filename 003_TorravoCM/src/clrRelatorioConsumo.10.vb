@@ -1,10 +1,6 @@
 Partial Public Class clrRelatorioConsumo
     Inherits SULibrary.SUControlador
 
-    Public Property chkLote As SUControls.ISUCheckBox
-    Public Property optTipoValores1 As SUControls.ISUOptionButton
-    Public Property chkTipoProduto0 As SUControls.ISUCheckBox
-    Public Property chkTipoProduto1 As SUControls.ISUCheckBox
 
     ''' <summary>
     ''' Builds the consumption report grouped by classification and material and prints it. Rows are

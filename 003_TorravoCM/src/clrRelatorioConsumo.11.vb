@@ -310,7 +310,4 @@ trata_erro:
 		Exit Sub
 		Resume
 	End Sub
-	Public Property chkLote As SUControls.ISUCheckBox
-	Public Property optDescricao0 As SUControls.ISUOptionButton
-	Public Property optTipoValores1 As SUControls.ISUOptionButton
 End Class

@@ -12,8 +12,6 @@ Partial Public Class clrRelatorioConsumo
     'Data....: 12/06/2008
     '-----------------------------------------------------------------------------
 
-    Public Property chkLote As SUControls.ISUCheckBox
-    Public Property optTipoValores1 As SUControls.ISUOptionButton
 
     Public Sub MontaRelatorioConsumoMaterialAlmox(ByVal snpParametro As VBLibrary.DAORecordset, ByVal parAgrupa As String)
         'Descrição: Montar string para impressão do relatório de Consumo por Almoxarifado

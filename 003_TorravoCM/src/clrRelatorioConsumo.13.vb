@@ -13,8 +13,6 @@ Imports VBLibrary
 Partial Public Class clrRelatorioConsumo
     Inherits SUControlador
 
-    Public WithEvents mskUnidadeGestora As ISUMask
-    Public WithEvents lbldsLocal As ISULabel
 
     Private Sub MontaRelatorioMaterial(ByVal parTipoRelatorio As String)
         Dim dbcRelatorio As DAORecordset

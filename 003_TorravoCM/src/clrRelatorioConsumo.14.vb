@@ -4,32 +4,6 @@ Imports VBLibrary
 Partial Public Class clrRelatorioConsumo
     Inherits SUControlador
 
-    Public Property mskcdAlmoxarifado As SUControls.ISUMask
-    Public Property mskUnidadeGestora As SUControls.ISUMask
-    Public Property mskcdClasseReduzido As SUControls.ISUMask
-    Public Property mskcdLocalReduzido As SUControls.ISUMask
-    Public Property mskdtInicial As SUControls.ISUMask
-    Public Property mskcdMaterial As SUControls.ISUMask
-    Public Property sbbButtonBar As SUControls.ISUButtonBar
-    Public Property mskdtFinal As SUControls.ISUMask
-    Public Property lbldsLocal As SUControls.ISULabel
-    Public Property optMaterialNumerico As SUControls.ISUOptionButton
-    Public Property optAgrupaRequisitante As SUControls.ISUOptionButton
-    Public Property optSintetico As SUControls.ISUOptionButton
-    Public Property optMaterialAlfabetico As SUControls.ISUOptionButton
-    Public Property optAgrupaMaterial As SUControls.ISUOptionButton
-    Public Property optAnalitico As SUControls.ISUOptionButton
-    Public Property chkLote As SUControls.ISUCheckBox
-    Public Property optDescricao0 As SUControls.ISUOptionButton
-    Public Property optDescricao1 As SUControls.ISUOptionButton
-    Public Property optTipoRelatorio0 As SUControls.ISUOptionButton
-    Public Property optTipoRelatorio1 As SUControls.ISUOptionButton
-    Public Property optTipoRelatorio2 As SUControls.ISUOptionButton
-    Public Property optTipoValores0 As SUControls.ISUOptionButton
-    Public Property optTipoValores1 As SUControls.ISUOptionButton
-    Public Property chkTipoProduto2 As SUControls.ISUCheckBox
-    Public Property chkTipoProduto0 As SUControls.ISUCheckBox
-    Public Property chkTipoProduto1 As SUControls.ISUCheckBox
 
     Public Sub mskdtInicial_Leave()
         Try

@@ -289,20 +289,5 @@ Partial Public Class clrRelatorioConsumo : Inherits SUControlador
 
 #End Region
 #Region "Propriedades - Campos do Formulário"
-   Public Property mskcdAlmoxarifado As SUControls.ISUMask
-   Public Property mskUnidadeGestora As SUControls.ISUMask
-   Public Property mskcdClasseReduzido As SUControls.ISUMask
-   Public Property mskcdLocalReduzido As SUControls.ISUMask
-   Public Property mskdtInicial As SUControls.ISUMask
-   Public Property mskcdMaterial As SUControls.ISUMask
-   Public Property mskdtFinal As SUControls.ISUMask
-   Public Property optTipoRelatorio0 As SUControls.ISUOptionButton
-   Public Property optTipoRelatorio1 As SUControls.ISUOptionButton
-   Public Property optTipoRelatorio2 As SUControls.ISUOptionButton
-   Public Property optTipoValores0 As SUControls.ISUOptionButton
-   Public Property optTipoValores1 As SUControls.ISUOptionButton
-   Public Property chkTipoProduto2 As SUControls.ISUCheckBox
-   Public Property chkTipoProduto0 As SUControls.ISUCheckBox
-   Public Property chkTipoProduto1 As SUControls.ISUCheckBox
 #End Region
 End Class

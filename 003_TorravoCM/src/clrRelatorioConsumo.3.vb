@@ -17,18 +17,6 @@ Imports [AS].Comum
 Partial Public Class clrRelatorioConsumo
     Inherits SUControlador
 
-    Public WithEvents mskcdAlmoxarifado As ISUMask
-    Public WithEvents mskcdClasseReduzido As ISUMask
-    Public WithEvents mskcdLocalReduzido As ISUMask
-    Public WithEvents mskdtInicial As ISUMask
-    Public WithEvents mskcdMaterial As ISUMask
-    Public WithEvents mskdtFinal As ISUMask
-    Public WithEvents optMaterialNumerico As ISUOptionButton
-    Public WithEvents optSintetico As ISUOptionButton
-    Public WithEvents optAgrupaMaterial As ISUOptionButton
-    Public WithEvents chkTipoProduto2 As ISUCheckBox
-    Public WithEvents chkTipoProduto0 As ISUCheckBox
-    Public WithEvents chkTipoProduto1 As ISUCheckBox
     Private Sub MontaCurvaABC(ByVal parTipoRelatorio As String)
 
         Dim regRelatorio As DAORecordset

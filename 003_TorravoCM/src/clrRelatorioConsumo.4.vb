@@ -4,10 +4,6 @@ Imports [AS].Comum
 Partial Public Class clrRelatorioConsumo
     Inherits SULibrary.SUControlador
 
-    Public Property mskcdClasseReduzido As SUControls.ISUMask
-    Public Property mskcdLocalReduzido As SUControls.ISUMask
-    Public Property mskdtInicial As SUControls.ISUMask
-    Public Property optTipoValores1 As SUControls.ISUOptionButton
 
     ''' <summary>
     ''' Builds the ABC curve in two passes over snpParametro. The first pass sums Valor for the

@@ -8,9 +8,7 @@ Partial Public Class clrRelatorioConsumo
     '''''''' (TSK06384) estas propriedades foram criadas para que este controlador alternativo 
     '''''''' possa manipulá-las mesmo não fazendo parte da interface do controlador convencional
 
-    Public Property mskdtInicial As SUControls.ISUMask
 
-    Public Property mskdtFinal As SUControls.ISUMask
 
     ''' <summary>
     ''' Appends one line per batch of the material to parTabLinhas, preceded by a blank line and

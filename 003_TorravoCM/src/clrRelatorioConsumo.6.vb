@@ -402,18 +402,4 @@ Partial Public Class clrRelatorioConsumo
         Return Long.Parse(parTexto.Trim(), Globalization.NumberStyles.AllowLeadingSign, Globalization.CultureInfo.InvariantCulture).ToString(Globalization.CultureInfo.InvariantCulture)
     End Function
 
-    Public Overloads Property mskcdAlmoxarifado As SUControls.ISUMask
-    Public Overloads Property mskcdClasseReduzido As SUControls.ISUMask
-    Public Overloads Property mskcdLocalReduzido As SUControls.ISUMask
-    Public Overloads Property mskdtInicial As SUControls.ISUMask
-    Public Overloads Property mskcdMaterial As SUControls.ISUMask
-    Public Overloads Property mskdtFinal As SUControls.ISUMask
-    Public Overloads Property optMaterialNumerico As SUControls.ISUOptionButton
-    Public Overloads Property optSintetico As SUControls.ISUOptionButton
-    Public Overloads Property optAgrupaMaterial As SUControls.ISUOptionButton
-    Public Overloads Property chkLote As SUControls.ISUCheckBox
-    Public Overloads Property optTipoRelatorio2 As SUControls.ISUOptionButton
-    Public Overloads Property chkTipoProduto2 As SUControls.ISUCheckBox
-    Public Overloads Property chkTipoProduto0 As SUControls.ISUCheckBox
-    Public Overloads Property chkTipoProduto1 As SUControls.ISUCheckBox
 End Class

@@ -7,11 +7,8 @@ Imports VBLibrary
 Partial Public Class clrRelatorioConsumo
     Inherits SUControlador
 
-    Public Property optTipoValores1 As ISUOptionButton
 
-    Public Property chkTipoProduto0 As ISUCheckBox
 
-    Public Property chkTipoProduto1 As ISUCheckBox
 
     ''' <summary>
     ''' Builds the report lines in rsCabec and prints them in reverse order at the end. Each group's

@@ -12,10 +12,6 @@ Imports CM.Comum
 Partial Public Class clrRelatorioConsumo
     Inherits SULibrary.SUControlador
 
-    Public Property chkLote As SUControls.ISUCheckBox
-    Public Property optTipoValores1 As SUControls.ISUOptionButton
-    Public Property chkTipoProduto0 As SUControls.ISUCheckBox
-    Public Property chkTipoProduto1 As SUControls.ISUCheckBox
 
     Public Sub MontaRelatorioConsumoClasseAlmoxMat(ByVal snpParametro As DAORecordset, ByVal parAgrupa As String)
 

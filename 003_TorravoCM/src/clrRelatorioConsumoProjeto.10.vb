@@ -257,51 +257,6 @@ Partial Public Class clrRelatorioConsumoProjeto
         MyBase.New(parForm)
     End Sub
 
-    Public Property mskcdClasseReduzido As SUControls.ISUMask
-        Get
-            Return _mskcdClasseReduzido
-        End Get
-        Set(value As SUControls.ISUMask)
-            _mskcdClasseReduzido = value
-        End Set
-    End Property
-
-    Public Property mskcdMaterial As SUControls.ISUMask
-        Get
-            Return _mskcdMaterial
-        End Get
-        Set(value As SUControls.ISUMask)
-            _mskcdMaterial = value
-        End Set
-    End Property
-
-    Public Property mskcdProjeto As SUControls.ISUMask
-        Get
-            Return _mskcdProjeto
-        End Get
-        Set(value As SUControls.ISUMask)
-            _mskcdProjeto = value
-        End Set
-    End Property
-
-    Public Property mskdtInicial As SUControls.ISUMask
-        Get
-            Return _mskdtInicial
-        End Get
-        Set(value As SUControls.ISUMask)
-            _mskdtInicial = value
-        End Set
-    End Property
-
-    Public Property mskdtFinal As SUControls.ISUMask
-        Get
-            Return _mskdtFinal
-        End Get
-        Set(value As SUControls.ISUMask)
-            _mskdtFinal = value
-        End Set
-    End Property
-
     Public Property optMaterialNumerico As SUControls.ISUOptionButton
         Get
             Return _optMaterialNumerico
@@ -353,24 +308,6 @@ Partial Public Class clrRelatorioConsumoProjeto
         End Get
         Set(value As SUControls.ISUOptionButton)
             _optSintetico = value
-        End Set
-    End Property
-
-    Public Property mskCdAlmoxarifado As SUControls.ISUMask
-        Get
-            Return _mskCdAlmoxarifado
-        End Get
-        Set(value As SUControls.ISUMask)
-            _mskCdAlmoxarifado = value
-        End Set
-    End Property
-
-    Public Property mskUnidadeGestora As SUControls.ISUMask
-        Get
-            Return _mskUnidadeGestora
-        End Get
-        Set(value As SUControls.ISUMask)
-            _mskUnidadeGestora = value
         End Set
     End Property
 
@@ -434,78 +371,6 @@ Partial Public Class clrRelatorioConsumoProjeto
         End Get
         Set(value As SUControls.ISULabel)
             _lbldsProjeto = value
-        End Set
-    End Property
-
-    Public Property chkTipoProduto0 As SUControls.ISUCheckBox
-        Get
-            Return _chkTipoProduto0
-        End Get
-        Set(value As SUControls.ISUCheckBox)
-            _chkTipoProduto0 = value
-        End Set
-    End Property
-
-    Public Property chkTipoProduto1 As SUControls.ISUCheckBox
-        Get
-            Return _chkTipoProduto1
-        End Get
-        Set(value As SUControls.ISUCheckBox)
-            _chkTipoProduto1 = value
-        End Set
-    End Property
-
-    Public Property chkTipoProduto2 As SUControls.ISUCheckBox
-        Get
-            Return _chkTipoProduto2
-        End Get
-        Set(value As SUControls.ISUCheckBox)
-            _chkTipoProduto2 = value
-        End Set
-    End Property
-
-    Public Property optTipoRelatorio0 As SUControls.ISUOptionButton
-        Get
-            Return _optTipoRelatorio0
-        End Get
-        Set(value As SUControls.ISUOptionButton)
-            _optTipoRelatorio0 = value
-        End Set
-    End Property
-
-    Public Property optTipoRelatorio1 As SUControls.ISUOptionButton
-        Get
-            Return _optTipoRelatorio1
-        End Get
-        Set(value As SUControls.ISUOptionButton)
-            _optTipoRelatorio1 = value
-        End Set
-    End Property
-
-    Public Property optTipoRelatorio2 As SUControls.ISUOptionButton
-        Get
-            Return _optTipoRelatorio2
-        End Get
-        Set(value As SUControls.ISUOptionButton)
-            _optTipoRelatorio2 = value
-        End Set
-    End Property
-
-    Public Property optTipoValores1 As SUControls.ISUOptionButton
-        Get
-            Return _optTipoValores1
-        End Get
-        Set(value As SUControls.ISUOptionButton)
-            _optTipoValores1 = value
-        End Set
-    End Property
-
-    Public Property optTipoValores0 As SUControls.ISUOptionButton
-        Get
-            Return _optTipoValores0
-        End Get
-        Set(value As SUControls.ISUOptionButton)
-            _optTipoValores0 = value
         End Set
     End Property
 

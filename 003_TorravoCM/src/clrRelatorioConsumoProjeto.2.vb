@@ -8,41 +8,17 @@ Partial Public Class clrRelatorioConsumoProjeto
     Inherits SULibrary.SUControlador
 
 
-    Public Property mskcdClasseReduzido As SUControls.ISUMask
 
-    Public Property mskcdMaterial As SUControls.ISUMask
 
-    Public Property mskcdProjeto As SUControls.ISUMask
 
-    Public Property mskdtInicial As SUControls.ISUMask
 
-    Public Property mskdtFinal As SUControls.ISUMask
 
-    Public Property optMaterialNumerico As SUControls.ISUOptionButton
 
-    Public Property optAgrupaMaterial As SUControls.ISUOptionButton
 
-    Public Property optSintetico As SUControls.ISUOptionButton
 
-    Public Property mskCdAlmoxarifado As SUControls.ISUMask
 
-    Public Property mskUnidadeGestora As SUControls.ISUMask
 
-    Public Property chkQuebraDia As SUControls.ISUCheckBox
-    ''' <summary>
-    ''' Boxes 0, 1 and 2 pair with tpMaterial 1, 2 and 3 and with the tables Classificacao,
-    ''' Classificacao_Bens and Classificacao_Obras. Where branches test them in order, the first
-    ''' checked box wins.
-    ''' </summary>
-    Public Property chkTipoProduto0 As SUControls.ISUCheckBox
-    Public Property chkTipoProduto1 As SUControls.ISUCheckBox
-    Public Property chkTipoProduto2 As SUControls.ISUCheckBox
 
-    ''' <summary>
-    ''' When set, material columns are added to the select, group and order lists, and the material
-    ''' variants of the print routines are called.
-    ''' </summary>
-    Public Property optTipoRelatorio2 As SUControls.ISUOptionButton
 
     '---------------------------------------------------------------------------------------
     ' Procedure : MontaRelatorioClassificacao

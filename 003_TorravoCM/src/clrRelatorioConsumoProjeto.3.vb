@@ -13,10 +13,6 @@ Imports CM.Comum
 Partial Public Class clrRelatorioConsumoProjeto
 	Inherits SULibrary.SUControlador
 
-    Public Property chkQuebraDia As ISUCheckBox
-    Public Property chkTipoProduto0 As ISUCheckBox
-    Public Property chkTipoProduto1 As ISUCheckBox
-    Public Property optTipoValores1 As ISUOptionButton
 
 
     Public Sub MontaRelatorioConsumoClasse(ByVal snpParametro As VBLibrary.DAORecordset, ByVal parAgrupa As String, ByVal parDia As String)

@@ -6,10 +6,6 @@ Imports VBLibrary.VB6ArrayMethods
 Partial Public Class clrRelatorioConsumoProjeto
    Inherits SULibrary.SUControlador
 
-   Public Property chkQuebraDia As SUControls.ISUCheckBox
-   Public Property chkTipoProduto0 As SUControls.ISUCheckBox
-   Public Property chkTipoProduto1 As SUControls.ISUCheckBox
-   Public Property optTipoValores1 As SUControls.ISUOptionButton
 
    ''' <summary>
    ''' Builds all report lines in vLinha, then prints them in reverse order. Per material it prints

@@ -13,10 +13,6 @@ Imports VB6 = VBLibrary.VB6Methods
 Partial Public Class clrRelatorioConsumoProjeto
     Inherits SULibrary.SUControlador
 
-    Public Property mskCdAlmoxarifado As SUControls.ISUMask
-    Public Property chkQuebraDia As SUControls.ISUCheckBox
-    Public Property chkImprimirSaldo As SUControls.ISUCheckBox
-    Public Property optTipoValores1 As SUControls.ISUOptionButton
 
     '----------------------------------------------------------------------------
     '-- geração do relatório

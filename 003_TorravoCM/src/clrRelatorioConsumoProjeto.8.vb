@@ -5,9 +5,6 @@ Imports CM.Comum
 Partial Public Class clrRelatorioConsumoProjeto
     Inherits SULibrary.SUControlador
 
-    Public Property mskCdAlmoxarifado As SUControls.ISUMask
-    Public Property chkQuebraDia As SUControls.ISUCheckBox
-    Public Property optTipoValores1 As SUControls.ISUOptionButton
 
     ''' <summary>
     ''' Builds the report rows into an array and then prints the array from its last index down to

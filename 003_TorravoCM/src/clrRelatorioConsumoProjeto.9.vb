@@ -508,21 +508,5 @@ Partial Public Class clrRelatorioConsumoProjeto : Inherits SUControlador
     End Sub
 
 #Region "Componentes visuais"
-    Public Property mskcdClasseReduzido As SUControls.ISUMask
-    Public Property mskcdMaterial As SUControls.ISUMask
-    Public Property mskcdProjeto As SUControls.ISUMask
-    Public Property mskdtInicial As SUControls.ISUMask
-    Public Property mskdtFinal As SUControls.ISUMask
-    Public Property optMaterialNumerico As SUControls.ISUOptionButton
-    Public Property optAgrupaMaterial As SUControls.ISUOptionButton
-    Public Property optSintetico As SUControls.ISUOptionButton
-    Public Property mskCdAlmoxarifado As SUControls.ISUMask
-    Public Property mskUnidadeGestora As SUControls.ISUMask
-    Public Property chkQuebraDia As SUControls.ISUCheckBox
-    Public Property lblDsAlmoxarifado As SUControls.ISULabel
-    Public Property lbldsClassificacao As SUControls.ISULabel
-    Public Property chkTipoProduto0 As SUControls.ISUCheckBox
-    Public Property chkTipoProduto1 As SUControls.ISUCheckBox
-    Public Property chkTipoProduto2 As SUControls.ISUCheckBox
 #End Region
 End Class

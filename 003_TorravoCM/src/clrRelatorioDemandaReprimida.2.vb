@@ -11,18 +11,6 @@ Partial Public Class clrRelatorioDemandaReprimida
 	Inherits SULibrary.SUControlador
 
 #Region "Controls"
-	Public WithEvents mskdtInicial As SUControls.ISUMask
-	Public WithEvents mskdtFinal As SUControls.ISUMask
-	Public WithEvents mskcdLocalReduzido As SUControls.ISUMask
-	Public WithEvents mskcdClasseReduzido As SUControls.ISUMask
-	Public WithEvents mskcdMaterial As SUControls.ISUMask
-	Public WithEvents optMaterialNumerico As SUControls.ISUOptionButton
-	Public WithEvents optAgrupaMaterial As SUControls.ISUOptionButton
-	Public WithEvents optSintetico As SUControls.ISUOptionButton
-	Public WithEvents chkTipoProduto0 As SUControls.ISUCheckBox
-	Public WithEvents chkTipoProduto1 As SUControls.ISUCheckBox
-	Public WithEvents chkTipoProduto2 As SUControls.ISUCheckBox
-	Public WithEvents optTipoRelatorio2 As SUControls.ISUOptionButton
 
 
 #End Region

@@ -12,10 +12,6 @@ Imports VBLibrary.VB6Methods
 Partial Public Class clrRelatorioDemandaReprimida
 	Inherits SULibrary.SUControlador
 
-	Public Property mskdtInicial As ISUMask
-	Public Property chkTipoProduto0 As ISUCheckBox
-	Public Property chkTipoProduto1 As ISUCheckBox
-	Public Property optTipoValores1 As ISUOptionButton
 
 	#Region "Métodos"
 	

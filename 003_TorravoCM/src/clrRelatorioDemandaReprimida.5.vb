@@ -10,13 +10,6 @@ Imports [AS].Comum.modPROCURA
 Partial Public Class clrRelatorioDemandaReprimida
   Inherits SULibrary.SUControlador
   ''' <summary>
-  ''' chkTipoProduto0 and chkTipoProduto1 pick which lookup describes a classification; when neither
-  ''' is 1, the third lookup is used.
-  ''' </summary>
-  Public Property chkTipoProduto0 As SUControls.ISUCheckBox
-  Public Property chkTipoProduto1 As SUControls.ISUCheckBox
-  Public Property optTipoValores1 As SUControls.ISUOptionButton
-  ''' <summary>
   ''' Builds the report for requests where less was delivered than requested, then prints it. Lines
   ''' are stored in reverse print order and printed from the last index down to 0. Each total line
   ''' is stored after the lines it sums, so it prints above them as a group heading. The recordset

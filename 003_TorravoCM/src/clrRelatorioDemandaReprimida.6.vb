@@ -13,9 +13,6 @@ Imports SUControls
 Partial Public Class clrRelatorioDemandaReprimida
   Inherits SULibrary.SUControlador
 
-  Public Property chkTipoProduto0 As SUControls.ISUCheckBox
-  Public Property chkTipoProduto1 As SUControls.ISUCheckBox
-  Public Property optTipoValores1 As SUControls.ISUOptionButton
 
   ''' <summary>
   ''' Builds and prints the pent-up demand report from snpParametro, one row per open request, with

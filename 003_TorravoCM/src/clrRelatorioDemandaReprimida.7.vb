@@ -15,8 +15,6 @@ Imports coPlanejamento = CM.Comum.modPlanejamento
 Partial Public Class clrRelatorioDemandaReprimida
   Inherits SULibrary.SUControlador
 
-  Public Property mskdtInicial As SUControls.ISUMask
-  Public Property optTipoValores1 As SUControls.ISUOptionButton
 
   Public Sub MontaRelatorioConsumoMaterial(ByVal snpParametro As VBLibrary.DAORecordset _
                                          , ByVal parAgrupa As String)

@@ -44,17 +44,6 @@ Partial Public Class clrRelatorioDemandaReprimida
 #Enable Warning BC42016 ' Conversão de "ISUControl" para "ISUMask".
 #Disable Warning BC42016 ' Conversão de "ISUControl" para "ISUMask".
 #Enable Warning BC42016 ' Conversão de "ISUControl" para "ISUMask".
-    Public WithEvents optMaterialAlfabetico As SUControls.ISUOptionButton
-    Public WithEvents optAgrupaRequisitante As SUControls.ISUOptionButton
-    Public WithEvents optAnalitico As SUControls.ISUOptionButton
-    Public WithEvents sbbButtonBar As SUControls.ISUButtonBar
-    Public WithEvents optTipoRelatorio1 As SUControls.ISUOptionButton
-    Public WithEvents optTipoValores0 As SUControls.ISUOptionButton
-    Public WithEvents optTipoValores1 As SUControls.ISUOptionButton
-    Public WithEvents optTipoRelatorio0 As SUControls.ISUOptionButton
-    Public WithEvents lbldsClassificacao As SUControls.ISULabel
-    Public WithEvents lbldsLocal As SUControls.ISULabel
-    Public WithEvents lbldaMaterial As SUControls.ISULabel
 
 #End Region
 
