@@ -1,0 +1,124 @@
+-- SQL Server functions and operators that the programs' SQL uses, written for PostgreSQL 15, which
+-- stands in for SQL Server (see stubs/SULibrary/modSUSQLAdaptacao.vb for what the data layer
+-- rewrites in the text itself). Every statement can run again (CREATE OR REPLACE / IF NOT EXISTS).
+
+-- ISNULL(x, y): y when x is NULL.
+CREATE OR REPLACE FUNCTION isnull(anycompatible, anycompatible) RETURNS anycompatible
+  LANGUAGE sql IMMUTABLE AS 'SELECT coalesce($1, $2)';
+
+-- IIF(condition, a, b) (SQL Server 2012, Access IIf).
+CREATE OR REPLACE FUNCTION iif(boolean, anycompatible, anycompatible) RETURNS anycompatible
+  LANGUAGE sql IMMUTABLE AS 'SELECT CASE WHEN $1 THEN $2 ELSE $3 END';
+
+-- GETDATE(): now, without time zone, as SQL Server's datetime.
+CREATE OR REPLACE FUNCTION getdate() RETURNS timestamp
+  LANGUAGE sql STABLE AS 'SELECT localtimestamp(3)::timestamp';
+
+-- YEAR/MONTH/DAY(date).
+CREATE OR REPLACE FUNCTION year(timestamp) RETURNS integer
+  LANGUAGE sql IMMUTABLE AS 'SELECT extract(year FROM $1)::integer';
+CREATE OR REPLACE FUNCTION month(timestamp) RETURNS integer
+  LANGUAGE sql IMMUTABLE AS 'SELECT extract(month FROM $1)::integer';
+CREATE OR REPLACE FUNCTION day(timestamp) RETURNS integer
+  LANGUAGE sql IMMUTABLE AS 'SELECT extract(day FROM $1)::integer';
+
+-- LEN(x): length without trailing blanks, of text or of a number written as text.
+CREATE OR REPLACE FUNCTION len(text) RETURNS integer
+  LANGUAGE sql IMMUTABLE AS 'SELECT length(rtrim($1))';
+CREATE OR REPLACE FUNCTION len(numeric) RETURNS integer
+  LANGUAGE sql IMMUTABLE AS 'SELECT length($1::text)';
+
+-- REPLICATE(text, n).
+CREATE OR REPLACE FUNCTION replicate(text, integer) RETURNS text
+  LANGUAGE sql IMMUTABLE AS 'SELECT repeat($1, greatest($2, 0))';
+
+-- LTRIM/RTRIM/LEFT/RIGHT of a number, which SQL Server turns into text first.
+CREATE OR REPLACE FUNCTION ltrim(numeric) RETURNS text
+  LANGUAGE sql IMMUTABLE AS 'SELECT ltrim($1::text)';
+CREATE OR REPLACE FUNCTION rtrim(numeric) RETURNS text
+  LANGUAGE sql IMMUTABLE AS 'SELECT rtrim($1::text)';
+CREATE OR REPLACE FUNCTION "left"(numeric, integer) RETURNS text
+  LANGUAGE sql IMMUTABLE AS 'SELECT "left"($1::text, $2)';
+CREATE OR REPLACE FUNCTION "right"(numeric, integer) RETURNS text
+  LANGUAGE sql IMMUTABLE AS 'SELECT "right"($1::text, $2)';
+
+-- CHARINDEX(what, text [, start]).
+CREATE OR REPLACE FUNCTION charindex(text, text) RETURNS integer
+  LANGUAGE sql IMMUTABLE AS 'SELECT strpos($2, $1)';
+CREATE OR REPLACE FUNCTION charindex(text, text, integer) RETURNS integer
+  LANGUAGE sql IMMUTABLE AS
+  'SELECT CASE WHEN strpos(substr($2, greatest($3, 1)), $1) = 0 THEN 0 ELSE strpos(substr($2, greatest($3, 1)), $1) + greatest($3, 1) - 1 END';
+
+-- ROUND(float, n): PostgreSQL rounds only numeric to n places.
+CREATE OR REPLACE FUNCTION round(double precision, integer) RETURNS numeric
+  LANGUAGE sql IMMUTABLE AS 'SELECT round($1::numeric, $2)';
+
+-- text + text: SQL Server's string concatenation.
+CREATE OR REPLACE FUNCTION sulib_concatena(text, text) RETURNS text
+  LANGUAGE sql IMMUTABLE AS 'SELECT $1 || $2';
+DO $$
+BEGIN
+  IF NOT EXISTS (SELECT 1 FROM pg_operator WHERE oprname = '+'
+                 AND oprleft = 'text'::regtype AND oprright = 'text'::regtype) THEN
+    CREATE OPERATOR + (LEFTARG = text, RIGHTARG = text, FUNCTION = sulib_concatena);
+  END IF;
+END $$;
+
+-- DATEADD / DATEDIFF / DATEPART with SQL Server's datepart names (the data layer passes the
+-- datepart as text: DATEADD(dd, 1, x) -> dateadd('dd', 1, x)).
+CREATE OR REPLACE FUNCTION sulib_parte(text) RETURNS text
+  LANGUAGE sql IMMUTABLE AS $$
+  SELECT CASE lower($1)
+    WHEN 'yy' THEN 'year' WHEN 'yyyy' THEN 'year' WHEN 'year' THEN 'year'
+    WHEN 'qq' THEN 'quarter' WHEN 'q' THEN 'quarter' WHEN 'quarter' THEN 'quarter'
+    WHEN 'mm' THEN 'month' WHEN 'm' THEN 'month' WHEN 'month' THEN 'month'
+    WHEN 'dy' THEN 'dayofyear' WHEN 'y' THEN 'dayofyear' WHEN 'dayofyear' THEN 'dayofyear'
+    WHEN 'dd' THEN 'day' WHEN 'd' THEN 'day' WHEN 'day' THEN 'day'
+    WHEN 'wk' THEN 'week' WHEN 'ww' THEN 'week' WHEN 'week' THEN 'week'
+    WHEN 'dw' THEN 'weekday' WHEN 'w' THEN 'weekday' WHEN 'weekday' THEN 'weekday'
+    WHEN 'hh' THEN 'hour' WHEN 'hour' THEN 'hour'
+    WHEN 'mi' THEN 'minute' WHEN 'n' THEN 'minute' WHEN 'minute' THEN 'minute'
+    WHEN 'ss' THEN 'second' WHEN 's' THEN 'second' WHEN 'second' THEN 'second'
+    ELSE lower($1) END $$;
+
+CREATE OR REPLACE FUNCTION dateadd(text, numeric, timestamp) RETURNS timestamp
+  LANGUAGE sql IMMUTABLE AS $$
+  SELECT CASE sulib_parte($1)
+    WHEN 'year' THEN $3 + make_interval(years => $2::integer)
+    WHEN 'quarter' THEN $3 + make_interval(months => 3 * $2::integer)
+    WHEN 'month' THEN $3 + make_interval(months => $2::integer)
+    WHEN 'week' THEN $3 + make_interval(weeks => $2::integer)
+    WHEN 'hour' THEN $3 + make_interval(hours => $2::integer)
+    WHEN 'minute' THEN $3 + make_interval(mins => $2::integer)
+    WHEN 'second' THEN $3 + make_interval(secs => $2::double precision)
+    ELSE $3 + make_interval(days => $2::integer) END $$;
+
+-- DATEDIFF counts the boundaries of the datepart crossed from $2 to $3, as SQL Server does.
+CREATE OR REPLACE FUNCTION datediff(text, timestamp, timestamp) RETURNS integer
+  LANGUAGE sql IMMUTABLE AS $$
+  SELECT CASE sulib_parte($1)
+    WHEN 'year' THEN (extract(year FROM $3) - extract(year FROM $2))::integer
+    WHEN 'quarter' THEN ((extract(year FROM $3) - extract(year FROM $2)) * 4
+                         + extract(quarter FROM $3) - extract(quarter FROM $2))::integer
+    WHEN 'month' THEN ((extract(year FROM $3) - extract(year FROM $2)) * 12
+                       + extract(month FROM $3) - extract(month FROM $2))::integer
+    WHEN 'week' THEN ((date_trunc('day', $3)::date - extract(dow FROM $3)::integer)
+                      - (date_trunc('day', $2)::date - extract(dow FROM $2)::integer)) / 7
+    WHEN 'hour' THEN (extract(epoch FROM date_trunc('hour', $3) - date_trunc('hour', $2)) / 3600)::integer
+    WHEN 'minute' THEN (extract(epoch FROM date_trunc('minute', $3) - date_trunc('minute', $2)) / 60)::integer
+    WHEN 'second' THEN extract(epoch FROM date_trunc('second', $3) - date_trunc('second', $2))::integer
+    ELSE ($3::date - $2::date) END $$;
+
+CREATE OR REPLACE FUNCTION datepart(text, timestamp) RETURNS integer
+  LANGUAGE sql IMMUTABLE AS $$
+  SELECT CASE sulib_parte($1)
+    WHEN 'dayofyear' THEN extract(doy FROM $2)::integer
+    WHEN 'weekday' THEN extract(dow FROM $2)::integer + 1
+    ELSE date_part(sulib_parte($1), $2)::integer END $$;
+
+-- sysobjects: the programs ask it whether a table (xtype 'U') or view ('V') exists.
+CREATE OR REPLACE VIEW sysobjects AS
+  SELECT c.oid::integer AS id, c.relname::varchar AS name,
+         CASE c.relkind WHEN 'v' THEN 'V' WHEN 'p' THEN 'P' ELSE 'U' END::char(2) AS xtype
+    FROM pg_class c JOIN pg_namespace n ON n.oid = c.relnamespace
+   WHERE c.relkind IN ('r', 'v', 'p') AND n.nspname NOT IN ('pg_catalog', 'information_schema');

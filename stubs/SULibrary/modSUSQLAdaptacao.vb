@@ -1,0 +1,430 @@
+' Stands in for nothing of the original library: SQL Server is not here, PostgreSQL 15 stands in
+' for it. This module adapts the SQL Server (T-SQL) text the programs send to what PostgreSQL
+' reads, on its way through VBLibrary.DAODatabase. The given SQL in the programs stays as written.
+' What a SQL function does more simply (isnull, getdate, iif, len, replicate, dateadd, datediff,
+' datepart, year/month/day, charindex, `+` on text, sysobjects) is in database/functions.sql;
+' here only what a function can't do: TOP n, [names], "text", N'text', #dates#, CONVERT(type, x,
+' style), CAST types, dateparts as words, @@IDENTITY/@@VERSION, dbo. prefixes, OUTER/CROSS APPLY,
+' SET NOCOUNT, LIKE without regard to case.
+Imports System.Text
+Imports System.Globalization
+
+Namespace Global.SULibrary
+
+    Friend Module modSUSQLAdaptacao
+
+        Private Enum TipoToken
+            Espaco
+            Palavra
+            Numero
+            Texto        ' a finished PostgreSQL string literal
+            Identificador ' a finished PostgreSQL identifier
+            Simbolo
+        End Enum
+
+        Private Class Token
+            Public Tipo As TipoToken
+            Public Texto As String
+            Public Sub New(parTipo As TipoToken, parTexto As String)
+                Tipo = parTipo
+                Texto = parTexto
+            End Sub
+            Public Function [Is](parPalavra As String) As Boolean
+                Return Tipo = TipoToken.Palavra AndAlso String.Equals(Texto, parPalavra, StringComparison.OrdinalIgnoreCase)
+            End Function
+            Public Function Sym(parSimbolo As String) As Boolean
+                Return Tipo = TipoToken.Simbolo AndAlso Texto = parSimbolo
+            End Function
+        End Class
+
+        Private ReadOnly glfReservadas As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
+            "all", "analyse", "analyze", "and", "any", "array", "as", "asc", "asymmetric", "both", "case", "cast", "check",
+            "collate", "column", "constraint", "create", "current_catalog", "current_date", "current_role", "current_time",
+            "current_timestamp", "current_user", "default", "deferrable", "desc", "distinct", "do", "else", "end", "except",
+            "false", "fetch", "for", "foreign", "from", "grant", "group", "having", "in", "initially", "intersect", "into",
+            "lateral", "leading", "limit", "localtime", "localtimestamp", "not", "null", "offset", "on", "only", "or", "order",
+            "placing", "primary", "references", "returning", "select", "session_user", "some", "symmetric", "table", "then",
+            "to", "trailing", "true", "union", "unique", "user", "using", "variadic", "when", "where", "window", "with"}
+
+        ''' <summary>The T-SQL text turned into PostgreSQL.</summary>
+        Public Function supAdaptaSQL(parSQL As String) As String
+            If String.IsNullOrEmpty(parSQL) Then Return parSQL
+            Dim locTokens As List(Of Token) = Tokeniza(parSQL)
+            TrocaPalavras(locTokens)
+            TrocaConvert(locTokens)
+            TrocaCast(locTokens)
+            TrocaPartesData(locTokens)
+            TrocaApply(locTokens)
+            TrocaTop(locTokens)
+            Dim locSaida As New StringBuilder()
+            For Each locToken As Token In locTokens
+                locSaida.Append(locToken.Texto)
+            Next
+            Return locSaida.ToString()
+        End Function
+
+        ' ---------------------------------------------------------------- tokens
+
+        Private Function Tokeniza(parSQL As String) As List(Of Token)
+            Dim locTokens As New List(Of Token)
+            Dim i As Integer = 0
+            Dim n As Integer = parSQL.Length
+            While i < n
+                Dim c As Char = parSQL(i)
+                If Char.IsWhiteSpace(c) Then
+                    Dim j As Integer = i
+                    While j < n AndAlso Char.IsWhiteSpace(parSQL(j)) : j += 1 : End While
+                    locTokens.Add(New Token(TipoToken.Espaco, parSQL.Substring(i, j - i))) : i = j
+                ElseIf c = "-"c AndAlso i + 1 < n AndAlso parSQL(i + 1) = "-"c Then
+                    Dim j As Integer = parSQL.IndexOf(ControlChars.Lf, i)
+                    If j < 0 Then j = n
+                    locTokens.Add(New Token(TipoToken.Espaco, parSQL.Substring(i, j - i))) : i = j
+                ElseIf c = "/"c AndAlso i + 1 < n AndAlso parSQL(i + 1) = "*"c Then
+                    Dim j As Integer = parSQL.IndexOf("*/", i + 2, StringComparison.Ordinal)
+                    j = If(j < 0, n, j + 2)
+                    locTokens.Add(New Token(TipoToken.Espaco, parSQL.Substring(i, j - i))) : i = j
+                ElseIf c = "'"c OrElse c = """"c Then
+                    ' 'text' stays; "text" (a string in the code's SQL) becomes 'text'.
+                    Dim locConteudo As New StringBuilder()
+                    Dim j As Integer = i + 1
+                    While j < n
+                        If parSQL(j) = c Then
+                            If j + 1 < n AndAlso parSQL(j + 1) = c Then
+                                locConteudo.Append(c) : j += 2 : Continue While
+                            End If
+                            Exit While
+                        End If
+                        locConteudo.Append(parSQL(j)) : j += 1
+                    End While
+                    locTokens.Add(New Token(TipoToken.Texto, "'" & locConteudo.ToString().Replace("'", "''") & "'"))
+                    i = Math.Min(j + 1, n)
+                ElseIf c = "["c Then
+                    Dim j As Integer = parSQL.IndexOf("]"c, i + 1)
+                    If j < 0 Then j = n
+                    locTokens.Add(New Token(TipoToken.Identificador, Identificador(parSQL.Substring(i + 1, Math.Max(0, j - i - 1)))))
+                    i = Math.Min(j + 1, n)
+                ElseIf c = "#"c AndAlso DataAccess(parSQL, i) IsNot Nothing Then
+                    Dim locFim As Integer = parSQL.IndexOf("#"c, i + 1)
+                    locTokens.Add(New Token(TipoToken.Texto, DataAccess(parSQL, i)))
+                    i = locFim + 1
+                ElseIf Char.IsLetter(c) OrElse c = "_"c OrElse c = "@"c OrElse c = "#"c Then
+                    Dim j As Integer = i + 1
+                    While j < n AndAlso (Char.IsLetterOrDigit(parSQL(j)) OrElse parSQL(j) = "_"c OrElse parSQL(j) = "@"c OrElse parSQL(j) = "#"c OrElse parSQL(j) = "$"c) : j += 1 : End While
+                    Dim locPalavra As String = parSQL.Substring(i, j - i)
+                    If (locPalavra = "N" OrElse locPalavra = "n") AndAlso j < n AndAlso parSQL(j) = "'"c Then
+                        i = j : Continue While ' N'text' is 'text'
+                    End If
+                    locTokens.Add(New Token(TipoToken.Palavra, locPalavra)) : i = j
+                ElseIf Char.IsDigit(c) OrElse (c = "."c AndAlso i + 1 < n AndAlso Char.IsDigit(parSQL(i + 1))) Then
+                    Dim j As Integer = i + 1
+                    While j < n AndAlso (Char.IsDigit(parSQL(j)) OrElse parSQL(j) = "."c) : j += 1 : End While
+                    locTokens.Add(New Token(TipoToken.Numero, parSQL.Substring(i, j - i))) : i = j
+                Else
+                    Dim locDois As String = If(i + 1 < n, parSQL.Substring(i, 2), "")
+                    If locDois = "<>" OrElse locDois = "<=" OrElse locDois = ">=" OrElse locDois = "!=" OrElse locDois = "::" Then
+                        locTokens.Add(New Token(TipoToken.Simbolo, locDois)) : i += 2
+                    Else
+                        locTokens.Add(New Token(TipoToken.Simbolo, c.ToString())) : i += 1
+                    End If
+                End If
+            End While
+            Return locTokens
+        End Function
+
+        ''' <summary>An Access #date# literal at parInicio as a PostgreSQL timestamp literal, or Nothing.</summary>
+        Private Function DataAccess(parSQL As String, parInicio As Integer) As String
+            Dim locFim As Integer = parSQL.IndexOf("#"c, parInicio + 1)
+            If locFim < 0 OrElse locFim - parInicio > 25 Then Return Nothing
+            Dim locTexto As String = parSQL.Substring(parInicio + 1, locFim - parInicio - 1).Trim()
+            Dim locData As Date
+            If Date.TryParse(locTexto, CultureInfo.GetCultureInfo("en-US"), DateTimeStyles.None, locData) Then
+                Return "TIMESTAMP '" & locData.ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture) & "'"
+            End If
+            Return Nothing
+        End Function
+
+        ''' <summary>A [bracketed] name: plain when PostgreSQL reads it so, else quoted in lower case.</summary>
+        Private Function Identificador(parNome As String) As String
+            If System.Text.RegularExpressions.Regex.IsMatch(parNome, "^[A-Za-z_][A-Za-z0-9_]*$") AndAlso Not glfReservadas.Contains(parNome) Then Return parNome
+            Return """" & parNome.ToLowerInvariant().Replace("""", """""") & """"
+        End Function
+
+        ' ---------------------------------------------------------------- helpers
+
+        Private Function Proximo(parTokens As List(Of Token), parDe As Integer) As Integer
+            Dim i As Integer = parDe
+            While i < parTokens.Count AndAlso parTokens(i).Tipo = TipoToken.Espaco : i += 1 : End While
+            Return i
+        End Function
+
+        Private Function Anterior(parTokens As List(Of Token), parDe As Integer) As Integer
+            Dim i As Integer = parDe
+            While i >= 0 AndAlso parTokens(i).Tipo = TipoToken.Espaco : i -= 1 : End While
+            Return i
+        End Function
+
+        ''' <summary>Index of the ")" that closes the "(" at parAbre.</summary>
+        Private Function FechaParentese(parTokens As List(Of Token), parAbre As Integer) As Integer
+            Dim locNivel As Integer = 0
+            For i As Integer = parAbre To parTokens.Count - 1
+                If parTokens(i).Sym("(") Then locNivel += 1
+                If parTokens(i).Sym(")") Then
+                    locNivel -= 1
+                    If locNivel = 0 Then Return i
+                End If
+            Next
+            Return parTokens.Count - 1
+        End Function
+
+        ''' <summary>Top-level comma-separated arguments between parAbre "(" and parFecha ")".</summary>
+        Private Function Argumentos(parTokens As List(Of Token), parAbre As Integer, parFecha As Integer) As List(Of String)
+            Dim locArgs As New List(Of String)
+            Dim locAtual As New StringBuilder()
+            Dim locNivel As Integer = 0
+            For i As Integer = parAbre + 1 To parFecha - 1
+                Dim t As Token = parTokens(i)
+                If t.Sym("(") Then locNivel += 1
+                If t.Sym(")") Then locNivel -= 1
+                If t.Sym(",") AndAlso locNivel = 0 Then
+                    locArgs.Add(locAtual.ToString().Trim()) : locAtual.Clear()
+                Else
+                    locAtual.Append(t.Texto)
+                End If
+            Next
+            locArgs.Add(locAtual.ToString().Trim())
+            Return locArgs
+        End Function
+
+        Private Sub Substitui(parTokens As List(Of Token), parDe As Integer, parAte As Integer, parTexto As String)
+            parTokens.RemoveRange(parDe, parAte - parDe + 1)
+            parTokens.Insert(parDe, New Token(TipoToken.Simbolo, parTexto))
+        End Sub
+
+        ''' <summary>A SQL Server type name as PostgreSQL's (MONEY, DATETIME, TINYINT, NVARCHAR ...).</summary>
+        Private Function TipoPostgres(parTipo As String) As String
+            Dim locTipo As String = parTipo.Trim()
+            Dim locBase As String = System.Text.RegularExpressions.Regex.Match(locTipo, "^\w+").Value.ToUpperInvariant()
+            Dim locResto As String = locTipo.Substring(locBase.Length).Trim()
+            Select Case locBase
+                Case "MONEY" : Return "numeric(19,4)"
+                Case "SMALLMONEY" : Return "numeric(10,4)"
+                Case "DATETIME", "SMALLDATETIME", "DATETIME2" : Return "timestamp"
+                Case "TINYINT" : Return "smallint"
+                Case "BIT" : Return "smallint"
+                Case "FLOAT" : Return "double precision"
+                Case "NVARCHAR", "VARCHAR" : Return If(locResto = "" OrElse locResto.ToUpperInvariant().Contains("MAX"), "varchar", "varchar" & locResto)
+                Case "NCHAR" : Return "char" & locResto
+                Case "NTEXT", "TEXT" : Return "text"
+                Case "NUMERIC", "DECIMAL" : Return If(locResto = "", "numeric(18,0)", "numeric" & locResto)
+                Case "INT" : Return "integer"
+                Case Else : Return locTipo
+            End Select
+        End Function
+
+        ' ---------------------------------------------------------------- rewrites
+
+        ''' <summary>Single words: @@IDENTITY, @@VERSION, dbo. prefixes, LIKE, SET NOCOUNT, # temporary tables.</summary>
+        Private Sub TrocaPalavras(parTokens As List(Of Token))
+            Dim i As Integer = 0
+            While i < parTokens.Count
+                Dim t As Token = parTokens(i)
+                If t.Is("@@IDENTITY") Then
+                    t.Texto = "lastval()"
+                ElseIf t.Is("@@VERSION") Then
+                    t.Texto = "version()"
+                ElseIf t.Is("LIKE") Then
+                    t.Texto = "ILIKE"
+                ElseIf t.Tipo = TipoToken.Palavra AndAlso t.Texto.StartsWith("#") AndAlso t.Texto.Length > 1 Then
+                    ' #temporary tables: PostgreSQL names can't start with #.
+                    t.Texto = "tmp_" & t.Texto.TrimStart("#"c)
+                    Dim a As Integer = Anterior(parTokens, i - 1)
+                    If a >= 0 AndAlso parTokens(a).Is("INTO") Then t.Texto = "TEMP " & t.Texto
+                    If a >= 0 AndAlso parTokens(a).Is("TABLE") Then
+                        Dim b As Integer = Anterior(parTokens, a - 1)
+                        If b >= 0 AndAlso parTokens(b).Is("CREATE") Then parTokens(a).Texto = "TEMP TABLE"
+                    End If
+                ElseIf t.Is("dbo") Then
+                    ' dbo.X and base.dbo.X name X of the database the program is connected to.
+                    Dim p As Integer = Proximo(parTokens, i + 1)
+                    If p < parTokens.Count AndAlso parTokens(p).Sym(".") Then
+                        Dim a As Integer = Anterior(parTokens, i - 1)
+                        Dim locDe As Integer = i
+                        If a >= 0 AndAlso parTokens(a).Sym(".") Then
+                            Dim b As Integer = Anterior(parTokens, a - 1)
+                            If b >= 0 AndAlso (parTokens(b).Tipo = TipoToken.Palavra OrElse parTokens(b).Tipo = TipoToken.Identificador) AndAlso Not parTokens(b).Is("msdb") AndAlso Not parTokens(b).Is("master") Then locDe = b Else locDe = -1
+                        End If
+                        If locDe >= 0 Then
+                            parTokens.RemoveRange(locDe, p - locDe + 1)
+                            i = locDe
+                            Continue While
+                        End If
+                    End If
+                ElseIf t.Is("SET") Then
+                    Dim p As Integer = Proximo(parTokens, i + 1)
+                    If p < parTokens.Count AndAlso parTokens(p).Is("NOCOUNT") Then
+                        Dim q As Integer = Proximo(parTokens, p + 1)
+                        If q < parTokens.Count Then
+                            Dim r As Integer = Proximo(parTokens, q + 1)
+                            If r < parTokens.Count AndAlso parTokens(r).Sym(";") Then q = r
+                            parTokens.RemoveRange(i, q - i + 1)
+                            Continue While
+                        End If
+                    End If
+                End If
+                i += 1
+            End While
+        End Sub
+
+        ''' <summary>CONVERT(type, expr [, style]) as CAST or to_char/to_timestamp with the style's pattern.</summary>
+        Private Sub TrocaConvert(parTokens As List(Of Token))
+            For i As Integer = parTokens.Count - 1 To 0 Step -1
+                If Not parTokens(i).Is("CONVERT") Then Continue For
+                Dim a As Integer = Proximo(parTokens, i + 1)
+                If a >= parTokens.Count OrElse Not parTokens(a).Sym("(") Then Continue For
+                Dim f As Integer = FechaParentese(parTokens, a)
+                Dim locArgs As List(Of String) = Argumentos(parTokens, a, f)
+                If locArgs.Count < 2 Then Continue For
+                Dim locTipo As String = TipoPostgres(locArgs(0))
+                Dim locTexto As String
+                Dim locFormato As String = If(locArgs.Count > 2, FormatoEstilo(locArgs(2)), Nothing)
+                If locFormato IsNot Nothing AndAlso (locTipo.StartsWith("varchar") OrElse locTipo.StartsWith("char") OrElse locTipo = "text") Then
+                    locTexto = "CAST(to_char(" & locArgs(1) & ", '" & locFormato & "') AS " & locTipo & ")"
+                ElseIf locFormato IsNot Nothing AndAlso locTipo = "timestamp" Then
+                    locTexto = "CAST(to_timestamp(CAST(" & locArgs(1) & " AS text), '" & locFormato & "') AS timestamp)"
+                Else
+                    locTexto = "CAST(" & locArgs(1) & " AS " & locTipo & ")"
+                End If
+                Substitui(parTokens, i, f, locTexto)
+            Next
+        End Sub
+
+        ''' <summary>The to_char pattern of a SQL Server CONVERT style.</summary>
+        Private Function FormatoEstilo(parEstilo As String) As String
+            Select Case Val(parEstilo)
+                Case 1 : Return "MM/DD/YY"
+                Case 101 : Return "MM/DD/YYYY"
+                Case 2 : Return "YY.MM.DD"
+                Case 102 : Return "YYYY.MM.DD"
+                Case 3 : Return "DD/MM/YY"
+                Case 103 : Return "DD/MM/YYYY"
+                Case 4 : Return "DD.MM.YY"
+                Case 104 : Return "DD.MM.YYYY"
+                Case 5 : Return "DD-MM-YY"
+                Case 105 : Return "DD-MM-YYYY"
+                Case 8, 108 : Return "HH24:MI:SS"
+                Case 10 : Return "MM-DD-YY"
+                Case 110 : Return "MM-DD-YYYY"
+                Case 11 : Return "YY/MM/DD"
+                Case 111 : Return "YYYY/MM/DD"
+                Case 12 : Return "YYMMDD"
+                Case 112 : Return "YYYYMMDD"
+                Case 20, 120 : Return "YYYY-MM-DD HH24:MI:SS"
+                Case 21, 121 : Return "YYYY-MM-DD HH24:MI:SS.MS"
+                Case 23 : Return "YYYY-MM-DD"
+                Case 126 : Return "YYYY-MM-DD""T""HH24:MI:SS.MS"
+                Case Else : Return Nothing
+            End Select
+        End Function
+
+        ''' <summary>CAST(x AS MONEY/DATETIME/...) with PostgreSQL's type names.</summary>
+        Private Sub TrocaCast(parTokens As List(Of Token))
+            For i As Integer = parTokens.Count - 1 To 0 Step -1
+                If Not parTokens(i).Is("CAST") Then Continue For
+                Dim a As Integer = Proximo(parTokens, i + 1)
+                If a >= parTokens.Count OrElse Not parTokens(a).Sym("(") Then Continue For
+                Dim f As Integer = FechaParentese(parTokens, a)
+                ' the last top-level AS inside the parentheses
+                Dim locNivel As Integer = 0
+                Dim locAs As Integer = -1
+                For j As Integer = a + 1 To f - 1
+                    If parTokens(j).Sym("(") Then locNivel += 1
+                    If parTokens(j).Sym(")") Then locNivel -= 1
+                    If locNivel = 0 AndAlso parTokens(j).Is("AS") Then locAs = j
+                Next
+                If locAs < 0 Then Continue For
+                Dim locTipo As New StringBuilder()
+                For j As Integer = locAs + 1 To f - 1
+                    locTipo.Append(parTokens(j).Texto)
+                Next
+                Substitui(parTokens, locAs + 1, f - 1, " " & TipoPostgres(locTipo.ToString()))
+            Next
+        End Sub
+
+        ''' <summary>DATEADD(dd, ...), DATEDIFF(month, ...), DATEPART(yy, ...): the datepart word as text, for the functions in functions.sql.</summary>
+        Private Sub TrocaPartesData(parTokens As List(Of Token))
+            For i As Integer = 0 To parTokens.Count - 1
+                If Not (parTokens(i).Is("DATEADD") OrElse parTokens(i).Is("DATEDIFF") OrElse parTokens(i).Is("DATEPART") OrElse parTokens(i).Is("DATENAME")) Then Continue For
+                Dim a As Integer = Proximo(parTokens, i + 1)
+                If a >= parTokens.Count OrElse Not parTokens(a).Sym("(") Then Continue For
+                Dim p As Integer = Proximo(parTokens, a + 1)
+                If p < parTokens.Count AndAlso parTokens(p).Tipo = TipoToken.Palavra Then
+                    parTokens(p) = New Token(TipoToken.Texto, "'" & parTokens(p).Texto.ToLowerInvariant() & "'")
+                End If
+            Next
+        End Sub
+
+        ''' <summary>OUTER APPLY (subquery) alias → LEFT JOIN LATERAL (subquery) alias ON TRUE; CROSS APPLY → CROSS JOIN LATERAL.</summary>
+        Private Sub TrocaApply(parTokens As List(Of Token))
+            For i As Integer = parTokens.Count - 1 To 0 Step -1
+                If Not (parTokens(i).Is("OUTER") OrElse parTokens(i).Is("CROSS")) Then Continue For
+                Dim p As Integer = Proximo(parTokens, i + 1)
+                If p >= parTokens.Count OrElse Not parTokens(p).Is("APPLY") Then Continue For
+                Dim locExterno As Boolean = parTokens(i).Is("OUTER")
+                Dim a As Integer = Proximo(parTokens, p + 1)
+                If locExterno AndAlso a < parTokens.Count AndAlso parTokens(a).Sym("(") Then
+                    Dim f As Integer = FechaParentese(parTokens, a)
+                    Dim locAlias As Integer = Proximo(parTokens, f + 1)
+                    If locAlias < parTokens.Count AndAlso parTokens(locAlias).Is("AS") Then locAlias = Proximo(parTokens, locAlias + 1)
+                    If locAlias < parTokens.Count Then parTokens.Insert(locAlias + 1, New Token(TipoToken.Simbolo, " ON TRUE"))
+                End If
+                Substitui(parTokens, i, p, If(locExterno, "LEFT JOIN LATERAL", "CROSS JOIN LATERAL"))
+            Next
+        End Sub
+
+        ''' <summary>SELECT [DISTINCT] TOP n ... → SELECT [DISTINCT] ... LIMIT n, at the end of that SELECT's level.</summary>
+        Private Sub TrocaTop(parTokens As List(Of Token))
+            For i As Integer = parTokens.Count - 1 To 0 Step -1
+                If Not parTokens(i).Is("TOP") Then Continue For
+                Dim a As Integer = Anterior(parTokens, i - 1)
+                If a < 0 Then Continue For
+                If parTokens(a).Is("DISTINCT") OrElse parTokens(a).Is("ALL") Then a = Anterior(parTokens, a - 1)
+                If a < 0 OrElse Not parTokens(a).Is("SELECT") Then Continue For
+                Dim p As Integer = Proximo(parTokens, i + 1)
+                If p >= parTokens.Count Then Continue For
+                Dim locQuantos As String
+                Dim locFimTop As Integer
+                If parTokens(p).Sym("(") Then
+                    locFimTop = FechaParentese(parTokens, p)
+                    Dim locTexto As New StringBuilder()
+                    For j As Integer = p To locFimTop
+                        locTexto.Append(parTokens(j).Texto)
+                    Next
+                    locQuantos = locTexto.ToString()
+                Else
+                    locFimTop = p
+                    locQuantos = parTokens(p).Texto
+                End If
+                Dim q As Integer = Proximo(parTokens, locFimTop + 1)
+                Dim locPercent As Boolean = q < parTokens.Count AndAlso parTokens(q).Is("PERCENT")
+                If locPercent Then locFimTop = q
+                ' the end of this SELECT: the ")" closing its level, a ";" or the end of the text
+                Dim locNivel As Integer = 0
+                Dim locFim As Integer = parTokens.Count
+                For j As Integer = locFimTop + 1 To parTokens.Count - 1
+                    If parTokens(j).Sym("(") Then locNivel += 1
+                    If parTokens(j).Sym(")") Then
+                        If locNivel = 0 Then locFim = j : Exit For
+                        locNivel -= 1
+                    End If
+                    If locNivel = 0 AndAlso parTokens(j).Sym(";") Then locFim = j : Exit For
+                Next
+                ' trailing blanks stay after the LIMIT
+                Dim locAntes As Integer = Anterior(parTokens, locFim - 1)
+                If Not locPercent Then parTokens.Insert(locAntes + 1, New Token(TipoToken.Simbolo, " LIMIT " & locQuantos))
+                parTokens.RemoveRange(i, locFimTop - i + 1)
+            Next
+        End Sub
+
+    End Module
+
+End Namespace
