@@ -29,6 +29,9 @@ Namespace Global.SULibrary
         ''' <summary>What the last lookup window returned ("" when cancelled).</summary>
         Public glbItemSelect As String = ""
 
+        ''' <summary>True once the user of this session has signed in (supAutenticacao).</summary>
+        Public glbInformouSenha As Boolean
+
         ''' <summary>Folder of the local database, from the INI (section DATABASE, key PATH).</summary>
         Public glbPathDatabase As String = ""
 
@@ -125,6 +128,7 @@ Namespace Global.SULibrary
 
         ''' <summary>Stand-in for the sign-in: the session's user is glbCdUsuario as set by the caller.</summary>
         Public Function supAutenticacao() As Boolean
+            glbInformouSenha = True
             Return True
         End Function
 

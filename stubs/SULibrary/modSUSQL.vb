@@ -23,6 +23,9 @@ Namespace Global.SULibrary
         ''' <summary>Connect string handed to the lookup windows (supConsultaTabela2).</summary>
         Public glbConnect As String = ""
 
+        ''' <summary>DAO workspace of the original, through which other databases are opened (OpenDatabase).</summary>
+        Public glbWorkSpace As New DAOWorkspace()
+
         ''' <summary>True while a transaction opened by supBeginTrans is open.</summary>
         Public glbInTransacao As Boolean
 
@@ -103,6 +106,36 @@ Namespace Global.SULibrary
             If locRecordset Is Nothing OrElse locRecordset.EOF Then Return parPadrao
             Dim locValor As Object = locRecordset(parCampo).Value
             Return If(locValor Is Nothing OrElse TypeOf locValor Is DBNull, parPadrao, locValor)
+        End Function
+
+        ''' <summary>
+        ''' Runs a query written with parameters @p0, @p1 ... (parValores in that order) on the
+        ''' program's database, inside the open transaction; the rows come back in parRecordset.
+        ''' An error is shown and gives False.
+        ''' </summary>
+        Public Function supCreateRecordsetParametros(parSQL As String, ByRef parRecordset As DAORecordset, ParamArray parValores() As Object) As Boolean
+            Try
+                Dim locRecordset As DAORecordset = Nothing
+                BancoOuPadrao(Nothing).Executa(parSQL, Parametros(parValores), True, locRecordset)
+                parRecordset = If(locRecordset, New DAORecordset())
+                Return True
+            Catch ex As Exception
+                supSMsgBox("Erro ao acessar o banco de dados:" & vbCrLf & ex.Message & vbCrLf & vbCrLf & parSQL, vbCritical)
+                Return False
+            End Try
+        End Function
+
+        ''' <summary>Runs a statement written with parameters @p0, @p1 ...; returns the rows it changed. An error is raised to the caller.</summary>
+        Public Function supExecutaParametros(parSQL As String, ParamArray parValores() As Object) As Integer
+            Return BancoOuPadrao(Nothing).Executa(parSQL, Parametros(parValores), False)
+        End Function
+
+        Private Function Parametros(parValores() As Object) As Dictionary(Of String, Object)
+            Dim locParametros As New Dictionary(Of String, Object)
+            For i As Integer = 0 To If(parValores Is Nothing, -1, parValores.Length - 1)
+                locParametros.Add("p" & i, parValores(i))
+            Next
+            Return locParametros
         End Function
 
         Public Sub supBeginTrans()

@@ -41,6 +41,16 @@ Namespace Global.VBLibrary
             ExecutaSimples("SET DateStyle TO ISO, MDY")
         End Sub
 
+        ''' <summary>
+        ''' DAO's OpenDatabase: an ODBC connect string ("ODBC;...;DATABASE=...") opens that database;
+        ''' an Access file (.MDB) can't be opened here and raises an error, as a missing file would.
+        ''' </summary>
+        Public Shared Function OpenDatabase(parNome As String, Optional parExclusivo As Object = Nothing, Optional parSomenteLeitura As Object = Nothing, Optional parConnect As Object = Nothing) As DAODatabase
+            Dim locConnect As String = If(parConnect Is Nothing OrElse TypeOf parConnect Is DBNull, "", CStr(parConnect))
+            If locConnect.StartsWith("ODBC", StringComparison.OrdinalIgnoreCase) Then Return New DAODatabase(locConnect)
+            Throw New IO.FileNotFoundException("Banco de dados Access não disponível: " & parNome, parNome)
+        End Function
+
         Public ReadOnly Property Connect As String
             Get
                 Return glfConnect
@@ -166,6 +176,13 @@ Namespace Global.VBLibrary
             Return locValor
         End Function
 
+    End Class
+
+    ''' <summary>DAO's workspace: other databases are opened through it.</summary>
+    Public Class DAOWorkspace
+        Public Function OpenDatabase(parNome As String, Optional parExclusivo As Object = Nothing, Optional parSomenteLeitura As Object = Nothing, Optional parConnect As Object = Nothing) As DAODatabase
+            Return DAODatabase.OpenDatabase(parNome, parExclusivo, parSomenteLeitura, parConnect)
+        End Function
     End Class
 
     ''' <summary>DAO's enumerations, as the callers of OpenRecordset name them.</summary>
