@@ -1,0 +1,25 @@
+' Stands in for VBLibrary.Constants and VBLibrary.VB6: VB6 constants reached through those names
+' (message box styles, key codes, check box values) and VB6's Format as VB6.Format.
+Namespace Global.VBLibrary
+
+    Public NotInheritable Class Constants
+        Public Const vbOKOnly As MsgBoxStyle = MsgBoxStyle.OkOnly
+        Public Const vbCritical As MsgBoxStyle = MsgBoxStyle.Critical
+        Public Const vbExclamation As MsgBoxStyle = MsgBoxStyle.Exclamation
+        Public Const vbKeyTab As Integer = 9
+        Public Const vbKeyReturn As Integer = 13
+        Public Const vbKeyDelete As Integer = 46
+        Public Const vbDefault As VBRUN.MousePointerConstants = VBRUN.MousePointerConstants.vbDefault
+        Public Const dbOpenSnapshot As Integer = 4
+    End Class
+
+    Public NotInheritable Class VB6
+        Public Const vbUnchecked As VBRUN.CheckBoxConstants = VBRUN.CheckBoxConstants.vbUnchecked
+        Public Const vbChecked As VBRUN.CheckBoxConstants = VBRUN.CheckBoxConstants.vbChecked
+
+        Public Shared Function Format(ByVal Expression As Object, Optional ByVal Style As String = "") As String
+            Return VB6Methods.Format6(Expression, Style)
+        End Function
+    End Class
+
+End Namespace

@@ -1,0 +1,57 @@
+' Stands in for VBLibrary.VB6VariantMethods: VB6 Variant-level functions (Null, IsEmpty, IsNull,
+' IsObject, Chr, CurDir, DateAdd/DateDiff/DatePart on text or dates), handing on to
+' Microsoft.VisualBasic, which reads text dates in the current culture as VB6 read them in the
+' system locale.
+Namespace Global.VBLibrary
+
+    Public Module VB6VariantMethods
+
+        ''' <summary>VB6 Null (DBNull).</summary>
+        Public ReadOnly Property Null6 As Object
+            Get
+                Return DBNull.Value
+            End Get
+        End Property
+
+        ''' <summary>VB6 IsEmpty: a variable never given a value (Nothing).</summary>
+        Public Function IsEmpty6(ByVal Expression As Object) As Boolean
+            Return Expression Is Nothing
+        End Function
+
+        Public Function IsNull6(ByVal Expression As Object) As Boolean
+            Return TypeOf Expression Is DBNull
+        End Function
+
+        ''' <summary>VB6 IsObject: the value is an object reference (or Nothing), not a plain value.</summary>
+        Public Function IsObject6(ByVal Expression As Object) As Boolean
+            Return Not TypeOf Expression Is ValueType AndAlso Not TypeOf Expression Is String AndAlso Not TypeOf Expression Is DBNull
+        End Function
+
+        Public Function Chr6(ByVal CharCode As Integer) As String
+            Return Chr(CharCode)
+        End Function
+
+        ''' <summary>VB6 CurDir(drive): the current folder (there are no drives here).</summary>
+        Public Function CurDir6(Optional ByVal Drive As String = "") As String
+            Return CurDir()
+        End Function
+
+        Public Function DateAdd6(ByVal Interval As String, ByVal Number As Double, ByVal DateValue As Object) As Date
+            Return DateAdd(Interval, Number, DateValue)
+        End Function
+
+        Public Function DateDiff6(ByVal Interval As String, ByVal Date1 As Object, ByVal Date2 As Object,
+                                  Optional ByVal DayOfWeek As FirstDayOfWeek = FirstDayOfWeek.Sunday,
+                                  Optional ByVal WeekOfYear As FirstWeekOfYear = FirstWeekOfYear.Jan1) As Long
+            Return DateDiff(Interval, Date1, Date2, DayOfWeek, WeekOfYear)
+        End Function
+
+        Public Function DatePart6(ByVal Interval As String, ByVal DateValue As Object,
+                                  Optional ByVal DayOfWeek As FirstDayOfWeek = FirstDayOfWeek.Sunday,
+                                  Optional ByVal WeekOfYear As FirstWeekOfYear = FirstWeekOfYear.Jan1) As Integer
+            Return DatePart(Interval, DateValue, DayOfWeek, WeekOfYear)
+        End Function
+
+    End Module
+
+End Namespace

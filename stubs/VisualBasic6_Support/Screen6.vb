@@ -1,0 +1,36 @@
+' Stands in for VisualBasic6_Support.Screen6: VB6's Screen object — the mouse pointer shown over
+' every form of the program, and the screen's size (in pixels).
+Namespace Global.VisualBasic6_Support
+
+    Public NotInheritable Class Screen6
+
+        Private Shared mMousePointer As VBLibrary.VBRUN.MousePointerConstants
+
+        ''' <summary>vbHourglass shows the wait cursor over all forms; any other value the normal one.</summary>
+        Public Shared Property MousePointer As VBLibrary.VBRUN.MousePointerConstants
+            Get
+                Return mMousePointer
+            End Get
+            Set(ByVal value As VBLibrary.VBRUN.MousePointerConstants)
+                mMousePointer = value
+                Dim wait As Boolean = (value = VBLibrary.VBRUN.MousePointerConstants.vbHourglass)
+                Application.UseWaitCursor = wait
+                Cursor.Current = If(wait, Cursors.WaitCursor, Cursors.Default)
+            End Set
+        End Property
+
+        Public Shared ReadOnly Property Width As Integer
+            Get
+                Return Screen.PrimaryScreen.Bounds.Width
+            End Get
+        End Property
+
+        Public Shared ReadOnly Property Height As Integer
+            Get
+                Return Screen.PrimaryScreen.Bounds.Height
+            End Get
+        End Property
+
+    End Class
+
+End Namespace
