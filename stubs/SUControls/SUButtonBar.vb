@@ -59,11 +59,10 @@ Namespace Global.SUControls
     End Class
 
     Public Class SUButtonBar
-        Inherits UserControl
+        Inherits VBLibrary.VB6UserControl
         Implements ISUButtonBar, IButtonControl, System.ComponentModel.ISupportInitialize
 
         Private ReadOnly mButtons As SUButtonBarButtons
-        Private mAlign As Integer
 
         Public Event Grava As EventHandler
         Public Event Limpa As EventHandler
@@ -91,24 +90,6 @@ Namespace Global.SUControls
             End Get
         End Property
 
-        ' VB6 Align: 0 none, 1 top, 2 bottom, 3 left, 4 right.
-        Public Property Align() As Integer
-            Get
-                Return mAlign
-            End Get
-            Set(ByVal value As Integer)
-                mAlign = value
-                Select Case value
-                    Case 1 : Dock = DockStyle.Top
-                    Case 2 : Dock = DockStyle.Bottom
-                    Case 3 : Dock = DockStyle.Left
-                    Case 4 : Dock = DockStyle.Right
-                    Case Else : Dock = DockStyle.None
-                End Select
-            End Set
-        End Property
-
-        Public Property KeyPreview() As Boolean
         Public Property DialogResult() As DialogResult Implements IButtonControl.DialogResult
         Public Property CenterForm() As Boolean
         Public Property ClosingMessage() As String = ""
@@ -116,7 +97,6 @@ Namespace Global.SUControls
         Public Shadows Property BorderStyle() As Integer
         Public Property OnClickAguardaFoco() As Boolean
         Public Property AtivoBarraInferior() As Boolean
-        Public Property HelpContextID() As Integer
 
         Private Property ISUButtonBar_Enabled() As Boolean Implements ISUButtonBar.Enabled
             Get
@@ -146,7 +126,7 @@ Namespace Global.SUControls
             MyBase.OnLayout(e)
             Dim x As Integer = 2
             For Each b As SUButtonBarButton In mButtons
-                If Not b.Visible AndAlso b.Parent Is Me AndAlso Me.Visible Then Continue For
+                If Me.Visible AndAlso Not b.Visible Then Continue For
                 Dim w As Integer = Math.Max(56, TextRenderer.MeasureText(b.Text, Font).Width + 12)
                 b.SetBounds(x, 2, w, Math.Max(20, ClientSize.Height - 4))
                 x += w + If(b.SeparatorAfter, 8, 2)
@@ -156,13 +136,20 @@ Namespace Global.SUControls
         Private Sub ButtonClicked(ByVal sender As Object, ByVal e As EventArgs)
             Dim b As SUButtonBarButton = DirectCast(sender, SUButtonBarButton)
             If Not b.Enabled Then Return
-            Select Case b.Text.ToLowerInvariant()
+            ExecutaEvento(b.Text)
+        End Sub
+
+        ' Raises the bar's event of that name as a click on its button does (also used by
+        ' SULibrary's supLimpaForm, while the form may not be shown yet).
+        Friend Sub ExecutaEvento(ByVal parEvento As String)
+            Dim b As String = If(parEvento, "")
+            Select Case b.ToLowerInvariant()
                 Case "grava" : RaiseEvent Grava(Me, EventArgs.Empty)
                 Case "limpa" : RaiseEvent Limpa(Me, EventArgs.Empty)
                 Case "exclui" : RaiseEvent Exclui(Me, EventArgs.Empty)
                 Case "imprime" : RaiseEvent Imprime(Me, EventArgs.Empty)
                 Case "consulta" : RaiseEvent Consulta(Me, EventArgs.Empty)
-                Case Else : RaiseEvent OutrosEventos(b.Text)
+                Case Else : RaiseEvent OutrosEventos(b)
             End Select
         End Sub
 

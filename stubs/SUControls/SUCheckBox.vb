@@ -11,7 +11,7 @@ Namespace Global.SUControls
     End Interface
 
     Public Class SUCheckBox
-        Inherits CheckBox
+        Inherits VBLibrary.VB6CheckBox
         Implements ISUCheckBox
 
         Public Shadows Event Click As EventHandler Implements ISUCheckBox.Click

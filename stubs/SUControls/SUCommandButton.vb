@@ -8,7 +8,7 @@ Namespace Global.SUControls
     End Interface
 
     Public Class SUCommandButton
-        Inherits Button
+        Inherits VBLibrary.VB6CommandButton
         Implements ISUCommandButton
 
         Public Shadows Event KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)

@@ -7,8 +7,8 @@ Imports System.Reflection
 
 Namespace Global.SUControls
     Public Class SUForm
-        Inherits Form
-        Implements ISUForm
+        Inherits VBLibrary.VB6Form
+        Implements ISUForm, SULibrary.ISUFormControlador
 
         Private mWired As New List(Of [Delegate])
         Private mInitialized As Boolean
@@ -51,6 +51,9 @@ Namespace Global.SUControls
         End Property
 
         Public Property HelpContextID() As Integer Implements ISUForm.HelpContextID
+
+        ' Window handle of the window that called this screen.
+        Public Property HwndPai() As Integer Implements SULibrary.ISUFormControlador.HwndPai
 
         ' The menu entry the screen was opened from (taken when it loads).
         Public Shadows Property Menu() As SUMenu
@@ -177,16 +180,7 @@ Namespace Global.SUControls
         ' VB6 Show: Modal 1 shows the form modally, 0 modeless.
         Public Overloads Sub Show(ByVal Modal As Integer, Optional ByVal OwnerForm As Object = Nothing)
             If Modal <> 0 Then
-                mModal = True
-                Try
-                    If TypeOf OwnerForm Is IWin32Window Then
-                        ShowDialog(DirectCast(OwnerForm, IWin32Window))
-                    Else
-                        ShowDialog()
-                    End If
-                Finally
-                    mModal = False
-                End Try
+                ShowDialog(TryCast(OwnerForm, IWin32Window))
             Else
                 If TypeOf OwnerForm Is Form AndAlso Not mMDIChild Then Owner = DirectCast(OwnerForm, Form)
                 Show()
@@ -194,17 +188,13 @@ Namespace Global.SUControls
         End Sub
 
         Public Shadows Function ShowDialog() As DialogResult
-            mModal = True
-            Try
-                Return MyBase.ShowDialog()
-            Finally
-                mModal = False
-            End Try
+            Return ShowDialog(Nothing)
         End Function
 
         Public Shadows Function ShowDialog(ByVal owner As IWin32Window) As DialogResult
             mModal = True
             Try
+                If owner Is Nothing Then Return MyBase.ShowDialog()
                 Return MyBase.ShowDialog(owner)
             Finally
                 mModal = False

@@ -7,7 +7,7 @@ Namespace Global.SUControls
     End Interface
 
     Public Class SUFrame
-        Inherits GroupBox
+        Inherits VBLibrary.VB6Frame
         Implements ISUFrame
 
         Public Property HelpContextID() As Integer

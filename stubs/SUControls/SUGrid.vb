@@ -10,6 +10,12 @@ Namespace Global.SUControls
         Event CellValidate(ByRef Row As Integer, ByRef Col As Short, ByRef Value As String, ByRef Cancel As Boolean)
         Event RowInsert(ByVal Row As Integer)
         Event RowDelete(ByVal Row As Integer)
+        Event RowChange As EventHandler
+        Event RowInfo(ByVal Row As Integer)
+        Event ClickOnPoint(ByVal Row As Integer, ByVal Col As Short, ByVal Button As Short, ByRef Cancel As Boolean)
+        Event FetchToolTip(ByVal Row As Integer, ByVal Col As Short, ByVal ColumnText As String, ByRef Value As String)
+        Event FetchUnBound(ByRef Row As Integer, ByRef Col As Short, ByRef Bookmark As Object, ByRef Value As String)
+        Event KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
         Property Rows() As Integer
         Property RowIndex() As Integer
         Property ColumnIndex() As Integer
@@ -34,8 +40,8 @@ Namespace Global.SUControls
         Private mFilling As Boolean
 
         Public Event Fetch(ByRef Row As Integer, ByRef Col As Short, ByRef Value As String) Implements ISUGrid.Fetch
-        Public Event FetchUnBound(ByRef Row As Integer, ByRef Col As Short, ByRef Bookmark As Object, ByRef Value As String)
-        Public Event FetchToolTip(ByVal Row As Integer, ByVal Col As Short, ByVal ColumnText As String, ByRef Value As String)
+        Public Event FetchUnBound(ByRef Row As Integer, ByRef Col As Short, ByRef Bookmark As Object, ByRef Value As String) Implements ISUGrid.FetchUnBound
+        Public Event FetchToolTip(ByVal Row As Integer, ByVal Col As Short, ByVal ColumnText As String, ByRef Value As String) Implements ISUGrid.FetchToolTip
         Public Event FetchPicture(ByVal Row As Integer, ByVal Col As Short, ByRef wPicture As Image)
         Public Event CellValidate(ByRef Row As Integer, ByRef Col As Short, ByRef Value As String, ByRef Cancel As Boolean) Implements ISUGrid.CellValidate
         Public Event CellWillChange(ByRef Row As Integer, ByRef Col As Short, ByRef GoNext As Boolean, ByRef Cancel As Boolean)
@@ -43,16 +49,16 @@ Namespace Global.SUControls
         Public Event CellDrag(ByVal Row As Integer, ByVal Col As Short)
         Public Event RowInsert(ByVal Row As Integer) Implements ISUGrid.RowInsert
         Public Event RowDelete(ByVal Row As Integer) Implements ISUGrid.RowDelete
-        Public Event RowChange As EventHandler
-        Public Event RowInfo(ByVal Row As Integer)
+        Public Event RowChange As EventHandler Implements ISUGrid.RowChange
+        Public Event RowInfo(ByVal Row As Integer) Implements ISUGrid.RowInfo
         Public Event ColumnChange As EventHandler
         Public Event ButtonClick As EventHandler
         Public Event ButtonClickExt(ByVal Col As Short)
-        Public Event ClickOnPoint(ByVal Row As Integer, ByVal Col As Short, ByVal Button As Short, ByRef Cancel As Boolean)
+        Public Event ClickOnPoint(ByVal Row As Integer, ByVal Col As Short, ByVal Button As Short, ByRef Cancel As Boolean) Implements ISUGrid.ClickOnPoint
         Public Event DblClick As EventHandler
         Public Event DblClickExt(ByVal Row As Integer, ByVal Col As Short, ByVal Button As Short)
         Public Event ItemMenuClick(ByVal Value As Short)
-        Public Shadows Event KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
+        Public Shadows Event KeyDown(ByRef KeyCode As Short, ByRef Shift As Short) Implements ISUGrid.KeyDown
         Public Shadows Event KeyPress(ByRef KeyAscii As Short)
 
         Public Sub New()
@@ -236,6 +242,8 @@ Namespace Global.SUControls
             Dim r As Integer = row
             Dim c As Short = CShort(col)
             RaiseEvent Fetch(r, c, v)
+            Dim bookmark As Object = row
+            RaiseEvent FetchUnBound(r, c, bookmark, v)
             Return If(v, "")
         End Function
 
@@ -383,6 +391,8 @@ Namespace Global.SUControls
             If e.RowIndex < 0 Then Return
             Dim Cancel As Boolean = False
             RaiseEvent ClickOnPoint(e.RowIndex + 1, CShort(e.ColumnIndex + 1), SUVB6.ButtonMask(e.Button), Cancel)
+            ' A right click asks for the line's details.
+            If e.Button = MouseButtons.Right AndAlso Not Cancel Then RaiseEvent RowInfo(e.RowIndex + 1)
         End Sub
 
         Private Sub dgv_CellToolTipTextNeeded(ByVal sender As Object, ByVal e As DataGridViewCellToolTipTextNeededEventArgs) Handles dgv.CellToolTipTextNeeded

@@ -21,7 +21,7 @@ Namespace Global.SUControls
     End Interface
 
     Public Class SUMask
-        Inherits UserControl
+        Inherits VBLibrary.VB6UserControl
         Implements ISUMask, System.ComponentModel.ISupportInitialize
 
         Private WithEvents lblCaption As New Label
@@ -238,8 +238,6 @@ Namespace Global.SUControls
 
         Public Property ConsiderNullAsZero() As Boolean
         Public Property ConsiderNumberAsString() As Boolean
-        Public Property KeyPreview() As Boolean
-        Public Property HelpContextID() As Integer
         Public Property ThousandDelimiter() As Boolean
         Public Property RejectedCharacters() As String = ""
         Public Property Version() As Integer

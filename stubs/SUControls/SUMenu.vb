@@ -12,7 +12,7 @@ Namespace Global.SUControls
     End Interface
 
     Public Class SUMenu
-        Inherits ToolStripMenuItem
+        Inherits VBLibrary.VB6Menu
         Implements ISUMenu
 
         ' The entry whose Click is being handled or was handled last.

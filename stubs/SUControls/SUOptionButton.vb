@@ -11,7 +11,7 @@ Namespace Global.SUControls
     End Interface
 
     Public Class SUOptionButton
-        Inherits RadioButton
+        Inherits VBLibrary.VB6OptionButton
         Implements ISUOptionButton
 
         Public Shadows Event Click As EventHandler Implements ISUOptionButton.Click

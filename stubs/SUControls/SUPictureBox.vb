@@ -8,7 +8,7 @@ Namespace Global.SUControls
     End Interface
 
     Public Class SUPictureBox
-        Inherits Panel
+        Inherits VBLibrary.VB6PictureBox
         Implements ISUPictureBox
 
         Public Shadows Event KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
@@ -16,37 +16,17 @@ Namespace Global.SUControls
         Public Shadows Event DragDrop(ByRef Source As Control, ByRef x As Single, ByRef Y As Single)
 
         Public Property HelpContextID() As Integer
-        Public Property AutoRedraw() As Boolean
         Public Property ScaleMode() As Integer
         Public Property Appearance() As Integer
 
         Public Property Picture() As Image Implements ISUPictureBox.Picture
             Get
-                Return BackgroundImage
+                Return Image
             End Get
             Set(ByVal value As Image)
-                BackgroundImageLayout = ImageLayout.None
-                BackgroundImage = value
+                Image = value
             End Set
         End Property
-
-        ' VB6 BorderStyle: 0 none, 1 fixed single.
-        Public Shadows Property BorderStyle() As Integer
-            Get
-                Return If(MyBase.BorderStyle = Windows.Forms.BorderStyle.None, 0, 1)
-            End Get
-            Set(ByVal value As Integer)
-                MyBase.BorderStyle = If(value = 0, Windows.Forms.BorderStyle.None, Windows.Forms.BorderStyle.FixedSingle)
-            End Set
-        End Property
-
-        Public Function TextWidth(ByVal s As String) As Single
-            Return TextRenderer.MeasureText(If(s, ""), Font).Width
-        End Function
-
-        Public Function TextHeight(ByVal s As String) As Single
-            Return TextRenderer.MeasureText(If(s, "X"), Font).Height
-        End Function
 
         Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
             MyBase.OnKeyDown(e)
