@@ -16,6 +16,7 @@ Friend Structure typMaterialInservivel
     Dim vlCustoMedio As Decimal
     Dim dsJustificativa As String
     Dim nrLancamento As Integer
+    Dim InControlaLocalFisico As Boolean
 End Structure
 
 ''' <summary>
