@@ -12,7 +12,7 @@ Imports VBLibrary
 
 Namespace Global.SULibrary
 
-    Public Module modSULIB
+    Partial Public Module modSULIB
 
         ''' <summary>The SQL text being built by the caller (shared scratch variable of the programs).</summary>
         Public glbSQL As String = ""
