@@ -14,6 +14,7 @@ Namespace Global.VBLibrary
         Public Function Format6(ByVal Expression As Object, Optional ByVal Style As String = "",
                                 Optional ByVal DayOfWeek As FirstDayOfWeek = FirstDayOfWeek.Sunday,
                                 Optional ByVal WeekOfYear As FirstWeekOfYear = FirstWeekOfYear.Jan1) As String
+            Expression = Plain(Expression)
             If Expression Is Nothing OrElse TypeOf Expression Is DBNull Then Return ""
             If Style Is Nothing OrElse Style = "" Then
                 If TypeOf Expression Is Boolean Then Return If(CBool(Expression), "True", "False")
@@ -229,12 +230,14 @@ Namespace Global.VBLibrary
 
         ''' <summary>VB6 Len: the length of the value as text (0 for Null/Nothing).</summary>
         Public Function Len6(ByVal Expression As Object) As Integer
+            Expression = Plain(Expression)
             If Expression Is Nothing OrElse TypeOf Expression Is DBNull Then Return 0
             Return CStr(Expression).Length
         End Function
 
         ''' <summary>VB6 String(n, character): the first character of a text, or a character code.</summary>
         Public Function String6(ByVal Number As Integer, ByVal Character As Object) As String
+            Character = Plain(Character)
             Dim c As Char
             If TypeOf Character Is String Then
                 c = CStr(Character)(0)
@@ -248,6 +251,7 @@ Namespace Global.VBLibrary
 
         ''' <summary>VB6 CDate: text in the locale's form, a Date, or a number of days (OLE date).</summary>
         Public Function CDate6(ByVal Expression As Object) As Date
+            Expression = Plain(Expression)
             If TypeOf Expression Is String OrElse TypeOf Expression Is Date OrElse Expression Is Nothing Then Return CDate(Expression)
             If IsNumeric(Expression) Then Return Date.FromOADate(CDbl(Expression))
             Return CDate(Expression)
@@ -261,11 +265,12 @@ Namespace Global.VBLibrary
 
         ''' <summary>VB6 Str: the number as text with a leading space for the sign (decimal point ".").</summary>
         Public Function Str6(ByVal Number As Object) As String
-            Return Str(Number)
+            Return Str(Plain(Number))
         End Function
 
         ''' <summary>VB6 Abs, keeping the type of the value.</summary>
         Public Function Abs6(ByVal Number As Object) As Object
+            Number = Plain(Number)
             If Number Is Nothing Then Return 0
             If TypeOf Number Is DBNull Then Return Number
             Select Case Type.GetTypeCode(Number.GetType())
@@ -281,11 +286,11 @@ Namespace Global.VBLibrary
         End Function
 
         Public Function IsNumeric6(ByVal Expression As Object) As Boolean
-            Return IsNumeric(Expression)
+            Return IsNumeric(Plain(Expression))
         End Function
 
         Public Function IsDate6(ByVal Expression As Object) As Boolean
-            Return IsDate(Expression)
+            Return IsDate(Plain(Expression))
         End Function
 
         ''' <summary>

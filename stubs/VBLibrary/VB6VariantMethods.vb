@@ -15,11 +15,11 @@ Namespace Global.VBLibrary
 
         ''' <summary>VB6 IsEmpty: a variable never given a value (Nothing).</summary>
         Public Function IsEmpty6(ByVal Expression As Object) As Boolean
-            Return Expression Is Nothing
+            Return Plain(Expression) Is Nothing
         End Function
 
         Public Function IsNull6(ByVal Expression As Object) As Boolean
-            Return TypeOf Expression Is DBNull
+            Return TypeOf Plain(Expression) Is DBNull
         End Function
 
         ''' <summary>VB6 IsObject: the value is an object reference (or Nothing), not a plain value.</summary>
@@ -37,19 +37,19 @@ Namespace Global.VBLibrary
         End Function
 
         Public Function DateAdd6(ByVal Interval As String, ByVal Number As Double, ByVal DateValue As Object) As Date
-            Return DateAdd(Interval, Number, DateValue)
+            Return DateAdd(Interval, Number, Plain(DateValue))
         End Function
 
         Public Function DateDiff6(ByVal Interval As String, ByVal Date1 As Object, ByVal Date2 As Object,
                                   Optional ByVal DayOfWeek As FirstDayOfWeek = FirstDayOfWeek.Sunday,
                                   Optional ByVal WeekOfYear As FirstWeekOfYear = FirstWeekOfYear.Jan1) As Long
-            Return DateDiff(Interval, Date1, Date2, DayOfWeek, WeekOfYear)
+            Return DateDiff(Interval, Plain(Date1), Plain(Date2), DayOfWeek, WeekOfYear)
         End Function
 
         Public Function DatePart6(ByVal Interval As String, ByVal DateValue As Object,
                                   Optional ByVal DayOfWeek As FirstDayOfWeek = FirstDayOfWeek.Sunday,
                                   Optional ByVal WeekOfYear As FirstWeekOfYear = FirstWeekOfYear.Jan1) As Integer
-            Return DatePart(Interval, DateValue, DayOfWeek, WeekOfYear)
+            Return DatePart(Interval, Plain(DateValue), DayOfWeek, WeekOfYear)
         End Function
 
     End Module
