@@ -1,5 +1,5 @@
 ' Stands in for VBLibrary's VB6 control bases (VB6Menu, VB6UserControl, VB6Frame, VB6CheckBox,
-' VB6OptionButton, VB6CommandButton, VB6Node): Windows Forms controls carrying the VB6 members
+' VB6OptionButton, VB6CommandButton, VB6Node, VB6ProgressBar): Windows Forms controls carrying the VB6 members
 ' the converted code reaches through these types. The SUControls controls derive from them.
 Namespace Global.VBLibrary
 
@@ -60,6 +60,20 @@ Namespace Global.VBLibrary
 
     Public Class VB6Node
         Inherits TreeNode
+    End Class
+
+    ''' <summary>A VB6 ProgressBar: Max is the largest value.</summary>
+    Public Class VB6ProgressBar
+        Inherits ProgressBar
+
+        Public Property Max As Integer
+            Get
+                Return Maximum
+            End Get
+            Set(ByVal value As Integer)
+                Maximum = value
+            End Set
+        End Property
     End Class
 
 End Namespace
