@@ -1,5 +1,5 @@
-' Stands in for VBLibrary.Constants and VBLibrary.VB6: VB6 constants reached through those names
-' (message box styles, key codes, check box values) and VB6's Format as VB6.Format.
+' Stands in for VBLibrary.Constants, VBLibrary.VBRDO and VBLibrary.VB6: VB6 constants reached through
+' those names (message box styles, key codes, check box values, data-access kinds) and VB6's Format as VB6.Format.
 Namespace Global.VBLibrary
 
     Public NotInheritable Class Constants
@@ -11,7 +11,14 @@ Namespace Global.VBLibrary
         Public Const vbKeyDelete As Integer = 46
         Public Const vbDefault As VBRUN.MousePointerConstants = VBRUN.MousePointerConstants.vbDefault
         Public Const dbOpenSnapshot As Integer = 4
+        Public Const dbExecSQL As SULibrary.TipoRecordset = SULibrary.TipoRecordset.Execute
     End Class
+
+    ''' <summary>RDO statement kinds passed to supCreateRecordset: a statement without rows, or a query.</summary>
+    Public Enum VBRDO
+        VBRDO_EXECUTE = SULibrary.TipoRecordset.Execute
+        VBRDO_EXECUTEQUERY = SULibrary.TipoRecordset.dbOpenSnapshot
+    End Enum
 
     Public NotInheritable Class VB6
         Public Const vbUnchecked As VBRUN.CheckBoxConstants = VBRUN.CheckBoxConstants.vbUnchecked

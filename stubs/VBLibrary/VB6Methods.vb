@@ -1,6 +1,6 @@
 ' Stands in for VBLibrary.VB6Methods: the VB6 runtime functions of the converted code (Format,
 ' Len, String, CDate, DoEvents, Str, Abs, IsNumeric, IsDate, Dir, Load/Unload, AppActivate,
-' CreateObject, DBEngine) with VB6's behaviour, handing on to Microsoft.VisualBasic where it does
+' CreateObject, DBEngine, data-access constants) with VB6's behaviour, handing on to Microsoft.VisualBasic where it does
 ' the same. Formatting and parsing follow the current culture, as VB6 followed the system locale.
 Imports System.Globalization
 Imports System.IO
@@ -9,6 +9,21 @@ Imports System.Text
 Namespace Global.VBLibrary
 
     Public Module VB6Methods
+
+        ' The DAO, RDO and ADO type-library constants the code passes, unqualified, to the data layer
+        ' (SULibrary's supCreateRecordset takes any of them), with their type libraries' values.
+        Public Const dbOpenDynaset As Integer = 2
+        Public Const dbOpenSnapshot As Integer = 4
+        Public Const dbReadOnly As Integer = 4
+        Public Const dbOptimistic As Integer = 3
+        Public Const dbUseClientBatchCursor As Integer = 3
+        Public Const rdOpenForwardOnly As Integer = 0
+        Public Const rdOpenSnapshot As Integer = 3
+        Public Const rdModeReadOnly As Integer = 1
+        Public Const rdModeReadWrite As Integer = 3
+        Public Const adOpenDynamic As Integer = 2
+        Public Const adOpenStatic As Integer = 3
+        Public Const adExecuteNoRecords As Integer = 128
 
         ''' <summary>VB6 Format: numbers, dates and strings with a VB6 format expression.</summary>
         Public Function Format6(ByVal Expression As Object, Optional ByVal Style As String = "",

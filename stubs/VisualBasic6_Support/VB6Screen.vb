@@ -1,13 +1,17 @@
-' Stands in for VisualBasic6_Support.Screen6: VB6's Screen object — the mouse pointer shown over
-' every form of the program, and the screen's size (in pixels).
+' Stands in for VisualBasic6_Support's Screen6: VB6's Screen object (VB6Screen; the one instance is
+' VisualBasic6Support.Screen6) — the mouse pointer shown over every form of the program, and the
+' screen's size (in pixels).
 Namespace Global.VisualBasic6_Support
 
-    Public NotInheritable Class Screen6
+    Public NotInheritable Class VB6Screen
 
-        Private Shared mMousePointer As VBLibrary.VBRUN.MousePointerConstants
+        Friend Sub New()
+        End Sub
+
+        Private mMousePointer As VBLibrary.VBRUN.MousePointerConstants
 
         ''' <summary>vbHourglass shows the wait cursor over all forms; any other value the normal one.</summary>
-        Public Shared Property MousePointer As VBLibrary.VBRUN.MousePointerConstants
+        Public Property MousePointer As VBLibrary.VBRUN.MousePointerConstants
             Get
                 Return mMousePointer
             End Get
@@ -19,13 +23,13 @@ Namespace Global.VisualBasic6_Support
             End Set
         End Property
 
-        Public Shared ReadOnly Property Width As Integer
+        Public ReadOnly Property Width As Integer
             Get
                 Return Screen.PrimaryScreen.Bounds.Width
             End Get
         End Property
 
-        Public Shared ReadOnly Property Height As Integer
+        Public ReadOnly Property Height As Integer
             Get
                 Return Screen.PrimaryScreen.Bounds.Height
             End Get
