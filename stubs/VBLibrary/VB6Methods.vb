@@ -368,6 +368,9 @@ Namespace Global.VBLibrary
             Throw New Exception("ActiveX component can't create object: " & ProgId)
         End Function
 
+        ''' <summary>VB6/DAO DBEngine.</summary>
+        Public ReadOnly Property DBEngine6 As New VB6DBEngine()
+
     End Module
 
 End Namespace
