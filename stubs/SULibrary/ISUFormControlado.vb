@@ -9,6 +9,7 @@ Namespace Global.SULibrary
 
     ''' <summary>A form whose work is done by the controller T.</summary>
     Public Interface ISUFormControlado(Of T)
+        Inherits ISUFormControlador
         ReadOnly Property Controlador As T
         Function CriaAssociaControlador() As T
     End Interface

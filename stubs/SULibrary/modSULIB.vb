@@ -132,6 +132,14 @@ Namespace Global.SULibrary
             Return True
         End Function
 
+        ''' <summary>
+        ''' Whether a special mode of the library is on. "Ambiente.Inicializa" (the program may set
+        ''' up the shared environment objects) is the one mode this library has, and it is on.
+        ''' </summary>
+        Public Function supModoEspecial(parModo As String, Optional parParametro As Object = Nothing) As Boolean
+            Return String.Equals(parModo, "Ambiente.Inicializa", StringComparison.OrdinalIgnoreCase)
+        End Function
+
         ''' <summary>Splash window of the original; nothing to show here.</summary>
         Public Sub supMostraJanelaAbertura()
         End Sub
@@ -247,20 +255,8 @@ Namespace Global.SULibrary
             If locForm Is Nothing Then locForm = Form.ActiveForm
             If locForm Is Nothing Then Exit Sub
             For Each locBarra As Control In Controles(locForm)
-                If TypeOf locBarra Is SUControls.ISUButtonBar Then
-                    Dim locEvento As MethodInfo = locBarra.GetType().GetMethod("ExecutaEvento", BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic)
-                    If locEvento IsNot Nothing Then
-                        locEvento.Invoke(locBarra, New Object() {"Limpa"})
-                    Else
-                        Dim locBotao As Object = Nothing
-                        Try
-                            Dim locObjeto As Object = locBarra
-                            locBotao = locObjeto.Buttons("Limpa")
-                        Catch
-                        End Try
-                        Dim locClique As IButtonControl = TryCast(locBotao, IButtonControl)
-                        If locClique IsNot Nothing Then locClique.PerformClick()
-                    End If
+                If TypeOf locBarra Is SUControls.SUButtonBar Then
+                    DirectCast(locBarra, SUControls.SUButtonBar).ExecutaEvento("Limpa")
                     Exit Sub
                 End If
             Next
@@ -293,12 +289,12 @@ Namespace Global.SULibrary
         End Sub
 
         ''' <summary>Stand-in for the permission to save on the screen: every user may.</summary>
-        Public Function supPermiteGravacao(parForm As Object, parMensagemSeNao As Boolean, parVerifica As Boolean) As Boolean
+        Public Function supPermiteGravacao(parForm As Object, Optional parMensagemSeNao As Boolean = False, Optional parVerifica As Boolean = False) As Boolean
             Return True
         End Function
 
         ''' <summary>Stand-in for the permission to delete on the screen: every user may.</summary>
-        Public Function supPermiteExclusao(parForm As Object, parMensagemSeNao As Boolean, parVerifica As Boolean) As Boolean
+        Public Function supPermiteExclusao(parForm As Object, Optional parMensagemSeNao As Boolean = False, Optional parVerifica As Boolean = False) As Boolean
             Return True
         End Function
 
@@ -429,7 +425,7 @@ Namespace Global.SULibrary
         End Function
 
         ''' <summary>The code written with the mask, the rest of its last level filled with parCaracter.</summary>
-        Public Function supCompletaMascara(parCodigo As String, parMascara As String, parCaracter As String) As String
+        Public Function supCompletaMascara(parCodigo As String, parMascara As String, Optional parCaracter As String = "0") As String
             Dim locNiveis As Object = 0
             Dim locCodigo As String = supTiraMascara(parCodigo, locNiveis)
             Dim locTamanhos As List(Of Integer) = TamanhosNiveis(parMascara)

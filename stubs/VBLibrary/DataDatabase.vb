@@ -178,6 +178,13 @@ Namespace Global.VBLibrary
 
     End Class
 
+    ''' <summary>DAO's engine: compacting an Access file, which there is none of here.</summary>
+    Public Class DAODBEngine
+        Public Sub CompactDatabase(parOrigem As String, parDestino As String, Optional parLocale As Object = Nothing, Optional parOpcoes As Object = Nothing, Optional parSenha As Object = Nothing)
+            Throw New IO.FileNotFoundException("Banco de dados Access não disponível: " & parOrigem, parOrigem)
+        End Sub
+    End Class
+
     ''' <summary>DAO's workspace: other databases are opened through it.</summary>
     Public Class DAOWorkspace
         Public Function OpenDatabase(parNome As String, Optional parExclusivo As Object = Nothing, Optional parSomenteLeitura As Object = Nothing, Optional parConnect As Object = Nothing) As DAODatabase

@@ -1,0 +1,117 @@
+' Stands in for the enumerations of SULibrary that go with its routines, under the names the
+' programs use:
+' - what supVerificaErro answers (1 = try the failing line again, 2 = give up and clear the screen):
+'   Erro, TipoErro, enuTipoErro, UltimaOperacao;
+' - the database platform compared with glbPlataforma (1 = Access, 2 = SQL Server, 3 = Oracle);
+'   each name has the value its callers test, as the same tests written with numbers elsewhere
+'   in the programs show (the keep-alive of mdiPrincipal: "<> 1", "= 2" @@VERSION, "= 3" DUAL);
+' - the options of supCreateRecordset (any value reads the whole result; see TipoRecordset);
+' - message box styles (enuMsgStyle, MsgBoxStyle values).
+Namespace Global.SULibrary
+
+    Public Enum Erro
+        EM_ESPERA = 1
+        INCONCLUSIVO = 2
+    End Enum
+
+    Public Enum TipoErro
+        ERRO_RESUME = 1
+        sgTperrResume = 1
+        ERRO_SAIR = 2
+        sgTperrResumeNext = 2
+    End Enum
+
+    Public Enum enuTipoErro
+        emWarning = 1
+        emModoContinuar = 2
+    End Enum
+
+    Public Enum UltimaOperacao
+        supRETRY = 1
+        supIGNORE = 2
+    End Enum
+
+    Public Enum TipoPlataforma
+        Desktop = 1
+        enum_SuAdvanced = 2
+    End Enum
+
+    Public Enum TipoPlataformaDB
+        Outra = 1
+    End Enum
+
+    Public Enum Plataforma
+        DBNET = 1
+    End Enum
+
+    Public Enum enuPlataforma
+        SQL_SERVER = 1
+        SQLSERVER = 2
+        OUTROS_BANCOS = 2
+        POSTGRES = 3
+    End Enum
+
+    Public Enum enuTipoRecordSet
+        Leitura = 4
+        Gravacao = 2
+    End Enum
+
+    Public Enum enAbreTabela
+        enAbreTabelaSomenteLeitura = 4
+    End Enum
+
+    Public Enum enuTipoLeituraRecordset
+        emSomenteLeitura = 4
+        emExclusivo = 2
+    End Enum
+
+    Public Enum enuFonteDados
+        Microsoft_SQLServer = 2
+    End Enum
+
+    Public Enum supRecordsetTypeConstants
+        rsOpenDynamic = 16
+        rsOpenForwardOnly = 8
+    End Enum
+
+    Public Enum enuTipoCursor
+        clrClientCursor = 0
+    End Enum
+
+    Public Enum enuMsgStyle
+        dtMB_CRITICAL = MsgBoxStyle.Critical
+        dtMB_EXCLAMATION = MsgBoxStyle.Exclamation
+    End Enum
+
+    ''' <summary>Kinds and options of recordsets as the programs name them in supCreateRecordset calls.</summary>
+    Public Module modSUConstantes
+        Public Const tpSomenteLeitura As Integer = 4
+        Public Const tpComando As Integer = 64
+        Public Const TPR_SNAPSHOT As Integer = 4
+        Public Const TPR_INSERT As Integer = 64
+        Public Const TableTypeDynaset As Integer = 2
+        Public Const OpenForwardOnlyUltimoRegistro As Integer = 0
+        Public Const OpenForwardOnlyCarregaTodosRegistros As Integer = 0
+        Public Const TABELA_DINAMICA As Integer = 2
+        Public Const TIPO_RECORDSET_EXECUTA As Integer = 64
+        Public Const NORMAL As Integer = 0
+        Public Const dbUseClientBatchCursor As Integer = 0
+        Public Const dbReadOnly As Integer = 4
+        Public Const dbOptimistic As Integer = 0
+        Public Const adExecuteNoRecords As Integer = 64
+        Public Const SnpForwardOnly As Integer = 8
+        Public Const TYPE_SNAPSHOT As Integer = 4
+        Public Const glbTipoCURSOR_P_FWD_ONLY As Integer = 8
+        Public Const glbTipoCURSOR_DML As Integer = 64
+        Public Const DAOStandart As Integer = 0
+        Public Const DAOForwardOnly As Integer = 8
+        Public Const supOpenRecordset As Integer = 4
+        Public Const supOpenStatic As Integer = 4
+        Public Const supRecordsetConexaoLeitura As Integer = 4
+        Public Const supForwardOnly As Integer = 8
+        ''' <summary>What supCreateRecordset gives when it succeeds (True), as some callers compare it.</summary>
+        Public Const SUCesso As Boolean = True
+        Public Const SUCCEED As Boolean = True
+    End Module
+
+End Namespace
