@@ -4,10 +4,9 @@
 ' Alt+AccessKey clicks a button. As the form's CancelButton, Esc closes the form.
 Namespace Global.SUControls
     Public Interface ISUButtonBar
+        Inherits ISUControl
         ReadOnly Property Buttons() As SUButtonBarButtons
         ReadOnly Property Menu() As SUMenu
-        Property Enabled() As Boolean
-        Property Visible() As Boolean
     End Interface
 
     Public Class SUButtonBarButton
@@ -98,24 +97,6 @@ Namespace Global.SUControls
         Public Property OnClickAguardaFoco() As Boolean
         Public Property AtivoBarraInferior() As Boolean
 
-        Private Property ISUButtonBar_Enabled() As Boolean Implements ISUButtonBar.Enabled
-            Get
-                Return Enabled
-            End Get
-            Set(ByVal value As Boolean)
-                Enabled = value
-            End Set
-        End Property
-
-        Private Property ISUButtonBar_Visible() As Boolean Implements ISUButtonBar.Visible
-            Get
-                Return Visible
-            End Get
-            Set(ByVal value As Boolean)
-                Visible = value
-            End Set
-        End Property
-
         Friend Sub Attach(ByVal b As SUButtonBarButton)
             AddHandler b.Click, AddressOf ButtonClicked
             Controls.Add(b)
@@ -183,5 +164,55 @@ Namespace Global.SUControls
         Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
             PerformLayout()
         End Sub
+#Region "ISUControl"
+        Private Property ISUControl_Text() As String Implements ISUControl.Text
+            Get
+                Return Text
+            End Get
+            Set(ByVal value As String)
+                Text = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Enabled() As Boolean Implements ISUControl.Enabled
+            Get
+                Return Enabled
+            End Get
+            Set(ByVal value As Boolean)
+                Enabled = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Visible() As Boolean Implements ISUControl.Visible
+            Get
+                Return Visible
+            End Get
+            Set(ByVal value As Boolean)
+                Visible = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Tag() As Object Implements ISUControl.Tag
+            Get
+                Return Tag
+            End Get
+            Set(ByVal value As Object)
+                Tag = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Name() As String Implements ISUControl.Name
+            Get
+                Return Name
+            End Get
+            Set(ByVal value As String)
+                Name = value
+            End Set
+        End Property
+
+        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
+            Return Focus()
+        End Function
+#End Region
     End Class
 End Namespace

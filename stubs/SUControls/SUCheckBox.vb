@@ -3,11 +3,10 @@
 ' as VB6 does.
 Namespace Global.SUControls
     Public Interface ISUCheckBox
+        Inherits ISUControl
         Event Click As EventHandler
         Property Value() As Integer
-        Property Enabled() As Boolean
-        Property Visible() As Boolean
-        Property Text() As String
+        Property Checked() As Boolean
     End Interface
 
     Public Class SUCheckBox
@@ -17,6 +16,12 @@ Namespace Global.SUControls
         Public Shadows Event Click As EventHandler Implements ISUCheckBox.Click
 
         Public Property HelpContextID() As Integer
+
+        Public ReadOnly Property hWnd() As Integer
+            Get
+                Return Handle.ToInt32()
+            End Get
+        End Property
 
         Public Property Value() As Integer Implements ISUCheckBox.Value
             Get
@@ -32,7 +37,26 @@ Namespace Global.SUControls
             RaiseEvent Click(Me, e)
         End Sub
 
-        Private Property ISUCheckBox_Enabled() As Boolean Implements ISUCheckBox.Enabled
+        Private Property ISUCheckBox_Checked() As Boolean Implements ISUCheckBox.Checked
+            Get
+                Return Checked
+            End Get
+            Set(ByVal value As Boolean)
+                Checked = value
+            End Set
+        End Property
+
+#Region "ISUControl"
+        Private Property ISUControl_Text() As String Implements ISUControl.Text
+            Get
+                Return Text
+            End Get
+            Set(ByVal value As String)
+                Text = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Enabled() As Boolean Implements ISUControl.Enabled
             Get
                 Return Enabled
             End Get
@@ -41,7 +65,7 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Private Property ISUCheckBox_Visible() As Boolean Implements ISUCheckBox.Visible
+        Private Property ISUControl_Visible() As Boolean Implements ISUControl.Visible
             Get
                 Return Visible
             End Get
@@ -50,13 +74,27 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Private Property ISUCheckBox_Text() As String Implements ISUCheckBox.Text
+        Private Property ISUControl_Tag() As Object Implements ISUControl.Tag
             Get
-                Return Text
+                Return Tag
             End Get
-            Set(ByVal value As String)
-                Text = value
+            Set(ByVal value As Object)
+                Tag = value
             End Set
         End Property
+
+        Private Property ISUControl_Name() As String Implements ISUControl.Name
+            Get
+                Return Name
+            End Get
+            Set(ByVal value As String)
+                Name = value
+            End Set
+        End Property
+
+        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
+            Return Focus()
+        End Function
+#End Region
     End Class
 End Namespace

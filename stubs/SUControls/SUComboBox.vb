@@ -3,6 +3,7 @@
 ' raised when the selection changes, by the user or by code, as VB6 does.
 Namespace Global.SUControls
     Public Interface ISUComboBox
+        Inherits ISUControl
         Event Click As EventHandler
         Sub AddItem(ByVal Item As String, Optional ByVal Index As Integer = -1)
         Sub RemoveItem(ByVal Index As Integer)
@@ -12,9 +13,6 @@ Namespace Global.SUControls
         ReadOnly Property ListCount() As Integer
         Property ListIndex() As Integer
         ReadOnly Property NewIndex() As Integer
-        Property Text() As String
-        Property Enabled() As Boolean
-        Property Visible() As Boolean
     End Interface
 
     Public Class SUComboBox
@@ -131,7 +129,9 @@ Namespace Global.SUControls
             RaiseEvent Click(Me, e)
         End Sub
 
-        Private Property ISUComboBox_Text() As String Implements ISUComboBox.Text
+
+#Region "ISUControl"
+        Private Property ISUControl_Text() As String Implements ISUControl.Text
             Get
                 Return Text
             End Get
@@ -140,7 +140,7 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Private Property ISUComboBox_Enabled() As Boolean Implements ISUComboBox.Enabled
+        Private Property ISUControl_Enabled() As Boolean Implements ISUControl.Enabled
             Get
                 Return Enabled
             End Get
@@ -149,7 +149,7 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Private Property ISUComboBox_Visible() As Boolean Implements ISUComboBox.Visible
+        Private Property ISUControl_Visible() As Boolean Implements ISUControl.Visible
             Get
                 Return Visible
             End Get
@@ -157,5 +157,28 @@ Namespace Global.SUControls
                 Visible = value
             End Set
         End Property
+
+        Private Property ISUControl_Tag() As Object Implements ISUControl.Tag
+            Get
+                Return Tag
+            End Get
+            Set(ByVal value As Object)
+                Tag = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Name() As String Implements ISUControl.Name
+            Get
+                Return Name
+            End Get
+            Set(ByVal value As String)
+                Name = value
+            End Set
+        End Property
+
+        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
+            Return Focus()
+        End Function
+#End Region
     End Class
 End Namespace

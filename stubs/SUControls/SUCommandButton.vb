@@ -2,9 +2,7 @@
 ' SUFocusButton: push buttons with the VB6 Style/Picture properties and VB6 KeyDown.
 Namespace Global.SUControls
     Public Interface ISUCommandButton
-        Property Enabled() As Boolean
-        Property Visible() As Boolean
-        Property Text() As String
+        Inherits ISUControl
     End Interface
 
     Public Class SUCommandButton
@@ -44,7 +42,17 @@ Namespace Global.SUControls
             If k = 0 Then e.Handled = True
         End Sub
 
-        Private Property ISUCommandButton_Enabled() As Boolean Implements ISUCommandButton.Enabled
+#Region "ISUControl"
+        Private Property ISUControl_Text() As String Implements ISUControl.Text
+            Get
+                Return Text
+            End Get
+            Set(ByVal value As String)
+                Text = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Enabled() As Boolean Implements ISUControl.Enabled
             Get
                 Return Enabled
             End Get
@@ -53,7 +61,7 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Private Property ISUCommandButton_Visible() As Boolean Implements ISUCommandButton.Visible
+        Private Property ISUControl_Visible() As Boolean Implements ISUControl.Visible
             Get
                 Return Visible
             End Get
@@ -62,14 +70,28 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Private Property ISUCommandButton_Text() As String Implements ISUCommandButton.Text
+        Private Property ISUControl_Tag() As Object Implements ISUControl.Tag
             Get
-                Return Text
+                Return Tag
             End Get
-            Set(ByVal value As String)
-                Text = value
+            Set(ByVal value As Object)
+                Tag = value
             End Set
         End Property
+
+        Private Property ISUControl_Name() As String Implements ISUControl.Name
+            Get
+                Return Name
+            End Get
+            Set(ByVal value As String)
+                Name = value
+            End Set
+        End Property
+
+        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
+            Return Focus()
+        End Function
+#End Region
     End Class
 
     ' A button that does not take the focus when clicked.

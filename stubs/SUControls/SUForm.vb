@@ -58,42 +58,6 @@ Namespace Global.SUControls
         ' The menu entry the screen was opened from (taken when it loads).
         Public Shadows Property Menu() As SUMenu
 
-        Private Property ISUForm_Text() As String Implements ISUForm.Text
-            Get
-                Return Text
-            End Get
-            Set(ByVal value As String)
-                Text = value
-            End Set
-        End Property
-
-        Private Property ISUForm_Enabled() As Boolean Implements ISUForm.Enabled
-            Get
-                Return Enabled
-            End Get
-            Set(ByVal value As Boolean)
-                Enabled = value
-            End Set
-        End Property
-
-        Private Property ISUForm_Visible() As Boolean Implements ISUForm.Visible
-            Get
-                Return Visible
-            End Get
-            Set(ByVal value As Boolean)
-                Visible = value
-            End Set
-        End Property
-
-        Private Property ISUForm_Tag() As Object Implements ISUForm.Tag
-            Get
-                Return Tag
-            End Get
-            Set(ByVal value As Object)
-                Tag = value
-            End Set
-        End Property
-
         Private Sub ISUForm_Close() Implements ISUForm.Close
             Close()
         End Sub
@@ -105,10 +69,6 @@ Namespace Global.SUControls
         Private Sub ISUForm_Refresh() Implements ISUForm.Refresh
             Refresh()
         End Sub
-
-        Private Function ISUForm_Focus() As Boolean Implements ISUForm.Focus
-            Return Focus()
-        End Function
 
         ' VB6 BorderStyle: 0 none, 1 fixed single, 2 sizable, 3 fixed dialog, 4 fixed tool window,
         ' 5 sizable tool window.
@@ -386,5 +346,55 @@ Namespace Global.SUControls
             Next
             Return False
         End Function
+#Region "ISUControl"
+        Private Property ISUControl_Text() As String Implements ISUControl.Text
+            Get
+                Return Text
+            End Get
+            Set(ByVal value As String)
+                Text = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Enabled() As Boolean Implements ISUControl.Enabled
+            Get
+                Return Enabled
+            End Get
+            Set(ByVal value As Boolean)
+                Enabled = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Visible() As Boolean Implements ISUControl.Visible
+            Get
+                Return Visible
+            End Get
+            Set(ByVal value As Boolean)
+                Visible = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Tag() As Object Implements ISUControl.Tag
+            Get
+                Return Tag
+            End Get
+            Set(ByVal value As Object)
+                Tag = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Name() As String Implements ISUControl.Name
+            Get
+                Return Name
+            End Get
+            Set(ByVal value As String)
+                Name = value
+            End Set
+        End Property
+
+        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
+            Return Focus()
+        End Function
+#End Region
     End Class
 End Namespace

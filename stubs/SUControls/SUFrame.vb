@@ -1,9 +1,8 @@
 ' Stands in for SUControls.SUFrame / ISUFrame: a VB6 Frame (a group box with a Caption).
 Namespace Global.SUControls
     Public Interface ISUFrame
+        Inherits ISUControl
         Property Caption() As String
-        Property Enabled() As Boolean
-        Property Visible() As Boolean
     End Interface
 
     Public Class SUFrame
@@ -21,7 +20,17 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Private Property ISUFrame_Enabled() As Boolean Implements ISUFrame.Enabled
+#Region "ISUControl"
+        Private Property ISUControl_Text() As String Implements ISUControl.Text
+            Get
+                Return Text
+            End Get
+            Set(ByVal value As String)
+                Text = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Enabled() As Boolean Implements ISUControl.Enabled
             Get
                 Return Enabled
             End Get
@@ -30,7 +39,7 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Private Property ISUFrame_Visible() As Boolean Implements ISUFrame.Visible
+        Private Property ISUControl_Visible() As Boolean Implements ISUControl.Visible
             Get
                 Return Visible
             End Get
@@ -38,5 +47,28 @@ Namespace Global.SUControls
                 Visible = value
             End Set
         End Property
+
+        Private Property ISUControl_Tag() As Object Implements ISUControl.Tag
+            Get
+                Return Tag
+            End Get
+            Set(ByVal value As Object)
+                Tag = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Name() As String Implements ISUControl.Name
+            Get
+                Return Name
+            End Get
+            Set(ByVal value As String)
+                Name = value
+            End Set
+        End Property
+
+        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
+            Return Focus()
+        End Function
+#End Region
     End Class
 End Namespace

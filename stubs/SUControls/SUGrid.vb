@@ -6,6 +6,7 @@
 ' Refresh. Rows, RowIndex and ColumnIndex count from 1. Columns come from the active layout.
 Namespace Global.SUControls
     Public Interface ISUGrid
+        Inherits ISUControl
         Event Fetch(ByRef Row As Integer, ByRef Col As Short, ByRef Value As String)
         Event CellValidate(ByRef Row As Integer, ByRef Col As Short, ByRef Value As String, ByRef Cancel As Boolean)
         Event RowInsert(ByVal Row As Integer)
@@ -21,11 +22,10 @@ Namespace Global.SUControls
         Property ColumnIndex() As Integer
         Property ColumnText(ByVal Col As Integer) As String
         ReadOnly Property Column(ByVal Col As Integer) As SUGridColumn
-        Property Enabled() As Boolean
         Property Editable() As Boolean
         Sub Refresh(Optional ByVal Row As Integer = 0)
+        WriteOnly Property RefreshColumn() As Integer
         Sub Clear()
-        Function Focus() As Boolean
     End Interface
 
     Public Class SUGrid
@@ -34,7 +34,6 @@ Namespace Global.SUControls
 
         Private WithEvents dgv As New DataGridView
         Private ReadOnly mLayouts As New List(Of SUGridLayout)
-        Private mUserLayout As Integer = 1
         Private mRows As Integer
         Private mBuilt As Boolean
         Private mFilling As Boolean
@@ -81,22 +80,37 @@ Namespace Global.SUControls
             End Get
         End Property
 
-        ' The active layout, counted from 1.
-        Public Property UserLayout() As Integer
+        ' Whether the user may resize the columns.
+        Public Property UserLayout() As Boolean
             Get
-                Return mUserLayout
+                Return dgv.AllowUserToResizeColumns
             End Get
-            Set(ByVal value As Integer)
-                mUserLayout = Math.Max(1, value)
-                BuildColumns()
+            Set(ByVal value As Boolean)
+                dgv.AllowUserToResizeColumns = value
             End Set
         End Property
 
+        ' The columns of the grid's layout.
         Private ReadOnly Property Cols() As List(Of SUGridColumn)
             Get
                 If mLayouts.Count = 0 Then mLayouts.Add(New SUGridLayout)
-                Return mLayouts(Math.Min(mUserLayout, mLayouts.Count) - 1).Columns
+                Return mLayouts(0).Columns
             End Get
+        End Property
+
+        ' Applies a column's definition again after the program changed it (header, width,
+        ' visibility, editability, lookup button).
+        Public WriteOnly Property RefreshColumn() As Integer Implements ISUGrid.RefreshColumn
+            Set(ByVal value As Integer)
+                If value < 1 OrElse value > dgv.ColumnCount OrElse value > Cols.Count Then Return
+                Dim c As SUGridColumn = Cols(value - 1)
+                Dim dc As DataGridViewColumn = dgv.Columns(value - 1)
+                dc.HeaderText = c.Header
+                dc.Visible = c.Visible
+                dc.DefaultCellStyle.Alignment = CellAlign(c.Alignment)
+                ApplyEditable()
+                dgv.InvalidateColumn(value - 1)
+            End Set
         End Property
 
         Public ReadOnly Property Column(ByVal Col As Integer) As SUGridColumn Implements ISUGrid.Column
@@ -318,19 +332,20 @@ Namespace Global.SUControls
         Public Property DragIcon() As Image
         Public Property Align() As Integer
         Public Property Recordset() As Object
+        Public Property ToolTip1() As ToolTip
 
-        Private Property ISUGrid_Enabled() As Boolean Implements ISUGrid.Enabled
+        Public ReadOnly Property hWnd() As Integer
             Get
-                Return Enabled
+                Return Handle.ToInt32()
             End Get
-            Set(ByVal value As Boolean)
-                Enabled = value
-            End Set
         End Property
 
-        Private Function ISUGrid_Focus() As Boolean Implements ISUGrid.Focus
-            Return Focus()
-        End Function
+        ' VB6 Drag: 1 begins dragging the grid (its current cell), 0 cancels.
+        Public Sub Drag(Optional ByVal Action As Integer = 1)
+            If Action = 1 AndAlso RowIndex > 0 Then
+                DoDragDrop(New DataObject(GetType(Control).FullName, Me), DragDropEffects.Copy Or DragDropEffects.Move)
+            End If
+        End Sub
 
         Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
         End Sub
@@ -387,12 +402,28 @@ Namespace Global.SUControls
             OnDoubleClick(EventArgs.Empty)
         End Sub
 
+        Private mDragFrom As Rectangle = Rectangle.Empty
+
         Private Sub dgv_CellMouseDown(ByVal sender As Object, ByVal e As DataGridViewCellMouseEventArgs) Handles dgv.CellMouseDown
             If e.RowIndex < 0 Then Return
+            Dim sz As Size = SystemInformation.DragSize
+            Dim p As Point = dgv.PointToClient(Control.MousePosition)
+            mDragFrom = If(e.Button = MouseButtons.Left, New Rectangle(p.X - sz.Width \ 2, p.Y - sz.Height \ 2, sz.Width, sz.Height), Rectangle.Empty)
             Dim Cancel As Boolean = False
             RaiseEvent ClickOnPoint(e.RowIndex + 1, CShort(e.ColumnIndex + 1), SUVB6.ButtonMask(e.Button), Cancel)
             ' A right click asks for the line's details.
             If e.Button = MouseButtons.Right AndAlso Not Cancel Then RaiseEvent RowInfo(e.RowIndex + 1)
+        End Sub
+
+        ' Dragging a cell with the left button raises CellDrag; the handler starts the drag (Drag).
+        Private Sub dgv_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles dgv.MouseMove
+            If mDragFrom.IsEmpty OrElse e.Button <> MouseButtons.Left OrElse mDragFrom.Contains(e.Location) Then Return
+            mDragFrom = Rectangle.Empty
+            If RowIndex > 0 AndAlso Not dgv.IsCurrentCellInEditMode Then RaiseEvent CellDrag(RowIndex, CShort(ColumnIndex))
+        End Sub
+
+        Private Sub dgv_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles dgv.MouseUp
+            mDragFrom = Rectangle.Empty
         End Sub
 
         Private Sub dgv_CellToolTipTextNeeded(ByVal sender As Object, ByVal e As DataGridViewCellToolTipTextNeededEventArgs) Handles dgv.CellToolTipTextNeeded
@@ -442,6 +473,56 @@ Namespace Global.SUControls
             MyBase.OnGotFocus(e)
             dgv.Focus()
         End Sub
+#End Region
+#Region "ISUControl"
+        Private Property ISUControl_Text() As String Implements ISUControl.Text
+            Get
+                Return Text
+            End Get
+            Set(ByVal value As String)
+                Text = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Enabled() As Boolean Implements ISUControl.Enabled
+            Get
+                Return Enabled
+            End Get
+            Set(ByVal value As Boolean)
+                Enabled = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Visible() As Boolean Implements ISUControl.Visible
+            Get
+                Return Visible
+            End Get
+            Set(ByVal value As Boolean)
+                Visible = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Tag() As Object Implements ISUControl.Tag
+            Get
+                Return Tag
+            End Get
+            Set(ByVal value As Object)
+                Tag = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Name() As String Implements ISUControl.Name
+            Get
+                Return Name
+            End Get
+            Set(ByVal value As String)
+                Name = value
+            End Set
+        End Property
+
+        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
+            Return Focus()
+        End Function
 #End Region
     End Class
 End Namespace

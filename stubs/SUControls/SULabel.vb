@@ -2,11 +2,8 @@
 ' (Caption, BackStyle, BorderStyle, Appearance) and the VB6 Change and MouseMove events.
 Namespace Global.SUControls
     Public Interface ISULabel
+        Inherits ISUControl
         Property Caption() As String
-        Property Text() As String
-        Property Enabled() As Boolean
-        Property Visible() As Boolean
-        Property Tag() As Object
     End Interface
 
     Public Class SULabel
@@ -47,6 +44,11 @@ Namespace Global.SUControls
 
         Public Property Appearance() As Integer
 
+        ' VB6 ZOrder: 0 brings the label to the front, 1 sends it to the back.
+        Public Sub ZOrder(Optional ByVal Position As Integer = 0)
+            If Position = 0 Then BringToFront() Else SendToBack()
+        End Sub
+
         Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
             MyBase.OnTextChanged(e)
             RaiseEvent Change(Me, e)
@@ -59,7 +61,8 @@ Namespace Global.SUControls
             RaiseEvent MouseMove(b, s, x, y)
         End Sub
 
-        Private Property ISULabel_Text() As String Implements ISULabel.Text
+#Region "ISUControl"
+        Private Property ISUControl_Text() As String Implements ISUControl.Text
             Get
                 Return Text
             End Get
@@ -68,7 +71,7 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Private Property ISULabel_Enabled() As Boolean Implements ISULabel.Enabled
+        Private Property ISUControl_Enabled() As Boolean Implements ISUControl.Enabled
             Get
                 Return Enabled
             End Get
@@ -77,7 +80,7 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Private Property ISULabel_Visible() As Boolean Implements ISULabel.Visible
+        Private Property ISUControl_Visible() As Boolean Implements ISUControl.Visible
             Get
                 Return Visible
             End Get
@@ -86,7 +89,7 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Private Property ISULabel_Tag() As Object Implements ISULabel.Tag
+        Private Property ISUControl_Tag() As Object Implements ISUControl.Tag
             Get
                 Return Tag
             End Get
@@ -94,5 +97,19 @@ Namespace Global.SUControls
                 Tag = value
             End Set
         End Property
+
+        Private Property ISUControl_Name() As String Implements ISUControl.Name
+            Get
+                Return Name
+            End Get
+            Set(ByVal value As String)
+                Name = value
+            End Set
+        End Property
+
+        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
+            Return Focus()
+        End Function
+#End Region
     End Class
 End Namespace

@@ -5,19 +5,15 @@
 ' are raised VB6-style (ByRef KeyCode/Shift, KeyAscii; setting them to 0 swallows the key).
 Namespace Global.SUControls
     Public Interface ISUMask
-        Property Text() As String
+        Inherits ISUControl
         ReadOnly Property FormattedText() As String
         Property Description() As String
         Property Mask() As String
-        Property Enabled() As Boolean
-        Property Visible() As Boolean
         Property MaxLength() As Integer
         Property Caption() As String
-        Property Tag() As Object
         Property HelpButton() As Boolean
         Property DataType() As SUMaskDataType
         Sub Clear()
-        Function Focus() As Boolean
     End Interface
 
     Public Class SUMask
@@ -63,7 +59,7 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Public Overrides Property Text() As String Implements ISUMask.Text
+        Public Overrides Property Text() As String
             Get
                 Return txt.Text
             End Get
@@ -236,6 +232,12 @@ Namespace Global.SUControls
             End Set
         End Property
 
+        Public ReadOnly Property hWnd() As Integer
+            Get
+                Return Handle.ToInt32()
+            End Get
+        End Property
+
         Public Property ConsiderNullAsZero() As Boolean
         Public Property ConsiderNumberAsString() As Boolean
         Public Property ThousandDelimiter() As Boolean
@@ -243,36 +245,6 @@ Namespace Global.SUControls
         Public Property Version() As Integer
         Public Property DisableCaptionDescription() As Boolean
 
-        Private Property ISUMask_Enabled() As Boolean Implements ISUMask.Enabled
-            Get
-                Return Enabled
-            End Get
-            Set(ByVal value As Boolean)
-                Enabled = value
-            End Set
-        End Property
-
-        Private Property ISUMask_Visible() As Boolean Implements ISUMask.Visible
-            Get
-                Return Visible
-            End Get
-            Set(ByVal value As Boolean)
-                Visible = value
-            End Set
-        End Property
-
-        Private Property ISUMask_Tag() As Object Implements ISUMask.Tag
-            Get
-                Return Tag
-            End Get
-            Set(ByVal value As Object)
-                Tag = value
-            End Set
-        End Property
-
-        Private Function ISUMask_Focus() As Boolean Implements ISUMask.Focus
-            Return Focus()
-        End Function
 #End Region
 
         ' Empties the text and the description.
@@ -424,5 +396,55 @@ Namespace Global.SUControls
             btn.SetBounds(x + tw, 0, bw, txt.Height)
             lblDescription.SetBounds(x + tw + bw + 2, 0, dw, txt.PreferredHeight)
         End Sub
+#Region "ISUControl"
+        Private Property ISUControl_Text() As String Implements ISUControl.Text
+            Get
+                Return Text
+            End Get
+            Set(ByVal value As String)
+                Text = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Enabled() As Boolean Implements ISUControl.Enabled
+            Get
+                Return Enabled
+            End Get
+            Set(ByVal value As Boolean)
+                Enabled = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Visible() As Boolean Implements ISUControl.Visible
+            Get
+                Return Visible
+            End Get
+            Set(ByVal value As Boolean)
+                Visible = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Tag() As Object Implements ISUControl.Tag
+            Get
+                Return Tag
+            End Get
+            Set(ByVal value As Object)
+                Tag = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Name() As String Implements ISUControl.Name
+            Get
+                Return Name
+            End Get
+            Set(ByVal value As String)
+                Name = value
+            End Set
+        End Property
+
+        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
+            Return Focus()
+        End Function
+#End Region
     End Class
 End Namespace

@@ -2,12 +2,11 @@
 ' with Value; Click is raised when it becomes selected, by the user or by code, as VB6 does.
 Namespace Global.SUControls
     Public Interface ISUOptionButton
+        Inherits ISUControl
         Event Click As EventHandler
         Event Leave As EventHandler
         Property Value() As Boolean
-        Property Enabled() As Boolean
-        Property Visible() As Boolean
-        Property Text() As String
+        Property Checked() As Boolean
     End Interface
 
     Public Class SUOptionButton
@@ -52,7 +51,26 @@ Namespace Global.SUControls
             If Checked Then RaiseEvent Click(Me, e)
         End Sub
 
-        Private Property ISUOptionButton_Enabled() As Boolean Implements ISUOptionButton.Enabled
+        Private Property ISUOptionButton_Checked() As Boolean Implements ISUOptionButton.Checked
+            Get
+                Return Checked
+            End Get
+            Set(ByVal value As Boolean)
+                Checked = value
+            End Set
+        End Property
+
+#Region "ISUControl"
+        Private Property ISUControl_Text() As String Implements ISUControl.Text
+            Get
+                Return Text
+            End Get
+            Set(ByVal value As String)
+                Text = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Enabled() As Boolean Implements ISUControl.Enabled
             Get
                 Return Enabled
             End Get
@@ -61,7 +79,7 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Private Property ISUOptionButton_Visible() As Boolean Implements ISUOptionButton.Visible
+        Private Property ISUControl_Visible() As Boolean Implements ISUControl.Visible
             Get
                 Return Visible
             End Get
@@ -70,13 +88,27 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Private Property ISUOptionButton_Text() As String Implements ISUOptionButton.Text
+        Private Property ISUControl_Tag() As Object Implements ISUControl.Tag
             Get
-                Return Text
+                Return Tag
             End Get
-            Set(ByVal value As String)
-                Text = value
+            Set(ByVal value As Object)
+                Tag = value
             End Set
         End Property
+
+        Private Property ISUControl_Name() As String Implements ISUControl.Name
+            Get
+                Return Name
+            End Get
+            Set(ByVal value As String)
+                Name = value
+            End Set
+        End Property
+
+        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
+            Return Focus()
+        End Function
+#End Region
     End Class
 End Namespace

@@ -2,8 +2,7 @@
 ' controls or to show a Picture, with the VB6 properties and events the screens use.
 Namespace Global.SUControls
     Public Interface ISUPictureBox
-        Property Enabled() As Boolean
-        Property Visible() As Boolean
+        Inherits ISUControl
         Property Picture() As Image
     End Interface
 
@@ -42,6 +41,15 @@ Namespace Global.SUControls
             RaiseEvent MouseMove(b, s, x, y)
         End Sub
 
+        Public Sub New()
+            AllowDrop = True
+        End Sub
+
+        Protected Overrides Sub OnDragEnter(ByVal e As DragEventArgs)
+            MyBase.OnDragEnter(e)
+            If e.Data.GetDataPresent(GetType(Control)) Then e.Effect = DragDropEffects.Move
+        End Sub
+
         Protected Overrides Sub OnDragDrop(ByVal e As DragEventArgs)
             MyBase.OnDragDrop(e)
             Dim src As Control = TryCast(e.Data.GetData(GetType(Control)), Control)
@@ -50,7 +58,17 @@ Namespace Global.SUControls
             RaiseEvent DragDrop(src, x, y)
         End Sub
 
-        Private Property ISUPictureBox_Enabled() As Boolean Implements ISUPictureBox.Enabled
+#Region "ISUControl"
+        Private Property ISUControl_Text() As String Implements ISUControl.Text
+            Get
+                Return Text
+            End Get
+            Set(ByVal value As String)
+                Text = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Enabled() As Boolean Implements ISUControl.Enabled
             Get
                 Return Enabled
             End Get
@@ -59,7 +77,7 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Private Property ISUPictureBox_Visible() As Boolean Implements ISUPictureBox.Visible
+        Private Property ISUControl_Visible() As Boolean Implements ISUControl.Visible
             Get
                 Return Visible
             End Get
@@ -67,5 +85,28 @@ Namespace Global.SUControls
                 Visible = value
             End Set
         End Property
+
+        Private Property ISUControl_Tag() As Object Implements ISUControl.Tag
+            Get
+                Return Tag
+            End Get
+            Set(ByVal value As Object)
+                Tag = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Name() As String Implements ISUControl.Name
+            Get
+                Return Name
+            End Get
+            Set(ByVal value As String)
+                Name = value
+            End Set
+        End Property
+
+        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
+            Return Focus()
+        End Function
+#End Region
     End Class
 End Namespace

@@ -4,13 +4,12 @@
 ' focus reaches it, the tab control named by TabObject moves on to the page after TabPage).
 Namespace Global.SUControls
     Public Interface ISUSSTab
+        Inherits ISUControl
         Event Click(ByRef PreviousTab As Short)
         Property Tab() As Short
         Property TabVisible(ByVal Index As Integer) As Boolean
         Property TabEnabled(ByVal Index As Integer) As Boolean
         Property TabCaption(ByVal Index As Integer) As String
-        Property Enabled() As Boolean
-        Property Visible() As Boolean
     End Interface
 
     Public Class SUSSTab
@@ -102,7 +101,24 @@ Namespace Global.SUControls
             If Not mSettingVisible Then RaiseEvent Click(previous)
         End Sub
 
-        Private Property ISUSSTab_Enabled() As Boolean Implements ISUSSTab.Enabled
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+            Pages()
+            mPrevious = Tab
+        End Sub
+#Region "ISUControl"
+        Private Property ISUControl_Text() As String Implements ISUControl.Text
+            Get
+                Return Text
+            End Get
+            Set(ByVal value As String)
+                Text = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Enabled() As Boolean Implements ISUControl.Enabled
             Get
                 Return Enabled
             End Get
@@ -111,7 +127,7 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Private Property ISUSSTab_Visible() As Boolean Implements ISUSSTab.Visible
+        Private Property ISUControl_Visible() As Boolean Implements ISUControl.Visible
             Get
                 Return Visible
             End Get
@@ -120,13 +136,28 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
-        End Sub
+        Private Property ISUControl_Tag() As Object Implements ISUControl.Tag
+            Get
+                Return Tag
+            End Get
+            Set(ByVal value As Object)
+                Tag = value
+            End Set
+        End Property
 
-        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
-            Pages()
-            mPrevious = Tab
-        End Sub
+        Private Property ISUControl_Name() As String Implements ISUControl.Name
+            Get
+                Return Name
+            End Get
+            Set(ByVal value As String)
+                Name = value
+            End Set
+        End Property
+
+        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
+            Return Focus()
+        End Function
+#End Region
     End Class
 
     Public Class SUTab

@@ -1,9 +1,7 @@
 ' Stands in for SUControls.SUTextBox / ISUTextBox: a plain text box.
 Namespace Global.SUControls
     Public Interface ISUTextBox
-        Property Text() As String
-        Property Enabled() As Boolean
-        Property Visible() As Boolean
+        Inherits ISUControl
     End Interface
 
     Public Class SUTextBox
@@ -12,7 +10,8 @@ Namespace Global.SUControls
 
         Public Property HelpContextID() As Integer
 
-        Private Property ISUTextBox_Text() As String Implements ISUTextBox.Text
+#Region "ISUControl"
+        Private Property ISUControl_Text() As String Implements ISUControl.Text
             Get
                 Return Text
             End Get
@@ -21,7 +20,7 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Private Property ISUTextBox_Enabled() As Boolean Implements ISUTextBox.Enabled
+        Private Property ISUControl_Enabled() As Boolean Implements ISUControl.Enabled
             Get
                 Return Enabled
             End Get
@@ -30,7 +29,7 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Private Property ISUTextBox_Visible() As Boolean Implements ISUTextBox.Visible
+        Private Property ISUControl_Visible() As Boolean Implements ISUControl.Visible
             Get
                 Return Visible
             End Get
@@ -38,5 +37,28 @@ Namespace Global.SUControls
                 Visible = value
             End Set
         End Property
+
+        Private Property ISUControl_Tag() As Object Implements ISUControl.Tag
+            Get
+                Return Tag
+            End Get
+            Set(ByVal value As Object)
+                Tag = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Name() As String Implements ISUControl.Name
+            Get
+                Return Name
+            End Get
+            Set(ByVal value As String)
+                Name = value
+            End Set
+        End Property
+
+        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
+            Return Focus()
+        End Function
+#End Region
     End Class
 End Namespace
