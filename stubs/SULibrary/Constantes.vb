@@ -78,6 +78,23 @@ Namespace Global.SULibrary
         clrClientCursor = 0
     End Enum
 
+    Public Enum SMSG_PREDEFINIDO
+        supVbOKOnly = MsgBoxStyle.OkOnly
+        supVbCritical = MsgBoxStyle.Critical
+        supVbExclamation = MsgBoxStyle.Exclamation
+    End Enum
+
+    Public Enum tagSMsgBoxOpções
+        tagSMsgBoxOk = MsgBoxStyle.OkOnly
+        tagSMsgBoxIconExclamation = MsgBoxStyle.Exclamation
+    End Enum
+
+    ''' <summary>Names of the products in messages.</summary>
+    Public Class clsSetup
+        Public Const supMSG_GOVBR_CM As String = "GOVBR CM"
+        Public Const supMSG_GOVBR_CP As String = "GOVBR CP"
+    End Class
+
     Public Enum enuMsgStyle
         dtMB_CRITICAL = MsgBoxStyle.Critical
         dtMB_EXCLAMATION = MsgBoxStyle.Exclamation
@@ -109,6 +126,7 @@ Namespace Global.SULibrary
         Public Const supOpenStatic As Integer = 4
         Public Const supRecordsetConexaoLeitura As Integer = 4
         Public Const supForwardOnly As Integer = 8
+        Public Const sulRecordSetPadrao As Integer = 4
         ''' <summary>What supCreateRecordset gives when it succeeds (True), as some callers compare it.</summary>
         Public Const SUCesso As Boolean = True
         Public Const SUCCEED As Boolean = True

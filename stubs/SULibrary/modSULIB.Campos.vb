@@ -169,6 +169,10 @@ Namespace Global.SULibrary
             If Type.GetType("Mono.Runtime") IsNot Nothing Then
                 locInicio = New ProcessStartInfo("mono", """" & locPrograma & """ " & If(parArgumentos, "")) With {.UseShellExecute = False, .WorkingDirectory = IO.Path.GetDirectoryName(locPrograma)}
             End If
+            ' The module gets the manager's user and main window (supParametrosValidos, supOKSenha, supAplicacaoAtiva).
+            locInicio.EnvironmentVariables(glfVariavelUsuario) = CStr(glbCdUsuario)
+            Dim locPrincipal As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.IsMdiContainer)
+            locInicio.EnvironmentVariables(glfVariavelJanela) = Process.GetCurrentProcess().Id & "|" & If(locPrincipal Is Nothing, "", locPrincipal.Text)
             Process.Start(locInicio)
         End Sub
 

@@ -160,10 +160,25 @@ Namespace Global.SULibrary
         End Function
 
         ''' <summary>
-        ''' True when another running program has a main window titled parTitulo. With parAtiva the
-        ''' found window... is only reported; windows of other processes can't be brought forward here.
+        ''' True when a window titled parTitulo is open: in this program, the manager that started it,
+        ''' or another program. (parAtiva: bring it forward, which other processes' windows can't be here.)
         ''' </summary>
         Public Function supAplicacaoAtiva(parTitulo As String, parAtiva As Boolean) As Boolean
+            ' Windows of this program, then the manager's main window handed on by supChamaModulo (if
+            ' the manager still runs), then other programs' main windows where the system tells them.
+            For Each locForm As Form In Application.OpenForms
+                If String.Equals(locForm.Text, parTitulo, StringComparison.OrdinalIgnoreCase) Then Return True
+            Next
+            Dim locPai As String = Environment.GetEnvironmentVariable(glfVariavelJanela)
+            If Not String.IsNullOrEmpty(locPai) AndAlso locPai.Contains("|") Then
+                Dim locProcessoPai As Integer
+                If String.Equals(locPai.Substring(locPai.IndexOf("|"c) + 1), parTitulo, StringComparison.OrdinalIgnoreCase) AndAlso Integer.TryParse(locPai.Substring(0, locPai.IndexOf("|"c)), locProcessoPai) Then
+                    Try
+                        If Not Process.GetProcessById(locProcessoPai).HasExited Then Return True
+                    Catch ex As ArgumentException
+                    End Try
+                End If
+            End If
             Dim locAtual As Integer = Process.GetCurrentProcess().Id
             For Each locProcesso As Process In Process.GetProcesses()
                 Try

@@ -121,6 +121,17 @@ Namespace Global.SULibrary
         ''' <summary>The text file the last report was written to.</summary>
         Friend glbArquivoRelatorio As String = ""
 
+        ''' <summary>Another header for the report being printed, from its next page on.</summary>
+        Friend Sub AlteraCabecalho(parCabecalho As String)
+            Dim locCabecalho As New List(Of String)
+            Dim locPartes = System.Text.RegularExpressions.Regex.Matches(If(parCabecalho, ""), "<@(.*?)@>")
+            For Each locParte As System.Text.RegularExpressions.Match In locPartes
+                locCabecalho.Add(locParte.Groups(1).Value.Replace("@", " "))
+            Next
+            If locPartes.Count = 0 AndAlso Not String.IsNullOrEmpty(parCabecalho) Then locCabecalho.AddRange(parCabecalho.Replace(vbCrLf, vbLf).Split(ControlChars.Lf))
+            glfCabecalho = locCabecalho
+        End Sub
+
         Private Sub NovaPagina()
             If glfPagina > 0 Then glfPaginas.Append(ControlChars.FormFeed)
             glfPagina += 1

@@ -138,6 +138,56 @@ Namespace Global.SULibrary
             Return locParametros
         End Function
 
+        ''' <summary>
+        ''' Takes the named multi-user lock (e.g. "CTRLMULTIUSUARIO" plus a warehouse code) for the
+        ''' open transaction: another program asking for the same name waits until this transaction
+        ''' ends. An error is shown and gives False.
+        ''' </summary>
+        Public Function supBloqueiaTabela(parDatabase As DAODatabase, parNome As String, Optional parPlataforma As Integer = 2) As Boolean
+            Try
+                BancoOuPadrao(parDatabase).Executa("SELECT pg_advisory_xact_lock(hashtext(@nome))", New Dictionary(Of String, Object) From {{"nome", UCase(If(parNome, ""))}}, False, Nothing, False)
+                Return True
+            Catch ex As Exception
+                supSMsgBox("Não foi possível bloquear " & parNome & "." & vbCrLf & ex.Message, vbCritical)
+                Return False
+            End Try
+        End Function
+
+        ''' <summary>The rows of parSQL as objects of T: each column goes to the property (or field) of T of its name, whatever the case.</summary>
+        Public Function supEnumeraSQL(Of T As New)(parSQL As String, parOpcoes As Integer, parDatabase As DAODatabase) As IEnumerable(Of T)
+            Dim locRecordset As DAORecordset = Nothing
+            Dim locLista As New List(Of T)
+            If Not ExecutaComMensagem(parSQL, parDatabase, locRecordset) OrElse locRecordset Is Nothing Then Return locLista
+            Dim locTipo As Type = GetType(T)
+            Const locFlags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.IgnoreCase
+            Do Until locRecordset.EOF
+                Dim locItem As New T()
+                For i As Integer = 0 To locRecordset.Fields.Count - 1
+                    Dim locCampo As DAOField = locRecordset.Fields(i)
+                    Dim locValor As Object = locCampo.Value
+                    If TypeOf locValor Is DBNull Then locValor = Nothing
+                    Dim locPropriedade As Reflection.PropertyInfo = locTipo.GetProperty(locCampo.Name, locFlags)
+                    If locPropriedade IsNot Nothing AndAlso locPropriedade.CanWrite Then
+                        locPropriedade.SetValue(locItem, Converte(locValor, locPropriedade.PropertyType), Nothing)
+                    Else
+                        Dim locMembro As Reflection.FieldInfo = locTipo.GetField(locCampo.Name, locFlags)
+                        If locMembro IsNot Nothing Then locMembro.SetValue(locItem, Converte(locValor, locMembro.FieldType))
+                    End If
+                Next
+                locLista.Add(locItem)
+                locRecordset.MoveNext()
+            Loop
+            Return locLista
+        End Function
+
+        Private Function Converte(parValor As Object, parTipo As Type) As Object
+            If parValor Is Nothing Then Return If(parTipo.IsValueType, Activator.CreateInstance(parTipo), Nothing)
+            Dim locTipo As Type = If(Nullable.GetUnderlyingType(parTipo), parTipo)
+            If locTipo.IsEnum Then Return [Enum].ToObject(locTipo, parValor)
+            If locTipo Is GetType(Object) Then Return parValor
+            Return Convert.ChangeType(parValor, locTipo, CultureInfo.InvariantCulture)
+        End Function
+
         Public Sub supBeginTrans()
             BancoOuPadrao(Nothing).IniciaTransacao()
             glbInTransacao = True
