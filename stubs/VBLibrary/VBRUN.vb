@@ -101,28 +101,30 @@ Namespace Global.VBLibrary.VBRUN
         BoxFilled = 8
     End Enum
 
+    ''' <summary>Message box styles; both VB6 (vbCritical) and .NET (Critical) names, as files that
+    ''' import VBRUN use MsgBoxStyle.Critical too.</summary>
     Public Enum MsgBoxStyle
         vbOKOnly = 0
-        vbOKCancel = 1
-        vbYesNoCancel = 3
+        OkOnly = 0
         vbYesNo = 4
+        YesNo = 4
         vbCritical = 16
+        Critical = 16
         vbQuestion = 32
+        Question = 32
         vbExclamation = 48
-        vbInformation = 64
+        Exclamation = 48
     End Enum
 
     Public Enum FileAttribute
         vbNormal = 0
-        vbReadOnly = 1
-        vbHidden = 2
-        vbSystem = 4
+        Normal = 0
         vbDirectory = 16
-        vbArchive = 32
     End Enum
 
-    ''' <summary>Message box styles reached as VBRUN.vbCritical / VBRUN.vbExclamation.</summary>
+    ''' <summary>Constants reached as VBRUN.vbCritical / VBRUN.vbExclamation, or bare with Imports VBLibrary.VBRUN.</summary>
     Public Module VBRUNGlobals
+        Public Const vbBSNone As BorderStyleConstants = BorderStyleConstants.vbBSNone
         Public Const vbCritical As Microsoft.VisualBasic.MsgBoxStyle = Microsoft.VisualBasic.MsgBoxStyle.Critical
         Public Const vbExclamation As Microsoft.VisualBasic.MsgBoxStyle = Microsoft.VisualBasic.MsgBoxStyle.Exclamation
     End Module
