@@ -97,6 +97,12 @@ Namespace Global.SUControls
         Public Property OnClickAguardaFoco() As Boolean
         Public Property AtivoBarraInferior() As Boolean
 
+        Public ReadOnly Property hWnd() As Integer
+            Get
+                Return Handle.ToInt32()
+            End Get
+        End Property
+
         Friend Sub Attach(ByVal b As SUButtonBarButton)
             AddHandler b.Click, AddressOf ButtonClicked
             Controls.Add(b)

@@ -570,4 +570,10 @@ Namespace Global.SUControls
         sitTitle = 1
     End Enum
 
+    ' The value-list item a column starts with, counted from 1.
+    Public Enum SUGridVListDefault
+        First = 1
+        Second = 2
+    End Enum
+
 End Namespace

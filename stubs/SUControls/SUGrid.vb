@@ -28,6 +28,21 @@ Namespace Global.SUControls
         Sub Clear()
     End Interface
 
+    Public Class SUGridMenus
+        Inherits System.Collections.ObjectModel.Collection(Of ToolStripItem)
+
+        Private ReadOnly mGrid As SUGrid
+
+        Friend Sub New(ByVal grid As SUGrid)
+            mGrid = grid
+        End Sub
+
+        Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As ToolStripItem)
+            MyBase.InsertItem(index, item)
+            mGrid.MenuAdded(item)
+        End Sub
+    End Class
+
     Public Class SUGrid
         Inherits UserControl
         Implements ISUGrid, System.ComponentModel.ISupportInitialize
@@ -135,6 +150,53 @@ Namespace Global.SUControls
 
         Private ReadOnly mColumnStyle As New Dictionary(Of Integer, SUGridStyle)
 
+        ' Number of columns of the layout: columns are added or dropped at the end.
+        Public Property Columns() As Integer
+            Get
+                Return Cols.Count
+            End Get
+            Set(ByVal value As Integer)
+                While Cols.Count > Math.Max(0, value)
+                    Cols.RemoveAt(Cols.Count - 1)
+                End While
+                While Cols.Count < value
+                    Cols.Add(New SUGridColumn)
+                End While
+                BuildColumns()
+            End Set
+        End Property
+
+        Private ReadOnly mColumnOrder As New Dictionary(Of Integer, Integer)
+        Private ReadOnly mColumnScrollbar As New Dictionary(Of Integer, SUGridScrollBar)
+
+        ' The order mark of a column (1 ascending, 2 descending), shown in its header.
+        Public Property ColumnOrder(ByVal Col As Integer) As Integer
+            Get
+                Dim v As Integer
+                mColumnOrder.TryGetValue(Col, v)
+                Return v
+            End Get
+            Set(ByVal value As Integer)
+                mColumnOrder(Col) = value
+                If Col >= 1 AndAlso Col <= dgv.ColumnCount Then
+                    Dim h As DataGridViewColumnHeaderCell = dgv.Columns(Col - 1).HeaderCell
+                    Dim t As String = h.Value?.ToString().TrimEnd(" "c, ChrW(&H25B2), ChrW(&H25BC))
+                    h.Value = t & If(value = 1, " " & ChrW(&H25B2), If(value = 2, " " & ChrW(&H25BC), ""))
+                End If
+            End Set
+        End Property
+
+        Public Property ColumnScrollbar(ByVal Col As Integer) As SUGridScrollBar
+            Get
+                Dim v As SUGridScrollBar
+                mColumnScrollbar.TryGetValue(Col, v)
+                Return v
+            End Get
+            Set(ByVal value As SUGridScrollBar)
+                mColumnScrollbar(Col) = value
+            End Set
+        End Property
+
         Public Property ColumnStyle(ByVal Col As Integer) As SUGridStyle
             Get
                 Dim v As SUGridStyle = Nothing
@@ -164,6 +226,19 @@ Namespace Global.SUControls
                 dgv.Columns.Add(dc)
             Next
             SetRowCount(mRows)
+            ApplyEditable()
+        End Sub
+
+        ' Carries changes the program made to the column definitions over to the grid.
+        Private Sub SyncColumns()
+            Dim cw As Integer = TextRenderer.MeasureText("X", Font).Width
+            For i As Integer = 0 To Math.Min(Cols.Count, dgv.ColumnCount) - 1
+                Dim c As SUGridColumn = Cols(i), dc As DataGridViewColumn = dgv.Columns(i)
+                If dc.HeaderText.TrimEnd(" "c, ChrW(&H25B2), ChrW(&H25BC)) <> c.Header Then dc.HeaderText = c.Header
+                If dc.Width <> Math.Max(16, c.Width * cw + 6) AndAlso Not dgv.AllowUserToResizeColumns Then dc.Width = Math.Max(16, c.Width * cw + 6)
+                dc.Visible = c.Visible
+                dc.DefaultCellStyle.Alignment = CellAlign(c.Alignment)
+            Next
             ApplyEditable()
         End Sub
 
@@ -263,7 +338,7 @@ Namespace Global.SUControls
 
         ' Asks the program again for the cells of one line, or of all lines when Row is 0.
         Public Overloads Sub Refresh(Optional ByVal Row As Integer = 0) Implements ISUGrid.Refresh
-            If Not mBuilt Then BuildColumns()
+            If Not mBuilt OrElse dgv.ColumnCount <> Cols.Count Then BuildColumns() Else SyncColumns()
             If dgv.RowCount <> mRows Then SetRowCount(mRows)
             mFilling = True
             Try
@@ -332,6 +407,17 @@ Namespace Global.SUControls
         Public Property DragIcon() As Image
         Public Property Align() As Integer
         Public Property Recordset() As Object
+
+        ' Entries of the grid's pop-up menu; a click raises ItemMenuClick(position from 0).
+        Public ReadOnly Property Menus() As New SUGridMenus(Me)
+
+        Friend Sub MenuAdded(ByVal m As ToolStripItem)
+            If ContextMenuStrip Is Nothing Then ContextMenuStrip = New ContextMenuStrip
+            dgv.ContextMenuStrip = ContextMenuStrip
+            Dim index As Short = CShort(ContextMenuStrip.Items.Count)
+            ContextMenuStrip.Items.Add(m)
+            AddHandler m.Click, Sub(s, e) RaiseEvent ItemMenuClick(index)
+        End Sub
         Public Property ToolTip1() As ToolTip
 
         Public ReadOnly Property hWnd() As Integer

@@ -44,6 +44,15 @@ Namespace Global.SUControls
 
         Public Property Appearance() As Integer
 
+        Public Property FontSize() As Single
+            Get
+                Return Font.SizeInPoints
+            End Get
+            Set(ByVal value As Single)
+                Font = New Font(Font.FontFamily, value, Font.Style)
+            End Set
+        End Property
+
         ' VB6 ZOrder: 0 brings the label to the front, 1 sends it to the back.
         Public Sub ZOrder(Optional ByVal Position As Integer = 0)
             If Position = 0 Then BringToFront() Else SendToBack()

@@ -214,6 +214,16 @@ Namespace Global.SUControls
             End Set
         End Property
 
+        ' VB6 Locked.
+        Public Property Locked6() As Boolean
+            Get
+                Return Locked
+            End Get
+            Set(ByVal value As Boolean)
+                Locked = value
+            End Set
+        End Property
+
         Public Property SelectionStart() As Integer
             Get
                 Return txt.SelectionStart

@@ -16,6 +16,7 @@ Namespace Global.SUControls
 
         Public Property HelpContextID() As Integer
         Public Property ScaleMode() As Integer
+        Public Property AutoScaleMode() As AutoScaleMode
         Public Property Appearance() As Integer
 
         Public Property Picture() As Image Implements ISUPictureBox.Picture
