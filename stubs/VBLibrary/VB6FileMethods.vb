@@ -1,5 +1,5 @@
 ' Stands in for VBLibrary.VB6FileMethods: VB6 file statements (Open, Close, Print #, Put #,
-' Line Input #, FreeFile) handed on to Microsoft.VisualBasic.FileSystem; the file name is taken
+' Line Input #, EOF, FreeFile) handed on to Microsoft.VisualBasic.FileSystem; the file name is taken
 ' as the existing file whatever its letter case, with Windows backslashes allowed.
 Namespace Global.VBLibrary
 
@@ -28,6 +28,10 @@ Namespace Global.VBLibrary
 
         Public Function FileLineInput6(ByVal FileNumber As Integer) As String
             Return LineInput(FileNumber)
+        End Function
+
+        Public Function EOF6(ByVal FileNumber As Integer) As Boolean
+            Return EOF(FileNumber)
         End Function
 
         Public Function FreeFile6(Optional ByVal RangeNumber As Integer = 0) As Integer

@@ -1,4 +1,4 @@
-' Stands in for VBLibrary.VB6VariantMethods: VB6 Variant-level functions (Null, IsEmpty, IsNull,
+' Stands in for VBLibrary.VB6VariantMethods: VB6 Variant-level functions (Null, Empty, IsEmpty, IsNull,
 ' IsObject, Chr, CurDir, DateAdd/DateDiff/DatePart on text or dates), handing on to
 ' Microsoft.VisualBasic, which reads text dates in the current culture as VB6 read them in the
 ' system locale.
@@ -10,6 +10,13 @@ Namespace Global.VBLibrary
         Public ReadOnly Property Null6 As Object
             Get
                 Return DBNull.Value
+            End Get
+        End Property
+
+        ''' <summary>VB6 Empty: an uninitialised value (Nothing; as text it is "").</summary>
+        Public ReadOnly Property Empty6 As Object
+            Get
+                Return Nothing
             End Get
         End Property
 
