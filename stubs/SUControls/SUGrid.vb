@@ -6,6 +6,7 @@
 ' Refresh. Rows, RowIndex and ColumnIndex count from 1. Columns come from the active layout.
 Namespace Global.SUControls
     Public Interface ISUGrid
+        Inherits ISUControl
         Event Fetch(ByRef Row As Integer, ByRef Col As Short, ByRef Value As String)
         Event CellValidate(ByRef Row As Integer, ByRef Col As Short, ByRef Value As String, ByRef Cancel As Boolean)
         Event RowInsert(ByVal Row As Integer)
@@ -21,12 +22,26 @@ Namespace Global.SUControls
         Property ColumnIndex() As Integer
         Property ColumnText(ByVal Col As Integer) As String
         ReadOnly Property Column(ByVal Col As Integer) As SUGridColumn
-        Property Enabled() As Boolean
         Property Editable() As Boolean
         Sub Refresh(Optional ByVal Row As Integer = 0)
+        WriteOnly Property RefreshColumn() As Integer
         Sub Clear()
-        Function Focus() As Boolean
     End Interface
+
+    Public Class SUGridMenus
+        Inherits System.Collections.ObjectModel.Collection(Of ToolStripItem)
+
+        Private ReadOnly mGrid As SUGrid
+
+        Friend Sub New(ByVal grid As SUGrid)
+            mGrid = grid
+        End Sub
+
+        Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As ToolStripItem)
+            MyBase.InsertItem(index, item)
+            mGrid.MenuAdded(item)
+        End Sub
+    End Class
 
     Public Class SUGrid
         Inherits UserControl
@@ -34,7 +49,6 @@ Namespace Global.SUControls
 
         Private WithEvents dgv As New DataGridView
         Private ReadOnly mLayouts As New List(Of SUGridLayout)
-        Private mUserLayout As Integer = 1
         Private mRows As Integer
         Private mBuilt As Boolean
         Private mFilling As Boolean
@@ -81,22 +95,37 @@ Namespace Global.SUControls
             End Get
         End Property
 
-        ' The active layout, counted from 1.
-        Public Property UserLayout() As Integer
+        ' Whether the user may resize the columns.
+        Public Property UserLayout() As Boolean
             Get
-                Return mUserLayout
+                Return dgv.AllowUserToResizeColumns
             End Get
-            Set(ByVal value As Integer)
-                mUserLayout = Math.Max(1, value)
-                BuildColumns()
+            Set(ByVal value As Boolean)
+                dgv.AllowUserToResizeColumns = value
             End Set
         End Property
 
+        ' The columns of the grid's layout.
         Private ReadOnly Property Cols() As List(Of SUGridColumn)
             Get
                 If mLayouts.Count = 0 Then mLayouts.Add(New SUGridLayout)
-                Return mLayouts(Math.Min(mUserLayout, mLayouts.Count) - 1).Columns
+                Return mLayouts(0).Columns
             End Get
+        End Property
+
+        ' Applies a column's definition again after the program changed it (header, width,
+        ' visibility, editability, lookup button).
+        Public WriteOnly Property RefreshColumn() As Integer Implements ISUGrid.RefreshColumn
+            Set(ByVal value As Integer)
+                If value < 1 OrElse value > dgv.ColumnCount OrElse value > Cols.Count Then Return
+                Dim c As SUGridColumn = Cols(value - 1)
+                Dim dc As DataGridViewColumn = dgv.Columns(value - 1)
+                dc.HeaderText = c.Header
+                dc.Visible = c.Visible
+                dc.DefaultCellStyle.Alignment = CellAlign(c.Alignment)
+                ApplyEditable()
+                dgv.InvalidateColumn(value - 1)
+            End Set
         End Property
 
         Public ReadOnly Property Column(ByVal Col As Integer) As SUGridColumn Implements ISUGrid.Column
@@ -120,6 +149,53 @@ Namespace Global.SUControls
         End Property
 
         Private ReadOnly mColumnStyle As New Dictionary(Of Integer, SUGridStyle)
+
+        ' Number of columns of the layout: columns are added or dropped at the end.
+        Public Property Columns() As Integer
+            Get
+                Return Cols.Count
+            End Get
+            Set(ByVal value As Integer)
+                While Cols.Count > Math.Max(0, value)
+                    Cols.RemoveAt(Cols.Count - 1)
+                End While
+                While Cols.Count < value
+                    Cols.Add(New SUGridColumn)
+                End While
+                BuildColumns()
+            End Set
+        End Property
+
+        Private ReadOnly mColumnOrder As New Dictionary(Of Integer, Integer)
+        Private ReadOnly mColumnScrollbar As New Dictionary(Of Integer, SUGridScrollBar)
+
+        ' The order mark of a column (1 ascending, 2 descending), shown in its header.
+        Public Property ColumnOrder(ByVal Col As Integer) As Integer
+            Get
+                Dim v As Integer
+                mColumnOrder.TryGetValue(Col, v)
+                Return v
+            End Get
+            Set(ByVal value As Integer)
+                mColumnOrder(Col) = value
+                If Col >= 1 AndAlso Col <= dgv.ColumnCount Then
+                    Dim h As DataGridViewColumnHeaderCell = dgv.Columns(Col - 1).HeaderCell
+                    Dim t As String = h.Value?.ToString().TrimEnd(" "c, ChrW(&H25B2), ChrW(&H25BC))
+                    h.Value = t & If(value = 1, " " & ChrW(&H25B2), If(value = 2, " " & ChrW(&H25BC), ""))
+                End If
+            End Set
+        End Property
+
+        Public Property ColumnScrollbar(ByVal Col As Integer) As SUGridScrollBar
+            Get
+                Dim v As SUGridScrollBar
+                mColumnScrollbar.TryGetValue(Col, v)
+                Return v
+            End Get
+            Set(ByVal value As SUGridScrollBar)
+                mColumnScrollbar(Col) = value
+            End Set
+        End Property
 
         Public Property ColumnStyle(ByVal Col As Integer) As SUGridStyle
             Get
@@ -150,6 +226,19 @@ Namespace Global.SUControls
                 dgv.Columns.Add(dc)
             Next
             SetRowCount(mRows)
+            ApplyEditable()
+        End Sub
+
+        ' Carries changes the program made to the column definitions over to the grid.
+        Private Sub SyncColumns()
+            Dim cw As Integer = TextRenderer.MeasureText("X", Font).Width
+            For i As Integer = 0 To Math.Min(Cols.Count, dgv.ColumnCount) - 1
+                Dim c As SUGridColumn = Cols(i), dc As DataGridViewColumn = dgv.Columns(i)
+                If dc.HeaderText.TrimEnd(" "c, ChrW(&H25B2), ChrW(&H25BC)) <> c.Header Then dc.HeaderText = c.Header
+                If dc.Width <> Math.Max(16, c.Width * cw + 6) AndAlso Not dgv.AllowUserToResizeColumns Then dc.Width = Math.Max(16, c.Width * cw + 6)
+                dc.Visible = c.Visible
+                dc.DefaultCellStyle.Alignment = CellAlign(c.Alignment)
+            Next
             ApplyEditable()
         End Sub
 
@@ -249,7 +338,7 @@ Namespace Global.SUControls
 
         ' Asks the program again for the cells of one line, or of all lines when Row is 0.
         Public Overloads Sub Refresh(Optional ByVal Row As Integer = 0) Implements ISUGrid.Refresh
-            If Not mBuilt Then BuildColumns()
+            If Not mBuilt OrElse dgv.ColumnCount <> Cols.Count Then BuildColumns() Else SyncColumns()
             If dgv.RowCount <> mRows Then SetRowCount(mRows)
             mFilling = True
             Try
@@ -319,18 +408,30 @@ Namespace Global.SUControls
         Public Property Align() As Integer
         Public Property Recordset() As Object
 
-        Private Property ISUGrid_Enabled() As Boolean Implements ISUGrid.Enabled
+        ' Entries of the grid's pop-up menu; a click raises ItemMenuClick(position from 0).
+        Public ReadOnly Property Menus() As New SUGridMenus(Me)
+
+        Friend Sub MenuAdded(ByVal m As ToolStripItem)
+            If ContextMenuStrip Is Nothing Then ContextMenuStrip = New ContextMenuStrip
+            dgv.ContextMenuStrip = ContextMenuStrip
+            Dim index As Short = CShort(ContextMenuStrip.Items.Count)
+            ContextMenuStrip.Items.Add(m)
+            AddHandler m.Click, Sub(s, e) RaiseEvent ItemMenuClick(index)
+        End Sub
+        Public Property ToolTip1() As ToolTip
+
+        Public ReadOnly Property hWnd() As Integer
             Get
-                Return Enabled
+                Return Handle.ToInt32()
             End Get
-            Set(ByVal value As Boolean)
-                Enabled = value
-            End Set
         End Property
 
-        Private Function ISUGrid_Focus() As Boolean Implements ISUGrid.Focus
-            Return Focus()
-        End Function
+        ' VB6 Drag: 1 begins dragging the grid (its current cell), 0 cancels.
+        Public Sub Drag(Optional ByVal Action As Integer = 1)
+            If Action = 1 AndAlso RowIndex > 0 Then
+                DoDragDrop(New DataObject(GetType(Control).FullName, Me), DragDropEffects.Copy Or DragDropEffects.Move)
+            End If
+        End Sub
 
         Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
         End Sub
@@ -387,12 +488,28 @@ Namespace Global.SUControls
             OnDoubleClick(EventArgs.Empty)
         End Sub
 
+        Private mDragFrom As Rectangle = Rectangle.Empty
+
         Private Sub dgv_CellMouseDown(ByVal sender As Object, ByVal e As DataGridViewCellMouseEventArgs) Handles dgv.CellMouseDown
             If e.RowIndex < 0 Then Return
+            Dim sz As Size = SystemInformation.DragSize
+            Dim p As Point = dgv.PointToClient(Control.MousePosition)
+            mDragFrom = If(e.Button = MouseButtons.Left, New Rectangle(p.X - sz.Width \ 2, p.Y - sz.Height \ 2, sz.Width, sz.Height), Rectangle.Empty)
             Dim Cancel As Boolean = False
             RaiseEvent ClickOnPoint(e.RowIndex + 1, CShort(e.ColumnIndex + 1), SUVB6.ButtonMask(e.Button), Cancel)
             ' A right click asks for the line's details.
             If e.Button = MouseButtons.Right AndAlso Not Cancel Then RaiseEvent RowInfo(e.RowIndex + 1)
+        End Sub
+
+        ' Dragging a cell with the left button raises CellDrag; the handler starts the drag (Drag).
+        Private Sub dgv_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles dgv.MouseMove
+            If mDragFrom.IsEmpty OrElse e.Button <> MouseButtons.Left OrElse mDragFrom.Contains(e.Location) Then Return
+            mDragFrom = Rectangle.Empty
+            If RowIndex > 0 AndAlso Not dgv.IsCurrentCellInEditMode Then RaiseEvent CellDrag(RowIndex, CShort(ColumnIndex))
+        End Sub
+
+        Private Sub dgv_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles dgv.MouseUp
+            mDragFrom = Rectangle.Empty
         End Sub
 
         Private Sub dgv_CellToolTipTextNeeded(ByVal sender As Object, ByVal e As DataGridViewCellToolTipTextNeededEventArgs) Handles dgv.CellToolTipTextNeeded
@@ -442,6 +559,56 @@ Namespace Global.SUControls
             MyBase.OnGotFocus(e)
             dgv.Focus()
         End Sub
+#End Region
+#Region "ISUControl"
+        Private Property ISUControl_Text() As String Implements ISUControl.Text
+            Get
+                Return Text
+            End Get
+            Set(ByVal value As String)
+                Text = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Enabled() As Boolean Implements ISUControl.Enabled
+            Get
+                Return Enabled
+            End Get
+            Set(ByVal value As Boolean)
+                Enabled = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Visible() As Boolean Implements ISUControl.Visible
+            Get
+                Return Visible
+            End Get
+            Set(ByVal value As Boolean)
+                Visible = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Tag() As Object Implements ISUControl.Tag
+            Get
+                Return Tag
+            End Get
+            Set(ByVal value As Object)
+                Tag = value
+            End Set
+        End Property
+
+        Private Property ISUControl_Name() As String Implements ISUControl.Name
+            Get
+                Return Name
+            End Get
+            Set(ByVal value As String)
+                Name = value
+            End Set
+        End Property
+
+        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
+            Return Focus()
+        End Function
 #End Region
     End Class
 End Namespace

@@ -12,7 +12,7 @@ Imports VBLibrary
 
 Namespace Global.SULibrary
 
-    Public Module modSULIB
+    Partial Public Module modSULIB
 
         ''' <summary>The SQL text being built by the caller (shared scratch variable of the programs).</summary>
         Public glbSQL As String = ""
@@ -132,6 +132,14 @@ Namespace Global.SULibrary
             Return True
         End Function
 
+        ''' <summary>
+        ''' Whether a special mode of the library is on. "Ambiente.Inicializa" (the program may set
+        ''' up the shared environment objects) is the one mode this library has, and it is on.
+        ''' </summary>
+        Public Function supModoEspecial(parModo As String, Optional parParametro As Object = Nothing) As Boolean
+            Return String.Equals(parModo, "Ambiente.Inicializa", StringComparison.OrdinalIgnoreCase)
+        End Function
+
         ''' <summary>Splash window of the original; nothing to show here.</summary>
         Public Sub supMostraJanelaAbertura()
         End Sub
@@ -152,10 +160,25 @@ Namespace Global.SULibrary
         End Function
 
         ''' <summary>
-        ''' True when another running program has a main window titled parTitulo. With parAtiva the
-        ''' found window... is only reported; windows of other processes can't be brought forward here.
+        ''' True when a window titled parTitulo is open: in this program, the manager that started it,
+        ''' or another program. (parAtiva: bring it forward, which other processes' windows can't be here.)
         ''' </summary>
         Public Function supAplicacaoAtiva(parTitulo As String, parAtiva As Boolean) As Boolean
+            ' Windows of this program, then the manager's main window handed on by supChamaModulo (if
+            ' the manager still runs), then other programs' main windows where the system tells them.
+            For Each locForm As Form In Application.OpenForms
+                If String.Equals(locForm.Text, parTitulo, StringComparison.OrdinalIgnoreCase) Then Return True
+            Next
+            Dim locPai As String = Environment.GetEnvironmentVariable(glfVariavelJanela)
+            If Not String.IsNullOrEmpty(locPai) AndAlso locPai.Contains("|") Then
+                Dim locProcessoPai As Integer
+                If String.Equals(locPai.Substring(locPai.IndexOf("|"c) + 1), parTitulo, StringComparison.OrdinalIgnoreCase) AndAlso Integer.TryParse(locPai.Substring(0, locPai.IndexOf("|"c)), locProcessoPai) Then
+                    Try
+                        If Not Process.GetProcessById(locProcessoPai).HasExited Then Return True
+                    Catch ex As ArgumentException
+                    End Try
+                End If
+            End If
             Dim locAtual As Integer = Process.GetCurrentProcess().Id
             For Each locProcesso As Process In Process.GetProcesses()
                 Try
@@ -247,20 +270,8 @@ Namespace Global.SULibrary
             If locForm Is Nothing Then locForm = Form.ActiveForm
             If locForm Is Nothing Then Exit Sub
             For Each locBarra As Control In Controles(locForm)
-                If TypeOf locBarra Is SUControls.ISUButtonBar Then
-                    Dim locEvento As MethodInfo = locBarra.GetType().GetMethod("ExecutaEvento", BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic)
-                    If locEvento IsNot Nothing Then
-                        locEvento.Invoke(locBarra, New Object() {"Limpa"})
-                    Else
-                        Dim locBotao As Object = Nothing
-                        Try
-                            Dim locObjeto As Object = locBarra
-                            locBotao = locObjeto.Buttons("Limpa")
-                        Catch
-                        End Try
-                        Dim locClique As IButtonControl = TryCast(locBotao, IButtonControl)
-                        If locClique IsNot Nothing Then locClique.PerformClick()
-                    End If
+                If TypeOf locBarra Is SUControls.SUButtonBar Then
+                    DirectCast(locBarra, SUControls.SUButtonBar).ExecutaEvento("Limpa")
                     Exit Sub
                 End If
             Next
@@ -293,12 +304,12 @@ Namespace Global.SULibrary
         End Sub
 
         ''' <summary>Stand-in for the permission to save on the screen: every user may.</summary>
-        Public Function supPermiteGravacao(parForm As Object, parMensagemSeNao As Boolean, parVerifica As Boolean) As Boolean
+        Public Function supPermiteGravacao(parForm As Object, Optional parMensagemSeNao As Boolean = False, Optional parVerifica As Boolean = False) As Boolean
             Return True
         End Function
 
         ''' <summary>Stand-in for the permission to delete on the screen: every user may.</summary>
-        Public Function supPermiteExclusao(parForm As Object, parMensagemSeNao As Boolean, parVerifica As Boolean) As Boolean
+        Public Function supPermiteExclusao(parForm As Object, Optional parMensagemSeNao As Boolean = False, Optional parVerifica As Boolean = False) As Boolean
             Return True
         End Function
 
@@ -429,7 +440,7 @@ Namespace Global.SULibrary
         End Function
 
         ''' <summary>The code written with the mask, the rest of its last level filled with parCaracter.</summary>
-        Public Function supCompletaMascara(parCodigo As String, parMascara As String, parCaracter As String) As String
+        Public Function supCompletaMascara(parCodigo As String, parMascara As String, Optional parCaracter As String = "0") As String
             Dim locNiveis As Object = 0
             Dim locCodigo As String = supTiraMascara(parCodigo, locNiveis)
             Dim locTamanhos As List(Of Integer) = TamanhosNiveis(parMascara)

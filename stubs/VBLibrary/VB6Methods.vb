@@ -1,6 +1,6 @@
 ' Stands in for VBLibrary.VB6Methods: the VB6 runtime functions of the converted code (Format,
 ' Len, String, CDate, DoEvents, Str, Abs, IsNumeric, IsDate, Dir, Load/Unload, AppActivate,
-' CreateObject, DBEngine) with VB6's behaviour, handing on to Microsoft.VisualBasic where it does
+' CreateObject, DBEngine, data-access constants) with VB6's behaviour, handing on to Microsoft.VisualBasic where it does
 ' the same. Formatting and parsing follow the current culture, as VB6 followed the system locale.
 Imports System.Globalization
 Imports System.IO
@@ -10,10 +10,26 @@ Namespace Global.VBLibrary
 
     Public Module VB6Methods
 
+        ' The DAO, RDO and ADO type-library constants the code passes, unqualified, to the data layer
+        ' (SULibrary's supCreateRecordset takes any of them), with their type libraries' values.
+        Public Const dbOpenDynaset As Integer = 2
+        Public Const dbOpenSnapshot As Integer = 4
+        Public Const dbReadOnly As Integer = 4
+        Public Const dbOptimistic As Integer = 3
+        Public Const dbUseClientBatchCursor As Integer = 3
+        Public Const rdOpenForwardOnly As Integer = 0
+        Public Const rdOpenSnapshot As Integer = 3
+        Public Const rdModeReadOnly As Integer = 1
+        Public Const rdModeReadWrite As Integer = 3
+        Public Const adOpenDynamic As Integer = 2
+        Public Const adOpenStatic As Integer = 3
+        Public Const adExecuteNoRecords As Integer = 128
+
         ''' <summary>VB6 Format: numbers, dates and strings with a VB6 format expression.</summary>
         Public Function Format6(ByVal Expression As Object, Optional ByVal Style As String = "",
                                 Optional ByVal DayOfWeek As FirstDayOfWeek = FirstDayOfWeek.Sunday,
                                 Optional ByVal WeekOfYear As FirstWeekOfYear = FirstWeekOfYear.Jan1) As String
+            Expression = Plain(Expression)
             If Expression Is Nothing OrElse TypeOf Expression Is DBNull Then Return ""
             If Style Is Nothing OrElse Style = "" Then
                 If TypeOf Expression Is Boolean Then Return If(CBool(Expression), "True", "False")
@@ -229,12 +245,14 @@ Namespace Global.VBLibrary
 
         ''' <summary>VB6 Len: the length of the value as text (0 for Null/Nothing).</summary>
         Public Function Len6(ByVal Expression As Object) As Integer
+            Expression = Plain(Expression)
             If Expression Is Nothing OrElse TypeOf Expression Is DBNull Then Return 0
             Return CStr(Expression).Length
         End Function
 
         ''' <summary>VB6 String(n, character): the first character of a text, or a character code.</summary>
         Public Function String6(ByVal Number As Integer, ByVal Character As Object) As String
+            Character = Plain(Character)
             Dim c As Char
             If TypeOf Character Is String Then
                 c = CStr(Character)(0)
@@ -248,6 +266,7 @@ Namespace Global.VBLibrary
 
         ''' <summary>VB6 CDate: text in the locale's form, a Date, or a number of days (OLE date).</summary>
         Public Function CDate6(ByVal Expression As Object) As Date
+            Expression = Plain(Expression)
             If TypeOf Expression Is String OrElse TypeOf Expression Is Date OrElse Expression Is Nothing Then Return CDate(Expression)
             If IsNumeric(Expression) Then Return Date.FromOADate(CDbl(Expression))
             Return CDate(Expression)
@@ -261,11 +280,12 @@ Namespace Global.VBLibrary
 
         ''' <summary>VB6 Str: the number as text with a leading space for the sign (decimal point ".").</summary>
         Public Function Str6(ByVal Number As Object) As String
-            Return Str(Number)
+            Return Str(Plain(Number))
         End Function
 
         ''' <summary>VB6 Abs, keeping the type of the value.</summary>
         Public Function Abs6(ByVal Number As Object) As Object
+            Number = Plain(Number)
             If Number Is Nothing Then Return 0
             If TypeOf Number Is DBNull Then Return Number
             Select Case Type.GetTypeCode(Number.GetType())
@@ -281,11 +301,11 @@ Namespace Global.VBLibrary
         End Function
 
         Public Function IsNumeric6(ByVal Expression As Object) As Boolean
-            Return IsNumeric(Expression)
+            Return IsNumeric(Plain(Expression))
         End Function
 
         Public Function IsDate6(ByVal Expression As Object) As Boolean
-            Return IsDate(Expression)
+            Return IsDate(Plain(Expression))
         End Function
 
         ''' <summary>
@@ -347,6 +367,9 @@ Namespace Global.VBLibrary
             End Select
             Throw New Exception("ActiveX component can't create object: " & ProgId)
         End Function
+
+        ''' <summary>VB6/DAO DBEngine.</summary>
+        Public ReadOnly Property DBEngine6 As New VB6DBEngine()
 
     End Module
 
