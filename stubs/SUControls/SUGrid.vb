@@ -47,7 +47,7 @@ Namespace Global.SUControls
         Inherits UserControl
         Implements ISUGrid, System.ComponentModel.ISupportInitialize
 
-        Private WithEvents dgv As New DataGridView
+        Private WithEvents dgv As New GridView
         Private ReadOnly mLayouts As New List(Of SUGridLayout)
         Private mRows As Integer
         Private mBuilt As Boolean
@@ -76,6 +76,7 @@ Namespace Global.SUControls
         Public Shadows Event KeyPress(ByRef KeyAscii As Short)
 
         Public Sub New()
+            dgv.Owner = Me
             dgv.Dock = DockStyle.Fill
             dgv.AllowUserToAddRows = False
             dgv.AllowUserToDeleteRows = False
@@ -451,9 +452,32 @@ Namespace Global.SUControls
             RaiseEvent CellValidate(Row, Col, Value, Cancel)
             If Cancel Then
                 e.Cancel = True
-            ElseIf dgv.EditingControl IsNot Nothing Then
-                dgv.EditingControl.Text = Value
+            Else
+                mValidated = Value
             End If
+        End Sub
+
+        ' The value as CellValidate left it is what the cell keeps.
+        Private mValidated As String
+
+        Private Sub dgv_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgv.CellEndEdit
+            If mValidated Is Nothing Then Return
+            Dim v As String = mValidated
+            mValidated = Nothing
+            If e.RowIndex >= 0 AndAlso e.RowIndex < dgv.RowCount AndAlso CStr(If(dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value, "")) <> v Then
+                dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = v
+            End If
+        End Sub
+
+        ' Before a cell is edited: the program may refuse it (Cancel) and ask to go on to the next
+        ' cell (GoNext).
+        Private Sub dgv_CellBeginEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs) Handles dgv.CellBeginEdit
+            Dim Row As Integer = e.RowIndex + 1
+            Dim Col As Short = CShort(e.ColumnIndex + 1)
+            Dim GoNext As Boolean = False, Cancel As Boolean = False
+            RaiseEvent CellWillChange(Row, Col, GoNext, Cancel)
+            e.Cancel = Cancel
+            If Cancel AndAlso GoNext AndAlso Col < dgv.ColumnCount Then BeginInvoke(New MethodInvoker(Sub() MoveTo(Row, Col + 1)))
         End Sub
 
         Private Sub dgv_CellValueChanged(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgv.CellValueChanged
@@ -479,6 +503,36 @@ Namespace Global.SUControls
         Private Sub dgv_CellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgv.CellClick
             If e.RowIndex < 0 Then Return
             OnClick(EventArgs.Empty)
+        End Sub
+
+        ' A column with HelpButton shows a small lookup button in the current line's cell; a click
+        ' on it raises ButtonClick and ButtonClickExt(Col).
+        Private Function HelpButtonRect(ByVal row As Integer, ByVal col As Integer) As Rectangle
+            If row < 0 OrElse col < 0 OrElse col >= Cols.Count OrElse Not Cols(col).HelpButton Then Return Rectangle.Empty
+            If dgv.CurrentCell Is Nothing OrElse dgv.CurrentCell.RowIndex <> row Then Return Rectangle.Empty
+            Dim r As Rectangle = dgv.GetCellDisplayRectangle(col, row, False)
+            Return New Rectangle(r.Right - 16, r.Top + 1, 15, r.Height - 2)
+        End Function
+
+        Private Sub dgv_CellPainting(ByVal sender As Object, ByVal e As DataGridViewCellPaintingEventArgs) Handles dgv.CellPainting
+            Dim b As Rectangle = HelpButtonRect(e.RowIndex, e.ColumnIndex)
+            If b.IsEmpty Then Return
+            e.Paint(e.CellBounds, DataGridViewPaintParts.All)
+            ControlPaint.DrawButton(e.Graphics, b, ButtonState.Normal)
+            TextRenderer.DrawText(e.Graphics, "...", Font, b, SystemColors.ControlText)
+            e.Handled = True
+        End Sub
+
+        Private Sub dgv_CellMouseClick(ByVal sender As Object, ByVal e As DataGridViewCellMouseEventArgs) Handles dgv.CellMouseClick
+            Dim b As Rectangle = HelpButtonRect(e.RowIndex, e.ColumnIndex)
+            If b.IsEmpty OrElse e.Button <> MouseButtons.Left Then Return
+            If Not b.Contains(dgv.PointToClient(Control.MousePosition)) Then Return
+            RaiseEvent ButtonClick(Me, EventArgs.Empty)
+            RaiseEvent ButtonClickExt(CShort(e.ColumnIndex + 1))
+        End Sub
+
+        Private Sub dgv_RowEnter(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgv.RowEnter
+            dgv.Invalidate()
         End Sub
 
         Private Sub dgv_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgv.CellDoubleClick
@@ -519,23 +573,69 @@ Namespace Global.SUControls
             If v <> "" Then e.ToolTipText = v
         End Sub
 
-        Private Sub dgv_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles dgv.KeyDown
+        ' Keys of the grid (and of the cell being edited): VB6 KeyDown first, then Insert adds a
+        ' line, Shift/Ctrl+Delete removes one, Down on the last line adds one when
+        ' InsertEmptyRowOnEnter. Returns True when the key was used.
+        Friend Function HandleKey(ByVal e As KeyEventArgs) As Boolean
             Dim KeyCode As Short = CShort(e.KeyCode)
             Dim Shift As Short = SUVB6.ShiftMask(e.Modifiers)
             RaiseEvent KeyDown(KeyCode, Shift)
-            If KeyCode = 0 Then e.Handled = True : e.SuppressKeyPress = True : Return
-            If Not mEditable Then Return
+            If KeyCode = 0 Then Return True
+            If Not mEditable Then Return False
             If e.KeyCode = Keys.Insert AndAlso e.Modifiers = Keys.None Then
-                e.Handled = True
                 InsertLine(If(mRows = 0, 1, RowIndex + 1))
+                Return True
             ElseIf e.KeyCode = Keys.Delete AndAlso (e.Shift OrElse e.Control) AndAlso mRows > 0 Then
-                e.Handled = True
+                If dgv.IsCurrentCellInEditMode Then dgv.CancelEdit() : dgv.EndEdit()
                 RaiseEvent RowDelete(RowIndex)
+                Return True
             ElseIf e.KeyCode = Keys.Down AndAlso e.Modifiers = Keys.None AndAlso RowIndex = mRows AndAlso InsertEmptyRowOnEnter Then
-                e.Handled = True
+                If dgv.IsCurrentCellInEditMode AndAlso Not dgv.EndEdit() Then Return True
                 InsertLine(mRows + 1)
+                Return True
             End If
+            Return False
+        End Function
+
+        Private Shared Function IsDialogKey(ByVal k As Keys) As Boolean
+            Return k = Keys.Enter OrElse k = Keys.Escape OrElse k = Keys.Tab
+        End Function
+
+        Private Sub dgv_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles dgv.KeyDown
+            Dim seen As Keys = dgv.DialogKeySeen
+            dgv.DialogKeySeen = Keys.None
+            If e.KeyData = seen Then Return
+            If HandleKey(e) Then e.Handled = True : e.SuppressKeyPress = True
         End Sub
+
+        Private Sub dgv_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv.EditingControlShowing
+            RemoveHandler e.Control.KeyDown, AddressOf Editor_KeyDown
+            AddHandler e.Control.KeyDown, AddressOf Editor_KeyDown
+            RemoveHandler e.Control.KeyPress, AddressOf dgv_KeyPress
+            AddHandler e.Control.KeyPress, AddressOf dgv_KeyPress
+        End Sub
+
+        Private Sub Editor_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+            If IsDialogKey(e.KeyCode) Then Return
+            If HandleKey(e) Then e.Handled = True : e.SuppressKeyPress = True
+        End Sub
+
+        ' Enter, Esc and Tab reach the grid as dialog keys, before any KeyDown.
+        Private Class GridView
+            Inherits DataGridView
+
+            Friend Owner As SUGrid
+            ' A key already reported here, so that a KeyDown of the same key is not reported again.
+            Friend DialogKeySeen As Keys
+
+            Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
+                If Owner IsNot Nothing AndAlso IsDialogKey(keyData And Keys.KeyCode) Then
+                    DialogKeySeen = keyData
+                    If Owner.HandleKey(New KeyEventArgs(keyData)) Then Return True
+                End If
+                Return MyBase.ProcessDialogKey(keyData)
+            End Function
+        End Class
 
         Private Sub InsertLine(ByVal row As Integer)
             RaiseEvent RowInsert(row)

@@ -55,7 +55,7 @@ Namespace Global.SUControls
     End Class
 
     Public Class SUProgressBar
-        Inherits ProgressBar
+        Inherits VBLibrary.VB6ProgressBar
 
         Private mAlign As Integer
 
