@@ -5,7 +5,7 @@
 ' datepart, year/month/day, charindex, `+` on text, sysobjects) is in database/functions.sql;
 ' here only what a function can't do: TOP n, [names], "text", N'text', #dates#, CONVERT(type, x,
 ' style), CAST types, dateparts as words, @@IDENTITY/@@VERSION, dbo. prefixes, OUTER/CROSS APPLY,
-' SET NOCOUNT, LIKE without regard to case.
+' SET NOCOUNT, LIKE without regard to case, DELETE without FROM, IF NOT EXISTS ... CREATE TABLE, COLLATE.
 Imports System.Text
 Imports System.Globalization
 
@@ -51,6 +51,7 @@ Namespace Global.SULibrary
             If String.IsNullOrEmpty(parSQL) Then Return parSQL
             Dim locTokens As List(Of Token) = Tokeniza(parSQL)
             TrocaPalavras(locTokens)
+            TrocaComandos(locTokens)
             TrocaConvert(locTokens)
             TrocaCast(locTokens)
             TrocaPartesData(locTokens)
@@ -243,7 +244,7 @@ Namespace Global.SULibrary
                         Dim b As Integer = Anterior(parTokens, a - 1)
                         If b >= 0 AndAlso parTokens(b).Is("CREATE") Then parTokens(a).Texto = "TEMP TABLE"
                     End If
-                ElseIf t.Is("dbo") Then
+                ElseIf t.Is("dbo") OrElse (t.Tipo = TipoToken.Identificador AndAlso String.Equals(t.Texto, "dbo", StringComparison.OrdinalIgnoreCase)) Then
                     ' dbo.X and base.dbo.X name X of the database the program is connected to.
                     Dim p As Integer = Proximo(parTokens, i + 1)
                     If p < parTokens.Count AndAlso parTokens(p).Sym(".") Then
@@ -267,6 +268,44 @@ Namespace Global.SULibrary
                             Dim r As Integer = Proximo(parTokens, q + 1)
                             If r < parTokens.Count AndAlso parTokens(r).Sym(";") Then q = r
                             parTokens.RemoveRange(i, q - i + 1)
+                            Continue While
+                        End If
+                    End If
+                End If
+                i += 1
+            End While
+        End Sub
+
+        ''' <summary>
+        ''' Statement forms of T-SQL: DELETE without FROM; "IF NOT EXISTS (... sysobjects ...) CREATE
+        ''' TABLE x" as CREATE TABLE IF NOT EXISTS; COLLATE with SQL Server's collations (dropped).
+        ''' </summary>
+        Private Sub TrocaComandos(parTokens As List(Of Token))
+            Dim i As Integer = 0
+            While i < parTokens.Count
+                Dim t As Token = parTokens(i)
+                If t.Is("DELETE") Then
+                    Dim p As Integer = Proximo(parTokens, i + 1)
+                    If p < parTokens.Count AndAlso (parTokens(p).Tipo = TipoToken.Palavra OrElse parTokens(p).Tipo = TipoToken.Identificador) AndAlso Not parTokens(p).Is("FROM") Then
+                        parTokens.Insert(i + 1, New Token(TipoToken.Simbolo, " FROM"))
+                    End If
+                ElseIf t.Is("COLLATE") Then
+                    Dim p As Integer = Proximo(parTokens, i + 1)
+                    If p < parTokens.Count AndAlso parTokens(p).Tipo = TipoToken.Palavra Then
+                        parTokens.RemoveRange(i, p - i + 1)
+                        Continue While
+                    End If
+                ElseIf t.Is("IF") Then
+                    Dim p As Integer = Proximo(parTokens, i + 1)
+                    Dim q As Integer = If(p < parTokens.Count, Proximo(parTokens, p + 1), parTokens.Count)
+                    Dim a As Integer = If(q < parTokens.Count, Proximo(parTokens, q + 1), parTokens.Count)
+                    If a < parTokens.Count AndAlso parTokens(p).Is("NOT") AndAlso parTokens(q).Is("EXISTS") AndAlso parTokens(a).Sym("(") Then
+                        Dim f As Integer = FechaParentese(parTokens, a)
+                        Dim c As Integer = Proximo(parTokens, f + 1)
+                        Dim d As Integer = If(c < parTokens.Count, Proximo(parTokens, c + 1), parTokens.Count)
+                        If d < parTokens.Count AndAlso parTokens(c).Is("CREATE") AndAlso parTokens(d).Is("TABLE") Then
+                            parTokens.Insert(d + 1, New Token(TipoToken.Simbolo, " IF NOT EXISTS"))
+                            parTokens.RemoveRange(i, c - i)
                             Continue While
                         End If
                     End If
