@@ -1,6 +1,7 @@
 ' Stands in for VBLibrary.VB6Form: the base of the converted forms, a Windows Forms Form with
-' the VB6 Form members the code calls through it (hWnd, Show Modal/OwnerForm, the VB6 Controls
-' collection that also holds the menu items).
+' the VB6 Form members the code calls (hWnd, Caption, MousePointer, ActiveControl, SetFocus,
+' Show Modal/OwnerForm, the VB6 Controls collection that also holds the menu items, and the
+' design-time FillColor and DDE LinkMode/LinkTopic, kept as set: there is no DDE here).
 Namespace Global.VBLibrary
 
     Public Class VB6Form
@@ -12,6 +13,50 @@ Namespace Global.VBLibrary
                 Return Handle.ToInt32()
             End Get
         End Property
+
+        Public Property Caption As String
+            Get
+                Return Text
+            End Get
+            Set(ByVal value As String)
+                Text = value
+            End Set
+        End Property
+
+        Private mMousePointer As VBRUN.MousePointerConstants
+
+        ''' <summary>VB6 MousePointer of the form: the cursor shown over it.</summary>
+        Public Property MousePointer As VBRUN.MousePointerConstants
+            Get
+                Return mMousePointer
+            End Get
+            Set(ByVal value As VBRUN.MousePointerConstants)
+                mMousePointer = value
+                Select Case value
+                    Case VBRUN.MousePointerConstants.vbHourglass : Cursor = Cursors.WaitCursor
+                    Case VBRUN.MousePointerConstants.vbArrow : Cursor = Cursors.Arrow
+                    Case VBRUN.MousePointerConstants.vbIbeam : Cursor = Cursors.IBeam
+                    Case Else : Cursor = Cursors.Default
+                End Select
+            End Set
+        End Property
+
+        ''' <summary>VB6 ActiveControl: the control that has the focus on this form.</summary>
+        Public ReadOnly Property ActiveControl6 As Control
+            Get
+                Return ActiveControl
+            End Get
+        End Property
+
+        ''' <summary>VB6 SetFocus: brings the form forward with the focus.</summary>
+        Public Sub SetFocus()
+            Activate()
+            Focus()
+        End Sub
+
+        Public Property FillColor As Color
+        Public Property LinkMode As Short
+        Public Property LinkTopic As String
 
         ''' <summary>VB6 Show: Modal 1 (vbModal) shows the form as a dialog, 0 shows it and returns.</summary>
         Public Overloads Sub Show(ByVal Modal As Integer, Optional ByVal OwnerForm As Object = Nothing)

@@ -1,5 +1,5 @@
 ' Stands in for VBLibrary's VB6 style enumerations (BorderStyle, BackStyle, Appearance of VB6
-' controls) that the converted designers assign; the many spellings are the converter's, all
+' controls, VBMSGBOXStyle of message boxes) that the converted code assigns; the many spellings are the converter's, all
 ' mapped to the VB6 values.
 Namespace Global.VBLibrary
 
@@ -36,6 +36,12 @@ Namespace Global.VBLibrary
         VB6Flat = 0
         vbAppearFlat = 0
         vb3D = 1
+    End Enum
+
+    Public Enum VBMSGBOXStyle
+        Critical = 16
+        Exclamation = 48
+        Information = 64
     End Enum
 
 End Namespace
