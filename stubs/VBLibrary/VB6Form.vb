@@ -1,7 +1,7 @@
 ' Stands in for VBLibrary.VB6Form: the base of the converted forms, a Windows Forms Form with
 ' the VB6 Form members the code calls (hWnd, Caption, MousePointer, ActiveControl, SetFocus,
 ' Show Modal/OwnerForm, the VB6 Controls collection that also holds the menu items, and the
-' design-time FillColor and DDE LinkMode/LinkTopic, kept as set: there is no DDE here).
+' design-time ScaleMode, FillColor and DDE LinkMode/LinkTopic, kept as set: there is no DDE here).
 Namespace Global.VBLibrary
 
     Public Class VB6Form
@@ -54,6 +54,8 @@ Namespace Global.VBLibrary
             Focus()
         End Sub
 
+        ''' <summary>VB6 ScaleMode, kept as set: the converted code measures in pixels whatever it holds.</summary>
+        Public Property ScaleMode As VBRUN.ScaleModeConstants
         Public Property FillColor As Color
         Public Property LinkMode As Short
         Public Property LinkTopic As String

@@ -339,10 +339,15 @@ Namespace Global.VBLibrary
             Dim handle As IntPtr = Form.Handle
         End Sub
 
-        ''' <summary>VB6 Unload of a form: closes it (a form never shown is disposed).</summary>
-        Public Sub Unload6(ByVal Form As Form)
-            If Form Is Nothing OrElse Form.IsDisposed Then Return
-            If Form.IsHandleCreated Then Form.Close() Else Form.Dispose()
+        ''' <summary>
+        ''' VB6 Unload of a form: closes it (a form never shown is disposed). A controller stands for
+        ''' its form, as "Unload Me" in code moved from a form to its controller meant the form.
+        ''' </summary>
+        Public Sub Unload6(ByVal Target As Object)
+            Dim controlador As SULibrary.SUControlador = TryCast(Target, SULibrary.SUControlador)
+            Dim form As Form = If(controlador IsNot Nothing, controlador.Form, TryCast(Target, Form))
+            If form Is Nothing OrElse form.IsDisposed Then Return
+            If form.IsHandleCreated Then form.Close() Else form.Dispose()
         End Sub
 
         ''' <summary>
