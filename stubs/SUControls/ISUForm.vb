@@ -3,6 +3,7 @@ Namespace Global.SUControls
     Public Interface ISUForm
         Inherits ISUControl
         Property HelpContextID() As Integer
+        ReadOnly Property ActiveControl6() As Control
         Sub Close()
         Sub Hide()
         Sub Refresh()

@@ -58,6 +58,12 @@ Namespace Global.SUControls
         ' The menu entry the screen was opened from (taken when it loads).
         Public Shadows Property Menu() As SUMenu
 
+        Private ReadOnly Property ISUForm_ActiveControl6() As Control Implements ISUForm.ActiveControl6
+            Get
+                Return ActiveControl6
+            End Get
+        End Property
+
         Private Sub ISUForm_Close() Implements ISUForm.Close
             Close()
         End Sub
