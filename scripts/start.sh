@@ -7,4 +7,5 @@ cd "$root"
 bash scripts/db-up.sh
 dotnet build CM.sln -nologo -v:q
 cd out
-MONO_IOMAP=all exec mono "${1:-GARTATOR}.exe"
+# The programs were written for a Brazilian Windows: dates dd/mm/yyyy, decimal comma.
+MONO_IOMAP=all LANG=pt_BR.UTF-8 exec mono "${1:-GARTATOR}.exe"

@@ -6,7 +6,8 @@ root=$(cd "$(dirname "$0")/.." && pwd)
 cd "$root"
 bash scripts/db-up.sh
 dotnet build CM.sln -nologo -v:q
-export MONO_IOMAP=all
+# The programs were written for a Brazilian Windows: dates dd/mm/yyyy, decimal comma.
+export MONO_IOMAP=all LANG=pt_BR.UTF-8
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48*/xunit.console.exe 2>/dev/null | head -1 || true)
 status=0
 for proj in tests/*/*.vbproj tests/*/*.csproj; do
