@@ -34,7 +34,7 @@ Namespace Global.SUControls
 
         Protected Overrides Sub OnCheckStateChanged(ByVal e As EventArgs)
             MyBase.OnCheckStateChanged(e)
-            RaiseEvent Click(Me, e)
+            If Not SUForm.Initializing Then RaiseEvent Click(Me, e)
         End Sub
 
         Private Property ISUCheckBox_Checked() As Boolean Implements ISUCheckBox.Checked

@@ -126,7 +126,7 @@ Namespace Global.SUControls
 
         Protected Overrides Sub OnSelectedIndexChanged(ByVal e As EventArgs)
             MyBase.OnSelectedIndexChanged(e)
-            RaiseEvent Click(Me, e)
+            If Not SUForm.Initializing Then RaiseEvent Click(Me, e)
         End Sub
 
 

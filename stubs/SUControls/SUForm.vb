@@ -23,9 +23,23 @@ Namespace Global.SUControls
         Public Event Unload(ByRef Cancel As Short)
         Public Event FormLoad As EventHandler
 
+        ' Forms being built on this thread: the controls raise no VB6 events (Click, Change ...) for
+        ' the values the designer part sets, as VB6 raises none for design-time values.
+        <ThreadStatic> Private Shared sInitializing As Integer
+
+        Friend Shared ReadOnly Property Initializing() As Boolean
+            Get
+                Return sInitializing > 0
+            End Get
+        End Property
+
         Public Sub New()
             MyBase.New()
-            InitializeComponents()
+            Try
+                InitializeComponents()
+            Finally
+                If mObjectIsInitializing Then ObjectIsInitializing = False
+            End Try
         End Sub
 
         ' Overridden by each form's designer part to build its controls.
@@ -46,6 +60,8 @@ Namespace Global.SUControls
                     Next
                 End If
                 If Not value Then mInitialized = True
+                If value AndAlso Not mObjectIsInitializing Then sInitializing += 1
+                If Not value AndAlso mObjectIsInitializing Then sInitializing -= 1
                 mObjectIsInitializing = value
             End Set
         End Property

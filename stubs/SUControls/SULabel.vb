@@ -67,7 +67,7 @@ Namespace Global.SUControls
 
         Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
             MyBase.OnTextChanged(e)
-            RaiseEvent Change(Me, e)
+            If Not SUForm.Initializing Then RaiseEvent Change(Me, e)
         End Sub
 
         Protected Overrides Sub OnMouseMove(ByVal e As MouseEventArgs)

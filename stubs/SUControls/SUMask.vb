@@ -364,7 +364,7 @@ Namespace Global.SUControls
         End Sub
 
         Private Sub txt_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txt.TextChanged
-            RaiseEvent Change(Me, EventArgs.Empty)
+            If Not SUForm.Initializing Then RaiseEvent Change(Me, EventArgs.Empty)
         End Sub
 
         Private Sub txt_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles txt.Leave

@@ -48,7 +48,7 @@ Namespace Global.SUControls
 
         Protected Overrides Sub OnCheckedChanged(ByVal e As EventArgs)
             MyBase.OnCheckedChanged(e)
-            If Checked Then RaiseEvent Click(Me, e)
+            If Checked AndAlso Not SUForm.Initializing Then RaiseEvent Click(Me, e)
         End Sub
 
         Private Property ISUOptionButton_Checked() As Boolean Implements ISUOptionButton.Checked

@@ -27,7 +27,7 @@ Namespace Global.SUControls
 
         Protected Overrides Sub OnValueChanged(ByVal e As EventArgs)
             MyBase.OnValueChanged(e)
-            RaiseEvent Change(Me, e)
+            If Not SUForm.Initializing Then RaiseEvent Change(Me, e)
         End Sub
     End Class
 
@@ -57,7 +57,7 @@ Namespace Global.SUControls
 
         Protected Overrides Sub OnValueChanged(ByVal e As EventArgs)
             MyBase.OnValueChanged(e)
-            RaiseEvent Change(Me, e)
+            If Not SUForm.Initializing Then RaiseEvent Change(Me, e)
         End Sub
     End Class
 End Namespace

@@ -98,7 +98,7 @@ Namespace Global.SUControls
             MyBase.OnSelectedIndexChanged(e)
             Dim previous As Short = CShort(mPrevious)
             mPrevious = Tab
-            If Not mSettingVisible Then RaiseEvent Click(previous)
+            If Not mSettingVisible AndAlso Not SUForm.Initializing Then RaiseEvent Click(previous)
         End Sub
 
         Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
