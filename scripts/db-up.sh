@@ -12,6 +12,6 @@ as_pg "psql -tAc \"select 1 from pg_database where datname='gartator'\"" | grep 
   as_pg "createdb -O cm -E UTF8 -T template0 gartator"
 # Every statement in these files is idempotent (IF NOT EXISTS / OR REPLACE), so they run each time.
 for f in "$root"/database/*.sql "$root"/stubs/*.sql; do
-  [ -f "$f" ] && PGPASSWORD=cm psql -q -h 127.0.0.1 -U cm -d gartator -v ON_ERROR_STOP=1 -f "$f" >/dev/null
+  [ -f "$f" ] && PGOPTIONS="-c client_min_messages=warning" PGPASSWORD=cm psql -q -h 127.0.0.1 -U cm -d gartator -v ON_ERROR_STOP=1 -f "$f" >/dev/null
 done
 true
