@@ -25,6 +25,12 @@ Namespace Global.SUControls
         Property Editable() As Boolean
         Sub Refresh(Optional ByVal Row As Integer = 0)
         WriteOnly Property RefreshColumn() As Integer
+        Property ColumnVisible(ByVal Col As Integer) As Boolean
+        Property ColumnStyle(ByVal Col As Integer) As SUGridStyle
+        Property ColumnOrder(ByVal Col As Integer) As Integer
+        Property Columns() As Integer
+        Property Recordset() As VBLibrary.DAORecordset
+        Property Header() As String
         Sub Clear()
     End Interface
 
@@ -87,6 +93,7 @@ Namespace Global.SUControls
             dgv.EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2
             dgv.ShowCellToolTips = True
             Controls.Add(dgv)
+            Controls.Add(lblHeader)
         End Sub
 
 #Region "Layout"
@@ -139,7 +146,7 @@ Namespace Global.SUControls
             Return Cols.IndexOf(c) + 1
         End Function
 
-        Public Property ColumnVisible(ByVal Col As Integer) As Boolean
+        Public Property ColumnVisible(ByVal Col As Integer) As Boolean Implements ISUGrid.ColumnVisible
             Get
                 Return Cols(Col - 1).Visible
             End Get
@@ -152,7 +159,7 @@ Namespace Global.SUControls
         Private ReadOnly mColumnStyle As New Dictionary(Of Integer, SUGridStyle)
 
         ' Number of columns of the layout: columns are added or dropped at the end.
-        Public Property Columns() As Integer
+        Public Property Columns() As Integer Implements ISUGrid.Columns
             Get
                 Return Cols.Count
             End Get
@@ -171,7 +178,7 @@ Namespace Global.SUControls
         Private ReadOnly mColumnScrollbar As New Dictionary(Of Integer, SUGridScrollBar)
 
         ' The order mark of a column (1 ascending, 2 descending), shown in its header.
-        Public Property ColumnOrder(ByVal Col As Integer) As Integer
+        Public Property ColumnOrder(ByVal Col As Integer) As Integer Implements ISUGrid.ColumnOrder
             Get
                 Dim v As Integer
                 mColumnOrder.TryGetValue(Col, v)
@@ -198,7 +205,7 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Public Property ColumnStyle(ByVal Col As Integer) As SUGridStyle
+        Public Property ColumnStyle(ByVal Col As Integer) As SUGridStyle Implements ISUGrid.ColumnStyle
             Get
                 Dim v As SUGridStyle = Nothing
                 mColumnStyle.TryGetValue(Col, v)
@@ -314,8 +321,9 @@ Namespace Global.SUControls
         ' The text of a column in the current line.
         Public Property ColumnText(ByVal Col As Integer) As String Implements ISUGrid.ColumnText
             Get
-                Dim r As Integer = RowIndex
-                If r < 1 OrElse r > dgv.RowCount OrElse Col < 1 OrElse Col > dgv.ColumnCount Then Return FetchText(r, Col)
+                Dim r As Integer = If(mFetchRow > 0, mFetchRow, RowIndex)
+                If r < 1 OrElse r > dgv.RowCount OrElse Col < 1 OrElse Col > dgv.ColumnCount Then Return ""
+                If mFetchRow > 0 Then Return CStr(If(dgv.Rows(r - 1).Cells(Col - 1).Value, ""))
                 If dgv.IsCurrentCellInEditMode AndAlso dgv.CurrentCell.ColumnIndex = Col - 1 AndAlso dgv.EditingControl IsNot Nothing Then Return dgv.EditingControl.Text
                 Return CStr(If(dgv.Rows(r - 1).Cells(Col - 1).Value, ""))
             End Get
@@ -327,14 +335,58 @@ Namespace Global.SUControls
             End Set
         End Property
 
+        ' The text of a cell: the bound field of the line's record, then what Fetch and
+        ' FetchUnBound give. While they run, ColumnText and Recordset refer to that line.
         Private Function FetchText(ByVal row As Integer, ByVal col As Integer) As String
-            Dim v As String = ""
+            Dim v As String = BoundText(row, col)
             Dim r As Integer = row
             Dim c As Short = CShort(col)
-            RaiseEvent Fetch(r, c, v)
-            Dim bookmark As Object = row
-            RaiseEvent FetchUnBound(r, c, bookmark, v)
+            Dim before As Integer = mFetchRow
+            mFetchRow = row
+            Try
+                RaiseEvent Fetch(r, c, v)
+                Dim bookmark As Object = row
+                RaiseEvent FetchUnBound(r, c, bookmark, v)
+            Finally
+                mFetchRow = before
+            End Try
             Return If(v, "")
+        End Function
+
+        Private mFetchRow As Integer
+        Private mRs As VBLibrary.DAORecordset
+
+        ' Bound mode: the grid shows this recordset, a line per record; a column with a Field shows
+        ' that field, and the recordset stands on the current line's record. Nothing empties it.
+        Public Property Recordset() As VBLibrary.DAORecordset Implements ISUGrid.Recordset
+            Get
+                Return mRs
+            End Get
+            Set(ByVal value As VBLibrary.DAORecordset)
+                mRs = value
+                Rows = If(value Is Nothing, 0, value.RecordCount)
+                Refresh(0)
+                If mRows > 0 Then RowIndex = 1
+            End Set
+        End Property
+
+        Private Sub PositionAt(ByVal row As Integer)
+            If mRs Is Nothing OrElse row < 1 OrElse row > mRs.RecordCount Then Return
+            mRs.MoveFirst()
+            For i As Integer = 2 To row
+                mRs.MoveNext()
+            Next
+        End Sub
+
+        Private Function BoundText(ByVal row As Integer, ByVal col As Integer) As String
+            If mRs Is Nothing OrElse col < 1 OrElse col > Cols.Count OrElse Cols(col - 1).Field = "" Then Return ""
+            PositionAt(row)
+            If mRs.EOF Then Return ""
+            Dim f As String = Cols(col - 1).Field
+            For Each fld As VBLibrary.DAOField In mRs.Fields
+                If String.Equals(fld.Name, f, StringComparison.OrdinalIgnoreCase) Then Return SUVB6.FormatMask(fld.Value, Cols(col - 1).Mask)
+            Next
+            Return ""
         End Function
 
         ' Asks the program again for the cells of one line, or of all lines when Row is 0.
@@ -351,6 +403,7 @@ Namespace Global.SUControls
             Finally
                 mFilling = False
             End Try
+            PositionAt(RowIndex)
             dgv.Invalidate()
         End Sub
 
@@ -399,7 +452,17 @@ Namespace Global.SUControls
         Public Property AllowTabs() As Boolean
         Public Property HasPopUpMenu() As Boolean
         Public Property HorzScrollBar() As Boolean
-        Public Property Header() As String = ""
+        ' A title shown above the columns.
+        Public Property Header() As String Implements ISUGrid.Header
+            Get
+                Return lblHeader.Text
+            End Get
+            Set(ByVal value As String)
+                lblHeader.Text = If(value, "")
+                lblHeader.Visible = lblHeader.Text <> ""
+            End Set
+        End Property
+        Private ReadOnly lblHeader As New Label With {.Dock = DockStyle.Top, .Visible = False, .TextAlign = ContentAlignment.MiddleCenter, .BorderStyle = Windows.Forms.BorderStyle.FixedSingle}
         Public Property HeaderAlign() As SUGridAlignment
         Public Property HeaderBackColor() As Color
         Public Property HeaderForeColor() As Color
@@ -407,7 +470,6 @@ Namespace Global.SUControls
         Public Property SelectedForeColor() As Color
         Public Property DragIcon() As Image
         Public Property Align() As Integer
-        Public Property Recordset() As Object
 
         ' Entries of the grid's pop-up menu; a click raises ItemMenuClick(position from 0).
         Public ReadOnly Property Menus() As New SUGridMenus(Me)
@@ -490,6 +552,7 @@ Namespace Global.SUControls
 
         Private Sub dgv_CurrentCellChanged(ByVal sender As Object, ByVal e As EventArgs) Handles dgv.CurrentCellChanged
             If dgv.CurrentCell Is Nothing Then Return
+            PositionAt(dgv.CurrentCell.RowIndex + 1)
             If dgv.CurrentCell.RowIndex <> mLastRow Then
                 mLastRow = dgv.CurrentCell.RowIndex
                 If Not mFilling Then RaiseEvent RowChange(Me, EventArgs.Empty)

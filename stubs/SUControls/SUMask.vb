@@ -13,6 +13,7 @@ Namespace Global.SUControls
         Property Caption() As String
         Property HelpButton() As Boolean
         Property DataType() As SUMaskDataType
+        Property Alignment() As SUMaskAlignment
         Sub Clear()
     End Interface
 
@@ -161,7 +162,7 @@ Namespace Global.SUControls
 
         Public Property DataType() As SUMaskDataType Implements ISUMask.DataType
 
-        Public Property Alignment() As SUMaskAlignment
+        Public Property Alignment() As SUMaskAlignment Implements ISUMask.Alignment
             Get
                 Select Case txt.TextAlign
                     Case HorizontalAlignment.Right : Return CType(1, SUMaskAlignment)

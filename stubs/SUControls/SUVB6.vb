@@ -19,5 +19,17 @@ Namespace Global.SUControls
             If (b And MouseButtons.Middle) = MouseButtons.Middle Then s = s Or 4S
             Return s
         End Function
+
+        ' A value shown through a mask: numbers and dates by the mask (VB Format, with dd/mm/yyyy
+        ' style date masks), anything else as text.
+        Friend Function FormatMask(ByVal v As Object, ByVal mask As String) As String
+            If v Is Nothing OrElse IsDBNull(v) Then Return ""
+            If String.IsNullOrEmpty(mask) OrElse TypeOf v Is String Then Return CStr(v)
+            If TypeOf v Is Date Then
+                Return Format(v, mask.Replace("D", "d").Replace("Y", "y").Replace("m", "M"))
+            End If
+            If IsNumeric(v) AndAlso mask.Trim("#0,. ".ToCharArray()) = "" Then Return Format(v, mask)
+            Return CStr(v)
+        End Function
     End Module
 End Namespace
