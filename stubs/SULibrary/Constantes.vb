@@ -74,6 +74,14 @@ Namespace Global.SULibrary
         rsOpenForwardOnly = 8
     End Enum
 
+    Public Enum tagTipoRecordset
+        tagForwardOnly = 8
+    End Enum
+
+    Public Enum DAOUseODBC
+        dbUseDefaultType = 0
+    End Enum
+
     Public Enum enuTipoCursor
         clrClientCursor = 0
     End Enum
@@ -93,6 +101,38 @@ Namespace Global.SULibrary
     Public Class clsSetup
         Public Const supMSG_GOVBR_CM As String = "GOVBR CM"
         Public Const supMSG_GOVBR_CP As String = "GOVBR CP"
+    End Class
+
+    Public Enum enStsErro
+        DeadLock = 1
+        Foreign_Key = 2
+    End Enum
+
+    Public Enum MSGError
+        Tratada = 1
+        Desabilitada = 2
+    End Enum
+
+    Public Enum enLockTypeRecordset
+        enLockSomenteLeitura = 4
+        enLockEscrita = 2
+    End Enum
+
+    Public Enum enuRecordsetType
+        enuRecordsetType_ForwardOnly = 8
+    End Enum
+
+    ''' <summary>Message box styles under the names of the data controls (SUSControlBD).</summary>
+    Public NotInheritable Class SUSControlBD
+        Public Enum SUMessageBoxStyle
+            GCritical = MsgBoxStyle.Critical
+            GExclamation = MsgBoxStyle.Exclamation
+        End Enum
+    End Class
+
+    ''' <summary>Options of supCreateRecordset under the names of the compatibility constants.</summary>
+    Public NotInheritable Class SUConstantesCompat
+        Public Const snpPesquisa As Integer = 0
     End Class
 
     Public Enum enuMsgStyle
@@ -127,6 +167,22 @@ Namespace Global.SULibrary
         Public Const supRecordsetConexaoLeitura As Integer = 4
         Public Const supForwardOnly As Integer = 8
         Public Const sulRecordSetPadrao As Integer = 4
+        Public Const TIPO_RECORDSET_CONSULTA As Integer = 4
+        Public Const vbSQLConsulta As Integer = 4
+        Public Const rddbOpenDynamic As Integer = 16
+        Public Const enuTipoCursorSomenteLeitura As Integer = 4
+        Public Const TYPE_SQLPASSTHROUGH As Integer = 64
+        Public Const ADO_OptimisticTable As Integer = 2
+        Public Const ADO_OptimisticReadOnly As Integer = 4
+        Public Const ADO_DescReadOnly As Integer = 4
+        Public Const rsInformixDinamico As Integer = 16
+        Public Const RSTRO As Integer = 4
+        Public Const tpExecucaoDireta As Integer = 64
+        Public Const WWW_OPEN_SNAPSHOT As Integer = 4
+        Public Const SnpSingleRecord As Integer = 4
+        Public Const tpSnapShot As Integer = 4
+        Public Const tpSQLSomenteLeitura As Integer = 4
+        Public Const ABSOLUTA As Integer = 0
         ''' <summary>What supCreateRecordset gives when it succeeds (True), as some callers compare it.</summary>
         Public Const SUCesso As Boolean = True
         Public Const SUCCEED As Boolean = True

@@ -10,6 +10,9 @@ Namespace Global.SULibrary
         adLockReadOnly = 4
         BeginEdit = 64
         CONCUR_READ_ONLY = 4
+        cttDelete = 64
+        cttSelect = 4
+        cttUpdate = 64
         Consulta = 4
         CursorRO = 4
         DAO = 4

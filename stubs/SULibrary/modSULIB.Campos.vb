@@ -192,6 +192,18 @@ Namespace Global.SULibrary
             End If
         End Sub
 
+        ''' <summary>Shows the form of a controller (from supInicializaFormModal) as a modal window (parModal) titled parTitulo when one is given.</summary>
+        Public Sub supAbreFormModal(parControlador As SUControlador, Optional parTitulo As String = "", Optional parModal As Boolean = True)
+            Dim locForm As Form = parControlador.Form
+            If Not String.IsNullOrEmpty(parTitulo) Then locForm.Text = parTitulo
+            If parModal Then
+                locForm.StartPosition = FormStartPosition.CenterScreen
+                locForm.ShowDialog()
+            Else
+                locForm.Show()
+            End If
+        End Sub
+
         ' ---------------------------------------------------------------- lookup window
 
         ''' <summary>

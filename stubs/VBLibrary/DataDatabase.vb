@@ -57,6 +57,9 @@ Namespace Global.VBLibrary
             End Get
         End Property
 
+        ''' <summary>The table definitions (DAO TableDefs): read from the database when asked, nothing is kept to refresh.</summary>
+        Public ReadOnly Property TableDefs As New DAOTableDefs()
+
         Public ReadOnly Property Name As String
             Get
                 Return glfNome
@@ -176,6 +179,12 @@ Namespace Global.VBLibrary
             Return locValor
         End Function
 
+    End Class
+
+    ''' <summary>DAO's TableDefs collection: Refresh re-reads the table definitions, which are not kept here.</summary>
+    Public Class DAOTableDefs
+        Public Sub Refresh()
+        End Sub
     End Class
 
     ''' <summary>DAO's engine: compacting an Access file, which there is none of here.</summary>
