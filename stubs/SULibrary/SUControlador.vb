@@ -1,17 +1,18 @@
 ' Stands in for SULibrary.SUControlador: the base of every clr* controller. It is built with the
-' form (New clrX(Me)) and gives the controller that form.
+' form (New clrX(Me)) and gives the controller that form (a VB6-style form: every screen is an
+' SUControls.SUForm, a VBLibrary.VB6Form).
 Namespace Global.SULibrary
 
     Public Class SUControlador
 
-        Private ReadOnly glfForm As System.Windows.Forms.Form
+        Private ReadOnly glfForm As VBLibrary.VB6Form
 
         Public Sub New(parForm As SUControls.ISUForm)
-            glfForm = TryCast(parForm, System.Windows.Forms.Form)
+            glfForm = TryCast(parForm, VBLibrary.VB6Form)
         End Sub
 
         ''' <summary>The form this controller works for.</summary>
-        Public ReadOnly Property Form As System.Windows.Forms.Form
+        Public ReadOnly Property Form As VBLibrary.VB6Form
             Get
                 Return glfForm
             End Get

@@ -344,11 +344,19 @@ Namespace Global.SULibrary
             If locForm IsNot Nothing Then locForm.Close()
         End Sub
 
-        ''' <summary>What the last lookup chose (glbItemSelect), handed on once.</summary>
+        ''' <summary>
+        ''' The next field of the last lookup's choice (glbItemSelect, fields joined by "@"): the text
+        ''' before the first "@", the rest staying in glbItemSelect for the next call.
+        ''' </summary>
         Public Function supRetiraRetorno() As String
-            Dim locRetorno As String = glbItemSelect
-            glbItemSelect = ""
-            Return locRetorno
+            Dim locTexto As String = If(glbItemSelect, "")
+            Dim locArroba As Integer = locTexto.IndexOf("@"c)
+            If locArroba < 0 Then
+                glbItemSelect = ""
+                Return locTexto
+            End If
+            glbItemSelect = locTexto.Substring(locArroba + 1)
+            Return locTexto.Substring(0, locArroba)
         End Function
 
         ' ---------------------------------------------------------------- access log
