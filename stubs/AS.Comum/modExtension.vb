@@ -1,0 +1,20 @@
+' Stands in for AS.Comum.modExtension of the maker's shared library: extension methods the
+' programs call on their own objects (StringBuilder.AppendLine with a composite format). The
+' text-as-number extensions (TryParseInteger/TryParseDecimal) sit beside their modXLIB overloads.
+Imports System.Globalization
+Imports System.Runtime.CompilerServices
+Imports System.Text
+
+Namespace Global.AS.Comum
+
+    Public Module modExtension
+
+        ''' <summary>Appends parFormato with its {0}, {1} ... replaced by parValores (numbers with a point), then a line break.</summary>
+        <Extension()>
+        Public Function AppendLine(ByVal parTexto As StringBuilder, ByVal parFormato As String, ByVal ParamArray parValores() As Object) As StringBuilder
+            Return parTexto.AppendLine(String.Format(CultureInfo.InvariantCulture, parFormato, parValores))
+        End Function
+
+    End Module
+
+End Namespace

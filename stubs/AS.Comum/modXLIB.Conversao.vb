@@ -1,0 +1,47 @@
+' Stands in for AS.Comum.modXLIB (continued): values typed or read as text taken as numbers.
+Imports System.Globalization
+Imports System.Runtime.CompilerServices
+
+Namespace Global.AS.Comum
+
+    Partial Public Module modXLIB
+
+        ''' <summary>parValor as a Decimal (a number, or text written with the user's separators); parPadrao when it is not one.</summary>
+        Public Function TryParseDecimal(ByVal parValor As Object, Optional ByVal parPadrao As Decimal = 0D) As Decimal
+            If parValor Is Nothing OrElse TypeOf parValor Is DBNull Then Return parPadrao
+            If TypeOf parValor Is String Then
+                Dim locTexto As String = Trim(CStr(parValor))
+                Dim locNumero As Decimal
+                If Decimal.TryParse(locTexto, NumberStyles.Number, CultureInfo.CurrentCulture, locNumero) Then Return locNumero
+                Return parPadrao
+            End If
+            Try
+                Return Convert.ToDecimal(parValor, CultureInfo.CurrentCulture)
+            Catch
+                Return parPadrao
+            End Try
+        End Function
+
+        ''' <summary>parValor as an Integer (whole numbers only); parPadrao when it is not one.</summary>
+        Public Function TryParseInteger(ByVal parValor As Object, Optional ByVal parPadrao As Integer = 0) As Integer
+            If parValor Is Nothing OrElse TypeOf parValor Is DBNull Then Return parPadrao
+            Dim locNumero As Integer
+            If Integer.TryParse(Trim(CStr(parValor)), NumberStyles.Integer, CultureInfo.CurrentCulture, locNumero) Then Return locNumero
+            Return parPadrao
+        End Function
+
+        ''' <summary>The text as a Decimal; parPadrao when it is not a number (also called as text.TryParseDecimal(0)).</summary>
+        <Extension()>
+        Public Function TryParseDecimal(ByVal parTexto As String, Optional ByVal parPadrao As Decimal = 0D) As Decimal
+            Return TryParseDecimal(CObj(parTexto), parPadrao)
+        End Function
+
+        ''' <summary>The text as an Integer; parPadrao when it is not one (also called as text.TryParseInteger(0)).</summary>
+        <Extension()>
+        Public Function TryParseInteger(ByVal parTexto As String, Optional ByVal parPadrao As Integer = 0) As Integer
+            Return TryParseInteger(CObj(parTexto), parPadrao)
+        End Function
+
+    End Module
+
+End Namespace
