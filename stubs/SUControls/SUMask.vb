@@ -13,6 +13,7 @@ Namespace Global.SUControls
         Property Caption() As String
         Property HelpButton() As Boolean
         Property DataType() As SUMaskDataType
+        Property Alignment() As SUMaskAlignment
         Sub Clear()
     End Interface
 
@@ -161,7 +162,7 @@ Namespace Global.SUControls
 
         Public Property DataType() As SUMaskDataType Implements ISUMask.DataType
 
-        Public Property Alignment() As SUMaskAlignment
+        Public Property Alignment() As SUMaskAlignment Implements ISUMask.Alignment
             Get
                 Select Case txt.TextAlign
                     Case HorizontalAlignment.Right : Return CType(1, SUMaskAlignment)
@@ -364,7 +365,7 @@ Namespace Global.SUControls
         End Sub
 
         Private Sub txt_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txt.TextChanged
-            RaiseEvent Change(Me, EventArgs.Empty)
+            If Not SUForm.Initializing Then RaiseEvent Change(Me, EventArgs.Empty)
         End Sub
 
         Private Sub txt_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles txt.Leave
