@@ -16,8 +16,8 @@ Partial Public Class clrRequisicao
 
     Private Function funRequisicaoEntregue(ByVal parcdAlmoxarifado As Integer, _
                                    ByVal txtnrRequisicao As String, _
-                                   ByRef parInAplic As Short, _
-                                   ByRef parlocEntrega As Short) _
+                                   Optional ByRef parInAplic As Short = 0, _
+                                   Optional ByRef parlocEntrega As Short = 0) _
                                    As Boolean
 
         Dim strSQL As String

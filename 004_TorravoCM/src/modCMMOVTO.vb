@@ -19,7 +19,7 @@ Public Module modCMMOVTO
 	''' Returns True when the transfer may be posted; False after an invalid account message or an
 	''' error. parMaterial is read from index 1, so element 0 is ignored.
 	''' </summary>
-	Public Function funValidaContasLancamentoContabilTransferencia(locEngrenagemCM As clsEngrenagemCM, pardtMovimento As Date, parcdAlmoxarifadoOrigem As Short, parcdAlmoxarifadoDestino As Short, parNrDocumento As String, ByRef parMaterial() As typMaterialRequisicao, parEstorno As Boolean, Optional parMovimentoDeAnoAnterior As Boolean = False) As Boolean
+	Public Function funValidaContasLancamentoContabilTransferencia(locEngrenagemCM As clsEngrenagemCM, pardtMovimento As Date, parcdAlmoxarifadoOrigem As Short, parcdAlmoxarifadoDestino As Short, parNrDocumento As String, ByRef parMaterial() As typMaterialRequisicao, Optional parEstorno As Boolean = False, Optional parMovimentoDeAnoAnterior As Boolean = False) As Boolean
 		On Error GoTo TrataErro
 		Dim i As Integer
 		Dim locNBCasp As Boolean

@@ -471,7 +471,7 @@ Erro:
     ''' parNrLancamento above 0 counts only entries up to and including that number, and 0 counts
     ''' all of them.
     ''' </summary>
-    Function funProcuraSaldoLoteLocal(ByVal parcdAlmoxarifado As Short, ByVal parcdMaterial As Integer, ByVal parcdLocalFisico As Integer, ByVal parnrLote As String, ByVal pardtValidade As String, ByVal parNrLancamento As Double) As Decimal
+    Function funProcuraSaldoLoteLocal(ByVal parcdAlmoxarifado As Short, ByVal parcdMaterial As Integer, ByVal parcdLocalFisico As Integer, ByVal parnrLote As String, ByVal pardtValidade As String, Optional ByVal parNrLancamento As Double = 0) As Decimal
 
         On Error GoTo Erro
 
