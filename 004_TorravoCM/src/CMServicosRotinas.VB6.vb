@@ -86,6 +86,9 @@ Class clsLocalFisico
 
 End Class
 
+' clsRotinas is built once, in CMComum (from 003's clsRotinas.vb, as Torravo.CM.modRotinas.glbRotinas);
+' this second copy stays out of CMMOVTO's build.
+#If False Then
 Public Class clsRotinas
     Inherits SULibrary.clsSuporteVB6
 
@@ -175,3 +178,4 @@ Public Class clsRotinas
 #End Region
 
 End Class
+#End If

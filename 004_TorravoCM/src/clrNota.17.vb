@@ -203,7 +203,7 @@ Partial Public Class clrNota
 
     Private Function funBuscaQtdDevoldidaMaterialNF(ByVal parNrAlmoxarifado As Short, ByVal parNrNota As String, ByVal parNrSerie As String, ByVal parcdFornecedor As Integer, ByVal parcdMaterial As Integer) As Decimal
 
-		Dim locRsMovimento As Recordset
+		Dim locRsMovimento As DAORecordset
         'Seleciona todas materiais da nota original
         glbSQL = "SELECT qtdeDevolvida" &
             " FROM Movimento" &
@@ -278,7 +278,7 @@ Partial Public Class clrNota
 
     Private Function funRetornaEmpenhoCP(ByVal parDtAnoEmpenho As Short, ByVal parnrPedidoEmpenho As Integer) As String
 
-		Dim locRsRegistro As Recordset
+		Dim locRsRegistro As DAORecordset
 		Dim locSQL As String
 
 		locSQL = "SELECT nrEmpenho, dtAnoEmpenho "

@@ -281,7 +281,7 @@ Partial Public Class clrNotaBens
             txtvlPrecoUnitario.Text = locMaterial(locIndice).vlPrecoUnitario
             txtPerIPI.Text = locMaterial(locIndice).perIPI
 
-            chkinDesconto.Value = If(locMaterial(locIndice).inDesconto.Value = "S", SUCheckBox.Checked, SUCheckBox.Unchecked)
+            chkinDesconto.Value = If(locMaterial(locIndice).inDesconto.Value = "S", SUValueCheckBoxEnum.SUChecked, SUValueCheckBoxEnum.SUUnChecked)
             VisualBasic6_Support.Screen6.MousePointer = MousePointerConstants.vbDefault
 
             supVoltaCampo(mskcdMaterial)
