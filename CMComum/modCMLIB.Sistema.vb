@@ -1,5 +1,5 @@
 ' Part of CMComum, the product's shared code: CM.Comum.modCMLIB (continued) — opening the
-' program's database, the parameters written in another system's database, the checks that run at
+' program's database, the checks that run at
 ' start-up (8-decimal movement update, pending recalculation) and the hook for the menus.
 Imports SULibrary
 Imports SULibrary.modSULIB
@@ -22,21 +22,6 @@ Namespace Global.CM.Comum
             End If
             glbDataBaseODBC = Nothing
             Return False
-        End Function
-
-        ''' <summary>
-        ''' Grava o parâmetro geral na base de outro sistema integrado (ex.: a de licitações), pela conexão
-        ''' informada. Devolve False (com o erro informado) quando a gravação falha.
-        ''' </summary>
-        Public Function funGravaParametroEx(ByVal parChave As String, ByVal parValor As Object, ByVal parDatabase As DAODatabase,
-                                            ByVal parDatabaseODBC As DAODatabase, ByVal parPlataforma As Integer) As Boolean
-            Dim vlChave As String = Replace(Trim(parChave), "'", "''")
-            Dim vlValor As String = Replace(CStr(If(TypeOf parValor Is Boolean, CInt(parValor), parValor)), "'", "''")
-            ' A base é outra, sem os comandos com parâmetros do programa: os valores vão no texto, com as
-            ' aspas dobradas.
-            If Not supCreateRecordset("UPDATE ParametrosGerais SET dsValor = '" & vlValor & "' WHERE dsChave = '" & vlChave & "'",
-                                      0, parDatabase, parDatabaseODBC, 0, parPlataforma) Then Return False
-            Return True
         End Function
 
         ''' <summary>
