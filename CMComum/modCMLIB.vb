@@ -99,6 +99,7 @@ Namespace Global.CM.Comum
         Public glbDataBaseSP As DAODatabase
         Public glbDataBaseODBCSP As DAODatabase
         Public glbPlataformaSP As Integer = 2
+        Public glbDatabaseCP As DAODatabase
         Public glbDataBaseODBCCP As DAODatabase
 
 #End Region

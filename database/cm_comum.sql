@@ -89,3 +89,20 @@ CREATE TABLE IF NOT EXISTS CENTRO_CUSTO (ID serial PRIMARY KEY, FK_CENTRO_CUSTO_
 ALTER TABLE CENTRO_CUSTO ADD COLUMN IF NOT EXISTS DESCRICAO varchar(100);
 ALTER TABLE CENTRO_CUSTO ADD COLUMN IF NOT EXISTS NOME_RESPONSAVEL varchar(100);
 CREATE TABLE IF NOT EXISTS CENTRO_CUSTO_LOCALIZACAO (ID serial PRIMARY KEY, FK_CENTRO_CUSTO integer NOT NULL, FK_LOCALIZACAO integer NOT NULL);
+
+-- Management units, storerooms' unit, units of measure of the audit court, suppliers.
+CREATE TABLE IF NOT EXISTS UnidadeGestora (cdUnidadeGestora integer NOT NULL, dtVigencia timestamp NOT NULL, PRIMARY KEY (cdUnidadeGestora, dtVigencia));
+ALTER TABLE UnidadeGestora ADD COLUMN IF NOT EXISTS dsUnidadeGestora varchar(100);
+ALTER TABLE UnidadeGestora ADD COLUMN IF NOT EXISTS idTipoInstituicao integer;
+ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS cdUnidadeGestora integer DEFAULT -1;
+CREATE TABLE IF NOT EXISTS UNIDADE_MEDIDA_TCE (PK_ID serial PRIMARY KEY, CD_PAIS integer NOT NULL, CD_UF integer NOT NULL, SG_UNIDADE_MEDIDA varchar(10) NOT NULL);
+ALTER TABLE UNIDADE_MEDIDA_TCE ADD COLUMN IF NOT EXISTS DS_UNIDADE_MEDIDA varchar(60);
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS cdClasseReduzido integer;
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS tpMaterial integer;
+CREATE TABLE IF NOT EXISTS Fornecedor (cdFornecedor integer PRIMARY KEY);
+ALTER TABLE Fornecedor ADD COLUMN IF NOT EXISTS NrCGCCPF varchar(14);
+CREATE TABLE IF NOT EXISTS EnderecoFornecedor (cdFornecedor integer NOT NULL);
+CREATE TABLE IF NOT EXISTS ContatosFornecedor (cdFornecedor integer NOT NULL);
+CREATE TABLE IF NOT EXISTS CategoriaFornecedor (cdFornecedor integer NOT NULL);
+CREATE TABLE IF NOT EXISTS MaterialFornecedor (cdFornecedor integer NOT NULL, cdMaterial integer NOT NULL);
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdFornecedor integer;
