@@ -319,6 +319,20 @@ Namespace Global.SUControls
                 Dim dt As Date
                 If Date.TryParse(s, dt) Then Return dt.ToString(mMask.Replace("D", "d").Replace("Y", "y").Replace("m", "M"))
             End If
+            ' Characters given without the template's literals go into its slots in order.
+            If IsTemplate() Then
+                Dim t As String = Template()
+                Dim slots As Integer = t.Count(Function(c) IsSlot(c))
+                If slots < t.Length AndAlso s.Length <= slots AndAlso Not s.Any(Function(c) Not IsSlot(c) AndAlso t.IndexOf(c) >= 0 AndAlso Not Char.IsLetterOrDigit(c)) Then
+                    Dim sb As New System.Text.StringBuilder
+                    Dim k As Integer = 0
+                    For Each c As Char In t
+                        If k >= s.Length Then Exit For
+                        If IsSlot(c) Then sb.Append(s(k)) : k += 1 Else sb.Append(c)
+                    Next
+                    Return sb.ToString()
+                End If
+            End If
             Return s
         End Function
 
@@ -337,7 +351,11 @@ Namespace Global.SUControls
                 End If
                 Return
             End If
-            If Not IsTemplate() Then Return
+            If Not IsTemplate() Then
+                ' A number field without a mask takes digits, sign and separators only.
+                If mMask = "" AndAlso CInt(DataType) = 1 AndAlso Not Char.IsDigit(e.KeyChar) AndAlso "-,.".IndexOf(e.KeyChar) < 0 Then e.Handled = True
+                Return
+            End If
             Dim t As String = Template()
             Dim pos As Integer = txt.SelectionStart
             If txt.SelectionLength = 0 AndAlso txt.TextLength >= t.Length Then e.Handled = True : Return
