@@ -71,8 +71,41 @@ Namespace Global.SUControls
         ' Window handle of the window that called this screen.
         Public Property HwndPai() As Integer Implements SULibrary.ISUFormControlador.HwndPai
 
-        ' The menu entry the screen was opened from (taken when it loads).
+        ' The menu entry of the screen: the entry of an MDI form's menu with the screen's
+        ' HelpContextID, else the entry last clicked before the screen loaded.
         Public Shadows Property Menu() As SUMenu
+            Get
+                If mMenu IsNot Nothing Then Return mMenu
+                If HelpContextID <> 0 Then
+                    For Each f As Form In Application.OpenForms
+                        If Not f.IsMdiContainer Then Continue For
+                        For Each strip As ToolStrip In f.Controls.OfType(Of ToolStrip)()
+                            Dim m As SUMenu = FindMenu(strip.Items)
+                            If m IsNot Nothing Then Return m
+                        Next
+                    Next
+                End If
+                Return mLoadMenu
+            End Get
+            Set(ByVal value As SUMenu)
+                mMenu = value
+            End Set
+        End Property
+        Private mMenu As SUMenu
+        Private mLoadMenu As SUMenu
+
+        Private Function FindMenu(ByVal items As ToolStripItemCollection) As SUMenu
+            For Each item As ToolStripItem In items
+                Dim m As SUMenu = TryCast(item, SUMenu)
+                If m IsNot Nothing AndAlso m.HelpContextID = HelpContextID Then Return m
+                Dim dd As ToolStripDropDownItem = TryCast(item, ToolStripDropDownItem)
+                If dd IsNot Nothing Then
+                    m = FindMenu(dd.DropDownItems)
+                    If m IsNot Nothing Then Return m
+                End If
+            Next
+            Return Nothing
+        End Function
 
         Private ReadOnly Property ISUForm_ActiveControl6() As Control Implements ISUForm.ActiveControl6
             Get
@@ -261,7 +294,7 @@ Namespace Global.SUControls
 #End Region
 
         Protected Overrides Sub OnLoad(ByVal e As EventArgs)
-            If Menu Is Nothing Then Menu = SUMenu.LastClicked
+            mLoadMenu = SUMenu.LastClicked
             MyBase.OnLoad(e)
             CallFormSub("Form_Load")
             RaiseEvent FormLoad(Me, e)
