@@ -25,6 +25,12 @@ Namespace Global.SUControls
         Property Editable() As Boolean
         Sub Refresh(Optional ByVal Row As Integer = 0)
         WriteOnly Property RefreshColumn() As Integer
+        Property ColumnVisible(ByVal Col As Integer) As Boolean
+        Property ColumnStyle(ByVal Col As Integer) As SUGridStyle
+        Property ColumnOrder(ByVal Col As Integer) As Integer
+        Property Columns() As Integer
+        Property Recordset() As VBLibrary.DAORecordset
+        Property Header() As String
         Sub Clear()
     End Interface
 
@@ -47,7 +53,7 @@ Namespace Global.SUControls
         Inherits UserControl
         Implements ISUGrid, System.ComponentModel.ISupportInitialize
 
-        Private WithEvents dgv As New DataGridView
+        Private WithEvents dgv As New GridView
         Private ReadOnly mLayouts As New List(Of SUGridLayout)
         Private mRows As Integer
         Private mBuilt As Boolean
@@ -76,6 +82,7 @@ Namespace Global.SUControls
         Public Shadows Event KeyPress(ByRef KeyAscii As Short)
 
         Public Sub New()
+            dgv.Owner = Me
             dgv.Dock = DockStyle.Fill
             dgv.AllowUserToAddRows = False
             dgv.AllowUserToDeleteRows = False
@@ -86,6 +93,7 @@ Namespace Global.SUControls
             dgv.EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2
             dgv.ShowCellToolTips = True
             Controls.Add(dgv)
+            Controls.Add(lblHeader)
         End Sub
 
 #Region "Layout"
@@ -138,7 +146,7 @@ Namespace Global.SUControls
             Return Cols.IndexOf(c) + 1
         End Function
 
-        Public Property ColumnVisible(ByVal Col As Integer) As Boolean
+        Public Property ColumnVisible(ByVal Col As Integer) As Boolean Implements ISUGrid.ColumnVisible
             Get
                 Return Cols(Col - 1).Visible
             End Get
@@ -151,7 +159,7 @@ Namespace Global.SUControls
         Private ReadOnly mColumnStyle As New Dictionary(Of Integer, SUGridStyle)
 
         ' Number of columns of the layout: columns are added or dropped at the end.
-        Public Property Columns() As Integer
+        Public Property Columns() As Integer Implements ISUGrid.Columns
             Get
                 Return Cols.Count
             End Get
@@ -170,7 +178,7 @@ Namespace Global.SUControls
         Private ReadOnly mColumnScrollbar As New Dictionary(Of Integer, SUGridScrollBar)
 
         ' The order mark of a column (1 ascending, 2 descending), shown in its header.
-        Public Property ColumnOrder(ByVal Col As Integer) As Integer
+        Public Property ColumnOrder(ByVal Col As Integer) As Integer Implements ISUGrid.ColumnOrder
             Get
                 Dim v As Integer
                 mColumnOrder.TryGetValue(Col, v)
@@ -197,7 +205,7 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Public Property ColumnStyle(ByVal Col As Integer) As SUGridStyle
+        Public Property ColumnStyle(ByVal Col As Integer) As SUGridStyle Implements ISUGrid.ColumnStyle
             Get
                 Dim v As SUGridStyle = Nothing
                 mColumnStyle.TryGetValue(Col, v)
@@ -313,8 +321,9 @@ Namespace Global.SUControls
         ' The text of a column in the current line.
         Public Property ColumnText(ByVal Col As Integer) As String Implements ISUGrid.ColumnText
             Get
-                Dim r As Integer = RowIndex
-                If r < 1 OrElse r > dgv.RowCount OrElse Col < 1 OrElse Col > dgv.ColumnCount Then Return FetchText(r, Col)
+                Dim r As Integer = If(mFetchRow > 0, mFetchRow, RowIndex)
+                If r < 1 OrElse r > dgv.RowCount OrElse Col < 1 OrElse Col > dgv.ColumnCount Then Return ""
+                If mFetchRow > 0 Then Return CStr(If(dgv.Rows(r - 1).Cells(Col - 1).Value, ""))
                 If dgv.IsCurrentCellInEditMode AndAlso dgv.CurrentCell.ColumnIndex = Col - 1 AndAlso dgv.EditingControl IsNot Nothing Then Return dgv.EditingControl.Text
                 Return CStr(If(dgv.Rows(r - 1).Cells(Col - 1).Value, ""))
             End Get
@@ -326,14 +335,58 @@ Namespace Global.SUControls
             End Set
         End Property
 
+        ' The text of a cell: the bound field of the line's record, then what Fetch and
+        ' FetchUnBound give. While they run, ColumnText and Recordset refer to that line.
         Private Function FetchText(ByVal row As Integer, ByVal col As Integer) As String
-            Dim v As String = ""
+            Dim v As String = BoundText(row, col)
             Dim r As Integer = row
             Dim c As Short = CShort(col)
-            RaiseEvent Fetch(r, c, v)
-            Dim bookmark As Object = row
-            RaiseEvent FetchUnBound(r, c, bookmark, v)
+            Dim before As Integer = mFetchRow
+            mFetchRow = row
+            Try
+                RaiseEvent Fetch(r, c, v)
+                Dim bookmark As Object = row
+                RaiseEvent FetchUnBound(r, c, bookmark, v)
+            Finally
+                mFetchRow = before
+            End Try
             Return If(v, "")
+        End Function
+
+        Private mFetchRow As Integer
+        Private mRs As VBLibrary.DAORecordset
+
+        ' Bound mode: the grid shows this recordset, a line per record; a column with a Field shows
+        ' that field, and the recordset stands on the current line's record. Nothing empties it.
+        Public Property Recordset() As VBLibrary.DAORecordset Implements ISUGrid.Recordset
+            Get
+                Return mRs
+            End Get
+            Set(ByVal value As VBLibrary.DAORecordset)
+                mRs = value
+                Rows = If(value Is Nothing, 0, value.RecordCount)
+                Refresh(0)
+                If mRows > 0 Then RowIndex = 1
+            End Set
+        End Property
+
+        Private Sub PositionAt(ByVal row As Integer)
+            If mRs Is Nothing OrElse row < 1 OrElse row > mRs.RecordCount Then Return
+            mRs.MoveFirst()
+            For i As Integer = 2 To row
+                mRs.MoveNext()
+            Next
+        End Sub
+
+        Private Function BoundText(ByVal row As Integer, ByVal col As Integer) As String
+            If mRs Is Nothing OrElse col < 1 OrElse col > Cols.Count OrElse Cols(col - 1).Field = "" Then Return ""
+            PositionAt(row)
+            If mRs.EOF Then Return ""
+            Dim f As String = Cols(col - 1).Field
+            For Each fld As VBLibrary.DAOField In mRs.Fields
+                If String.Equals(fld.Name, f, StringComparison.OrdinalIgnoreCase) Then Return SUVB6.FormatMask(fld.Value, Cols(col - 1).Mask)
+            Next
+            Return ""
         End Function
 
         ' Asks the program again for the cells of one line, or of all lines when Row is 0.
@@ -350,6 +403,7 @@ Namespace Global.SUControls
             Finally
                 mFilling = False
             End Try
+            PositionAt(RowIndex)
             dgv.Invalidate()
         End Sub
 
@@ -398,7 +452,17 @@ Namespace Global.SUControls
         Public Property AllowTabs() As Boolean
         Public Property HasPopUpMenu() As Boolean
         Public Property HorzScrollBar() As Boolean
-        Public Property Header() As String = ""
+        ' A title shown above the columns.
+        Public Property Header() As String Implements ISUGrid.Header
+            Get
+                Return lblHeader.Text
+            End Get
+            Set(ByVal value As String)
+                lblHeader.Text = If(value, "")
+                lblHeader.Visible = lblHeader.Text <> ""
+            End Set
+        End Property
+        Private ReadOnly lblHeader As New Label With {.Dock = DockStyle.Top, .Visible = False, .TextAlign = ContentAlignment.MiddleCenter, .BorderStyle = Windows.Forms.BorderStyle.FixedSingle}
         Public Property HeaderAlign() As SUGridAlignment
         Public Property HeaderBackColor() As Color
         Public Property HeaderForeColor() As Color
@@ -406,7 +470,6 @@ Namespace Global.SUControls
         Public Property SelectedForeColor() As Color
         Public Property DragIcon() As Image
         Public Property Align() As Integer
-        Public Property Recordset() As Object
 
         ' Entries of the grid's pop-up menu; a click raises ItemMenuClick(position from 0).
         Public ReadOnly Property Menus() As New SUGridMenus(Me)
@@ -451,9 +514,32 @@ Namespace Global.SUControls
             RaiseEvent CellValidate(Row, Col, Value, Cancel)
             If Cancel Then
                 e.Cancel = True
-            ElseIf dgv.EditingControl IsNot Nothing Then
-                dgv.EditingControl.Text = Value
+            Else
+                mValidated = Value
             End If
+        End Sub
+
+        ' The value as CellValidate left it is what the cell keeps.
+        Private mValidated As String
+
+        Private Sub dgv_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgv.CellEndEdit
+            If mValidated Is Nothing Then Return
+            Dim v As String = mValidated
+            mValidated = Nothing
+            If e.RowIndex >= 0 AndAlso e.RowIndex < dgv.RowCount AndAlso CStr(If(dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value, "")) <> v Then
+                dgv.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = v
+            End If
+        End Sub
+
+        ' Before a cell is edited: the program may refuse it (Cancel) and ask to go on to the next
+        ' cell (GoNext).
+        Private Sub dgv_CellBeginEdit(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs) Handles dgv.CellBeginEdit
+            Dim Row As Integer = e.RowIndex + 1
+            Dim Col As Short = CShort(e.ColumnIndex + 1)
+            Dim GoNext As Boolean = False, Cancel As Boolean = False
+            RaiseEvent CellWillChange(Row, Col, GoNext, Cancel)
+            e.Cancel = Cancel
+            If Cancel AndAlso GoNext AndAlso Col < dgv.ColumnCount Then BeginInvoke(New MethodInvoker(Sub() MoveTo(Row, Col + 1)))
         End Sub
 
         Private Sub dgv_CellValueChanged(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgv.CellValueChanged
@@ -466,6 +552,7 @@ Namespace Global.SUControls
 
         Private Sub dgv_CurrentCellChanged(ByVal sender As Object, ByVal e As EventArgs) Handles dgv.CurrentCellChanged
             If dgv.CurrentCell Is Nothing Then Return
+            PositionAt(dgv.CurrentCell.RowIndex + 1)
             If dgv.CurrentCell.RowIndex <> mLastRow Then
                 mLastRow = dgv.CurrentCell.RowIndex
                 If Not mFilling Then RaiseEvent RowChange(Me, EventArgs.Empty)
@@ -479,6 +566,36 @@ Namespace Global.SUControls
         Private Sub dgv_CellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgv.CellClick
             If e.RowIndex < 0 Then Return
             OnClick(EventArgs.Empty)
+        End Sub
+
+        ' A column with HelpButton shows a small lookup button in the current line's cell; a click
+        ' on it raises ButtonClick and ButtonClickExt(Col).
+        Private Function HelpButtonRect(ByVal row As Integer, ByVal col As Integer) As Rectangle
+            If row < 0 OrElse col < 0 OrElse col >= Cols.Count OrElse Not Cols(col).HelpButton Then Return Rectangle.Empty
+            If dgv.CurrentCell Is Nothing OrElse dgv.CurrentCell.RowIndex <> row Then Return Rectangle.Empty
+            Dim r As Rectangle = dgv.GetCellDisplayRectangle(col, row, False)
+            Return New Rectangle(r.Right - 16, r.Top + 1, 15, r.Height - 2)
+        End Function
+
+        Private Sub dgv_CellPainting(ByVal sender As Object, ByVal e As DataGridViewCellPaintingEventArgs) Handles dgv.CellPainting
+            Dim b As Rectangle = HelpButtonRect(e.RowIndex, e.ColumnIndex)
+            If b.IsEmpty Then Return
+            e.Paint(e.CellBounds, DataGridViewPaintParts.All)
+            ControlPaint.DrawButton(e.Graphics, b, ButtonState.Normal)
+            TextRenderer.DrawText(e.Graphics, "...", Font, b, SystemColors.ControlText)
+            e.Handled = True
+        End Sub
+
+        Private Sub dgv_CellMouseClick(ByVal sender As Object, ByVal e As DataGridViewCellMouseEventArgs) Handles dgv.CellMouseClick
+            Dim b As Rectangle = HelpButtonRect(e.RowIndex, e.ColumnIndex)
+            If b.IsEmpty OrElse e.Button <> MouseButtons.Left Then Return
+            If Not b.Contains(dgv.PointToClient(Control.MousePosition)) Then Return
+            RaiseEvent ButtonClick(Me, EventArgs.Empty)
+            RaiseEvent ButtonClickExt(CShort(e.ColumnIndex + 1))
+        End Sub
+
+        Private Sub dgv_RowEnter(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgv.RowEnter
+            dgv.Invalidate()
         End Sub
 
         Private Sub dgv_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgv.CellDoubleClick
@@ -519,23 +636,69 @@ Namespace Global.SUControls
             If v <> "" Then e.ToolTipText = v
         End Sub
 
-        Private Sub dgv_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles dgv.KeyDown
+        ' Keys of the grid (and of the cell being edited): VB6 KeyDown first, then Insert adds a
+        ' line, Shift/Ctrl+Delete removes one, Down on the last line adds one when
+        ' InsertEmptyRowOnEnter. Returns True when the key was used.
+        Friend Function HandleKey(ByVal e As KeyEventArgs) As Boolean
             Dim KeyCode As Short = CShort(e.KeyCode)
             Dim Shift As Short = SUVB6.ShiftMask(e.Modifiers)
             RaiseEvent KeyDown(KeyCode, Shift)
-            If KeyCode = 0 Then e.Handled = True : e.SuppressKeyPress = True : Return
-            If Not mEditable Then Return
+            If KeyCode = 0 Then Return True
+            If Not mEditable Then Return False
             If e.KeyCode = Keys.Insert AndAlso e.Modifiers = Keys.None Then
-                e.Handled = True
                 InsertLine(If(mRows = 0, 1, RowIndex + 1))
+                Return True
             ElseIf e.KeyCode = Keys.Delete AndAlso (e.Shift OrElse e.Control) AndAlso mRows > 0 Then
-                e.Handled = True
+                If dgv.IsCurrentCellInEditMode Then dgv.CancelEdit() : dgv.EndEdit()
                 RaiseEvent RowDelete(RowIndex)
+                Return True
             ElseIf e.KeyCode = Keys.Down AndAlso e.Modifiers = Keys.None AndAlso RowIndex = mRows AndAlso InsertEmptyRowOnEnter Then
-                e.Handled = True
+                If dgv.IsCurrentCellInEditMode AndAlso Not dgv.EndEdit() Then Return True
                 InsertLine(mRows + 1)
+                Return True
             End If
+            Return False
+        End Function
+
+        Private Shared Function IsDialogKey(ByVal k As Keys) As Boolean
+            Return k = Keys.Enter OrElse k = Keys.Escape OrElse k = Keys.Tab
+        End Function
+
+        Private Sub dgv_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles dgv.KeyDown
+            Dim seen As Keys = dgv.DialogKeySeen
+            dgv.DialogKeySeen = Keys.None
+            If e.KeyData = seen Then Return
+            If HandleKey(e) Then e.Handled = True : e.SuppressKeyPress = True
         End Sub
+
+        Private Sub dgv_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv.EditingControlShowing
+            RemoveHandler e.Control.KeyDown, AddressOf Editor_KeyDown
+            AddHandler e.Control.KeyDown, AddressOf Editor_KeyDown
+            RemoveHandler e.Control.KeyPress, AddressOf dgv_KeyPress
+            AddHandler e.Control.KeyPress, AddressOf dgv_KeyPress
+        End Sub
+
+        Private Sub Editor_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+            If IsDialogKey(e.KeyCode) Then Return
+            If HandleKey(e) Then e.Handled = True : e.SuppressKeyPress = True
+        End Sub
+
+        ' Enter, Esc and Tab reach the grid as dialog keys, before any KeyDown.
+        Private Class GridView
+            Inherits DataGridView
+
+            Friend Owner As SUGrid
+            ' A key already reported here, so that a KeyDown of the same key is not reported again.
+            Friend DialogKeySeen As Keys
+
+            Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
+                If Owner IsNot Nothing AndAlso IsDialogKey(keyData And Keys.KeyCode) Then
+                    DialogKeySeen = keyData
+                    If Owner.HandleKey(New KeyEventArgs(keyData)) Then Return True
+                End If
+                Return MyBase.ProcessDialogKey(keyData)
+            End Function
+        End Class
 
         Private Sub InsertLine(ByVal row As Integer)
             RaiseEvent RowInsert(row)
