@@ -309,7 +309,11 @@ Namespace Global.SUControls
 
         Private Sub MoveTo(ByVal row As Integer, ByVal col As Integer)
             If row < 1 OrElse row > dgv.RowCount OrElse col < 1 OrElse col > dgv.ColumnCount Then Return
-            If Not dgv.Columns(col - 1).Visible Then Return
+            If Not dgv.Columns(col - 1).Visible Then
+                Dim first As DataGridViewColumn = dgv.Columns.GetFirstColumn(DataGridViewElementStates.Visible)
+                If first Is Nothing Then Return
+                col = first.Index + 1
+            End If
             mFilling = True
             Try
                 dgv.CurrentCell = dgv.Rows(row - 1).Cells(col - 1)
