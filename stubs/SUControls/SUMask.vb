@@ -28,7 +28,6 @@ Namespace Global.SUControls
         Private mMask As String = ""
         Private mDescriptionLength As Integer
         Private mHelpButton As Boolean
-        Private mSetting As Boolean
 
         Public Event ButtonClick As EventHandler
         Public Event Change As EventHandler
@@ -65,16 +64,14 @@ Namespace Global.SUControls
                 Return txt.Text
             End Get
             Set(ByVal value As String)
-                mSetting = True
-                txt.Text = Shape(If(value, ""), True)
-                mSetting = False
+                txt.Text = Shape(If(value, ""))
             End Set
         End Property
 
         ' The text as the mask formats it (dates as dd/mm/yyyy, numbers with their decimals).
         Public ReadOnly Property FormattedText() As String Implements ISUMask.FormattedText
             Get
-                Return Shape(txt.Text, True)
+                Return Shape(txt.Text)
             End Get
         End Property
 
@@ -276,9 +273,13 @@ Namespace Global.SUControls
             Return mMask.IndexOfAny("DdMmYy".ToCharArray()) >= 0 AndAlso mMask.Trim("DdMmYy/-. ".ToCharArray()) = ""
         End Function
 
-        ' A number format: only #, 0, "," and "." with a decimal or thousands separator.
+        ' A number format: only #, 0, "," and "." with a comma ("#,##0.00", "#0,00"), or a single
+        ' point followed by zeros ("0.00"). A code template such as "##.##.###" is not one.
         Private Function IsNumberMask() As Boolean
-            Return mMask.Trim("#0,.".ToCharArray()) = "" AndAlso mMask.IndexOfAny(",.".ToCharArray()) >= 0
+            If mMask.Trim("#0,.".ToCharArray()) <> "" Then Return False
+            If mMask.Contains(",") Then Return True
+            Dim p As Integer = mMask.IndexOf("."c)
+            Return p >= 0 AndAlso p = mMask.LastIndexOf("."c) AndAlso p < mMask.Length - 1 AndAlso mMask.Substring(p + 1).Trim("0"c) = ""
         End Function
 
         ' A positional template (dates included): each # 0 9 is a digit, & A ? C any character.
@@ -306,7 +307,7 @@ Namespace Global.SUControls
         End Function
 
         ' Puts a text into the mask's shape: a number with its decimals, a date as dd/mm/yyyy.
-        Private Function Shape(ByVal s As String, ByVal full As Boolean) As String
+        Private Function Shape(ByVal s As String) As String
             If s = "" Then Return s
             If IsNumberMask() Then
                 Dim d As Double
@@ -365,7 +366,6 @@ Namespace Global.SUControls
             If pos >= t.Length Then e.Handled = True : Return
             If "#09".IndexOf(t(pos)) >= 0 AndAlso Not Char.IsDigit(e.KeyChar) Then e.Handled = True : Return
             ' Literals before the slot are written by the control.
-            Dim before As String = txt.Text.Substring(0, txt.SelectionStart)
             Dim lit As String = ""
             For i As Integer = txt.SelectionStart To pos - 1
                 lit &= t(i)
@@ -388,7 +388,7 @@ Namespace Global.SUControls
 
         Private Sub txt_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles txt.Leave
             If IsNumberMask() AndAlso txt.Text <> "" Then
-                Dim s As String = Shape(txt.Text, True)
+                Dim s As String = Shape(txt.Text)
                 If s <> txt.Text Then txt.Text = s
             End If
         End Sub
