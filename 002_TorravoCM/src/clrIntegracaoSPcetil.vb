@@ -5,7 +5,7 @@ Imports SUControls
 Imports [AS].Comum
 Imports CM.Comum
 Imports VBLibrary
-Public Class clrIntegracaoSPcetil
+Partial Public Class clrIntegracaoSPcetil
     Inherits SUControlador
 
     Public Property chkUtilizaIntegracao As ISUCheckBox

@@ -134,7 +134,7 @@ TrataErro:
             glbSQL = glbSQL & " AND cdAlmoxarifado = " & Val(locNotaRecebimento(Row).cdAlmoxarifado)
             ' If the recordset cannot be opened, the handler leaves without saving the typed value
             ' into the array.
-            If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Snapshot, glbPlataforma, rs) <> 0 Then Exit Sub
+            If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Snapshot, glbPlataforma, rs) = 0 Then Exit Sub
 
             If Not rs.EOF Then
                 If rs("nrOrdemNota").Value > Val(Value) Then

@@ -20,7 +20,7 @@ Imports VisualBasic6_Support
 ''' and description field used to build every query here are set in txtTipoTabela_Change, so that
 ''' handler must run before any lookup, save or delete.
 ''' </summary>
-Public Class clrTabelas
+Partial Public Class clrTabelas
     Inherits SUControlador
 
     Public Property txtTipoTabela As ISUMask
