@@ -11,7 +11,7 @@ Imports VBLibrary.VB6Methods
 ''' Edits one field setting held in glbParametroCampo. On closing, inOperacao tells the caller
 ''' whether to update the setting (CN_ATUALIZA) or remove it (CN_EXCLUI).
 ''' </summary>
-Public Class clrParametroCampo
+Partial Public Class clrParametroCampo
     Inherits SUControlador
 
     Private locSalvaCursor As Short
