@@ -1,5 +1,5 @@
 ' Stands in for VBLibrary's VB6 style enumerations (BorderStyle, BackStyle, Appearance of VB6
-' controls, VBMSGBOXStyle of message boxes) that the converted code assigns; the many spellings are the converter's, all
+' controls, check box values, VBMSGBOXStyle of message boxes) that the converted code assigns; the many spellings are the converter's, all
 ' mapped to the VB6 values.
 Namespace Global.VBLibrary
 
@@ -36,6 +36,12 @@ Namespace Global.VBLibrary
         VB6Flat = 0
         vbAppearFlat = 0
         vb3D = 1
+    End Enum
+
+    ''' <summary>Check box values under the name the converter gave them in some files.</summary>
+    Public Enum Button_Value
+        vbUnchecked = 0
+        vbChecked = 1
     End Enum
 
     Public Enum VBMSGBOXStyle

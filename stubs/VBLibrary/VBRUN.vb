@@ -49,6 +49,12 @@ Namespace Global.VBLibrary.VBRUN
         vbFSTransparent = 1
     End Enum
 
+    Public Enum KeyCodeConstants
+        vbKeyTab = 9
+        vbKeyReturn = 13
+        vbKeyShift = 16
+    End Enum
+
     Public Enum CheckBoxConstants
         vbUnchecked = 0
         vbChecked = 1
