@@ -84,8 +84,8 @@ Friend Class frmParametroCampo
     Private Sub cboMascaraCampo_Enter() Handles cboMascaraCampo.Enter
         Controlador.cboMascaraCampo_Enter()
     End Sub
-    Private Sub cboMascaraCampo_KeyDown(ByRef KeyCode As Short, ByRef Shift As Short) Handles cboMascaraCampo.KeyDown
-        Controlador.cboMascaraCampo_KeyDown(KeyCode, Shift)
+    Private Sub cboMascaraCampo_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles cboMascaraCampo.KeyDown
+        Controlador.cboMascaraCampo_KeyDown(CShort(e.KeyCode), CShort(CInt(e.Modifiers) >> 16))
     End Sub
     Private Sub cboMascaraCampo_Leave() Handles cboMascaraCampo.Leave
         Controlador.cboMascaraCampo_Leave()
