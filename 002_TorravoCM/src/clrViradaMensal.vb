@@ -157,8 +157,8 @@ Public Class clrViradaMensal
             Executa("INSERT INTO SaldoMensal (cdAlmoxarifado, cdMaterial, mesAnoSaldo, sldQuantidade, sldValor, vlCustoMedio)" &
                     " SELECT cdAlmoxarifado, cdMaterial, @p1, sldQuantidade, sldValor, vlCustoMedio FROM Saldo WHERE cdAlmoxarifado = @p0", cdAlmoxarifado, MesAno(dtAtual))
             Executa("DELETE FROM SaldoLocalFisicoMensal WHERE cdAlmoxarifado = @p0 AND mesAnoSaldo = @p1", cdAlmoxarifado, MesAno(dtAtual))
-            Executa("INSERT INTO SaldoLocalFisicoMensal (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, mesAnoSaldo, sldQuantidade)" &
-                    " SELECT cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, @p1, sldQuantidade FROM SaldoLocalFisico WHERE cdAlmoxarifado = @p0", cdAlmoxarifado, MesAno(dtAtual))
+            Executa("INSERT INTO SaldoLocalFisicoMensal (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, mesAnoSaldo, sldQuantidade, sldValor)" &
+                    " SELECT cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, @p1, sldQuantidade, sldValor FROM SaldoLocalFisico WHERE cdAlmoxarifado = @p0", cdAlmoxarifado, MesAno(dtAtual))
             Executa("UPDATE DataMovimento SET dtMovimento = @p1 WHERE cdAlmoxarifado = @p0", cdAlmoxarifado, dtProxima)
             If Not supLogAtualizacao(sbbButtonBar.Menu, "Virada Mensal - cdAlmoxarifado = " & cdAlmoxarifado & " - " & Format(dtAtual, "MM/yyyy")) Then Throw New ApplicationException(Err.Description)
             supCommitTrans()
