@@ -61,7 +61,7 @@ Namespace Global.VBLibrary
         Public Property LinkTopic As String
 
         ''' <summary>VB6 Show: Modal 1 (vbModal) shows the form as a dialog, 0 shows it and returns.</summary>
-        Public Overloads Sub Show(ByVal Modal As Integer, Optional ByVal OwnerForm As Object = Nothing)
+        Public Overridable Overloads Sub Show(ByVal Modal As Integer, Optional ByVal OwnerForm As Object = Nothing)
             Dim owner As IWin32Window = TryCast(OwnerForm, IWin32Window)
             If Modal = 1 Then
                 If owner Is Nothing Then ShowDialog() Else ShowDialog(owner)
