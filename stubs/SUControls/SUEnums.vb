@@ -392,17 +392,18 @@ Namespace Global.SUControls
         Normal = 9
         Output = 10
         Standard = 11
-        sugctControl = 12
-        sugctLabel = 13
-        sugtText = 14
-        suString = 15
-        [Text] = 16
-        TextColumn = 17
-        Texto = 18
-        tipoMáscara = 19
-        tipoTexto = 20
-        Valueless = 21
-        VListAndNoCtrl = 22
+        [String] = 12
+        sugctControl = 13
+        sugctLabel = 14
+        sugtText = 15
+        suString = 16
+        [Text] = 17
+        TextColumn = 18
+        Texto = 19
+        tipoMáscara = 20
+        tipoTexto = 21
+        Valueless = 22
+        VListAndNoCtrl = 23
     End Enum
 
     Public Enum SUGridLineInsertType
@@ -437,25 +438,26 @@ Namespace Global.SUControls
         NoInsert = 28
         [None] = 29
         Normal = 30
-        Pre = 31
-        sgInsert = 32
-        ShiftDown = 33
-        stBehavior = 34
-        suAfter = 35
-        suBeforeFocused = 36
-        suForceAdd = 37
-        sugiAdd = 38
-        sugilitTabAtEnd = 39
-        sugInsDisable = 40
-        sugitInsert = 41
-        sugitLinesAfterSkeleton = 42
-        sugliAutomatic = 43
-        sugltAsPrevious = 44
-        SUGridInsertHere = 45
-        suInsertRow = 46
-        suNone = 47
-        suZero = 48
-        Vertical = 49
+        [Nothing] = 31
+        Pre = 32
+        sgInsert = 33
+        ShiftDown = 34
+        stBehavior = 35
+        suAfter = 36
+        suBeforeFocused = 37
+        suForceAdd = 38
+        sugiAdd = 39
+        sugilitTabAtEnd = 40
+        sugInsDisable = 41
+        sugitInsert = 42
+        sugitLinesAfterSkeleton = 43
+        sugliAutomatic = 44
+        sugltAsPrevious = 45
+        SUGridInsertHere = 46
+        suInsertRow = 47
+        suNone = 48
+        suZero = 49
+        Vertical = 50
     End Enum
 
     Public Enum SUGridToolTipType

@@ -52,6 +52,43 @@ Namespace Global.SUControls
             End Set
         End Property
 
+        ' Text and data of the value-list item at Index (from 1); setting one past the end adds it.
+        Public Property VListText(ByVal Index As Integer) As String
+            Get
+                Return If(Index >= 1 AndAlso Index <= VList.Count, VList(Index - 1).Text, "")
+            End Get
+            Set(ByVal value As String)
+                VListItem(Index).Text = value
+            End Set
+        End Property
+
+        Public Property VListData(ByVal Index As Integer) As String
+            Get
+                Return If(Index >= 1 AndAlso Index <= VList.Count, VList(Index - 1).Data, "")
+            End Get
+            Set(ByVal value As String)
+                VListItem(Index).Data = value
+            End Set
+        End Property
+
+        Private Function VListItem(ByVal Index As Integer) As SUGridVListItem
+            While VList.Count < Index
+                VList.Add(New SUGridVListItem)
+            End While
+            Return VList(Index - 1)
+        End Function
+
+        ' The column's order mark (see SUGrid.ColumnOrder).
+        Public Property Order() As Integer
+            Get
+                If Grid Is Nothing Then Return 0
+                Return Grid.ColumnOrder(Grid.IndexOfColumn(Me))
+            End Get
+            Set(ByVal value As Integer)
+                If Grid IsNot Nothing Then Grid.ColumnOrder(Grid.IndexOfColumn(Me)) = value
+            End Set
+        End Property
+
         Public ReadOnly Property Text() As String
             Get
                 Return Value

@@ -255,6 +255,11 @@ Namespace Global.SUControls
 
 #End Region
 
+        ' VB6 SetFocus.
+        Public Sub SetFocus()
+            Focus()
+        End Sub
+
         ' Empties the text and the description.
         Public Sub Clear() Implements ISUMask.Clear
             Text = ""
