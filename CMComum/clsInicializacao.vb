@@ -17,26 +17,12 @@ Namespace Global.CM.Comum
         ''' <summary>Menus do módulo de Movimentações que dependem da entidade (integração com o AFcetil).</summary>
         Private Shared ReadOnly glfMenusMovimento() As String = {"mnuAFcetil", "mnuDReqAFcetil", "mnuEntregaAFcetil"}
 
-        ''' <summary>Prepara a camada CM: carrega os parâmetros globais do banco de dados.</summary>
-        Public Overrides Function Inicializar(ByVal nomeSistema As String) As Boolean
-            Return modCMLIB.fugCarregaParametrosGlobais()
-        End Function
-
         ''' <summary>
-        ''' Inicialização do sistema nos programas: prepara esta camada para o sistema
-        ''' parIdentificadorSistema. Com parExibeMensagem, uma falha é informada ao usuário.
+        ''' Prepara a camada CM sobre a camada AS (entidade, sistema, máscaras): carrega os parâmetros
+        ''' globais do banco de dados. InicializarSistema, chamado pelos programas, passa por aqui.
         ''' </summary>
-        Public Function InicializarSistema(ByVal parIdentificadorSistema As String, ByVal parExibeMensagem As Boolean) As Boolean
-            Dim vlOk As Boolean
-            Try
-                vlOk = Me.Inicializar(parIdentificadorSistema)
-            Catch ex As Exception
-                vlOk = False
-            End Try
-            If Not vlOk AndAlso parExibeMensagem Then
-                SULibrary.modSULIB.supSMsgBox("Não foi possível inicializar o sistema: os parâmetros globais não puderam ser carregados.", MsgBoxStyle.Critical)
-            End If
-            Return vlOk
+        Public Overrides Function Inicializar(ByVal nomeSistema As String) As Boolean
+            Return MyBase.Inicializar(nomeSistema) AndAlso modCMLIB.fugCarregaParametrosGlobais()
         End Function
 
         ''' <summary>Desabilita no módulo de Movimentações os menus que a entidade não usa.</summary>

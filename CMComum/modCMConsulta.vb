@@ -24,7 +24,7 @@ Namespace Global.CM.Comum
 
         ''' <summary>A primeira coluna da linha escolhida numa consulta.</summary>
         Friend Function funPrimeiroCampo(ByVal parItem As String) As String
-            Dim vlFim As Integer = parItem.IndexOfAny(New Char() {ControlChars.Tab, "|"c, ";"c, ControlChars.NullChar})
+            Dim vlFim As Integer = parItem.IndexOfAny(New Char() {"@"c, ControlChars.Tab, "|"c, ControlChars.NullChar})
             Return Trim(If(vlFim >= 0, parItem.Substring(0, vlFim), parItem))
         End Function
 

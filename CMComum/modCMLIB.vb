@@ -87,7 +87,10 @@ Namespace Global.CM.Comum
         ''' <summary>Integração com o AFcetil (parâmetro inIntegradoAF).</summary>
         Public glbParInIntegradoAF As Boolean
 
-        ''' <summary>Integrações com licitações (LC), patrimônio (PP), SP e contabilidade (CP): ligadas quando a base do sistema está aberta.</summary>
+        ''' <summary>
+        ''' Integrações com licitações (LC, como a camada AS a leu em glbSistema), patrimônio (PP), SP e
+        ''' contabilidade (CP): estas três, ligadas quando a base do sistema está aberta.
+        ''' </summary>
         Public glbinIntegradoLC As Boolean
         Public glbInIntegradoPP As Boolean
         Public glbInIntegradoSP As Boolean
@@ -154,6 +157,7 @@ Namespace Global.CM.Comum
 
                 ' Órgão x ano e padrões
                 modXLIB.glbInControlaOrgaoAno = funParametroLogico("inControlaOrgaoAno")
+                modXLIB.glbinRequisicaoPendente = If(funParametroLogico("inRequisicaoPendente"), -1, 0)
                 glbdtAnoCorrente = funParametroNumero("dtAnoCorrente")
                 If glbdtAnoCorrente = 0 Then glbdtAnoCorrente = Year(Today)
                 glbcdAlmoxarifadoPadrao = funParametroNumero("cdAlmoxarifadoPadrao")
@@ -205,6 +209,7 @@ Namespace Global.CM.Comum
 
                 ' Integrações
                 glbParInIntegradoAF = funParametroLogico("inIntegradoAF")
+                glbinIntegradoLC = modXLIB.glbSistema IsNot Nothing AndAlso modXLIB.glbSistema.IntegracaoLC.Integrado
                 glbInIntegradoPP = glbDataBaseODBCPP IsNot Nothing
                 glbInIntegradoSP = glbDataBaseODBCSP IsNot Nothing
                 glbinIntegradoCP = glbDataBaseODBCCP IsNot Nothing
