@@ -193,7 +193,7 @@ Namespace Global.SUControls
         End Property
 
         ' VB6 Show: Modal 1 shows the form modally, 0 modeless.
-        Public Overloads Sub Show(ByVal Modal As Integer, Optional ByVal OwnerForm As Object = Nothing)
+        Public Overrides Sub Show(ByVal Modal As Integer, Optional ByVal OwnerForm As Object = Nothing)
             If Modal <> 0 Then
                 ShowDialog(TryCast(OwnerForm, IWin32Window))
             Else
@@ -217,7 +217,7 @@ Namespace Global.SUControls
         End Function
 
         Protected Overrides Sub SetVisibleCore(ByVal value As Boolean)
-            If value AndAlso mMDIChild AndAlso Not mModal AndAlso MdiParent Is Nothing AndAlso Not IsMdiContainer Then
+            If value AndAlso mMDIChild AndAlso Not mModal AndAlso Not Modal AndAlso MdiParent Is Nothing AndAlso Not IsMdiContainer Then
                 For Each f As Form In Application.OpenForms
                     If f.IsMdiContainer AndAlso f IsNot Me Then MdiParent = f : Exit For
                 Next
