@@ -71,8 +71,41 @@ Namespace Global.SUControls
         ' Window handle of the window that called this screen.
         Public Property HwndPai() As Integer Implements SULibrary.ISUFormControlador.HwndPai
 
-        ' The menu entry the screen was opened from (taken when it loads).
+        ' The menu entry of the screen: the entry of an MDI form's menu with the screen's
+        ' HelpContextID, else the entry last clicked before the screen loaded.
         Public Shadows Property Menu() As SUMenu
+            Get
+                If mMenu IsNot Nothing Then Return mMenu
+                If HelpContextID <> 0 Then
+                    For Each f As Form In Application.OpenForms
+                        If Not f.IsMdiContainer Then Continue For
+                        For Each strip As ToolStrip In f.Controls.OfType(Of ToolStrip)()
+                            Dim m As SUMenu = FindMenu(strip.Items)
+                            If m IsNot Nothing Then Return m
+                        Next
+                    Next
+                End If
+                Return mLoadMenu
+            End Get
+            Set(ByVal value As SUMenu)
+                mMenu = value
+            End Set
+        End Property
+        Private mMenu As SUMenu
+        Private mLoadMenu As SUMenu
+
+        Private Function FindMenu(ByVal items As ToolStripItemCollection) As SUMenu
+            For Each item As ToolStripItem In items
+                Dim m As SUMenu = TryCast(item, SUMenu)
+                If m IsNot Nothing AndAlso m.HelpContextID = HelpContextID Then Return m
+                Dim dd As ToolStripDropDownItem = TryCast(item, ToolStripDropDownItem)
+                If dd IsNot Nothing Then
+                    m = FindMenu(dd.DropDownItems)
+                    If m IsNot Nothing Then Return m
+                End If
+            Next
+            Return Nothing
+        End Function
 
         Private ReadOnly Property ISUForm_ActiveControl6() As Control Implements ISUForm.ActiveControl6
             Get
@@ -160,7 +193,7 @@ Namespace Global.SUControls
         End Property
 
         ' VB6 Show: Modal 1 shows the form modally, 0 modeless.
-        Public Overloads Sub Show(ByVal Modal As Integer, Optional ByVal OwnerForm As Object = Nothing)
+        Public Overrides Sub Show(ByVal Modal As Integer, Optional ByVal OwnerForm As Object = Nothing)
             If Modal <> 0 Then
                 ShowDialog(TryCast(OwnerForm, IWin32Window))
             Else
@@ -184,7 +217,7 @@ Namespace Global.SUControls
         End Function
 
         Protected Overrides Sub SetVisibleCore(ByVal value As Boolean)
-            If value AndAlso mMDIChild AndAlso Not mModal AndAlso MdiParent Is Nothing AndAlso Not IsMdiContainer Then
+            If value AndAlso mMDIChild AndAlso Not mModal AndAlso Not Modal AndAlso MdiParent Is Nothing AndAlso Not IsMdiContainer Then
                 For Each f As Form In Application.OpenForms
                     If f.IsMdiContainer AndAlso f IsNot Me Then MdiParent = f : Exit For
                 Next
@@ -261,7 +294,7 @@ Namespace Global.SUControls
 #End Region
 
         Protected Overrides Sub OnLoad(ByVal e As EventArgs)
-            If Menu Is Nothing Then Menu = SUMenu.LastClicked
+            mLoadMenu = SUMenu.LastClicked
             MyBase.OnLoad(e)
             CallFormSub("Form_Load")
             RaiseEvent FormLoad(Me, e)

@@ -28,7 +28,6 @@ Namespace Global.SUControls
         Private mMask As String = ""
         Private mDescriptionLength As Integer
         Private mHelpButton As Boolean
-        Private mSetting As Boolean
 
         Public Event ButtonClick As EventHandler
         Public Event Change As EventHandler
@@ -65,16 +64,14 @@ Namespace Global.SUControls
                 Return txt.Text
             End Get
             Set(ByVal value As String)
-                mSetting = True
-                txt.Text = Shape(If(value, ""), True)
-                mSetting = False
+                txt.Text = Shape(If(value, ""))
             End Set
         End Property
 
         ' The text as the mask formats it (dates as dd/mm/yyyy, numbers with their decimals).
         Public ReadOnly Property FormattedText() As String Implements ISUMask.FormattedText
             Get
-                Return Shape(txt.Text, True)
+                Return Shape(txt.Text)
             End Get
         End Property
 
@@ -258,6 +255,11 @@ Namespace Global.SUControls
 
 #End Region
 
+        ' VB6 SetFocus.
+        Public Sub SetFocus()
+            Focus()
+        End Sub
+
         ' Empties the text and the description.
         Public Sub Clear() Implements ISUMask.Clear
             Text = ""
@@ -276,9 +278,13 @@ Namespace Global.SUControls
             Return mMask.IndexOfAny("DdMmYy".ToCharArray()) >= 0 AndAlso mMask.Trim("DdMmYy/-. ".ToCharArray()) = ""
         End Function
 
-        ' A number format: only #, 0, "," and "." with a decimal or thousands separator.
+        ' A number format: only #, 0, "," and "." with a comma ("#,##0.00", "#0,00"), or a single
+        ' point followed by zeros ("0.00"). A code template such as "##.##.###" is not one.
         Private Function IsNumberMask() As Boolean
-            Return mMask.Trim("#0,.".ToCharArray()) = "" AndAlso mMask.IndexOfAny(",.".ToCharArray()) >= 0
+            If mMask.Trim("#0,.".ToCharArray()) <> "" Then Return False
+            If mMask.Contains(",") Then Return True
+            Dim p As Integer = mMask.IndexOf("."c)
+            Return p >= 0 AndAlso p = mMask.LastIndexOf("."c) AndAlso p < mMask.Length - 1 AndAlso mMask.Substring(p + 1).Trim("0"c) = ""
         End Function
 
         ' A positional template (dates included): each # 0 9 is a digit, & A ? C any character.
@@ -306,7 +312,7 @@ Namespace Global.SUControls
         End Function
 
         ' Puts a text into the mask's shape: a number with its decimals, a date as dd/mm/yyyy.
-        Private Function Shape(ByVal s As String, ByVal full As Boolean) As String
+        Private Function Shape(ByVal s As String) As String
             If s = "" Then Return s
             If IsNumberMask() Then
                 Dim d As Double
@@ -318,6 +324,20 @@ Namespace Global.SUControls
             If IsDateMask() AndAlso s.Length > Template().Length Then
                 Dim dt As Date
                 If Date.TryParse(s, dt) Then Return dt.ToString(mMask.Replace("D", "d").Replace("Y", "y").Replace("m", "M"))
+            End If
+            ' Characters given without the template's literals go into its slots in order.
+            If IsTemplate() Then
+                Dim t As String = Template()
+                Dim slots As Integer = t.Count(Function(c) IsSlot(c))
+                If slots < t.Length AndAlso s.Length <= slots AndAlso Not s.Any(Function(c) Not IsSlot(c) AndAlso t.IndexOf(c) >= 0 AndAlso Not Char.IsLetterOrDigit(c)) Then
+                    Dim sb As New System.Text.StringBuilder
+                    Dim k As Integer = 0
+                    For Each c As Char In t
+                        If k >= s.Length Then Exit For
+                        If IsSlot(c) Then sb.Append(s(k)) : k += 1 Else sb.Append(c)
+                    Next
+                    Return sb.ToString()
+                End If
             End If
             Return s
         End Function
@@ -337,7 +357,11 @@ Namespace Global.SUControls
                 End If
                 Return
             End If
-            If Not IsTemplate() Then Return
+            If Not IsTemplate() Then
+                ' A number field without a mask takes digits, sign and separators only.
+                If mMask = "" AndAlso CInt(DataType) = 1 AndAlso Not Char.IsDigit(e.KeyChar) AndAlso "-,.".IndexOf(e.KeyChar) < 0 Then e.Handled = True
+                Return
+            End If
             Dim t As String = Template()
             Dim pos As Integer = txt.SelectionStart
             If txt.SelectionLength = 0 AndAlso txt.TextLength >= t.Length Then e.Handled = True : Return
@@ -347,7 +371,6 @@ Namespace Global.SUControls
             If pos >= t.Length Then e.Handled = True : Return
             If "#09".IndexOf(t(pos)) >= 0 AndAlso Not Char.IsDigit(e.KeyChar) Then e.Handled = True : Return
             ' Literals before the slot are written by the control.
-            Dim before As String = txt.Text.Substring(0, txt.SelectionStart)
             Dim lit As String = ""
             For i As Integer = txt.SelectionStart To pos - 1
                 lit &= t(i)
@@ -370,7 +393,7 @@ Namespace Global.SUControls
 
         Private Sub txt_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles txt.Leave
             If IsNumberMask() AndAlso txt.Text <> "" Then
-                Dim s As String = Shape(txt.Text, True)
+                Dim s As String = Shape(txt.Text)
                 If s <> txt.Text Then txt.Text = s
             End If
         End Sub
