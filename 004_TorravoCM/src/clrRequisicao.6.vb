@@ -134,7 +134,7 @@ Partial Public Class clrRequisicao
                ' locMaterialLocalFisico. That keeps them from being loaded twice. Locations are
                ' only handled when glbinRequisicaoPendente is 0 or delivery is immediate.
                Dim locInSemLocalFisico As Boolean = True
-               If glbinRequisicaoPendente = 0 Or chkEntregaImediata.Value = CheckBoxConstants.vbChecked Then
+               If glbinRequisicaoPendente = 0 Or chkEntregaImediata.Value = VBRUN.CheckBoxConstants.vbChecked Then
                   locInSemLocalFisico = False
                   If UBound(locMaterialLocalFisico) > 0 Then
                      For locIndice = 1 To UBound(locMaterialLocalFisico) Step 1
