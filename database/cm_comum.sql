@@ -106,3 +106,6 @@ CREATE TABLE IF NOT EXISTS ContatosFornecedor (cdFornecedor integer NOT NULL);
 CREATE TABLE IF NOT EXISTS CategoriaFornecedor (cdFornecedor integer NOT NULL);
 CREATE TABLE IF NOT EXISTS MaterialFornecedor (cdFornecedor integer NOT NULL, cdMaterial integer NOT NULL);
 ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdFornecedor integer;
+ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS dsAlmoxarifado varchar(60);
+ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS inTransferencia integer DEFAULT 0;
+ALTER TABLE ParametrosIntegracaoCMCP ADD COLUMN IF NOT EXISTS dsCaminho varchar(255);
