@@ -8,3 +8,11 @@ CREATE TABLE IF NOT EXISTS sulib_log (
   dslog     text,
   dtlog     timestamp NOT NULL DEFAULT localtimestamp
 );
+
+-- The users of the system (the library's user register), read by the sign-in stand-ins (the web
+-- API's AccessTokenProvider: nmUsuario and dsSenha) and by the programs (cdUsuario, nmUsuario,
+-- nmCompletoUsuario).
+CREATE TABLE IF NOT EXISTS Usuario (cdUsuario integer PRIMARY KEY);
+ALTER TABLE Usuario ADD COLUMN IF NOT EXISTS nmUsuario varchar(30);
+ALTER TABLE Usuario ADD COLUMN IF NOT EXISTS nmCompletoUsuario varchar(100);
+ALTER TABLE Usuario ADD COLUMN IF NOT EXISTS dsSenha varchar(50);

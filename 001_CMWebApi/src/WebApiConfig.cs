@@ -1,5 +1,4 @@
 using SULibrary.WebApi.ApiGeneration;
-using SULibrary.WebApi.Hubs;
 using System.Web.Http;
 
 namespace CM.WebApi
