@@ -114,7 +114,7 @@ Partial Public Class clrInventario
       Next
       ' The signing line reads day, month (through funMesExtenso) and year from mskdtInicio. An
       ' empty or invalid date throws and ends up in the Catch.
-      modSUPRINT.supMontaLinha(glfLinha, CStr(Day(CDate(mskdtInicio.FormattedText))) & " de " & Trim(funMesExtenso(CShort(Month(CDate(mskdtInicio.FormattedText))))) & " de " & CStr(Year(CDate(mskdtInicio.FormattedText))), 57, "D", 14)
+      modSUPRINT.supMontaLinha(glfLinha, CStr(DateAndTime.Day(CDate(mskdtInicio.FormattedText))) & " de " & Trim(funMesExtenso(CShort(Month(CDate(mskdtInicio.FormattedText))))) & " de " & CStr(Year(CDate(mskdtInicio.FormattedText))), 57, "D", 14)
       modSUPRINT.supImprimeLinha(glfLinha, "")
     Catch ex As Exception
       modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), 16)
@@ -162,7 +162,7 @@ Partial Public Class clrInventario
       For locI = 1 To 3
         modSUPRINT.supImprimeLinha(" ", "")
       Next
-      modSUPRINT.supMontaLinha(glfLinha, CStr(Day(CDate(mskdtInicio.FormattedText))) & " de " & Trim(funMesExtenso(CShort(Month(CDate(mskdtInicio.FormattedText))))) & " de " & CStr(Year(CDate(mskdtInicio.FormattedText))), 57, "D", 14)
+      modSUPRINT.supMontaLinha(glfLinha, CStr(DateAndTime.Day(CDate(mskdtInicio.FormattedText))) & " de " & Trim(funMesExtenso(CShort(Month(CDate(mskdtInicio.FormattedText))))) & " de " & CStr(Year(CDate(mskdtInicio.FormattedText))), 57, "D", 14)
       modSUPRINT.supImprimeLinha(glfLinha, "")
     Catch ex As Exception
       modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), 16)
