@@ -190,4 +190,44 @@ Partial Public Class clrGerenciaNFE
         End Try
     End Sub
 
+    ' ---- search (Consulta / Atualiza, and after an action) ----
+
+    ''' <summary>
+    ''' Records what is searched (document type, situation, critique, folder) for the actions that
+    ''' follow, reads the folder's XML files when the search is over files, fills the grid and turns
+    ''' on the actions the searched situation allows.
+    ''' </summary>
+    Private Sub subConsulta()
+        Dim locTemDocumentos As Boolean
+        Try
+            glfConsultaTipoDocumento = If(optTpDocumento0.Value, enumTipoDocumento.NFE, enumTipoDocumento.NFSE)
+            glfConsultaSituacao = cboSituacao.ItemData(cboSituacao.ListIndex)
+            glfConsultaCritica = If(cboCritica.ListIndex >= 0, cboCritica.ItemData(cboCritica.ListIndex), -1)
+            glfConsultaCaminhoArquivos = Trim(txtLocalNFE_NFSE.Text)
+
+            If Not funCarregaItensDiretorio(True, glfConsultaTipoDocumento, cboTpNFE_NFSE.ItemData(cboTpNFE_NFSE.ListIndex)) Then Exit Sub
+            If glfConsultaTipoDocumento = enumTipoDocumento.NFE Then
+                subCarregaNFeGrid()
+            Else
+                subCarregaNFSeGrid()
+            End If
+            subAjustaGrid(glfConsultaSituacao, glfConsultaTipoDocumento)
+
+            locTemDocumentos = UBound(glfMtzNFes) > 0
+            sbbButtonBar.Buttons("Importa").Enabled = locTemDocumentos And funVeriricaAcaoPermitida(enumAcao.importar, glfConsultaSituacao)
+            sbbButtonBar.Buttons("Exporta").Enabled = locTemDocumentos And funVeriricaAcaoPermitida(enumAcao.exportar, glfConsultaSituacao)
+            sbbButtonBar.Buttons("Descarta").Enabled = locTemDocumentos And funVeriricaAcaoPermitida(enumAcao.descartar, glfConsultaSituacao)
+            sbbButtonBar.Buttons("Exclui").Enabled = locTemDocumentos And funVeriricaAcaoPermitida(enumAcao.excluir, glfConsultaSituacao)
+            sbbButtonBar.Buttons("Remove Crítica de Razão Social Divergente").Enabled = locTemDocumentos And funVeriricaAcaoPermitida(enumAcao.apagarCriticaRazaoSocial, glfConsultaSituacao)
+            sbbButtonBar.Buttons("Valida NF-e no SEFAZ").Enabled = locTemDocumentos And glfConsultaTipoDocumento = enumTipoDocumento.NFE
+            sbbButtonBar.Buttons("Visualiza").Enabled = locTemDocumentos
+            sbbButtonBar.Buttons("Imprime").Enabled = locTemDocumentos
+            sbbButtonBar.Buttons("Atualiza").Enabled = True
+            SSTabNota.TabEnabled(1) = True
+            SSTabNota.Tab = 1
+        Catch ex As Exception
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+        End Try
+    End Sub
+
 End Class
