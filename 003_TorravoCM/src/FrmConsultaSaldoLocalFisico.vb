@@ -26,7 +26,7 @@ Friend Class frmConsultaSaldoLocalFisico
     ''' InitializeComponent or those members stay Nothing. Each call builds a separate controller;
     ''' only Controlador caches one.
     ''' </summary>
-    Public Function CriaAssociaControlador() As clrConsultaSaldoLocalFisico
+    Public Function CriaAssociaControlador() As clrConsultaSaldoLocalFisico Implements SULibrary.ISUFormControlado(Of clrConsultaSaldoLocalFisico).CriaAssociaControlador
         Return New clrConsultaSaldoLocalFisico(Me) With {
             .mskcdAlmoxarifado = mskcdAlmoxarifado,
             .mskcdMaterial = mskcdMaterial,

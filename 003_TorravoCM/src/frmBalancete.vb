@@ -24,7 +24,7 @@ Partial Friend Class frmBalancete
             .optDescricaoMaterial0 = optDescricaoMaterial0, .optDescricaoMaterial1 = optDescricaoMaterial1}
     End Function
 
-    Public ReadOnly Property Controlador() As clrBalancete
+    Public ReadOnly Property Controlador() As clrBalancete Implements ISUFormControlado(Of clrBalancete).Controlador
         Get
             ' Created on first use, so every handler shares one controller; calling
             ' CriaAssociaControlador directly would build a second, separate one.

@@ -31,7 +31,7 @@ Friend Class frmConsultaConsumoMedio
     ''' <summary>
     '''  Cria o controlador e o coloca em _controlador
     ''' </summary>
-    Function CriaAssociaControlador() As clrConsultaConsumoMedio
+    Function CriaAssociaControlador() As clrConsultaConsumoMedio Implements ISUFormControlado(Of clrConsultaConsumoMedio).CriaAssociaControlador
         ' The initializer copies the control fields as they are at this moment, so the first
         ' access to Controlador must come after InitializeComponent has created them. Any control
         ' the controller needs must also be listed here.

@@ -6,7 +6,7 @@ Friend Class frmConsultaDemandaReprimida
     Implements SULibrary.ISUFormControlado(Of clrConsultaDemandaReprimida)
 
     Private _controlador As clrConsultaDemandaReprimida
-    Public ReadOnly Property Controlador() As clrConsultaDemandaReprimida
+    Public ReadOnly Property Controlador() As clrConsultaDemandaReprimida Implements SULibrary.ISUFormControlado(Of clrConsultaDemandaReprimida).Controlador
         Get
             ' The controller is created on first access, so whichever handler fires first builds
             ' and wires it, and later accesses reuse the same instance.

@@ -19,7 +19,7 @@ Partial Friend Class frmConsultaDevolucao
     ''' Controlador receives events. The control references are read at call time, so this must run
     ''' after InitializeComponent or the controller gets Nothing.
     ''' </summary>
-    Public Function CriaAssociaControlador() As clrConsultaDevolucao
+    Public Function CriaAssociaControlador() As clrConsultaDevolucao Implements SULibrary.ISUFormControlado(Of clrConsultaDevolucao).CriaAssociaControlador
         Return New clrConsultaDevolucao(Me) With {
             .mskcdAlmoxarifado = Me.mskcdAlmoxarifado,
             .mskdtInicio = Me.mskdtInicio,

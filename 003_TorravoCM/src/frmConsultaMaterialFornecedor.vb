@@ -4,7 +4,7 @@ Partial Friend Class frmConsultaMaterialFornecedor
 #Region "Controlador"
     Private glfControlador As clrConsultaMaterialFornecedor
     <System.Diagnostics.DebuggerNonUserCode()> _
-    Public ReadOnly Property Controlador() As clrConsultaMaterialFornecedor
+    Public ReadOnly Property Controlador() As clrConsultaMaterialFornecedor Implements SULibrary.ISUFormControlado(Of clrConsultaMaterialFornecedor).Controlador
         Get
             ' Created on first access, so whichever handler fires first builds the controller,
             ' and every later call reuses that same instance.
@@ -19,7 +19,7 @@ Partial Friend Class frmConsultaMaterialFornecedor
     ''' Each call builds a new controller, but only the one stored by Controlador receives the
     ''' form's events. The controller gets only these seven controls.
     ''' </summary>
-    Public Function CriaAssociaControlador() As clrConsultaMaterialFornecedor
+    Public Function CriaAssociaControlador() As clrConsultaMaterialFornecedor Implements SULibrary.ISUFormControlado(Of clrConsultaMaterialFornecedor).CriaAssociaControlador
         Return New clrConsultaMaterialFornecedor(Me) With { _
             .sbbButtonBar = Me.sbbButtonBar, _
             .trgMaterialFornecedor = Me.trgMaterialFornecedor, _

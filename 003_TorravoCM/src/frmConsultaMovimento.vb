@@ -20,7 +20,7 @@ Friend Class frmConsultaMovimento
         End Get
     End Property
 
-    Public Function CriaAssociaControlador() As clrConsultaMovimento
+    Public Function CriaAssociaControlador() As clrConsultaMovimento Implements SULibrary.ISUFormControlado(Of clrConsultaMovimento).CriaAssociaControlador
         ' Each call builds a new controller, and only the one cached through Controlador receives
         ' the form's events. A control added to the form must also be assigned here, or the
         ' controller never sees it.

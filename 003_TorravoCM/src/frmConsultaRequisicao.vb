@@ -21,7 +21,7 @@ Friend Class frmConsultaRequisicao
         End Get
     End Property
 
-    Public Function CriaAssociaControlador() As clrConsultaRequisicao
+    Public Function CriaAssociaControlador() As clrConsultaRequisicao Implements SULibrary.ISUFormControlado(Of clrConsultaRequisicao).CriaAssociaControlador
         ' The controller sees only the controls handed over here; a control it needs must be added
         ' to this list or its property stays unset. This has to run after InitializeComponent, or
         ' every one of these references would be Nothing.

@@ -20,7 +20,7 @@ Partial Friend Class frmConsultaSugestaoCompra
     ''' to keep one shared instance. It reads the control fields at call time, so
     ''' InitializeComponent must already have created them.
     ''' </summary>
-    Public Function CriaAssociaControlador() As clrConsultaSugestaoCompra
+    Public Function CriaAssociaControlador() As clrConsultaSugestaoCompra Implements SULibrary.ISUFormControlado(Of clrConsultaSugestaoCompra).CriaAssociaControlador
         Return New clrConsultaSugestaoCompra(Form:=Me) With _
                     {.mskcdAlmoxarifado = mskcdAlmoxarifado, .chkinEstoqueMinimo = chkinEstoqueMinimo, .trgSugestaoCompra = trgSugestaoCompra, .mskUnidadeGestora = mskUnidadeGestora, .sbbButtonBar = sbbButtonBar, .chkBloqueado = chkBloqueado, .lbldsAlmoxarifado = lbldsAlmoxarifado}
     End Function

@@ -10,7 +10,7 @@ Partial Class frmConsultaTransferencia
     ''' </summary>
     Private glfControlador As clrConsultaTransferencia
 
-    Public ReadOnly Property Controlador() As clrConsultaTransferencia
+    Public ReadOnly Property Controlador() As clrConsultaTransferencia Implements ISUFormControlado(Of clrConsultaTransferencia).Controlador
         Get
             ' Every handler goes through this property, so whichever event fires first creates the
             ' controller, and all later events share it.

@@ -23,7 +23,7 @@ Partial Class frmCurvaABC
     ''' Copies the form's control references into the controller, so it must run only after
     ''' InitializeComponent; before that, every field passed here is still Nothing.
     ''' </summary>
-    Function CriaAssociaControlador() As clrCurvaABC
+    Function CriaAssociaControlador() As clrCurvaABC Implements SULibrary.ISUFormControlado(Of clrCurvaABC).CriaAssociaControlador
         Dim c As clrCurvaABC
 
         c = New clrCurvaABC(Me)

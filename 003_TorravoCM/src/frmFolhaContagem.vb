@@ -28,7 +28,7 @@ Implements SULibrary.ISUFormControlado(Of clrFolhaContagem)
     ''' the controller. Each call builds a new controller, and only the one made through Controlador
     ''' is cached.
     ''' </summary>
-    Public Function CriaAssociaControlador() As clrFolhaContagem
+    Public Function CriaAssociaControlador() As clrFolhaContagem Implements SULibrary.ISUFormControlado(Of clrFolhaContagem).CriaAssociaControlador
 
       Return New clrFolhaContagem(Me) _
               With {.mskcdAlmoxarifado = Me.mskcdAlmoxarifado, _

@@ -19,7 +19,7 @@ Partial Class frmInventarioMensal
     ''' one, stored by Controlador, receives the form's events. A control left out of this list
     ''' stays Nothing on the controller.
     ''' </summary>
-    Public Function CriaAssociaControlador() As clrInventarioMensal
+    Public Function CriaAssociaControlador() As clrInventarioMensal Implements SULibrary.ISUFormControlado(Of clrInventarioMensal).CriaAssociaControlador
         ' The With initializer assigns these fields after the constructor returns, so the
         ' controller's constructor cannot use any of these controls yet.
         Return New clrInventarioMensal(Me) With {

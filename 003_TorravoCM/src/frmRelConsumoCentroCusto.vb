@@ -23,7 +23,7 @@ Partial Friend Class frmRelConsumoCentroCusto
     ''' Each call returns a new controller that is not stored in glfControlador; the form's own
     ''' handlers use only the one held by Controlador.
     ''' </summary>
-    Public Function CriaAssociaControlador() As clrRelConsumoCentroCusto
+    Public Function CriaAssociaControlador() As clrRelConsumoCentroCusto Implements SULibrary.ISUFormControlado(Of clrRelConsumoCentroCusto).CriaAssociaControlador
         ' The controller gets references to these same controls, not copies, so what it changes
         ' shows on the form. A control it must reach has to be listed here.
         Return New clrRelConsumoCentroCusto(Me) With { _

@@ -21,7 +21,7 @@ Partial Friend Class frmRelRequisicao
     ''' afterwards is not seen by it. Each call builds a new controller, and Controlador does not
     ''' store the result.
     ''' </summary>
-    Public Function CriaAssociaControlador() As clrRelRequisicao
+    Public Function CriaAssociaControlador() As clrRelRequisicao Implements SULibrary.ISUFormControlado(Of clrRelRequisicao).CriaAssociaControlador
         Return New clrRelRequisicao(Me) With { _
             .mskcdAlmoxarifado = mskcdAlmoxarifado, _
             .txtnrRequisicao = txtnrRequisicao, _

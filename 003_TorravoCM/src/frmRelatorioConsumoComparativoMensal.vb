@@ -24,7 +24,7 @@ Partial Friend Class frmRelatorioConsumoComparativoMensal
     ''' Shadows hides any base member of the same name, so code holding this form as
     ''' SUControls.SUForm does not reach this property.
     ''' </summary>
-    Public Shadows ReadOnly Property Controlador() As CM.clrRelatorioConsumoComparativoMensal
+    Public Shadows ReadOnly Property Controlador() As CM.clrRelatorioConsumoComparativoMensal Implements SULibrary.ISUFormControlado(Of clrRelatorioConsumoComparativoMensal).Controlador
         Get
             ' Built once on first use and then reused, so every handler below talks to the same
             ' controller and its state carries over between events.

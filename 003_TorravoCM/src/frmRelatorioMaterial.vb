@@ -8,7 +8,7 @@ Friend Class frmRelatorioMaterial
   ''' Created on first use and kept, so every handler below shares one controller bound to this
   ''' form's controls.
   ''' </summary>
-  Public ReadOnly Property Controlador() As clrRelatorioMaterial
+  Public ReadOnly Property Controlador() As clrRelatorioMaterial Implements SULibrary.ISUFormControlado(Of clrRelatorioMaterial).Controlador
     Get
       If glfControlador Is Nothing Then
         glfControlador = CriaAssociaControlador()
@@ -22,7 +22,7 @@ Friend Class frmRelatorioMaterial
   ''' is unavailable to it. Each call builds a new controller, and only the one made through
   ''' Controlador is kept.
   ''' </summary>
-  Public Function CriaAssociaControlador() As clrRelatorioMaterial
+  Public Function CriaAssociaControlador() As clrRelatorioMaterial Implements SULibrary.ISUFormControlado(Of clrRelatorioMaterial).CriaAssociaControlador
     CriaAssociaControlador = New clrRelatorioMaterial(Me)
     With CriaAssociaControlador
       .mskcdAlmoxarifado = mskcdAlmoxarifado

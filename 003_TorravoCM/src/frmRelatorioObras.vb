@@ -5,7 +5,7 @@ Partial Friend Class frmRelatorioObras
 
     Private glfControlador As clrRelatorioObras
 
-    Public ReadOnly Property Controlador As clrRelatorioObras
+    Public ReadOnly Property Controlador As clrRelatorioObras Implements ISUFormControlado(Of clrRelatorioObras).Controlador
         Get
             ' Built on first use and kept. The initializer copies the control fields as they are
             ' at that moment, so first access must come after InitializeComponent, or the
@@ -15,7 +15,7 @@ Partial Friend Class frmRelatorioObras
         End Get
     End Property
 
-	Public Function CriaAssociaControlador() As clrRelatorioObras
+	Public Function CriaAssociaControlador() As clrRelatorioObras Implements ISUFormControlado(Of clrRelatorioObras).CriaAssociaControlador
 		' The controller sees only the controls listed here. A control added to the form must also
 		' be listed here before the controller can read or change it.
 		Return New clrRelatorioObras(Me) With {

@@ -14,7 +14,7 @@ Partial Friend Class frmRelatorioSaldoLocalFisico
     ''' </summary>
     Dim glfControlador As clrRelatorioSaldoLocalFisico
 
-    Public ReadOnly Property Controlador As clrRelatorioSaldoLocalFisico
+    Public ReadOnly Property Controlador As clrRelatorioSaldoLocalFisico Implements ISUFormControlado(Of clrRelatorioSaldoLocalFisico).Controlador
         Get
             If glfControlador Is Nothing Then
                 glfControlador = CriaAssociaControlador()
