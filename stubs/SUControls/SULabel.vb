@@ -44,6 +44,22 @@ Namespace Global.SUControls
 
         Public Property Appearance() As Integer
 
+        Public Property FontSize() As Single
+            Get
+                Return Font.SizeInPoints
+            End Get
+            Set(ByVal value As Single)
+                Font = New Font(Font.FontFamily, value, Font.Style)
+            End Set
+        End Property
+
+        ' VB6 Move: new position and, when given, size.
+        Public Shadows Sub Move(ByVal Left As Single, Optional ByVal Top As Object = Nothing,
+                                Optional ByVal Width As Object = Nothing, Optional ByVal Height As Object = Nothing)
+            SetBounds(CInt(Left), If(Top Is Nothing, Me.Top, CInt(Top)),
+                      If(Width Is Nothing, Me.Width, CInt(Width)), If(Height Is Nothing, Me.Height, CInt(Height)))
+        End Sub
+
         ' VB6 ZOrder: 0 brings the label to the front, 1 sends it to the back.
         Public Sub ZOrder(Optional ByVal Position As Integer = 0)
             If Position = 0 Then BringToFront() Else SendToBack()
@@ -51,7 +67,7 @@ Namespace Global.SUControls
 
         Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
             MyBase.OnTextChanged(e)
-            RaiseEvent Change(Me, e)
+            If Not SUForm.Initializing Then RaiseEvent Change(Me, e)
         End Sub
 
         Protected Overrides Sub OnMouseMove(ByVal e As MouseEventArgs)

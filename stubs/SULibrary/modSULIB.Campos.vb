@@ -169,6 +169,10 @@ Namespace Global.SULibrary
             If Type.GetType("Mono.Runtime") IsNot Nothing Then
                 locInicio = New ProcessStartInfo("mono", """" & locPrograma & """ " & If(parArgumentos, "")) With {.UseShellExecute = False, .WorkingDirectory = IO.Path.GetDirectoryName(locPrograma)}
             End If
+            ' The module gets the manager's user and main window (supParametrosValidos, supOKSenha, supAplicacaoAtiva).
+            locInicio.EnvironmentVariables(glfVariavelUsuario) = CStr(glbCdUsuario)
+            Dim locPrincipal As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.IsMdiContainer)
+            locInicio.EnvironmentVariables(glfVariavelJanela) = Process.GetCurrentProcess().Id & "|" & If(locPrincipal Is Nothing, "", locPrincipal.Text)
             Process.Start(locInicio)
         End Sub
 
@@ -185,6 +189,18 @@ Namespace Global.SULibrary
                 Process.Start(locArquivo)
             Else
                 Process.Start(New ProcessStartInfo(locAbridor, """" & locArquivo & """") With {.UseShellExecute = False})
+            End If
+        End Sub
+
+        ''' <summary>Shows the form of a controller (from supInicializaFormModal) as a modal window (parModal) titled parTitulo when one is given.</summary>
+        Public Sub supAbreFormModal(parControlador As SUControlador, Optional parTitulo As String = "", Optional parModal As Boolean = True)
+            Dim locForm As Form = parControlador.Form
+            If Not String.IsNullOrEmpty(parTitulo) Then locForm.Text = parTitulo
+            If parModal Then
+                locForm.StartPosition = FormStartPosition.CenterScreen
+                locForm.ShowDialog()
+            Else
+                locForm.Show()
             End If
         End Sub
 

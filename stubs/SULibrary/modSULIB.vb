@@ -160,10 +160,25 @@ Namespace Global.SULibrary
         End Function
 
         ''' <summary>
-        ''' True when another running program has a main window titled parTitulo. With parAtiva the
-        ''' found window... is only reported; windows of other processes can't be brought forward here.
+        ''' True when a window titled parTitulo is open: in this program, the manager that started it,
+        ''' or another program. (parAtiva: bring it forward, which other processes' windows can't be here.)
         ''' </summary>
         Public Function supAplicacaoAtiva(parTitulo As String, parAtiva As Boolean) As Boolean
+            ' Windows of this program, then the manager's main window handed on by supChamaModulo (if
+            ' the manager still runs), then other programs' main windows where the system tells them.
+            For Each locForm As Form In Application.OpenForms
+                If String.Equals(locForm.Text, parTitulo, StringComparison.OrdinalIgnoreCase) Then Return True
+            Next
+            Dim locPai As String = Environment.GetEnvironmentVariable(glfVariavelJanela)
+            If Not String.IsNullOrEmpty(locPai) AndAlso locPai.Contains("|") Then
+                Dim locProcessoPai As Integer
+                If String.Equals(locPai.Substring(locPai.IndexOf("|"c) + 1), parTitulo, StringComparison.OrdinalIgnoreCase) AndAlso Integer.TryParse(locPai.Substring(0, locPai.IndexOf("|"c)), locProcessoPai) Then
+                    Try
+                        If Not Process.GetProcessById(locProcessoPai).HasExited Then Return True
+                    Catch ex As ArgumentException
+                    End Try
+                End If
+            End If
             Dim locAtual As Integer = Process.GetCurrentProcess().Id
             For Each locProcesso As Process In Process.GetProcesses()
                 Try
@@ -329,11 +344,19 @@ Namespace Global.SULibrary
             If locForm IsNot Nothing Then locForm.Close()
         End Sub
 
-        ''' <summary>What the last lookup chose (glbItemSelect), handed on once.</summary>
+        ''' <summary>
+        ''' The next field of the last lookup's choice (glbItemSelect, fields joined by "@"): the text
+        ''' before the first "@", the rest staying in glbItemSelect for the next call.
+        ''' </summary>
         Public Function supRetiraRetorno() As String
-            Dim locRetorno As String = glbItemSelect
-            glbItemSelect = ""
-            Return locRetorno
+            Dim locTexto As String = If(glbItemSelect, "")
+            Dim locArroba As Integer = locTexto.IndexOf("@"c)
+            If locArroba < 0 Then
+                glbItemSelect = ""
+                Return locTexto
+            End If
+            glbItemSelect = locTexto.Substring(locArroba + 1)
+            Return locTexto.Substring(0, locArroba)
         End Function
 
         ' ---------------------------------------------------------------- access log

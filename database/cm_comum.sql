@@ -1,0 +1,108 @@
+-- Tables and columns that CMComum (CM.Comum / Torravo.CM, the product's shared code) reads and
+-- writes. Each table is created when missing and each column added when missing, so this file
+-- composes with database/schema.sql whichever runs first. Plain types; keys where the code relies
+-- on them (Movimento.nrLancamento identifies a movement; Saldo is one row per storeroom/material).
+
+SET client_min_messages = warning;
+
+CREATE TABLE IF NOT EXISTS ParametrosGerais (dsChave varchar(50) PRIMARY KEY);
+ALTER TABLE ParametrosGerais ADD COLUMN IF NOT EXISTS dsValor varchar(255);
+
+CREATE TABLE IF NOT EXISTS Pais (cdPais integer PRIMARY KEY);
+ALTER TABLE Pais ADD COLUMN IF NOT EXISTS nmPais varchar(60);
+
+CREATE TABLE IF NOT EXISTS UnidadeFederacao (cdPais integer NOT NULL, cdUF integer NOT NULL, PRIMARY KEY (cdPais, cdUF));
+ALTER TABLE UnidadeFederacao ADD COLUMN IF NOT EXISTS nmUF varchar(60);
+ALTER TABLE UnidadeFederacao ADD COLUMN IF NOT EXISTS sgUF varchar(2);
+
+CREATE TABLE IF NOT EXISTS Municipio (cdPais integer NOT NULL, cdUF integer NOT NULL, cdMunicipio integer NOT NULL, PRIMARY KEY (cdPais, cdUF, cdMunicipio));
+ALTER TABLE Municipio ADD COLUMN IF NOT EXISTS nmMunicipio varchar(60);
+
+CREATE TABLE IF NOT EXISTS Localizacao (cdLocalReduzido integer NOT NULL, dtAno integer NOT NULL DEFAULT 0);
+ALTER TABLE Localizacao ADD COLUMN IF NOT EXISTS dsLocalizacao varchar(100);
+
+CREATE TABLE IF NOT EXISTS Produto (cdMaterial integer PRIMARY KEY);
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS dsMaterial varchar(255);
+
+CREATE TABLE IF NOT EXISTS Motivo (cdMotivo integer PRIMARY KEY);
+ALTER TABLE Motivo ADD COLUMN IF NOT EXISTS dsMotivo varchar(60);
+
+CREATE TABLE IF NOT EXISTS ParametroEtiqueta (cdRelatorio integer PRIMARY KEY);
+ALTER TABLE ParametroEtiqueta ADD COLUMN IF NOT EXISTS nmRelatorio varchar(60);
+
+CREATE TABLE IF NOT EXISTS ParametroRelatorioVariavel (tpRelatorio varchar(1) NOT NULL, cdRelatorio integer NOT NULL, PRIMARY KEY (tpRelatorio, cdRelatorio));
+ALTER TABLE ParametroRelatorioVariavel ADD COLUMN IF NOT EXISTS nmRelatorio varchar(60);
+
+CREATE TABLE IF NOT EXISTS Almoxarifado (cdAlmoxarifado integer PRIMARY KEY);
+ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS dtBloqueio timestamp;
+
+CREATE TABLE IF NOT EXISTS PermissaoAlmoxarifado (cdUsuario integer NOT NULL, cdAlmoxarifado integer NOT NULL, PRIMARY KEY (cdUsuario, cdAlmoxarifado));
+
+CREATE TABLE IF NOT EXISTS ParametrosIntegracaoCMCP (dtExercicio integer NOT NULL, cdUnidadeGestora integer NOT NULL, PRIMARY KEY (dtExercicio, cdUnidadeGestora));
+ALTER TABLE ParametrosIntegracaoCMCP ADD COLUMN IF NOT EXISTS idIntegracao integer;
+
+CREATE TABLE IF NOT EXISTS FabricanteMaterial (cdFabricante integer NOT NULL, cdMaterial integer NOT NULL);
+
+CREATE TABLE IF NOT EXISTS Movimento (nrLancamento integer PRIMARY KEY);
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdAlmoxarifado integer;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdMaterial integer;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS dtMovimento timestamp;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdMotivo integer;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS qtdeEntrada numeric(22,8) DEFAULT 0;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS qtdeSaida numeric(22,8) DEFAULT 0;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS vlCustoItem numeric(18,2) DEFAULT 0;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS vlCustoMedio numeric(22,8) DEFAULT 0;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS sldValor numeric(18,2) DEFAULT 0;
+
+CREATE TABLE IF NOT EXISTS Saldo (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, PRIMARY KEY (cdAlmoxarifado, cdMaterial));
+ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0;
+ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS sldValor numeric(18,2) DEFAULT 0;
+ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS vlCustoMedio numeric(22,8) DEFAULT 0;
+ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS dtUltimoMovimento timestamp;
+
+CREATE TABLE IF NOT EXISTS MensagemErro (dsFuncao char(20) NOT NULL, tpMensagem char(10) NOT NULL, dsMensagem varchar(1000) NULL);
+
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdOperacao integer;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdOrgaoReduzido integer;
+ALTER TABLE Localizacao ADD COLUMN IF NOT EXISTS ID serial;
+
+-- Inventory committees: posts, members, committees and their members.
+CREATE TABLE IF NOT EXISTS CARGO (ID serial PRIMARY KEY, CODIGO_CARGO integer NOT NULL UNIQUE);
+ALTER TABLE CARGO ADD COLUMN IF NOT EXISTS DESCRICAO varchar(100);
+CREATE TABLE IF NOT EXISTS INTEGRANTE (ID serial PRIMARY KEY, CODIGO_INTEGRANTE integer NOT NULL UNIQUE);
+ALTER TABLE INTEGRANTE ADD COLUMN IF NOT EXISTS NOME_INTEGRANTE varchar(100);
+ALTER TABLE INTEGRANTE ADD COLUMN IF NOT EXISTS CPF varchar(11);
+CREATE TABLE IF NOT EXISTS COMISSAO_INVENTARIO (ID serial PRIMARY KEY, NUMERO_PORTARIA varchar(20) NOT NULL UNIQUE);
+ALTER TABLE COMISSAO_INVENTARIO ADD COLUMN IF NOT EXISTS NOME_COMISSAO varchar(100);
+ALTER TABLE COMISSAO_INVENTARIO ADD COLUMN IF NOT EXISTS DATA_PUBLICACAO timestamp;
+ALTER TABLE COMISSAO_INVENTARIO ADD COLUMN IF NOT EXISTS DATA_INICIO_VIGENCIA timestamp;
+ALTER TABLE COMISSAO_INVENTARIO ADD COLUMN IF NOT EXISTS DATA_FINAL_VIGENCIA timestamp;
+CREATE TABLE IF NOT EXISTS COMISSAO_INVENTARIO_INTEGRANTE (ID_COMISSAO_INVENTARIO integer NOT NULL, CODIGO_INTEGRANTE integer NOT NULL, CODIGO_CARGO integer NOT NULL);
+CREATE TABLE IF NOT EXISTS INVENTARIO (cdInventario integer PRIMARY KEY);
+ALTER TABLE INVENTARIO ADD COLUMN IF NOT EXISTS ID_COMISSAO_INVENTARIO integer;
+
+-- Cost centres: the mask of each year, the centres, and the organs linked to them.
+CREATE TABLE IF NOT EXISTS CENTRO_CUSTO_MASCARA (ID serial PRIMARY KEY, ANO_EXERCICIO integer NOT NULL UNIQUE);
+ALTER TABLE CENTRO_CUSTO_MASCARA ADD COLUMN IF NOT EXISTS MASCARA varchar(30);
+CREATE TABLE IF NOT EXISTS CENTRO_CUSTO (ID serial PRIMARY KEY, FK_CENTRO_CUSTO_MASCARA integer NOT NULL, CODIGO varchar(12) NOT NULL, UNIQUE (FK_CENTRO_CUSTO_MASCARA, CODIGO));
+ALTER TABLE CENTRO_CUSTO ADD COLUMN IF NOT EXISTS DESCRICAO varchar(100);
+ALTER TABLE CENTRO_CUSTO ADD COLUMN IF NOT EXISTS NOME_RESPONSAVEL varchar(100);
+CREATE TABLE IF NOT EXISTS CENTRO_CUSTO_LOCALIZACAO (ID serial PRIMARY KEY, FK_CENTRO_CUSTO integer NOT NULL, FK_LOCALIZACAO integer NOT NULL);
+
+-- Management units, storerooms' unit, units of measure of the audit court, suppliers.
+CREATE TABLE IF NOT EXISTS UnidadeGestora (cdUnidadeGestora integer NOT NULL, dtVigencia timestamp NOT NULL, PRIMARY KEY (cdUnidadeGestora, dtVigencia));
+ALTER TABLE UnidadeGestora ADD COLUMN IF NOT EXISTS dsUnidadeGestora varchar(100);
+ALTER TABLE UnidadeGestora ADD COLUMN IF NOT EXISTS idTipoInstituicao integer;
+ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS cdUnidadeGestora integer DEFAULT -1;
+CREATE TABLE IF NOT EXISTS UNIDADE_MEDIDA_TCE (PK_ID serial PRIMARY KEY, CD_PAIS integer NOT NULL, CD_UF integer NOT NULL, SG_UNIDADE_MEDIDA varchar(10) NOT NULL);
+ALTER TABLE UNIDADE_MEDIDA_TCE ADD COLUMN IF NOT EXISTS DS_UNIDADE_MEDIDA varchar(60);
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS cdClasseReduzido integer;
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS tpMaterial integer;
+CREATE TABLE IF NOT EXISTS Fornecedor (cdFornecedor integer PRIMARY KEY);
+ALTER TABLE Fornecedor ADD COLUMN IF NOT EXISTS NrCGCCPF varchar(14);
+CREATE TABLE IF NOT EXISTS EnderecoFornecedor (cdFornecedor integer NOT NULL);
+CREATE TABLE IF NOT EXISTS ContatosFornecedor (cdFornecedor integer NOT NULL);
+CREATE TABLE IF NOT EXISTS CategoriaFornecedor (cdFornecedor integer NOT NULL);
+CREATE TABLE IF NOT EXISTS MaterialFornecedor (cdFornecedor integer NOT NULL, cdMaterial integer NOT NULL);
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdFornecedor integer;
