@@ -37,6 +37,10 @@ Partial Public Class clrRelatorioConsumo
 
 
 #Region "Propriedades"
+    Private _mskcdAlmoxarifado, _mskUnidadeGestora, _mskcdClasseReduzido, _mskcdLocalReduzido, _mskdtInicial, _mskcdMaterial, _mskdtFinal As ISUMask
+    Private _lbldsLocal As ISULabel
+    Private _optMaterialNumerico, _optSintetico, _optAgrupaMaterial As ISUOptionButton
+    Private _chkTipoProduto0, _chkTipoProduto1, _chkTipoProduto2 As ISUCheckBox
 
     Public Property mskcdAlmoxarifado() As ISUMask
         Get

@@ -10,7 +10,6 @@ Imports SULibrary.modSULIB
 Imports SUControls
 Imports BDConnection
 Imports BDConnection.MapaDB
-Imports SUControls.ISUControl
 Imports System
 Imports [AS].Comum.modGLB
 Imports [AS].Comum.modPROCURA
