@@ -26,6 +26,17 @@ Partial Public Class clrBalancete
         Return pcLocal
     End Function
 
+    ''' <summary>
+    ''' kernel32's GetTempPath as clrConsultaBalanceteDB declares it, which this class calls and the
+    ''' first commit does not declare here; managed, so it also runs under Mono: the temporary
+    ''' folder, ended by a null character as the API leaves it.
+    ''' </summary>
+    Private Function GetTempPath(ByVal nBufferLength As Integer, ByRef lpBuffer As String) As Integer
+        Dim locPasta As String = IO.Path.GetTempPath()
+        lpBuffer = locPasta & Chr(0)
+        Return locPasta.Length
+    End Function
+
     Private Function funTrataCurrencyNull(parCampo As Decimal) As Decimal
         If IsNull(parCampo) Then
             funTrataCurrencyNull = 0

@@ -14,6 +14,11 @@ Partial Public Class clrRelatorioDemandaReprimida
     Inherits SUControlador
 
     'DECLARACAO DE CONTROLES
+    Private _mskdtInicial, _mskdtFinal, _mskcdLocalReduzido, _mskcdClasseReduzido, _mskcdMaterial As ISUMask
+    Private _optMaterialNumerico, _optMaterialAlfabetico, _optAgrupaMaterial, _optAgrupaRequisitante, _optSintetico, _optAnalitico, _optTipoRelatorio1, _optTipoRelatorio2, _optTipoValores0, _optTipoValores1, _optTipoRelatorio0 As ISUOptionButton
+    Private _chkTipoProduto0, _chkTipoProduto1, _chkTipoProduto2 As ISUCheckBox
+    Private _sbbButtonBar As ISUButtonBar
+    Private _lbldsClassificacao, _lbldsLocal, _lbldaMaterial As ISULabel
 
     Public Property mskdtInicial() As ISUMask
         Get

@@ -355,7 +355,7 @@ Trata_Erro:
 
         ' True when the end date is the last day of the start month. The header then shows only
         ' month and year instead of the exact range.
-        dtIniComp = (Day(CDate6(mskdtFim.FormattedText)) = fugUltimoDiaMes(Month(CDate6(mskdtInicial.FormattedText)), Year(CDate6(mskdtFim.FormattedText))))
+        dtIniComp = (DateAndTime.Day(CDate6(mskdtFim.FormattedText)) = fugUltimoDiaMes(Month(CDate6(mskdtInicial.FormattedText)), Year(CDate6(mskdtFim.FormattedText))))
         mesIni = Month(CDate6(mskdtInicial.FormattedText))
         anoFatu = Year(CDate6(mskdtInicial.FormattedText))
         indContador = 0

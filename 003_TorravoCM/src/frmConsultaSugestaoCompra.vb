@@ -21,7 +21,7 @@ Partial Friend Class frmConsultaSugestaoCompra
     ''' InitializeComponent must already have created them.
     ''' </summary>
     Public Function CriaAssociaControlador() As clrConsultaSugestaoCompra Implements SULibrary.ISUFormControlado(Of clrConsultaSugestaoCompra).CriaAssociaControlador
-        Return New clrConsultaSugestaoCompra(Form:=Me) With _
+        Return New clrConsultaSugestaoCompra(Me) With _
                     {.mskcdAlmoxarifado = mskcdAlmoxarifado, .chkinEstoqueMinimo = chkinEstoqueMinimo, .trgSugestaoCompra = trgSugestaoCompra, .mskUnidadeGestora = mskUnidadeGestora, .sbbButtonBar = sbbButtonBar, .chkBloqueado = chkBloqueado, .lbldsAlmoxarifado = lbldsAlmoxarifado}
     End Function
 
