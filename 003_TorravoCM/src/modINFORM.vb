@@ -1,0 +1,139 @@
+Option Strict Off
+Option Explicit On
+
+Imports SULibrary.modSULIB
+Imports [AS].Comum.modXLIB
+Imports [AS].Comum.modPROCURA
+Imports CM.Comum
+Imports VBLibrary
+
+' Module-level names that only CMINFORM's screens use and the first commit lacks, written from
+' their callers: the signatories of the TCE/RJ reports' footer, the three-part SQL builder of some
+' reports, and the fillers of three consultation grids.
+Module modINFORM
+
+#Region "Rodapé dos relatórios do TCE/RJ"
+    ' frmRelatorioCompRodape (clrRelatorioCompRodape.cmdOk_Click) keeps here what the user typed,
+    ' and clrRelatorioTCERJ / clrRelatorioTceRJ21 print it; glbTipoModeloTCERJ ("Modelo20" or
+    ' another model) says which set of fields the footer screen shows.
+    Public glbTipoModeloTCERJ As String = ""
+    Public glbElaNome As String = ""
+    Public glbElaMatr As String = ""
+    Public glbElaCargo As String = ""
+    Public glbConfNome As String = ""
+    Public glbConfMatr As String = ""
+    Public glbConfCargo As String = ""
+    Public glbVistoNome As String = ""
+    Public glbVistoMatr As String = ""
+    Public glbVistoCargo As String = ""
+    Public glbData As String = ""
+#End Region
+
+#Region "SQL em partes"
+    ' A query built in parts (1 the select list, 2 the tables, 3 the joins and the WHERE), each part
+    ' receiving text in any order; RetornaSQL joins them.
+    Private glfPartesSQL() As String
+
+    Public Sub InicializaSQL(ByVal parQtdePartes As Short)
+        ReDim glfPartesSQL(parQtdePartes)
+        For locParte As Integer = 0 To parQtdePartes
+            glfPartesSQL(locParte) = ""
+        Next
+    End Sub
+
+    Public Sub AddSQLS(ByVal parParte As Short, ByVal parTexto As String)
+        glfPartesSQL(parParte) = If(glfPartesSQL(parParte) = "", parTexto, glfPartesSQL(parParte) & " " & parTexto)
+    End Sub
+
+    Public Function RetornaSQL() As String
+        Return Trim(String.Join(" ", glfPartesSQL))
+    End Function
+#End Region
+
+#Region "Grades das consultas"
+    ''' <summary>
+    ''' The consumption by project and classification (clrConsultaConsumoProjeto) for its grid:
+    ''' one element a row of parRecordset (cdProjeto, cdClassificacao, dsClassificacao,
+    ''' cdUnidadeMedida, qtdeRequisitada, qtdeEntregue, qtdeDevolvida, Valor), from element 1 in
+    ''' the order read. Quantities are kept as plain numbers (the grid subtracts them with Val);
+    ''' parTipoProduto (1 consumption, 2 permanent goods, 3 works) picks the classification mask.
+    ''' parTipoConsulta ("MATERIAL" or "PROJETO") is the order the query used.
+    ''' </summary>
+    Public Sub subMontaTGProjetoClasse(ByVal parRecordset As DAORecordset, ByRef parProjetoClasse() As typProjetoClasse, ByVal parTipoConsulta As String, ByVal parTipoProduto As Short)
+        Dim locMascara As String = Choose(Math.Max(1, Math.Min(3, CInt(parTipoProduto))), glbMascClasse, glbMascClasseBens, glbMascClasseObras)
+        ReDim parProjetoClasse(0)
+        Do While Not parRecordset.EOF
+            ReDim Preserve parProjetoClasse(UBound(parProjetoClasse) + 1)
+            With parProjetoClasse(UBound(parProjetoClasse))
+                .Projeto = CStr(parRecordset("cdProjeto").Value)
+                .Classificacao = supEditaMascara(parRecordset("cdClassificacao").Value, locMascara) & " - " & parRecordset("dsClassificacao").Value
+                .dsUnidadeMedida = funProcuraSgUnidadeMedida(CShort(parRecordset("cdUnidadeMedida").Value))
+                .qtdeRequisitada = Numero(parRecordset("qtdeRequisitada").Value)
+                .qtdeEntregue = Numero(parRecordset("qtdeEntregue").Value)
+                .qtdeDevolvida = Numero(parRecordset("qtdeDevolvida").Value)
+                .Valor = VB6Methods.Format6(ValorOuZero(parRecordset("Valor").Value), "#,##0.00", 0, 0)
+            End With
+            parRecordset.MoveNext()
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' The consumption by project and material (clrConsultaConsumoProjeto) for its grid, as
+    ''' subMontaTGProjetoClasse: cdProjeto, cdMaterial, daMaterial, cdUnidadeMedida and the sums.
+    ''' </summary>
+    Public Sub subMontaTGProjetoMaterial(ByVal parRecordset As DAORecordset, ByRef parProjetoMaterial() As typProjetoMaterial, ByVal parTipoConsulta As String)
+        ReDim parProjetoMaterial(0)
+        Do While Not parRecordset.EOF
+            ReDim Preserve parProjetoMaterial(UBound(parProjetoMaterial) + 1)
+            With parProjetoMaterial(UBound(parProjetoMaterial))
+                .Projeto = CStr(parRecordset("cdProjeto").Value)
+                .cdMaterial = CStr(parRecordset("cdMaterial").Value)
+                .daMaterial = parRecordset("daMaterial").Value & ""
+                .dsUnidadeMedida = funProcuraSgUnidadeMedida(CShort(parRecordset("cdUnidadeMedida").Value))
+                .qtdeRequisitada = Numero(parRecordset("qtdeRequisitada").Value)
+                .qtdeEntregue = Numero(parRecordset("qtdeEntregue").Value)
+                .qtdeDevolvida = Numero(parRecordset("qtdeDevolvida").Value)
+                .Valor = VB6Methods.Format6(ValorOuZero(parRecordset("Valor").Value), "#,##0.00", 0, 0)
+            End With
+            parRecordset.MoveNext()
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' The organs and the materials exclusive to them (clrConsultaMaterialExclusivo1) for its grid,
+    ''' read in descending organ code: elements 0 to n-1 hold the n rows and element n stays empty,
+    ''' so UBound is the row count and the grid, reading UBound - Row, shows them in ascending
+    ''' order. The organ is indented by its level; a synthetic organ has no material.
+    ''' </summary>
+    Public Sub subMontaTrueGridOrgao(ByVal parRecordset As DAORecordset, ByRef parMaterialExclusivo() As typMaterialExclusivo)
+        Dim locNivel As Integer
+        ReDim parMaterialExclusivo(0)
+        Do While Not parRecordset.EOF
+            locNivel = CInt(ValorOuZero(parRecordset("nrNivel").Value))
+            With parMaterialExclusivo(UBound(parMaterialExclusivo))
+                .dsOrgao = Space(Math.Max(0, locNivel - 1) * 3) & supEditaMascara(parRecordset("cdLocalizacao").Value, glbMascLocal) & " - " &
+                           funProcuradsLocalizacao(parRecordset("cdLocalizacao").Value, glbdtAnoCorrente)
+                If IsDBNull(parRecordset("cdMaterial").Value) Then
+                    .cdMaterial = ""
+                    .dsMaterial = ""
+                Else
+                    .cdMaterial = CStr(parRecordset("cdMaterial").Value)
+                    .dsMaterial = .cdMaterial & " - " & parRecordset("dsMaterial").Value
+                End If
+            End With
+            ReDim Preserve parMaterialExclusivo(UBound(parMaterialExclusivo) + 1)
+            parRecordset.MoveNext()
+        Loop
+    End Sub
+
+    Private Function ValorOuZero(ByVal parValor As Object) As Decimal
+        Return If(parValor Is Nothing OrElse IsDBNull(parValor), 0D, CDec(parValor))
+    End Function
+
+    ''' <summary>A quantity as Val reads it back: no thousands separator, a point for decimals.</summary>
+    Private Function Numero(ByVal parValor As Object) As String
+        Return ValorOuZero(parValor).ToString(Globalization.CultureInfo.InvariantCulture)
+    End Function
+#End Region
+
+End Module
