@@ -15,6 +15,7 @@ Namespace Global.AS.Comum
         ''' <summary>Prepares this layer for the system named parIdentificador (e.g. "GartaTor").</summary>
         Public Overridable Function Inicializar(ByVal parIdentificador As String) As Boolean
             Try
+                modXLIB.IniciaFiltroTeclado()
                 CarregaEntidade()
                 CarregaSistema(parIdentificador)
                 modXLIB.glbMascClasse = Trim(modXLIB.funLeParametro("dsMascaraClassificacao"))
