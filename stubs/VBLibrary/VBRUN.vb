@@ -128,9 +128,16 @@ Namespace Global.VBLibrary.VBRUN
         vbDirectory = 16
     End Enum
 
-    ''' <summary>Constants reached as VBRUN.vbCritical / VBRUN.vbExclamation, or bare with Imports VBLibrary.VBRUN.</summary>
+    ''' <summary>Globals reached as VBRUN.vbCritical / VBRUN.vbExclamation, or bare with Imports VBLibrary.VBRUN.</summary>
     Public Module VBRUNGlobals
         Public Const vbBSNone As BorderStyleConstants = BorderStyleConstants.vbBSNone
+
+        ''' <summary>VB6's Screen object under its own name (the same one as VisualBasic6_Support's Screen6).</summary>
+        Public ReadOnly Property Screen As VisualBasic6_Support.VB6Screen
+            Get
+                Return VisualBasic6_Support.VisualBasic6Support.Screen6
+            End Get
+        End Property
         Public Const vbCritical As Microsoft.VisualBasic.MsgBoxStyle = Microsoft.VisualBasic.MsgBoxStyle.Critical
         Public Const vbExclamation As Microsoft.VisualBasic.MsgBoxStyle = Microsoft.VisualBasic.MsgBoxStyle.Exclamation
     End Module
