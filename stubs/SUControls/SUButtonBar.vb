@@ -90,7 +90,19 @@ Namespace Global.SUControls
         End Property
 
         Public Property DialogResult() As DialogResult Implements IButtonControl.DialogResult
-        Public Property CenterForm() As Boolean
+        ' Centres the bar's form: in its MDI parent's client area, else on the screen.
+        Public Sub CenterForm()
+            Dim f As Form = FindForm()
+            If f Is Nothing Then Return
+            Dim area As Rectangle
+            If f.MdiParent IsNot Nothing Then
+                Dim c As MdiClient = f.MdiParent.Controls.OfType(Of MdiClient)().FirstOrDefault()
+                area = If(c IsNot Nothing, c.ClientRectangle, f.MdiParent.ClientRectangle)
+            Else
+                area = Screen.FromControl(f).WorkingArea
+            End If
+            f.Location = New Point(area.Left + Math.Max(0, (area.Width - f.Width) \ 2), area.Top + Math.Max(0, (area.Height - f.Height) \ 2))
+        End Sub
         Public Property ClosingMessage() As String = ""
         Public Property BorderColor() As Color
         Public Shadows Property BorderStyle() As Integer

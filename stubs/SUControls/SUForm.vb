@@ -68,6 +68,27 @@ Namespace Global.SUControls
 
         Public Property HelpContextID() As Integer Implements ISUForm.HelpContextID
 
+        ' The form's tool tips (the designer parts call Me.ToolTip1.SetToolTip without declaring it).
+        Public ReadOnly Property ToolTip1() As New ToolTip
+
+        Public Property AutoRedraw() As Boolean
+        Public Property FillStyle() As Integer
+
+        ' VB6 ScaleWidth/ScaleHeight: the inner size, in pixels (for an MDI form, its client area).
+        Public ReadOnly Property ScaleWidth() As Single
+            Get
+                Dim c As MdiClient = Controls.OfType(Of MdiClient)().FirstOrDefault()
+                Return If(c IsNot Nothing, c.ClientSize.Width, ClientSize.Width)
+            End Get
+        End Property
+
+        Public ReadOnly Property ScaleHeight() As Single
+            Get
+                Dim c As MdiClient = Controls.OfType(Of MdiClient)().FirstOrDefault()
+                Return If(c IsNot Nothing, c.ClientSize.Height, ClientSize.Height)
+            End Get
+        End Property
+
         ' Window handle of the window that called this screen.
         Public Property HwndPai() As Integer Implements SULibrary.ISUFormControlador.HwndPai
 
