@@ -116,6 +116,23 @@ Namespace Global.AS.Comum
             AbreConsulta(parForm)
         End Sub
 
+        ''' <summary>The lookups of the shared tables by their own numbers (8 goods materials, 9 manufacturers), opened at once.</summary>
+        Public Sub sugConsultaTabela(ByVal parNrConsulta As Integer, Optional ByVal parCondicao As String = "")
+            Select Case parNrConsulta
+                Case 8
+                    DefineConsulta(41, parCondicao)
+                Case 9
+                    DefineConsulta(65, parCondicao)
+                Case Else
+                    If Not DefineConsulta(parNrConsulta, parCondicao) Then
+                        supSMsgBox("Consulta " & parNrConsulta & " não disponível.", vbExclamation)
+                        glbItemSelect = ""
+                        Exit Sub
+                    End If
+            End Select
+            AbreConsulta(Nothing)
+        End Sub
+
         Private Function AbreConsulta(parDono As Object) As Boolean
             supConsultaTabela2(glbTituloConsulta, glbSQL, 0, parDono)
             Return glbItemSelect <> ""

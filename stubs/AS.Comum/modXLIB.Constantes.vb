@@ -1,0 +1,17 @@
+' Stands in for AS.Comum.modXLIB (continued): constants of the shared library the programs use
+' unqualified: the icons of the Windows message box (MB_*), as the message routines take them,
+' and the picture of the progress window of the audit checks.
+Namespace Global.AS.Comum
+
+    Partial Public Module modXLIB
+
+        Public Const MB_ICONSTOP As Integer = 16
+        Public Const MB_ICONEXCLAMATION As Integer = 48
+        Public Const MB_ICONINFORMATION As Integer = 64
+
+        ''' <summary>Picture of the progress window (SULibrary.clsProgresso.TipoImagem) for the audit checks.</summary>
+        Public Const xlLIB_LogProgresso_Auditoria As Integer = 3
+
+    End Module
+
+End Namespace
