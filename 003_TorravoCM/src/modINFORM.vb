@@ -8,26 +8,9 @@ Imports CM.Comum
 Imports VBLibrary
 
 ' Module-level names that only CMINFORM's screens use and the first commit lacks, written from
-' their callers: the signatories of the TCE/RJ reports' footer, the three-part SQL builder of some
-' reports, and the fillers of three consultation grids.
+' their callers: the three-part SQL builder of some reports and the fillers of three
+' consultation grids.
 Module modINFORM
-
-#Region "Rodapé dos relatórios do TCE/RJ"
-    ' frmRelatorioCompRodape (clrRelatorioCompRodape.cmdOk_Click) keeps here what the user typed,
-    ' and clrRelatorioTCERJ / clrRelatorioTceRJ21 print it; glbTipoModeloTCERJ ("Modelo20" or
-    ' another model) says which set of fields the footer screen shows.
-    Public glbTipoModeloTCERJ As String = ""
-    Public glbElaNome As String = ""
-    Public glbElaMatr As String = ""
-    Public glbElaCargo As String = ""
-    Public glbConfNome As String = ""
-    Public glbConfMatr As String = ""
-    Public glbConfCargo As String = ""
-    Public glbVistoNome As String = ""
-    Public glbVistoMatr As String = ""
-    Public glbVistoCargo As String = ""
-    Public glbData As String = ""
-#End Region
 
 #Region "SQL em partes"
     ' A query built in parts (1 the select list, 2 the tables, 3 the joins and the WHERE), each part
