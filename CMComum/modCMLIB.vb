@@ -109,6 +109,13 @@ Namespace Global.CM.Comum
 
 #Region "Usuário"
 
+        ''' <summary>Data e justificativa do estorno em curso (pedidas na tela de dados do estorno).</summary>
+        Public glbDtEstorno As String = ""
+        Public glbJustificativaEstorno As String = ""
+
+        ''' <summary>Nome da entidade (parâmetro Entidade).</summary>
+        Public glbnmPrefeitura As String = ""
+
         ''' <summary>Nome de acesso e nome completo do usuário em uso.</summary>
         Public glbnmUsuario As String = ""
         Public glbnmCompletoUsuario As String = ""
@@ -146,7 +153,8 @@ Namespace Global.CM.Comum
                 If modXLIB.glbPrefeitura.sgUF = "" AndAlso glbcdPais <> 0 AndAlso modXLIB.glbcdUF <> 0 Then
                     modXLIB.glbPrefeitura.sgUF = UCase(funProcurasgUF(glbcdPais, modXLIB.glbcdUF, False))
                 End If
-                Torravo.CM.modRotinas.glbGenericas.NomeCliente = Trim(funParametro("Entidade"))
+                glbnmPrefeitura = Trim(funParametro("Entidade"))
+                Torravo.CM.modRotinas.glbGenericas.NomeCliente = glbnmPrefeitura
 
                 ' Máscaras
                 modXLIB.glbMascLocal = funParametro("dsMascaraLocalizacao")

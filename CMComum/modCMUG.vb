@@ -27,7 +27,7 @@ Namespace Global.CM.Comum
         ''' A unidade gestora do almoxarifado; 0, com o motivo em parMensagem, quando o almoxarifado não
         ''' está vinculado a nenhuma.
         ''' </summary>
-        Public Function funProcuraUGAlmoxarifado(ByVal parcdAlmoxarifado As Object, ByRef parMensagem As String) As Integer
+        Public Function funProcuraUGAlmoxarifado(ByVal parcdAlmoxarifado As Object, Optional ByRef parMensagem As String = "") As Integer
             Dim vlUG As Integer = funInteiro(funValor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", CInt(Val(CStr(parcdAlmoxarifado)))))
             If vlUG <= 0 Then
                 parMensagem = "O almoxarifado " & CInt(Val(CStr(parcdAlmoxarifado))) & " não está vinculado a nenhuma Unidade Gestora. O relacionamento deve ser feito no cadastro do almoxarifado."

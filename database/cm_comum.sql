@@ -164,3 +164,30 @@ ALTER TABLE Logradouro ADD COLUMN IF NOT EXISTS cdBairro integer;
 ALTER TABLE Logradouro ADD COLUMN IF NOT EXISTS cdCEP varchar(10);
 CREATE TABLE IF NOT EXISTS Bairro (cdPais integer NOT NULL, cdUF integer NOT NULL, cdMunicipio integer NOT NULL, cdBairro integer NOT NULL, PRIMARY KEY (cdPais, cdUF, cdMunicipio, cdBairro));
 ALTER TABLE Bairro ADD COLUMN IF NOT EXISTS nmBairro varchar(60);
+
+-- Reversed movements (copy of the movement rows with the reason and date), document number of a movement,
+-- version of the data exchanged with the purchasing system.
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS nrDocumento varchar(20);
+CREATE TABLE IF NOT EXISTS MovimentoEstorno (nrLancamento integer NOT NULL);
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdAlmoxarifado integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdMaterial integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS dtMovimento timestamp;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdMotivo integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdOperacao integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS nrDocumento varchar(20);
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS qtdeEntrada numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS qtdeSaida numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS vlCustoItem numeric(18,2) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS vlCustoMedio numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS sldValor numeric(18,2) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdOrgaoReduzido integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdFornecedor integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS nrNota varchar(20);
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS nrRequisicao varchar(15);
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS qtdeFornecida numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdAlmoxarifadoOrigem integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdAlmoxarifadoDestino integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS dsJustificativaEstorno varchar(500);
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS dtEstorno timestamp;
+CREATE TABLE IF NOT EXISTS IntegraParametrosLCCM (nrVersao integer DEFAULT 0);
