@@ -91,4 +91,22 @@ Friend Module modMovimentoGravacao
         Return False
     End Function
 
+    ''' <summary>
+    ''' Next document number "n/yyyy" of an operation in the storeroom and year, after the highest
+    ''' one its movements carry.
+    ''' </summary>
+    Friend Function funProximoNumeroDocumento(ByVal cdAlmoxarifado As Integer, ByVal cdOperacao As Integer, ByVal ano As Integer) As String
+        Dim rs As DAORecordset = Nothing
+        Dim ultimo As Integer = 0
+        If supCreateRecordsetParametros("SELECT DISTINCT nrDocumento FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = @p1 AND nrDocumento LIKE @p2",
+                                        rs, cdAlmoxarifado, cdOperacao, "%/" & ano) Then
+            While Not rs.EOF
+                ultimo = Math.Max(ultimo, CInt(Val(rs("nrDocumento").Value & "")))
+                rs.MoveNext()
+            End While
+            rs.Close()
+        End If
+        Return (ultimo + 1) & "/" & ano
+    End Function
+
 End Module
