@@ -77,7 +77,6 @@ Partial Public Class clrDevolucaoNota
 
             supCommitTrans()
             VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
-            Call clsIntegracaoService.AtualizaVersaoIntegracaoLCCM()
             supSMsgBox("Devolução número " & txtnrDevolucao.Text & " gravada.", vbInformation)
             supLimpaForm(Form)
             Exit Sub
