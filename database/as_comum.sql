@@ -105,3 +105,11 @@ ALTER TABLE IntegraParametrosLCCM ADD COLUMN IF NOT EXISTS dsCaminho varchar(255
 ALTER TABLE IntegraParametrosLCCM ADD COLUMN IF NOT EXISTS nrVersao integer DEFAULT 0;
 CREATE TABLE IF NOT EXISTS IntegraParametrosCMSP (idIntegracao integer PRIMARY KEY);
 ALTER TABLE IntegraParametrosCMSP ADD COLUMN IF NOT EXISTS dsCaminho varchar(255);
+
+-- Material controls read by AS.Comum.clsMaterial.
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS inEstocavel smallint DEFAULT -1;
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS inBloqueio smallint DEFAULT 0;
+CREATE TABLE IF NOT EXISTS Saldo (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, PRIMARY KEY (cdAlmoxarifado, cdMaterial));
+ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS sldQuantidade numeric(19,8) DEFAULT 0;
+CREATE TABLE IF NOT EXISTS CotasConsumo (cdLocalReduzido integer NOT NULL);
+ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS cdMaterial integer;

@@ -48,6 +48,7 @@ Namespace Global.AS.Comum
 
     ''' <summary>One lot of a material with expiry control (number, dates and quantities as text).</summary>
     Public Structure glbTabMaterial
+        Public cdMaterial As String
         Public lote As String
         Public dtValidade As String
         Public dtFabricacao As String

@@ -15,6 +15,12 @@ Namespace Global.AS.Comum
         Material = 1
     End Enum
 
+    ''' <summary>Kind of database object asked of fugExisteViewTabela.</summary>
+    Public Enum enuTipoObjetoBanco
+        Tabela = 1
+        View = 2
+    End Enum
+
     Partial Public Module modXLIB
 
         ' ---------------------------------------------------------------- helpers
@@ -132,7 +138,7 @@ Namespace Global.AS.Comum
         End Function
 
         ''' <summary>True when table or view parNome exists in the database (parTipo 1 table, 2 view or table).</summary>
-        Public Function fugExisteViewTabela(ByVal parNome As String, ByVal parTipo As Object, ByVal parBanco As Object, ByVal parEsquema As String) As Boolean
+        Public Function fugExisteViewTabela(ByVal parNome As String, ByVal parTipo As enuTipoObjetoBanco, ByVal parBanco As Object, ByVal parEsquema As String) As Boolean
             Dim locValor As Object = ValorConsulta("SELECT COUNT(*) FROM information_schema.tables WHERE lower(table_name) = lower(@p0)", Trim(parNome))
             Return locValor IsNot Nothing AndAlso CLng(locValor) > 0
         End Function

@@ -1,0 +1,78 @@
+' Stands in for AS.Comum.clsTipoProcessoService and modEnuProcessoLC of the maker's shared
+' library: the kinds of purchase process of the purchasing system (LC) and the phases of a
+' process, and the description of a kind of process with its modality (public bidding law:
+' convite, tomada de preços, concorrência, leilão, concurso, pregão).
+Namespace Global.AS.Comum
+
+    Public Module modEnuProcessoLC
+
+        ''' <summary>Kind of purchase process.</summary>
+        Public Enum enuTipoProcesso
+            Nenhum = 0
+            enuNenhum = 0
+            tpLicitatorio = 1
+            tpDispensaporLimite = 2
+            tpDispensaporNecessidade = 3
+            tpInexigibilidade = 4
+        End Enum
+
+        ''' <summary>Phases of a purchase process (FaseProcesso.cdFaseProcesso).</summary>
+        Public Enum enuFaseProcesso
+            fsLeiInstrumentoConvocatorio = 1
+            fsMinutaEditalContrato = 2
+            fsParecerJuridicoEditalContrato = 3
+            fsPublicacaoEdital = 4
+            fsDivulgacaoDocumento = 5
+            fsMapaResumoHabilitacao = 6
+            fsRelatorioHabilitacaoInter = 7
+            fsPublicacaoClassificacao = 8
+            fsRelatorioResultadoJulgamento = 9
+            fsRelatorioAnaliseRecursos = 10
+            fsRelatorioDoResultado = 11
+            fsParecerJuridico = 12
+            fsRatificacaoAutoridade = 13
+            fsPublicacaoImprensaOficial = 14
+            fsDispensaSICONV = 15
+        End Enum
+
+    End Module
+
+    Public NotInheritable Class clsTipoProcessoService
+
+        Private Sub New()
+        End Sub
+
+        ''' <summary>The description of a kind of process; a bidding process names its modality too.</summary>
+        Public Shared Function RetornaDescricaoTipoProcesso(ByVal parTipoProcesso As Short, ByVal parModalidade As Short) As String
+            Select Case CType(parTipoProcesso, modEnuProcessoLC.enuTipoProcesso)
+                Case modEnuProcessoLC.enuTipoProcesso.tpLicitatorio
+                    Dim locModalidade As String = DescricaoModalidade(parModalidade)
+                    Return If(locModalidade = "", "Licitatório", "Licitatório - " & locModalidade)
+                Case modEnuProcessoLC.enuTipoProcesso.tpDispensaporLimite
+                    Return "Dispensa por Limite"
+                Case modEnuProcessoLC.enuTipoProcesso.tpDispensaporNecessidade
+                    Return "Dispensa por Necessidade"
+                Case modEnuProcessoLC.enuTipoProcesso.tpInexigibilidade
+                    Return "Inexigibilidade"
+                Case Else
+                    Return ""
+            End Select
+        End Function
+
+        Private Shared Function DescricaoModalidade(parModalidade As Short) As String
+            Select Case parModalidade
+                Case 1 : Return "Convite"
+                Case 2 : Return "Tomada de Preços"
+                Case 3 : Return "Concorrência"
+                Case 4 : Return "Leilão"
+                Case 5 : Return "Concurso"
+                Case 6 : Return "Pregão Presencial"
+                Case 7 : Return "Pregão Eletrônico"
+                Case 8 : Return "Pregão - Registro de Preços"
+                Case Else : Return ""
+            End Select
+        End Function
+
+    End Class
+
+End Namespace
