@@ -133,6 +133,12 @@ Namespace Global.AS.Comum
             AbreConsulta(Nothing)
         End Sub
 
+        ''' <summary>Opens catalog lookup parNr over parDono (the lookups that classes of the library offer).</summary>
+        Friend Function ConsultaCatalogo(parNr As Integer, parDono As Object) As Boolean
+            If Not DefineConsulta(parNr, "") Then Return False
+            Return AbreConsulta(parDono)
+        End Function
+
         Private Function AbreConsulta(parDono As Object) As Boolean
             supConsultaTabela2(glbTituloConsulta, glbSQL, 0, parDono)
             Return glbItemSelect <> ""
