@@ -113,3 +113,6 @@ CREATE TABLE IF NOT EXISTS Saldo (cdAlmoxarifado integer NOT NULL, cdMaterial in
 ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS sldQuantidade numeric(19,8) DEFAULT 0;
 CREATE TABLE IF NOT EXISTS CotasConsumo (cdLocalReduzido integer NOT NULL);
 ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS cdMaterial integer;
+
+-- Lots (AS.Comum.clsMaterialVencimento keeps them by ID).
+ALTER TABLE MaterialVencimento ADD COLUMN IF NOT EXISTS ID serial;

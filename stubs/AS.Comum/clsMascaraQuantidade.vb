@@ -46,9 +46,11 @@ Namespace Global.AS.Comum
 
     End Class
 
-    ''' <summary>One lot of a material with expiry control (number, dates and quantities as text).</summary>
+    ''' <summary>One lot of a material with expiry control (warehouse, material, physical place, number, dates and quantities as text).</summary>
     Public Structure glbTabMaterial
+        Public cdAlmoxarifado As String
         Public cdMaterial As String
+        Public cdLocalFisico As String
         Public lote As String
         Public dtValidade As String
         Public dtFabricacao As String

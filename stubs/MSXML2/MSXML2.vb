@@ -71,7 +71,6 @@ Namespace Global.MSXML2
 
     ''' <summary>A list of nodes (0-based items).</summary>
     Public Class IXMLDOMNodeList
-        Implements IEnumerable
 
         Private ReadOnly glfLista As XmlNodeList
 
@@ -91,9 +90,6 @@ Namespace Global.MSXML2
             End Get
         End Property
 
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return Enumerable.Range(0, length).Select(Function(i) Item(i)).GetEnumerator()
-        End Function
 
     End Class
 
