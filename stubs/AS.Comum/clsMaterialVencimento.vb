@@ -1,8 +1,8 @@
 ' Stands in for AS.Comum.clsMaterialVencimento of the maker's shared library: the balance of one
 ' lot of a material in a warehouse (table MaterialVencimento: lot number, expiry and fabrication
 ' dates, balance). Inicializa loads it (ID > 0) or starts a new one (ID 0) for the warehouse,
-' material and lot; Grava saves it inside the caller's transaction; AtualizaDataValidade moves
-' a lot's expiry date.
+' material and lot; Grava saves it and Exclui deletes it inside the caller's transaction; a lot's
+' expiry date, fabrication date or number can be changed in every warehouse.
 Imports SULibrary.modSULIB
 Imports SULibrary.modSUSQL
 Imports VBLibrary
@@ -63,13 +63,40 @@ Namespace Global.AS.Comum
         End Function
 
         ''' <summary>Gives lot parLote of material parMaterial the expiry date parValidade in every warehouse; False on a failure.</summary>
-        Public Function AtualizaDataValidade(ByVal parLote As String, ByVal parMaterial As Object, ByVal parValidade As Date) As Boolean
+        Public Function AtualizaDataValidade(ByVal parLote As String, ByVal parMaterial As Object, ByVal parValidade As Object) As Boolean
+            Return AtualizaLotes("dtValidade = @p2", "a validade", parLote, parMaterial, Data(parValidade))
+        End Function
+
+        ''' <summary>Gives lot parLote of material parMaterial the fabrication date parFabricacao in every warehouse; False on a failure.</summary>
+        Public Function AtualizaDataFabricacao(ByVal parLote As String, ByVal parMaterial As Object, ByVal parFabricacao As Object) As Boolean
+            Return AtualizaLotes("DATA_FABRICACAO = @p2", "a data de fabricação", parLote, parMaterial, Data(parFabricacao))
+        End Function
+
+        ''' <summary>Renames lot parLote of material parMaterial to parNovoLote in every warehouse; False on a failure.</summary>
+        Public Function AtualizaLote(ByVal parLote As String, ByVal parMaterial As Object, ByVal parNovoLote As String) As Boolean
+            Return AtualizaLotes("nrLote = @p2", "o número", parLote, parMaterial, Trim(If(parNovoLote, "")))
+        End Function
+
+        Private Function AtualizaLotes(parSet As String, parO As String, parLote As String, parMaterial As Object, parValor As Object) As Boolean
             Try
-                supExecutaParametros("UPDATE MaterialVencimento SET dtValidade = @p2 WHERE nrLote = @p0 AND cdMaterial = @p1",
-                                     Trim(If(parLote, "")), CInt(Val(CStr(If(parMaterial, 0)))), parValidade.Date)
+                supExecutaParametros("UPDATE MaterialVencimento SET " & parSet & " WHERE nrLote = @p0 AND cdMaterial = @p1",
+                                     Trim(If(parLote, "")), CInt(Val(CStr(If(parMaterial, 0)))), parValor)
                 Return True
             Catch ex As Exception
-                supSMsgBox("Não foi possível alterar a validade do lote " & parLote & "." & vbCrLf & ex.Message, vbCritical)
+                supSMsgBox("Não foi possível alterar " & parO & " do lote " & parLote & "." & vbCrLf & ex.Message, vbCritical)
+                Return False
+            End Try
+        End Function
+
+        ''' <summary>Deletes the loaded lot (nothing to do when it was never saved); False on a failure.</summary>
+        Public Function Exclui() As Boolean
+            If ID <= 0 Then Return True
+            Try
+                supExecutaParametros("DELETE FROM MaterialVencimento WHERE ID = @p0", ID)
+                ID = 0
+                Return True
+            Catch ex As Exception
+                supSMsgBox("Não foi possível excluir o lote " & nrLote & " do material " & cdMaterial & "." & vbCrLf & ex.Message, vbCritical)
                 Return False
             End Try
         End Function

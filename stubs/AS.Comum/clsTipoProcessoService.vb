@@ -37,6 +37,17 @@ Namespace Global.AS.Comum
 
     End Module
 
+    ''' <summary>Which kinds of process RetornaListaTiposProcesso lists.</summary>
+    Public Enum enuTipoListagemTipoProcesso
+        Todos = 0
+    End Enum
+
+    ''' <summary>A kind of process as listed for a choice (Id = enuTipoProcesso, Descricao).</summary>
+    Public Class clsTipoProcessoObject
+        Public Property Id As Short
+        Public Property Descricao As String = ""
+    End Class
+
     Public NotInheritable Class clsTipoProcessoService
 
         Private Sub New()
@@ -57,6 +68,16 @@ Namespace Global.AS.Comum
                 Case Else
                     Return ""
             End Select
+        End Function
+
+        ''' <summary>The kinds of process (all of them), each with its description.</summary>
+        Public Shared Function RetornaListaTiposProcesso(ByVal parListagem As enuTipoListagemTipoProcesso) As List(Of clsTipoProcessoObject)
+            Dim locLista As New List(Of clsTipoProcessoObject)
+            For Each locTipo As modEnuProcessoLC.enuTipoProcesso In {modEnuProcessoLC.enuTipoProcesso.tpLicitatorio, modEnuProcessoLC.enuTipoProcesso.tpDispensaporLimite,
+                                                                    modEnuProcessoLC.enuTipoProcesso.tpDispensaporNecessidade, modEnuProcessoLC.enuTipoProcesso.tpInexigibilidade}
+                locLista.Add(New clsTipoProcessoObject With {.Id = CShort(locTipo), .Descricao = RetornaDescricaoTipoProcesso(CShort(locTipo), 0)})
+            Next
+            Return locLista
         End Function
 
         Private Shared Function DescricaoModalidade(parModalidade As Short) As String

@@ -30,6 +30,17 @@ Namespace Global.AS.Comum
             Return parPadrao
         End Function
 
+        ''' <summary>parValor as a Date (a date, or text dd/mm/yyyy); parPadrao (no date) when it is not one.</summary>
+        Public Function TryParseDate(ByVal parValor As Object, Optional ByVal parPadrao As Date = Nothing) As Date
+            If parValor Is Nothing OrElse TypeOf parValor Is DBNull Then Return parPadrao
+            If TypeOf parValor Is Date Then Return CDate(parValor)
+            Dim locData As Date
+            Dim locTexto As String = Trim(CStr(parValor))
+            If Date.TryParseExact(locTexto, {"dd/MM/yyyy", "d/M/yyyy", "dd/MM/yyyy HH:mm:ss"}, CultureInfo.InvariantCulture, DateTimeStyles.None, locData) Then Return locData
+            If Date.TryParse(locTexto, CultureInfo.CurrentCulture, DateTimeStyles.None, locData) Then Return locData
+            Return parPadrao
+        End Function
+
         ''' <summary>The text as a Decimal; parPadrao when it is not a number (also called as text.TryParseDecimal(0)).</summary>
         <Extension()>
         Public Function TryParseDecimal(ByVal parTexto As String, Optional ByVal parPadrao As Decimal = 0D) As Decimal

@@ -207,6 +207,7 @@ Namespace Global.AS.Comum
         ' ---------------------------------------------------------------- Tab key
 
         Private glfUltimaTecla As Keys = Keys.None
+        Private glfUltimaTeclaShift As Boolean
         Private glfFiltroTeclado As FiltroTeclado
 
         ''' <summary>Watches the keys pressed in the program (installed at the program's start).</summary>
@@ -214,7 +215,10 @@ Namespace Global.AS.Comum
             Implements IMessageFilter
             Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
                 Const WM_KEYDOWN As Integer = &H100
-                If m.Msg = WM_KEYDOWN Then glfUltimaTecla = CType(CInt(m.WParam) And &HFFFF, Keys)
+                If m.Msg = WM_KEYDOWN Then
+                    glfUltimaTecla = CType(CInt(m.WParam) And &HFFFF, Keys)
+                    glfUltimaTeclaShift = (Control.ModifierKeys And Keys.Shift) = Keys.Shift
+                End If
                 Return False
             End Function
         End Class
@@ -228,7 +232,12 @@ Namespace Global.AS.Comum
 
         ''' <summary>True when the last key pressed was Tab (or Enter, which the screens take as Tab): the field was left with the keyboard.</summary>
         Public Function funPressionadoTab() As Boolean
-            Return glfUltimaTecla = Keys.Tab OrElse glfUltimaTecla = Keys.Enter
+            Return (glfUltimaTecla = Keys.Tab OrElse glfUltimaTecla = Keys.Enter) AndAlso Not glfUltimaTeclaShift
+        End Function
+
+        ''' <summary>True when the last key pressed was Shift+Tab: the field was left backwards.</summary>
+        Public Function funPressionadoShiftTab() As Boolean
+            Return glfUltimaTecla = Keys.Tab AndAlso glfUltimaTeclaShift
         End Function
 
     End Module
