@@ -1,7 +1,8 @@
 ' Stands in for AS.Comum.clsTipoProcessoService and modEnuProcessoLC of the maker's shared
 ' library: the kinds of purchase process of the purchasing system (LC) and the phases of a
 ' process, and the description of a kind of process with its modality (public bidding law:
-' convite, tomada de preços, concorrência, leilão, concurso, pregão).
+' convite, tomada de preços, concorrência, leilão, concurso, pregão). The values are those of
+' CM.Comum's enuTipoProcesso/enuFaseProcesso, which unqualified names in the programs reach.
 Namespace Global.AS.Comum
 
     Public Module modEnuProcessoLC
@@ -20,18 +21,18 @@ Namespace Global.AS.Comum
         Public Enum enuFaseProcesso
             fsLeiInstrumentoConvocatorio = 1
             fsMinutaEditalContrato = 2
-            fsParecerJuridicoEditalContrato = 3
-            fsPublicacaoEdital = 4
-            fsDivulgacaoDocumento = 5
-            fsMapaResumoHabilitacao = 6
-            fsRelatorioHabilitacaoInter = 7
-            fsPublicacaoClassificacao = 8
-            fsRelatorioResultadoJulgamento = 9
+            fsParecerJuridico = 3
+            fsParecerJuridicoEditalContrato = 4
+            fsPublicacaoEdital = 5
+            fsPublicacaoImprensaOficial = 6
+            fsDivulgacaoDocumento = 7
+            fsMapaResumoHabilitacao = 8
+            fsRelatorioHabilitacaoInter = 9
             fsRelatorioAnaliseRecursos = 10
-            fsRelatorioDoResultado = 11
-            fsParecerJuridico = 12
-            fsRatificacaoAutoridade = 13
-            fsPublicacaoImprensaOficial = 14
+            fsRelatorioResultadoJulgamento = 11
+            fsRelatorioDoResultado = 12
+            fsPublicacaoClassificacao = 13
+            fsRatificacaoAutoridade = 14
             fsDispensaSICONV = 15
         End Enum
 

@@ -16,7 +16,6 @@ Namespace Global.AS.Comum
         Public Const enuTipoMascara_Entrada As enuTipoMascara = enuTipoMascara.Entrada
         Public Const GridMask As enuTipoMascara = enuTipoMascara.Grid
         Public Const NumeroDecimalAcerto As enuTipoMascara = enuTipoMascara.Arredondamento
-        Public Const EnuMascaraMOVIMENTO As enuTipoMascara = enuTipoMascara.Formatacao
 
         ''' <summary>Picture of the progress window (SULibrary.clsProgresso.TipoImagem) for the audit checks.</summary>
         Public Const xlLIB_LogProgresso_Auditoria As Integer = 3

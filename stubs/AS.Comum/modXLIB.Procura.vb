@@ -235,10 +235,6 @@ Namespace Global.AS.Comum
             Return (glfUltimaTecla = Keys.Tab OrElse glfUltimaTecla = Keys.Enter) AndAlso Not glfUltimaTeclaShift
         End Function
 
-        ''' <summary>True when the last key pressed was Shift+Tab: the field was left backwards.</summary>
-        Public Function funPressionadoShiftTab() As Boolean
-            Return glfUltimaTecla = Keys.Tab AndAlso glfUltimaTeclaShift
-        End Function
 
     End Module
 
