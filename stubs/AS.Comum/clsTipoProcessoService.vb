@@ -43,9 +43,11 @@ Namespace Global.AS.Comum
         Todos = 0
     End Enum
 
-    ''' <summary>A kind of process as listed for a choice (Id = enuTipoProcesso, Descricao).</summary>
+    ''' <summary>A kind of process with its modality, as listed for a choice (Id = kind * 100 + modality).</summary>
     Public Class clsTipoProcessoObject
-        Public Property Id As Short
+        Public Property Id As Integer
+        Public Property CodigoTipoProcesso As Short
+        Public Property CodigoTipoModalidade As Short
         Public Property Descricao As String = ""
     End Class
 
@@ -71,14 +73,28 @@ Namespace Global.AS.Comum
             End Select
         End Function
 
-        ''' <summary>The kinds of process (all of them), each with its description.</summary>
+        ''' <summary>The kinds of process (all of them; a bidding process once per modality), each with its description.</summary>
         Public Shared Function RetornaListaTiposProcesso(ByVal parListagem As enuTipoListagemTipoProcesso) As List(Of clsTipoProcessoObject)
             Dim locLista As New List(Of clsTipoProcessoObject)
-            For Each locTipo As modEnuProcessoLC.enuTipoProcesso In {modEnuProcessoLC.enuTipoProcesso.tpLicitatorio, modEnuProcessoLC.enuTipoProcesso.tpDispensaporLimite,
-                                                                    modEnuProcessoLC.enuTipoProcesso.tpDispensaporNecessidade, modEnuProcessoLC.enuTipoProcesso.tpInexigibilidade}
-                locLista.Add(New clsTipoProcessoObject With {.Id = CShort(locTipo), .Descricao = RetornaDescricaoTipoProcesso(CShort(locTipo), 0)})
+            For locModalidade As Short = 1 To 8
+                locLista.Add(Item(modEnuProcessoLC.enuTipoProcesso.tpLicitatorio, locModalidade))
+            Next
+            For Each locTipo As modEnuProcessoLC.enuTipoProcesso In {modEnuProcessoLC.enuTipoProcesso.tpDispensaporLimite, modEnuProcessoLC.enuTipoProcesso.tpDispensaporNecessidade,
+                                                                    modEnuProcessoLC.enuTipoProcesso.tpInexigibilidade}
+                locLista.Add(Item(locTipo, 0))
             Next
             Return locLista
+        End Function
+
+        ''' <summary>The item of RetornaListaTiposProcesso whose Id is parId (kind 0 when there is none).</summary>
+        Public Shared Function GetItemByID(ByVal parId As Object) As clsTipoProcessoObject
+            Dim locId As Integer = CInt(Val(CStr(If(parId, 0))))
+            Return If(RetornaListaTiposProcesso(enuTipoListagemTipoProcesso.Todos).Find(Function(i) i.Id = locId), New clsTipoProcessoObject())
+        End Function
+
+        Private Shared Function Item(parTipo As modEnuProcessoLC.enuTipoProcesso, parModalidade As Short) As clsTipoProcessoObject
+            Return New clsTipoProcessoObject With {.Id = CInt(parTipo) * 100 + parModalidade, .CodigoTipoProcesso = CShort(parTipo),
+                                                   .CodigoTipoModalidade = parModalidade, .Descricao = RetornaDescricaoTipoProcesso(CShort(parTipo), parModalidade)}
         End Function
 
         Private Shared Function DescricaoModalidade(parModalidade As Short) As String

@@ -286,6 +286,9 @@ Namespace Global.AS.Comum
                 Case 65
                     Define("Fabricantes", "SELECT cdFabricante, dsFabricante FROM Fabricante ORDER BY dsFabricante",
                            "cdFabricante @dsFabricante", "[Código] [Fabricante]", "[6] [45]", "cdFabricante")
+                Case 66
+                    Define("Categorias", "SELECT cdCategoria, dsCategoria FROM Categoria ORDER BY dsCategoria",
+                           "cdCategoria @dsCategoria", "[Código] [Categoria]", "[6] [45]", "cdCategoria")
                 Case 75
                     DefineSQLChamador("Notas de Entrada", "nrOrdemNota dtMovimento")
                 Case 78
