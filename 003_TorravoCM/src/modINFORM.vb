@@ -8,9 +8,16 @@ Imports CM.Comum
 Imports VBLibrary
 
 ' Module-level names that only CMINFORM's screens use and the first commit lacks, written from
-' their callers: the three-part SQL builder of some reports and the fillers of three
-' consultation grids.
+' their callers: two mask kinds, the three-part SQL builder of some reports and the fillers of
+' three consultation grids.
 Module modINFORM
+
+#Region "Máscaras"
+    ' The mask kinds two screens pass to glbMascaraQtdeMaterial.Mascara under these names
+    ' (clrRelatorioConsumoProjeto.3, clrConsultaSaldoAlmoxarifado1).
+    Public Const tpMATERIAL As [AS].Comum.enuTipoMascara = [AS].Comum.enuTipoMascara.Material
+    Public Const pcNumerico As [AS].Comum.enuTipoMascara = [AS].Comum.enuTipoMascara.Formatacao
+#End Region
 
 #Region "SQL em partes"
     ' A query built in parts (1 the select list, 2 the tables, 3 the joins and the WHERE), each part
