@@ -1,7 +1,8 @@
 ' Stands in for AS.Comum.clsTipoProcessoService and modEnuProcessoLC of the maker's shared
 ' library: the kinds of purchase process of the purchasing system (LC) and the phases of a
 ' process, and the description of a kind of process with its modality (public bidding law:
-' convite, tomada de preços, concorrência, leilão, concurso, pregão).
+' convite, tomada de preços, concorrência, leilão, concurso, pregão). The values are those of
+' CM.Comum's enuTipoProcesso/enuFaseProcesso, which unqualified names in the programs reach.
 Namespace Global.AS.Comum
 
     Public Module modEnuProcessoLC
@@ -20,22 +21,33 @@ Namespace Global.AS.Comum
         Public Enum enuFaseProcesso
             fsLeiInstrumentoConvocatorio = 1
             fsMinutaEditalContrato = 2
-            fsParecerJuridicoEditalContrato = 3
-            fsPublicacaoEdital = 4
-            fsDivulgacaoDocumento = 5
-            fsMapaResumoHabilitacao = 6
-            fsRelatorioHabilitacaoInter = 7
-            fsPublicacaoClassificacao = 8
-            fsRelatorioResultadoJulgamento = 9
+            fsParecerJuridico = 3
+            fsParecerJuridicoEditalContrato = 4
+            fsPublicacaoEdital = 5
+            fsPublicacaoImprensaOficial = 6
+            fsDivulgacaoDocumento = 7
+            fsMapaResumoHabilitacao = 8
+            fsRelatorioHabilitacaoInter = 9
             fsRelatorioAnaliseRecursos = 10
-            fsRelatorioDoResultado = 11
-            fsParecerJuridico = 12
-            fsRatificacaoAutoridade = 13
-            fsPublicacaoImprensaOficial = 14
+            fsRelatorioResultadoJulgamento = 11
+            fsRelatorioDoResultado = 12
+            fsPublicacaoClassificacao = 13
+            fsRatificacaoAutoridade = 14
             fsDispensaSICONV = 15
         End Enum
 
     End Module
+
+    ''' <summary>Which kinds of process RetornaListaTiposProcesso lists.</summary>
+    Public Enum enuTipoListagemTipoProcesso
+        Todos = 0
+    End Enum
+
+    ''' <summary>A kind of process as listed for a choice (Id = enuTipoProcesso, Descricao).</summary>
+    Public Class clsTipoProcessoObject
+        Public Property Id As Short
+        Public Property Descricao As String = ""
+    End Class
 
     Public NotInheritable Class clsTipoProcessoService
 
@@ -57,6 +69,16 @@ Namespace Global.AS.Comum
                 Case Else
                     Return ""
             End Select
+        End Function
+
+        ''' <summary>The kinds of process (all of them), each with its description.</summary>
+        Public Shared Function RetornaListaTiposProcesso(ByVal parListagem As enuTipoListagemTipoProcesso) As List(Of clsTipoProcessoObject)
+            Dim locLista As New List(Of clsTipoProcessoObject)
+            For Each locTipo As modEnuProcessoLC.enuTipoProcesso In {modEnuProcessoLC.enuTipoProcesso.tpLicitatorio, modEnuProcessoLC.enuTipoProcesso.tpDispensaporLimite,
+                                                                    modEnuProcessoLC.enuTipoProcesso.tpDispensaporNecessidade, modEnuProcessoLC.enuTipoProcesso.tpInexigibilidade}
+                locLista.Add(New clsTipoProcessoObject With {.Id = CShort(locTipo), .Descricao = RetornaDescricaoTipoProcesso(CShort(locTipo), 0)})
+            Next
+            Return locLista
         End Function
 
         Private Shared Function DescricaoModalidade(parModalidade As Short) As String
