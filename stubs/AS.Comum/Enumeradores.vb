@@ -1,6 +1,7 @@
 ' Stands in for the enumerations of the maker's shared library AS.Comum that the programs name
 ' ([AS].Comum.enuUF, enuSistemas, enuBancoSuprimentos, enumContainerDBServico,
-' Enum_TipoAcessoExclusivo, enuTipoMascara, enuTpMaterial); members are the ones the callers use.
+' Enum_TipoAcessoExclusivo, enuTipoMascara, enuTpMaterial, modEnum.typTipoMaterial); members are the
+' ones the callers use.
 Namespace Global.AS.Comum
 
     ''' <summary>Federal states; the value is the IBGE state code kept in the parameter cdUF.</summary>
@@ -172,5 +173,14 @@ Namespace Global.AS.Comum
         Obras = 3
         tmComp = 4
     End Enum
+
+    ''' <summary>Enumerations of the shared library grouped in a module (material types as funProcuraDsProduto takes them).</summary>
+    Public Module modEnum
+
+        Public Enum typTipoMaterial
+            eMaterialConsumo = 1
+        End Enum
+
+    End Module
 
 End Namespace
