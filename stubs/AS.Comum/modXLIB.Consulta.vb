@@ -9,6 +9,7 @@
 Imports SULibrary
 Imports SULibrary.modSULIB
 Imports SULibrary.modSUSQL
+Imports VBLibrary
 
 Namespace Global.AS.Comum
 
@@ -140,6 +141,24 @@ Namespace Global.AS.Comum
         End Function
 
         Private Function AbreConsulta(parDono As Object) As Boolean
+            ' A query without the typed-text mark "@" is read once here: "*" (every column) becomes
+            ' the query's column names, and an empty result shows glbMensagemConsulta instead of an
+            ' empty window.
+            If (glbRetorno = "*" OrElse glbMensagemConsulta <> "") AndAlso Not glbSQL.Contains("@") Then
+                Dim locRs As DAORecordset = Nothing
+                If supConsultaSQL(glbSQL, 0, Nothing, locRs) Then
+                    If glbRetorno = "*" Then
+                        glbRetorno = String.Join(" ", Enumerable.Range(0, locRs.Fields.Count).Select(Function(i) locRs.Fields(i).Name))
+                    End If
+                    If locRs.EOF AndAlso glbMensagemConsulta <> "" Then
+                        supSMsgBox(glbMensagemConsulta, vbInformation)
+                        glbMensagemConsulta = ""
+                        glbItemSelect = ""
+                        Return False
+                    End If
+                    glbMensagemConsulta = ""
+                End If
+            End If
             supConsultaTabela2(glbTituloConsulta, glbSQL, 0, parDono)
             Return glbItemSelect <> ""
         End Function
