@@ -15,6 +15,12 @@ Namespace Global.AS.Comum
         Material = 1
     End Enum
 
+    ''' <summary>Kind of database object asked of fugExisteViewTabela.</summary>
+    Public Enum enuTipoObjetoBanco
+        Tabela = 1
+        View = 2
+    End Enum
+
     Partial Public Module modXLIB
 
         ' ---------------------------------------------------------------- helpers
@@ -132,7 +138,7 @@ Namespace Global.AS.Comum
         End Function
 
         ''' <summary>True when table or view parNome exists in the database (parTipo 1 table, 2 view or table).</summary>
-        Public Function fugExisteViewTabela(ByVal parNome As String, ByVal parTipo As Object, ByVal parBanco As Object, ByVal parEsquema As String) As Boolean
+        Public Function fugExisteViewTabela(ByVal parNome As String, ByVal parTipo As enuTipoObjetoBanco, ByVal parBanco As Object, ByVal parEsquema As String) As Boolean
             Dim locValor As Object = ValorConsulta("SELECT COUNT(*) FROM information_schema.tables WHERE lower(table_name) = lower(@p0)", Trim(parNome))
             Return locValor IsNot Nothing AndAlso CLng(locValor) > 0
         End Function
@@ -201,6 +207,7 @@ Namespace Global.AS.Comum
         ' ---------------------------------------------------------------- Tab key
 
         Private glfUltimaTecla As Keys = Keys.None
+        Private glfUltimaTeclaShift As Boolean
         Private glfFiltroTeclado As FiltroTeclado
 
         ''' <summary>Watches the keys pressed in the program (installed at the program's start).</summary>
@@ -208,7 +215,10 @@ Namespace Global.AS.Comum
             Implements IMessageFilter
             Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
                 Const WM_KEYDOWN As Integer = &H100
-                If m.Msg = WM_KEYDOWN Then glfUltimaTecla = CType(CInt(m.WParam) And &HFFFF, Keys)
+                If m.Msg = WM_KEYDOWN Then
+                    glfUltimaTecla = CType(CInt(m.WParam) And &HFFFF, Keys)
+                    glfUltimaTeclaShift = (Control.ModifierKeys And Keys.Shift) = Keys.Shift
+                End If
                 Return False
             End Function
         End Class
@@ -222,8 +232,9 @@ Namespace Global.AS.Comum
 
         ''' <summary>True when the last key pressed was Tab (or Enter, which the screens take as Tab): the field was left with the keyboard.</summary>
         Public Function funPressionadoTab() As Boolean
-            Return glfUltimaTecla = Keys.Tab OrElse glfUltimaTecla = Keys.Enter
+            Return (glfUltimaTecla = Keys.Tab OrElse glfUltimaTecla = Keys.Enter) AndAlso Not glfUltimaTeclaShift
         End Function
+
 
     End Module
 
