@@ -74,12 +74,12 @@ Partial Public Class clrAcertoVenc
         ' The operation code is 8 when glfQtdeMaterial is positive and 9 otherwise, so a zero
         ' difference is recorded as 9. The ledger entry below uses the same rule.
         glbSQL = glbSQL & ", " & CStr(If(glfQtdeMaterial > 0, 8, 9))
-        glbSQL = glbSQL & ", " & Chr$(34) & supDuplicaAspas(msknrAcerto.Text) & Chr$(34)
+        glbSQL = glbSQL & ", " & Chr(34) & supDuplicaAspas(msknrAcerto.Text) & Chr(34)
         glbSQL = glbSQL & ", " & CStr(0)
         glbSQL = glbSQL & ", " & CStr(CLng(mskcdMaterial.Text))
         ' Dates go in as #mm/dd/yyyy# literals, and text values go in double quotes with embedded
         ' quotes doubled.
-        glbSQL = glbSQL & ", " & Chr$(35) & Format6(CDate(mskdtMovimento.FormattedText), "mm/dd/yyyy", 0, 0) & Chr$(35)
+        glbSQL = glbSQL & ", " & Chr(35) & Format6(CDate(mskdtMovimento.FormattedText), "mm/dd/yyyy", 0, 0) & Chr(35)
         glbSQL = glbSQL & ", " & CStr(parNrLancamento)
         ' The same average cost fills both vlCustoMedio and vlCustoItem.
         glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(glfCustoMedio)
@@ -99,10 +99,10 @@ Partial Public Class clrAcertoVenc
             glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(glfQtdeMaterial * -1, glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.Quantidade), 0, 0))
         End If
         glbSQL = glbSQL & ", " & CStr(0)
-        glbSQL = glbSQL & ", " & Chr$(34) & supDuplicaAspas(" ") & Chr$(34)
-        glbSQL = glbSQL & ", " & Chr$(34) & supDuplicaAspas(" ") & Chr$(34)
-        glbSQL = glbSQL & ", " & Chr$(34) & supDuplicaAspas(" ") & Chr$(34)
-        glbSQL = glbSQL & ", " & Chr$(34) & supDuplicaAspas(" ") & Chr$(34)
+        glbSQL = glbSQL & ", " & Chr(34) & supDuplicaAspas(" ") & Chr(34)
+        glbSQL = glbSQL & ", " & Chr(34) & supDuplicaAspas(" ") & Chr(34)
+        glbSQL = glbSQL & ", " & Chr(34) & supDuplicaAspas(" ") & Chr(34)
+        glbSQL = glbSQL & ", " & Chr(34) & supDuplicaAspas(" ") & Chr(34)
         glbSQL = glbSQL & ", " & CStr(0)
         glbSQL = glbSQL & ", " & CStr(0)
         glbSQL = glbSQL & ", " & CStr(0)
@@ -117,7 +117,7 @@ Partial Public Class clrAcertoVenc
             glbSQL = glbSQL & ", " & "0.00"
             locvlMovimento = 0
         End If
-        glbSQL = glbSQL & ", " & Chr$(35) & Format6(CDate(mskdtMovimento.FormattedText), "mm/dd/yyyy", 0, 0) & Chr$(35)
+        glbSQL = glbSQL & ", " & Chr(35) & Format6(CDate(mskdtMovimento.FormattedText), "mm/dd/yyyy", 0, 0) & Chr(35)
         glbSQL = glbSQL & ", " & CStr(0)
         ' A positive difference goes to qtdeEntrada and a negative one to qtdeSaida, and the other
         ' column gets zero. For example, -4 gives 0 and 4.
