@@ -227,7 +227,12 @@ Namespace Global.AS.Comum
         Friend Sub IniciaFiltroTeclado()
             If glfFiltroTeclado IsNot Nothing Then Exit Sub
             glfFiltroTeclado = New FiltroTeclado()
-            Application.AddMessageFilter(glfFiltroTeclado)
+            Try
+                Application.AddMessageFilter(glfFiltroTeclado)
+            Catch ex As Exception
+                ' Without a message loop (a run with no screens) there are no keys to watch.
+                Trace.WriteLine("funPressionadoTab: " & ex.Message)
+            End Try
         End Sub
 
         ''' <summary>True when the last key pressed was Tab (or Enter, which the screens take as Tab): the field was left with the keyboard.</summary>
