@@ -391,7 +391,12 @@ Namespace Global.SUControls
                 If String.Equals(mi.Name, name, StringComparison.OrdinalIgnoreCase) AndAlso mi.GetParameters().Length = args.Length Then m = mi : Exit For
             Next
             If m Is Nothing OrElse IsWired(m) Then Return False
-            m.Invoke(Me, args)
+            Try
+                m.Invoke(Me, args)
+            Catch ex As TargetInvocationException When ex.InnerException IsNot Nothing
+                ' The sub's own exception goes on as if the sub had been called directly.
+                Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+            End Try
             Return True
         End Function
 
