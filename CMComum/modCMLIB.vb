@@ -221,6 +221,11 @@ Namespace Global.CM.Comum
                 glbInIntegradoPP = glbDataBaseODBCPP IsNot Nothing
                 glbInIntegradoSP = glbDataBaseODBCSP IsNot Nothing
                 glbinIntegradoCP = glbDataBaseODBCCP IsNot Nothing
+                glbPortaria42 = funParametroNumero("nrPortaria42")
+                glbdsCaminhoCP = funTexto(funValor("SELECT MAX(dsCaminho) FROM ParametrosIntegracaoCMCP"))
+
+                ' Os padrões do usuário (tela de parâmetros do usuário) valem sobre os gerais.
+                If glbCdUsuario <> 0 Then glbPerfil.Inicializa(glbCdUsuario, "global")
 
                 Return True
 

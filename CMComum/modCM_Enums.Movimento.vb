@@ -13,6 +13,7 @@ Namespace Global.CM.Comum
         Compra = 5
         Material = 6
         Nota_Fiscal = 7
+        ComprasPorDispensa = 8
     End Enum
 
     ''' <summary>Tipo do documento fiscal eletrônico.</summary>

@@ -93,6 +93,7 @@ Namespace Global.CM.Comum
         Public sldQuantidade As String
         Public qtdeMaterial As String
         Public qtdeMaterialAnterior As String
+        Public qtdeDevolvida As String
     End Structure
 
     ''' <summary>A transferência de um material (e lote) entre locais físicos/almoxarifados.</summary>
@@ -102,6 +103,8 @@ Namespace Global.CM.Comum
         Public cdMaterial As String
         Public cdLocalFisicoOrigem As String
         Public cdLocalFisicoDestino As String
+        Public dsLocalFisicoOrigem As String
+        Public dsLocalFisicoDestino As String
         Public lote As String
         Public dtValidade As String
         Public qtdeMaterial As String
@@ -181,12 +184,19 @@ Namespace Global.CM.Comum
         Public qtdePendente As String
         Public qtdeReceber As String
         Public qtdeTransferida As String
+        Public qtdeRequisitada As String
+        Public qtdeCancelada As String
         Public vlCustoItem As String
+        Public vlCustoMedio As String
+        Public vlCustoMedioContabilizado As String
         Public vlPrecoUnitario As String
+        Public cdFabricante As String
+        Public nmFabricante As String
         Public inAplicacao As Boolean
         Public inControleLocalFisico As Boolean
         Public inControleVencimento As Boolean
-        Public inDesconto As Boolean
+        ''' <summary>Incide desconto no item: "S" ou "N" (campo de um caractere, como no VB6).</summary>
+        Public inDesconto As typIndicador
         Public Refazer As Boolean
 
         ''' <summary>Uma cópia do item (para mover os itens na grade).</summary>
@@ -202,7 +212,28 @@ Namespace Global.CM.Comum
         Public pcdLocalReduzido As Integer
         Public pcdMaterial As Integer
         Public pqtdePedida As Decimal
+        Public pcdAlmoxarifado As Integer
+        Public pdtMovimento As String
         Public tpOperacao As String
+    End Structure
+
+    ''' <summary>
+    ''' Um indicador de um caractere (String * 1 do VB6): Value devolve sempre um caractere (espaço
+    ''' quando vazio) e guarda só o primeiro do texto atribuído. É estrutura, então não precisa ser criado.
+    ''' </summary>
+    Public Structure typIndicador
+        Private mValor As String
+        Public Property Value As String
+            Get
+                Return If(String.IsNullOrEmpty(mValor), " ", mValor)
+            End Get
+            Set(value As String)
+                mValor = If(String.IsNullOrEmpty(value), " ", value.Substring(0, 1))
+            End Set
+        End Property
+        Public Overrides Function ToString() As String
+            Return Value
+        End Function
     End Structure
 
     ''' <summary>Uma crítica da importação de um arquivo de NF-e/NFS-e.</summary>
