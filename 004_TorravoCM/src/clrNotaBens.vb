@@ -202,7 +202,7 @@ RecalculaTotal:
                 Dim locPedidoRequisicao As clrPedidoRequisicaoMaterial = supInicializaFormModal(Of frmPedidoRequisicaoMaterial, clrPedidoRequisicaoMaterial)()
                 With locPedidoRequisicao
                     .Pedido = Me.locPedido
-                    .cdMaterial = locMaterial(trgMaterial.RowIndex()).cdMaterial()
+                    .cdMaterial = locMaterial(trgMaterial.RowIndex()).cdMaterial
                     .qtdeMaterial = locMaterial(trgMaterial.RowIndex()).qtdeMaterial
                     supAbreFormModal(locPedidoRequisicao, "", True)
                     Me.locPedido = .Pedido

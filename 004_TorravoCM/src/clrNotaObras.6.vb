@@ -337,7 +337,7 @@ Erro:
 
         ' An order already in the list is not loaded a second time, so leaving the field again
         ' with the same number adds no duplicate rows.
-        If Not locPedido.Exists(Function(x) x.nrPedido.Equals(txtnrPedido.Text)) Then
+        If Not locPedido.Exists(AddressOf funPedidoCarregado) Then
 
             Do While Not snpPedido.EOF
 

@@ -209,7 +209,7 @@ Partial Public Class clrRequisicao
             ' A clear always returns to inclusion mode, which the Save rule in
             ' mskcdLocalReduzido_Leave depends on.
             glfInclusao = True
-            screen.MousePointer = vbDefault
+            Screen6.MousePointer = vbDefault
 
         Catch ex As Exception
             supSMsgBox(supRetornaErroTraduzido(Err, True), MsgBoxStyle.Critical)

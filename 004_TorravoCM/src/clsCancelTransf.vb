@@ -461,7 +461,7 @@ Public Class clsCancelTransf
         Try
             ' The count covers every transfer in the loaded list, selected or not (see
             ' RetornaNumeroLancamentos).
-            nLanca = funAtualizanrLancamento(RetornaNumeroLancamentos)
+            nLanca = CInt(funAtualizanrLancamento(RetornaNumeroLancamentos))
             supCommitTrans()
 
         Catch ex As Exception

@@ -90,7 +90,7 @@ Partial Public Class clsInstrumentoContratualService
     ''' The items of the instrument (no order number: the note takes them from the instrument).
     ''' An instrument of the supplier that the unit does not have stops the entry.
     ''' </summary>
-    Public Shared Function CarregaInstrumentoContratual(ByVal codigoAlmoxarifado As Short,
+    Public Shared Function CarregaInstrumentoContratual(ByVal codigoAlmoxarifado As ISUMask,
                                                         ByVal anoInstrumentoContratual As ISUMask,
                                                         ByVal tipoInstrumentoContratual As Global.CM.Comum.enuTpInstrumentoContratual,
                                                         ByVal numeroInstrumentoContratual As ISUMask,

@@ -200,7 +200,7 @@ Partial Friend Class frmTransferenciaLocalFisico
 
         ' Destination handling is skipped when focus has moved into the grid, so clicking a grid
         ' row does not run the destination leave logic.
-        If Me.ActiveControl.hWnd <> trgLocalfisico.hWnd Then
+        If Me.ActiveControl.Handle.ToInt32() <> trgLocalfisico.hWnd Then
 
             Controlador.mskcdLocalFisicoDestino_Leave()
         End If
@@ -210,11 +210,11 @@ Partial Friend Class frmTransferenciaLocalFisico
 
         ' Origin handling runs only when focus goes somewhere other than the grid or the lot
         ' field.
-        If Me.ActiveControl.hWnd <> trgLocalfisico.hWnd Then
+        If Me.ActiveControl.Handle.ToInt32() <> trgLocalfisico.hWnd Then
 
             ' The lot field sits in picLote inside the same frame, so moving from origin to lot
             ' does not trigger the origin leave logic.
-            If Me.ActiveControl.hWnd <> mskLote.hWnd Then
+            If Me.ActiveControl.Handle.ToInt32() <> mskLote.hWnd Then
                 Controlador.mskcdLocalFisicoOrigem_Leave()
             End If
 

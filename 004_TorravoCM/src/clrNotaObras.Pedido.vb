@@ -1,0 +1,10 @@
+' clrNotaObras.txtnrPedido_Leave (clrNotaObras.6) asked, in a lambda, whether the order typed is
+' already in locPedido; a lambda is not allowed in a procedure with On Error GoTo (BC36597), so
+' the same test is this predicate.
+Partial Public Class clrNotaObras
+
+    Private Function funPedidoCarregado(ByVal x As clsPedido) As Boolean
+        Return x.nrPedido.Equals(txtnrPedido.Text)
+    End Function
+
+End Class
