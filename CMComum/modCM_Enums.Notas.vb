@@ -22,10 +22,10 @@ Namespace Global.CM.Comum
 
     ''' <summary>Situação da NF-e/NFS-e na tabela NFE_NFSE_SITUACAO (gravada pelas notas de compra).</summary>
     Public Enum enuNFeNFSeSituacao
-        Importada = 1
-        Criticada = 2
-        Integrada = 3
-        Descartada = 4
+        Importada = enumSituacaoArquivoNF.NFImportada
+        Criticada = enumSituacaoArquivoNF.ComCriticas
+        Integrada = enumSituacaoArquivoNF.Integrado
+        Descartada = enumSituacaoArquivoNF.Descartada
     End Enum
 
     ''' <summary>Situação de processamento de uma crítica da NF-e (NFE_NFSE_CRITICA_PROCESSAMENTO).</summary>

@@ -119,7 +119,7 @@ Namespace Global.Torravo.CM
         ''' O arquivo como está no disco: as barras invertidas do caminho viram separadores e o nome é
         ''' achado sem distinção de maiúsculas (GARTATOR.INI / GartaTor.INI).
         ''' </summary>
-        Private Function funLocalizaArquivo(ByVal parArquivo As String) As String
+        Friend Function funLocalizaArquivo(ByVal parArquivo As String) As String
             Dim vlCaminho As String = If(parArquivo, "")
             If Path.DirectorySeparatorChar <> "\"c Then vlCaminho = vlCaminho.Replace("\"c, Path.DirectorySeparatorChar)
             If File.Exists(vlCaminho) Then Return vlCaminho

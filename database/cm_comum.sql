@@ -249,3 +249,84 @@ ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS cdClasseReduzido integer;
 ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS cdClassificacao varchar(30);
 ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS vlCota numeric(18,2) DEFAULT 0;
 ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS vlConsumido numeric(18,2) DEFAULT 0;
+-- Deliveries and reversals handed to the fleet system (CM.Comum.modGRAVA.funGravaSaidaCMxAF).
+CREATE TABLE IF NOT EXISTS MovimentoIntegracaoAF (ID serial PRIMARY KEY, nrLancamento integer, cdAlmoxarifado integer, cdMaterial integer, dtMovimento timestamp,
+    nrRequisicao varchar(20), nrRecibo varchar(20), cdTqCombustivel integer, qtdeMovimento numeric(22,8), vlCustoMedio numeric(22,8), tpMovimento varchar(1),
+    dtGravacao timestamp, cdUsuario integer);
+
+-- Layouts of the variable documents (CM.Comum.modRELATVAR) and the notes' report (modCMLIB.NotaCompra).
+ALTER TABLE ParametroRelatorioVariavel ADD COLUMN IF NOT EXISTS nrLinhaGuia integer;
+ALTER TABLE ParametroRelatorioVariavel ADD COLUMN IF NOT EXISTS nrColunaGuia integer;
+ALTER TABLE ParametroRelatorioVariavel ADD COLUMN IF NOT EXISTS nrOcorrenciaGuia integer;
+ALTER TABLE ParametroRelatorioVariavel ADD COLUMN IF NOT EXISTS nrLinhaEntreGuia integer;
+ALTER TABLE ParametroRelatorioVariavel ADD COLUMN IF NOT EXISTS nrColunaEntreGuia integer;
+CREATE TABLE IF NOT EXISTS CampoRelatorioVariavel (tpRelatorio varchar(1) NOT NULL, nrCampoBoletim integer NOT NULL, PRIMARY KEY (tpRelatorio, nrCampoBoletim));
+ALTER TABLE CampoRelatorioVariavel ADD COLUMN IF NOT EXISTS dsLabelTela varchar(60);
+ALTER TABLE CampoRelatorioVariavel ADD COLUMN IF NOT EXISTS dsLabelRelatorio varchar(60);
+ALTER TABLE CampoRelatorioVariavel ADD COLUMN IF NOT EXISTS tpCampo varchar(1);
+ALTER TABLE CampoRelatorioVariavel ADD COLUMN IF NOT EXISTS vlTamanhoCampo integer;
+ALTER TABLE CampoRelatorioVariavel ADD COLUMN IF NOT EXISTS vlDecimaisCampo integer;
+ALTER TABLE CampoRelatorioVariavel ADD COLUMN IF NOT EXISTS idConsistencia varchar(10);
+ALTER TABLE CampoRelatorioVariavel ADD COLUMN IF NOT EXISTS dsIdentificacaoCampo varchar(60);
+ALTER TABLE CampoRelatorioVariavel ADD COLUMN IF NOT EXISTS idRepeticao varchar(1);
+CREATE TABLE IF NOT EXISTS PosicaoRelatorioVariavel (tpRelatorio varchar(1) NOT NULL, cdRelatorio integer NOT NULL, nrCampoBoletim integer NOT NULL);
+ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS nrlinha integer;
+ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS nrColuna integer;
+ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS inTotal varchar(1);
+ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS dsLabelCabecalho varchar(60);
+ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS dsConteudoInformado varchar(255);
+ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS vlTamanhoCampo integer;
+ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS vlDecimaisCampo integer;
+ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS inImprimeDescricao integer DEFAULT 0;
+ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS inMascaraCampo varchar(1);
+ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS nrRepeticoes integer DEFAULT 1;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS qtdeRequisitada numeric(22,8) DEFAULT 0;
+ALTER TABLE Requisicao ADD COLUMN IF NOT EXISTS dsObservacao varchar(255);
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS nrOrdemNota integer;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS dtEmissao timestamp;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS dtMovimento timestamp;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS vlTotalProduto numeric(18,2) DEFAULT 0;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS vlDesconto numeric(18,2) DEFAULT 0;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS vlIPI numeric(18,2) DEFAULT 0;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS vlFrete numeric(18,2) DEFAULT 0;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS vlDespesa numeric(18,2) DEFAULT 0;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS vlTotalNota numeric(18,2) DEFAULT 0;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS FK_NFE integer;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS FK_NFSE integer;
+ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS cdMaterial integer;
+ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS qtdeMaterial numeric(22,8) DEFAULT 0;
+ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS vlPrecoUnitario numeric(22,8) DEFAULT 0;
+ALTER TABLE Fornecedor ADD COLUMN IF NOT EXISTS nmFornecedor varchar(100);
+ALTER TABLE CategoriaFornecedor ADD COLUMN IF NOT EXISTS cdCategoria integer;
+ALTER TABLE Pedido ADD COLUMN IF NOT EXISTS dtEmissao timestamp;
+ALTER TABLE Pedido ADD COLUMN IF NOT EXISTS dtMovimento timestamp;
+ALTER TABLE UnidadeMedida ADD COLUMN IF NOT EXISTS sgUnidadeMedida varchar(6);
+
+-- Electronic invoices (CM.Comum.modNFeNFSE): NF-e with items and critiques, NFS-e with critiques,
+-- their kinds, situations and critique states, and the validation requests to the SEFAZ.
+CREATE TABLE IF NOT EXISTS NFE_TIPO (PKID integer PRIMARY KEY, DS_TIPO varchar(60));
+CREATE TABLE IF NOT EXISTS NFSE_TIPO (PKID integer PRIMARY KEY, DS_TIPO varchar(60));
+CREATE TABLE IF NOT EXISTS NFE_NFSE_SITUACAO (PKID integer PRIMARY KEY, DS_SITUACAO varchar(60));
+CREATE TABLE IF NOT EXISTS NFE_NFSE_CRITICA_PROCESSAMENTO (PKID integer PRIMARY KEY, DS_CRITICA varchar(60));
+CREATE TABLE IF NOT EXISTS NFE (PKID serial PRIMARY KEY, NR_NFE varchar(44), NR_NOTA_FISCAL varchar(20), NR_SERIE_NOTA_FISCAL varchar(10),
+    NR_CPF_CNPJ_EMIT varchar(14), NM_RAZAO_SOCIAL_EMIT varchar(150), DT_EMISSAO timestamp, VL_TOTAL_PRODUTOS numeric(18,2), NR_PROTOCOLO varchar(20),
+    NM_ARQUIVO varchar(255), FK_NFE_TIPO integer, FK_NFE_NFSE_SITUACAO integer, CD_FORNECEDOR integer, DT_RECEBIMENTO timestamp, DT_IMPORTACAO timestamp,
+    CD_USUARIO_IMPORTACAO integer, DT_PROCESSAMENTO timestamp, CD_USUARIO_PROCESSAMENTO integer, DT_DESCARTE timestamp, CD_USUARIO_DESCARTE integer,
+    CD_MOTIVO_DESCARTE integer, DS_XML text);
+CREATE TABLE IF NOT EXISTS NFE_ITEM (FK_NFE integer NOT NULL, NR_ITEM integer NOT NULL, CD_PRODUTO varchar(60), DS_PRODUTO varchar(255), CD_NCM varchar(10),
+    CD_CFOP varchar(6), DS_UNIDADE varchar(10), QT_PRODUTO numeric(22,8), VL_UNITARIO numeric(22,8), VL_TOTAL numeric(18,2));
+CREATE TABLE IF NOT EXISTS NFE_CRITICA (FK_NFE integer NOT NULL, CD_CRITICA integer, DS_CRITICA varchar(500), FK_NFE_NFSE_CRITICA_PROCESSAMENTO integer);
+CREATE TABLE IF NOT EXISTS NFE_VOLUME_TRANSPORTADO (FK_NFE integer NOT NULL, QT_VOLUME numeric(18,4), DS_ESPECIE varchar(60), VL_PESO_LIQUIDO numeric(18,4), VL_PESO_BRUTO numeric(18,4));
+CREATE TABLE IF NOT EXISTS NFSE (PKID serial PRIMARY KEY, NR_NFSE varchar(20), CD_NFSE_VERIFICACAO varchar(60), NR_CPF_CNPJ_PRESTADOR varchar(14),
+    DS_RAZAO_SOCIAL_PRESTADOR varchar(150), DT_EMISSAO timestamp, VL_SERVICOS numeric(18,2), NR_RPS varchar(20), SERIE_RPS varchar(10), NM_ARQUIVO varchar(255),
+    FK_NFSE_TIPO integer, FK_NFE_NFSE_SITUACAO integer, CD_FORNECEDOR integer, DT_RECEBIMENTO timestamp, DT_IMPORTACAO timestamp, CD_USUARIO_IMPORTACAO integer,
+    DT_PROCESSAMENTO timestamp, CD_USUARIO_PROCESSAMENTO integer, DT_DESCARTE timestamp, CD_USUARIO_DESCARTE integer, CD_MOTIVO_DESCARTE integer, DS_XML text);
+CREATE TABLE IF NOT EXISTS NFSE_CRITICA (FK_NFSE integer NOT NULL, CD_CRITICA integer, DS_CRITICA varchar(500), FK_NFE_NFSE_CRITICA_PROCESSAMENTO integer);
+CREATE TABLE IF NOT EXISTS NFE_VALIDACAO_SEFAZ (PKID serial PRIMARY KEY, FK_NFE_TEMP integer, FK_NFE integer, DT_SOLICITACAO timestamp, CD_USUARIO integer,
+    CD_RETORNO integer DEFAULT 0, DS_RETORNO varchar(500));
+INSERT INTO NFE_NFSE_SITUACAO (PKID, DS_SITUACAO) VALUES (1, 'Para importação'), (2, 'Recebido'), (3, 'Importado'), (4, 'Aguardando processamento'), (5, 'Validado'),
+    (6, 'Processado'), (7, 'Integrado'), (8, 'Integrado sem peso'), (9, 'Confirmado'), (10, 'Com críticas'), (11, 'Criticado vinculado'), (12, 'Descartado'),
+    (13, 'Enviado à SEFAZ'), (14, 'Registro importado'), (15, 'Reprocessado') ON CONFLICT (PKID) DO NOTHING;
+INSERT INTO NFE_NFSE_CRITICA_PROCESSAMENTO (PKID, DS_CRITICA) VALUES (0, 'Sem erro'), (1, 'Com erro'), (2, 'Revisado') ON CONFLICT (PKID) DO NOTHING;
+INSERT INTO NFE_TIPO (PKID, DS_TIPO) VALUES (1, 'Compra'), (2, 'Devolução'), (3, 'Remessa') ON CONFLICT (PKID) DO NOTHING;
+INSERT INTO NFSE_TIPO (PKID, DS_TIPO) VALUES (1, 'Normal'), (2, 'Cancelada') ON CONFLICT (PKID) DO NOTHING;
