@@ -241,7 +241,7 @@ Partial Public Class clrNota
                 supSMsgBox("Este campo tem conteúdo obrigatório.")
                 mskNrAutorizacao.Clear()
                 ' The pointer is reset before focus goes back to the order number.
-                MousePointer = Constants.vbDefault
+                Screen6.MousePointer = Constants.vbDefault
                 supVoltaCampo(txtnrPedido)
                 Exit Sub
             End If
