@@ -7,8 +7,9 @@
 '    (DataMovimento) goes to the first day of the next month. Exclui undoes the last closing.
 '  - Cópia de Órgãos Requisitantes: copies the year's requesting bodies (Localizacao, by dtAno) to
 '    another year; each copy gets the next reduced code, as clrLocalizacao gives them.
-'  - Cópia de Centro de Custo: copies the year's cost centres (CENTRO_CUSTO, by
-'    DT_ANO_EXERCICIO) to another year.
+'  - Cópia de Centro de Custo: copies the year's cost centres to another year (CENTRO_CUSTO under
+'    the year's mask CENTRO_CUSTO_MASCARA.ANO_EXERCICIO, as CM.Comum's clsCentroCusto keeps them);
+'    the destination year gets the origin's mask when it has none.
 Imports SULibrary
 Imports SULibrary.modSULIB
 Imports SULibrary.modSUSQL
@@ -241,7 +242,7 @@ Public Class clrViradaMensal
     Private Function ContaDoAno(parAno As Integer) As Integer
         Dim rs As DAORecordset = Nothing
         Dim sql As String = If(TipoFuncao = enuTipoFuncao.CopiaCentroCusto,
-                               "SELECT COUNT(*) AS nr FROM CENTRO_CUSTO WHERE DT_ANO_EXERCICIO = @p0",
+                               "SELECT COUNT(*) AS nr FROM CENTRO_CUSTO C INNER JOIN CENTRO_CUSTO_MASCARA M ON M.ID = C.FK_CENTRO_CUSTO_MASCARA WHERE M.ANO_EXERCICIO = @p0",
                                "SELECT COUNT(*) AS nr FROM Localizacao WHERE dtAno = @p0")
         If Not Consulta(sql, rs, parAno) Then Return 0
         ContaDoAno = CInt(rs("nr").Value)
@@ -263,9 +264,15 @@ Public Class clrViradaMensal
         supBeginTrans()
         Try
             If TipoFuncao = enuTipoFuncao.CopiaCentroCusto Then
-                nrCopiados = Executa("INSERT INTO CENTRO_CUSTO (CD_CENTRO_CUSTO, DS_CENTRO_CUSTO, DS_RESPONSAVEL, DT_ANO_EXERCICIO)" &
-                                     " SELECT O.CD_CENTRO_CUSTO, O.DS_CENTRO_CUSTO, O.DS_RESPONSAVEL, @p1 FROM CENTRO_CUSTO O" &
-                                     " WHERE O.DT_ANO_EXERCICIO = @p0 AND NOT EXISTS (SELECT 1 FROM CENTRO_CUSTO D WHERE D.DT_ANO_EXERCICIO = @p1 AND D.CD_CENTRO_CUSTO = O.CD_CENTRO_CUSTO)",
+                Executa("INSERT INTO CENTRO_CUSTO_MASCARA (ANO_EXERCICIO, MASCARA)" &
+                        " SELECT @p1, MASCARA FROM CENTRO_CUSTO_MASCARA WHERE ANO_EXERCICIO = @p0" &
+                        " AND NOT EXISTS (SELECT 1 FROM CENTRO_CUSTO_MASCARA WHERE ANO_EXERCICIO = @p1)", anoOrigem, anoDestino)
+                nrCopiados = Executa("INSERT INTO CENTRO_CUSTO (FK_CENTRO_CUSTO_MASCARA, CODIGO, DESCRICAO, NOME_RESPONSAVEL)" &
+                                     " SELECT MD.ID, O.CODIGO, O.DESCRICAO, O.NOME_RESPONSAVEL" &
+                                     " FROM CENTRO_CUSTO O INNER JOIN CENTRO_CUSTO_MASCARA MO ON MO.ID = O.FK_CENTRO_CUSTO_MASCARA," &
+                                     " CENTRO_CUSTO_MASCARA MD" &
+                                     " WHERE MO.ANO_EXERCICIO = @p0 AND MD.ANO_EXERCICIO = @p1" &
+                                     " AND NOT EXISTS (SELECT 1 FROM CENTRO_CUSTO D WHERE D.FK_CENTRO_CUSTO_MASCARA = MD.ID AND D.CODIGO = O.CODIGO)",
                                      anoOrigem, anoDestino)
             Else
                 nrCopiados = Executa("INSERT INTO Localizacao (cdLocalizacao, cdLocalReduzido, inNatureza, nrNivel, dsLocalizacao, dsResponsavel, sgLocalizacao, dtAno)" &
