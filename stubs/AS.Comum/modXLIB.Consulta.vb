@@ -9,6 +9,7 @@
 Imports SULibrary
 Imports SULibrary.modSULIB
 Imports SULibrary.modSUSQL
+Imports VBLibrary
 
 Namespace Global.AS.Comum
 
@@ -133,7 +134,31 @@ Namespace Global.AS.Comum
             AbreConsulta(Nothing)
         End Sub
 
+        ''' <summary>Opens catalog lookup parNr over parDono (the lookups that classes of the library offer).</summary>
+        Friend Function ConsultaCatalogo(parNr As Integer, parDono As Object) As Boolean
+            If Not DefineConsulta(parNr, "") Then Return False
+            Return AbreConsulta(parDono)
+        End Function
+
         Private Function AbreConsulta(parDono As Object) As Boolean
+            ' A query without the typed-text mark "@" is read once here: "*" (every column) becomes
+            ' the query's column names, and an empty result shows glbMensagemConsulta instead of an
+            ' empty window.
+            If (glbRetorno = "*" OrElse glbMensagemConsulta <> "") AndAlso Not glbSQL.Contains("@") Then
+                Dim locRs As DAORecordset = Nothing
+                If supConsultaSQL(glbSQL, 0, Nothing, locRs) Then
+                    If glbRetorno = "*" Then
+                        glbRetorno = String.Join(" ", Enumerable.Range(0, locRs.Fields.Count).Select(Function(i) locRs.Fields(i).Name))
+                    End If
+                    If locRs.EOF AndAlso glbMensagemConsulta <> "" Then
+                        supSMsgBox(glbMensagemConsulta, vbInformation)
+                        glbMensagemConsulta = ""
+                        glbItemSelect = ""
+                        Return False
+                    End If
+                    glbMensagemConsulta = ""
+                End If
+            End If
             supConsultaTabela2(glbTituloConsulta, glbSQL, 0, parDono)
             Return glbItemSelect <> ""
         End Function
@@ -280,6 +305,9 @@ Namespace Global.AS.Comum
                 Case 65
                     Define("Fabricantes", "SELECT cdFabricante, dsFabricante FROM Fabricante ORDER BY dsFabricante",
                            "cdFabricante @dsFabricante", "[Código] [Fabricante]", "[6] [45]", "cdFabricante")
+                Case 66
+                    Define("Categorias", "SELECT cdCategoria, dsCategoria FROM Categoria ORDER BY dsCategoria",
+                           "cdCategoria @dsCategoria", "[Código] [Categoria]", "[6] [45]", "cdCategoria")
                 Case 75
                     DefineSQLChamador("Notas de Entrada", "nrOrdemNota dtMovimento")
                 Case 78
