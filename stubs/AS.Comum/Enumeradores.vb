@@ -1,7 +1,7 @@
 ' Stands in for the enumerations of the maker's shared library AS.Comum that the programs name
 ' ([AS].Comum.enuUF, enuSistemas, enuBancoSuprimentos, enumContainerDBServico,
-' Enum_TipoAcessoExclusivo, enuTipoMascara, enuTpMaterial, modEnum.typTipoMaterial); members are the
-' ones the callers use.
+' Enum_TipoAcessoExclusivo, enuTipoMascara, enuTpMaterial, TipoMaterial, enTipoParametro2,
+' enuTipoCampoSQL, modEnum.typTipoMaterial); members are the ones the callers use.
 Namespace Global.AS.Comum
 
     ''' <summary>Federal states; the value is the IBGE state code kept in the parameter cdUF.</summary>
@@ -172,6 +172,24 @@ Namespace Global.AS.Comum
         Bens = 2
         Obras = 3
         tmComp = 4
+    End Enum
+
+    ''' <summary>Material types (Produto.tpMaterial).</summary>
+    Public Enum TipoMaterial
+        Consumo = 1
+        Bens = 2
+        Obras = 3
+    End Enum
+
+    ''' <summary>Yes/no values of a parameter as the parameter screens save them (-1/0).</summary>
+    Public Enum enTipoParametro2
+        Nao = 0
+        Sim = -1
+    End Enum
+
+    ''' <summary>Field types of a SQL literal (fugAjustaCampoSQL), as SULibrary.enuContainerDataType numbers them.</summary>
+    Public Enum enuTipoCampoSQL
+        Caractere = 1
     End Enum
 
     ''' <summary>Enumerations of the shared library grouped in a module (material types as funProcuraDsProduto takes them).</summary>

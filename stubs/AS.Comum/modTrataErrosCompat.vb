@@ -1,5 +1,6 @@
 ' Stands in for AS.Comum.modTrataErrosCompat of the maker's shared library: the exceptions that
-' interrupt a job (LancaMsgInterrupcao with a message for the user, LancaSilentAbort without one)
+' interrupt a job (LancaMsgInterrupcao with a message for the user, LancaSilentAbort and
+' TrataBoolEx without one)
 ' and ExibeException, which the callers' Catch blocks use to tell the user what went wrong.
 Imports SULibrary.modSULIB
 
@@ -31,6 +32,11 @@ Namespace Global.AS.Comum
         ''' <summary>Interrupts the job without any further message.</summary>
         Public Sub LancaSilentAbort(Optional ByVal parCausa As Exception = Nothing)
             Throw New SilentAbortException(parCausa)
+        End Sub
+
+        ''' <summary>Interrupts the job without a message when parResultado is False (the routine that gave it has told the user).</summary>
+        Public Sub TrataBoolEx(ByVal parResultado As Boolean)
+            If Not parResultado Then LancaSilentAbort()
         End Sub
 
         ''' <summary>

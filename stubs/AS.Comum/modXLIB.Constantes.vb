@@ -2,6 +2,8 @@
 ' unqualified: the icons of the Windows message box (MB_*), as the message routines take them,
 ' the kinds of quantity mask named by constants, and the picture of the progress window of the
 ' audit checks.
+Imports SULibrary
+
 Namespace Global.AS.Comum
 
     Partial Public Module modXLIB
@@ -16,6 +18,9 @@ Namespace Global.AS.Comum
         Public Const enuTipoMascara_Entrada As enuTipoMascara = enuTipoMascara.Entrada
         Public Const GridMask As enuTipoMascara = enuTipoMascara.Grid
         Public Const NumeroDecimalAcerto As enuTipoMascara = enuTipoMascara.Arredondamento
+
+        ''' <summary>The date type of a SQL literal (fugAjustaCampoSQL), named bare by the screens.</summary>
+        Public Const tpData As enuContainerDataType = enuContainerDataType.tpData
 
         ''' <summary>Picture of the progress window (SULibrary.clsProgresso.TipoImagem) for the audit checks.</summary>
         Public Const xlLIB_LogProgresso_Auditoria As Integer = 3

@@ -150,7 +150,7 @@ Namespace Global.AS.Comum
         ''' doubled), numbers with a point, dates as 'yyyy-mm-dd', booleans as -1/0; an empty value
         ''' is NULL (text: '' when parVazioComoTexto).
         ''' </summary>
-        Public Function fugAjustaCampoSQL(ByVal parValor As Object, ByVal parTipo As enuContainerDataType, Optional ByVal parVazioComoTexto As Boolean = False) As String
+        Public Function fugAjustaCampoSQL(ByVal parValor As Object, Optional ByVal parTipo As enuContainerDataType = enuContainerDataType.String, Optional ByVal parVazioComoTexto As Boolean = False) As String
             Dim locVazio As Boolean = parValor Is Nothing OrElse TypeOf parValor Is DBNull OrElse (TypeOf parValor Is String AndAlso Trim(CStr(parValor)) = "")
             Select Case TipoSQL(parTipo)
                 Case "N"
