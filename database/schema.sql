@@ -66,3 +66,129 @@ ALTER TABLE Localizacao ADD COLUMN IF NOT EXISTS sgLocalizacao varchar(20);
 CREATE TABLE IF NOT EXISTS UnidadeFederacao (cdPais integer NOT NULL, cdUF integer NOT NULL, PRIMARY KEY (cdPais, cdUF));
 ALTER TABLE UnidadeFederacao ADD COLUMN IF NOT EXISTS nmUF varchar(60);
 ALTER TABLE UnidadeFederacao ADD COLUMN IF NOT EXISTS sgUF varchar(2);
+
+-- Tables and columns the module Movimentações (CMMOVTO) writes.
+
+CREATE TABLE IF NOT EXISTS Movimento ();
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdTqCombustivel integer;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS dsJustificativaBaixa varchar(255);
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS dtEmissao timestamp;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS inAplicacaoImediata smallint;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS inIncideDesconto smallint;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS inIncideIPI smallint;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS nrBaixaInservivel integer;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS nrSerie varchar(255);
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS perIPI numeric(22,8);
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS qtdeComprada numeric(22,8);
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS qtdeDevolvida numeric(22,8);
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS qtdeTransferida numeric(22,8);
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS vlCustoMedioContabilizado numeric(22,8);
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS vlFornecido numeric(22,8);
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS vlPrecoUnitario numeric(22,8);
+
+CREATE TABLE IF NOT EXISTS Produto ();
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS dtUltimaCompra timestamp;
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS dtUltimoMovimento timestamp;
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS nrLancamentoUltimaCompra integer;
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8);
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS sldValor numeric(22,8);
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS vlCustoMedio numeric(22,8);
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS vlUltimaCompra numeric(22,8);
+
+CREATE TABLE IF NOT EXISTS Saldo ();
+ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS cdLocalFisico integer;
+
+CREATE TABLE IF NOT EXISTS MovimentoLocalFisico ();
+ALTER TABLE MovimentoLocalFisico ADD COLUMN IF NOT EXISTS vlCusto numeric(22,8);
+
+CREATE TABLE IF NOT EXISTS NotaFiscal ();
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS cdCFOP integer;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS inAplicacao smallint;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS inDoacao smallint;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS NR_NFE varchar(255);
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS perICMS numeric(22,8);
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS vlArredondamentoNota numeric(22,8);
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS vlBaseDesconto numeric(22,8);
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS vlBaseIPI numeric(22,8);
+
+CREATE TABLE IF NOT EXISTS ItemNota ();
+ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS cdFabricante integer;
+ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS inIncideDesconto smallint;
+ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS inIncideIPI smallint;
+ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS perIPI numeric(22,8);
+ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS InNecessitaConferencia smallint;
+
+CREATE TABLE IF NOT EXISTS ItemPedido ();
+ALTER TABLE ItemPedido ADD COLUMN IF NOT EXISTS cdLocalReduzido integer;
+ALTER TABLE ItemPedido ADD COLUMN IF NOT EXISTS dtCompra timestamp;
+ALTER TABLE ItemPedido ADD COLUMN IF NOT EXISTS qtdePedida numeric(22,8);
+ALTER TABLE ItemPedido ADD COLUMN IF NOT EXISTS qtdeRecebida numeric(22,8);
+
+CREATE TABLE IF NOT EXISTS Pedido ();
+ALTER TABLE Pedido ADD COLUMN IF NOT EXISTS cdTipoProcesso integer;
+ALTER TABLE Pedido ADD COLUMN IF NOT EXISTS dsGarantia varchar(255);
+ALTER TABLE Pedido ADD COLUMN IF NOT EXISTS dsPrazo varchar(255);
+ALTER TABLE Pedido ADD COLUMN IF NOT EXISTS dtAnoPesquisa integer;
+ALTER TABLE Pedido ADD COLUMN IF NOT EXISTS dtAnoProcesso integer;
+ALTER TABLE Pedido ADD COLUMN IF NOT EXISTS dtPedido timestamp;
+ALTER TABLE Pedido ADD COLUMN IF NOT EXISTS inAplicacao smallint;
+ALTER TABLE Pedido ADD COLUMN IF NOT EXISTS nrPesquisa integer;
+ALTER TABLE Pedido ADD COLUMN IF NOT EXISTS nrProcesso integer;
+
+CREATE TABLE IF NOT EXISTS Requisicao ();
+ALTER TABLE Requisicao ADD COLUMN IF NOT EXISTS dtMovimento timestamp;
+ALTER TABLE Requisicao ADD COLUMN IF NOT EXISTS idOrigem integer;
+
+CREATE TABLE IF NOT EXISTS NFE ();
+ALTER TABLE NFE ADD COLUMN IF NOT EXISTS HR_PROCESSAMENTO timestamp;
+
+CREATE TABLE IF NOT EXISTS Inventario ();
+ALTER TABLE Inventario ADD COLUMN IF NOT EXISTS cdMotivo integer;
+ALTER TABLE Inventario ADD COLUMN IF NOT EXISTS dsObservacao varchar(255);
+ALTER TABLE Inventario ADD COLUMN IF NOT EXISTS dsObservacaoAcerto varchar(255);
+ALTER TABLE Inventario ADD COLUMN IF NOT EXISTS nmResponsavel varchar(255);
+ALTER TABLE Inventario ADD COLUMN IF NOT EXISTS nrLivro integer;
+ALTER TABLE Inventario ADD COLUMN IF NOT EXISTS nrPaginaInicial integer;
+
+CREATE TABLE IF NOT EXISTS Recibo ();
+ALTER TABLE Recibo ADD COLUMN IF NOT EXISTS cdAlmoxarifado integer;
+ALTER TABLE Recibo ADD COLUMN IF NOT EXISTS nrRecibo integer;
+ALTER TABLE Recibo ADD COLUMN IF NOT EXISTS cdLocalReduzido integer;
+ALTER TABLE Recibo ADD COLUMN IF NOT EXISTS nrRequisicao integer;
+ALTER TABLE Recibo ADD COLUMN IF NOT EXISTS dtMovimento timestamp;
+ALTER TABLE Recibo ADD COLUMN IF NOT EXISTS dtRecibo timestamp;
+
+CREATE TABLE IF NOT EXISTS BaixaInservivel ();
+ALTER TABLE BaixaInservivel ADD COLUMN IF NOT EXISTS cdAlmoxarifado integer;
+ALTER TABLE BaixaInservivel ADD COLUMN IF NOT EXISTS nrBaixaInservivel integer;
+ALTER TABLE BaixaInservivel ADD COLUMN IF NOT EXISTS dtMovimento timestamp;
+ALTER TABLE BaixaInservivel ADD COLUMN IF NOT EXISTS cdMotivo integer;
+
+CREATE TABLE IF NOT EXISTS InventarioMaterial ();
+ALTER TABLE InventarioMaterial ADD COLUMN IF NOT EXISTS cdAlmoxarifado integer;
+ALTER TABLE InventarioMaterial ADD COLUMN IF NOT EXISTS cdInventario integer;
+ALTER TABLE InventarioMaterial ADD COLUMN IF NOT EXISTS cdMaterial integer;
+ALTER TABLE InventarioMaterial ADD COLUMN IF NOT EXISTS cdLocalFisico integer;
+ALTER TABLE InventarioMaterial ADD COLUMN IF NOT EXISTS cdAlmoxarifadoNovo integer;
+ALTER TABLE InventarioMaterial ADD COLUMN IF NOT EXISTS cdLocalFisicoNovo integer;
+ALTER TABLE InventarioMaterial ADD COLUMN IF NOT EXISTS cdOperacao integer;
+ALTER TABLE InventarioMaterial ADD COLUMN IF NOT EXISTS qtdeMaterial numeric(22,8);
+ALTER TABLE InventarioMaterial ADD COLUMN IF NOT EXISTS qtdeOperacao numeric(22,8);
+ALTER TABLE InventarioMaterial ADD COLUMN IF NOT EXISTS vlCustoMedio numeric(22,8);
+
+CREATE TABLE IF NOT EXISTS MovimentoVencimentoInventario ();
+ALTER TABLE MovimentoVencimentoInventario ADD COLUMN IF NOT EXISTS cdAlmoxarifado integer;
+ALTER TABLE MovimentoVencimentoInventario ADD COLUMN IF NOT EXISTS cdInventario integer;
+ALTER TABLE MovimentoVencimentoInventario ADD COLUMN IF NOT EXISTS cdMaterial integer;
+ALTER TABLE MovimentoVencimentoInventario ADD COLUMN IF NOT EXISTS cdLocalFisico integer;
+ALTER TABLE MovimentoVencimentoInventario ADD COLUMN IF NOT EXISTS nrLote varchar(255);
+ALTER TABLE MovimentoVencimentoInventario ADD COLUMN IF NOT EXISTS dtValidade timestamp;
+ALTER TABLE MovimentoVencimentoInventario ADD COLUMN IF NOT EXISTS DATA_FABRICACAO timestamp;
+ALTER TABLE MovimentoVencimentoInventario ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8);
+
+CREATE TABLE IF NOT EXISTS ParametrosInventario ();
+ALTER TABLE ParametrosInventario ADD COLUMN IF NOT EXISTS cdInventario integer;
+ALTER TABLE ParametrosInventario ADD COLUMN IF NOT EXISTS nrPagina integer;
+ALTER TABLE ParametrosInventario ADD COLUMN IF NOT EXISTS dsTermoAbertura varchar(255);
+ALTER TABLE ParametrosInventario ADD COLUMN IF NOT EXISTS dsTermoEncerramento varchar(255);
+
