@@ -105,7 +105,8 @@ Namespace Global.CM.Comum
         ''' <summary>
         ''' Estorna os movimentos da operação do documento no almoxarifado: copia-os para
         ''' MovimentoEstorno com a justificativa e a data do estorno (modCMLIB.glbJustificativaEstorno e
-        ''' glbDtEstorno) e os tira do movimento, na transação aberta pelo chamador.
+        ''' glbDtEstorno), na transação aberta pelo chamador. Os movimentos ficam: quem chama
+        ''' contabiliza o estorno a partir deles e os exclui devolvendo os saldos.
         ''' </summary>
         Public Shared Sub GravaEstorno(ByVal parcdAlmoxarifado As Short, ByVal parOperacao As enuOperacao, ByVal parnrDocumento As String)
             ' só as colunas que as duas tabelas têm
@@ -116,8 +117,6 @@ Namespace Global.CM.Comum
             supExecutaParametros("INSERT INTO MovimentoEstorno (" & vlCampos & ", dsJustificativaEstorno, dtEstorno) SELECT " & vlCampos & ", @p0, @p1" &
                                  " FROM Movimento WHERE cdAlmoxarifado = @p2 AND cdOperacao = @p3 AND nrDocumento = @p4",
                                  modCMLIB.glbJustificativaEstorno, If(vlDtEstorno, CObj(Today)), parcdAlmoxarifado, CInt(parOperacao), Trim(If(parnrDocumento, "")))
-            supExecutaParametros("DELETE FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = @p1 AND nrDocumento = @p2",
-                                 parcdAlmoxarifado, CInt(parOperacao), Trim(If(parnrDocumento, "")))
         End Sub
 
     End Class

@@ -109,6 +109,24 @@ Namespace Global.CM.Comum
         End Function
 
         ''' <summary>
+        ''' Os dados do órgão requisitante da requisição: parcdLocalizacao recebe o código da
+        ''' localização quando o órgão é sintético (os relatórios filtram os órgãos abaixo dele), ""
+        ''' quando é analítico ou a requisição não existe.
+        ''' </summary>
+        Public Sub subProcuraDadosRequisicao(ByVal parcdAlmoxarifado As Object, ByVal parnrRequisicao As Object, ByRef parcdLocalizacao As String)
+            parcdLocalizacao = ""
+            Dim vlRecordset As DAORecordset = Nothing
+            If Not supCreateRecordsetParametros("SELECT l.cdLocalizacao, l.inNatureza FROM Requisicao r INNER JOIN Localizacao l ON l.cdLocalReduzido = r.cdLocalReduzido" &
+                                                " AND (l.dtAno = 0 OR l.dtAno = EXTRACT(YEAR FROM r.dtRequisicao))" &
+                                                " WHERE r.cdAlmoxarifado = @p0 AND r.nrRequisicao = @p1 ORDER BY l.dtAno DESC LIMIT 1",
+                                                vlRecordset, funNumero(parcdAlmoxarifado), funTexto(parnrRequisicao)) Then Exit Sub
+            If Not vlRecordset.EOF AndAlso UCase(funTexto(vlRecordset("inNatureza").Value)) = "S" Then
+                parcdLocalizacao = supTiraMascara(funTexto(vlRecordset("cdLocalizacao").Value), 0)
+            End If
+            vlRecordset.Close()
+        End Sub
+
+        ''' <summary>
         ''' Descrição do órgão requisitante em algum dos anos do período (o mais recente); "" quando o
         ''' órgão não está cadastrado nesses anos.
         ''' </summary>
@@ -184,9 +202,10 @@ Namespace Global.CM.Comum
             Return funNumero(funValor("SELECT COALESCE(inLiberaAF, 0) FROM Produto WHERE cdMaterial = @p0", funNumero(parcdMaterial))) <> 0
         End Function
 
-        ''' <summary>O material tem controle individual de consumo na frota (por veículo): diferente de 0.</summary>
+        ''' <summary>O tipo de material da frota do material tem controle individual de consumo (por veículo): diferente de 0.</summary>
         Public Function funControleIndividual(ByVal parcdMaterial As Object, Optional ByVal parOpcao As Object = 0) As Integer
-            Return funNumero(funValor("SELECT COALESCE(inControleIndividual, 0) FROM Produto WHERE cdMaterial = @p0", funNumero(parcdMaterial)))
+            Return funNumero(funValor("SELECT COALESCE(t.inControleIndividual, 0) FROM Produto p INNER JOIN TipoMaterial t ON t.cdTpMaterial = p.cdTpMaterialAF WHERE p.cdMaterial = @p0",
+                                      funNumero(parcdMaterial)))
         End Function
 
         ''' <summary>

@@ -149,7 +149,39 @@ Namespace Global.CM.Comum
         Credito_Ajuste = 17
     End Enum
 
+    ''' <summary>Tipo do instrumento contratual das notas (o mesmo código de enuTpInstrumentoContratual).</summary>
+    Public Enum tagTipoInstrumento
+        tagTpPedido = enuTpInstrumentoContratual.Pedido
+        tagTpAutorizacao = enuTpInstrumentoContratual.AutorizacaoCompra
+        tagTpAutorizacaoFornecimento = enuTpInstrumentoContratual.AutorizacaoFornecimento
+        tagTpEmpenho = enuTpInstrumentoContratual.Empenho
+    End Enum
+
+    ''' <summary>Tipo do material (Produto.tpMaterial).</summary>
+    Public Enum TipoMaterial
+        Consumo = 1
+        Permanente = 2
+        ObrasServicos = 3
+    End Enum
+
+    ''' <summary>O nome do sistema de contabilidade nas mensagens.</summary>
+    Public Module modCP
+        Public Const callCPNO As String = "GARMETIX CP"
+    End Module
+
+    ''' <summary>Os valores dos indicadores das telas (caixas de marcação).</summary>
+    Public Module modCMImplementacao
+        Public Enum COMTRUEFALSE
+            FALSO = 0
+            VERDADEIRO = 1
+        End Enum
+    End Module
+
     Partial Public Module modCMLIB
+
+        ''' <summary>Formas de impressão do documento em que a tela pergunta se imprime (relatório variável, formulário).</summary>
+        Public Const vbTipoExportacao_Avisa As TipoImpressaoMovimento = CType(1, TipoImpressaoMovimento)
+        Public Const vbTipoExportacao_Imprime As TipoImpressaoMovimento = CType(2, TipoImpressaoMovimento)
 
         ''' <summary>Eventos contábeis da entrega pela frota (AF).</summary>
         Public Const enumCM_EventoContabilEntrada As Integer = 1

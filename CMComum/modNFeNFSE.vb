@@ -341,6 +341,12 @@ Namespace Global.CM.Comum
 
 #Region "Consultas"
 
+        ''' <summary>A chave de acesso da NF-e (PKID informado); "" quando não há.</summary>
+        Public Function fugRetornaNrNFE(ByVal parPkid As Object) As String
+            If parPkid Is Nothing OrElse TypeOf parPkid Is DBNull Then Return ""
+            Return modCMConsulta.funTexto(modCMConsulta.funValor("SELECT NR_NFE FROM NFE WHERE PKID = @p0", CInt(Val(CStr(parPkid)))))
+        End Function
+
         ''' <summary>O número da NFS-e (PKID informado); "" quando não há.</summary>
         Public Function fugRetornaNrNFSE(ByVal parPkid As Object) As String
             If parPkid Is Nothing OrElse TypeOf parPkid Is DBNull Then Return ""

@@ -199,7 +199,6 @@ ALTER TABLE Logradouro ADD COLUMN IF NOT EXISTS nrSegmento integer DEFAULT 0;
 ALTER TABLE Produto ADD COLUMN IF NOT EXISTS inBloqueio smallint DEFAULT 0;
 ALTER TABLE Produto ADD COLUMN IF NOT EXISTS inEstocavel smallint DEFAULT -1;
 ALTER TABLE Produto ADD COLUMN IF NOT EXISTS inLiberaAF smallint DEFAULT 0;
-ALTER TABLE Produto ADD COLUMN IF NOT EXISTS inControleIndividual smallint DEFAULT 0;
 ALTER TABLE INVENTARIO ADD COLUMN IF NOT EXISTS cdAlmoxarifado integer;
 ALTER TABLE INVENTARIO ADD COLUMN IF NOT EXISTS dtInicio timestamp;
 ALTER TABLE INVENTARIO ADD COLUMN IF NOT EXISTS dtFim timestamp;
@@ -330,3 +329,17 @@ INSERT INTO NFE_NFSE_SITUACAO (PKID, DS_SITUACAO) VALUES (1, 'Para importação'
 INSERT INTO NFE_NFSE_CRITICA_PROCESSAMENTO (PKID, DS_CRITICA) VALUES (0, 'Sem erro'), (1, 'Com erro'), (2, 'Revisado') ON CONFLICT (PKID) DO NOTHING;
 INSERT INTO NFE_TIPO (PKID, DS_TIPO) VALUES (1, 'Compra'), (2, 'Devolução'), (3, 'Remessa') ON CONFLICT (PKID) DO NOTHING;
 INSERT INTO NFSE_TIPO (PKID, DS_TIPO) VALUES (1, 'Normal'), (2, 'Cancelada') ON CONFLICT (PKID) DO NOTHING;
+
+-- Attachments of notes and TCE-RJ remittances (CM.Comum.clsAnexoController); balance sheet work table (SP_CMR00002).
+CREATE TABLE IF NOT EXISTS ANEXO (ID serial PRIMARY KEY, TP_ORIGEM varchar(10) NOT NULL, CD_ALMOXARIFADO integer, CD_FORNECEDOR integer, NR_NOTA varchar(20),
+    NR_SERIE varchar(10), NM_ARQUIVO varchar(255), DS_ARQUIVO bytea, DT_INCLUSAO timestamp, CD_USUARIO integer);
+ALTER TABLE Classificacao ADD COLUMN IF NOT EXISTS inNatureza varchar(1);
+ALTER TABLE Classificacao ADD COLUMN IF NOT EXISTS nrNivel integer;
+CREATE TABLE IF NOT EXISTS CMR00002 (cdClasseReduzido integer, cdAlmoxarifado integer, cdMaterial integer, inNatureza varchar(1), nrNivel integer,
+    cdClassificacao varchar(30), cdUnidadeMedida integer, QuantidadeAnterior numeric(22,8), ValorAnterior numeric(18,2), QuantidadeEntrada numeric(22,8),
+    ValorEntrada numeric(18,2), QuantidadeSaida numeric(22,8), ValorSaida numeric(18,2), QuantidadeAtual numeric(22,8), ValorAtual numeric(18,2));
+ALTER TABLE Fornecedor ADD COLUMN IF NOT EXISTS NmFantasia varchar(100);
+ALTER TABLE Localizacao ADD COLUMN IF NOT EXISTS inNatureza varchar(1);
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS cdTpMaterialAF integer;
+CREATE TABLE IF NOT EXISTS TipoMaterial (cdTpMaterial integer PRIMARY KEY);
+ALTER TABLE TipoMaterial ADD COLUMN IF NOT EXISTS inControleIndividual smallint DEFAULT 0;
