@@ -5,34 +5,7 @@ Imports SULibrary
 
 Namespace Global.CM.Comum
 
-    ''' <summary>Fase de um processo de compra no sistema de licitações.</summary>
-    Public Enum enuFaseProcesso
-        fsLeiInstrumentoConvocatorio = 1
-        fsMinutaEditalContrato = 2
-        fsParecerJuridico = 3
-        fsParecerJuridicoEditalContrato = 4
-        fsPublicacaoEdital = 5
-        fsPublicacaoImprensaOficial = 6
-        fsDivulgacaoDocumento = 7
-        fsMapaResumoHabilitacao = 8
-        fsRelatorioHabilitacaoInter = 9
-        fsRelatorioAnaliseRecursos = 10
-        fsRelatorioResultadoJulgamento = 11
-        fsRelatorioDoResultado = 12
-        fsPublicacaoClassificacao = 13
-        fsRatificacaoAutoridade = 14
-        fsDispensaSICONV = 15
-    End Enum
 
-    ''' <summary>Tipo do processo de compra (0 = nenhum).</summary>
-    Public Enum enuTipoProcesso
-        Nenhum = 0
-        enuNenhum = 0
-        tpLicitatorio = 1
-        tpDispensaporLimite = 2
-        tpDispensaporNecessidade = 3
-        tpInexigibilidade = 4
-    End Enum
 
     ''' <summary>Plataforma do banco de dados (glbPlataforma).</summary>
     Public Enum enumPlataforma

@@ -157,13 +157,6 @@ Namespace Global.CM.Comum
         tagTpEmpenho = enuTpInstrumentoContratual.Empenho
     End Enum
 
-    ''' <summary>Tipo do material (Produto.tpMaterial).</summary>
-    Public Enum TipoMaterial
-        Consumo = 1
-        Permanente = 2
-        ObrasServicos = 3
-    End Enum
-
     ''' <summary>O nome do sistema de contabilidade nas mensagens.</summary>
     Public Module modCP
         Public Const callCPNO As String = "GARMETIX CP"
