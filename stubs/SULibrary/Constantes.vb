@@ -12,6 +12,8 @@ Namespace Global.SULibrary
     Public Enum Erro
         EM_ESPERA = 1
         INCONCLUSIVO = 2
+        [Resume] = 1
+        tudoOKMsg = 2
     End Enum
 
     Public Enum TipoErro
@@ -95,6 +97,36 @@ Namespace Global.SULibrary
     Public Enum tagSMsgBoxOpções
         tagSMsgBoxOk = MsgBoxStyle.OkOnly
         tagSMsgBoxIconExclamation = MsgBoxStyle.Exclamation
+        tagSMsgBoxIconError = MsgBoxStyle.Critical
+    End Enum
+
+    Public Enum enuSMsgBoxTipo
+        icoCritico = MsgBoxStyle.Critical
+        icoPergunta = MsgBoxStyle.Question
+        icoAlerta = MsgBoxStyle.Exclamation
+        icoInformacao = MsgBoxStyle.Information
+    End Enum
+
+    Public Enum TipoBotao
+        OKOnly = MsgBoxStyle.OkOnly
+    End Enum
+
+    Public Enum TipoIcone
+        Critico = MsgBoxStyle.Critical
+        Aviso = MsgBoxStyle.Exclamation
+    End Enum
+
+    Public Enum DBAConcurrency
+        LockTypeReadOnly = 4
+    End Enum
+
+    Public Enum CursorType
+        UseClientSide = 4
+    End Enum
+
+    ''' <summary>Numbers of reports (supInicializaRelatorio) under their names.</summary>
+    Public Enum eRel
+        RelatorioVencimentoMaterial = 65
     End Enum
 
     ''' <summary>Names of the products in messages.</summary>
@@ -183,6 +215,35 @@ Namespace Global.SULibrary
         Public Const tpSnapShot As Integer = 4
         Public Const tpSQLSomenteLeitura As Integer = 4
         Public Const ABSOLUTA As Integer = 0
+        Public Const SERVIDOR_LOCAL As Integer = 4
+        Public Const eTipoSelect As Integer = 4
+        Public Const RecordsetTypeSnapshot As Integer = 4
+        Public Const rtForwardOnly As Integer = 8
+        Public Const TIPO_SNAPSHOT As Integer = 4
+        Public Const duOpenSnapshot As Integer = 4
+        Public Const STANDARD As Integer = 4
+        Public Const DB_OPEN_DYNASET As Integer = 2
+        Public Const trOpenStatic As Integer = 4
+        Public Const tpExecutaSQL As Integer = 64
+        Public Const eTipoManutencao As Integer = 64
+        Public Const eAbreTabela As Integer = 2
+        Public Const eSelect As Integer = 0
+        Public Const eForwardOnly As Integer = 8
+        ' message box styles (MsgBoxStyle values) under the programs' names
+        Public Const icoCritico As Integer = MsgBoxStyle.Critical
+        Public Const icoPergunta As Integer = MsgBoxStyle.Question
+        Public Const icoAlerta As Integer = MsgBoxStyle.Exclamation
+        Public Const icoInformacao As Integer = MsgBoxStyle.Information
+        Public Const vbSMsgBoxCritical As Integer = MsgBoxStyle.Critical
+        Public Const vbSMsgBoxExclamation As Integer = MsgBoxStyle.Exclamation
+        Public Const eMsgCritical As Integer = MsgBoxStyle.Critical
+        Public Const MSGBOX_DEFBUTTON2 As Integer = MsgBoxStyle.DefaultButton2
+        ' types of clsContainer fields / fugAjustaCampoSQL (enuContainerDataType)
+        Public Const eString As Integer = enuContainerDataType.String
+        Public Const eInteger As Integer = enuContainerDataType.Integer
+        Public Const eDateContainer As Integer = enuContainerDataType.Data
+        ' report numbers
+        Public Const CTEReport61 As Integer = 61
         ''' <summary>What supCreateRecordset gives when it succeeds (True), as some callers compare it.</summary>
         Public Const SUCesso As Boolean = True
         Public Const SUCCEED As Boolean = True

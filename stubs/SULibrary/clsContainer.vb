@@ -110,6 +110,13 @@ Namespace Global.SULibrary
             Return New clsContainerField(Me, locIndice)
         End Function
 
+        ''' <summary>The field of the current row by name or position (container!campo, container("campo")).</summary>
+        Default Public ReadOnly Property Item(parCampo As Object) As clsContainerField
+            Get
+                Return Fields(parCampo)
+            End Get
+        End Property
+
         Public Function Fields(parCampo As Object) As clsContainerField
             If TypeOf parCampo Is String Then Return FieldByName(CStr(parCampo))
             Return New clsContainerField(Me, CInt(parCampo))

@@ -35,21 +35,25 @@ Namespace Global.SULibrary
         ''' <summary>Folder of the local database, from the INI (section DATABASE, key PATH).</summary>
         Public glbPathDatabase As String = ""
 
+        ''' <summary>Field types (enuContainerDataType) as fugAjustaCampoSQL's callers name them; here so that DATA wins over the namespace System.Data in files importing modSULIB.</summary>
+        Public Const LETRAS As Integer = enuContainerDataType.String
+        Public Const DATA As Integer = enuContainerDataType.Data
+
         ' ---------------------------------------------------------------- messages
 
-        ''' <summary>A message box with the system's title; returns the button chosen.</summary>
-        Public Function supSMsgBox(parMensagem As Object, Optional parEstilo As MsgBoxStyle = MsgBoxStyle.OkOnly) As MsgBoxResult
-            Return MsgBox(CStr(If(parMensagem, "")), parEstilo, TituloSistema())
+        ''' <summary>A message box with the system's title; returns the button chosen (parEstilo: MsgBoxStyle values, summed).</summary>
+        Public Function supSMsgBox(parMensagem As Object, Optional parEstilo As Integer = MsgBoxStyle.OkOnly) As MsgBoxResult
+            Return MsgBox(CStr(If(parMensagem, "")), CType(parEstilo, MsgBoxStyle), TituloSistema())
         End Function
 
         ''' <summary>A message box that asks (Yes/No ...), parPadrao names the default button (0 = first).</summary>
-        Public Function supFMsgBox(parMensagem As Object, parEstilo As MsgBoxStyle, Optional parPadrao As Integer = 0) As MsgBoxResult
-            Return MsgBox(CStr(If(parMensagem, "")), parEstilo, TituloSistema())
+        Public Function supFMsgBox(parMensagem As Object, parEstilo As Integer, Optional parPadrao As Integer = 0) As MsgBoxResult
+            Return MsgBox(CStr(If(parMensagem, "")), CType(parEstilo, MsgBoxStyle), TituloSistema())
         End Function
 
         ''' <summary>A message box with a title of the caller's.</summary>
-        Public Function supMsgBox(parMensagem As Object, Optional parEstilo As MsgBoxStyle = MsgBoxStyle.OkOnly, Optional parTitulo As Object = Nothing) As MsgBoxResult
-            Return MsgBox(CStr(If(parMensagem, "")), parEstilo, If(parTitulo Is Nothing, TituloSistema(), CStr(parTitulo)))
+        Public Function supMsgBox(parMensagem As Object, Optional parEstilo As Integer = MsgBoxStyle.OkOnly, Optional parTitulo As Object = Nothing) As MsgBoxResult
+            Return MsgBox(CStr(If(parMensagem, "")), CType(parEstilo, MsgBoxStyle), If(parTitulo Is Nothing, TituloSistema(), CStr(parTitulo)))
         End Function
 
         Private Function TituloSistema() As String
@@ -69,19 +73,37 @@ Namespace Global.SULibrary
             Return locTexto
         End Function
 
+        ''' <summary>The error of number parNumero as a message: the current error's description when it is that one, else the system's text for the number.</summary>
+        Public Function supRetornaErroTraduzido(parNumero As Integer, Optional parComNumero As Boolean = False) As String
+            If parNumero = 0 Then Return "Erro desconhecido."
+            If Err.Number = parNumero Then Return supRetornaErroTraduzido(Err, parComNumero)
+            Dim locTexto As String = ErrorToString(parNumero)
+            If parComNumero Then Return "Erro " & parNumero & ": " & locTexto
+            Return locTexto
+        End Function
+
+        ''' <summary>An exception as a message: its text (and its inner exception's); its HResult as the number when parComNumero.</summary>
+        Public Function supRetornaErroTraduzido(parExcecao As Exception, Optional parComNumero As Boolean = False) As String
+            If parExcecao Is Nothing Then Return "Erro desconhecido."
+            Dim locTexto As String = parExcecao.Message
+            If parExcecao.InnerException IsNot Nothing Then locTexto &= vbCrLf & parExcecao.InnerException.Message
+            If parComNumero Then Return "Erro " & parExcecao.HResult & ": " & locTexto
+            Return locTexto
+        End Function
+
         ''' <summary>
         ''' Shows the error and tells the caller what to do: 1 = try the line again (the user chose
-        ''' Retry on a database lock or timeout), 0 = leave.
+        ''' Retry on a database lock or timeout), 2 = leave (the callers' "Case 2").
         ''' </summary>
         Public Function supVerificaErro(parErro As ErrObject) As Integer
             Dim locExcecao As Exception = If(parErro Is Nothing, Nothing, parErro.GetException())
             Dim locPostgres = TryCast(locExcecao, Npgsql.PostgresException)
             If locPostgres IsNot Nothing AndAlso (locPostgres.SqlState = "40P01" OrElse locPostgres.SqlState = "55P03" OrElse locPostgres.SqlState = "57014") Then
                 If supFMsgBox(supRetornaErroTraduzido(parErro, True), MsgBoxStyle.RetryCancel Or MsgBoxStyle.Exclamation) = MsgBoxResult.Retry Then Return 1
-                Return 0
+                Return 2
             End If
             supSMsgBox(supRetornaErroTraduzido(parErro, True), MsgBoxStyle.Critical)
-            Return 0
+            Return 2
         End Function
 
         ''' <summary>Shows the error (a database transaction still open is undone first).</summary>
@@ -396,7 +418,7 @@ Namespace Global.SULibrary
         ''' The code without the mask's separators ("1.02.003" → "102003"); parNiveis gets how
         ''' many levels the code fills.
         ''' </summary>
-        Public Function supTiraMascara(parCodigo As Object, ByRef parNiveis As Object) As String
+        Public Function supTiraMascara(parCodigo As Object, Optional ByRef parNiveis As Object = Nothing) As String
             Dim locTexto As String = CStr(If(parCodigo, "")).Trim()
             Dim locNiveis As Integer = 0
             For Each locParte As String In locTexto.Split(New Char() {"."c, "-"c, "/"c})

@@ -48,7 +48,7 @@ Namespace Global.SULibrary
         End Function
 
         ''' <summary>Writes parTexto into parLinha at column parColuna (1 = first), parTamanho wide, aligned "E" left, "D" right or "C" centred.</summary>
-        Public Sub supMontaLinha(ByRef parLinha As String, parTexto As Object, parTamanho As Integer, parAlinhamento As String, parColuna As Integer)
+        Public Sub supMontaLinha(ByRef parLinha As String, parTexto As Object, parTamanho As Integer, Optional parAlinhamento As String = "E", Optional parColuna As Integer = 1)
             Dim locTexto As String = If(parTexto Is Nothing OrElse TypeOf parTexto Is DBNull, "", CStr(parTexto))
             If parTamanho <= 0 Then Exit Sub
             If locTexto.Length > parTamanho Then locTexto = locTexto.Substring(0, parTamanho)
@@ -112,11 +112,30 @@ Namespace Global.SULibrary
         Public Sub supFinalizaRelatorio(Optional parDono As Object = Nothing)
             If Not glfEmAndamento Then Exit Sub
             glfEmAndamento = False
+            If glfJanelaCancela IsNot Nothing AndAlso Not glfJanelaCancela.IsDisposed Then glfJanelaCancela.Close()
             Dim locArquivo As String = IO.Path.Combine(supCaminhoAplicacao(), "RELATORIO_" & glfNumeroRelatorio & "_" & Now.ToString("yyyyMMdd_HHmmss") & ".txt")
             IO.File.WriteAllText(locArquivo, glfPaginas.ToString(), Encoding.UTF8)
             glbArquivoRelatorio = locArquivo
             If supAmbienteDesktop() Then MostraRelatorio(locArquivo, parDono)
         End Sub
+
+        ''' <summary>The printer object (positions and fonts over the text page; see clsImpressora).</summary>
+        Public ReadOnly Impressora As New clsImpressora()
+
+        Private glfJanelaCancela As frmSUCancelaRelatorio
+
+        ''' <summary>
+        ''' The window of the report being printed: lines of progress (lblPrimeiraLinha(0..3)) and a
+        ''' button that cancels the report (glbRelatorioCancelado). Shown on the desktop while a
+        ''' report runs; closed when it ends.
+        ''' </summary>
+        Public ReadOnly Property frmCancelaRelatorio As frmSUCancelaRelatorio
+            Get
+                If glfJanelaCancela Is Nothing OrElse glfJanelaCancela.IsDisposed Then glfJanelaCancela = New frmSUCancelaRelatorio()
+                If glfEmAndamento AndAlso Not glfJanelaCancela.Visible AndAlso supAmbienteDesktop() Then glfJanelaCancela.Show()
+                Return glfJanelaCancela
+            End Get
+        End Property
 
         ''' <summary>The text file the last report was written to.</summary>
         Friend glbArquivoRelatorio As String = ""

@@ -67,7 +67,7 @@ Namespace Global.SULibrary
         ''' Runs parSQL on the database (parDatabaseODBC; parDatabase on platform 1). Rows come back in
         ''' glbSnapShot. A statement without rows just runs. An error is shown here and gives False.
         ''' </summary>
-        Public Function supCreateRecordset(parSQL As String, parOpcoes As Integer, Optional parDatabase As DAODatabase = Nothing,
+        Public Function supCreateRecordset(parSQL As String, Optional parOpcoes As Integer = 0, Optional parDatabase As DAODatabase = Nothing,
                                            Optional parDatabaseODBC As DAODatabase = Nothing, Optional parTipo As TipoRecordset = TipoRecordset.Snapshot,
                                            Optional parPlataforma As Integer = 2) As Boolean
             Dim locRecordset As DAORecordset = Nothing
