@@ -130,6 +130,15 @@ Namespace Global.SUControls
         End Sub
 
 
+        ' Quiet while the form is being shown (see SUForm.Quiet).
+        Protected Overrides Sub OnEnter(ByVal e As EventArgs)
+            If Not SUForm.Quiet(Me) Then MyBase.OnEnter(e)
+        End Sub
+
+        Protected Overrides Sub OnLeave(ByVal e As EventArgs)
+            If Not SUForm.Quiet(Me) Then MyBase.OnLeave(e)
+        End Sub
+
 #Region "ISUControl"
         Private Property ISUControl_Text() As String Implements ISUControl.Text
             Get

@@ -4,6 +4,7 @@
 Namespace Global.SUControls
     Public Class SUData
         Inherits VBLibrary.VB6UserControl
+        Implements System.ComponentModel.ISupportInitialize
 
         Public Property Caption() As String = ""
         Public Property Connect() As String = ""
@@ -11,6 +12,12 @@ Namespace Global.SUControls
         Public Property RecordPointer() As Integer
         Public Property RefreshPending() As Boolean
         Public Property ToolTipText() As String = ""
+
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
     End Class
 
     Public Class SUCommonDialog

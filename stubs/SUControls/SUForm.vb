@@ -23,24 +23,45 @@ Namespace Global.SUControls
         Public Event Unload(ByRef Cancel As Short)
         Public Event FormLoad As EventHandler
 
-        ' Forms being built on this thread: the controls raise no VB6 events (Click, Change ...) for
-        ' the values the designer part sets, as VB6 raises none for design-time values.
-        <ThreadStatic> Private Shared sInitializing As Integer
-
+        ' While a form's designer part runs (InitializeComponent/InitializeComponents on the call
+        ' stack), the controls raise no VB6 events (Click, Change ...) for the values it sets, as
+        ' VB6 raises none for design-time values.
         Friend Shared ReadOnly Property Initializing() As Boolean
             Get
-                Return sInitializing > 0
+                For Each f As StackFrame In New StackTrace(1, False).GetFrames()
+                    Dim m As MethodBase = f.GetMethod()
+                    If m IsNot Nothing AndAlso (m.Name = "InitializeComponent" OrElse m.Name = "InitializeComponents") Then Return True
+                Next
+                Return False
             End Get
         End Property
 
+        ' A designer-made form (<DesignerGenerated>) builds itself: its constructor, written or made
+        ' by the compiler, calls InitializeComponent(s). Any other form is built here.
         Public Sub New()
             MyBase.New()
+            If Me.GetType().IsDefined(GetType(CompilerServices.DesignerGeneratedAttribute), False) Then Return
             Try
                 InitializeComponents()
             Finally
                 If mObjectIsInitializing Then ObjectIsInitializing = False
             End Try
         End Sub
+
+        ' From showing until the first Form_Paint has run (or, for a form that gets no paint, until
+        ' the messages after its Shown are done), the controls' Enter/Leave stay quiet: Mono
+        ' activates an MDI child's first field before the form has loaded and painted.
+        Private mQuiet As Boolean
+
+        Private Sub EndQuiet(ByVal sender As Object, ByVal e As EventArgs)
+            RemoveHandler Application.Idle, AddressOf EndQuiet
+            mQuiet = False
+        End Sub
+
+        Friend Shared Function Quiet(ByVal c As Control) As Boolean
+            Dim f As SUForm = TryCast(c.FindForm(), SUForm)
+            Return f IsNot Nothing AndAlso f.mQuiet
+        End Function
 
         ' Overridden by each form's designer part to build its controls.
         Protected Overridable Sub InitializeComponents()
@@ -60,8 +81,6 @@ Namespace Global.SUControls
                     Next
                 End If
                 If Not value Then mInitialized = True
-                If value AndAlso Not mObjectIsInitializing Then sInitializing += 1
-                If Not value AndAlso mObjectIsInitializing Then sInitializing -= 1
                 mObjectIsInitializing = value
             End Set
         End Property
@@ -74,20 +93,30 @@ Namespace Global.SUControls
         Public Property AutoRedraw() As Boolean
         Public Property FillStyle() As Integer
 
-        ' VB6 ScaleWidth/ScaleHeight: the inner size, in pixels (for an MDI form, its client area).
-        Public ReadOnly Property ScaleWidth() As Single
+        ' VB6 ScaleWidth/ScaleHeight: a scale the form sets, else its inner size in pixels (for an
+        ' MDI form, its client area).
+        Public Property ScaleWidth() As Single
             Get
+                If mScaleWidth > 0 Then Return mScaleWidth
                 Dim c As MdiClient = Controls.OfType(Of MdiClient)().FirstOrDefault()
                 Return If(c IsNot Nothing, c.ClientSize.Width, ClientSize.Width)
             End Get
+            Set(ByVal value As Single)
+                mScaleWidth = value
+            End Set
         End Property
 
-        Public ReadOnly Property ScaleHeight() As Single
+        Public Property ScaleHeight() As Single
             Get
+                If mScaleHeight > 0 Then Return mScaleHeight
                 Dim c As MdiClient = Controls.OfType(Of MdiClient)().FirstOrDefault()
                 Return If(c IsNot Nothing, c.ClientSize.Height, ClientSize.Height)
             End Get
+            Set(ByVal value As Single)
+                mScaleHeight = value
+            End Set
         End Property
+        Private mScaleWidth, mScaleHeight As Single
 
         ' Window handle of the window that called this screen.
         Public Property HwndPai() As Integer Implements SULibrary.ISUFormControlador.HwndPai
@@ -243,6 +272,7 @@ Namespace Global.SUControls
                     If f.IsMdiContainer AndAlso f IsNot Me Then MdiParent = f : Exit For
                 Next
             End If
+            If value AndAlso Not mPainted Then mQuiet = True
             MyBase.SetVisibleCore(value)
         End Sub
 
@@ -321,12 +351,20 @@ Namespace Global.SUControls
             RaiseEvent FormLoad(Me, e)
         End Sub
 
+        Private mPainted As Boolean
+
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             MyBase.OnPaint(e)
-            CallFormSub("Form_Paint")
+            Try
+                CallFormSub("Form_Paint")
+            Finally
+                mPainted = True
+                mQuiet = False
+            End Try
         End Sub
 
         Protected Overrides Sub OnShown(ByVal e As EventArgs)
+            If mQuiet Then AddHandler Application.Idle, AddressOf EndQuiet
             MyBase.OnShown(e)
             CallFormSub("Form_Shown", Me, e)
         End Sub

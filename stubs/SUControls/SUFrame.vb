@@ -7,7 +7,7 @@ Namespace Global.SUControls
 
     Public Class SUFrame
         Inherits VBLibrary.VB6Frame
-        Implements ISUFrame
+        Implements ISUFrame, System.ComponentModel.ISupportInitialize
 
         Public Property HelpContextID() As Integer
 
@@ -70,5 +70,11 @@ Namespace Global.SUControls
             Return Focus()
         End Function
 #End Region
+
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
     End Class
 End Namespace

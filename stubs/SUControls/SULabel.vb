@@ -8,7 +8,7 @@ Namespace Global.SUControls
 
     Public Class SULabel
         Inherits Label
-        Implements ISULabel
+        Implements ISULabel, System.ComponentModel.ISupportInitialize
 
         Public Event Change As EventHandler
         Public Shadows Event MouseMove(ByRef Button As Short, ByRef Shift As Short, ByRef x As Single, ByRef Y As Single)
@@ -127,5 +127,11 @@ Namespace Global.SUControls
             Return Focus()
         End Function
 #End Region
+
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
     End Class
 End Namespace

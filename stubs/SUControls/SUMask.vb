@@ -409,9 +409,14 @@ Namespace Global.SUControls
             txt.Focus()
         End Sub
 
+        ' Enter/Leave are quiet while the form is being shown (see SUForm.Quiet).
         Protected Overrides Sub OnEnter(ByVal e As EventArgs)
-            MyBase.OnEnter(e)
+            If Not SUForm.Quiet(Me) Then MyBase.OnEnter(e)
             If Not txt.Multiline Then txt.SelectAll()
+        End Sub
+
+        Protected Overrides Sub OnLeave(ByVal e As EventArgs)
+            If Not SUForm.Quiet(Me) Then MyBase.OnLeave(e)
         End Sub
 
         Protected Overrides Sub OnLayout(ByVal e As LayoutEventArgs)

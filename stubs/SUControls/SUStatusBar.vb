@@ -66,6 +66,7 @@ Namespace Global.SUControls
 
     Public Class SUStatusBar
         Inherits StatusStrip
+        Implements System.ComponentModel.ISupportInitialize
 
         Private ReadOnly mPanels As SUStatusBarPanels
         Private mAlign As Integer
@@ -94,6 +95,12 @@ Namespace Global.SUControls
                 Dock = If(value = 1, DockStyle.Top, DockStyle.Bottom)
             End Set
         End Property
+
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
 
         Protected Overrides Sub OnItemClicked(ByVal e As ToolStripItemClickedEventArgs)
             MyBase.OnItemClicked(e)
