@@ -1,5 +1,6 @@
 ' Stands in for SUControls.SUForm: the base of every screen. A Windows Form with the VB6-style
-' surface the forms were written against: InitializeComponents called by the constructor,
+' surface the forms were written against: InitializeComponents (for a form the designer did not
+' make, called by the constructor), ObjectIsInitializing,
 ' VB6 properties (BorderStyle, MaxButton, MDIChild, HelpContextID ...), Show(modal, owner),
 ' the Unload(Cancel) event and VB6 key/mouse events, and the Form_<Event> subs of a form
 ' (Form_Load, Form_Paint, Form_Unload ...) called by name when the form does not wire them itself.
@@ -28,7 +29,7 @@ Namespace Global.SUControls
         ' VB6 raises none for design-time values.
         Friend Shared ReadOnly Property Initializing() As Boolean
             Get
-                For Each f As StackFrame In New StackTrace(1, False).GetFrames()
+                For Each f As StackFrame In If(New StackTrace(1, False).GetFrames(), New StackFrame() {})
                     Dim m As MethodBase = f.GetMethod()
                     If m IsNot Nothing AndAlso (m.Name = "InitializeComponent" OrElse m.Name = "InitializeComponents") Then Return True
                 Next
