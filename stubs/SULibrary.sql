@@ -16,3 +16,23 @@ CREATE TABLE IF NOT EXISTS Usuario (cdUsuario integer PRIMARY KEY);
 ALTER TABLE Usuario ADD COLUMN IF NOT EXISTS nmUsuario varchar(30);
 ALTER TABLE Usuario ADD COLUMN IF NOT EXISTS nmCompletoUsuario varchar(100);
 ALTER TABLE Usuario ADD COLUMN IF NOT EXISTS dsSenha varchar(50);
+
+-- Copies of files kept in the database (clsGravaArquivoDB: the balance-sheet report of CMINFORM),
+-- listed, exported and deleted by CMINFORM's Consulta Balancete screen.
+CREATE TABLE IF NOT EXISTS Arquivos (
+  nrSequencia     integer PRIMARY KEY,
+  dsTipo          varchar(20),
+  dtReferencia    varchar(30),
+  cdAlmoxarifado  integer,
+  cdClassificacao varchar(30),
+  cdMaterial      integer,
+  nmArquivo       varchar(255),
+  dsExtensao      varchar(20),
+  nmArquivoOrigem varchar(500),
+  nrSize          integer,
+  dtArquivo       timestamp,
+  dtInclusao      timestamp,
+  cdUsuario       integer,
+  inCompactado    boolean,
+  sbArquivo       bytea
+);

@@ -176,8 +176,6 @@ Namespace Global.SULibrary
     Public Module modSUConstantes
         Public Const tpSomenteLeitura As Integer = 4
         Public Const tpComando As Integer = 64
-        Public Const TPR_SNAPSHOT As Integer = 4
-        Public Const TPR_INSERT As Integer = 64
         Public Const TableTypeDynaset As Integer = 2
         Public Const OpenForwardOnlyUltimoRegistro As Integer = 0
         Public Const OpenForwardOnlyCarregaTodosRegistros As Integer = 0

@@ -21,10 +21,18 @@ Namespace Global.SULibrary
             glfDatabase = parDatabase
         End Sub
 
+        ''' <summary>True: Append takes its text as it is ({ and } are not placeholders).</summary>
+        Private glfSemFormato As Boolean
+
+        ''' <summary>A query on the program's database whose text is taken as it is (the caller formats it).</summary>
+        Public Shared Function NewRaw(parSQL As String) As clsQuery
+            Return New clsQuery(parSQL, Nothing) With {.glfSemFormato = True}
+        End Function
+
         ''' <summary>Adds a line to the SQL (with {0}, {1} ... filled from parArgumentos).</summary>
         Public Sub Append(parSQL As String, ParamArray parArgumentos() As Object)
             If glfTexto.Length > 0 Then glfTexto.AppendLine()
-            glfTexto.Append(If(parArgumentos Is Nothing OrElse parArgumentos.Length = 0, parSQL, String.Format(parSQL, parArgumentos)))
+            glfTexto.Append(If(glfSemFormato OrElse parArgumentos Is Nothing OrElse parArgumentos.Length = 0, parSQL, String.Format(parSQL, parArgumentos)))
         End Sub
 
         ''' <summary>Reads the rows of the query (of parSQL when given); the first row becomes current.</summary>

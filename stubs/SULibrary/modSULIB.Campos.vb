@@ -214,7 +214,11 @@ Namespace Global.SULibrary
         ''' </summary>
         Public Sub supConsultaTabela2(parTitulo As String, parSQL As String, Optional parLargura As Single = 0, Optional parDono As Object = Nothing)
             glbItemSelect = ""
+            ' parLargura, or the width the caller gave frmConsultaTabela, in twips (15 a pixel); for this window only.
+            Dim locLargura As Single = If(parLargura > 0, parLargura, frmConsultaTabela.Width)
+            frmConsultaTabela.Width = 0
             Using locJanela As New frmSUConsulta(If(parTitulo <> "", parTitulo, glbTituloConsulta), parSQL, glbCampo, glbNomeColunas, glbTamanhoColunas, glbRetorno)
+                If locLargura > 0 Then locJanela.Width = CInt(locLargura / 15)
                 If locJanela.ShowDialog(TryCast(parDono, IWin32Window)) = DialogResult.OK Then glbItemSelect = locJanela.Escolha
             End Using
         End Sub

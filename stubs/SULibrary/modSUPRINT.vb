@@ -30,6 +30,10 @@ Namespace Global.SULibrary
         Public Function supInicializaRelatorio(parRelatorio As Integer, parCabecalho As String, Optional parDono As Object = Nothing) As Boolean
             glfNumeroRelatorio = parRelatorio
             glfCabecalho = New List(Of String)
+            If parRelatorio = 0 AndAlso glbNovoParametrosRelatorio.nrRelatorio > 0 Then
+                glfNumeroRelatorio = glbNovoParametrosRelatorio.nrRelatorio
+                If glbNovoParametrosRelatorio.nmRelatorio <> "" Then glfCabecalho.Add(glbNovoParametrosRelatorio.nmRelatorio)
+            End If
             Dim locPartes = System.Text.RegularExpressions.Regex.Matches(If(parCabecalho, ""), "<@(.*?)@>")
             If locPartes.Count > 0 Then
                 For Each locParte As System.Text.RegularExpressions.Match In locPartes
@@ -118,6 +122,9 @@ Namespace Global.SULibrary
             glbArquivoRelatorio = locArquivo
             If supAmbienteDesktop() Then MostraRelatorio(locArquivo, parDono)
         End Sub
+
+        ''' <summary>Settings of the report started with number 0 (supInicializaRelatorio): its number and name.</summary>
+        Public glbNovoParametrosRelatorio As New clsParametrosRelatorio()
 
         ''' <summary>The printer object (positions and fonts over the text page; see clsImpressora).</summary>
         Public ReadOnly Impressora As New clsImpressora()

@@ -29,6 +29,10 @@ Namespace Global.SULibrary
         ''' <summary>True while a transaction opened by supBeginTrans is open.</summary>
         Public glbInTransacao As Boolean
 
+        ''' <summary>Kinds of supCreateRecordset (TipoRecordset values) as the parameter screens name them.</summary>
+        Public Const TPR_SNAPSHOT As Integer = TipoRecordset.Snapshot
+        Public Const TPR_INSERT As Integer = TipoRecordset.Execute
+
         ''' <summary>
         ''' Opens the database named in section parSecao (SERVER, PORT, DATABASE, UID, PWD) of the
         ''' INI file parArquivoINI (a name beside the program, or a full path; found whatever the
