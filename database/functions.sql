@@ -116,9 +116,18 @@ CREATE OR REPLACE FUNCTION datepart(text, timestamp) RETURNS integer
     WHEN 'weekday' THEN extract(dow FROM $2)::integer + 1
     ELSE date_part(sulib_parte($1), $2)::integer END $$;
 
--- sysobjects: the programs ask it whether a table (xtype 'U') or view ('V') exists.
-CREATE OR REPLACE VIEW sysobjects AS
-  SELECT c.oid::integer AS id, c.relname::varchar AS name,
-         CASE c.relkind WHEN 'v' THEN 'V' WHEN 'p' THEN 'P' ELSE 'U' END::char(2) AS xtype
+-- sysobjects: the programs ask it whether a table (xtype/type 'U'), view ('V') or stored
+-- procedure ('P') exists. Names compare without regard to case, as SQL Server's do (a
+-- case-insensitive collation; LIKE is not used on it).
+CREATE COLLATION IF NOT EXISTS sulib_ci (provider = icu, locale = 'und-u-ks-level2', deterministic = false);
+DROP VIEW IF EXISTS sysobjects;
+CREATE VIEW sysobjects AS
+  SELECT c.oid::integer AS id, c.relname::varchar COLLATE sulib_ci AS name,
+         CASE c.relkind WHEN 'v' THEN 'V' ELSE 'U' END::char(2) AS xtype,
+         CASE c.relkind WHEN 'v' THEN 'V' ELSE 'U' END::char(2) AS type
     FROM pg_class c JOIN pg_namespace n ON n.oid = c.relnamespace
-   WHERE c.relkind IN ('r', 'v', 'p') AND n.nspname NOT IN ('pg_catalog', 'information_schema');
+   WHERE c.relkind IN ('r', 'v', 'p') AND n.nspname NOT IN ('pg_catalog', 'information_schema')
+  UNION ALL
+  SELECT p.oid::integer, p.proname::varchar COLLATE sulib_ci, 'P'::char(2), 'P'::char(2)
+    FROM pg_proc p JOIN pg_namespace n ON n.oid = p.pronamespace
+   WHERE p.prokind = 'p' AND n.nspname NOT IN ('pg_catalog', 'information_schema');

@@ -5,7 +5,8 @@
 ' datepart, year/month/day, charindex, `+` on text, sysobjects) is in database/functions.sql;
 ' here only what a function can't do: TOP n, [names], "text", N'text', #dates#, CONVERT(type, x,
 ' style), CAST types, dateparts as words, @@IDENTITY/@@VERSION, dbo. prefixes, OUTER/CROSS APPLY,
-' SET NOCOUNT, LIKE without regard to case, DELETE without FROM, IF NOT EXISTS ... CREATE TABLE, COLLATE.
+' SET NOCOUNT, LIKE without regard to case, DELETE without FROM, IF NOT EXISTS ... CREATE TABLE, COLLATE,
+' EXEC[UTE] procedure @a = v, ... as CALL procedure(a => v, ...).
 Imports System.Text
 Imports System.Globalization
 
@@ -51,6 +52,7 @@ Namespace Global.SULibrary
             If String.IsNullOrEmpty(parSQL) Then Return parSQL
             Dim locTokens As List(Of Token) = Tokeniza(parSQL)
             TrocaPalavras(locTokens)
+            TrocaExecute(locTokens)
             TrocaComandos(locTokens)
             TrocaConvert(locTokens)
             TrocaCast(locTokens)
@@ -272,6 +274,49 @@ Namespace Global.SULibrary
                         End If
                     End If
                 End If
+                i += 1
+            End While
+        End Sub
+
+        ''' <summary>
+        ''' EXEC[UTE] name @a = v, @b = w (a statement of its own) as CALL name(a => v, b => w);
+        ''' positional arguments stay in order. A text argument written 'mm/dd/yyyy' (SQL Server's
+        ''' default date order) becomes 'yyyy-mm-dd', as PostgreSQL reads it whatever its DateStyle.
+        ''' </summary>
+        Private Sub TrocaExecute(parTokens As List(Of Token))
+            Dim i As Integer = 0
+            While i < parTokens.Count
+                If Not (parTokens(i).Is("EXEC") OrElse parTokens(i).Is("EXECUTE")) Then i += 1 : Continue While
+                Dim a As Integer = Anterior(parTokens, i - 1)
+                Dim p As Integer = Proximo(parTokens, i + 1)
+                If (a >= 0 AndAlso Not parTokens(a).Sym(";")) OrElse p >= parTokens.Count OrElse parTokens(p).Tipo <> TipoToken.Palavra OrElse parTokens(p).Texto.StartsWith("@") Then i += 1 : Continue While
+                Dim locFim As Integer = p + 1
+                While locFim < parTokens.Count AndAlso Not parTokens(locFim).Sym(";") : locFim += 1 : End While
+                Dim locArgs As New List(Of String)
+                Dim locAtual As New List(Of Token)
+                Dim locNivel As Integer = 0
+                For j As Integer = p + 1 To locFim
+                    If j = locFim OrElse (parTokens(j).Sym(",") AndAlso locNivel = 0) Then
+                        Dim locUteis As List(Of Token) = locAtual.Where(Function(t) t.Tipo <> TipoToken.Espaco).ToList()
+                        If locUteis.Count > 0 Then
+                            Dim locNome As String = ""
+                            If locUteis.Count > 2 AndAlso locUteis(0).Texto.StartsWith("@") AndAlso locUteis(1).Sym("=") Then
+                                locNome = locUteis(0).Texto.TrimStart("@"c) & " => "
+                                locUteis.RemoveRange(0, 2)
+                            End If
+                            Dim locValor As String = String.Join(" ", locUteis.Select(Function(t) t.Texto))
+                            Dim locData = System.Text.RegularExpressions.Regex.Match(locValor, "^'(\d{1,2})/(\d{1,2})/(\d{4})'$")
+                            If locData.Success Then locValor = "'" & locData.Groups(3).Value & "-" & locData.Groups(1).Value.PadLeft(2, "0"c) & "-" & locData.Groups(2).Value.PadLeft(2, "0"c) & "'"
+                            locArgs.Add(locNome & locValor)
+                        End If
+                        locAtual.Clear()
+                    Else
+                        If parTokens(j).Sym("(") Then locNivel += 1
+                        If parTokens(j).Sym(")") Then locNivel -= 1
+                        locAtual.Add(parTokens(j))
+                    End If
+                Next
+                Substitui(parTokens, i, locFim - 1, "CALL " & parTokens(p).Texto & "(" & String.Join(", ", locArgs) & ")")
                 i += 1
             End While
         End Sub
