@@ -21,6 +21,12 @@ Partial Class frmParametroEtiqueta
     Public lbldsCampo As VBLibrary.VB6ControlArray(Of SUControls.SULabel)
 
 
+    ' The control arrays are built after InitializeComponent, so the form is built through
+    ' InitializeComponents (the compiler-made constructor would call InitializeComponent only).
+    Public Sub New()
+        InitializeComponents()
+    End Sub
+
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub InitializeComponents()
 

@@ -50,6 +50,12 @@ Friend Class frmParametroFormulario
         }
     End Function
 
+    ' The control arrays are built after InitializeComponent, so the form is built through
+    ' InitializeComponents (the compiler-made constructor would call InitializeComponent only).
+    Public Sub New()
+        InitializeComponents()
+    End Sub
+
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub InitializeComponents()
         MyBase.ObjectIsInitializing = True

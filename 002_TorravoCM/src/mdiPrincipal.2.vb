@@ -698,6 +698,12 @@ TrataErro:
 
     End Sub
 
+    ' The control arrays are built after InitializeComponent, so the form is built through
+    ' InitializeComponents (the compiler-made constructor would call InitializeComponent only).
+    Public Sub New()
+        InitializeComponents()
+    End Sub
+
     <System.Diagnostics.DebuggerNonUserCode()>
     Protected Overrides Sub InitializeComponents()
         MyBase.ObjectIsInitializing = True
