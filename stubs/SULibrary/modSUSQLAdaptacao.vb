@@ -6,7 +6,7 @@
 ' here only what a function can't do: TOP n, [names], "text", N'text', #dates#, CONVERT(type, x,
 ' style), CAST types, dateparts as words, @@IDENTITY/@@VERSION, dbo. prefixes, OUTER/CROSS APPLY,
 ' SET NOCOUNT, LIKE without regard to case, DELETE without FROM, IF NOT EXISTS ... CREATE TABLE, COLLATE,
-' EXEC[UTE] procedure @a = v, ... as CALL procedure(a => v, ...).
+' EXEC[UTE] procedure @a = v, ... as CALL procedure(a => v, ...), a table's name alone as SELECT * FROM it.
 Imports System.Text
 Imports System.Globalization
 
@@ -47,10 +47,19 @@ Namespace Global.SULibrary
             "placing", "primary", "references", "returning", "select", "session_user", "some", "symmetric", "table", "then",
             "to", "trailing", "true", "union", "unique", "user", "using", "variadic", "when", "where", "window", "with"}
 
+        ''' <summary>Statements of one word (not table names).</summary>
+        Private ReadOnly glfComandos As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
+            "BEGIN", "COMMIT", "ROLLBACK", "END", "CHECKPOINT", "VACUUM", "ANALYZE", "RESET", "SHOW", "TABLE", "VALUES"}
+
         ''' <summary>The T-SQL text turned into PostgreSQL.</summary>
         Public Function supAdaptaSQL(parSQL As String) As String
             If String.IsNullOrEmpty(parSQL) Then Return parSQL
             Dim locTokens As List(Of Token) = Tokeniza(parSQL)
+            ' A table's name alone opens the whole table (DAO's OpenRecordset("Tabela")).
+            Dim locUteis As List(Of Token) = locTokens.Where(Function(t) t.Tipo <> TipoToken.Espaco).ToList()
+            If locUteis.Count = 1 AndAlso (locUteis(0).Tipo = TipoToken.Palavra OrElse locUteis(0).Tipo = TipoToken.Identificador) AndAlso Not locUteis(0).Texto.StartsWith("@") AndAlso Not glfComandos.Contains(locUteis(0).Texto) Then
+                locTokens = Tokeniza("SELECT * FROM " & parSQL.Trim())
+            End If
             TrocaPalavras(locTokens)
             TrocaExecute(locTokens)
             TrocaComandos(locTokens)
