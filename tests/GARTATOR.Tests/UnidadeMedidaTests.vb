@@ -43,6 +43,11 @@ Public Class UnidadeMedidaTests
         Return locLista
     End Function
 
+    ' Removes the units these tests write (description "Teste UM ...").
+    Private Shared Sub ApagaUnidadesDeTeste()
+        SULibrary.modSUSQL.supExecutaParametros("DELETE FROM UnidadeMedida WHERE dsUnidadeMedida LIKE @p0", "Teste UM %")
+    End Sub
+
     <Fact>
     Public Sub SavesTwoUnitsTypedIntoTheScreen()
         Programa.IniciaSessao()
@@ -50,6 +55,7 @@ Public Class UnidadeMedidaTests
         Dim locDigitadas = {New String() {locMarca & " caixa", "C" & Now.ToString("ff")},
                             New String() {locMarca & " pacote", "P" & Now.ToString("ff")}}
         Programa.Executa(Sub()
+                             ApagaUnidadesDeTeste()
                              Using locMensagens As New Mensagens()
                                  Dim locTela = AbreTela()
                                  For Each locUnidade In locDigitadas
@@ -59,11 +65,14 @@ Public Class UnidadeMedidaTests
                                      locTela.sbbButtonBar.Buttons("Grava").PerformClick()
                                      Programa.ProcessaEventos()
                                  Next
-                                 Assert.Equal(2, locMensagens.Textos.Where(Function(t) t.StartsWith("Unidade de Medida cadastrada sob o código ")).Count())
+                                 ' Each save tells the code it gave, and nothing else is said.
+                                 Assert.Equal(2, locMensagens.Textos.Count)
+                                 Assert.All(locMensagens.Textos, Sub(t) Assert.StartsWith("Unidade de Medida cadastrada sob o código ", t))
                                  locTela.Close()
                              End Using
 
                              Assert.Equal(locDigitadas.Select(Function(u) u(0) & "|" & u(1)).ToList(), Unidades(locMarca))
+                             ApagaUnidadesDeTeste()
                          End Sub)
     End Sub
 
