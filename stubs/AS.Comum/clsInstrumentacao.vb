@@ -1,7 +1,7 @@
 ' Stands in for AS.Comum.clsInstrumentacao of the maker's shared library: the instrumentation of a
-' development run (#DESENVOLVIMENTO#): what was recorded during the run is written, as XML, to
-' Instrumentacao.xml beside the program when the main window closes (ToXml). Nothing in the
-' programs records anything, so the file lists no entries.
+' development run (#DESENVOLVIMENTO#): the run is written, as XML, to Instrumentacao.xml beside
+' the program when the main window closes (ToXml). Nothing in the programs records measurements,
+' so the file holds the run's start and end only.
 Imports System.Xml.Linq
 Imports SULibrary.modSULIB
 
@@ -11,7 +11,6 @@ Namespace Global.AS.Comum
 
         Private Shared ReadOnly glfInstancia As New clsInstrumentacao
         Private ReadOnly glfInicio As Date = Now
-        Private ReadOnly glfEntradas As New List(Of KeyValuePair(Of String, Date))
 
         ''' <summary>The instrumentation of this run.</summary>
         Public Shared ReadOnly Property Instrumentacao As clsInstrumentacao
@@ -25,8 +24,7 @@ Namespace Global.AS.Comum
             Dim locArquivo As String = IO.Path.Combine(supCaminhoAplicacao(), "Instrumentacao.xml")
             Dim locXml As New XElement("Instrumentacao",
                                        New XAttribute("inicio", glfInicio.ToString("s")),
-                                       New XAttribute("fim", Now.ToString("s")),
-                                       glfEntradas.Select(Function(e) New XElement("Entrada", New XAttribute("momento", e.Value.ToString("s")), e.Key)))
+                                       New XAttribute("fim", Now.ToString("s")))
             locXml.Save(locArquivo)
             Return locArquivo
         End Function
