@@ -1,0 +1,77 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' Suporte\Virada Mensal: the menu entry opens frmViradaMensal, the warehouse typed into it is loaded
+''' with its movement date, Grava closes that month (its balances kept as the month's closing, the
+''' movement date on the 1st of the next month) and Exclui undoes it.
+''' </summary>
+Public Class ViradaMensalTests
+
+    Private Const ALMOXARIFADO As Integer = 9901
+
+    Private Shared Function Valor(parSQL As String, ParamArray parValores() As Object) As Object
+        Dim locRs As VBLibrary.DAORecordset = Nothing
+        Assert.True(SULibrary.modSUSQL.supCreateRecordsetParametros(parSQL, locRs, parValores))
+        Valor = If(locRs.EOF, Nothing, locRs(0).Value)
+        locRs.Close()
+    End Function
+
+    ' The test's warehouse: March 2024 open, one material with 5 units worth 50.
+    Private Shared Sub PreparaAlmoxarifado()
+        ApagaAlmoxarifado()
+        SULibrary.modSUSQL.supExecutaParametros("INSERT INTO Almoxarifado (cdAlmoxarifado, dsAlmoxarifado) VALUES (@p0, @p1)", ALMOXARIFADO, "Teste Virada")
+        SULibrary.modSUSQL.supExecutaParametros("INSERT INTO DataMovimento (cdAlmoxarifado, dtMovimento) VALUES (@p0, @p1)", ALMOXARIFADO, New Date(2024, 3, 15))
+        SULibrary.modSUSQL.supExecutaParametros("INSERT INTO Saldo (cdAlmoxarifado, cdMaterial, sldQuantidade, sldValor, vlCustoMedio) VALUES (@p0, 1, 5, 50, 10)", ALMOXARIFADO)
+    End Sub
+
+    Private Shared Sub ApagaAlmoxarifado()
+        For Each locTabela In {"SaldoMensal", "SaldoLocalFisicoMensal", "Saldo", "DataMovimento", "Almoxarifado"}
+            SULibrary.modSUSQL.supExecutaParametros("DELETE FROM " & locTabela & " WHERE cdAlmoxarifado = @p0", ALMOXARIFADO)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ClosesTheMonthOfAWarehouseAndUndoesIt()
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             PreparaAlmoxarifado()
+                             Using locMensagens As New Mensagens(DialogResult.Yes)
+                                 Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
+                                 locMdi.mnuVirada.PerformClick()
+                                 Programa.ProcessaEventos()
+                                 Dim locTela = Torravo.CM.My.MyProject.Forms.frmViradaMensal
+                                 locTela.Refresh()
+                                 Programa.ProcessaEventos()
+                                 Assert.Equal("Virada Mensal", locTela.Text)
+
+                                 locTela.ActiveControl = locTela.mskcdAlmoxarifado
+                                 locTela.mskcdAlmoxarifado.Text = CStr(ALMOXARIFADO)
+                                 locTela.ActiveControl = locTela.mskdtMovimento
+                                 Programa.ProcessaEventos()
+                                 Assert.Equal("15/03/2024", locTela.mskdtMovimento.Text)
+
+                                 locTela.sbbButtonBar.Buttons("Grava").PerformClick()
+                                 Programa.ProcessaEventos()
+                                 Assert.Equal(CDate("2024-04-01"), CDate(Valor("SELECT dtMovimento FROM DataMovimento WHERE cdAlmoxarifado = @p0", ALMOXARIFADO)))
+                                 Assert.Equal(5D, CDec(Valor("SELECT sldQuantidade FROM SaldoMensal WHERE cdAlmoxarifado = @p0 AND mesAnoSaldo = 32024 AND cdMaterial = 1", ALMOXARIFADO)))
+
+                                 ' The month is closed: the same warehouse now opens on April, and Exclui reopens March.
+                                 locTela.ActiveControl = locTela.mskcdAlmoxarifado
+                                 locTela.mskcdAlmoxarifado.Text = CStr(ALMOXARIFADO)
+                                 locTela.ActiveControl = locTela.mskdtMovimento
+                                 Programa.ProcessaEventos()
+                                 Assert.Equal("01/04/2024", locTela.mskdtMovimento.Text)
+                                 locTela.sbbButtonBar.Buttons("Exclui").PerformClick()
+                                 Programa.ProcessaEventos()
+                                 Assert.Equal(CDate("2024-03-01"), CDate(Valor("SELECT dtMovimento FROM DataMovimento WHERE cdAlmoxarifado = @p0", ALMOXARIFADO)))
+                                 Assert.Null(Valor("SELECT sldQuantidade FROM SaldoMensal WHERE cdAlmoxarifado = @p0", ALMOXARIFADO))
+
+                                 Assert.DoesNotContain(locMensagens.Textos, Function(t) t.StartsWith("Erro"))
+                                 locTela.Close()
+                             End Using
+                             ApagaAlmoxarifado()
+                         End Sub)
+    End Sub
+
+End Class
