@@ -116,10 +116,12 @@ Namespace Global.SUControls
         ' The columns of the grid's layout.
         Private ReadOnly Property Cols() As List(Of SUGridColumn)
             Get
-                If mLayouts.Count = 0 Then mLayouts.Add(New SUGridLayout)
-                Return mLayouts(0).Columns
+                Return If(mLayouts.Count = 0, mNoLayout.Columns, mLayouts(0).Columns)
             End Get
         End Property
+
+        ' Columns of a grid whose designer part has not added its layout yet.
+        Private ReadOnly mNoLayout As New SUGridLayout
 
         ' Applies a column's definition again after the program changed it (header, width,
         ' visibility, editability, lookup button).
@@ -164,6 +166,7 @@ Namespace Global.SUControls
                 Return Cols.Count
             End Get
             Set(ByVal value As Integer)
+                If mLayouts.Count = 0 Then mLayouts.Add(mNoLayout)
                 While Cols.Count > Math.Max(0, value)
                     Cols.RemoveAt(Cols.Count - 1)
                 End While
