@@ -192,3 +192,17 @@ ALTER TABLE ParametrosInventario ADD COLUMN IF NOT EXISTS nrPagina integer;
 ALTER TABLE ParametrosInventario ADD COLUMN IF NOT EXISTS dsTermoAbertura varchar(255);
 ALTER TABLE ParametrosInventario ADD COLUMN IF NOT EXISTS dsTermoEncerramento varchar(255);
 
+
+-- One row: the database's version (the modules refuse to start when it is above their own) and
+-- the entity's licence data, which only the licence screens read.
+CREATE TABLE IF NOT EXISTS Parametros (nrVersao integer NOT NULL);
+ALTER TABLE Parametros ADD COLUMN IF NOT EXISTS inUtilizacaoLog smallint DEFAULT 0;
+ALTER TABLE Parametros ADD COLUMN IF NOT EXISTS dtExpiracao timestamp;
+ALTER TABLE Parametros ADD COLUMN IF NOT EXISTS nmPrefeitura varchar(100);
+ALTER TABLE Parametros ADD COLUMN IF NOT EXISTS nrSerie varchar(30);
+ALTER TABLE Parametros ADD COLUMN IF NOT EXISTS nrUsuarios integer;
+INSERT INTO Parametros (nrVersao) SELECT 5010401 WHERE NOT EXISTS (SELECT 1 FROM Parametros);
+
+-- Entity parameters that Parâmetros Gerais and Localização read as numbers and flags.
+INSERT INTO ParametrosGerais (dsChave, dsValor) SELECT 'inNrOrdemNotaRecebimento', '0' WHERE NOT EXISTS (SELECT 1 FROM ParametrosGerais WHERE dsChave = 'inNrOrdemNotaRecebimento');
+INSERT INTO ParametrosGerais (dsChave, dsValor) SELECT 'inControlaOrgaoAno', '0' WHERE NOT EXISTS (SELECT 1 FROM ParametrosGerais WHERE dsChave = 'inControlaOrgaoAno');

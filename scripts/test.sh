@@ -10,10 +10,16 @@ dotnet build CM.sln -nologo -v:q
 export MONO_IOMAP=all LANG=pt_BR.UTF-8
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48*/xunit.console.exe 2>/dev/null | head -1 || true)
 status=0
+log=$(mktemp)
 for proj in tests/*/*.vbproj tests/*/*.csproj; do
   [ -f "$proj" ] || continue
   name=$(basename "$proj" | sed 's/\.[a-z]*proj$//')
   dll=$(ls "$(dirname "$proj")"/bin/Debug/net48/"$name".dll)
-  xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$dll" -parallel none -noshadow || status=1
+  xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$dll" -parallel none -noshadow 2>&1 | tee -a "$log"
+  [ "${PIPESTATUS[0]}" = 0 ] || status=1
 done
+# One closing line for all the test assemblies: "N passed, N failed".
+grep -oE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' "$log" |
+  awk -F'[:,] *' '{t+=$2; e+=$4; f+=$6; s+=$8} END {printf "%d passed, %d failed, %d skipped\n", t-e-f-s, e+f, s}'
+rm -f "$log"
 exit $status
