@@ -94,9 +94,9 @@ Namespace Global.CM.Comum
             Return vlMes >= 1 AndAlso vlMes <= 12 AndAlso vlAno >= 1900
         End Function
 
-        ''' <summary>O último dia do mês do ano.</summary>
-        Public Function fugUltimoDiaMes(ByVal parMes As Integer, ByVal parAno As Integer) As Date
-            Return New Date(parAno, parMes, Date.DaysInMonth(parAno, parMes))
+        ''' <summary>O número do último dia do mês do ano (28 a 31), que os chamadores comparam com Day() e montam em dd/mm/aaaa.</summary>
+        Public Function fugUltimoDiaMes(ByVal parMes As Integer, ByVal parAno As Integer) As Integer
+            Return Date.DaysInMonth(parAno, parMes)
         End Function
 
         ''' <summary>
