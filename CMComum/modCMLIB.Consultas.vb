@@ -150,14 +150,15 @@ Namespace Global.CM.Comum
         End Function
 
         ''' <summary>
-        ''' True quando o almoxarifado aceita movimento na data: ela não é anterior à data de bloqueio
-        ''' (Almoxarifado.dtBloqueio). Com parMensagem, a recusa é informada ao usuário.
+        ''' True quando o almoxarifado aceita movimento na data: ela é posterior à data de bloqueio
+        ''' (Almoxarifado.dtBloqueio, o último dia do último mês bloqueado, como a tela de bloqueio a
+        ''' grava). Com parMensagem, a recusa é informada ao usuário.
         ''' </summary>
         Public Function funVerificaDtBloqueio(ByVal parcdAlmoxarifado As Object, ByVal pardtMovimento As Object, Optional ByVal parMensagem As Boolean = True) As Boolean
             Dim vlBloqueio As String = funValorConsulta("SELECT dtBloqueio FROM Almoxarifado WHERE cdAlmoxarifado = @p0", funCodigo(parcdAlmoxarifado))
             If vlBloqueio = "" OrElse Not IsDate(pardtMovimento) Then Return True
             Dim vldtBloqueio As Date = CDate(vlBloqueio).Date
-            If CDate(pardtMovimento).Date < vldtBloqueio Then
+            If CDate(pardtMovimento).Date <= vldtBloqueio Then
                 If parMensagem Then
                     supSMsgBox("Almoxarifado " & funCodigo(parcdAlmoxarifado) & " bloqueado para movimentação até " & Format(vldtBloqueio, "dd/MM/yyyy") & ".", MsgBoxStyle.Exclamation)
                 End If

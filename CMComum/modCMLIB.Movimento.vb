@@ -80,22 +80,29 @@ Namespace Global.CM.Comum
         End Function
 
         ''' <summary>
-        ''' A data do movimento não é anterior ao último movimento do almoxarifado (sem a permissão de
-        ''' data anterior o movimento segue a ordem das datas) nem à data de bloqueio do almoxarifado.
+        ''' A data do movimento está no período de trabalho do almoxarifado: não é anterior ao mês da
+        ''' sua data de movimento (DataMovimento, que a virada mensal avança) nem cai em mês bloqueado
+        ''' (Almoxarifado.dtBloqueio). Deixa em glbDtAnterior se é movimento com data anterior (-1: o
+        ''' almoxarifado já tem movimento depois dela, e as telas leem o saldo na data e refazem os
+        ''' seguintes) ou não (0).
         ''' </summary>
         Public Function funVerificaDtMovimento(ByVal parcdAlmoxarifado As Object, ByVal pardtMovimento As Object) As Boolean
+            [AS].Comum.modXLIB.glbDtAnterior = 0
             Dim vlData As Object = funData(pardtMovimento)
             If vlData Is Nothing Then
                 supSMsgBox("Data do movimento inválida.", MsgBoxStyle.Exclamation)
                 Return False
             End If
-            Dim vlUltimo As Object = funValor("SELECT MAX(dtMovimento) FROM Movimento WHERE cdAlmoxarifado = @p0", funNumero(parcdAlmoxarifado))
-            If vlUltimo IsNot Nothing AndAlso CDate(vlData) < CDate(vlUltimo).Date Then
-                supSMsgBox("A data do movimento não pode ser anterior à data do último movimento do almoxarifado (" &
-                           Format(CDate(vlUltimo), "dd/MM/yyyy") & ").", MsgBoxStyle.Exclamation)
+            Dim vlAtual As Object = funValor("SELECT MAX(dtMovimento) FROM DataMovimento WHERE cdAlmoxarifado = @p0", funNumero(parcdAlmoxarifado))
+            If vlAtual IsNot Nothing AndAlso CDate(vlData) < New Date(CDate(vlAtual).Year, CDate(vlAtual).Month, 1) Then
+                supSMsgBox("A data do movimento está fora do período de trabalho do almoxarifado (a partir de " &
+                           Format(New Date(CDate(vlAtual).Year, CDate(vlAtual).Month, 1), "dd/MM/yyyy") & ").", MsgBoxStyle.Exclamation)
                 Return False
             End If
-            Return funVerificaDtBloqueio(parcdAlmoxarifado, CDate(vlData))
+            If Not funVerificaDtBloqueio(parcdAlmoxarifado, CDate(vlData)) Then Return False
+            Dim vlUltimo As Object = funValor("SELECT MAX(dtMovimento) FROM Movimento WHERE cdAlmoxarifado = @p0", funNumero(parcdAlmoxarifado))
+            If vlUltimo IsNot Nothing AndAlso CDate(vlData) < CDate(vlUltimo).Date Then [AS].Comum.modXLIB.glbDtAnterior = -1
+            Return True
         End Function
 
         ''' <summary>

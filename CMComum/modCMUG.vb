@@ -37,12 +37,17 @@ Namespace Global.CM.Comum
         End Function
 
         ''' <summary>
-        ''' True quando o usuário tem acesso à unidade gestora (a algum almoxarifado dela); senão, com
-        ''' parMensagem, informa o usuário.
+        ''' True quando o usuário tem acesso à unidade gestora (a algum almoxarifado dela, pelo
+        ''' Almoxarifado.cdUnidadeGestora ou por UNIDADEGESTORAxALMOXARIFADO); as unidades de 9990 em
+        ''' diante valem por todas, e basta o acesso a algum almoxarifado. Senão, com parMensagem,
+        ''' informa o usuário.
         ''' </summary>
         Public Function fugValidaPermissaoUG(ByVal parcdUsuario As Integer, ByVal parcdUnidadeGestora As Object, Optional ByVal parMensagem As Boolean = True) As Boolean
+            Dim vlUG As Integer = CInt(Val(CStr(parcdUnidadeGestora)))
             If funValor("SELECT A.cdAlmoxarifado FROM Almoxarifado A JOIN PermissaoAlmoxarifado P ON P.cdAlmoxarifado = A.cdAlmoxarifado" &
-                        " WHERE A.cdUnidadeGestora = @p0 AND P.cdUsuario = @p1 LIMIT 1", CInt(Val(CStr(parcdUnidadeGestora))), parcdUsuario) IsNot Nothing Then Return True
+                        " WHERE P.cdUsuario = @p1 AND (@p0 >= 9990 OR A.cdUnidadeGestora = @p0" &
+                        " OR A.cdAlmoxarifado IN (SELECT U.cdAlmoxarifado FROM UnidadeGestoraXAlmoxarifado U WHERE U.cdUnidadeGestora = @p0)) LIMIT 1",
+                        vlUG, parcdUsuario) IsNot Nothing Then Return True
             If parMensagem Then supSMsgBox("Usuário sem permissão de acesso a esta Unidade Gestora.", MsgBoxStyle.Exclamation)
             Return False
         End Function
