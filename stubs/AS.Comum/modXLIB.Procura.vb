@@ -122,9 +122,14 @@ Namespace Global.AS.Comum
             Return TextoConsulta(locSQL, If(locChave, CObj(Trim(CStr(parValor)))))
         End Function
 
-        ''' <summary>Next entry number of the movements (largest nrLancamento of Movimento plus one).</summary>
+        ''' <summary>
+        ''' Next entry number of the movements: one past the largest in use — in Movimento, among the
+        ''' reversed ones kept in MovimentoEstorno and the numbers reserved in ControleLancamento — so
+        ''' a reversed or reserved number is never given again.
+        ''' </summary>
         Public Function funProcuraProximoLancamento() As Long
-            Dim locValor As Object = ValorConsulta("SELECT MAX(nrLancamento) FROM Movimento")
+            Dim locValor As Object = ValorConsulta("SELECT GREATEST((SELECT MAX(nrLancamento) FROM Movimento), (SELECT MAX(nrLancamento) FROM MovimentoEstorno)," &
+                                                   " (SELECT MAX(nrUltimoLancamento) FROM ControleLancamento))")
             Return If(locValor Is Nothing, 0L, CLng(locValor)) + 1
         End Function
 
