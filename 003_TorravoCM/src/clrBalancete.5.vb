@@ -58,7 +58,7 @@ Partial Public Class clrBalancete
 
 
         glbSQL = "SELECT name FROM sysobjects WHERE name = 'SP_CMR00002' AND type = 'P'"
-        If supCreateRecordset(glbSQL, 512, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpAlmoxarifado) = -1 Then Exit Sub
+        If supCreateRecordset(glbSQL, 512, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpAlmoxarifado) = False Then Exit Sub
 
         If snpAlmoxarifado.EOF = True Then
             If FunCria_SP_CMR00002() = False Then
@@ -157,7 +157,7 @@ Partial Public Class clrBalancete
             End If
         End If
 
-        If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpAlmoxarifado) = -1 Then Exit Sub
+        If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpAlmoxarifado) = False Then Exit Sub
         If snpAlmoxarifado.EOF = True Then
             supSMsgBox("Não existem dados a imprimir !", vbExclamation)
             GoTo Label_Error
@@ -300,7 +300,7 @@ Partial Public Class clrBalancete
             ' @parPorAno is 1 only when a reference year was typed.
             glbSQL = glbSQL + ", @parPorAno = " & If(mskAnoReferencia.Text = "", 0, 1)
 
-            If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) = -1 Then Exit Do
+            If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) = False Then Exit Do
             glbSQL = "  SELECT  "
             glbSQL = glbSQL + " CMR00002.cdClasseReduzido, "
             glbSQL = glbSQL + " CMR00002.cdAlmoxarifado,"
@@ -434,7 +434,7 @@ Partial Public Class clrBalancete
                                 ' The cutoff is the month before mskdtMovimento, in yyyymm
                                 ' form. A movement date in March 2024 gives 202402.
                                 glbSQL = glbSQL & " <= " & VB6Methods.Format6(VB6VariantMethods.DateAdd6("m", -1, VB6Methods.CDate6(mskdtMovimento.FormattedText)), "yyyymm", 0, 0)
-                                If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma) = -1 Then Exit Do
+                                If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma) = False Then Exit Do
 
                                 ' With no balance found, the whole class is recorded as
                                 ' skipped. LastClass is cleared so that the next different

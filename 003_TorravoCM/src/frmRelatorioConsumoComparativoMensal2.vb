@@ -5,6 +5,14 @@ Imports CM.Comum
 Partial Friend Class frmRelatorioConsumoComparativoMensal2
     Implements ISUFormControlado(Of clrRelatorioConsumoComparativoMensal2)
 
+    ''' <summary>
+    ''' Built through InitializeComponents, which also makes the Frame3D array; the constructor the
+    ''' compiler makes for a designer form would call InitializeComponent alone.
+    ''' </summary>
+    Public Sub New()
+        InitializeComponents()
+    End Sub
+
     ' Variável interna para o Controlador
     Private glfControlador As clrRelatorioConsumoComparativoMensal2
 
