@@ -51,7 +51,7 @@ Namespace Global.Torravo.CM
                     If Integer.TryParse(File.ReadAllText(vlArquivo).Trim(), vlPid) AndAlso vlPid <> vlAtual Then
                         Try
                             Dim vlProcesso As Process = Process.GetProcessById(vlPid)
-                            If Not vlProcesso.HasExited Then Return True
+                            If Not vlProcesso.HasExited AndAlso funMesmoPrograma(vlPid) Then Return True
                         Catch ex As ArgumentException
                             ' O processo registrado já terminou.
                         End Try
@@ -62,6 +62,19 @@ Namespace Global.Torravo.CM
             Catch ex As UnauthorizedAccessException
             End Try
             Return False
+        End Function
+
+        ''' <summary>
+        ''' O processo parPid roda este mesmo programa (o número de um processo encerrado pode ter
+        ''' sido reaproveitado por outro): no Linux, a linha de comando dele em /proc traz o mesmo
+        ''' executável (sob o Mono, o primeiro .exe da linha de comando); sem /proc, o processo
+        ''' registrado é tomado pelo programa.
+        ''' </summary>
+        Private Shared Function funMesmoPrograma(ByVal parPid As Integer) As Boolean
+            If Not File.Exists("/proc/self/cmdline") OrElse Not File.Exists("/proc/" & parPid & "/cmdline") Then Return True
+            Dim vlProprio() As String = File.ReadAllText("/proc/self/cmdline").Split(ChrW(0))
+            Dim vlPrograma As String = Path.GetFileName(If(vlProprio.FirstOrDefault(Function(a) a.EndsWith(".exe", StringComparison.OrdinalIgnoreCase)), vlProprio(0)))
+            Return File.ReadAllText("/proc/" & parPid & "/cmdline").Split(ChrW(0)).Any(Function(a) Path.GetFileName(a).Equals(vlPrograma, StringComparison.OrdinalIgnoreCase))
         End Function
 
         ''' <summary>
