@@ -116,3 +116,5 @@ ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS cdMaterial integer;
 
 -- Lots (AS.Comum.clsMaterialVencimento keeps them by ID).
 ALTER TABLE MaterialVencimento ADD COLUMN IF NOT EXISTS ID serial;
+-- The launch numbers taken (modXLIB.funProcuraProximoLancamento; CM.Comum's cm_comum.sql has the same table).
+CREATE TABLE IF NOT EXISTS ControleLancamento (idControle integer PRIMARY KEY, nrUltimoLancamento bigint NOT NULL DEFAULT 0);

@@ -123,14 +123,17 @@ Namespace Global.AS.Comum
         End Function
 
         ''' <summary>
-        ''' Next entry number of the movements: one past the largest in use — in Movimento, among the
-        ''' reversed ones kept in MovimentoEstorno and the numbers reserved in ControleLancamento — so
-        ''' a reversed or reserved number is never given again.
+        ''' Takes the next entry (launch) number of the movements: one past the largest in use — in
+        ''' Movimento, among the reversed ones kept in MovimentoEstorno and the numbers already taken
+        ''' (ControleLancamento, which CM.Comum's funAtualizanrLancamento reserves in too). Each call
+        ''' takes a new number, so a caller that draws two before writing them (origin and
+        ''' destination rows of a transfer between places) gets two.
         ''' </summary>
         Public Function funProcuraProximoLancamento() As Long
-            Dim locValor As Object = ValorConsulta("SELECT GREATEST((SELECT MAX(nrLancamento) FROM Movimento), (SELECT MAX(nrLancamento) FROM MovimentoEstorno)," &
-                                                   " (SELECT MAX(nrUltimoLancamento) FROM ControleLancamento))")
-            Return If(locValor Is Nothing, 0L, CLng(locValor)) + 1
+            supExecutaParametros("INSERT INTO ControleLancamento (idControle, nrUltimoLancamento) SELECT 1, 0 WHERE NOT EXISTS (SELECT 1 FROM ControleLancamento WHERE idControle = 1)")
+            Dim locValor As Object = ValorConsulta("UPDATE ControleLancamento SET nrUltimoLancamento = GREATEST(nrUltimoLancamento, COALESCE((SELECT MAX(nrLancamento) FROM Movimento), 0)," &
+                                                   " COALESCE((SELECT MAX(nrLancamento) FROM MovimentoEstorno), 0)) + 1 WHERE idControle = 1 RETURNING nrUltimoLancamento")
+            Return If(locValor Is Nothing, 0L, CLng(locValor))
         End Function
 
         ''' <summary>Fabrication date of lot parLote of material parMaterial ("" when it has none).</summary>
