@@ -394,8 +394,8 @@ Trata_Erro:
         End If
 
         ' Working drive and folder are set to the application folder, so relative paths resolve
-        ' there.
-        ChDrive(Microsoft.VisualBasic.Left(supCaminhoAplicacao, 2))
+        ' there. Only a Windows path has a drive ("C:"); elsewhere (Mono) the folder alone is set.
+        If Mid(supCaminhoAplicacao, 2, 1) = ":" Then ChDrive(Microsoft.VisualBasic.Left(supCaminhoAplicacao, 2))
         ChDir(supCaminhoAplicacao)
 
         ' The INI path adds a backslash only when the application path lacks a trailing one.
