@@ -7,6 +7,9 @@ SET client_min_messages = warning;
 
 CREATE TABLE IF NOT EXISTS ParametrosGerais (dsChave varchar(50) PRIMARY KEY);
 ALTER TABLE ParametrosGerais ADD COLUMN IF NOT EXISTS dsValor varchar(255);
+-- A flag the movement screens read with CBool (004 clrPedido.vb:649, clrRequisicao.5.vb:256 ...): its
+-- default, off (0), as Parâmetros Gerais writes it (-1/0).
+INSERT INTO ParametrosGerais (dsChave, dsValor) SELECT 'inPermiteClassificacaoDiferente', '0' WHERE NOT EXISTS (SELECT 1 FROM ParametrosGerais WHERE dsChave = 'inPermiteClassificacaoDiferente');
 
 CREATE TABLE IF NOT EXISTS Pais (cdPais integer PRIMARY KEY);
 ALTER TABLE Pais ADD COLUMN IF NOT EXISTS nmPais varchar(60);
