@@ -39,7 +39,7 @@ Partial Public Class clrEntregaMaterial
                 SQL.AppendLine(" WHERE cdAlmoxarifado = {0}", mskcdAlmoxarifado.Text)
                 SQL.AppendLine("   AND nrRequisicao = {0}", fugAjustaCampoSQL(txtnrRequisicao.Text, enuContainerDataType.cWord, False))
 
-                If supCreateRecordset(SQL.ToString, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Recordset, glbPlataforma, SnpConsultaRequisicao) <> 0 Then
+                If supCreateRecordset(SQL.ToString, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Recordset, glbPlataforma, SnpConsultaRequisicao) = 0 Then
                     supVoltaCampo(txtnrRequisicao)
                     Exit Function
                 End If
@@ -104,7 +104,7 @@ Partial Public Class clrEntregaMaterial
             SQL.AppendLine(" WHERE cdAlmoxarifado = {0}", mskcdAlmoxarifado.Text)
             SQL.AppendLine("   AND nrRequisicao = {0}", fugAjustaCampoSQL(txtnrRequisicao.Text, enuContainerDataType.cWord, False))
 
-            If supCreateRecordset(SQL.ToString, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Recordset, glbPlataforma, SnpRequisicao) <> 0 Then
+            If supCreateRecordset(SQL.ToString, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Recordset, glbPlataforma, SnpRequisicao) = 0 Then
                 supVoltaCampo(txtnrRequisicao)
                 Exit Sub
             End If
@@ -161,7 +161,7 @@ Partial Public Class clrEntregaMaterial
             glbSQL = glbSQL & " GROUP BY cdMaterial"
             glbSQL = glbSQL & " HAVING Sum(Movimento.qtdeRequisitada) > Sum(Movimento.qtdeFornecida)"
 
-            If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Recordset, glbPlataforma, snpxRef) <> 0 Then
+            If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Recordset, glbPlataforma, snpxRef) = 0 Then
                 supVoltaCampo(txtnrRequisicao)
                 Exit Sub
             End If

@@ -229,7 +229,7 @@ Partial Public Class clrEntregaMaterialAF : Inherits SUControlador
 
 
             'Executa a operação SQL. Retornando erro 0
-            If supCreateRecordset(udtSQL, eSelect, glbDatabase, glbDataBaseODBC, eForwardOnly, glbPlataforma, rs) = 0 Then
+            If supCreateRecordset(udtSQL, eSelect, glbDatabase, glbDataBaseODBC, eForwardOnly, glbPlataforma, rs) Then
 
                 'Caso o RECORDSET não esteja vazio.
                 If rs.EOF = False Then

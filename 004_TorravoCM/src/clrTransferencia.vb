@@ -54,14 +54,14 @@ Partial Public Class clrTransferencia
         End If
         glbSQL = glbSQL & " And nrDocumento = """ & funTextoSQL(mskSolicitacao.Text) & """"
         glbSQL = glbSQL & " and cdMaterial = " & CStr(parcdMaterial)
-        If supCreateRecordset(glbSQL, False, glbDatabase, glbDataBaseODBC, supForwardOnly, glbPlataforma, glbSolicitacao) <> 0 Then
+        If supCreateRecordset(glbSQL, False, glbDatabase, glbDataBaseODBC, supForwardOnly, glbPlataforma, glbSolicitacao) = 0 Then
             GoTo funCalcPendente_Fim
         End If
 
         glbSQL = "Select NRTRANSFENVIO from SolicitacaoTransferencia where nrSolicitacao = " & """" & funTextoSQL(mskSolicitacao.Text) & """"
         glbSQL = glbSQL & " and cdAlmoxarifadoSolicitante = " & mskcdAlmoxarifadoDestino.Text
         glbSQL = glbSQL & " and cdAlmoxarifadoSolicitado = " & mskcdAlmoxarifado.Text
-        If supCreateRecordset(glbSQL, False, glbDatabase, glbDataBaseODBC, supForwardOnly, glbPlataforma, glbTransferencia) <> 0 Then
+        If supCreateRecordset(glbSQL, False, glbDatabase, glbDataBaseODBC, supForwardOnly, glbPlataforma, glbTransferencia) = 0 Then
             GoTo funCalcPendente_Fim
         End If
 
@@ -73,7 +73,7 @@ Partial Public Class clrTransferencia
                 glbSQL = glbSQL & " and cdOperacao = 5 "
                 glbSQL = glbSQL & " and nrDocumento =" & """" & funTextoSQL(CStr(glbTransferencia.Fields("NRTRANSFENVIO").Value)) & """"
                 glbSQL = glbSQL & " and cdMaterial = " & CStr(parcdMaterial)
-                If supCreateRecordset(glbSQL, False, glbDatabase, glbDataBaseODBC, supForwardOnly, glbPlataforma, glbItemTransf) <> 0 Then
+                If supCreateRecordset(glbSQL, False, glbDatabase, glbDataBaseODBC, supForwardOnly, glbPlataforma, glbItemTransf) = 0 Then
                     GoTo funCalcPendente_Fim
                 End If
                 If Not glbItemTransf.EOF Then
@@ -113,7 +113,7 @@ funCalcPendente_Fim:
         glbSQL = glbSQL & " and nrDocumento =" & """" & funTextoSQL(parNrTransferencia) & """"
         glbSQL = glbSQL & " and cdMaterial = " & CStr(parcdMaterial)
         glbSQL = glbSQL & " and cdAlmoxarifadoDestino =" & CStr(parAlmoxaridadoDestino)
-        If supCreateRecordset(glbSQL, False, glbDatabase, glbDataBaseODBC, supForwardOnly, glbPlataforma, glbItemTransf) <> 0 Then
+        If supCreateRecordset(glbSQL, False, glbDatabase, glbDataBaseODBC, supForwardOnly, glbPlataforma, glbItemTransf) = 0 Then
             GoTo funQtdeRecebida_Fim
         End If
         If Not glbItemTransf.EOF Then
@@ -146,7 +146,7 @@ funQtdeRecebida_Fim:
         glbSQL = glbSQL & " WHERE cdAlmoxarifado = " & mskcdAlmoxarifado.Text
         glbSQL = glbSQL & " AND cdMaterial = " & CStr(parcdMaterial)
 
-        If supCreateRecordset(glbSQL, False, glbDatabase, glbDataBaseODBC, supForwardOnly, glbPlataforma, glbSaldoAlmox) <> 0 Then
+        If supCreateRecordset(glbSQL, False, glbDatabase, glbDataBaseODBC, supForwardOnly, glbPlataforma, glbSaldoAlmox) = 0 Then
             GoTo funSaldoAlmox_Fim
         End If
         If Not glbSaldoAlmox.EOF Then

@@ -84,9 +84,9 @@ Partial Public Module modCMMOVTO
         glbSQL = glbSQL & " ," & supConverteNumeroFormatoAmericano(Convert.ToDouble(pMovto.sldQuantidade))
         glbSQL = glbSQL & " )"
 
-        ' supCreateRecordset returns 0 on success. Any other result leaves the function returning
+        ' supCreateRecordset returns True on success. A failure leaves the function returning
         ' False.
-        If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, ADO_OptimisticTable, glbPlataforma) = 0 Then
+        If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, ADO_OptimisticTable, glbPlataforma) Then
             pMovto.dtBloqueio = ""
             pMovto.dtMovtoRet = ""
             funGravaLogMovtoRetroativo = True
@@ -247,7 +247,7 @@ Trata_Erro:
                 glbSQL = glbSQL & "   and cdOperacao = 6"
                 glbSQL = glbSQL & "   and cdMaterial = " & CStr(parMaterial(inConta).cdMaterial)
 
-                If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, ADO_OptimisticReadOnly, glbPlataforma, rsVerifica) <> 0 Then
+                If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, ADO_OptimisticReadOnly, glbPlataforma, rsVerifica) = 0 Then
                     VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
                     Exit Function
                 Else
@@ -288,7 +288,7 @@ Trata_Erro:
                 glbSQL = glbSQL & "   and cdOperacao = 6"
                 glbSQL = glbSQL & "   and cdMaterial = " & CStr(parTranLocalFisico(inConta).cdMaterial)
 
-                If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, ADO_OptimisticReadOnly, glbPlataforma, rsVerifica) <> 0 Then
+                If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, ADO_OptimisticReadOnly, glbPlataforma, rsVerifica) = 0 Then
                     VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
                     Exit Function
                 Else
@@ -340,7 +340,7 @@ Trata_Erro:
         glbSQL = glbSQL & " WHERE dtAno = " & CStr(pdtAno)
         glbSQL = glbSQL & " AND cdAlmoxarifado = " & CStr(pcdAlmoxarifado)
 
-        If supCreateRecordset(glbSQL, ADO_DescReadOnly, glbDatabase, glbDataBaseODBC, ADO_OptimisticReadOnly, glbPlataforma, rsAlmoxarifado) <> 0 Then
+        If supCreateRecordset(glbSQL, ADO_DescReadOnly, glbDatabase, glbDataBaseODBC, ADO_OptimisticReadOnly, glbPlataforma, rsAlmoxarifado) = 0 Then
             Exit Function
         End If
 
@@ -351,7 +351,7 @@ Trata_Erro:
             glbSQL = "UPDATE AlmoxarifadoNrOrdemNota SET nrOrdemNota = " & pNumeroOrdem.Text
             glbSQL = glbSQL & " WHERE dtAno = " & CStr(pdtAno)
             glbSQL = glbSQL & " AND cdAlmoxarifado = " & CStr(pcdAlmoxarifado)
-            If supCreateRecordset(glbSQL, ADO_DescReadOnly, glbDatabase, glbDataBaseODBC, ADO_OptimisticTable, glbPlataforma) = 0 Then
+            If supCreateRecordset(glbSQL, ADO_DescReadOnly, glbDatabase, glbDataBaseODBC, ADO_OptimisticTable, glbPlataforma) Then
             Else
                 Exit Function
             End If
@@ -361,7 +361,7 @@ Trata_Erro:
             glbSQL = glbSQL & " VALUES(" & CStr(pdtAno)
             glbSQL = glbSQL & ", " & CStr(pcdAlmoxarifado)
             glbSQL = glbSQL & ", " & pNumeroOrdem.Text & ")"
-            If supCreateRecordset(glbSQL, ADO_DescReadOnly, glbDatabase, glbDataBaseODBC, ADO_OptimisticTable, glbPlataforma) <> 0 Then
+            If supCreateRecordset(glbSQL, ADO_DescReadOnly, glbDatabase, glbDataBaseODBC, ADO_OptimisticTable, glbPlataforma) = 0 Then
                 Exit Function
             End If
         End If
@@ -493,7 +493,7 @@ TRATA_ERRO:
         funGravaMovimentoEstorno = False
         ' The SELECT is parenthesised, and its closing parenthesis is added here. If no Movimento
         ' row matches, the INSERT copies nothing, which is not an error in SQL.
-        If supCreateRecordset(glbSQL & ")", 0, glbDatabase, glbDataBaseODBC, ADO_OptimisticTable, glbPlataforma) = 0 Then
+        If supCreateRecordset(glbSQL & ")", 0, glbDatabase, glbDataBaseODBC, ADO_OptimisticTable, glbPlataforma) Then
             funGravaMovimentoEstorno = True
         End If
 
