@@ -255,6 +255,11 @@ Namespace Global.SUControls
 
 #End Region
 
+        ' Selects the whole text.
+        Public Sub SelectAll()
+            txt.SelectAll()
+        End Sub
+
         ' VB6 SetFocus.
         Public Sub SetFocus()
             Focus()
