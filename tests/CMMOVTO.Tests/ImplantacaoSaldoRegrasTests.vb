@@ -4,8 +4,8 @@ Imports Xunit
 ''' <summary>
 ''' The rules Implantação do Saldo rests on (clrSaldo): only a consumption material takes an opening
 ''' balance; a zero quantity with a cost, or a zero cost with a quantity, is refused; a material that
-''' already has its implantation is offered only its reversal, and the reversal is refused while
-''' the material has other movements.
+''' already has its implantation is offered only its reversal, which is refused while the material
+''' has other movements and otherwise removes the movement and the balance and records the reversal.
 ''' </summary>
 Public Class ImplantacaoSaldoRegrasTests
 
@@ -44,8 +44,39 @@ Public Class ImplantacaoSaldoRegrasTests
         Digita(parTela, parTela.mskcdMaterial, CStr(parMaterial), parTela.txtqtdeMaterial)
     End Sub
 
+    ''' <summary>
+    ''' Answers the reversal's dialog (frmDadosEstorno, shown modal) while it is in use: the date it
+    ''' proposes stays, the justification is typed and Estorna clicked.
+    ''' </summary>
+    Private Class DadosEstorno
+        Implements IDisposable
+
+        Private ReadOnly glfTimer As New Timer() With {.Interval = 100}
+        Private ReadOnly glfRespondidos As New HashSet(Of Form)
+
+        Friend Sub New(parJustificativa As String)
+            AddHandler glfTimer.Tick, Sub()
+                                          Dim locDialogo = Application.OpenForms.OfType(Of Torravo.CM.frmDadosEstorno)().FirstOrDefault(Function(f) f.Visible AndAlso Not glfRespondidos.Contains(f))
+                                          If locDialogo Is Nothing Then Return
+                                          glfRespondidos.Add(locDialogo)
+                                          ' Its first paint clears it and proposes the date.
+                                          locDialogo.Refresh()
+                                          Programa.ProcessaEventos()
+                                          Digita(locDialogo, locDialogo.mskJustificativa, parJustificativa, locDialogo.sbbButtonBar)
+                                          locDialogo.sbbButtonBar.Buttons("Estorna").PerformClick()
+                                      End Sub
+            glfTimer.Start()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            glfTimer.Stop()
+            glfTimer.Dispose()
+        End Sub
+
+    End Class
+
     <Fact>
-    Public Sub RefusesWhatTheOpeningBalanceMayNotTake()
+    Public Sub RefusesWhatTheOpeningBalanceMayNotTakeAndReversesIt()
         Programa.IniciaSessao()
         Programa.Executa(Sub()
                              ' A storeroom of the test with its movement date, a consumption material and a
@@ -127,10 +158,28 @@ Public Class ImplantacaoSaldoRegrasTests
                                      Clica(locTela, "Estorna")
                                      Assert.Equal({"Existe movimento para este material. Não é permitido estornar o movimento de saldo."}, locMensagens.Textos)
                                      Assert.Equal(1, CInt(Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 0", locAlmox)))
+
+                                     ' Without it, the reversal (with its date and justification) undoes the implantation.
+                                     SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1", locAlmox)
+                                     locMensagens.Textos.Clear()
+                                     Using New DadosEstorno("Estorno de teste")
+                                         Clica(locTela, "Estorna")
+                                     End Using
+                                     Assert.Empty(locMensagens.Textos)
+                                     Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0", locAlmox)))
+                                     Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM Saldo WHERE cdAlmoxarifado = @p0", locAlmox)))
+                                     Assert.Equal(0D, CDec(Valor("SELECT sldQuantidade FROM Produto WHERE cdMaterial = @p0", locConsumo)))
+                                     Dim locRs As VBLibrary.DAORecordset = Nothing
+                                     Assert.True(SULibrary.modSUSQL.supCreateRecordsetParametros("SELECT cdOperacao, cdMaterial, sldQuantidade, sldValor, vlCustoMedio, dsJustificativaEstorno, dtEstorno FROM MovimentoEstorno WHERE cdAlmoxarifado = @p0", locRs, locAlmox))
+                                     Assert.False(locRs.EOF)
+                                     Assert.Equal(String.Format(Globalization.CultureInfo.InvariantCulture, "0|{0}|10.00|25.00|2.5000|Estorno de teste|{1:d}", locConsumo, Today),
+                                                  String.Format(Globalization.CultureInfo.InvariantCulture, "{0}|{1}|{2:0.00}|{3:0.00}|{4:0.0000}|{5}|{6:d}", locRs("cdOperacao").Value, locRs("cdMaterial").Value, CDec(locRs("sldQuantidade").Value),
+                                                                CDec(locRs("sldValor").Value), CDec(locRs("vlCustoMedio").Value), locRs("dsJustificativaEstorno").Value, CDate(locRs("dtEstorno").Value)))
+                                     locRs.Close()
                                      locTela.Close()
                                  End Using
                              Finally
-                                 For Each locTabela In {"Movimento", "Saldo", "MovimentoLocalFisico", "SaldoLocalFisico", "SaldoMensal", "DataMovimento", "PermissaoAlmoxarifado", "Almoxarifado"}
+                                 For Each locTabela In {"Movimento", "Saldo", "MovimentoLocalFisico", "SaldoLocalFisico", "SaldoMensal", "MovimentoEstorno", "DataMovimento", "PermissaoAlmoxarifado", "Almoxarifado"}
                                      SULibrary.modSUSQL.supExecutaParametros("DELETE FROM " & locTabela & " WHERE cdAlmoxarifado = @p0", locAlmox)
                                  Next
                                  SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Produto WHERE cdMaterial IN (@p0, @p1)", locConsumo, locPermanente)
