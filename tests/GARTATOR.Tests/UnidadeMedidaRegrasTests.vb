@@ -3,8 +3,9 @@ Imports Xunit
 
 ''' <summary>
 ''' The rules Tabelas\Unidade de Medida rests on (clrUnidadeMedida over [AS].Comum.clsUnidadeMedida):
-''' a code typed into the screen loads that unit and Grava updates it; Exclui of a unit that a
-''' material uses is refused by the integrity check; Exclui of an unused unit deletes it.
+''' a code typed into the screen loads that unit and Grava updates it; another unit's abbreviation
+''' is refused; Exclui of a unit that a material uses is refused by the integrity check; Exclui of
+''' an unused unit deletes it.
 ''' </summary>
 Public Class UnidadeMedidaRegrasTests
 
@@ -57,6 +58,11 @@ Public Class UnidadeMedidaRegrasTests
                                      Digita(locTela, locTela.mskcdUnidadeMedida, CStr(locLivre), locTela.txtdsUnidadeMedida)
                                      Assert.Equal("Teste UM livre", locTela.txtdsUnidadeMedida.Text)
                                      Assert.Equal("L" & (locLivre Mod 1000), locTela.txtsgUnidadeMedida.Text)
+                                     ' Another unit's abbreviation is refused on leaving the field.
+                                     Digita(locTela, locTela.txtsgUnidadeMedida, "U" & (locUsada Mod 1000), locTela.txtdsUnidadeMedida)
+                                     Assert.Equal({"A sigla U" & (locUsada Mod 1000) & " já está cadastrada para a Unidade de Medida " & locUsada & "."}, locMensagens.Textos)
+                                     locMensagens.Textos.Clear()
+                                     Digita(locTela, locTela.txtsgUnidadeMedida, "L" & (locLivre Mod 1000), locTela.txtdsUnidadeMedida)
                                      Digita(locTela, locTela.txtdsUnidadeMedida, "Teste UM alterada", locTela.txtsgUnidadeMedida)
                                      Clica(locTela, "Grava")
                                      Assert.Empty(locMensagens.Textos)
