@@ -7,6 +7,9 @@ SET client_min_messages = warning;
 
 CREATE TABLE IF NOT EXISTS ParametrosGerais (dsChave varchar(50) PRIMARY KEY);
 ALTER TABLE ParametrosGerais ADD COLUMN IF NOT EXISTS dsValor varchar(255);
+-- A flag the movement screens read with CBool (004 clrPedido.vb:649, clrRequisicao.5.vb:256 ...): its
+-- default, off (0), as Parâmetros Gerais writes it (-1/0).
+INSERT INTO ParametrosGerais (dsChave, dsValor) SELECT 'inPermiteClassificacaoDiferente', '0' WHERE NOT EXISTS (SELECT 1 FROM ParametrosGerais WHERE dsChave = 'inPermiteClassificacaoDiferente');
 
 CREATE TABLE IF NOT EXISTS Pais (cdPais integer PRIMARY KEY);
 ALTER TABLE Pais ADD COLUMN IF NOT EXISTS nmPais varchar(60);
@@ -226,6 +229,22 @@ ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS nrSerie varchar(10);
 ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS InNecessitaConferencia smallint DEFAULT 0;
 ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS nrRecibo varchar(20);
 ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS nrRecibo varchar(20);
+-- The rest of Movimento's columns that the reversals of the first commit copy (clrSaldo "Estorna": INSERT INTO MOVIMENTOESTORNO ...).
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS qtdeRequisitada numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS qtdeDevolvida numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS qtdeTransferida numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS qtdeComprada numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS vlFornecido numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS vlPrecoUnitario numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS nrSerie varchar(255);
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS dtEmissao timestamp;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS inIncideDesconto smallint;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS inAplicacaoImediata smallint;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS inIncideIPI smallint;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS perIPI numeric(22,8);
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdTqCombustivel integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS vlCustoMedioContabilizado numeric(22,8);
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS nrBaixaInservivel integer;
 CREATE TABLE IF NOT EXISTS SolicitacaoTransferencia (cdAlmoxarifadoSolicitante integer NOT NULL, nrSolicitacao varchar(20) NOT NULL);
 CREATE TABLE IF NOT EXISTS ControleLancamento (idControle integer PRIMARY KEY, nrUltimoLancamento bigint NOT NULL DEFAULT 0);
 CREATE TABLE IF NOT EXISTS NumeracaoDocumento (tpDocumento varchar(2) NOT NULL, cdAlmoxarifado integer NOT NULL, nrAno integer NOT NULL, nrUltimo bigint NOT NULL DEFAULT 0, PRIMARY KEY (tpDocumento, cdAlmoxarifado, nrAno));
