@@ -1,0 +1,169 @@
+// Starts the web API's host (out/web/CM.WebApi.Host.exe under Mono) on a free port of 127.0.0.1
+// with rows of its own in the database: a user, three almoxarifados (the user may see the first
+// two: PermissaoAlmoxarifado), and the entity's state (UF RJ,
+// not integrated with the asset system) that the menu depends on. Everything is put back at the end.
+using System;
+using System.Collections.Generic;
+using System.Diagnostics;
+using System.IO;
+using System.Linq;
+using System.Net;
+using System.Net.Http;
+using System.Net.Http.Headers;
+using System.Net.Sockets;
+using System.Threading;
+using Newtonsoft.Json.Linq;
+using Npgsql;
+
+namespace CM.WebApi.Tests
+{
+    public sealed class WebApiHost : IDisposable
+    {
+        public const string Usuario = "teste.web";
+        public const string Senha = "senha.web";
+        public const int CdUsuario = 990001;
+        public static readonly int[] Almoxarifados = { 990001, 990002 };
+        public const int AlmoxarifadoSemPermissao = 990003;
+
+        private const string Conexao = "Host=127.0.0.1;Port=5432;Database=gartator;Username=cm;Password=cm";
+        private static readonly string[] Parametros = { "UF", "inIntegradoAF" };
+        private readonly Dictionary<string, string> parametrosAnteriores = new Dictionary<string, string>();
+        private readonly Process host;
+
+        public HttpClient Client { get; }
+
+        public WebApiHost()
+        {
+            using (var db = Abre())
+            {
+                Executa(db, "DELETE FROM Usuario WHERE cdUsuario = @p0", CdUsuario);
+                Executa(db, "INSERT INTO Usuario (cdUsuario, nmUsuario, nmCompletoUsuario, dsSenha) VALUES (@p0, @p1, 'Usuário de teste da API', @p2)", CdUsuario, Usuario, Senha);
+                ApagaAlmoxarifados(db);
+                foreach (var cd in Almoxarifados.Concat(new[] { AlmoxarifadoSemPermissao }))
+                    Executa(db, "INSERT INTO Almoxarifado (cdAlmoxarifado, dsAlmoxarifado) VALUES (@p0, @p1)", cd, "ALMOXARIFADO DE TESTE " + cd);
+                foreach (var cd in Almoxarifados)
+                    Executa(db, "INSERT INTO PermissaoAlmoxarifado (cdUsuario, cdAlmoxarifado) VALUES (@p0, @p1)", CdUsuario, cd);
+                foreach (var chave in Parametros)
+                {
+                    using (var cmd = new NpgsqlCommand("SELECT dsValor FROM ParametrosGerais WHERE dsChave = @p0", db))
+                    {
+                        cmd.Parameters.AddWithValue("p0", chave);
+                        var valor = cmd.ExecuteScalar();
+                        if (valor != null) parametrosAnteriores[chave] = valor as string;
+                    }
+                }
+                GravaParametro(db, "UF", "RJ");
+                GravaParametro(db, "inIntegradoAF", "0");
+            }
+
+            var pasta = Path.Combine(PastaRaiz(), "out", "web");
+            var porta = PortaLivre();
+            var inicio = new ProcessStartInfo("mono", "CM.WebApi.Host.exe " + porta) { WorkingDirectory = pasta, UseShellExecute = false };
+            inicio.EnvironmentVariables["MONO_IOMAP"] = "all";
+            // A server shows no windows: a message of the libraries becomes an error of the request.
+            inicio.EnvironmentVariables.Remove("DISPLAY");
+            host = Process.Start(inicio);
+            Client = new HttpClient { BaseAddress = new Uri("http://127.0.0.1:" + porta + "/"), Timeout = TimeSpan.FromSeconds(60) };
+            // Ready when it answers (the menu without a token: 401).
+            for (var i = 0; ; i++)
+            {
+                try
+                {
+                    Client.GetAsync("api/Menu/CM").Result.Dispose();
+                    break;
+                }
+                catch (AggregateException) when (i < 120 && !host.HasExited)
+                {
+                    Thread.Sleep(500);
+                }
+            }
+        }
+
+        /// <summary>Signs in as a client does (grant_type=password); the token endpoint's answer.</summary>
+        public HttpResponseMessage PedeToken(string usuario, string senha)
+        {
+            var corpo = new FormUrlEncodedContent(new Dictionary<string, string> { ["grant_type"] = "password", ["username"] = usuario, ["password"] = senha });
+            return Client.PostAsync("api/token", corpo).Result;
+        }
+
+        /// <summary>GET with the bearer token of the test user; the JSON answer.</summary>
+        public JToken GetAutenticado(string caminho)
+        {
+            string token;
+            using (var resposta = PedeToken(Usuario, Senha))
+                token = (string)JObject.Parse(resposta.Content.ReadAsStringAsync().Result)["access_token"];
+            using (var pedido = new HttpRequestMessage(HttpMethod.Get, caminho))
+            {
+                pedido.Headers.Authorization = new AuthenticationHeaderValue("Bearer", token);
+                using (var resposta = Client.SendAsync(pedido).Result)
+                {
+                    var texto = resposta.Content.ReadAsStringAsync().Result;
+                    if (resposta.StatusCode != HttpStatusCode.OK) throw new InvalidOperationException(caminho + ": " + (int)resposta.StatusCode + " " + texto);
+                    return JToken.Parse(texto);
+                }
+            }
+        }
+
+        public void Dispose()
+        {
+            Client.Dispose();
+            if (!host.HasExited) host.Kill();
+            host.WaitForExit();
+            using (var db = Abre())
+            {
+                Executa(db, "DELETE FROM Usuario WHERE cdUsuario = @p0", CdUsuario);
+                ApagaAlmoxarifados(db);
+                foreach (var chave in Parametros)
+                {
+                    Executa(db, "DELETE FROM ParametrosGerais WHERE dsChave = @p0", chave);
+                    if (parametrosAnteriores.TryGetValue(chave, out var valor)) Executa(db, "INSERT INTO ParametrosGerais (dsChave, dsValor) VALUES (@p0, @p1)", chave, valor);
+                }
+            }
+        }
+
+        private static NpgsqlConnection Abre()
+        {
+            var db = new NpgsqlConnection(Conexao);
+            db.Open();
+            return db;
+        }
+
+        private static void ApagaAlmoxarifados(NpgsqlConnection db)
+        {
+            Executa(db, "DELETE FROM PermissaoAlmoxarifado WHERE cdUsuario = @p0", CdUsuario);
+            foreach (var cd in Almoxarifados.Concat(new[] { AlmoxarifadoSemPermissao }))
+                Executa(db, "DELETE FROM Almoxarifado WHERE cdAlmoxarifado = @p0", cd);
+        }
+
+        private static void GravaParametro(NpgsqlConnection db, string chave, string valor)
+        {
+            Executa(db, "DELETE FROM ParametrosGerais WHERE dsChave = @p0", chave);
+            Executa(db, "INSERT INTO ParametrosGerais (dsChave, dsValor) VALUES (@p0, @p1)", chave, valor);
+        }
+
+        private static void Executa(NpgsqlConnection db, string sql, params object[] valores)
+        {
+            using (var cmd = new NpgsqlCommand(sql, db))
+            {
+                for (var i = 0; i < valores.Length; i++) cmd.Parameters.AddWithValue("p" + i, valores[i] ?? (object)DBNull.Value);
+                cmd.ExecuteNonQuery();
+            }
+        }
+
+        private static int PortaLivre()
+        {
+            var escuta = new TcpListener(IPAddress.Loopback, 0);
+            escuta.Start();
+            var porta = ((IPEndPoint)escuta.LocalEndpoint).Port;
+            escuta.Stop();
+            return porta;
+        }
+
+        private static string PastaRaiz()
+        {
+            var pasta = new DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory);
+            while (pasta != null && !File.Exists(Path.Combine(pasta.FullName, "CM.sln"))) pasta = pasta.Parent;
+            return pasta?.FullName ?? throw new DirectoryNotFoundException("CM.sln");
+        }
+    }
+}
