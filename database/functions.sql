@@ -117,17 +117,19 @@ CREATE OR REPLACE FUNCTION datepart(text, timestamp) RETURNS integer
     ELSE date_part(sulib_parte($1), $2)::integer END $$;
 
 -- sysobjects: the programs ask it whether a table (xtype/type 'U'), view ('V') or stored
--- procedure ('P') exists. Names compare without regard to case, as SQL Server's do (a
--- case-insensitive collation; LIKE is not used on it).
-CREATE COLLATION IF NOT EXISTS sulib_ci (provider = icu, locale = 'und-u-ks-level2', deterministic = false);
+-- procedure ('P') exists, and how old a table is (crdate). Names compare without regard to case,
+-- as SQL Server's do (citext, which LIKE/ILIKE also read). PostgreSQL keeps no creation time:
+-- crdate is the last write of the table's file (a table written today counts as today's).
+CREATE EXTENSION IF NOT EXISTS citext;
 DROP VIEW IF EXISTS sysobjects;
 CREATE VIEW sysobjects AS
-  SELECT c.oid::integer AS id, c.relname::varchar COLLATE sulib_ci AS name,
+  SELECT c.oid::integer AS id, c.relname::citext AS name,
          CASE c.relkind WHEN 'v' THEN 'V' ELSE 'U' END::char(2) AS xtype,
-         CASE c.relkind WHEN 'v' THEN 'V' ELSE 'U' END::char(2) AS type
+         CASE c.relkind WHEN 'v' THEN 'V' ELSE 'U' END::char(2) AS type,
+         CASE WHEN c.relkind = 'r' THEN (pg_stat_file(pg_relation_filepath(c.oid), true)).modification END::timestamp AS crdate
     FROM pg_class c JOIN pg_namespace n ON n.oid = c.relnamespace
    WHERE c.relkind IN ('r', 'v', 'p') AND n.nspname NOT IN ('pg_catalog', 'information_schema')
   UNION ALL
-  SELECT p.oid::integer, p.proname::varchar COLLATE sulib_ci, 'P'::char(2), 'P'::char(2)
+  SELECT p.oid::integer, p.proname::citext, 'P'::char(2), 'P'::char(2), NULL::timestamp
     FROM pg_proc p JOIN pg_namespace n ON n.oid = p.pronamespace
    WHERE p.prokind = 'p' AND n.nspname NOT IN ('pg_catalog', 'information_schema');

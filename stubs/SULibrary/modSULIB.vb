@@ -26,8 +26,20 @@ Namespace Global.SULibrary
         ''' <summary>Code of the user of this session.</summary>
         Public glbCdUsuario As Integer
 
-        ''' <summary>What the last lookup window returned ("" when cancelled).</summary>
-        Public glbItemSelect As String = ""
+        Private glfItemSelect As String = ""
+
+        ''' <summary>
+        ''' What the last lookup window returned ("" when cancelled). A VB6 Variant in the original:
+        ''' the code clears it with Null6 too, which reads back as "".
+        ''' </summary>
+        Public Property glbItemSelect As Object
+            Get
+                Return glfItemSelect
+            End Get
+            Set(value As Object)
+                glfItemSelect = If(value Is Nothing OrElse TypeOf value Is DBNull, "", CStr(value))
+            End Set
+        End Property
 
         ''' <summary>True once the user of this session has signed in (supAutenticacao).</summary>
         Public glbInformouSenha As Boolean
@@ -371,7 +383,7 @@ Namespace Global.SULibrary
         ''' before the first "@", the rest staying in glbItemSelect for the next call.
         ''' </summary>
         Public Function supRetiraRetorno() As String
-            Dim locTexto As String = If(glbItemSelect, "")
+            Dim locTexto As String = glfItemSelect
             Dim locArroba As Integer = locTexto.IndexOf("@"c)
             If locArroba < 0 Then
                 glbItemSelect = ""
