@@ -48,16 +48,25 @@ Namespace Global.SULibrary
             Next
         End Sub
 
-        ''' <summary>The rows of a lookup query for the web client: one dictionary (column → value) per row.</summary>
+        ''' <summary>
+        ''' The rows of a lookup query for the web client: one dictionary (column → value) per row,
+        ''' the columns named as the query spells them (as SQL Server gives them; PostgreSQL folds
+        ''' them to lower case), so that they match the lookup's glbCampo/glbRetorno.
+        ''' </summary>
         Public Function supConsultaTabelaWeb(parSQL As String) As List(Of Dictionary(Of String, Object))
             Dim locLinhas As New List(Of Dictionary(Of String, Object))
             Dim locRecordset As VBLibrary.DAORecordset = Nothing
             If Not supConsultaSQL(parSQL, 0, Nothing, locRecordset) Then Return locLinhas
+            Dim locNomes As New List(Of String)
+            For i As Integer = 0 To locRecordset.Fields.Count - 1
+                Dim locNoSQL As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(parSQL, "\b" & Text.RegularExpressions.Regex.Escape(locRecordset.Fields(i).Name) & "\b", Text.RegularExpressions.RegexOptions.IgnoreCase)
+                locNomes.Add(If(locNoSQL.Success, locNoSQL.Value, locRecordset.Fields(i).Name))
+            Next
             Do Until locRecordset.EOF
                 Dim locLinha As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
                 For i As Integer = 0 To locRecordset.Fields.Count - 1
                     Dim locValor As Object = locRecordset.Fields(i).Value
-                    locLinha(locRecordset.Fields(i).Name) = If(TypeOf locValor Is DBNull, Nothing, locValor)
+                    locLinha(locNomes(i)) = If(TypeOf locValor Is DBNull, Nothing, locValor)
                 Next
                 locLinhas.Add(locLinha)
                 locRecordset.MoveNext()

@@ -42,16 +42,19 @@ namespace CM.WebApi.Tests
             var cabecalhos = resposta["Headers"].Select(c => (string)c).ToList();
             Assert.NotEmpty(campos);
             Assert.Equal(campos.Count, cabecalhos.Count);
-            Assert.Contains(campos, c => c.Equals("cdAlmoxarifado", System.StringComparison.OrdinalIgnoreCase));
+            Assert.Contains("cdAlmoxarifado", campos);
             Assert.False(string.IsNullOrEmpty((string)resposta["ReturnField"]));
 
+            // The rows' columns are named as Fields names them (a client reads each row by them).
             var linhas = resposta["Result"].Select(l => (JObject)l).ToList();
+            foreach (var linha in linhas)
+                Assert.All(campos, c => Assert.NotNull(linha.Property(c)));
             foreach (var cd in WebApiHost.Almoxarifados)
             {
-                var linha = linhas.Single(l => (int)Valor(l, "cdAlmoxarifado") == cd);
-                Assert.Equal("ALMOXARIFADO DE TESTE " + cd, (string)Valor(linha, "dsAlmoxarifado"));
+                var linha = linhas.Single(l => (int)l["cdAlmoxarifado"] == cd);
+                Assert.Equal("ALMOXARIFADO DE TESTE " + cd, (string)linha["dsAlmoxarifado"]);
             }
-            Assert.DoesNotContain(linhas, l => (int)Valor(l, "cdAlmoxarifado") == WebApiHost.AlmoxarifadoSemPermissao);
+            Assert.DoesNotContain(linhas, l => (int)l["cdAlmoxarifado"] == WebApiHost.AlmoxarifadoSemPermissao);
         }
 
         [Fact]
@@ -69,11 +72,6 @@ namespace CM.WebApi.Tests
             foreach (var fora in new[] { "mnuExclusaoFornecedor", "mnuAFcetil", "mnuDReqAFcetil", "mnuEntregaAFcetil",
                                          "mnuTCERO", "mnuTCEES_Configura", "mnuTCEES_Geracao", "mnuFichaMovimentacaoTCMCE" })
                 Assert.DoesNotContain(fora, ids);
-        }
-
-        private static JToken Valor(JObject linha, string campo)
-        {
-            return linha.Properties().Single(p => p.Name.Equals(campo, System.StringComparison.OrdinalIgnoreCase)).Value;
         }
 
         private static void Junta(JToken itens, List<string> ids)
