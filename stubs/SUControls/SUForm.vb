@@ -353,16 +353,24 @@ Namespace Global.SUControls
         End Sub
 
         Private mPainted As Boolean
+        Private mInPaint As Boolean
 
+        ' Paint handlers and Form_Paint are not entered again while they run (Mono may paint inside
+        ' them, VB6 never does); a paint asked for meanwhile is done once they have finished.
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-            MyBase.OnPaint(e)
+            If mInPaint Then mRepaint = True : Return
+            mInPaint = True
             Try
+                MyBase.OnPaint(e)
                 CallFormSub("Form_Paint")
             Finally
+                mInPaint = False
                 mPainted = True
                 mQuiet = False
             End Try
+            If mRepaint Then mRepaint = False : Invalidate()
         End Sub
+        Private mRepaint As Boolean
 
         Protected Overrides Sub OnShown(ByVal e As EventArgs)
             If mQuiet Then AddHandler Application.Idle, AddressOf EndQuiet
