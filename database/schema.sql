@@ -6,6 +6,488 @@
 
 SET client_min_messages = warning;
 
+-- The tables the stand-in of the maker's shared library (AS.Comum) reads and writes.
+-- Tables and columns the AS.Comum stand-in (stubs/AS.Comum: lookups, look-ups, parameters,
+-- units of measure, start-up) reads and writes, on PostgreSQL standing in for SQL Server. Each
+-- table is created when missing (with the same key as database/schema.sql) and each column added
+-- when missing, so this file composes with the others in any order. Plain types.
+
+
+CREATE TABLE IF NOT EXISTS ParametrosGerais (dsChave varchar(50) PRIMARY KEY);
+ALTER TABLE ParametrosGerais ADD COLUMN IF NOT EXISTS dsValor varchar(255);
+
+CREATE TABLE IF NOT EXISTS UnidadeMedida (cdUnidadeMedida integer PRIMARY KEY);
+ALTER TABLE UnidadeMedida ADD COLUMN IF NOT EXISTS dsUnidadeMedida varchar(40);
+ALTER TABLE UnidadeMedida ADD COLUMN IF NOT EXISTS sgUnidadeMedida varchar(6);
+ALTER TABLE UnidadeMedida ADD COLUMN IF NOT EXISTS cdTipoDeslocamentoTCE smallint DEFAULT 0;
+ALTER TABLE UnidadeMedida ADD COLUMN IF NOT EXISTS FK_Unidade_Medida_TCE integer;
+
+CREATE TABLE IF NOT EXISTS Usuario (cdUsuario integer PRIMARY KEY);
+ALTER TABLE Usuario ADD COLUMN IF NOT EXISTS nmUsuario varchar(60);
+CREATE TABLE IF NOT EXISTS PermissaoAlmoxarifado (cdUsuario integer NOT NULL, cdAlmoxarifado integer NOT NULL, PRIMARY KEY (cdUsuario, cdAlmoxarifado));
+
+CREATE TABLE IF NOT EXISTS Almoxarifado (cdAlmoxarifado integer PRIMARY KEY);
+ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS dsAlmoxarifado varchar(60);
+ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS inTransferencia smallint DEFAULT 0;
+ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS cdUnidadeGestora integer DEFAULT -1;
+
+
+CREATE TABLE IF NOT EXISTS Pais (cdPais integer PRIMARY KEY);
+ALTER TABLE Pais ADD COLUMN IF NOT EXISTS nmPais varchar(60);
+
+CREATE TABLE IF NOT EXISTS Produto (cdMaterial integer PRIMARY KEY);
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS daMaterial varchar(60);
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS dsMaterial varchar(1000);
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS tpMaterial smallint DEFAULT 1;
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS cdClasseReduzido integer;
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS cdUnidadeMedida integer;
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS inControleLocalFisico smallint DEFAULT 0;
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS inControleVencimento smallint DEFAULT 0;
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS cdLocalFisico integer;
+
+CREATE TABLE IF NOT EXISTS Classificacao (cdClasseReduzido integer PRIMARY KEY);
+CREATE TABLE IF NOT EXISTS Classificacao_Bens (cdClasseReduzido integer PRIMARY KEY);
+CREATE TABLE IF NOT EXISTS Classificacao_Obras (cdClasseReduzido integer PRIMARY KEY);
+ALTER TABLE Classificacao ADD COLUMN IF NOT EXISTS cdClassificacao varchar(20);
+ALTER TABLE Classificacao ADD COLUMN IF NOT EXISTS dsClassificacao varchar(100);
+ALTER TABLE Classificacao_Bens ADD COLUMN IF NOT EXISTS cdClassificacao varchar(20);
+ALTER TABLE Classificacao_Bens ADD COLUMN IF NOT EXISTS dsClassificacao varchar(100);
+ALTER TABLE Classificacao_Obras ADD COLUMN IF NOT EXISTS cdClassificacao varchar(20);
+ALTER TABLE Classificacao_Obras ADD COLUMN IF NOT EXISTS dsClassificacao varchar(100);
+
+CREATE TABLE IF NOT EXISTS Localizacao (cdLocalReduzido integer NOT NULL, dtAno integer NOT NULL DEFAULT 0);
+ALTER TABLE Localizacao ADD COLUMN IF NOT EXISTS cdLocalizacao varchar(20);
+ALTER TABLE Localizacao ADD COLUMN IF NOT EXISTS dsLocalizacao varchar(100);
+ALTER TABLE Localizacao ADD COLUMN IF NOT EXISTS inNatureza char(1);
+
+CREATE TABLE IF NOT EXISTS LocalFisico (cdLocalFisicoReduzido integer PRIMARY KEY);
+ALTER TABLE LocalFisico ADD COLUMN IF NOT EXISTS cdLocalFisico varchar(20);
+ALTER TABLE LocalFisico ADD COLUMN IF NOT EXISTS dsLocalFisico varchar(100);
+
+CREATE TABLE IF NOT EXISTS Fornecedor (cdFornecedor integer PRIMARY KEY);
+ALTER TABLE Fornecedor ADD COLUMN IF NOT EXISTS nmFornecedor varchar(100);
+ALTER TABLE Fornecedor ADD COLUMN IF NOT EXISTS nmFantasia varchar(100);
+
+CREATE TABLE IF NOT EXISTS Fabricante (cdFabricante integer PRIMARY KEY);
+ALTER TABLE Fabricante ADD COLUMN IF NOT EXISTS dsFabricante varchar(100);
+CREATE TABLE IF NOT EXISTS FabricanteMaterial (cdFabricante integer NOT NULL, cdMaterial integer NOT NULL);
+ALTER TABLE FabricanteMaterial ADD COLUMN IF NOT EXISTS cdCodigoBarra varchar(50);
+
+CREATE TABLE IF NOT EXISTS Motivo (cdMotivo integer PRIMARY KEY);
+ALTER TABLE Motivo ADD COLUMN IF NOT EXISTS dsMotivo varchar(100);
+
+CREATE TABLE IF NOT EXISTS Projeto (cdProjeto integer PRIMARY KEY);
+ALTER TABLE Projeto ADD COLUMN IF NOT EXISTS dsProjeto varchar(100);
+
+CREATE TABLE IF NOT EXISTS INVENTARIO (cdInventario integer PRIMARY KEY);
+ALTER TABLE INVENTARIO ADD COLUMN IF NOT EXISTS cdAlmoxarifado integer;
+
+CREATE TABLE IF NOT EXISTS TanqueCombustivel (cdTqCombustivel integer PRIMARY KEY);
+ALTER TABLE TanqueCombustivel ADD COLUMN IF NOT EXISTS cdMaterial integer;
+
+CREATE TABLE IF NOT EXISTS Movimento (nrLancamento integer PRIMARY KEY);
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdAlmoxarifado integer;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdMaterial integer;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdOperacao smallint;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS nrDocumento varchar(20);
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS qtdeRequisitada numeric(19,8);
+
+CREATE TABLE IF NOT EXISTS DataMovimento (cdAlmoxarifado integer NOT NULL, dtMovimento timestamp NOT NULL);
+
+CREATE TABLE IF NOT EXISTS SaldoLocalFisico (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, cdLocalFisicoReduzido integer NOT NULL, PRIMARY KEY (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido));
+ALTER TABLE SaldoLocalFisico ADD COLUMN IF NOT EXISTS sldQuantidade numeric(19,8) DEFAULT 0;
+
+CREATE TABLE IF NOT EXISTS MaterialVencimento (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, nrLote varchar(30) NOT NULL, dtValidade timestamp);
+ALTER TABLE MaterialVencimento ADD COLUMN IF NOT EXISTS DATA_FABRICACAO timestamp;
+ALTER TABLE MaterialVencimento ADD COLUMN IF NOT EXISTS sldQuantidade numeric(19,8) DEFAULT 0;
+
+-- Integrations with the maker's other systems (idIntegracao 2 = integrated, dsCaminho = where
+-- the other system is); read at start-up by AS.Comum.clsInicializacao.
+CREATE TABLE IF NOT EXISTS ParametrosIntegracaoCMAF (idIntegracao integer PRIMARY KEY);
+ALTER TABLE ParametrosIntegracaoCMAF ADD COLUMN IF NOT EXISTS dsCaminho varchar(255);
+ALTER TABLE ParametrosIntegracaoCMAF ADD COLUMN IF NOT EXISTS nrVersao integer DEFAULT 0;
+CREATE TABLE IF NOT EXISTS IntegraParametrosLCCM (idIntegracao integer PRIMARY KEY);
+ALTER TABLE IntegraParametrosLCCM ADD COLUMN IF NOT EXISTS dsCaminho varchar(255);
+ALTER TABLE IntegraParametrosLCCM ADD COLUMN IF NOT EXISTS nrVersao integer DEFAULT 0;
+CREATE TABLE IF NOT EXISTS IntegraParametrosCMSP (idIntegracao integer PRIMARY KEY);
+ALTER TABLE IntegraParametrosCMSP ADD COLUMN IF NOT EXISTS dsCaminho varchar(255);
+
+-- Material controls read by AS.Comum.clsMaterial.
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS inEstocavel smallint DEFAULT -1;
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS inBloqueio smallint DEFAULT 0;
+CREATE TABLE IF NOT EXISTS Saldo (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, PRIMARY KEY (cdAlmoxarifado, cdMaterial));
+ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS sldQuantidade numeric(19,8) DEFAULT 0;
+CREATE TABLE IF NOT EXISTS CotasConsumo (cdLocalReduzido integer NOT NULL);
+ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS cdMaterial integer;
+
+-- Lots (AS.Comum.clsMaterialVencimento keeps them by ID).
+ALTER TABLE MaterialVencimento ADD COLUMN IF NOT EXISTS ID serial;
+-- The launch numbers taken (modXLIB.funProcuraProximoLancamento; CM.Comum's cm_comum.sql has the same table).
+CREATE TABLE IF NOT EXISTS ControleLancamento (idControle integer PRIMARY KEY, nrUltimoLancamento bigint NOT NULL DEFAULT 0);
+
+-- The tables the product's shared code (CMComum) reads and writes.
+-- Tables and columns that CMComum (CM.Comum / Torravo.CM, the product's shared code) reads and
+-- writes. Each table is created when missing and each column added when missing, so this file
+-- composes with database/schema.sql whichever runs first. Plain types; keys where the code relies
+-- on them (Movimento.nrLancamento identifies a movement; Saldo is one row per storeroom/material).
+
+
+CREATE TABLE IF NOT EXISTS ParametrosGerais (dsChave varchar(50) PRIMARY KEY);
+ALTER TABLE ParametrosGerais ADD COLUMN IF NOT EXISTS dsValor varchar(255);
+-- A flag the movement screens read with CBool (004 clrPedido.vb:649, clrRequisicao.5.vb:256 ...): its
+-- default, off (0), as Parâmetros Gerais writes it (-1/0).
+INSERT INTO ParametrosGerais (dsChave, dsValor) SELECT 'inPermiteClassificacaoDiferente', '0' WHERE NOT EXISTS (SELECT 1 FROM ParametrosGerais WHERE dsChave = 'inPermiteClassificacaoDiferente');
+
+CREATE TABLE IF NOT EXISTS Pais (cdPais integer PRIMARY KEY);
+ALTER TABLE Pais ADD COLUMN IF NOT EXISTS nmPais varchar(60);
+
+CREATE TABLE IF NOT EXISTS UnidadeFederacao (cdPais integer NOT NULL, cdUF integer NOT NULL, PRIMARY KEY (cdPais, cdUF));
+ALTER TABLE UnidadeFederacao ADD COLUMN IF NOT EXISTS nmUF varchar(60);
+ALTER TABLE UnidadeFederacao ADD COLUMN IF NOT EXISTS sgUF varchar(2);
+
+CREATE TABLE IF NOT EXISTS Municipio (cdPais integer NOT NULL, cdUF integer NOT NULL, cdMunicipio integer NOT NULL, PRIMARY KEY (cdPais, cdUF, cdMunicipio));
+ALTER TABLE Municipio ADD COLUMN IF NOT EXISTS nmMunicipio varchar(60);
+
+CREATE TABLE IF NOT EXISTS Localizacao (cdLocalReduzido integer NOT NULL, dtAno integer NOT NULL DEFAULT 0);
+ALTER TABLE Localizacao ADD COLUMN IF NOT EXISTS dsLocalizacao varchar(100);
+
+CREATE TABLE IF NOT EXISTS Produto (cdMaterial integer PRIMARY KEY);
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS dsMaterial varchar(255);
+
+CREATE TABLE IF NOT EXISTS Motivo (cdMotivo integer PRIMARY KEY);
+ALTER TABLE Motivo ADD COLUMN IF NOT EXISTS dsMotivo varchar(60);
+
+CREATE TABLE IF NOT EXISTS ParametroEtiqueta (cdRelatorio integer PRIMARY KEY);
+ALTER TABLE ParametroEtiqueta ADD COLUMN IF NOT EXISTS nmRelatorio varchar(60);
+
+CREATE TABLE IF NOT EXISTS ParametroRelatorioVariavel (tpRelatorio varchar(1) NOT NULL, cdRelatorio integer NOT NULL, PRIMARY KEY (tpRelatorio, cdRelatorio));
+ALTER TABLE ParametroRelatorioVariavel ADD COLUMN IF NOT EXISTS nmRelatorio varchar(60);
+
+CREATE TABLE IF NOT EXISTS Almoxarifado (cdAlmoxarifado integer PRIMARY KEY);
+ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS dtBloqueio timestamp;
+
+CREATE TABLE IF NOT EXISTS PermissaoAlmoxarifado (cdUsuario integer NOT NULL, cdAlmoxarifado integer NOT NULL, PRIMARY KEY (cdUsuario, cdAlmoxarifado));
+
+CREATE TABLE IF NOT EXISTS ParametrosIntegracaoCMCP (dtExercicio integer NOT NULL, cdUnidadeGestora integer NOT NULL, PRIMARY KEY (dtExercicio, cdUnidadeGestora));
+ALTER TABLE ParametrosIntegracaoCMCP ADD COLUMN IF NOT EXISTS idIntegracao integer;
+
+CREATE TABLE IF NOT EXISTS FabricanteMaterial (cdFabricante integer NOT NULL, cdMaterial integer NOT NULL);
+
+CREATE TABLE IF NOT EXISTS Movimento (nrLancamento integer PRIMARY KEY);
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdAlmoxarifado integer;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdMaterial integer;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS dtMovimento timestamp;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdMotivo integer;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS qtdeEntrada numeric(22,8) DEFAULT 0;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS qtdeSaida numeric(22,8) DEFAULT 0;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS vlCustoItem numeric(18,2) DEFAULT 0;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS vlCustoMedio numeric(22,8) DEFAULT 0;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS sldValor numeric(18,2) DEFAULT 0;
+
+CREATE TABLE IF NOT EXISTS Saldo (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, PRIMARY KEY (cdAlmoxarifado, cdMaterial));
+ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0;
+ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS sldValor numeric(18,2) DEFAULT 0;
+ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS vlCustoMedio numeric(22,8) DEFAULT 0;
+ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS dtUltimoMovimento timestamp;
+
+CREATE TABLE IF NOT EXISTS MensagemErro (dsFuncao char(20) NOT NULL, tpMensagem char(10) NOT NULL, dsMensagem varchar(1000) NULL);
+
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdOperacao integer;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdOrgaoReduzido integer;
+ALTER TABLE Localizacao ADD COLUMN IF NOT EXISTS ID serial;
+
+-- Inventory committees: posts, members, committees and their members.
+CREATE TABLE IF NOT EXISTS CARGO (ID serial PRIMARY KEY, CODIGO_CARGO integer NOT NULL UNIQUE);
+ALTER TABLE CARGO ADD COLUMN IF NOT EXISTS DESCRICAO varchar(100);
+CREATE TABLE IF NOT EXISTS INTEGRANTE (ID serial PRIMARY KEY, CODIGO_INTEGRANTE integer NOT NULL UNIQUE);
+ALTER TABLE INTEGRANTE ADD COLUMN IF NOT EXISTS NOME_INTEGRANTE varchar(100);
+ALTER TABLE INTEGRANTE ADD COLUMN IF NOT EXISTS CPF varchar(11);
+CREATE TABLE IF NOT EXISTS COMISSAO_INVENTARIO (ID serial PRIMARY KEY, NUMERO_PORTARIA varchar(20) NOT NULL UNIQUE);
+ALTER TABLE COMISSAO_INVENTARIO ADD COLUMN IF NOT EXISTS NOME_COMISSAO varchar(100);
+ALTER TABLE COMISSAO_INVENTARIO ADD COLUMN IF NOT EXISTS DATA_PUBLICACAO timestamp;
+ALTER TABLE COMISSAO_INVENTARIO ADD COLUMN IF NOT EXISTS DATA_INICIO_VIGENCIA timestamp;
+ALTER TABLE COMISSAO_INVENTARIO ADD COLUMN IF NOT EXISTS DATA_FINAL_VIGENCIA timestamp;
+CREATE TABLE IF NOT EXISTS COMISSAO_INVENTARIO_INTEGRANTE (ID_COMISSAO_INVENTARIO integer NOT NULL, CODIGO_INTEGRANTE integer NOT NULL, CODIGO_CARGO integer NOT NULL);
+CREATE TABLE IF NOT EXISTS INVENTARIO (cdInventario integer PRIMARY KEY);
+ALTER TABLE INVENTARIO ADD COLUMN IF NOT EXISTS ID_COMISSAO_INVENTARIO integer;
+
+-- Cost centres: the mask of each year, the centres, and the organs linked to them.
+CREATE TABLE IF NOT EXISTS CENTRO_CUSTO_MASCARA (ID serial PRIMARY KEY, ANO_EXERCICIO integer NOT NULL UNIQUE);
+ALTER TABLE CENTRO_CUSTO_MASCARA ADD COLUMN IF NOT EXISTS MASCARA varchar(30);
+CREATE TABLE IF NOT EXISTS CENTRO_CUSTO (ID serial PRIMARY KEY, FK_CENTRO_CUSTO_MASCARA integer NOT NULL, CODIGO varchar(12) NOT NULL, UNIQUE (FK_CENTRO_CUSTO_MASCARA, CODIGO));
+ALTER TABLE CENTRO_CUSTO ADD COLUMN IF NOT EXISTS DESCRICAO varchar(100);
+ALTER TABLE CENTRO_CUSTO ADD COLUMN IF NOT EXISTS NOME_RESPONSAVEL varchar(100);
+CREATE TABLE IF NOT EXISTS CENTRO_CUSTO_LOCALIZACAO (ID serial PRIMARY KEY, FK_CENTRO_CUSTO integer NOT NULL, FK_LOCALIZACAO integer NOT NULL);
+
+-- Management units, storerooms' unit, units of measure of the audit court, suppliers.
+ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS cdUnidadeGestora integer DEFAULT -1;
+CREATE TABLE IF NOT EXISTS UNIDADE_MEDIDA_TCE (PK_ID serial PRIMARY KEY, CD_PAIS integer NOT NULL, CD_UF integer NOT NULL, SG_UNIDADE_MEDIDA varchar(10) NOT NULL);
+ALTER TABLE UNIDADE_MEDIDA_TCE ADD COLUMN IF NOT EXISTS DS_UNIDADE_MEDIDA varchar(60);
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS cdClasseReduzido integer;
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS tpMaterial integer;
+CREATE TABLE IF NOT EXISTS Fornecedor (cdFornecedor integer PRIMARY KEY);
+ALTER TABLE Fornecedor ADD COLUMN IF NOT EXISTS NrCGCCPF varchar(14);
+CREATE TABLE IF NOT EXISTS EnderecoFornecedor (cdFornecedor integer NOT NULL);
+CREATE TABLE IF NOT EXISTS ContatosFornecedor (cdFornecedor integer NOT NULL);
+CREATE TABLE IF NOT EXISTS CategoriaFornecedor (cdFornecedor integer NOT NULL);
+CREATE TABLE IF NOT EXISTS MaterialFornecedor (cdFornecedor integer NOT NULL, cdMaterial integer NOT NULL);
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdFornecedor integer;
+ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS dsAlmoxarifado varchar(60);
+ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS inTransferencia integer DEFAULT 0;
+ALTER TABLE ParametrosIntegracaoCMCP ADD COLUMN IF NOT EXISTS dsCaminho varchar(255);
+
+-- Tables the look-ups of the consultations read (only the columns CMComum uses).
+CREATE TABLE IF NOT EXISTS UsuarioOrgao (cdUsuario integer NOT NULL, cdOrgao varchar(30) NOT NULL, dtAno integer NOT NULL DEFAULT 0);
+CREATE TABLE IF NOT EXISTS UsuarioPermissao (cdUsuario integer PRIMARY KEY);
+ALTER TABLE UsuarioPermissao ADD COLUMN IF NOT EXISTS inImpressaoTotal integer DEFAULT 0;
+ALTER TABLE UsuarioPermissao ADD COLUMN IF NOT EXISTS inConsultaTotal integer DEFAULT 0;
+ALTER TABLE Localizacao ADD COLUMN IF NOT EXISTS cdLocalizacao varchar(30);
+CREATE TABLE IF NOT EXISTS Requisicao (cdAlmoxarifado integer NOT NULL, nrRequisicao varchar(15) NOT NULL, PRIMARY KEY (cdAlmoxarifado, nrRequisicao));
+ALTER TABLE Requisicao ADD COLUMN IF NOT EXISTS cdLocalReduzido integer;
+ALTER TABLE Requisicao ADD COLUMN IF NOT EXISTS cdProjeto integer;
+ALTER TABLE Requisicao ADD COLUMN IF NOT EXISTS dtRequisicao timestamp;
+ALTER TABLE Requisicao ADD COLUMN IF NOT EXISTS inAplicacao varchar(1);
+CREATE TABLE IF NOT EXISTS Pedido (cdAlmoxarifado integer NOT NULL, nrPedido varchar(15) NOT NULL, PRIMARY KEY (cdAlmoxarifado, nrPedido));
+CREATE TABLE IF NOT EXISTS ItemPedido (cdAlmoxarifado integer NOT NULL, nrPedido varchar(15) NOT NULL, cdMaterial integer NOT NULL);
+ALTER TABLE ItemPedido ADD COLUMN IF NOT EXISTS nrRequisicao varchar(15);
+CREATE TABLE IF NOT EXISTS Projeto (cdProjeto integer PRIMARY KEY);
+ALTER TABLE Projeto ADD COLUMN IF NOT EXISTS dsProjeto varchar(100);
+CREATE TABLE IF NOT EXISTS Classificacao (cdClasseReduzido integer PRIMARY KEY);
+ALTER TABLE Classificacao ADD COLUMN IF NOT EXISTS cdClassificacao varchar(30);
+ALTER TABLE Classificacao ADD COLUMN IF NOT EXISTS dsClassificacao varchar(100);
+CREATE TABLE IF NOT EXISTS Classificacao_Bens (cdClasseReduzido integer PRIMARY KEY);
+ALTER TABLE Classificacao_Bens ADD COLUMN IF NOT EXISTS cdClassificacao varchar(30);
+ALTER TABLE Classificacao_Bens ADD COLUMN IF NOT EXISTS dsClassificacao varchar(100);
+CREATE TABLE IF NOT EXISTS Classificacao_Obras (cdClasseReduzido integer PRIMARY KEY);
+ALTER TABLE Classificacao_Obras ADD COLUMN IF NOT EXISTS cdClassificacao varchar(30);
+ALTER TABLE Classificacao_Obras ADD COLUMN IF NOT EXISTS dsClassificacao varchar(100);
+CREATE TABLE IF NOT EXISTS UnidadeMedida (cdUnidadeMedida integer PRIMARY KEY);
+ALTER TABLE UnidadeMedida ADD COLUMN IF NOT EXISTS dsUnidadeMedida varchar(60);
+ALTER TABLE UnidadeMedida ADD COLUMN IF NOT EXISTS sgUnidadeMedida varchar(10);
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS cdUnidadeMedida integer;
+CREATE TABLE IF NOT EXISTS LocalFisico (cdLocalFisicoReduzido integer PRIMARY KEY);
+ALTER TABLE LocalFisico ADD COLUMN IF NOT EXISTS cdLocalFisico varchar(30);
+ALTER TABLE LocalFisico ADD COLUMN IF NOT EXISTS dsLocalFisico varchar(100);
+CREATE TABLE IF NOT EXISTS SaldoLocalFisico (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, cdLocalFisicoReduzido integer NOT NULL);
+ALTER TABLE SaldoLocalFisico ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0;
+CREATE TABLE IF NOT EXISTS NotaFiscal (cdAlmoxarifado integer NOT NULL, cdFornecedor integer NOT NULL, nrNota varchar(20) NOT NULL);
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS nrSerie varchar(10);
+CREATE TABLE IF NOT EXISTS ItemNota (cdAlmoxarifado integer NOT NULL, cdFornecedor integer NOT NULL, nrNota varchar(20) NOT NULL);
+ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS nrEmpenho varchar(20);
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS nrNota varchar(20);
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS nrRequisicao varchar(15);
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS qtdeFornecida numeric(22,8) DEFAULT 0;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdAlmoxarifadoOrigem integer;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdAlmoxarifadoDestino integer;
+ALTER TABLE Fornecedor ADD COLUMN IF NOT EXISTS nmFornecedor varchar(100);
+ALTER TABLE Fornecedor ADD COLUMN IF NOT EXISTS nmFantasia varchar(100);
+CREATE TABLE IF NOT EXISTS TipoLogradouro (cdTipoLogradouro integer PRIMARY KEY);
+ALTER TABLE TipoLogradouro ADD COLUMN IF NOT EXISTS naTipoLogradouro varchar(20);
+CREATE TABLE IF NOT EXISTS Logradouro (cdPais integer NOT NULL, cdUF integer NOT NULL, cdMunicipio integer NOT NULL, cdLogradouro integer NOT NULL, PRIMARY KEY (cdPais, cdUF, cdMunicipio, cdLogradouro));
+ALTER TABLE Logradouro ADD COLUMN IF NOT EXISTS nmLogradouro varchar(100);
+ALTER TABLE Logradouro ADD COLUMN IF NOT EXISTS cdTipoLogradouro integer;
+ALTER TABLE Logradouro ADD COLUMN IF NOT EXISTS cdBairro integer;
+ALTER TABLE Logradouro ADD COLUMN IF NOT EXISTS cdCEP varchar(10);
+CREATE TABLE IF NOT EXISTS Bairro (cdPais integer NOT NULL, cdUF integer NOT NULL, cdMunicipio integer NOT NULL, cdBairro integer NOT NULL, PRIMARY KEY (cdPais, cdUF, cdMunicipio, cdBairro));
+ALTER TABLE Bairro ADD COLUMN IF NOT EXISTS nmBairro varchar(60);
+
+-- Reversed movements (copy of the movement rows with the reason and date), document number of a movement,
+-- version of the data exchanged with the purchasing system.
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS nrDocumento varchar(20);
+CREATE TABLE IF NOT EXISTS MovimentoEstorno (nrLancamento integer NOT NULL);
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdAlmoxarifado integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdMaterial integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS dtMovimento timestamp;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdMotivo integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdOperacao integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS nrDocumento varchar(20);
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS qtdeEntrada numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS qtdeSaida numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS vlCustoItem numeric(18,2) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS vlCustoMedio numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS sldValor numeric(18,2) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdOrgaoReduzido integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdFornecedor integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS nrNota varchar(20);
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS nrRequisicao varchar(15);
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS qtdeFornecida numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdAlmoxarifadoOrigem integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdAlmoxarifadoDestino integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS dsJustificativaEstorno varchar(500);
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS dtEstorno timestamp;
+CREATE TABLE IF NOT EXISTS IntegraParametrosLCCM (nrVersao integer DEFAULT 0);
+ALTER TABLE Logradouro ADD COLUMN IF NOT EXISTS nrSegmento integer DEFAULT 0;
+
+-- Movement rules (CM.Comum.modCMLIB.Movimento): material flags, open inventories, physical-place
+-- nature, lots and places moved, makers, stock limits, requisition destination, note conference,
+-- launch and document counters, user preferences, fleet tanks, purchase-survey units, quotas.
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS inBloqueio smallint DEFAULT 0;
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS inEstocavel smallint DEFAULT -1;
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS inLiberaAF smallint DEFAULT 0;
+ALTER TABLE INVENTARIO ADD COLUMN IF NOT EXISTS cdAlmoxarifado integer;
+ALTER TABLE INVENTARIO ADD COLUMN IF NOT EXISTS dtInicio timestamp;
+ALTER TABLE INVENTARIO ADD COLUMN IF NOT EXISTS dtFim timestamp;
+ALTER TABLE LocalFisico ADD COLUMN IF NOT EXISTS inNatureza varchar(1) DEFAULT 'A';
+CREATE TABLE IF NOT EXISTS MaterialVencimento (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, nrLote varchar(30) NOT NULL, dtValidade timestamp);
+ALTER TABLE MaterialVencimento ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0;
+CREATE TABLE IF NOT EXISTS MovimentoVencimento (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, nrLote varchar(30) NOT NULL, nrLancamento integer NOT NULL);
+ALTER TABLE MovimentoVencimento ADD COLUMN IF NOT EXISTS dtValidade timestamp;
+ALTER TABLE MovimentoVencimento ADD COLUMN IF NOT EXISTS dtMovimento timestamp;
+ALTER TABLE MovimentoVencimento ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoVencimento ADD COLUMN IF NOT EXISTS qtdeMovimentada numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoVencimento ADD COLUMN IF NOT EXISTS cdOperacao integer;
+CREATE TABLE IF NOT EXISTS MovimentoLocalFisico (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, cdLocalFisicoReduzido integer NOT NULL, nrLancamento integer NOT NULL);
+ALTER TABLE MovimentoLocalFisico ADD COLUMN IF NOT EXISTS dtMovimento timestamp;
+ALTER TABLE MovimentoLocalFisico ADD COLUMN IF NOT EXISTS qtdeEntrada numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoLocalFisico ADD COLUMN IF NOT EXISTS qtdeSaida numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoLocalFisico ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0;
+CREATE TABLE IF NOT EXISTS Fabricante (cdFabricante integer PRIMARY KEY);
+ALTER TABLE Fabricante ADD COLUMN IF NOT EXISTS dsFabricante varchar(100);
+CREATE TABLE IF NOT EXISTS ParametroEstoque (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, PRIMARY KEY (cdAlmoxarifado, cdMaterial));
+ALTER TABLE ParametroEstoque ADD COLUMN IF NOT EXISTS qtdeEstoqueMinimo numeric(22,8) DEFAULT 0;
+ALTER TABLE ParametroEstoque ADD COLUMN IF NOT EXISTS qtdeEstoqueMaximo numeric(22,8) DEFAULT 0;
+ALTER TABLE Requisicao ADD COLUMN IF NOT EXISTS dsSistemaDestino varchar(2);
+ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS nrSerie varchar(10);
+ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS InNecessitaConferencia smallint DEFAULT 0;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS nrRecibo varchar(20);
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS nrRecibo varchar(20);
+-- The rest of Movimento's columns that the reversals of the first commit copy (clrSaldo "Estorna": INSERT INTO MOVIMENTOESTORNO ...).
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS qtdeRequisitada numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS qtdeDevolvida numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS qtdeTransferida numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS qtdeComprada numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS vlFornecido numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS vlPrecoUnitario numeric(22,8) DEFAULT 0;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS nrSerie varchar(255);
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS dtEmissao timestamp;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS inIncideDesconto smallint;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS inAplicacaoImediata smallint;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS inIncideIPI smallint;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS perIPI numeric(22,8);
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdTqCombustivel integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS vlCustoMedioContabilizado numeric(22,8);
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS nrBaixaInservivel integer;
+CREATE TABLE IF NOT EXISTS SolicitacaoTransferencia (cdAlmoxarifadoSolicitante integer NOT NULL, nrSolicitacao varchar(20) NOT NULL);
+CREATE TABLE IF NOT EXISTS ControleLancamento (idControle integer PRIMARY KEY, nrUltimoLancamento bigint NOT NULL DEFAULT 0);
+CREATE TABLE IF NOT EXISTS NumeracaoDocumento (tpDocumento varchar(2) NOT NULL, cdAlmoxarifado integer NOT NULL, nrAno integer NOT NULL, nrUltimo bigint NOT NULL DEFAULT 0, PRIMARY KEY (tpDocumento, cdAlmoxarifado, nrAno));
+CREATE TABLE IF NOT EXISTS PerfilUsuario (cdUsuario integer NOT NULL, dsSecao varchar(30) NOT NULL, dsChave varchar(50) NOT NULL, dsValor varchar(255), PRIMARY KEY (cdUsuario, dsSecao, dsChave));
+CREATE TABLE IF NOT EXISTS TanqueCombustivel (cdTqCombustivel integer PRIMARY KEY);
+ALTER TABLE TanqueCombustivel ADD COLUMN IF NOT EXISTS DsTqCombustivel varchar(60);
+ALTER TABLE TanqueCombustivel ADD COLUMN IF NOT EXISTS QtCapacidade numeric(18,4) DEFAULT 0;
+ALTER TABLE TanqueCombustivel ADD COLUMN IF NOT EXISTS QtSaldoRestante numeric(18,4) DEFAULT 0;
+ALTER TABLE TanqueCombustivel ADD COLUMN IF NOT EXISTS CdMaterial integer;
+CREATE TABLE IF NOT EXISTS UnidadeGestoraXProcessoPesquisa (dtAnoPesquisa integer NOT NULL, nrPesquisa integer NOT NULL, cdUnidadeGestora integer);
+CREATE TABLE IF NOT EXISTS TIPO_EXECUCAO (ID serial PRIMARY KEY, CODIGO integer NOT NULL);
+CREATE TABLE IF NOT EXISTS CotasConsumo (cdLocalReduzido integer NOT NULL);
+ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS cdLocalizacao varchar(30);
+ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS nrMes integer;
+ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS nrAno integer;
+ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS cdMaterial integer;
+ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS qtCota numeric(22,8) DEFAULT 0;
+ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS qtConsumido numeric(22,8) DEFAULT 0;
+ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS cdClasseReduzido integer;
+ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS cdClassificacao varchar(30);
+ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS vlCota numeric(18,2) DEFAULT 0;
+ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS vlConsumido numeric(18,2) DEFAULT 0;
+-- Deliveries and reversals handed to the fleet system (CM.Comum.modGRAVA.funGravaSaidaCMxAF).
+CREATE TABLE IF NOT EXISTS MovimentoIntegracaoAF (ID serial PRIMARY KEY, nrLancamento integer, cdAlmoxarifado integer, cdMaterial integer, dtMovimento timestamp,
+    nrRequisicao varchar(20), nrRecibo varchar(20), cdTqCombustivel integer, qtdeMovimento numeric(22,8), vlCustoMedio numeric(22,8), tpMovimento varchar(1),
+    dtGravacao timestamp, cdUsuario integer);
+
+-- Layouts of the variable documents (CM.Comum.modRELATVAR) and the notes' report (modCMLIB.NotaCompra).
+ALTER TABLE ParametroRelatorioVariavel ADD COLUMN IF NOT EXISTS nrLinhaGuia integer;
+ALTER TABLE ParametroRelatorioVariavel ADD COLUMN IF NOT EXISTS nrColunaGuia integer;
+ALTER TABLE ParametroRelatorioVariavel ADD COLUMN IF NOT EXISTS nrOcorrenciaGuia integer;
+ALTER TABLE ParametroRelatorioVariavel ADD COLUMN IF NOT EXISTS nrLinhaEntreGuia integer;
+ALTER TABLE ParametroRelatorioVariavel ADD COLUMN IF NOT EXISTS nrColunaEntreGuia integer;
+CREATE TABLE IF NOT EXISTS CampoRelatorioVariavel (tpRelatorio varchar(1) NOT NULL, nrCampoBoletim integer NOT NULL, PRIMARY KEY (tpRelatorio, nrCampoBoletim));
+ALTER TABLE CampoRelatorioVariavel ADD COLUMN IF NOT EXISTS dsLabelTela varchar(60);
+ALTER TABLE CampoRelatorioVariavel ADD COLUMN IF NOT EXISTS dsLabelRelatorio varchar(60);
+ALTER TABLE CampoRelatorioVariavel ADD COLUMN IF NOT EXISTS tpCampo varchar(1);
+ALTER TABLE CampoRelatorioVariavel ADD COLUMN IF NOT EXISTS vlTamanhoCampo integer;
+ALTER TABLE CampoRelatorioVariavel ADD COLUMN IF NOT EXISTS vlDecimaisCampo integer;
+ALTER TABLE CampoRelatorioVariavel ADD COLUMN IF NOT EXISTS idConsistencia varchar(10);
+ALTER TABLE CampoRelatorioVariavel ADD COLUMN IF NOT EXISTS dsIdentificacaoCampo varchar(60);
+ALTER TABLE CampoRelatorioVariavel ADD COLUMN IF NOT EXISTS idRepeticao varchar(1);
+CREATE TABLE IF NOT EXISTS PosicaoRelatorioVariavel (tpRelatorio varchar(1) NOT NULL, cdRelatorio integer NOT NULL, nrCampoBoletim integer NOT NULL);
+ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS nrlinha integer;
+ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS nrColuna integer;
+ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS inTotal varchar(1);
+ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS dsLabelCabecalho varchar(60);
+ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS dsConteudoInformado varchar(255);
+ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS vlTamanhoCampo integer;
+ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS vlDecimaisCampo integer;
+ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS inImprimeDescricao integer DEFAULT 0;
+ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS inMascaraCampo varchar(1);
+ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS nrRepeticoes integer DEFAULT 1;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS qtdeRequisitada numeric(22,8) DEFAULT 0;
+ALTER TABLE Requisicao ADD COLUMN IF NOT EXISTS dsObservacao varchar(255);
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS nrOrdemNota integer;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS dtEmissao timestamp;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS dtMovimento timestamp;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS vlTotalProduto numeric(18,2) DEFAULT 0;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS vlDesconto numeric(18,2) DEFAULT 0;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS vlIPI numeric(18,2) DEFAULT 0;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS vlFrete numeric(18,2) DEFAULT 0;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS vlDespesa numeric(18,2) DEFAULT 0;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS vlTotalNota numeric(18,2) DEFAULT 0;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS FK_NFE integer;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS FK_NFSE integer;
+ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS cdMaterial integer;
+ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS qtdeMaterial numeric(22,8) DEFAULT 0;
+ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS vlPrecoUnitario numeric(22,8) DEFAULT 0;
+ALTER TABLE Fornecedor ADD COLUMN IF NOT EXISTS nmFornecedor varchar(100);
+ALTER TABLE CategoriaFornecedor ADD COLUMN IF NOT EXISTS cdCategoria integer;
+ALTER TABLE Pedido ADD COLUMN IF NOT EXISTS dtEmissao timestamp;
+ALTER TABLE Pedido ADD COLUMN IF NOT EXISTS dtMovimento timestamp;
+ALTER TABLE UnidadeMedida ADD COLUMN IF NOT EXISTS sgUnidadeMedida varchar(6);
+
+-- Electronic invoices (CM.Comum.modNFeNFSE): NF-e with items and critiques, NFS-e with critiques,
+-- their kinds, situations and critique states, and the validation requests to the SEFAZ.
+CREATE TABLE IF NOT EXISTS NFE_TIPO (PKID integer PRIMARY KEY, DS_TIPO varchar(60));
+CREATE TABLE IF NOT EXISTS NFSE_TIPO (PKID integer PRIMARY KEY, DS_TIPO varchar(60));
+CREATE TABLE IF NOT EXISTS NFE_NFSE_SITUACAO (PKID integer PRIMARY KEY, DS_SITUACAO varchar(60));
+CREATE TABLE IF NOT EXISTS NFE_NFSE_CRITICA_PROCESSAMENTO (PKID integer PRIMARY KEY, DS_CRITICA varchar(60));
+CREATE TABLE IF NOT EXISTS NFE (PKID serial PRIMARY KEY, NR_NFE varchar(44), NR_NOTA_FISCAL varchar(20), NR_SERIE_NOTA_FISCAL varchar(10),
+    NR_CPF_CNPJ_EMIT varchar(14), NM_RAZAO_SOCIAL_EMIT varchar(150), DT_EMISSAO timestamp, VL_TOTAL_PRODUTOS numeric(18,2), NR_PROTOCOLO varchar(20),
+    NM_ARQUIVO varchar(255), FK_NFE_TIPO integer, FK_NFE_NFSE_SITUACAO integer, CD_FORNECEDOR integer, DT_RECEBIMENTO timestamp, DT_IMPORTACAO timestamp,
+    CD_USUARIO_IMPORTACAO integer, DT_PROCESSAMENTO timestamp, CD_USUARIO_PROCESSAMENTO integer, DT_DESCARTE timestamp, CD_USUARIO_DESCARTE integer,
+    CD_MOTIVO_DESCARTE integer, DS_XML text);
+CREATE TABLE IF NOT EXISTS NFE_ITEM (FK_NFE integer NOT NULL, NR_ITEM integer NOT NULL, CD_PRODUTO varchar(60), DS_PRODUTO varchar(255), CD_NCM varchar(10),
+    CD_CFOP varchar(6), DS_UNIDADE varchar(10), QT_PRODUTO numeric(22,8), VL_UNITARIO numeric(22,8), VL_TOTAL numeric(18,2));
+CREATE TABLE IF NOT EXISTS NFE_CRITICA (FK_NFE integer NOT NULL, CD_CRITICA integer, DS_CRITICA varchar(500), FK_NFE_NFSE_CRITICA_PROCESSAMENTO integer);
+CREATE TABLE IF NOT EXISTS NFE_VOLUME_TRANSPORTADO (FK_NFE integer NOT NULL, QT_VOLUME numeric(18,4), DS_ESPECIE varchar(60), VL_PESO_LIQUIDO numeric(18,4), VL_PESO_BRUTO numeric(18,4));
+CREATE TABLE IF NOT EXISTS NFSE (PKID serial PRIMARY KEY, NR_NFSE varchar(20), CD_NFSE_VERIFICACAO varchar(60), NR_CPF_CNPJ_PRESTADOR varchar(14),
+    DS_RAZAO_SOCIAL_PRESTADOR varchar(150), DT_EMISSAO timestamp, VL_SERVICOS numeric(18,2), NR_RPS varchar(20), SERIE_RPS varchar(10), NM_ARQUIVO varchar(255),
+    FK_NFSE_TIPO integer, FK_NFE_NFSE_SITUACAO integer, CD_FORNECEDOR integer, DT_RECEBIMENTO timestamp, DT_IMPORTACAO timestamp, CD_USUARIO_IMPORTACAO integer,
+    DT_PROCESSAMENTO timestamp, CD_USUARIO_PROCESSAMENTO integer, DT_DESCARTE timestamp, CD_USUARIO_DESCARTE integer, CD_MOTIVO_DESCARTE integer, DS_XML text);
+CREATE TABLE IF NOT EXISTS NFSE_CRITICA (FK_NFSE integer NOT NULL, CD_CRITICA integer, DS_CRITICA varchar(500), FK_NFE_NFSE_CRITICA_PROCESSAMENTO integer);
+CREATE TABLE IF NOT EXISTS NFE_VALIDACAO_SEFAZ (PKID serial PRIMARY KEY, FK_NFE_TEMP integer, FK_NFE integer, DT_SOLICITACAO timestamp, CD_USUARIO integer,
+    CD_RETORNO integer DEFAULT 0, DS_RETORNO varchar(500));
+INSERT INTO NFE_NFSE_SITUACAO (PKID, DS_SITUACAO) VALUES (1, 'Para importação'), (2, 'Recebido'), (3, 'Importado'), (4, 'Aguardando processamento'), (5, 'Validado'),
+    (6, 'Processado'), (7, 'Integrado'), (8, 'Integrado sem peso'), (9, 'Confirmado'), (10, 'Com críticas'), (11, 'Criticado vinculado'), (12, 'Descartado'),
+    (13, 'Enviado à SEFAZ'), (14, 'Registro importado'), (15, 'Reprocessado') ON CONFLICT (PKID) DO NOTHING;
+INSERT INTO NFE_NFSE_CRITICA_PROCESSAMENTO (PKID, DS_CRITICA) VALUES (0, 'Sem erro'), (1, 'Com erro'), (2, 'Revisado') ON CONFLICT (PKID) DO NOTHING;
+INSERT INTO NFE_TIPO (PKID, DS_TIPO) VALUES (1, 'Compra'), (2, 'Devolução'), (3, 'Remessa') ON CONFLICT (PKID) DO NOTHING;
+INSERT INTO NFSE_TIPO (PKID, DS_TIPO) VALUES (1, 'Normal'), (2, 'Cancelada') ON CONFLICT (PKID) DO NOTHING;
+
+-- Attachments of notes and TCE-RJ remittances (CM.Comum.clsAnexoController); balance sheet work table (SP_CMR00002).
+CREATE TABLE IF NOT EXISTS ANEXO (ID serial PRIMARY KEY, TP_ORIGEM varchar(10) NOT NULL, CD_ALMOXARIFADO integer, CD_FORNECEDOR integer, NR_NOTA varchar(20),
+    NR_SERIE varchar(10), NM_ARQUIVO varchar(255), DS_ARQUIVO bytea, DT_INCLUSAO timestamp, CD_USUARIO integer);
+ALTER TABLE Classificacao ADD COLUMN IF NOT EXISTS inNatureza varchar(1);
+ALTER TABLE Classificacao ADD COLUMN IF NOT EXISTS nrNivel integer;
+CREATE TABLE IF NOT EXISTS CMR00002 (cdClasseReduzido integer, cdAlmoxarifado integer, cdMaterial integer, inNatureza varchar(1), nrNivel integer,
+    cdClassificacao varchar(30), cdUnidadeMedida integer, QuantidadeAnterior numeric(22,8), ValorAnterior numeric(18,2), QuantidadeEntrada numeric(22,8),
+    ValorEntrada numeric(18,2), QuantidadeSaida numeric(22,8), ValorSaida numeric(18,2), QuantidadeAtual numeric(22,8), ValorAtual numeric(18,2));
+ALTER TABLE Fornecedor ADD COLUMN IF NOT EXISTS NmFantasia varchar(100);
+ALTER TABLE Localizacao ADD COLUMN IF NOT EXISTS inNatureza varchar(1);
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS cdTpMaterialAF integer;
+CREATE TABLE IF NOT EXISTS TipoMaterial (cdTpMaterial integer PRIMARY KEY);
+ALTER TABLE TipoMaterial ADD COLUMN IF NOT EXISTS inControleIndividual smallint DEFAULT 0;
+
+-- The tables the programs' own code reads and writes.
 CREATE TABLE IF NOT EXISTS Almoxarifado (cdAlmoxarifado integer PRIMARY KEY);
 ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS dsAlmoxarifado varchar(60);
 ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS dtBloqueio timestamp;
@@ -206,3 +688,26 @@ INSERT INTO Parametros (nrVersao) SELECT 5010401 WHERE NOT EXISTS (SELECT 1 FROM
 -- Entity parameters that Parâmetros Gerais and Localização read as numbers and flags.
 INSERT INTO ParametrosGerais (dsChave, dsValor) SELECT 'inNrOrdemNotaRecebimento', '0' WHERE NOT EXISTS (SELECT 1 FROM ParametrosGerais WHERE dsChave = 'inNrOrdemNotaRecebimento');
 INSERT INTO ParametrosGerais (dsChave, dsValor) SELECT 'inControlaOrgaoAno', '0' WHERE NOT EXISTS (SELECT 1 FROM ParametrosGerais WHERE dsChave = 'inControlaOrgaoAno');
+
+-- UNIDADEGESTORACM is the management units' own table, written by the Unidade Gestora screen
+-- (which takes it for a table, not a view, when the accounting system is not integrated);
+-- UNIDADEGESTORA, which the rest of the code reads, shows it.
+DO $$ BEGIN
+  IF EXISTS (SELECT 1 FROM pg_class WHERE relname = 'unidadegestora' AND relkind = 'r') THEN DROP TABLE unidadegestora; END IF;
+END $$;
+CREATE TABLE IF NOT EXISTS UnidadeGestoraCM (cdUnidadeGestora integer NOT NULL, dtVigencia timestamp NOT NULL, PRIMARY KEY (cdUnidadeGestora, dtVigencia));
+ALTER TABLE UnidadeGestoraCM ADD COLUMN IF NOT EXISTS dsUnidadeGestora varchar(100);
+ALTER TABLE UnidadeGestoraCM ADD COLUMN IF NOT EXISTS idTipoInstituicao integer;
+ALTER TABLE UnidadeGestoraCM ADD COLUMN IF NOT EXISTS idSituacao integer;
+ALTER TABLE UnidadeGestoraCM ADD COLUMN IF NOT EXISTS nrCNPJ numeric(14,0);
+ALTER TABLE UnidadeGestoraCM ADD COLUMN IF NOT EXISTS cdUnidadeGestoraTCE varchar(20);
+CREATE OR REPLACE VIEW UnidadeGestora AS SELECT * FROM UnidadeGestoraCM;
+
+-- Lots by physical place, written with each movement of a material controlled by lot.
+CREATE TABLE IF NOT EXISTS MovimentoLoteLocal (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, nrLancamento integer NOT NULL);
+ALTER TABLE MovimentoLoteLocal ADD COLUMN IF NOT EXISTS cdLocalFisicoReduzido integer;
+ALTER TABLE MovimentoLoteLocal ADD COLUMN IF NOT EXISTS nrLote varchar(30);
+ALTER TABLE MovimentoLoteLocal ADD COLUMN IF NOT EXISTS dtValidade timestamp;
+ALTER TABLE MovimentoLoteLocal ADD COLUMN IF NOT EXISTS qtdeMovimentada numeric(22,8) DEFAULT 0;
+
+ALTER TABLE ParametroEtiqueta ADD COLUMN IF NOT EXISTS inNotaFiscal smallint DEFAULT 0;

@@ -61,11 +61,11 @@ Partial Public Class clrTabelas
 
                 If txtTipoTabela.Text = "ALMOXARIFADO" Then
 
-                    ' The block date is typed as month and year (mmyyyy); it is kept as the first day
-                    ' of that month, which mskcdTabela_Leave shows again as mmyyyy.
+                    ' The block date is typed as month and year (mmyyyy); it is kept as the last day
+                    ' of that month, as whfrmBloqueio keeps it, and mskcdTabela_Leave shows it again as mmyyyy.
                     Dim locBloqueio As Object = DBNull.Value
                     If Len(Trim(mskdtBloqueio.Text)) >= 6 Then
-                        locBloqueio = New Date(CInt(Right(Trim(mskdtBloqueio.Text), 4)), CInt(Left(Trim(mskdtBloqueio.Text), 2)), 1)
+                        locBloqueio = New Date(CInt(Right(Trim(mskdtBloqueio.Text), 4)), CInt(Left(Trim(mskdtBloqueio.Text), 2)), 1).AddMonths(1).AddDays(-1)
                     End If
 
                     ' A warehouse with no managing unit keeps -1, as funVerificaUGxAlmoxarifado reads it.
