@@ -22,8 +22,8 @@ namespace CM.WebApi.Tests
         public const string Usuario = "teste.web";
         public const string Senha = "senha.web";
         public const int CdUsuario = 990001;
-        public static readonly int[] Almoxarifados = { 990001, 990002 };
-        public const int AlmoxarifadoSemPermissao = 990003;
+        public static readonly int[] Almoxarifados = { 32101, 32102 };
+        public const int AlmoxarifadoSemPermissao = 32103;
 
         private const string Conexao = "Host=127.0.0.1;Port=5432;Database=gartator;Username=cm;Password=cm";
         private static readonly string[] Parametros = { "UF", "inIntegradoAF" };
