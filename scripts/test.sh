@@ -15,8 +15,9 @@ for proj in tests/*/*.vbproj tests/*/*.csproj; do
   [ -f "$proj" ] || continue
   name=$(basename "$proj" | sed 's/\.[a-z]*proj$//')
   dll=$(ls "$(dirname "$proj")"/bin/Debug/net48/"$name".dll)
-  xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$dll" -parallel none -noshadow 2>&1 | tee -a "$log"
-  [ "${PIPESTATUS[0]}" = 0 ] || status=1
+  if ! xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$dll" -parallel none -noshadow 2>&1 | tee -a "$log"; then
+    status=1
+  fi
 done
 # One closing line for all the test assemblies: "N passed, N failed".
 grep -oE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' "$log" |
