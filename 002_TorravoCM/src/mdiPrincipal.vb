@@ -107,13 +107,17 @@ Partial Friend Class mdiPrincipal
     End Sub
 
     ''' <summary>
-    ''' This handler has no Handles clause, so it only runs when called with an index. The same
-    ''' Index both selects the item in the mnuProgramaExterno array and is passed on to the
-    ''' controller, so the two always refer to the same entry.
+    ''' Runs for each entry of the mnuProgramaExterno array with its index (the number after the
+    ''' last "_" of its name). The same Index both selects the item in the array and is passed on
+    ''' to the controller, so the two always refer to the same entry.
     ''' </summary>
     Private Sub mnuProgramaExterno_Click(ByRef Index As Short)
         Controlador.mnuMenu = mnuProgramaExterno(Index)
         Controlador.mnuProgramaExterno_Click(Index)
+    End Sub
+
+    Private Sub mnuProgramaExterno_ItemClick(sender As Object, e As EventArgs) Handles mnuProgramaExterno_000.Click, mnuProgramaExterno_002.Click, mnuProgramaExterno_003.Click, mnuProgramaExterno_004.Click, mnuProgramaExterno_005.Click, mnuProgramaExterno_006.Click, mnuProgramaExterno_007.Click, mnuProgramaExterno_008.Click, mnuProgramaExterno_009.Click, mnuProgramaExterno_010.Click, mnuProgramaExterno_011.Click
+        mnuProgramaExterno_Click(CShort(Mid(DirectCast(sender, ToolStripItem).Name, Len("mnuProgramaExterno_") + 1)))
     End Sub
 
     Private Sub mnuSuporteFormatacaoDocumentos_Click() Handles mnuSuporteFormatacaoDocumentos.Click
