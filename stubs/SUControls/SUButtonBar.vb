@@ -103,7 +103,7 @@ Namespace Global.SUControls
             End If
             f.Location = New Point(area.Left + Math.Max(0, (area.Width - f.Width) \ 2), area.Top + Math.Max(0, (area.Height - f.Height) \ 2))
         End Sub
-        Public Property ClosingMessage() As String = ""
+        Public Property ClosingMessage() As Boolean = True
         Public Property BorderColor() As Color
         Public Shadows Property BorderStyle() As Integer
         Public Property OnClickAguardaFoco() As Boolean

@@ -458,7 +458,7 @@ Namespace Global.SUControls
         Public Property MarqueeStyle() As SUGridMarqueeStyle
         Public Property AllowTabs() As Boolean
         Public Property HasPopUpMenu() As Boolean
-        Public Property HorzScrollBar() As Boolean
+        Public Property HorzScrollBar() As SUGridScrollBar
         ' A title shown above the columns.
         Public Property Header() As String Implements ISUGrid.Header
             Get
