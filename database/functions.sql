@@ -9,6 +9,17 @@ CREATE OR REPLACE FUNCTION isnull(anycompatible, anycompatible) RETURNS anycompa
 -- IIF(condition, a, b) (SQL Server 2012, Access IIf).
 CREATE OR REPLACE FUNCTION iif(boolean, anycompatible, anycompatible) RETURNS anycompatible
   LANGUAGE sql IMMUTABLE AS 'SELECT CASE WHEN $1 THEN $2 ELSE $3 END';
+-- Access's IIf mixing a number and a text (a Variant there): the text, for Val.
+CREATE OR REPLACE FUNCTION iif(boolean, integer, text) RETURNS text
+  LANGUAGE sql IMMUTABLE AS 'SELECT CASE WHEN $1 THEN $2::text ELSE $3 END';
+CREATE OR REPLACE FUNCTION iif(boolean, text, integer) RETURNS text
+  LANGUAGE sql IMMUTABLE AS 'SELECT CASE WHEN $1 THEN $2 ELSE $3::text END';
+
+-- Access's Val(x): the number the text begins with (blanks skipped), 0 when none.
+CREATE OR REPLACE FUNCTION val(text) RETURNS numeric
+  LANGUAGE sql IMMUTABLE AS $$SELECT coalesce(substring(replace(ltrim($1), ' ', '') from '^[+-]?(?:[0-9]+\.?[0-9]*|\.[0-9]+)')::numeric, 0)$$;
+CREATE OR REPLACE FUNCTION val(numeric) RETURNS numeric
+  LANGUAGE sql IMMUTABLE AS 'SELECT coalesce($1, 0)';
 
 -- GETDATE(): now, without time zone, as SQL Server's datetime.
 CREATE OR REPLACE FUNCTION getdate() RETURNS timestamp

@@ -183,14 +183,20 @@ Namespace Global.SULibrary
             Return Debugger.IsAttached
         End Function
 
-        ''' <summary>True when the program runs without a desktop (no screen to show windows on).</summary>
+        ''' <summary>True when the program runs without a desktop (the web API, a console): not supAmbienteDesktop.</summary>
         Public Function supAmbienteConsole() As Boolean
-            Return Not Environment.UserInteractive
+            Return Not supAmbienteDesktop()
         End Function
 
-        ''' <summary>True when the program runs on a desktop (windows can be shown).</summary>
+        ''' <summary>
+        ''' True when the program runs on a desktop: a Windows Forms program (its entry assembly uses
+        ''' System.Windows.Forms), or a process that has windows of the programs open (a test
+        ''' driving them). Mono answers Environment.UserInteractive False everywhere, so it can't tell.
+        ''' </summary>
         Public Function supAmbienteDesktop() As Boolean
-            Return Environment.UserInteractive
+            Dim locEntrada As Assembly = Assembly.GetEntryAssembly()
+            If locEntrada IsNot Nothing AndAlso locEntrada.GetReferencedAssemblies().Any(Function(a) a.Name = "System.Windows.Forms") Then Return True
+            Return Application.OpenForms.Count > 0
         End Function
 
         ''' <summary>

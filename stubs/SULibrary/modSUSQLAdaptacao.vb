@@ -1,7 +1,7 @@
 ' Stands in for nothing of the original library: SQL Server is not here, PostgreSQL 15 stands in
 ' for it. This module adapts the SQL Server (T-SQL) text the programs send to what PostgreSQL
 ' reads, on its way through VBLibrary.DAODatabase. The given SQL in the programs stays as written.
-' What a SQL function does more simply (isnull, getdate, iif, len, replicate, dateadd, datediff,
+' What a SQL function does more simply (isnull, getdate, iif, val, len, replicate, dateadd, datediff,
 ' datepart, year/month/day, charindex, `+` on text, sysobjects) is in database/functions.sql;
 ' here only what a function can't do: TOP n, [names], "text", N'text', #dates#, CONVERT(type, x,
 ' style), CAST types, dateparts as words, @@IDENTITY/@@VERSION, dbo. prefixes, OUTER/CROSS APPLY,
