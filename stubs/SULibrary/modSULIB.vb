@@ -26,8 +26,20 @@ Namespace Global.SULibrary
         ''' <summary>Code of the user of this session.</summary>
         Public glbCdUsuario As Integer
 
-        ''' <summary>What the last lookup window returned ("" when cancelled).</summary>
-        Public glbItemSelect As String = ""
+        Private glfItemSelect As String = ""
+
+        ''' <summary>
+        ''' What the last lookup window returned ("" when cancelled). A VB6 Variant in the original:
+        ''' the code clears it with Null6 too, which reads back as "".
+        ''' </summary>
+        Public Property glbItemSelect As Object
+            Get
+                Return glfItemSelect
+            End Get
+            Set(value As Object)
+                glfItemSelect = If(value Is Nothing OrElse TypeOf value Is DBNull, "", CStr(value))
+            End Set
+        End Property
 
         ''' <summary>True once the user of this session has signed in (supAutenticacao).</summary>
         Public glbInformouSenha As Boolean
@@ -171,14 +183,20 @@ Namespace Global.SULibrary
             Return Debugger.IsAttached
         End Function
 
-        ''' <summary>True when the program runs without a desktop (no screen to show windows on).</summary>
+        ''' <summary>True when the program runs without a desktop (the web API, a console): not supAmbienteDesktop.</summary>
         Public Function supAmbienteConsole() As Boolean
-            Return Not Environment.UserInteractive
+            Return Not supAmbienteDesktop()
         End Function
 
-        ''' <summary>True when the program runs on a desktop (windows can be shown).</summary>
+        ''' <summary>
+        ''' True when the program runs on a desktop: a Windows Forms program (its entry assembly uses
+        ''' System.Windows.Forms), or a process that has windows of the programs open (a test
+        ''' driving them). Mono answers Environment.UserInteractive False everywhere, so it can't tell.
+        ''' </summary>
         Public Function supAmbienteDesktop() As Boolean
-            Return Environment.UserInteractive
+            Dim locEntrada As Assembly = Assembly.GetEntryAssembly()
+            If locEntrada IsNot Nothing AndAlso locEntrada.GetReferencedAssemblies().Any(Function(a) a.Name = "System.Windows.Forms") Then Return True
+            Return Application.OpenForms.Count > 0
         End Function
 
         ''' <summary>
@@ -371,7 +389,7 @@ Namespace Global.SULibrary
         ''' before the first "@", the rest staying in glbItemSelect for the next call.
         ''' </summary>
         Public Function supRetiraRetorno() As String
-            Dim locTexto As String = If(glbItemSelect, "")
+            Dim locTexto As String = glfItemSelect
             Dim locArroba As Integer = locTexto.IndexOf("@"c)
             If locArroba < 0 Then
                 glbItemSelect = ""
