@@ -61,8 +61,22 @@ Namespace Global.SUControls
 
         Friend Shared Function Quiet(ByVal c As Control) As Boolean
             Dim f As SUForm = TryCast(c.FindForm(), SUForm)
-            Return f IsNot Nothing AndAlso f.mQuiet
+            Return f IsNot Nothing AndAlso (f.mQuiet OrElse f.mClosed)
         End Function
+
+        ' Once closed, the controls' Enter/Leave stay quiet too: Mono moves the focus out of a closed
+        ' MDI child before disposing it, and VB6 raises no LostFocus on Unload.
+        Private mClosed As Boolean
+
+        Protected Overrides Sub OnClosed(ByVal e As EventArgs)
+            mClosed = True
+            MyBase.OnClosed(e)
+        End Sub
+
+        Protected Overrides Sub OnFormClosed(ByVal e As FormClosedEventArgs)
+            mClosed = True
+            MyBase.OnFormClosed(e)
+        End Sub
 
         ' Overridden by each form's designer part to build its controls.
         Protected Overridable Sub InitializeComponents()
@@ -274,7 +288,19 @@ Namespace Global.SUControls
                 Next
             End If
             If value AndAlso Not mPainted Then mQuiet = True
-            MyBase.SetVisibleCore(value)
+            Try
+                MyBase.SetVisibleCore(value)
+            Catch ex As NullReferenceException When IsDisposed
+                ' A form that closed itself in its Load (VB6 Unload Me): Mono's MDI code trips on it.
+            End Try
+        End Sub
+
+        Protected Overrides Sub WndProc(ByRef m As Message)
+            Try
+                MyBase.WndProc(m)
+            Catch ex As NullReferenceException When IsDisposed
+                ' As above, when the showing goes on through the window's messages.
+            End Try
         End Sub
 
 #Region "Events recorded so that Form_<Event> subs wired with Handles are not called twice"
