@@ -711,3 +711,20 @@ ALTER TABLE MovimentoLoteLocal ADD COLUMN IF NOT EXISTS dtValidade timestamp;
 ALTER TABLE MovimentoLoteLocal ADD COLUMN IF NOT EXISTS qtdeMovimentada numeric(22,8) DEFAULT 0;
 
 ALTER TABLE ParametroEtiqueta ADD COLUMN IF NOT EXISTS inNotaFiscal smallint DEFAULT 0;
+
+-- Report settings, one row a report. 003 clrRelatorioTCERJ.vb:283 inserts its row by position
+-- (28 values), so the columns stand in that order; the code reads cdRelatorio, dsCabecalho1,
+-- nmFonteDados and dsNomeArquivo by name, the rest are named by their position.
+CREATE TABLE IF NOT EXISTS ParametrosRelatorio (cdRelatorio integer PRIMARY KEY, nmRelatorio varchar(60),
+  nr03 integer, nr04 integer, nr05 integer, in06 varchar(1), in07 varchar(1), dsCabecalho1 varchar(255),
+  nm09 varchar(40), nr10 integer, nr11 integer, nr12 integer, ds13 varchar(255),
+  nm14 varchar(40), nr15 integer, nr16 integer, nr17 integer, ds18 varchar(255), ds19 varchar(255),
+  nr20 integer, nr21 integer, nr22 integer, nmFonteDados varchar(40), nr24 integer, nr25 integer,
+  dsNomeArquivo varchar(255), nr27 integer, nr28 integer);
+
+-- Signature of the TCE/RJ Modelo 21 report (003 clsRodapeRelatorioModelo21TCERJ.vb): one row.
+CREATE TABLE IF NOT EXISTS RODAPE_RELATORIO_MODELO21_TCE_RJ (ID serial PRIMARY KEY);
+ALTER TABLE RODAPE_RELATORIO_MODELO21_TCE_RJ ADD COLUMN IF NOT EXISTS NOME_ELABORADO varchar(100);
+ALTER TABLE RODAPE_RELATORIO_MODELO21_TCE_RJ ADD COLUMN IF NOT EXISTS MATRICULA_ELABORADO varchar(30);
+ALTER TABLE RODAPE_RELATORIO_MODELO21_TCE_RJ ADD COLUMN IF NOT EXISTS CARGO_FUNCAO_ELABORADO varchar(100);
+ALTER TABLE RODAPE_RELATORIO_MODELO21_TCE_RJ ADD COLUMN IF NOT EXISTS DATA_ELABORADO timestamp;
