@@ -50,41 +50,51 @@ Public Class ImplantacaoSaldoTests
                                                                          " VALUES (@p0, @p1, @p1, 1, @p2, 0, 0, 0, 0, -1)", locMaterial, "Material de teste " & locMaterial, locUnidade)
                              Next
 
-                             Dim locDigitados = {New Object() {locMaterial1, "10", "2,50"}, New Object() {locMaterial2, "4", "1,25"}}
-                             Using locMensagens As New Mensagens()
-                                 Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
-                                 locMdi.mnuImplantaSaldo.PerformClick()
-                                 Programa.ProcessaEventos()
-                                 Dim locTela = Torravo.CM.My.MyProject.Forms.frmSaldo
-                                 locTela.Refresh()
-                                 Programa.ProcessaEventos()
-                                 Assert.True(locTela.Visible)
-                                 For Each locItem In locDigitados
-                                     Digita(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox), locTela.mskdtMovimento)
-                                     Digita(locTela, locTela.mskdtMovimento, locHoje.ToString("dd/MM/yyyy"), locTela.mskcdMaterial)
-                                     Digita(locTela, locTela.mskcdMaterial, CStr(locItem(0)), locTela.txtqtdeMaterial)
-                                     Digita(locTela, locTela.txtqtdeMaterial, CStr(locItem(1)), locTela.txtvlCustoMedio)
-                                     Digita(locTela, locTela.txtvlCustoMedio, CStr(locItem(2)), locTela.mskcdMotivo)
-                                     Digita(locTela, locTela.mskcdMotivo, CStr(locMotivo), locTela.mskcdAlmoxarifado)
-                                     locTela.sbbButtonBar.Buttons("Grava").PerformClick()
+                             Try
+                                 Dim locDigitados = {New Object() {locMaterial1, "10", "2,50"}, New Object() {locMaterial2, "4", "1,25"}}
+                                 Using locMensagens As New Mensagens()
+                                     Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
+                                     locMdi.mnuImplantaSaldo.PerformClick()
                                      Programa.ProcessaEventos()
-                                 Next
-                                 Assert.Empty(locMensagens.Textos)
-                                 locTela.Close()
-                             End Using
+                                     Dim locTela = Torravo.CM.My.MyProject.Forms.frmSaldo
+                                     locTela.Refresh()
+                                     Programa.ProcessaEventos()
+                                     Assert.True(locTela.Visible)
+                                     For Each locItem In locDigitados
+                                         Digita(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox), locTela.mskdtMovimento)
+                                         Digita(locTela, locTela.mskdtMovimento, locHoje.ToString("dd/MM/yyyy"), locTela.mskcdMaterial)
+                                         Digita(locTela, locTela.mskcdMaterial, CStr(locItem(0)), locTela.txtqtdeMaterial)
+                                         Digita(locTela, locTela.txtqtdeMaterial, CStr(locItem(1)), locTela.txtvlCustoMedio)
+                                         Digita(locTela, locTela.txtvlCustoMedio, CStr(locItem(2)), locTela.mskcdMotivo)
+                                         Digita(locTela, locTela.mskcdMotivo, CStr(locMotivo), locTela.mskcdAlmoxarifado)
+                                         locTela.sbbButtonBar.Buttons("Grava").PerformClick()
+                                         Programa.ProcessaEventos()
+                                     Next
+                                     Assert.Empty(locMensagens.Textos)
+                                     locTela.Close()
+                                 End Using
 
-                             ' The balances recorded in the storeroom.
-                             Dim locRs As VBLibrary.DAORecordset = Nothing
-                             Assert.True(SULibrary.modSUSQL.supCreateRecordsetParametros("SELECT cdMaterial, sldQuantidade, sldValor, vlCustoMedio FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locRs, locAlmox))
-                             Dim locSaldos As New List(Of String)
-                             Do Until locRs.EOF
-                                 locSaldos.Add(String.Format(Globalization.CultureInfo.InvariantCulture, "{0}|{1:0.00}|{2:0.00}|{3:0.0000}", locRs("cdMaterial").Value, CDec(locRs("sldQuantidade").Value), CDec(locRs("sldValor").Value), CDec(locRs("vlCustoMedio").Value)))
-                                 locRs.MoveNext()
-                             Loop
-                             locRs.Close()
-                             Assert.Equal({locMaterial1 & "|10.00|25.00|2.5000", locMaterial2 & "|4.00|5.00|1.2500"}, locSaldos)
-                             ' Each implantation is one movement of operation 0.
-                             Assert.Equal(2, CInt(Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 0", locAlmox)))
+                                 ' The balances recorded in the storeroom.
+                                 Dim locRs As VBLibrary.DAORecordset = Nothing
+                                 Assert.True(SULibrary.modSUSQL.supCreateRecordsetParametros("SELECT cdMaterial, sldQuantidade, sldValor, vlCustoMedio FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locRs, locAlmox))
+                                 Dim locSaldos As New List(Of String)
+                                 Do Until locRs.EOF
+                                     locSaldos.Add(String.Format(Globalization.CultureInfo.InvariantCulture, "{0}|{1:0.00}|{2:0.00}|{3:0.0000}", locRs("cdMaterial").Value, CDec(locRs("sldQuantidade").Value), CDec(locRs("sldValor").Value), CDec(locRs("vlCustoMedio").Value)))
+                                     locRs.MoveNext()
+                                 Loop
+                                 locRs.Close()
+                                 Assert.Equal({locMaterial1 & "|10.00|25.00|2.5000", locMaterial2 & "|4.00|5.00|1.2500"}, locSaldos)
+                                 ' Each implantation is one movement of operation 0.
+                                 Assert.Equal(2, CInt(Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 0", locAlmox)))
+                             Finally
+                                 ' The test's rows go.
+                                 For Each locTabela In {"Movimento", "Saldo", "MovimentoLocalFisico", "SaldoLocalFisico", "SaldoMensal", "DataMovimento", "PermissaoAlmoxarifado", "Almoxarifado"}
+                                     SULibrary.modSUSQL.supExecutaParametros("DELETE FROM " & locTabela & " WHERE cdAlmoxarifado = @p0", locAlmox)
+                                 Next
+                                 SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Produto WHERE cdMaterial IN (@p0, @p1)", locMaterial1, locMaterial2)
+                                 SULibrary.modSUSQL.supExecutaParametros("DELETE FROM UnidadeMedida WHERE cdUnidadeMedida = @p0", locUnidade)
+                                 SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Motivo WHERE cdMotivo = @p0", locMotivo)
+                             End Try
                          End Sub)
     End Sub
 
