@@ -6,7 +6,7 @@ Imports Xunit
 ''' <summary>
 ''' The branches of Consultas > Tabelas > Almoxarifado (clrConsultaTabelas.sbbButtonBar_Consulta): a
 ''' management unit below 9990 limits the list to the user's warehouses linked to that unit; a user
-''' with no warehouse gets the screen's message and no rows.
+''' with no warehouse gets the screen's message and no rows; an empty unit is refused.
 ''' </summary>
 Public Class ConsultaTabelasRegrasTests
 
@@ -52,6 +52,11 @@ Public Class ConsultaTabelasRegrasTests
                             locForm.sbbButtonBar.Buttons("Consulta").PerformClick()
                             Application.DoEvents()
                             locSemPermissao.AddRange(Linhas(locForm))
+
+                            ' The unit left empty, nothing is queried.
+                            locForm.mskUnidadeGestora.Text = ""
+                            locForm.sbbButtonBar.Buttons("Consulta").PerformClick()
+                            Application.DoEvents()
                             locMensagens.AddRange(Sessao.Mensagens.Skip(locInicio))
                             locForm.Close()
                         Finally
@@ -63,7 +68,7 @@ Public Class ConsultaTabelasRegrasTests
 
         Assert.Equal({locAlmox & " ALMOXARIFADO DE TESTE " & locAlmox}, locPorUnidade.ToArray())
         Assert.Empty(locSemPermissao)
-        Assert.Equal({"A tabela Almoxarifado não possui registros a serem consultados!"}, locMensagens.ToArray())
+        Assert.Equal({"A tabela Almoxarifado não possui registros a serem consultados!", "Este campo tem conteúdo obrigatório"}, locMensagens.ToArray())
     End Sub
 
     ''' <summary>The rows the grid shows (code and description).</summary>
