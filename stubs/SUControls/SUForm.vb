@@ -288,11 +288,19 @@ Namespace Global.SUControls
                 Next
             End If
             If value AndAlso Not mPainted Then mQuiet = True
+            If value AndAlso Not IsDisposed Then mClosed = False
             Try
                 MyBase.SetVisibleCore(value)
             Catch ex As NullReferenceException When IsDisposed
                 ' A form that closed itself in its Load (VB6 Unload Me): Mono's MDI code trips on it.
             End Try
+        End Sub
+
+        ' A closed form keeps its bounds until shown again (its Form_Load may still set them after
+        ' closing it).
+        Protected Overrides Sub SetBoundsCore(ByVal x As Integer, ByVal y As Integer, ByVal width As Integer, ByVal height As Integer, ByVal specified As BoundsSpecified)
+            If mClosed Then Return
+            MyBase.SetBoundsCore(x, y, width, height, specified)
         End Sub
 
         Protected Overrides Sub WndProc(ByRef m As Message)
