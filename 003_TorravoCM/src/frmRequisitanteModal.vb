@@ -27,7 +27,7 @@ Partial Friend Class frmRequisitanteModal
 
     Private components As System.ComponentModel.IContainer
     Public WithEvents CmdFecha As SUControls.SUCommandButton
-    Public lblRequisitante(9) As SUControls.SULabel
+    Public lblRequisitante() As SUControls.SULabel
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub InitializeComponents()
@@ -39,6 +39,8 @@ Partial Friend Class frmRequisitanteModal
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.CmdFecha = New SUControls.SUCommandButton()
+        ' Sized here: SUForm builds the form before the field initializers run.
+        ReDim Me.lblRequisitante(9)
         Me.SuspendLayout()
         For intNivel As Integer = 0 To 9
             Me.lblRequisitante(intNivel) = New SUControls.SULabel()
