@@ -25,7 +25,9 @@ namespace CM.WebApi.Tests
         public static readonly int[] Almoxarifados = { 32101, 32102 };
         public const int AlmoxarifadoSemPermissao = 32103;
 
-        private const string Conexao = "Host=127.0.0.1;Port=5432;Database=gartator;Username=cm;Password=cm";
+        // The database GARTATOR.INI names, as the host reads it.
+        private static readonly string Conexao = "Host=127.0.0.1;Port=5432;Username=cm;Password=cm;Database=" +
+            File.ReadLines(Path.Combine(PastaRaiz(), "002_TorravoCM", "src", "GARTATOR.INI")).First(l => l.StartsWith("DATABASE=")).Substring(9).Trim();
         private static readonly string[] Parametros = { "UF", "inIntegradoAF" };
         private readonly Dictionary<string, string> parametrosAnteriores = new Dictionary<string, string>();
         private readonly Process host;
