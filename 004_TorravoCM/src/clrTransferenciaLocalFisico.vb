@@ -400,8 +400,7 @@ Public Class clrTransferenciaLocalFisico
                 glbSQL = glbSQL & " AND (qtdeEntrada  > 0 OR qtdeSaida > 0)"
                 glbSQL = glbSQL & " AND (sldQuantidade - (" & modCMLIB.funConvNumAmericano(CDec(tabLocalFisico(locIndice).qtdeMaterial)) & "))" & " < 0"
 
-                If supCreateRecordset(glbSQL, enuTipoLeituraRecordset.emSomenteLeitura, glbDatabase, glbDataBaseODBC, TipoRecordset.emUsoDynaset, glbPlataforma, snpMovimento) Then
-                    'Quando o retorno for <> de 0 a mensagem de erro já foi mostrada ao usuário pela função supCreateRecordset()
+                If Not supCreateRecordset(glbSQL, enuTipoLeituraRecordset.emSomenteLeitura, glbDatabase, glbDataBaseODBC, TipoRecordset.emUsoDynaset, glbPlataforma, snpMovimento) Then
                     Exit Sub
                 End If
 
@@ -435,7 +434,7 @@ Public Class clrTransferenciaLocalFisico
             End If
 
             'Regrava a data de movimento para bloquear o update de outro usuário
-            If funRegravaDtMovimento(CShort(Me.mskcdAlmoxarifadoOrigem.Text), CInt(Me.mskcdMaterial.Text), CDate(Me.mskdtMovimento.Text), Me.Form.Name) Then
+            If Not funRegravaDtMovimento(CShort(Me.mskcdAlmoxarifadoOrigem.Text), CInt(Me.mskcdMaterial.Text), CDate(Me.mskdtMovimento.Text), Me.Form.Name) Then
                 ' Resume Next keeps an error raised by the rollback itself from reaching
                 ' ErrorHandlerRollback.
                 On Error Resume Next
@@ -464,8 +463,7 @@ Public Class clrTransferenciaLocalFisico
                     glbSQL = glbSQL & " AND cdAlmoxarifado = " & mskcdAlmoxarifadoOrigem.Text
                     glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & tabLocalFisico(locIndice).cdLocalFisicoOrigem
 
-                    If supCreateRecordset(glbSQL, enuTipoLeituraRecordset.emSomenteLeitura, glbDatabase, glbDataBaseODBC, TipoRecordset.emUsoDynaset, glbPlataforma, snpSaldoLocalFisico) Then
-                        'Quando o retorno for <> de 0 a mensagem de erro já foi mostrada ao usuário pela função supCreateRecordset()
+                    If Not supCreateRecordset(glbSQL, enuTipoLeituraRecordset.emSomenteLeitura, glbDatabase, glbDataBaseODBC, TipoRecordset.emUsoDynaset, glbPlataforma, snpSaldoLocalFisico) Then
                         supRollback()
                         Exit Sub
                     End If
@@ -494,8 +492,7 @@ Public Class clrTransferenciaLocalFisico
                     glbSQL = glbSQL & " AND cdAlmoxarifado = " & Me.mskcdAlmoxarifadoOrigem.Text
                     glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & tabLocalFisico(locIndice).cdLocalFisicoOrigem
 
-                    If supCreateRecordset(glbSQL, enuTipoLeituraRecordset.emExclusivo, glbDatabase, glbDataBaseODBC, TipoRecordset.emUsoStaticCursor, glbPlataforma) Then
-                        'Quando o retorno for <> de 0 a mensagem de erro já foi mostrada ao usuário pela função supCreateRecordset()
+                    If Not supCreateRecordset(glbSQL, enuTipoLeituraRecordset.emExclusivo, glbDatabase, glbDataBaseODBC, TipoRecordset.emUsoStaticCursor, glbPlataforma) Then
                         supRollback()
                         Exit Sub
                     End If
@@ -529,7 +526,7 @@ Public Class clrTransferenciaLocalFisico
                     glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(locVlCusto)
                     glbSQL = glbSQL & ")"
 
-                    If supCreateRecordset(glbSQL, enuTipoLeituraRecordset.emExclusivo, glbDatabase, glbDataBaseODBC, TipoRecordset.emUsoStaticCursor, glbPlataforma) = True Then
+                    If Not supCreateRecordset(glbSQL, enuTipoLeituraRecordset.emExclusivo, glbDatabase, glbDataBaseODBC, TipoRecordset.emUsoStaticCursor, glbPlataforma) Then
                         supRollback()
                         Exit Sub
                     End If
@@ -540,8 +537,7 @@ Public Class clrTransferenciaLocalFisico
                     glbSQL = glbSQL & " AND cdAlmoxarifado = " & mskcdAlmoxarifadoDestino.Text
                     glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & tabLocalFisico(locIndice).cdLocalFisicoDestino
 
-                    If supCreateRecordset(glbSQL, enuTipoLeituraRecordset.emSomenteLeitura, glbDatabase, glbDataBaseODBC, TipoRecordset.emUsoDynaset, glbPlataforma, snpSaldoLocalFisico) Then
-                        'Quando o retorno for <> de 0 a mensagem de erro já foi mostrada ao usuário pela função supCreateRecordset()
+                    If Not supCreateRecordset(glbSQL, enuTipoLeituraRecordset.emSomenteLeitura, glbDatabase, glbDataBaseODBC, TipoRecordset.emUsoDynaset, glbPlataforma, snpSaldoLocalFisico) Then
                         supRollback()
                         Exit Sub
                     End If
@@ -582,7 +578,7 @@ Public Class clrTransferenciaLocalFisico
 
                     End If
 
-                    If supCreateRecordset(glbSQL, enuTipoLeituraRecordset.emExclusivo, glbDatabase, glbDataBaseODBC, TipoRecordset.emUsoStaticCursor, glbPlataforma) = True Then
+                    If Not supCreateRecordset(glbSQL, enuTipoLeituraRecordset.emExclusivo, glbDatabase, glbDataBaseODBC, TipoRecordset.emUsoStaticCursor, glbPlataforma) Then
                         supRollback()
                         Exit Sub
                     End If
@@ -614,7 +610,7 @@ Public Class clrTransferenciaLocalFisico
                     glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(locVlCusto)
                     glbSQL = glbSQL & ")"
 
-                    If supCreateRecordset(glbSQL, enuTipoLeituraRecordset.emExclusivo, glbDatabase, glbDataBaseODBC, TipoRecordset.emUsoStaticCursor, glbPlataforma) = True Then
+                    If Not supCreateRecordset(glbSQL, enuTipoLeituraRecordset.emExclusivo, glbDatabase, glbDataBaseODBC, TipoRecordset.emUsoStaticCursor, glbPlataforma) Then
                         supRollback()
                         Exit Sub
                     End If
@@ -631,7 +627,7 @@ Public Class clrTransferenciaLocalFisico
                     glbSQL = glbSQL & " AND MesAnoSaldo = " & locMesAno
                     glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & Me.tabLocalFisico(locIndice).cdLocalFisicoDestino
 
-                    If supCreateRecordset(glbSQL, enuTipoLeituraRecordset.emExclusivo, glbDatabase, glbDataBaseODBC, TipoRecordset.emUsoDynaset, glbPlataforma, locSnpLoteLocal) Then
+                    If Not supCreateRecordset(glbSQL, enuTipoLeituraRecordset.emExclusivo, glbDatabase, glbDataBaseODBC, TipoRecordset.emUsoDynaset, glbPlataforma, locSnpLoteLocal) Then
                         supRollback()
                         Exit Sub
                     End If
@@ -655,7 +651,7 @@ Public Class clrTransferenciaLocalFisico
                         glbSQL = glbSQL & ", " & 0
                         glbSQL = glbSQL & ")"
 
-                        If supCreateRecordset(glbSQL, enuTipoLeituraRecordset.emExclusivo, glbDatabase, glbDataBaseODBC, TipoRecordset.emUsoStaticCursor, glbPlataforma) = True Then
+                        If Not supCreateRecordset(glbSQL, enuTipoLeituraRecordset.emExclusivo, glbDatabase, glbDataBaseODBC, TipoRecordset.emUsoStaticCursor, glbPlataforma) Then
                             supRollback()
                             Exit Sub
                         End If
@@ -689,7 +685,7 @@ Public Class clrTransferenciaLocalFisico
 
                         glbLoteLocal(1).qtdeMaterial = CDec(tabLocalFisico(locIndice).qtdeMaterial) * (-1)
 
-                        If funGravaMovimentoLoteLocal(locMovimentoLoteLocal, glbLoteLocal) Then 'FAZ A GRAVAÇÃO DO LOTELOCAL E DO MOVIMENTOLOTELOCAL
+                        If Not funGravaMovimentoLoteLocal(locMovimentoLoteLocal, glbLoteLocal) Then 'FAZ A GRAVAÇÃO DO LOTELOCAL E DO MOVIMENTOLOTELOCAL
                             Exit Sub
                         End If
 
@@ -705,7 +701,7 @@ Public Class clrTransferenciaLocalFisico
 
                         glbLoteLocal(1).qtdeMaterial = Me.tabLocalFisico(locIndice).qtdeMaterial
 
-                        If funGravaMovimentoLoteLocal(locMovimentoLoteLocal, glbLoteLocal) Then 'FAZ A GRAVAÇÃO DO LOTELOCAL E DO MOVIMENTOLOTELOCAL
+                        If Not funGravaMovimentoLoteLocal(locMovimentoLoteLocal, glbLoteLocal) Then 'FAZ A GRAVAÇÃO DO LOTELOCAL E DO MOVIMENTOLOTELOCAL
                             Exit Sub
                         End If
 
@@ -1356,7 +1352,7 @@ ErrorHandlerRollback:
         Try
             If Not supValidaData(Me.mskdtMovimento, locMsgErro) Then Exit Function
 
-            If Not funDataMaior(mskdtMovimento) Then Exit Function
+            If funDataMaior(mskdtMovimento) Then Exit Function
 
             ' The date is checked against the origin warehouse.
             If Not funVerificaDtMovimento(CShort(mskcdAlmoxarifadoOrigem.Text), CDate(mskdtMovimento.FormattedText)) Then
@@ -1410,7 +1406,7 @@ ErrorHandlerRollback:
             ' The lot sits inside single quotes, so any single quote in it is doubled.
             glbSQL = glbSQL & " AND nrLote = '" & Replace(mskLote.Text, "'", "''") & "'"
 
-            If supCreateRecordset(glbSQL, enuTipoLeituraRecordset.emSomenteLeitura, glbDatabase, glbDataBaseODBC, TipoRecordset.emUsoDynaset, glbPlataforma, snpLoteLocal) Then
+            If Not supCreateRecordset(glbSQL, enuTipoLeituraRecordset.emSomenteLeitura, glbDatabase, glbDataBaseODBC, TipoRecordset.emUsoDynaset, glbPlataforma, snpLoteLocal) Then
                 Call supVoltaCampo(mskLote)
                 Exit Function
             End If
