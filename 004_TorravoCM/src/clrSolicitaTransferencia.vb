@@ -835,7 +835,6 @@ Public Class clrSolicitaTransferencia
                     glbSQL &= ", " & 0
                     glbSQL &= ", " & 0
                     glbSQL &= ", " & 0
-                    glbSQL &= ", " & 0
                     glbSQL &= ")"
 
                     If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.ActionQuery, glbPlataforma) Then
