@@ -13,7 +13,7 @@ Namespace Global.SULibrary
         ''' <summary>True when the user cancelled the report being printed.</summary>
         Public glbRelatorioCancelado As Boolean
 
-        ''' <summary>True when the last printed line began a new page (the caller reprints its column titles).</summary>
+        ''' <summary>True when the next line begins a page: the report has just started or the last line filled its page (the caller prints its column titles).</summary>
         Public glbSaltouPagina As Boolean
 
         ''' <summary>Lines still free on the current page.</summary>
@@ -48,6 +48,7 @@ Namespace Global.SULibrary
             glbSaltouPagina = False
             glfEmAndamento = True
             NovaPagina()
+            glbSaltouPagina = True
             Return True
         End Function
 
@@ -70,17 +71,14 @@ Namespace Global.SULibrary
         ''' <summary>Prints the line (a new page first when this one is full).</summary>
         Public Sub supImprimeLinha(parLinha As Object, Optional parAtributos As Object = "")
             If Not glfEmAndamento Then Exit Sub
-            glbSaltouPagina = False
-            If glbLinhasRestantes <= 0 Then
-                NovaPagina()
-                glbSaltouPagina = True
-            End If
+            If glbLinhasRestantes <= 0 Then NovaPagina()
             Dim locLinha As String = If(parLinha Is Nothing OrElse TypeOf parLinha Is DBNull, "", CStr(parLinha))
             For Each locMarca As String In {"<N>", "<CR>", "</N>"}
                 locLinha = locLinha.Replace(locMarca, "")
             Next
             glfPaginas.AppendLine(locLinha.TrimEnd())
             glbLinhasRestantes -= 1
+            glbSaltouPagina = glbLinhasRestantes <= 0
         End Sub
 
         ''' <summary>Ends the page and starts another.</summary>
