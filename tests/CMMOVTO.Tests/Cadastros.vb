@@ -1,0 +1,150 @@
+' The register rows the CMMOVTO tests write before driving a screen, and their removal: storerooms
+' (with their management unit, the session user's permission and the movement date), units of
+' measure, materials (an opening balance recorded as Implantação do Saldo records it: a movement of
+' operation 0 and the product's own recalculation), suppliers, órgãos requisitantes, projects and
+' reasons. Each code is the next free one. Dispose removes them, and with a storeroom, material or
+' supplier every row of any table that names it (movements, balances, notas, requisições ...).
+' Also the small helpers the tests share: reading a value, typing into a field, clicking a button.
+Imports System.Windows.Forms
+Imports Xunit
+
+Friend Class Cadastros
+    Implements IDisposable
+
+    ''' <summary>What was written, in order: the table's key column and the code.</summary>
+    Private ReadOnly glfEscritos As New List(Of KeyValuePair(Of String, Integer))
+
+    ''' <summary>The first value of the first row (Nothing when there is none).</summary>
+    Friend Shared Function Valor(parSQL As String, ParamArray parValores() As Object) As Object
+        Dim locRs As VBLibrary.DAORecordset = Nothing
+        Assert.True(SULibrary.modSUSQL.supCreateRecordsetParametros(parSQL, locRs, parValores))
+        Dim locValor As Object = If(locRs.EOF, Nothing, locRs(0).Value)
+        locRs.Close()
+        Return If(IsDBNull(locValor), Nothing, locValor)
+    End Function
+
+    ''' <summary>The rows, each as its columns' values joined by "|" (numbers with a point, as in 2.5).</summary>
+    Friend Shared Function Linhas(parSQL As String, ParamArray parValores() As Object) As List(Of String)
+        Dim locRs As VBLibrary.DAORecordset = Nothing
+        Dim locLinhas As New List(Of String)
+        Assert.True(SULibrary.modSUSQL.supCreateRecordsetParametros(parSQL, locRs, parValores))
+        Do Until locRs.EOF
+            Dim locCampos As New List(Of String)
+            For i As Integer = 0 To locRs.Fields.Count - 1
+                Dim locValor As Object = locRs(i).Value
+                locCampos.Add(If(TypeOf locValor Is Decimal, CDec(locValor).ToString("0.####", Globalization.CultureInfo.InvariantCulture),
+                                 If(TypeOf locValor Is Date, CDate(locValor).ToString("dd/MM/yyyy"), Convert.ToString(locValor, Globalization.CultureInfo.InvariantCulture)).Trim()))
+            Next
+            locLinhas.Add(String.Join("|", locCampos))
+            locRs.MoveNext()
+        Loop
+        locRs.Close()
+        Return locLinhas
+    End Function
+
+    Friend Shared Function Proximo(parTabela As String, parCampo As String) As Integer
+        Return CInt(Valor("SELECT COALESCE(MAX(" & parCampo & "), 0) + 1 FROM " & parTabela))
+    End Function
+
+    ''' <summary>Types text into a field and leaves it for the next one, as the user does with Tab (Leave/Validate run).</summary>
+    Friend Shared Sub Digita(parTela As Form, parCampo As Control, parTexto As String, parProximo As Control)
+        parTela.ActiveControl = parCampo
+        parCampo.Text = parTexto
+        parTela.ActiveControl = parProximo
+        Programa.ProcessaEventos()
+    End Sub
+
+    ''' <summary>Clicks a button of the screen's bar; as with the mouse, the bar takes the focus first.</summary>
+    Friend Shared Sub Clica(parTela As Form, parBarra As SUControls.SUButtonBar, parBotao As String)
+        parTela.ActiveControl = parBarra
+        Programa.ProcessaEventos()
+        parBarra.Buttons(parBotao).PerformClick()
+        Programa.ProcessaEventos()
+    End Sub
+
+    Private Function Insere(parTabela As String, parCampo As String, parColunas As String, parValores As String, ParamArray parOutros() As Object) As Integer
+        Dim locCodigo As Integer = Proximo(parTabela, parCampo)
+        Dim locParametros As New List(Of Object) From {locCodigo}
+        locParametros.AddRange(parOutros)
+        SULibrary.modSUSQL.supExecutaParametros("INSERT INTO " & parTabela & " (" & parCampo & ", " & parColunas & ") VALUES (@p0, " & parValores & ")", locParametros.ToArray())
+        glfEscritos.Add(New KeyValuePair(Of String, Integer)(parTabela & "." & parCampo, locCodigo))
+        Return locCodigo
+    End Function
+
+    ''' <summary>
+    ''' A storeroom in a management unit of its own, open to the session's user, with its movement
+    ''' date (today unless given).
+    ''' </summary>
+    Friend Function Almoxarifado(Optional parDtMovimento As Date = Nothing) As Integer
+        Dim locUG As Integer = Insere("UnidadeGestoraCM", "cdUnidadeGestora", "dtVigencia, dsUnidadeGestora, idSituacao", "@p1, @p2, 1", New Date(2000, 1, 1), "UG de teste")
+        Dim locAlmox As Integer = Insere("Almoxarifado", "cdAlmoxarifado", "dsAlmoxarifado, inTransferencia, cdUnidadeGestora", "@p1, 0, @p2", "Almoxarifado de teste", locUG)
+        SULibrary.modSUSQL.supExecutaParametros("INSERT INTO PermissaoAlmoxarifado (cdUsuario, cdAlmoxarifado) VALUES (@p0, @p1)", SULibrary.modSULIB.glbCdUsuario, locAlmox)
+        SULibrary.modSUSQL.supExecutaParametros("INSERT INTO DataMovimento (cdAlmoxarifado, dtMovimento) VALUES (@p0, @p1)", locAlmox, If(parDtMovimento = Nothing, Today, parDtMovimento))
+        Return locAlmox
+    End Function
+
+    Friend Function Unidade() As Integer
+        Return Insere("UnidadeMedida", "cdUnidadeMedida", "dsUnidadeMedida, sgUnidadeMedida", "'Unidade de teste', 'UT'")
+    End Function
+
+    ''' <summary>A material of the type given (1 consumo, 2 bens, 3 obras) without lots or physical places.</summary>
+    Friend Function Material(parUnidade As Integer, Optional parTipo As Integer = 1) As Integer
+        Dim locCodigo As Integer = Proximo("Produto", "cdMaterial")
+        Return Insere("Produto", "cdMaterial", "daMaterial, dsMaterial, tpMaterial, cdUnidadeMedida, inControleLocalFisico, inControleVencimento, cdLocalFisico, inBloqueio, inEstocavel",
+                      "@p1, @p1, @p2, @p3, 0, 0, 0, 0, -1", "Material de teste " & locCodigo, parTipo, parUnidade)
+    End Function
+
+    ''' <summary>
+    ''' Gives the material a balance in the storeroom as Implantação do Saldo does: a movement of
+    ''' operation 0 on the date, then the product's recalculation (Movimento's running balance and
+    ''' Saldo) and the material's totals in Produto.
+    ''' </summary>
+    Friend Sub Saldo(parAlmox As Integer, parMaterial As Integer, parQtde As Decimal, parCusto As Decimal, Optional parData As Date = Nothing)
+        Dim locData As Date = If(parData = Nothing, Today, parData)
+        Dim locMensagem As String = ""
+        SULibrary.modSUSQL.supExecutaParametros("INSERT INTO Movimento (nrLancamento, cdAlmoxarifado, cdMaterial, cdOperacao, dtMovimento, qtdeEntrada, qtdeSaida, vlCustoItem, vlCustoMedio, cdFornecedor, cdOrgaoReduzido)" &
+                                                " VALUES (@p0, @p1, @p2, 0, @p3, @p4, 0, @p5, @p6, 0, 0)",
+                                                Proximo("Movimento", "nrLancamento"), parAlmox, parMaterial, locData, parQtde, Math.Round(parQtde * parCusto, 2), parCusto)
+        Assert.True(CM.Comum.modRECALC.funRecalculaMovimento(parAlmox, parMaterial, locData, locMensagem), locMensagem)
+        SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET sldQuantidade = S.q, sldValor = S.v, vlCustoMedio = CASE WHEN S.q = 0 THEN 0 ELSE ROUND(S.v / S.q, 4) END" &
+                                                " FROM (SELECT SUM(sldQuantidade) AS q, SUM(sldValor) AS v FROM Saldo WHERE cdMaterial = @p0) S WHERE cdMaterial = @p0", parMaterial)
+    End Sub
+
+    Friend Function Fornecedor() As Integer
+        Return Insere("Fornecedor", "cdFornecedor", "nmFornecedor, nmFantasia, NrCGCCPF", "'Fornecedor de teste', 'Fornecedor de teste', '11222333000181'")
+    End Function
+
+    ''' <summary>An órgão requisitante (Localizacao) of the current year.</summary>
+    Friend Function Orgao() As Integer
+        Dim locCodigo As Integer = Proximo("Localizacao", "cdLocalReduzido")
+        Return Insere("Localizacao", "cdLocalReduzido", "dtAno, cdLocalizacao, dsLocalizacao, inNatureza", "@p1, @p2, 'Órgão de teste', 'A'", Today.Year, "T" & locCodigo)
+    End Function
+
+    Friend Function Projeto() As Integer
+        Return Insere("Projeto", "cdProjeto", "dsProjeto", "'Projeto de teste'")
+    End Function
+
+    Friend Function Motivo() As Integer
+        Return Insere("Motivo", "cdMotivo", "dsMotivo", "'Motivo de teste'")
+    End Function
+
+    ''' <summary>
+    ''' Removes what was written, last first; a storeroom, material or supplier from every table with
+    ''' that column.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For i As Integer = glfEscritos.Count - 1 To 0 Step -1
+            Dim locTabela As String = glfEscritos(i).Key.Split("."c)(0)
+            Dim locCampo As String = glfEscritos(i).Key.Split("."c)(1)
+            Dim locTabelas As New List(Of String) From {locTabela}
+            If {"cdAlmoxarifado", "cdMaterial", "cdFornecedor"}.Contains(locCampo) Then
+                locTabelas = Linhas("SELECT c.table_name FROM information_schema.columns c JOIN information_schema.tables t ON t.table_name = c.table_name AND t.table_schema = c.table_schema" &
+                                    " WHERE c.table_schema = 'public' AND t.table_type = 'BASE TABLE' AND c.column_name = @p0", locCampo.ToLower())
+            End If
+            For Each locNome In locTabelas
+                SULibrary.modSUSQL.supExecutaParametros("DELETE FROM " & locNome & " WHERE CAST(" & locCampo & " AS varchar) = @p0", CStr(glfEscritos(i).Value))
+            Next
+        Next
+    End Sub
+
+End Class
