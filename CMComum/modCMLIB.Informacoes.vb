@@ -64,18 +64,18 @@ Namespace Global.CM.Comum
 
         ''' <summary>
         ''' Consiste o período dos dois campos de data: a data inicial não pode ser posterior à final. Se
-        ''' for, informa e devolve o foco à data inicial.
+        ''' for, informa, devolve o foco à data inicial e devolve True (os chamadores param em True).
         ''' </summary>
         Public Function funComparaData(ByVal parDataInicial As Object, ByVal parDataFinal As Object) As Boolean
             Dim vlInicial As Object = funData(funTextoCampo(parDataInicial))
             Dim vlFinal As Object = funData(funTextoCampo(parDataFinal))
-            If vlInicial Is Nothing OrElse vlFinal Is Nothing Then Return True
+            If vlInicial Is Nothing OrElse vlFinal Is Nothing Then Return False
             If CDate(vlInicial) > CDate(vlFinal) Then
                 supSMsgBox("A data inicial não pode ser maior que a data final.", MsgBoxStyle.Exclamation)
                 supVoltaCampo(parDataInicial)
-                Return False
+                Return True
             End If
-            Return True
+            Return False
         End Function
 
         ''' <summary>True quando o texto é um mês/ano válido (mm/aaaa); senão informa o usuário.</summary>
