@@ -59,9 +59,14 @@ Namespace Global.SUControls
             End Set
         End Property
 
+        ' A template's literals are left out (Val(msknrCNPJ.Text), Len(Text) + 1 = Len("00/0000"),
+        ' mesanoSaldo = Text of "MM/YYYY"); a whole date "DD/MM/YYYY" keeps its separators
+        ' (CDate(Text), Mid(Text, 4, 2)). FormattedText keeps them all.
         Public Overrides Property Text() As String
             Get
-                Return txt.Text
+                If Not IsTemplate() OrElse (IsDateMask() AndAlso mMask.IndexOfAny("Dd".ToCharArray()) >= 0) Then Return txt.Text
+                Dim t As String = Template()
+                Return New String(txt.Text.Where(Function(c) IsSlot(c) OrElse t.IndexOf(c) < 0).ToArray())
             End Get
             Set(ByVal value As String)
                 txt.Text = Shape(If(value, ""))
