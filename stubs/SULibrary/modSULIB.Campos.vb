@@ -28,7 +28,8 @@ Namespace Global.SULibrary
 
         ''' <summary>
         ''' False, with a message and the focus back on the field, when the field holds no valid
-        ''' date; else True with the date in parData.
+        ''' date; else True with the date in parData (unless parData is the field itself, which a
+        ''' caller may hand as its own recipient: it keeps its control).
         ''' </summary>
         Public Function supValidaData(parCampo As Object, Optional ByRef parData As Object = Nothing) As Boolean
             Dim locTexto As String = CStr(If(LePropriedade(parCampo, "Text"), "")).Trim()
@@ -43,7 +44,7 @@ Namespace Global.SULibrary
                 supVoltaCampo(parCampo)
                 Return False
             End If
-            parData = locData
+            If Not TypeOf parData Is Control Then parData = locData
             Return True
         End Function
 
