@@ -83,4 +83,31 @@ Friend Module Programa
                 End Sub)
     End Sub
 
+    ''' <summary>Opens a screen the program shows modally (parAbre: its menu entry) and runs parAcao on it inside its modal loop; the screen is closed after.</summary>
+    Friend Sub NaTelaModal(Of T As Form)(parAbre As Action, parAcao As Action(Of T))
+        Dim locErro As Exception = Nothing
+        Dim locTimer As New System.Windows.Forms.Timer() With {.Interval = 100}
+        AddHandler locTimer.Tick, Sub()
+                                      Dim locTela As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                      If locTela Is Nothing OrElse Not locTela.Visible Then Return
+                                      locTimer.Stop()
+                                      Try
+                                          locTela.Refresh()
+                                          ProcessaEventos()
+                                          parAcao(locTela)
+                                      Catch ex As Exception
+                                          locErro = ex
+                                      Finally
+                                          locTela.Close()
+                                      End Try
+                                  End Sub
+        locTimer.Start()
+        Try
+            parAbre()
+        Finally
+            locTimer.Dispose()
+        End Try
+        If locErro IsNot Nothing Then Throw New Exception(locErro.Message, locErro)
+    End Sub
+
 End Module
