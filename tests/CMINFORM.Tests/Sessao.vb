@@ -95,4 +95,44 @@ Friend Module Sessao
         Return glfMdi
     End Function
 
+    ''' <summary>Clicks a menu entry of the main window and returns the screen it opened, shown.</summary>
+    Public Function Abre(Of T As Form)(parMenu As ToolStripItem) As T
+        parMenu.PerformClick()
+        Application.DoEvents()
+        Dim locForm As T = Application.OpenForms.OfType(Of T)().Last()
+        locForm.Refresh()
+        Application.DoEvents()
+        Return locForm
+    End Function
+
+    ''' <summary>Types text into a field and leaves it for the next one, as the user does with Tab (so Leave and Validate run).</summary>
+    Public Sub Digita(parForm As Form, parCampo As Control, parTexto As String, parProximo As Control)
+        parForm.ActiveControl = parCampo
+        Application.DoEvents()
+        parCampo.Text = parTexto
+        parForm.ActiveControl = parProximo
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Presses a button of a screen's button bar.</summary>
+    Public Sub Aperta(parBarra As SUControls.SUButtonBar, parBotao As String)
+        parBarra.Buttons(parBotao).PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>The grid's lines, each the texts of the given columns (from 1) joined by "|".</summary>
+    Public Function Linhas(parGrade As SUControls.SUGrid, ParamArray parColunas() As Integer) As List(Of String)
+        Dim locLinhas As New List(Of String)
+        For locLinha As Integer = 1 To parGrade.Rows
+            parGrade.RowIndex = locLinha
+            locLinhas.Add(String.Join("|", parColunas.Select(Function(c) parGrade.ColumnText(c).Trim())))
+        Next
+        Return locLinhas
+    End Function
+
+    ''' <summary>The messages shown since parInicio (a count of Mensagens taken before).</summary>
+    Public Function MensagensDesde(parInicio As Integer) As String()
+        Return Mensagens.Skip(parInicio).ToArray()
+    End Function
+
 End Module

@@ -1,0 +1,208 @@
+Imports SULibrary.modSUSQL
+
+''' <summary>
+''' The rows the consultas and relatórios read, written by the tests and removed again: warehouses
+''' of a management unit the test user may see, materials with balances, suppliers, requesters,
+''' notes, requisitions, transfers, lots. Each routine takes a fresh code and remembers it; Dispose
+''' deletes every row of every table that carries one of the remembered codes (so also the rows the
+''' programs write from them). Use on the screens' thread (inside Sessao.Tela):
+''' <code>Using locDados As New Cadastros() ... End Using</code>
+''' Operations of Movimento (funRetornaDsOperacao): 0 implantação, 1 entrega de requisição,
+''' 2 aplicação imediata, 3 devolução de requisição, 4 devolução de nota, 5 transferência (saída),
+''' 6 transferência (entrada), 7 nota de compra.
+''' </summary>
+Public Class Cadastros
+    Implements IDisposable
+
+    ''' <summary>The remembered codes, by the column that carries them.</summary>
+    Private ReadOnly glfCodigos As New Dictionary(Of String, List(Of Integer))(StringComparer.OrdinalIgnoreCase)
+    Private glfUnidadeGestora As Integer
+    Private glfUnidadeMedida As Integer
+    Private glfClasse As Integer
+
+    ''' <summary>The first column of the first row of a query, or Nothing.</summary>
+    Public Shared Function Valor(parSQL As String, ParamArray parValores() As Object) As Object
+        Dim locRs As VBLibrary.DAORecordset = Nothing
+        If Not supCreateRecordsetParametros(parSQL, locRs, parValores) Then Throw New InvalidOperationException("SQL recusado: " & parSQL)
+        Dim locValor As Object = If(locRs.EOF, Nothing, locRs(0).Value)
+        locRs.Close()
+        Return If(TypeOf locValor Is DBNull, Nothing, locValor)
+    End Function
+
+    ''' <summary>Runs a statement with parameters @p0, @p1 ...</summary>
+    Public Shared Sub Executa(parSQL As String, ParamArray parValores() As Object)
+        supExecutaParametros(parSQL, parValores)
+    End Sub
+
+    ''' <summary>A code not yet used in the table (below parLimite), remembered under the column's name.</summary>
+    Public Function Novo(parTabela As String, parCampo As String, Optional parLimite As Integer = Integer.MaxValue) As Integer
+        Dim locCodigo As Integer = CInt(Valor("SELECT COALESCE(MAX(" & parCampo & "), 0) + 1 FROM " & parTabela & " WHERE " & parCampo & " < @p0", parLimite))
+        Lembra(parCampo, locCodigo)
+        Return locCodigo
+    End Function
+
+    ''' <summary>Remembers a code written otherwise (by the program), so Dispose removes its rows.</summary>
+    Public Sub Lembra(parCampo As String, parCodigo As Integer)
+        If Not glfCodigos.ContainsKey(parCampo) Then glfCodigos(parCampo) = New List(Of Integer)
+        If Not glfCodigos(parCampo).Contains(parCodigo) Then glfCodigos(parCampo).Add(parCodigo)
+    End Sub
+
+    ''' <summary>The management unit of this set of rows (below 9990, where the screens filter by it).</summary>
+    Public ReadOnly Property UnidadeGestora As Integer
+        Get
+            If glfUnidadeGestora = 0 Then
+                glfUnidadeGestora = Novo("UnidadeGestora", "cdUnidadeGestora", 9000)
+                Executa("INSERT INTO UnidadeGestora (cdUnidadeGestora, dtVigencia, dsUnidadeGestora, idSituacao) VALUES (@p0, @p1, @p2, 1)", glfUnidadeGestora, New Date(2000, 1, 1), "UNIDADE GESTORA DE TESTE " & glfUnidadeGestora)
+            End If
+            Return glfUnidadeGestora
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' A warehouse of the management unit, linked to it, open to the test user, with today as its
+    ''' movement date.
+    ''' </summary>
+    Public Function Almoxarifado(parDescricao As String) As Integer
+        Dim locCodigo As Integer = Novo("Almoxarifado", "cdAlmoxarifado")
+        Executa("INSERT INTO Almoxarifado (cdAlmoxarifado, dsAlmoxarifado, inTransferencia, cdUnidadeGestora) VALUES (@p0, @p1, 0, @p2)", locCodigo, parDescricao, UnidadeGestora)
+        Executa("INSERT INTO UnidadeGestoraXAlmoxarifado (cdUnidadeGestora, cdAlmoxarifado) VALUES (@p0, @p1)", UnidadeGestora, locCodigo)
+        Executa("INSERT INTO PermissaoAlmoxarifado (cdUsuario, cdAlmoxarifado) VALUES (@p0, @p1)", Sessao.UsuarioTeste, locCodigo)
+        Executa("INSERT INTO DataMovimento (cdAlmoxarifado, dtMovimento) VALUES (@p0, @p1)", locCodigo, Today)
+        Return locCodigo
+    End Function
+
+    ''' <summary>The unit of measure of this set's materials.</summary>
+    Public ReadOnly Property UnidadeMedida As Integer
+        Get
+            If glfUnidadeMedida = 0 Then
+                glfUnidadeMedida = Novo("UnidadeMedida", "cdUnidadeMedida")
+                Executa("INSERT INTO UnidadeMedida (cdUnidadeMedida, dsUnidadeMedida, sgUnidadeMedida) VALUES (@p0, 'UNIDADE DE TESTE', 'UT')", glfUnidadeMedida)
+            End If
+            Return glfUnidadeMedida
+        End Get
+    End Property
+
+    ''' <summary>The (analytic) classification of this set's materials; its code is "9.9." and its reduced code.</summary>
+    Public ReadOnly Property Classe As Integer
+        Get
+            If glfClasse = 0 Then
+                glfClasse = Novo("Classificacao", "cdClasseReduzido")
+                Executa("INSERT INTO Classificacao (cdClasseReduzido, cdClassificacao, dsClassificacao, inNatureza, nrNivel) VALUES (@p0, @p1, @p2, 'A', 1)", glfClasse, "9.9." & glfClasse, "CLASSE DE TESTE " & glfClasse)
+            End If
+            Return glfClasse
+        End Get
+    End Property
+
+    ''' <summary>A material (tpMaterial 1 consumo, 2 bens, 3 obras) of the set's unit and class, stocked, unblocked, without lots or places.</summary>
+    Public Function Material(parDescricao As String, Optional parTipo As Integer = 1) As Integer
+        Dim locCodigo As Integer = Novo("Produto", "cdMaterial")
+        Executa("INSERT INTO Produto (cdMaterial, daMaterial, dsMaterial, tpMaterial, cdUnidadeMedida, cdClasseReduzido, inControleLocalFisico, inControleVencimento, cdLocalFisico, inBloqueio, inEstocavel)" &
+                " VALUES (@p0, @p1, @p1, @p2, @p3, @p4, 0, 0, 0, 0, -1)", locCodigo, parDescricao, parTipo, UnidadeMedida, Classe)
+        Return locCodigo
+    End Function
+
+    ''' <summary>The balance of a material in a warehouse (quantity and value; the average cost is their quotient).</summary>
+    Public Sub Saldo(parAlmoxarifado As Integer, parMaterial As Integer, parQuantidade As Decimal, parValor As Decimal)
+        Executa("INSERT INTO Saldo (cdAlmoxarifado, cdMaterial, sldQuantidade, sldValor, vlCustoMedio, dtUltimoMovimento) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)",
+                parAlmoxarifado, parMaterial, parQuantidade, parValor, If(parQuantidade = 0, 0D, Math.Round(parValor / parQuantidade, 8)), Today)
+    End Sub
+
+    ''' <summary>A supplier.</summary>
+    Public Function Fornecedor(parNome As String) As Integer
+        Dim locCodigo As Integer = Novo("Fornecedor", "cdFornecedor")
+        Executa("INSERT INTO Fornecedor (cdFornecedor, nmFornecedor, nmFantasia, NrCGCCPF) VALUES (@p0, @p1, @p1, @p2)", locCodigo, parNome, (11111111000100L + locCodigo).ToString())
+        Return locCodigo
+    End Function
+
+    ''' <summary>A requester (órgão requisitante, an analytic Localizacao of this year), its code "9.9." and its reduced code.</summary>
+    Public Function Requisitante(parDescricao As String) As Integer
+        Dim locCodigo As Integer = Novo("Localizacao", "cdLocalReduzido")
+        Executa("INSERT INTO Localizacao (cdLocalReduzido, dtAno, cdLocalizacao, dsLocalizacao, inNatureza, nrNivel, sgLocalizacao) VALUES (@p0, @p1, @p2, @p3, 'A', 1, @p4)",
+                locCodigo, Today.Year, "9.9." & locCodigo, parDescricao, "REQ" & locCodigo)
+        Return locCodigo
+    End Function
+
+    ''' <summary>A project.</summary>
+    Public Function Projeto(parDescricao As String) As Integer
+        Dim locCodigo As Integer = Novo("Projeto", "cdProjeto")
+        Executa("INSERT INTO Projeto (cdProjeto, dsProjeto) VALUES (@p0, @p1)", locCodigo, parDescricao)
+        Return locCodigo
+    End Function
+
+    ''' <summary>
+    ''' A movement of a material in a warehouse; parCampos are further column names and values in
+    ''' pairs. The quantity goes in as entry or exit by the operation (funProcuraEntradaSaida);
+    ''' vlCustoItem is the unit cost. Returns its nrLancamento.
+    ''' </summary>
+    Public Function Movimento(parAlmoxarifado As Integer, parMaterial As Integer, parOperacao As Integer, parData As Date, parQuantidade As Decimal, parCustoUnitario As Decimal, ParamArray parCampos() As Object) As Integer
+        Dim locLancamento As Integer = Novo("Movimento", "nrLancamento")
+        Dim locEntrada As Boolean = CM.Comum.modCMLIB.funProcuraEntradaSaida(parOperacao) = "E"
+        Dim locColunas As String = "nrLancamento, cdAlmoxarifado, cdMaterial, cdOperacao, dtMovimento, qtdeEntrada, qtdeSaida, vlCustoItem, vlCustoMedio, vlPrecoUnitario"
+        Dim locValores As New List(Of Object) From {locLancamento, parAlmoxarifado, parMaterial, parOperacao, parData, If(locEntrada, parQuantidade, 0D), If(locEntrada, 0D, parQuantidade), parCustoUnitario, parCustoUnitario, parCustoUnitario}
+        For locI As Integer = 0 To parCampos.Length - 2 Step 2
+            locColunas &= ", " & CStr(parCampos(locI))
+            locValores.Add(parCampos(locI + 1))
+        Next
+        Dim locParametros As String = String.Join(", ", Enumerable.Range(0, locValores.Count).Select(Function(i) "@p" & i))
+        Executa("INSERT INTO Movimento (" & locColunas & ") VALUES (" & locParametros & ")", locValores.ToArray())
+        Return locLancamento
+    End Function
+
+    ''' <summary>
+    ''' A purchase note of one material: NotaFiscal, its ItemNota and the entry (operation 7).
+    ''' Returns the movement's nrLancamento.
+    ''' </summary>
+    Public Function Nota(parAlmoxarifado As Integer, parFornecedor As Integer, parNumero As String, parData As Date, parMaterial As Integer, parQuantidade As Decimal, parPreco As Decimal) As Integer
+        Dim locTotal As Decimal = Math.Round(parQuantidade * parPreco, 2)
+        Executa("INSERT INTO NotaFiscal (cdAlmoxarifado, cdFornecedor, nrNota, nrSerie, dtEmissao, dtMovimento, vlTotalProduto, vlTotalNota, inDoacao) VALUES (@p0, @p1, @p2, '1', @p3, @p3, @p4, @p4, 0)",
+                parAlmoxarifado, parFornecedor, parNumero, parData, locTotal)
+        Executa("INSERT INTO ItemNota (cdAlmoxarifado, cdFornecedor, nrNota, nrSerie, cdMaterial, qtdeMaterial, vlPrecoUnitario) VALUES (@p0, @p1, @p2, '1', @p3, @p4, @p5)",
+                parAlmoxarifado, parFornecedor, parNumero, parMaterial, parQuantidade, parPreco)
+        Return Movimento(parAlmoxarifado, parMaterial, 7, parData, parQuantidade, parPreco, "cdFornecedor", parFornecedor, "nrNota", parNumero, "nrSerie", "1", "nrDocumento", parNumero, "dtEmissao", parData, "qtdeComprada", parQuantidade)
+    End Function
+
+    ''' <summary>
+    ''' A requisition of one material by a requester, delivered in full: Requisicao and its delivery
+    ''' (operation 1). Returns the movement's nrLancamento.
+    ''' </summary>
+    Public Function Requisicao(parAlmoxarifado As Integer, parRequisitante As Integer, parNumero As String, parData As Date, parMaterial As Integer, parQuantidade As Decimal, parCustoUnitario As Decimal, Optional parProjeto As Integer = 0) As Integer
+        If Valor("SELECT 1 FROM Requisicao WHERE cdAlmoxarifado = @p0 AND nrRequisicao = @p1", parAlmoxarifado, parNumero) Is Nothing Then
+            Executa("INSERT INTO Requisicao (cdAlmoxarifado, nrRequisicao, cdLocalReduzido, cdProjeto, dtRequisicao, dtMovimento, inAplicacao) VALUES (@p0, @p1, @p2, @p3, @p4, @p4, 'C')",
+                    parAlmoxarifado, parNumero, parRequisitante, parProjeto, parData)
+        End If
+        Return Movimento(parAlmoxarifado, parMaterial, 1, parData, parQuantidade, parCustoUnitario, "cdOrgaoReduzido", parRequisitante, "nrRequisicao", parNumero, "nrDocumento", parNumero,
+                         "qtdeRequisitada", parQuantidade, "qtdeFornecida", parQuantidade, "vlFornecido", Math.Round(parQuantidade * parCustoUnitario, 2))
+    End Function
+
+    ''' <summary>A transfer of a material between two warehouses: the exit (5) in the origin and the entry (6) in the destination.</summary>
+    Public Sub Transferencia(parOrigem As Integer, parDestino As Integer, parMaterial As Integer, parData As Date, parQuantidade As Decimal, parCustoUnitario As Decimal)
+        Movimento(parOrigem, parMaterial, 5, parData, parQuantidade, parCustoUnitario, "cdAlmoxarifadoOrigem", parOrigem, "cdAlmoxarifadoDestino", parDestino, "qtdeTransferida", parQuantidade)
+        Movimento(parDestino, parMaterial, 6, parData, parQuantidade, parCustoUnitario, "cdAlmoxarifadoOrigem", parOrigem, "cdAlmoxarifadoDestino", parDestino, "qtdeTransferida", parQuantidade)
+    End Sub
+
+    ''' <summary>A lot of a material in a warehouse, with its expiry date and balance (the material is marked as controlled by lot).</summary>
+    Public Sub Lote(parAlmoxarifado As Integer, parMaterial As Integer, parLote As String, parValidade As Date, parQuantidade As Decimal)
+        Executa("UPDATE Produto SET inControleVencimento = -1 WHERE cdMaterial = @p0", parMaterial)
+        Executa("INSERT INTO MaterialVencimento (cdAlmoxarifado, cdMaterial, nrLote, dtValidade, sldQuantidade) VALUES (@p0, @p1, @p2, @p3, @p4)", parAlmoxarifado, parMaterial, parLote, parValidade, parQuantidade)
+    End Sub
+
+    ''' <summary>Deletes every row, in every table, that carries one of the remembered codes in its column.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Dim locTabelas As New List(Of String())
+        Dim locRs As VBLibrary.DAORecordset = Nothing
+        If supCreateRecordsetParametros("SELECT c.table_name, c.column_name FROM information_schema.columns c JOIN information_schema.tables t ON t.table_name = c.table_name AND t.table_schema = c.table_schema" &
+                                        " WHERE c.table_schema = current_schema() AND t.table_type = 'BASE TABLE' AND c.column_name = ANY(@p0)", locRs, New Object() {glfCodigos.Keys.Select(Function(k) k.ToLowerInvariant()).ToArray()}) Then
+            Do Until locRs.EOF
+                locTabelas.Add({CStr(locRs(0).Value), CStr(locRs(1).Value)})
+                locRs.MoveNext()
+            Loop
+            locRs.Close()
+        End If
+        For Each locTabela In locTabelas
+            Dim locChave = glfCodigos.Keys.First(Function(k) String.Equals(k, locTabela(1), StringComparison.OrdinalIgnoreCase))
+            supExecutaParametros("DELETE FROM " & locTabela(0) & " WHERE " & locTabela(1) & " = ANY(@p0)", New Object() {glfCodigos(locChave).ToArray()})
+        Next
+        glfCodigos.Clear()
+    End Sub
+
+End Class

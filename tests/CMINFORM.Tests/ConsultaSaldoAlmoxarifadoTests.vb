@@ -1,0 +1,40 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Consultas > Saldo por Almoxarifado (mnuConsultaSaldoAlmoxarifado, frmConsultaSaldoAlmoxarifado1): the balances of a warehouse's materials.</summary>
+Public Class ConsultaSaldoAlmoxarifadoTests
+
+    <Fact>
+    Public Sub MostraOsSaldosDosMateriaisDoAlmoxarifado()
+        Dim locLinhas As New List(Of String)
+        Dim locEsperadas As New List(Of String)
+        Dim locMensagens() As String = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
+                            Dim locOutro = locDados.Almoxarifado("ALMOXARIFADO DA SAUDE DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
+                            locDados.Saldo(locAlmox, locPapel, 10, 25)
+                            locDados.Saldo(locAlmox, locCaneta, 4, 5)
+                            locDados.Saldo(locOutro, locPapel, 7, 14)
+                            locEsperadas.Add(locPapel & "|PAPEL A4 DE TESTE|10,00|25,00|2,5000")
+                            locEsperadas.Add(locCaneta & "|CANETA AZUL DE TESTE|4,00|5,00|1,2500")
+
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmConsultaSaldoAlmoxarifado1)(locMdi.mnuConsultaSaldoAlmoxarifado)
+                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.cboAlmoxarifado)
+                            locForm.cboAlmoxarifado.ListIndex = Enumerable.Range(0, locForm.cboAlmoxarifado.ListCount).First(Function(i) locForm.cboAlmoxarifado.ItemData(i) = locAlmox)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                            locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoMaterial, 2, 3, 5, 6, 7))
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperadas, locLinhas)
+    End Sub
+
+End Class
