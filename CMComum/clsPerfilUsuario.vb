@@ -63,6 +63,9 @@ Namespace Global.CM.Comum
 
         ''' <summary>Grava as preferências do usuário (o menu identifica a rotina no log).</summary>
         Public Function Grava(Optional ByVal parMenu As Object = Nothing) As Boolean
+            ' Preferences configured before any were read (the session's user signs in after the
+            ' start-up read) are the signed-in user's.
+            If mcdUsuario = 0 Then mcdUsuario = glbCdUsuario
             Try
                 For Each vlItem As KeyValuePair(Of String, String) In mValores
                     Dim vlPartes() As String = vlItem.Key.Split("|"c)
