@@ -114,9 +114,10 @@ Friend Class Cadastros
         Return Insere("Fornecedor", "cdFornecedor", "nmFornecedor, nmFantasia, NrCGCCPF", "'Fornecedor de teste', 'Fornecedor de teste', '11222333000181'")
     End Function
 
-    ''' <summary>An órgão requisitante (Localizacao) of the current year.</summary>
+    ''' <summary>An órgão requisitante (Localizacao) of the current year, open to the session's user (UsuarioOrgao).</summary>
     Friend Function Orgao() As Integer
         Dim locCodigo As Integer = Proximo("Localizacao", "cdLocalReduzido")
+        SULibrary.modSUSQL.supExecutaParametros("INSERT INTO UsuarioOrgao (cdUsuario, cdOrgao, dtAno) VALUES (@p0, @p1, @p2)", SULibrary.modSULIB.glbCdUsuario, "T" & locCodigo, Today.Year)
         Return Insere("Localizacao", "cdLocalReduzido", "dtAno, cdLocalizacao, dsLocalizacao, inNatureza", "@p1, @p2, 'Órgão de teste', 'A'", Today.Year, "T" & locCodigo)
     End Function
 
@@ -144,6 +145,7 @@ Friend Class Cadastros
             For Each locNome In locTabelas
                 SULibrary.modSUSQL.supExecutaParametros("DELETE FROM " & locNome & " WHERE CAST(" & locCampo & " AS varchar) = @p0", CStr(glfEscritos(i).Value))
             Next
+            If locTabela = "Localizacao" Then SULibrary.modSUSQL.supExecutaParametros("DELETE FROM UsuarioOrgao WHERE cdOrgao = @p0", "T" & glfEscritos(i).Value)
         Next
     End Sub
 
