@@ -728,3 +728,22 @@ ALTER TABLE RODAPE_RELATORIO_MODELO21_TCE_RJ ADD COLUMN IF NOT EXISTS NOME_ELABO
 ALTER TABLE RODAPE_RELATORIO_MODELO21_TCE_RJ ADD COLUMN IF NOT EXISTS MATRICULA_ELABORADO varchar(30);
 ALTER TABLE RODAPE_RELATORIO_MODELO21_TCE_RJ ADD COLUMN IF NOT EXISTS CARGO_FUNCAO_ELABORADO varchar(100);
 ALTER TABLE RODAPE_RELATORIO_MODELO21_TCE_RJ ADD COLUMN IF NOT EXISTS DATA_ELABORADO timestamp;
+
+-- Log of the blocks of a storeroom's movements (002 clrBloqueio, whfrmBloqueio.ctl.vb) and of
+-- retroactive movements (004 modCMMOVTO.funGravaLogMovtoRetroativo): both insert every column;
+-- the block screen's Leave reads the latest dsMotivo by chMovimento. nrLacamento is spelled so.
+CREATE TABLE IF NOT EXISTS MovimentoBloqueio (chMovimento integer PRIMARY KEY);
+ALTER TABLE MovimentoBloqueio ADD COLUMN IF NOT EXISTS dtMovimento timestamp;
+ALTER TABLE MovimentoBloqueio ADD COLUMN IF NOT EXISTS inTipoMovimento smallint;
+ALTER TABLE MovimentoBloqueio ADD COLUMN IF NOT EXISTS cdUsuario integer;
+ALTER TABLE MovimentoBloqueio ADD COLUMN IF NOT EXISTS cdAlmoxarifado integer;
+ALTER TABLE MovimentoBloqueio ADD COLUMN IF NOT EXISTS dtBloqueio timestamp;
+ALTER TABLE MovimentoBloqueio ADD COLUMN IF NOT EXISTS dsMotivo varchar(255);
+ALTER TABLE MovimentoBloqueio ADD COLUMN IF NOT EXISTS nrLacamento integer;
+ALTER TABLE MovimentoBloqueio ADD COLUMN IF NOT EXISTS nrDocumento varchar(20);
+ALTER TABLE MovimentoBloqueio ADD COLUMN IF NOT EXISTS nrSerie varchar(10);
+ALTER TABLE MovimentoBloqueio ADD COLUMN IF NOT EXISTS cdOperacao integer;
+ALTER TABLE MovimentoBloqueio ADD COLUMN IF NOT EXISTS cdMaterial integer;
+ALTER TABLE MovimentoBloqueio ADD COLUMN IF NOT EXISTS dtMovtoRet timestamp;
+ALTER TABLE MovimentoBloqueio ADD COLUMN IF NOT EXISTS qtdeMaterial numeric(22,8);
+ALTER TABLE MovimentoBloqueio ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8);
