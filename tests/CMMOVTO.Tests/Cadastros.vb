@@ -87,24 +87,40 @@ Friend Class Cadastros
         Return Insere("UnidadeMedida", "cdUnidadeMedida", "dsUnidadeMedida, sgUnidadeMedida", "'Unidade de teste', 'UT'")
     End Function
 
-    ''' <summary>A material of the type given (1 consumo, 2 bens, 3 obras) without lots or physical places.</summary>
+    ''' <summary>The physical place (an analytic LocalFisico) of this fixture's materials, written on first use.</summary>
+    Friend ReadOnly Property LocalFisico As Integer
+        Get
+            If glfLocalFisico = 0 Then glfLocalFisico = Insere("LocalFisico", "cdLocalFisicoReduzido", "cdLocalFisico, dsLocalFisico, inNatureza", "@p1, 'Local de teste', 'A'", "LT" & Proximo("LocalFisico", "cdLocalFisicoReduzido"))
+            Return glfLocalFisico
+        End Get
+    End Property
+    Private glfLocalFisico As Integer
+
+    ''' <summary>A stockable material of the type given (1 consumo, 2 bens, 3 obras) kept at LocalFisico, without lots or place control.</summary>
     Friend Function Material(parUnidade As Integer, Optional parTipo As Integer = 1) As Integer
+        Dim locLocal As Integer = LocalFisico
         Dim locCodigo As Integer = Proximo("Produto", "cdMaterial")
         Return Insere("Produto", "cdMaterial", "daMaterial, dsMaterial, tpMaterial, cdUnidadeMedida, inControleLocalFisico, inControleVencimento, cdLocalFisico, inBloqueio, inEstocavel",
-                      "@p1, @p1, @p2, @p3, 0, 0, 0, 0, -1", "Material de teste " & locCodigo, parTipo, parUnidade)
+                      "@p1, @p1, @p2, @p3, 0, 0, @p4, 0, -1", "Material de teste " & locCodigo, parTipo, parUnidade, locLocal)
     End Function
 
     ''' <summary>
     ''' Gives the material a balance in the storeroom as Implantação do Saldo does: a movement of
-    ''' operation 0 on the date, then the product's recalculation (Movimento's running balance and
-    ''' Saldo) and the material's totals in Produto.
+    ''' operation 0 on the date and its line at the material's place, then the product's
+    ''' recalculation (Movimento's running balance and Saldo) and the material's totals in Produto.
     ''' </summary>
     Friend Sub Saldo(parAlmox As Integer, parMaterial As Integer, parQtde As Decimal, parCusto As Decimal, Optional parData As Date = Nothing)
         Dim locData As Date = If(parData = Nothing, Today, parData)
         Dim locMensagem As String = ""
+        Dim locLancamento As Integer = Proximo("Movimento", "nrLancamento")
+        Dim locLocal As Integer = CInt(Valor("SELECT cdLocalFisico FROM Produto WHERE cdMaterial = @p0", parMaterial))
+        SULibrary.modSUSQL.supExecutaParametros("INSERT INTO MovimentoLocalFisico (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, dtMovimento, nrLancamento, vlCusto, qtdeEntrada, qtdeSaida, sldQuantidade)" &
+                                                " VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, 0, @p6)", parAlmox, parMaterial, locLocal, locData, locLancamento, parCusto, parQtde)
+        SULibrary.modSUSQL.supExecutaParametros("INSERT INTO SaldoLocalFisico (cdAlmoxarifado, cdLocalFisicoReduzido, cdMaterial, sldQuantidade, sldValor) VALUES (@p0, @p1, @p2, @p3, @p4)",
+                                                parAlmox, locLocal, parMaterial, parQtde, Math.Round(parQtde * parCusto, 2))
         SULibrary.modSUSQL.supExecutaParametros("INSERT INTO Movimento (nrLancamento, cdAlmoxarifado, cdMaterial, cdOperacao, dtMovimento, qtdeEntrada, qtdeSaida, vlCustoItem, vlCustoMedio, cdFornecedor, cdOrgaoReduzido)" &
                                                 " VALUES (@p0, @p1, @p2, 0, @p3, @p4, 0, @p5, @p6, 0, 0)",
-                                                Proximo("Movimento", "nrLancamento"), parAlmox, parMaterial, locData, parQtde, Math.Round(parQtde * parCusto, 2), parCusto)
+                                                locLancamento, parAlmox, parMaterial, locData, parQtde, Math.Round(parQtde * parCusto, 2), parCusto)
         Assert.True(CM.Comum.modRECALC.funRecalculaMovimento(parAlmox, parMaterial, locData, locMensagem), locMensagem)
         SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET sldQuantidade = S.q, sldValor = S.v, vlCustoMedio = CASE WHEN S.q = 0 THEN 0 ELSE ROUND(S.v / S.q, 4) END" &
                                                 " FROM (SELECT SUM(sldQuantidade) AS q, SUM(sldValor) AS v FROM Saldo WHERE cdMaterial = @p0) S WHERE cdMaterial = @p0", parMaterial)
