@@ -30,7 +30,7 @@ Namespace Global.CM.Comum
                 If Not supCreateRecordsetParametros("SELECT dsSecao, dsChave, dsValor FROM PerfilUsuario WHERE cdUsuario = @p0 AND dsSecao = @p1",
                                                     vlRecordset, mcdUsuario, Trim(parSecao)) Then Return False
                 Do While Not vlRecordset.EOF
-                    mValores(Chave(CStr(vlRecordset("dsChave").Value), CStr(vlRecordset("dsSecao").Value))) = If(TypeOf vlRecordset("dsValor").Value Is DBNull, "", CStr(vlRecordset("dsValor").Value))
+                    mValores(Chave(CStr(vlRecordset("dsChave").Value), CStr(vlRecordset("dsSecao").Value))) = If(vlRecordset("dsValor").Value Is Nothing, "", CStr(vlRecordset("dsValor").Value))
                     vlRecordset.MoveNext()
                 Loop
                 vlRecordset.Close()

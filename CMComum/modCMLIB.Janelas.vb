@@ -36,7 +36,7 @@ Namespace Global.CM.Comum
                                              " (reduzido " & funTexto(vlRecordset("cdClasseReduzido").Value) & ")"))
             vlDados.Add(Par("Unidade de medida", funTexto(vlRecordset("dsUnidadeMedida").Value)))
             vlDados.Add(Par("Situação", If(funNumero(vlRecordset("inBloqueio").Value) <> 0, "Bloqueado", "Liberado") &
-                                        If(funNumero(If(TypeOf vlRecordset("inEstocavel").Value Is DBNull, -1, vlRecordset("inEstocavel").Value)) <> 0, ", estocável", ", não estocável")))
+                                        If(funNumero(If(vlRecordset("inEstocavel").Value Is Nothing, -1, vlRecordset("inEstocavel").Value)) <> 0, ", estocável", ", não estocável")))
             vlRecordset.Close()
 
             If supCreateRecordsetParametros("SELECT s.cdAlmoxarifado, a.dsAlmoxarifado, s.sldQuantidade, s.sldValor, s.vlCustoMedio, s.dtUltimoMovimento," &

@@ -86,7 +86,7 @@ Namespace Global.CM.Comum
                         supMontaLinha(vlLinha, modCMConsulta.funTextoData(vlRecordset("dtEmissao").Value), 10, "E", 72)
                         supMontaLinha(vlLinha, modCMConsulta.funTextoData(vlRecordset("dtMovimento").Value), 10, "E", 84)
                         supMontaLinha(vlLinha, Format(vlValor, "#,##0.00"), 16, "D", 96)
-                        If vlImprimeNFe Then supMontaLinha(vlLinha, funTexto(If(TypeOf vlRecordset("NR_NFE").Value Is DBNull, vlRecordset("NR_NFSE").Value, vlRecordset("NR_NFE").Value)), 15, "D", 114)
+                        If vlImprimeNFe Then supMontaLinha(vlLinha, funTexto(If(vlRecordset("NR_NFE").Value Is Nothing, vlRecordset("NR_NFSE").Value, vlRecordset("NR_NFE").Value)), 15, "D", 114)
                         supImprimeLinha(vlLinha)
                         If vlTipoNota = 1 Then ImprimeItensNota(vlRecordset, vlTipoProduto, Logico(parDescricaoLonga))
                     End If

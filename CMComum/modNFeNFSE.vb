@@ -274,7 +274,7 @@ Namespace Global.CM.Comum
                     Return False
                 End If
                 Dim vlNome As String = modCMConsulta.funTexto(vlRecordset(0).Value)
-                Dim vlXml As String = If(TypeOf vlRecordset(1).Value Is DBNull, "", CStr(vlRecordset(1).Value))
+                Dim vlXml As String = If(vlRecordset(1).Value Is Nothing, "", CStr(vlRecordset(1).Value))
                 If vlNome = "" Then vlNome = modCMConsulta.funTexto(vlRecordset(2).Value) & ".xml"
                 vlRecordset.Close()
                 If vlXml = "" Then

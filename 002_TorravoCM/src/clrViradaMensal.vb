@@ -106,7 +106,7 @@ Public Class clrViradaMensal
                 Exit Sub
             End If
             mskcdAlmoxarifado.Description = rs("dsAlmoxarifado").Value
-            If IsDBNull(rs("dtMovimento").Value) Then
+            If IsNull(rs("dtMovimento").Value) Then
                 rs.Close()
                 supSMsgBox("O almoxarifado não possui data de movimento.", vbExclamation)
                 supVoltaCampo(mskcdAlmoxarifado)

@@ -103,7 +103,7 @@ Module modINFORM
             With parMaterialExclusivo(UBound(parMaterialExclusivo))
                 .dsOrgao = Space(Math.Max(0, locNivel - 1) * 3) & supEditaMascara(parRecordset("cdLocalizacao").Value, glbMascLocal) & " - " &
                            funProcuradsLocalizacao(parRecordset("cdLocalizacao").Value, glbdtAnoCorrente)
-                If IsDBNull(parRecordset("cdMaterial").Value) Then
+                If IsNull(parRecordset("cdMaterial").Value) Then
                     .cdMaterial = ""
                     .dsMaterial = ""
                 Else

@@ -78,7 +78,7 @@ Namespace Global.AS.Comum
             End Try
             If locRs Is Nothing OrElse locRs.EOF Then Exit Sub
             parIntegracao.Integrado = Not IsDBNull(locRs("idIntegracao").Value) AndAlso CInt(locRs("idIntegracao").Value) = 2
-            If parIntegracao.Integrado AndAlso Not IsDBNull(locRs("dsCaminho").Value) Then parIntegracao.NomeBase = Trim(CStr(locRs("dsCaminho").Value))
+            If parIntegracao.Integrado AndAlso locRs("dsCaminho").Value IsNot Nothing Then parIntegracao.NomeBase = Trim(CStr(locRs("dsCaminho").Value))
         End Sub
 
     End Class

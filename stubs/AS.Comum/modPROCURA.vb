@@ -32,7 +32,7 @@ Namespace Global.AS.Comum
             If locChave Is Nothing Then Return ""
             Dim locRs As DAORecordset = Nothing
             If Not supCreateRecordsetParametros("SELECT tpMaterial, cdClasseReduzido FROM Produto WHERE cdMaterial = @p0", locRs, locChave) Then Return ""
-            If locRs.EOF OrElse TypeOf locRs("cdClasseReduzido").Value Is DBNull Then Return ""
+            If locRs.EOF OrElse locRs("cdClasseReduzido").Value Is Nothing Then Return ""
             Return modXLIB.TextoConsulta("SELECT cdClassificacao FROM " & TabelaClassificacao(locRs("tpMaterial").Value) & " WHERE cdClasseReduzido = @p0", CLng(locRs("cdClasseReduzido").Value))
         End Function
 

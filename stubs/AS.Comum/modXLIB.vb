@@ -96,7 +96,7 @@ Namespace Global.AS.Comum
         Public Function funLeParametro(ByVal parNome As String) As String
             Dim locRs As DAORecordset = Nothing
             If Not supCreateRecordsetParametros("SELECT dsValor FROM ParametrosGerais WHERE dsChave = @p0", locRs, Trim(parNome)) Then Return ""
-            If locRs.EOF OrElse IsDBNull(locRs("dsValor").Value) Then Return ""
+            If locRs.EOF OrElse locRs("dsValor").Value Is Nothing Then Return ""
             Return CStr(locRs("dsValor").Value)
         End Function
 

@@ -3,7 +3,7 @@
 ' rows a PostgreSQL query returned (read whole through Npgsql), with a current-row cursor as DAO
 ' has: EOF/BOF, MoveFirst/MoveNext/MovePrevious/MoveLast, FindFirst, RecordCount, rs("name"),
 ' rs!name, rs.Fields("name"). Column names are found without regard to case, as SQL Server gives
-' them; a NULL reads as DBNull.Value.
+' them; a NULL reads as Nothing (see DAOField.Value).
 Imports System.Globalization
 
 Namespace Global.VBLibrary
@@ -182,10 +182,15 @@ Namespace Global.VBLibrary
             glfIndice = parIndice
         End Sub
 
-        ''' <summary>The value in the current row; NULL is DBNull.Value.</summary>
+        ''' <summary>
+        ''' The value in the current row; NULL reads as Nothing, which the callers take as "" or 0
+        ''' (txt.Text = rs("x").Value, funTrataNullStr(rs("x").Value) As String, Value &lt;&gt; Value)
+        ''' and IsNull still tells.
+        ''' </summary>
         Public Property Value As Object
             Get
-                Return glfRecordset.ValorAtual(glfIndice)
+                Dim locValor As Object = glfRecordset.ValorAtual(glfIndice)
+                Return If(TypeOf locValor Is DBNull, Nothing, locValor)
             End Get
             Set(value As Object)
                 glfRecordset.AtribuiValor(glfIndice, value)
