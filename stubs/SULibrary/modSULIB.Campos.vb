@@ -48,7 +48,7 @@ Namespace Global.SULibrary
             Return True
         End Function
 
-        ''' <summary>True when the field holds a valid CNPJ (check digits); else a message and False.</summary>
+        ''' <summary>True when the field holds a valid CNPJ (check digits); else False, without a message: every caller gives its own and goes back to the field.</summary>
         Public Function supValidaCGC(parCampo As Object) As Boolean
             Dim locNumero As String = TextoSemMascara(parCampo)
             If locNumero.Length = 14 AndAlso locNumero.All(Function(c) Char.IsDigit(c)) AndAlso locNumero.Distinct().Count() > 1 Then
@@ -56,12 +56,10 @@ Namespace Global.SULibrary
                 Dim locSegundo As Integer = DigitoModulo11(locNumero.Substring(0, 13), {6, 5, 4, 3, 2, 9, 8, 7, 6, 5, 4, 3, 2})
                 If locNumero(12) = Chr(48 + locPrimeiro) AndAlso locNumero(13) = Chr(48 + locSegundo) Then Return True
             End If
-            supSMsgBox("CNPJ inválido.", MsgBoxStyle.Exclamation)
-            supVoltaCampo(parCampo)
             Return False
         End Function
 
-        ''' <summary>True when the field holds a valid CPF (check digits); else a message and False.</summary>
+        ''' <summary>True when the field holds a valid CPF (check digits); else False, as supValidaCGC.</summary>
         Public Function supValidaCPF(parCampo As Object) As Boolean
             Dim locNumero As String = TextoSemMascara(parCampo)
             If locNumero.Length = 11 AndAlso locNumero.All(Function(c) Char.IsDigit(c)) AndAlso locNumero.Distinct().Count() > 1 Then
@@ -69,8 +67,6 @@ Namespace Global.SULibrary
                 Dim locSegundo As Integer = DigitoModulo11(locNumero.Substring(0, 10), {11, 10, 9, 8, 7, 6, 5, 4, 3, 2})
                 If locNumero(9) = Chr(48 + locPrimeiro) AndAlso locNumero(10) = Chr(48 + locSegundo) Then Return True
             End If
-            supSMsgBox("CPF inválido.", MsgBoxStyle.Exclamation)
-            supVoltaCampo(parCampo)
             Return False
         End Function
 
