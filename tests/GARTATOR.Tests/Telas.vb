@@ -1,0 +1,152 @@
+' Fixture routines the GARTATOR tests share (run them on the program's UI thread, inside
+' Programa.Executa): a screen opened from its menu entry, fields typed into and left as the user
+' does, the button bar's buttons pressed, rows written and read back. Screens and controls are
+' found by name, since many of the program's forms are Friend.
+Imports System.Windows.Forms
+Imports Xunit
+
+Friend Module Telas
+
+    ''' <summary>The entry of the main window's menu named parNome, at any depth.</summary>
+    Friend Function Menu(parNome As String) As ToolStripItem
+        Return Itens(Torravo.CM.My.MyProject.Forms.mdiPrincipal.MenuStrip1.Items).Single(Function(i) i.Name = parNome)
+    End Function
+
+    Private Iterator Function Itens(parItens As ToolStripItemCollection) As IEnumerable(Of ToolStripItem)
+        For Each locItem As ToolStripItem In parItens
+            Yield locItem
+            Dim locSubmenu = TryCast(locItem, ToolStripDropDownItem)
+            If locSubmenu IsNot Nothing Then
+                For Each locFilho In Itens(locSubmenu.DropDownItems)
+                    Yield locFilho
+                Next
+            End If
+        Next
+    End Function
+
+    ''' <summary>The open windows other than the test's own and the message boxes.</summary>
+    Friend Function Janelas() As List(Of Form)
+        Return Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType() IsNot GetType(Form) AndAlso f.GetType().Name <> "MessageBoxForm").ToList()
+    End Function
+
+    ''' <summary>Clicks the menu entry and returns the screen it opened, drawn once (its first paint prepares the controller).</summary>
+    Friend Function Abre(parMenu As String) As Form
+        Dim locAntes = Janelas()
+        Menu(parMenu).PerformClick()
+        Programa.ProcessaEventos()
+        Dim locTela = Janelas().Except(locAntes).SingleOrDefault()
+        Assert.True(locTela IsNot Nothing, parMenu & " opened no screen.")
+        locTela.Refresh()
+        Programa.ProcessaEventos()
+        Return locTela
+    End Function
+
+    ''' <summary>The control named parNome on the screen, at any depth (or the form's field of that name).</summary>
+    Friend Function Campo(parTela As Control, parNome As String) As Control
+        For Each locControle As Control In parTela.Controls
+            If locControle.Name = parNome Then Return locControle
+            Dim locFilho = Campo(locControle, parNome)
+            If locFilho IsNot Nothing Then Return locFilho
+        Next
+        If TypeOf parTela Is Form Then
+            Dim locCampo = parTela.GetType().GetField("_" & parNome, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public)
+            Dim locControle = If(locCampo Is Nothing, Nothing, TryCast(locCampo.GetValue(parTela), Control))
+            Assert.True(locControle IsNot Nothing, "No field " & parNome & " on " & parTela.Name)
+            Return locControle
+        End If
+        Return Nothing
+    End Function
+
+    ''' <summary>The screen's button bar.</summary>
+    Friend Function Barra(parTela As Form) As SUControls.SUButtonBar
+        Return DirectCast(Campo(parTela, "sbbButtonBar"), SUControls.SUButtonBar)
+    End Function
+
+    ''' <summary>
+    ''' Types text into a field and leaves it as the user does (to parProximo, else to the button
+    ''' bar as with the mouse), so its Leave handler runs.
+    ''' </summary>
+    Friend Sub Digita(parTela As Form, parCampo As String, parTexto As String, Optional parProximo As String = "sbbButtonBar")
+        Dim locCampo = Campo(parTela, parCampo)
+        parTela.ActiveControl = locCampo
+        Programa.ProcessaEventos()
+        locCampo.Text = parTexto
+        parTela.ActiveControl = Campo(parTela, parProximo)
+        Programa.ProcessaEventos()
+    End Sub
+
+    ''' <summary>Presses a button of the bar; as with the mouse, the bar takes the focus from the field first.</summary>
+    Friend Sub Clica(parTela As Form, parBotao As String)
+        Dim locBarra = Barra(parTela)
+        parTela.ActiveControl = locBarra
+        Programa.ProcessaEventos()
+        locBarra.Buttons(parBotao).PerformClick()
+        Programa.ProcessaEventos()
+    End Sub
+
+    ''' <summary>Presses a key on a control, as the keyboard raises its KeyDown.</summary>
+    Friend Sub Tecla(parControle As Control, parTecla As Keys)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(parControle, {New KeyEventArgs(parTecla)})
+        Programa.ProcessaEventos()
+    End Sub
+
+    ''' <summary>The table of the screen's grid (the DataGridView inside the SUGrid), focused as when the user enters it.</summary>
+    Friend Function Grade(parTela As Form, parNome As String) As DataGridView
+        Dim locGrade = Campo(parTela, parNome)
+        parTela.ActiveControl = locGrade
+        Programa.ProcessaEventos()
+        Return locGrade.Controls.OfType(Of DataGridView)().Single()
+    End Function
+
+    ''' <summary>Types into a cell of the grid (row and column from 1) and leaves it, so the grid's CellValidate runs.</summary>
+    Friend Sub DigitaCelula(parGrade As DataGridView, parLinha As Integer, parColuna As Integer, parTexto As String)
+        parGrade.CurrentCell = parGrade.Rows(parLinha - 1).Cells(parColuna - 1)
+        Assert.True(parGrade.BeginEdit(True), "The cell " & parLinha & "," & parColuna & " is not editable.")
+        parGrade.EditingControl.Text = parTexto
+        parGrade.NotifyCurrentCellDirty(True)
+        parGrade.EndEdit()
+        Programa.ProcessaEventos()
+    End Sub
+
+    ''' <summary>The texts of the grid's cells, each row as its cells joined by "|".</summary>
+    Friend Function Celulas(parGrade As DataGridView) As List(Of String)
+        Return parGrade.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.FormattedValue)))).ToList()
+    End Function
+
+    ''' <summary>The first column of the first row the query gives (Nothing without rows).</summary>
+    Friend Function Valor(parSQL As String, ParamArray parValores() As Object) As Object
+        Dim locRs As VBLibrary.DAORecordset = Nothing
+        Assert.True(SULibrary.modSUSQL.supCreateRecordsetParametros(parSQL, locRs, parValores))
+        Dim locValor As Object = If(locRs.EOF, Nothing, locRs(0).Value)
+        locRs.Close()
+        Return If(locValor Is DBNull.Value, Nothing, locValor)
+    End Function
+
+    ''' <summary>The rows the query gives, each as its columns joined by "|".</summary>
+    Friend Function Linhas(parSQL As String, ParamArray parValores() As Object) As List(Of String)
+        Dim locLista As New List(Of String)
+        Dim locRs As VBLibrary.DAORecordset = Nothing
+        Assert.True(SULibrary.modSUSQL.supCreateRecordsetParametros(parSQL, locRs, parValores))
+        Do Until locRs.EOF
+            Dim locColunas As New List(Of String)
+            For i As Integer = 0 To locRs.Fields.Count - 1
+                locColunas.Add(Convert.ToString(locRs(i).Value, Globalization.CultureInfo.InvariantCulture))
+            Next
+            locLista.Add(String.Join("|", locColunas))
+            locRs.MoveNext()
+        Loop
+        locRs.Close()
+        Return locLista
+    End Function
+
+    ''' <summary>Runs a statement with parameters @p0, @p1 ...</summary>
+    Friend Sub Executa(parSQL As String, ParamArray parValores() As Object)
+        SULibrary.modSUSQL.supExecutaParametros(parSQL, parValores)
+    End Sub
+
+    ''' <summary>The next free code of a table (MAX + 1, at least parMinimo).</summary>
+    Friend Function Proximo(parTabela As String, parCampo As String, Optional parMinimo As Integer = 1) As Integer
+        Return Math.Max(parMinimo, CInt(Valor("SELECT COALESCE(MAX(" & parCampo & "), 0) + 1 FROM " & parTabela)))
+    End Function
+
+End Module
