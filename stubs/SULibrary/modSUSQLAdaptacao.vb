@@ -3,7 +3,7 @@
 ' reads, on its way through VBLibrary.DAODatabase. The given SQL in the programs stays as written.
 ' What a SQL function does more simply (isnull, getdate, iif, val, len, replicate, dateadd, datediff,
 ' datepart, year/month/day, charindex, `+` on text, sysobjects) is in database/functions.sql;
-' here only what a function can't do: TOP n, [names], "text", N'text', #dates#, CONVERT(type, x,
+' here only what a function can't do: TOP n, [names], "text", N'text', #dates#, '> =' as '>=', CONVERT(type, x,
 ' style), CAST types, dateparts as words, @@IDENTITY/@@VERSION, dbo. prefixes, OUTER/CROSS APPLY,
 ' SET NOCOUNT, LIKE without regard to case, DELETE without FROM, IF NOT EXISTS ... CREATE TABLE, COLLATE,
 ' EXEC[UTE] procedure @a = v, ... as CALL procedure(a => v, ...), a table's name alone as SELECT * FROM it.
@@ -133,6 +133,12 @@ Namespace Global.SULibrary
                     locTokens.Add(New Token(TipoToken.Numero, parSQL.Substring(i, j - i))) : i = j
                 Else
                     Dim locDois As String = If(i + 1 < n, parSQL.Substring(i, 2), "")
+                    ' T-SQL also reads "> =", "< =", "! =", "< >" with blanks inside as one operator.
+                    Dim locDepois As Integer = i + 1
+                    While locDepois < n AndAlso Char.IsWhiteSpace(parSQL(locDepois)) : locDepois += 1 : End While
+                    If locDepois > i + 1 AndAlso locDepois < n AndAlso "<>!".Contains(c) AndAlso (parSQL(locDepois) = "="c OrElse (c = "<"c AndAlso parSQL(locDepois) = ">"c)) Then
+                        locTokens.Add(New Token(TipoToken.Simbolo, c & parSQL(locDepois))) : i = locDepois + 1 : Continue While
+                    End If
                     If locDois = "<>" OrElse locDois = "<=" OrElse locDois = ">=" OrElse locDois = "!=" OrElse locDois = "::" Then
                         locTokens.Add(New Token(TipoToken.Simbolo, locDois)) : i += 2
                     Else
