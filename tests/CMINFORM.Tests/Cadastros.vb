@@ -186,8 +186,25 @@ Public Class Cadastros
         Executa("INSERT INTO MaterialVencimento (cdAlmoxarifado, cdMaterial, nrLote, dtValidade, sldQuantidade) VALUES (@p0, @p1, @p2, @p3, @p4)", parAlmoxarifado, parMaterial, parLote, parValidade, parQuantidade)
     End Sub
 
-    ''' <summary>Deletes every row, in every table, that carries one of the remembered codes in its column.</summary>
+    ''' <summary>The general parameters changed by Parametro, with the values they had (Nothing: no row).</summary>
+    Private ReadOnly glfParametros As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+
+    ''' <summary>Sets a general parameter (ParametrosGerais) and reloads the globals as the program does; Dispose gives the old value back.</summary>
+    Public Sub Parametro(parChave As String, parValor As String)
+        If Not glfParametros.ContainsKey(parChave) Then glfParametros(parChave) = Valor("SELECT dsValor FROM ParametrosGerais WHERE dsChave = @p0", parChave)
+        Executa("DELETE FROM ParametrosGerais WHERE dsChave = @p0", parChave)
+        Executa("INSERT INTO ParametrosGerais (dsChave, dsValor) VALUES (@p0, @p1)", parChave, parValor)
+        CM.Comum.modCMLIB.fugCarregaParametrosGlobais()
+    End Sub
+
+    ''' <summary>Deletes every row, in every table, that carries one of the remembered codes in its column; gives the parameters their old values.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        For Each locParametro In glfParametros
+            Executa("DELETE FROM ParametrosGerais WHERE dsChave = @p0", locParametro.Key)
+            If locParametro.Value IsNot Nothing Then Executa("INSERT INTO ParametrosGerais (dsChave, dsValor) VALUES (@p0, @p1)", locParametro.Key, locParametro.Value)
+        Next
+        If glfParametros.Count > 0 Then CM.Comum.modCMLIB.fugCarregaParametrosGlobais()
+        glfParametros.Clear()
         Dim locTabelas As New List(Of String())
         Dim locRs As VBLibrary.DAORecordset = Nothing
         If supCreateRecordsetParametros("SELECT c.table_name, c.column_name FROM information_schema.columns c JOIN information_schema.tables t ON t.table_name = c.table_name AND t.table_schema = c.table_schema" &

@@ -1,0 +1,69 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>
+''' Relatórios > Documentos (frmRelatorioVariavel): the reprint of each kind of document of the
+''' movement (requisição, devolução de entrega, devolução de nota, transferência, acerto, nota de
+''' recebimento) over a period, by the formatted document (parameter inImprime* 2): the document
+''' holds the rows of the one written in the period.
+''' </summary>
+Public Class RelatorioVariavelTests
+
+    <Fact>
+    Public Sub CadaEntradaReimprimeSeusDocumentosDoPeriodo()
+        Dim locDocumentos As New Dictionary(Of String, String)
+        Dim locMensagens As New Dictionary(Of String, String())
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locOutro = locDados.Almoxarifado("OUTRO ALMOXARIFADO DE TESTE")
+                            Dim locMaterial = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locFornecedor = locDados.Fornecedor("FORNECEDOR DE TESTE")
+                            Dim locRequisitante = locDados.Requisitante("ORGAO DE TESTE")
+                            locDados.Requisicao(locAlmoxarifado, locRequisitante, "71", Today, locMaterial, 3, 2.5D)
+                            locDados.Movimento(locAlmoxarifado, locMaterial, 3, Today, 1, 2.5D, "nrDocumento", "73", "cdOrgaoReduzido", locRequisitante)
+                            locDados.Movimento(locAlmoxarifado, locMaterial, 4, Today, 2, 2.5D, "nrDocumento", "74", "cdFornecedor", locFornecedor)
+                            locDados.Movimento(locAlmoxarifado, locMaterial, 5, Today, 6, 2.5D, "nrDocumento", "75", "cdAlmoxarifadoOrigem", locAlmoxarifado, "cdAlmoxarifadoDestino", locOutro)
+                            locDados.Movimento(locAlmoxarifado, locMaterial, 8, Today, 9, 2.5D, "nrDocumento", "77")
+                            locDados.Nota(locAlmoxarifado, locFornecedor, "78", Today, locMaterial, 10, 2.5D)
+                            Cadastros.Executa("UPDATE NotaFiscal SET nrOrdemNota = 78 WHERE cdAlmoxarifado = @p0", locAlmoxarifado)
+
+                            ' Entry, its print parameter, the document kind chosen and what its document must hold.
+                            Dim locEntradas = {Tuple.Create(CType(locMdi.mnuRequisicaoR, Windows.Forms.ToolStripItem), "inImprimeRequisicao", 0, "R"),
+                                               Tuple.Create(CType(locMdi.mnuEntregaR, Windows.Forms.ToolStripItem), "inImprimeDevRequisicao", -1, "D"),
+                                               Tuple.Create(CType(locMdi.mnuDevolucaoR, Windows.Forms.ToolStripItem), "inImprimeDevNota", -1, "N"),
+                                               Tuple.Create(CType(locMdi.mnuTransferenciaR, Windows.Forms.ToolStripItem), "inImprimeTransferencia", -1, "T"),
+                                               Tuple.Create(CType(locMdi.mnuAcertoR, Windows.Forms.ToolStripItem), "inImprimeAcerto", 0, "A"),
+                                               Tuple.Create(CType(locMdi.mnuReeNotaRecebimento, Windows.Forms.ToolStripItem), "inImprimeNotaRecebimento", 0, "O")}
+                            For Each locEntrada In locEntradas
+                                locDados.Parametro(locEntrada.Item2, "2")
+                                Dim locInicio = Sessao.Mensagens.Count
+                                Dim locForm = Sessao.Abre(Of FrmRelatorioVariavel)(locEntrada.Item1)
+                                Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.cboTipoDocumento)
+                                If locEntrada.Item3 >= 0 Then locForm.cboTipoDocumento.SelectedIndex = locEntrada.Item3
+                                Sessao.Digita(locForm, locForm.mskPeriodo0, Today.ToString("dd/MM/yyyy"), locForm.mskPeriodo1)
+                                Sessao.Digita(locForm, locForm.mskPeriodo1, Today.ToString("dd/MM/yyyy"), locForm.sbbButtonBar)
+                                locDocumentos(locEntrada.Item4) = Relatorio.Texto(Sub() Sessao.Aperta(locForm.sbbButtonBar, "Imprime"))
+                                locMensagens(locEntrada.Item4) = Sessao.MensagensDesde(locInicio)
+                                locForm.Close()
+                            Next
+                        End Using
+                    End Sub)
+
+        Dim locEsperado As New Dictionary(Of String, String()) From {
+            {"R", {"nrrequisicao: 71", "dsmaterial: PAPEL A4 DE TESTE", "qtdesaida: 3,"}},
+            {"D", {"nrdocumento: 73", "dsmaterial: PAPEL A4 DE TESTE", "qtdeentrada: 1,"}},
+            {"N", {"nrdocumento: 74", "dsmaterial: PAPEL A4 DE TESTE", "qtdesaida: 2,"}},
+            {"T", {"nrdocumento: 75", "dsmaterial: PAPEL A4 DE TESTE", "qtdesaida: 6,"}},
+            {"A", {"nrdocumento: 77", "dsmaterial: PAPEL A4 DE TESTE", "qtdeentrada: 9,"}},
+            {"O", {"nrordemnota: 78", "vltotalnota: 25,00", "qtdeentrada: 10,"}}}
+        For Each locDocumento In locEsperado
+            Assert.Empty(locMensagens(locDocumento.Key))
+            For Each locLinha In locDocumento.Value
+                Assert.Contains(vbLf & locLinha, locDocumentos(locDocumento.Key))
+            Next
+        Next
+    End Sub
+
+End Class
