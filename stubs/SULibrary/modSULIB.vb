@@ -1,5 +1,6 @@
 ' Stands in for SULibrary.modSULIB: the general routines and globals of the library the programs
-' were written on: messages (supSMsgBox, supFMsgBox), errors (supRetornaErroTraduzido,
+' were written on: messages (supSMsgBox, supFMsgBox; on the web API their text goes to the screen,
+' glbTelaWeb), errors (supRetornaErroTraduzido,
 ' supVerificaErro), the program's folder and INI (supCaminhoAplicacao, supLePathSistema), field
 ' handling of the screens (supVoltaCampo, supValidaCampo, supCampoPreenchido, supLimpaForm ...),
 ' hierarchical code masks (supTiraMascara, supEditaMascara ...), opening screens from the menu
@@ -53,18 +54,28 @@ Namespace Global.SULibrary
 
         ' ---------------------------------------------------------------- messages
 
+        ''' <summary>
+        ''' The screen without a window (the web API's) whose event runs now on this thread, set by
+        ''' the web layer around the event: the messages go to it instead of a box, and
+        ''' supLimpaForm clears it. Nothing on the desktop.
+        ''' </summary>
+        <ThreadStatic> Public glbTelaWeb As ISUTelaWeb
+
         ''' <summary>A message box with the system's title; returns the button chosen (parEstilo: MsgBoxStyle values, summed).</summary>
         Public Function supSMsgBox(parMensagem As Object, Optional parEstilo As Integer = MsgBoxStyle.OkOnly) As MsgBoxResult
+            If glbTelaWeb IsNot Nothing Then Return glbTelaWeb.Mensagem(CStr(If(parMensagem, "")), parEstilo, 0)
             Return MsgBox(CStr(If(parMensagem, "")), CType(parEstilo, MsgBoxStyle), TituloSistema())
         End Function
 
         ''' <summary>A message box that asks (Yes/No ...), parPadrao names the default button (0 = first).</summary>
         Public Function supFMsgBox(parMensagem As Object, parEstilo As Integer, Optional parPadrao As Integer = 0) As MsgBoxResult
+            If glbTelaWeb IsNot Nothing Then Return glbTelaWeb.Mensagem(CStr(If(parMensagem, "")), parEstilo, parPadrao)
             Return MsgBox(CStr(If(parMensagem, "")), CType(parEstilo, MsgBoxStyle), TituloSistema())
         End Function
 
         ''' <summary>A message box with a title of the caller's.</summary>
         Public Function supMsgBox(parMensagem As Object, Optional parEstilo As Integer = MsgBoxStyle.OkOnly, Optional parTitulo As Object = Nothing) As MsgBoxResult
+            If glbTelaWeb IsNot Nothing Then Return glbTelaWeb.Mensagem(CStr(If(parMensagem, "")), parEstilo, 0)
             Return MsgBox(CStr(If(parMensagem, "")), CType(parEstilo, MsgBoxStyle), If(parTitulo Is Nothing, TituloSistema(), CStr(parTitulo)))
         End Function
 
@@ -307,6 +318,7 @@ Namespace Global.SULibrary
         ''' </summary>
         Public Sub supLimpaForm(parForm As Object)
             Dim locForm As Form = TryCast(parForm, Form)
+            If locForm Is Nothing AndAlso glbTelaWeb IsNot Nothing Then glbTelaWeb.LimpaForm() : Exit Sub
             If locForm Is Nothing Then locForm = Form.ActiveForm
             If locForm Is Nothing Then Exit Sub
             For Each locBarra As Control In Controles(locForm)
@@ -626,5 +638,13 @@ Namespace Global.SULibrary
         End Function
 
     End Module
+
+    ''' <summary>A screen without a window (the web API's), as the library reaches it (modSULIB.glbTelaWeb).</summary>
+    Public Interface ISUTelaWeb
+        ''' <summary>Takes the text of a message instead of showing a box; answers the default button (parPadrao: 0 = the first).</summary>
+        Function Mensagem(parMensagem As String, parEstilo As Integer, parPadrao As Integer) As MsgBoxResult
+        ''' <summary>Clears the screen as its button bar's Limpa does.</summary>
+        Sub LimpaForm()
+    End Interface
 
 End Namespace
