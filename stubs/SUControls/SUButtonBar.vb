@@ -5,12 +5,25 @@
 Namespace Global.SUControls
     Public Interface ISUButtonBar
         Inherits ISUControl
-        ReadOnly Property Buttons() As SUButtonBarButtons
+        ReadOnly Property Buttons() As ISUButtonBarButtons
         ReadOnly Property Menu() As SUMenu
+    End Interface
+
+    ' The bar's buttons and a button as the controllers reach them (a bar without a window, as the
+    ' web API's, gives its own).
+    Public Interface ISUButtonBarButtons
+        Default ReadOnly Property Item(ByVal key As String) As ISUButtonBarButton
+    End Interface
+
+    Public Interface ISUButtonBarButton
+        Property Enabled() As Boolean
+        Property Visible() As Boolean
+        Property Tag() As Object
     End Interface
 
     Public Class SUButtonBarButton
         Inherits Button
+        Implements ISUButtonBarButton
 
         Public Property AccessKey() As String = ""
         Public Property [Default]() As Boolean
@@ -30,11 +43,39 @@ Namespace Global.SUControls
             FlatStyle = FlatStyle.Standard
             UseVisualStyleBackColor = True
         End Sub
+
+        Private Property ISUButtonBarButton_Enabled() As Boolean Implements ISUButtonBarButton.Enabled
+            Get
+                Return Enabled
+            End Get
+            Set(ByVal value As Boolean)
+                Enabled = value
+            End Set
+        End Property
+
+        Private Property ISUButtonBarButton_Visible() As Boolean Implements ISUButtonBarButton.Visible
+            Get
+                Return Visible
+            End Get
+            Set(ByVal value As Boolean)
+                Visible = value
+            End Set
+        End Property
+
+        Private Property ISUButtonBarButton_Tag() As Object Implements ISUButtonBarButton.Tag
+            Get
+                Return Tag
+            End Get
+            Set(ByVal value As Object)
+                Tag = value
+            End Set
+        End Property
     End Class
 
     ' The bar's buttons, by position (0-based) or by Text.
     Public Class SUButtonBarButtons
         Inherits System.Collections.ObjectModel.Collection(Of SUButtonBarButton)
+        Implements ISUButtonBarButtons
 
         Private ReadOnly mBar As SUButtonBar
 
@@ -48,6 +89,12 @@ Namespace Global.SUControls
                     If String.Equals(b.Text, key, StringComparison.OrdinalIgnoreCase) OrElse String.Equals(b.Name, key, StringComparison.OrdinalIgnoreCase) Then Return b
                 Next
                 Throw New ArgumentException("Botão inexistente: " & key)
+            End Get
+        End Property
+
+        Private ReadOnly Property ISUButtonBarButtons_Item(ByVal key As String) As ISUButtonBarButton Implements ISUButtonBarButtons.Item
+            Get
+                Return Item(key)
             End Get
         End Property
 
@@ -74,7 +121,13 @@ Namespace Global.SUControls
             mButtons = New SUButtonBarButtons(Me)
         End Sub
 
-        Public ReadOnly Property Buttons() As SUButtonBarButtons Implements ISUButtonBar.Buttons
+        Public ReadOnly Property Buttons() As SUButtonBarButtons
+            Get
+                Return mButtons
+            End Get
+        End Property
+
+        Private ReadOnly Property ISUButtonBar_Buttons() As ISUButtonBarButtons Implements ISUButtonBar.Buttons
             Get
                 Return mButtons
             End Get
