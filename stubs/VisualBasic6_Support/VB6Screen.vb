@@ -10,13 +10,14 @@ Namespace Global.VisualBasic6_Support
 
         Private mMousePointer As VBLibrary.VBRUN.MousePointerConstants
 
-        ''' <summary>vbHourglass shows the wait cursor over all forms; any other value the normal one.</summary>
+        ''' <summary>vbHourglass shows the wait cursor over all forms; any other value the normal one (without a desktop, as in the web API, there is no cursor).</summary>
         Public Property MousePointer As VBLibrary.VBRUN.MousePointerConstants
             Get
                 Return mMousePointer
             End Get
             Set(ByVal value As VBLibrary.VBRUN.MousePointerConstants)
                 mMousePointer = value
+                If SULibrary.modSULIB.supAmbienteConsole() Then Return
                 Dim wait As Boolean = (value = VBLibrary.VBRUN.MousePointerConstants.vbHourglass)
                 Application.UseWaitCursor = wait
                 Cursor.Current = If(wait, Cursors.WaitCursor, Cursors.Default)
