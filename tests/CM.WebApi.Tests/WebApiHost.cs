@@ -88,15 +88,23 @@ namespace CM.WebApi.Tests
             return Client.PostAsync("api/token", corpo).Result;
         }
 
-        /// <summary>GET with the bearer token of the test user; the JSON answer.</summary>
-        public JToken GetAutenticado(string caminho)
+        private string token;
+
+        /// <summary>GET with the bearer token of the test user (one sign-in, one session); the JSON answer.</summary>
+        public JToken GetAutenticado(string caminho) => Envia(HttpMethod.Get, caminho, null);
+
+        /// <summary>An event of a screen controller (api/clrX/evento) with the screen's values by name as its JSON body; the answer (Controles, Mensagens).</summary>
+        public JObject Evento(string caminho, object valores) => (JObject)Envia(HttpMethod.Post, caminho, JObject.FromObject(valores).ToString());
+
+        private JToken Envia(HttpMethod metodo, string caminho, string json)
         {
-            string token;
-            using (var resposta = PedeToken(Usuario, Senha))
-                token = (string)JObject.Parse(resposta.Content.ReadAsStringAsync().Result)["access_token"];
-            using (var pedido = new HttpRequestMessage(HttpMethod.Get, caminho))
+            if (token == null)
+                using (var resposta = PedeToken(Usuario, Senha))
+                    token = (string)JObject.Parse(resposta.Content.ReadAsStringAsync().Result)["access_token"];
+            using (var pedido = new HttpRequestMessage(metodo, caminho))
             {
                 pedido.Headers.Authorization = new AuthenticationHeaderValue("Bearer", token);
+                if (json != null) pedido.Content = new StringContent(json, System.Text.Encoding.UTF8, "application/json");
                 using (var resposta = Client.SendAsync(pedido).Result)
                 {
                     var texto = resposta.Content.ReadAsStringAsync().Result;
@@ -121,6 +129,27 @@ namespace CM.WebApi.Tests
                     if (parametrosAnteriores.TryGetValue(chave, out var valor)) Executa(db, "INSERT INTO ParametrosGerais (dsChave, dsValor) VALUES (@p0, @p1)", chave, valor);
                 }
             }
+        }
+
+        /// <summary>The rows of a query of the test's database, each a column → value map.</summary>
+        public static List<Dictionary<string, object>> Le(string sql, params object[] valores)
+        {
+            var linhas = new List<Dictionary<string, object>>();
+            using (var db = Abre())
+            using (var cmd = new NpgsqlCommand(sql, db))
+            {
+                for (var i = 0; i < valores.Length; i++) cmd.Parameters.AddWithValue("p" + i, valores[i]);
+                using (var leitor = cmd.ExecuteReader())
+                    while (leitor.Read())
+                        linhas.Add(Enumerable.Range(0, leitor.FieldCount).ToDictionary(leitor.GetName, c => leitor.IsDBNull(c) ? null : leitor.GetValue(c), StringComparer.OrdinalIgnoreCase));
+            }
+            return linhas;
+        }
+
+        /// <summary>Runs a command on the test's database.</summary>
+        public static void Executa(string sql, params object[] valores)
+        {
+            using (var db = Abre()) Executa(db, sql, valores);
         }
 
         private static NpgsqlConnection Abre()
