@@ -8,7 +8,13 @@ Namespace Global.VBLibrary
 
     Public Module VB6ArrayMethods
 
+        ''' <summary>
+        ''' UBound; 0 for an array never dimensioned, as for one ReDim'ed to 0: the callers keep slot 0
+        ''' unused (For i = 1 To UBound6(a), UBound6(a) = 0 for an empty list, ReDim Preserve
+        ''' a(UBound6(a) + 1) for the next item).
+        ''' </summary>
         Public Function UBound6(ByVal Array As Array, Optional ByVal Rank As Integer = 1) As Integer
+            If Array Is Nothing Then Return 0
             Return UBound(Array, Rank)
         End Function
 
