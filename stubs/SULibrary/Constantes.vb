@@ -102,7 +102,7 @@ Namespace Global.SULibrary
 
     Public Enum enuSMsgBoxTipo
         icoCritico = MsgBoxStyle.Critical
-        icoPergunta = MsgBoxStyle.Question
+        icoPergunta = MsgBoxStyle.Question Or MsgBoxStyle.YesNo
         icoAlerta = MsgBoxStyle.Exclamation
         icoInformacao = MsgBoxStyle.Information
     End Enum
@@ -227,9 +227,9 @@ Namespace Global.SULibrary
         Public Const eAbreTabela As Integer = 2
         Public Const eSelect As Integer = 0
         Public Const eForwardOnly As Integer = 8
-        ' message box styles (MsgBoxStyle values) under the programs' names
+        ' message box styles (MsgBoxStyle values) under the programs' names; icoPergunta asks Yes/No (its caller waits for vbYes)
         Public Const icoCritico As Integer = MsgBoxStyle.Critical
-        Public Const icoPergunta As Integer = MsgBoxStyle.Question
+        Public Const icoPergunta As Integer = MsgBoxStyle.Question Or MsgBoxStyle.YesNo
         Public Const icoAlerta As Integer = MsgBoxStyle.Exclamation
         Public Const icoInformacao As Integer = MsgBoxStyle.Information
         Public Const vbSMsgBoxCritical As Integer = MsgBoxStyle.Critical
