@@ -82,12 +82,12 @@ Public Class Cadastros
         End Get
     End Property
 
-    ''' <summary>The (analytic) classification of this set's materials; its code is "9.9." and its reduced code.</summary>
+    ''' <summary>The (analytic) classification of this set's materials; its code (unmasked, as stored) is "9" and its reduced code in four digits.</summary>
     Public ReadOnly Property Classe As Integer
         Get
             If glfClasse = 0 Then
                 glfClasse = Novo("Classificacao", "cdClasseReduzido")
-                Executa("INSERT INTO Classificacao (cdClasseReduzido, cdClassificacao, dsClassificacao, inNatureza, nrNivel) VALUES (@p0, @p1, @p2, 'A', 1)", glfClasse, "9.9." & glfClasse, "CLASSE DE TESTE " & glfClasse)
+                Executa("INSERT INTO Classificacao (cdClasseReduzido, cdClassificacao, dsClassificacao, inNatureza, nrNivel) VALUES (@p0, @p1, @p2, 'A', 1)", glfClasse, Codigo(glfClasse), "CLASSE DE TESTE " & glfClasse)
             End If
             Return glfClasse
         End Get
@@ -107,6 +107,11 @@ Public Class Cadastros
                 parAlmoxarifado, parMaterial, parQuantidade, parValor, If(parQuantidade = 0, 0D, Math.Round(parValor / parQuantidade, 8)), Today)
     End Sub
 
+    ''' <summary>The structured code (of a class, a requester) the set gives a reduced code: "9" and the code in four digits.</summary>
+    Public Shared Function Codigo(parReduzido As Integer) As String
+        Return "9" & parReduzido.ToString("0000")
+    End Function
+
     ''' <summary>A supplier.</summary>
     Public Function Fornecedor(parNome As String) As Integer
         Dim locCodigo As Integer = Novo("Fornecedor", "cdFornecedor")
@@ -114,11 +119,11 @@ Public Class Cadastros
         Return locCodigo
     End Function
 
-    ''' <summary>A requester (órgão requisitante, an analytic Localizacao of this year), its code "9.9." and its reduced code.</summary>
+    ''' <summary>A requester (órgão requisitante, an analytic Localizacao of this year), its code (unmasked) "9" and its reduced code in four digits.</summary>
     Public Function Requisitante(parDescricao As String) As Integer
         Dim locCodigo As Integer = Novo("Localizacao", "cdLocalReduzido")
         Executa("INSERT INTO Localizacao (cdLocalReduzido, dtAno, cdLocalizacao, dsLocalizacao, inNatureza, nrNivel, sgLocalizacao) VALUES (@p0, @p1, @p2, @p3, 'A', 1, @p4)",
-                locCodigo, Today.Year, "9.9." & locCodigo, parDescricao, "REQ" & locCodigo)
+                locCodigo, Today.Year, Codigo(locCodigo), parDescricao, "REQ" & locCodigo)
         Return locCodigo
     End Function
 
@@ -131,20 +136,25 @@ Public Class Cadastros
 
     ''' <summary>
     ''' A movement of a material in a warehouse; parCampos are further column names and values in
-    ''' pairs. The quantity goes in as entry or exit by the operation (funProcuraEntradaSaida);
+    ''' pairs (a column given there replaces the one set here). The quantity goes in as entry or exit by the operation (funProcuraEntradaSaida);
     ''' vlCustoItem is the unit cost. Returns its nrLancamento.
     ''' </summary>
     Public Function Movimento(parAlmoxarifado As Integer, parMaterial As Integer, parOperacao As Integer, parData As Date, parQuantidade As Decimal, parCustoUnitario As Decimal, ParamArray parCampos() As Object) As Integer
         Dim locLancamento As Integer = Novo("Movimento", "nrLancamento")
         Dim locEntrada As Boolean = CM.Comum.modCMLIB.funProcuraEntradaSaida(parOperacao) = "E"
-        Dim locColunas As String = "nrLancamento, cdAlmoxarifado, cdMaterial, cdOperacao, dtMovimento, qtdeEntrada, qtdeSaida, vlCustoItem, vlCustoMedio, vlPrecoUnitario"
+        Dim locColunas As New List(Of String) From {"nrLancamento", "cdAlmoxarifado", "cdMaterial", "cdOperacao", "dtMovimento", "qtdeEntrada", "qtdeSaida", "vlCustoItem", "vlCustoMedio", "vlPrecoUnitario"}
         Dim locValores As New List(Of Object) From {locLancamento, parAlmoxarifado, parMaterial, parOperacao, parData, If(locEntrada, parQuantidade, 0D), If(locEntrada, 0D, parQuantidade), parCustoUnitario, parCustoUnitario, parCustoUnitario}
         For locI As Integer = 0 To parCampos.Length - 2 Step 2
-            locColunas &= ", " & CStr(parCampos(locI))
-            locValores.Add(parCampos(locI + 1))
+            Dim locPosicao As Integer = locColunas.FindIndex(Function(c) String.Equals(c, CStr(parCampos(locI)), StringComparison.OrdinalIgnoreCase))
+            If locPosicao < 0 Then
+                locColunas.Add(CStr(parCampos(locI)))
+                locValores.Add(parCampos(locI + 1))
+            Else
+                locValores(locPosicao) = parCampos(locI + 1)
+            End If
         Next
         Dim locParametros As String = String.Join(", ", Enumerable.Range(0, locValores.Count).Select(Function(i) "@p" & i))
-        Executa("INSERT INTO Movimento (" & locColunas & ") VALUES (" & locParametros & ")", locValores.ToArray())
+        Executa("INSERT INTO Movimento (" & String.Join(", ", locColunas) & ") VALUES (" & locParametros & ")", locValores.ToArray())
         Return locLancamento
     End Function
 

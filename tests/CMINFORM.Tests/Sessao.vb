@@ -130,6 +130,19 @@ Friend Module Sessao
         Return locLinhas
     End Function
 
+    ''' <summary>
+    ''' The lines of the report last shown (modSUPRINT's window over the RELATORIO_*.txt it wrote),
+    ''' each with its runs of blanks made one; the window is closed. Empty when none is open.
+    ''' </summary>
+    Public Function Relatorio() As List(Of String)
+        Application.DoEvents()
+        Dim locJanela As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Text.StartsWith("RELATORIO_"))
+        If locJanela Is Nothing Then Return New List(Of String)
+        Dim locTexto As String = locJanela.Controls.OfType(Of TextBox)().First().Text
+        locJanela.Close()
+        Return locTexto.Split({vbCrLf}, StringSplitOptions.None).Select(Function(l) Text.RegularExpressions.Regex.Replace(l.Trim(), " {2,}", " ")).ToList()
+    End Function
+
     ''' <summary>The messages shown since parInicio (a count of Mensagens taken before).</summary>
     Public Function MensagensDesde(parInicio As Integer) As String()
         Return Mensagens.Skip(parInicio).ToArray()

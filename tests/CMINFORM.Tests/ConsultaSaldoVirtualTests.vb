@@ -1,0 +1,36 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Consultas > Saldo Virtual (mnuConsultaSaldoVirtual, frmConsultaSaldoVirtual): each material's balance summed over the user's warehouses.</summary>
+Public Class ConsultaSaldoVirtualTests
+
+    <Fact>
+    Public Sub SomaOsSaldosDosAlmoxarifadosPorMaterial()
+        Dim locLinhas As New List(Of String)
+        Dim locMensagens() As String = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locCentral = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
+                            Dim locSaude = locDados.Almoxarifado("ALMOXARIFADO DA SAUDE DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
+                            locDados.Saldo(locCentral, locPapel, 10, 25)
+                            locDados.Saldo(locSaude, locPapel, 7, 14)
+                            locDados.Saldo(locCentral, locCaneta, 4, 5)
+
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmConsultaSaldoVirtual)(locMdi.mnuConsultaSaldoVirtual)
+                            Sessao.Digita(locForm, locForm.txtcdClassificacao, Cadastros.Codigo(locDados.Classe), locForm.mskcdProduto)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                            locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoProduto, 3, 4, 5, 6))
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal({"Material|CANETA AZUL DE TESTE|UT|4,0000", "Material|PAPEL A4 DE TESTE|UT|17,0000"}, locLinhas)
+    End Sub
+
+End Class
