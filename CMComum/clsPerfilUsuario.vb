@@ -30,7 +30,7 @@ Namespace Global.CM.Comum
                 If Not supCreateRecordsetParametros("SELECT dsSecao, dsChave, dsValor FROM PerfilUsuario WHERE cdUsuario = @p0 AND dsSecao = @p1",
                                                     vlRecordset, mcdUsuario, Trim(parSecao)) Then Return False
                 Do While Not vlRecordset.EOF
-                    mValores(Chave(CStr(vlRecordset("dsChave").Value), CStr(vlRecordset("dsSecao").Value))) = If(TypeOf vlRecordset("dsValor").Value Is DBNull, "", CStr(vlRecordset("dsValor").Value))
+                    mValores(Chave(CStr(vlRecordset("dsChave").Value), CStr(vlRecordset("dsSecao").Value))) = If(vlRecordset("dsValor").Value Is Nothing, "", CStr(vlRecordset("dsValor").Value))
                     vlRecordset.MoveNext()
                 Loop
                 vlRecordset.Close()
@@ -63,6 +63,9 @@ Namespace Global.CM.Comum
 
         ''' <summary>Grava as preferências do usuário (o menu identifica a rotina no log).</summary>
         Public Function Grava(Optional ByVal parMenu As Object = Nothing) As Boolean
+            ' Preferences configured before any were read (the session's user signs in after the
+            ' start-up read) are the signed-in user's.
+            If mcdUsuario = 0 Then mcdUsuario = glbCdUsuario
             Try
                 For Each vlItem As KeyValuePair(Of String, String) In mValores
                     Dim vlPartes() As String = vlItem.Key.Split("|"c)
