@@ -343,7 +343,7 @@ Namespace Global.SUControls
         End Property
 
         ' The text of a cell: the bound field of the line's record, then what Fetch and
-        ' FetchUnBound give. While they run, ColumnText and Recordset refer to that line.
+        ' FetchUnBound give (a number in a Numeric column's mask). While they run, ColumnText and Recordset refer to that line.
         Private Function FetchText(ByVal row As Integer, ByVal col As Integer) As String
             Dim v As String = BoundText(row, col)
             Dim r As Integer = row
@@ -357,6 +357,8 @@ Namespace Global.SUControls
             Finally
                 mFetchRow = before
             End Try
+            ' A number given to a Numeric column shows in the column's mask, as a bound field does.
+            If col <= Cols.Count AndAlso Cols(col - 1).DataType = SUGridColumnDataType.Numeric AndAlso IsNumeric(v) Then v = SUVB6.FormatMask(CDec(v), Cols(col - 1).Mask)
             Return If(v, "")
         End Function
 
