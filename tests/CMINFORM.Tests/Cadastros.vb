@@ -119,6 +119,23 @@ Public Class Cadastros
         Return locCodigo
     End Function
 
+    ''' <summary>The supplier supplies the given materials (MaterialFornecedor).</summary>
+    Public Sub Fornece(parFornecedor As Integer, ParamArray parMateriais() As Integer)
+        For Each locMaterial In parMateriais
+            Executa("INSERT INTO MaterialFornecedor (cdFornecedor, cdMaterial) VALUES (@p0, @p1)", parFornecedor, locMaterial)
+        Next
+    End Sub
+
+    ''' <summary>A manufacturer of the given materials.</summary>
+    Public Function Fabricante(parNome As String, ParamArray parMateriais() As Integer) As Integer
+        Dim locCodigo As Integer = Novo("Fabricante", "cdFabricante")
+        Executa("INSERT INTO Fabricante (cdFabricante, dsFabricante) VALUES (@p0, @p1)", locCodigo, parNome)
+        For Each locMaterial In parMateriais
+            Executa("INSERT INTO FabricanteMaterial (cdFabricante, cdMaterial) VALUES (@p0, @p1)", locCodigo, locMaterial)
+        Next
+        Return locCodigo
+    End Function
+
     ''' <summary>A requester (órgão requisitante, an analytic Localizacao of this year), its code (unmasked) "9" and its reduced code in four digits.</summary>
     Public Function Requisitante(parDescricao As String) As Integer
         Dim locCodigo As Integer = Novo("Localizacao", "cdLocalReduzido")
