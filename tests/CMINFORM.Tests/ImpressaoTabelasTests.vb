@@ -9,7 +9,7 @@ Public Class ImpressaoTabelasTests
 
     <Fact>
     Public Sub CadaEntradaImprimeSuaTabela()
-        Dim locRelatorios As New Dictionary(Of String, String)
+        Dim locRelatorios As New Dictionary(Of String, List(Of String))
         Dim locEsperado As New Dictionary(Of String, String())
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
@@ -35,9 +35,9 @@ Public Class ImpressaoTabelasTests
 
                             For Each locEntrada In locEntradas
                                 Dim locForm = Sessao.Abre(Of frmImprimeTabelas)(locEntrada.Item1)
-                                Dim locTexto = Relatorio.Texto(Sub() Sessao.Aperta(locForm.sbbButtonBar, "Imprime"))
+                                Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                locRelatorios(locEntrada.Item2) = Sessao.Relatorio()
                                 locForm.Close()
-                                locRelatorios(locEntrada.Item2) = Text.RegularExpressions.Regex.Replace(locTexto, " {2,}", " ")
                                 locEsperado(locEntrada.Item2) = {locEntrada.Item3, "Quantidade listada: " & CStr(Cadastros.Valor("SELECT COUNT(*) FROM " & locEntrada.Item2))}
                             Next
                         End Using
@@ -45,7 +45,7 @@ Public Class ImpressaoTabelasTests
 
         For Each locEntrada In locEsperado
             For Each locLinha In locEntrada.Value
-                Assert.True(locRelatorios(locEntrada.Key).Contains(vbLf & " " & locLinha & vbLf) OrElse locRelatorios(locEntrada.Key).Contains(vbLf & locLinha & vbLf), locEntrada.Key & ": " & locLinha & vbLf & locRelatorios(locEntrada.Key))
+                Assert.Contains(locLinha, locRelatorios(locEntrada.Key))
             Next
         Next
     End Sub

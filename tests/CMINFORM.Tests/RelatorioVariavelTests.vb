@@ -11,7 +11,7 @@ Public Class RelatorioVariavelTests
 
     <Fact>
     Public Sub CadaEntradaReimprimeSeusDocumentosDoPeriodo()
-        Dim locDocumentos As New Dictionary(Of String, String)
+        Dim locDocumentos As New Dictionary(Of String, List(Of String))
         Dim locMensagens As New Dictionary(Of String, String())
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
@@ -44,7 +44,8 @@ Public Class RelatorioVariavelTests
                                 If locEntrada.Item3 >= 0 Then locForm.cboTipoDocumento.SelectedIndex = locEntrada.Item3
                                 Sessao.Digita(locForm, locForm.mskPeriodo0, Today.ToString("dd/MM/yyyy"), locForm.mskPeriodo1)
                                 Sessao.Digita(locForm, locForm.mskPeriodo1, Today.ToString("dd/MM/yyyy"), locForm.sbbButtonBar)
-                                locDocumentos(locEntrada.Item4) = Relatorio.Texto(Sub() Sessao.Aperta(locForm.sbbButtonBar, "Imprime"))
+                                Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                locDocumentos(locEntrada.Item4) = Sessao.Relatorio()
                                 locMensagens(locEntrada.Item4) = Sessao.MensagensDesde(locInicio)
                                 locForm.Close()
                             Next
@@ -61,7 +62,7 @@ Public Class RelatorioVariavelTests
         For Each locDocumento In locEsperado
             Assert.Empty(locMensagens(locDocumento.Key))
             For Each locLinha In locDocumento.Value
-                Assert.Contains(vbLf & locLinha, locDocumentos(locDocumento.Key))
+                Assert.Contains(locDocumentos(locDocumento.Key), Function(l) l.StartsWith(locLinha))
             Next
         Next
     End Sub

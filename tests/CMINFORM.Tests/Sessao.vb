@@ -131,12 +131,13 @@ Friend Module Sessao
     End Function
 
     ''' <summary>
-    ''' The lines of the report last shown (modSUPRINT's window over the RELATORIO_*.txt it wrote),
-    ''' each with its runs of blanks made one; the window is closed. Empty when none is open.
+    ''' The lines of the report last shown (modSUPRINT's window over the RELATORIO_*.txt it wrote, or
+    ''' the formatted document's over its DOCUMENTO_*.txt), each with its runs of blanks made one; the
+    ''' window is closed. Empty when none is open.
     ''' </summary>
     Public Function Relatorio() As List(Of String)
         Application.DoEvents()
-        Dim locJanela As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Text.StartsWith("RELATORIO_"))
+        Dim locJanela As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Text.StartsWith("RELATORIO_") OrElse f.Text.StartsWith("DOCUMENTO_"))
         If locJanela Is Nothing Then Return New List(Of String)
         Dim locTexto As String = locJanela.Controls.OfType(Of TextBox)().First().Text
         locJanela.Close()
