@@ -131,6 +131,8 @@ Namespace Global.SULibrary
                     Dim j As Integer = i + 1
                     While j < n AndAlso (Char.IsDigit(parSQL(j)) OrElse parSQL(j) = "."c) : j += 1 : End While
                     locTokens.Add(New Token(TipoToken.Numero, parSQL.Substring(i, j - i))) : i = j
+                    ' "1AND": T-SQL reads a number against a word; PostgreSQL 15 wants a blank between.
+                    If j < n AndAlso Char.IsLetter(parSQL(j)) Then locTokens.Add(New Token(TipoToken.Espaco, " "))
                 Else
                     Dim locDois As String = If(i + 1 < n, parSQL.Substring(i, 2), "")
                     ' T-SQL also reads "> =", "< =", "! =", "< >" with blanks inside as one operator.
