@@ -1,0 +1,36 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Relatórios > Fornecedor (mnuRFornecedor): the suppliers of a code range, one line each, and the count listed.</summary>
+Public Class RelatorioFornecedorTests
+
+    <Fact>
+    Public Sub ImprimeOsFornecedoresDoIntervalo()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locPrimeiro = locDados.Fornecedor("PAPELARIA DE TESTE")
+                            Dim locSegundo = locDados.Fornecedor("DISTRIBUIDORA DE TESTE")
+                            locEsperado = {locPrimeiro & " PAPELARIA DE TESTE PAPELARIA DE TESTE",
+                                           locSegundo & " DISTRIBUIDORA DE TESTE DISTRIBUIDORA DE TESTE",
+                                           "Quantidade Listada: 2"}
+
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmRelatorioFornecedor)(locMdi.mnuRFornecedor)
+                            Sessao.Digita(locForm, locForm.mskcdFornecedorInicial, CStr(locPrimeiro), locForm.mskcdFornecedorFinal)
+                            Sessao.Digita(locForm, locForm.mskcdFornecedorFinal, CStr(locSegundo), locForm.optFornecedorNumerico)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locLinhas = Sessao.Relatorio()
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+    End Sub
+
+End Class

@@ -1,0 +1,39 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Relatórios > Histórico de Preços (mnuRHistoricoPreco): a material's purchases of the period, one line each, with quantity, unit price and value.</summary>
+Public Class RelatorioHistoricoPrecoTests
+
+    <Fact>
+    Public Sub ImprimeAsComprasDoMaterialNoPeriodo()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locFornecedor = locDados.Fornecedor("FORNECEDOR DE TESTE")
+                            locDados.Nota(locAlmoxarifado, locFornecedor, "501", Today, locPapel, 10, 2.5D)
+                            locDados.Nota(locAlmoxarifado, locFornecedor, "502", Today, locPapel, 4, 3D)
+                            locEsperado = {"Material de Consumo " & locPapel.ToString("000000") & " - PAPEL A4 DE TESTE Unidade de Medida: UT",
+                                           Today.ToString("dd/MM/yyyy") & " FORNECEDOR DE TESTE 501 1 10,0000 2,5000 25,0000",
+                                           Today.ToString("dd/MM/yyyy") & " FORNECEDOR DE TESTE 502 1 4,0000 3,0000 12,0000",
+                                           "Total de produtos listados: 1"}
+
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmRelatorioHistoricoPreco)(locMdi.mnuRHistoricoPreco)
+                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskcdFornecedor)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locLinhas = Sessao.Relatorio()
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+    End Sub
+
+End Class

@@ -1,0 +1,44 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Relatórios > Saldo por Almoxarifado (mnuRSAlmoxarifado): each warehouse of the management unit with its materials' balances and its total value.</summary>
+Public Class RelatorioSaldoAlmoxarifadoTests
+
+    <Fact>
+    Public Sub ImprimeOsSaldosDeCadaAlmoxarifadoComSeuTotal()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locCentral = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
+                            Dim locSaude = locDados.Almoxarifado("ALMOXARIFADO DA SAUDE DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
+                            locDados.Saldo(locCentral, locPapel, 7, 17.5D)
+                            locDados.Saldo(locCentral, locCaneta, 4, 6D)
+                            locDados.Saldo(locSaude, locPapel, 2, 5D)
+                            locEsperado = {"ALMOXARIFADO: " & locCentral & " - ALMOXARIFADO CENTRAL DE TESTE",
+                                           locPapel.ToString("000000") & " PAPEL A4 DE TESTE UT 7,0000 17,50 2,5000",
+                                           locCaneta.ToString("000000") & " CANETA AZUL DE TESTE UT 4,0000 6,00 1,5000",
+                                           "Total ALMOXARIFADO CENTRAL DE TESTE 23,50",
+                                           "ALMOXARIFADO: " & locSaude & " - ALMOXARIFADO DA SAUDE DE TESTE",
+                                           locPapel.ToString("000000") & " PAPEL A4 DE TESTE UT 2,0000 5,00 2,5000",
+                                           "Total ALMOXARIFADO DA SAUDE DE TESTE 5,00"}
+
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmRelatorioSaldoAlmoxarifado)(locMdi.mnuRSAlmoxarifado)
+                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locLinhas = Sessao.Relatorio()
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+    End Sub
+
+End Class

@@ -1,0 +1,39 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Relatórios > Saldo Virtual (mnuRSVirtual): each material of a classification with its stock summed over the user's warehouses.</summary>
+Public Class RelatorioSaldoVirtualTests
+
+    <Fact>
+    Public Sub ImprimeOSaldoSomadoDosAlmoxarifadosPorMaterial()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locCentral = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
+                            Dim locSaude = locDados.Almoxarifado("ALMOXARIFADO DA SAUDE DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
+                            locDados.Saldo(locCentral, locPapel, 7, 17.5D)
+                            locDados.Saldo(locCentral, locCaneta, 4, 6D)
+                            locDados.Saldo(locSaude, locPapel, 2, 5D)
+                            locEsperado = {"Material de Consumo " & locPapel.ToString("000000") & " PAPEL A4 DE TESTE UT 9,0000 0,0000",
+                                           "Material de Consumo " & locCaneta.ToString("000000") & " CANETA AZUL DE TESTE UT 4,0000 0,0000"}
+
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmRelatorioSaldoVirtual)(locMdi.mnuRSVirtual)
+                            Sessao.Digita(locForm, locForm.txtcdClassificacao, Cadastros.Codigo(locDados.Classe), locForm.mskcdProduto)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locLinhas = Sessao.Relatorio()
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+    End Sub
+
+End Class
