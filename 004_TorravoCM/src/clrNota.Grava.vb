@@ -48,6 +48,8 @@ Partial Public Class clrNota
                 supVoltaCampoComSSTab(SSTabNota, mskcdMaterial)
                 Exit Sub
             End If
+            ' The materials of the grid, as funValidaCamposNota reads them (glfMateriais).
+            BuscaListaMateriais(locMaterial)
             If Not funValidaCamposNota() Then Exit Sub
             For locIndice = 1 To UBound6(locMaterial, 1)
                 If Not funVerificaMaterial(CInt(locMaterial(locIndice).cdMaterial)) Then Exit Sub
@@ -103,14 +105,14 @@ Partial Public Class clrNota
                     If Not funRegravaDtMovimento(locAlmoxarifado, .cdMaterial, mskdtMovimento.Text, Form.Name) Then GoTo Desfaz
                     supExecutaParametros("INSERT INTO ItemNota (cdAlmoxarifado, nrNota, nrSerie, cdFornecedor, cdMaterial, inIncideIPI, inIncideDesconto, perIPI, qtdeMaterial, vlPrecoUnitario," &
                                          " cdFabricante, InNecessitaConferencia) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11)",
-                                         locAlmoxarifado, msknrNota.Text, locSerie, locFornecedor, CInt(.cdMaterial), Val(.perIPI & "") <> 0, .inDesconto.Value = "S",
+                                         locAlmoxarifado, msknrNota.Text, locSerie, locFornecedor, CInt(.cdMaterial), If(Val(.perIPI & "") <> 0, -1, 0), If(.inDesconto.Value = "S", -1, 0),
                                          CDec(Val(.perIPI & "")), locQtde, locUnitario, If(Val(.cdfabricante & "") = 0, CObj(DBNull.Value), CObj(CInt(Val(.cdfabricante & "")))),
                                          If(chkConferenciaNota.Value = 1, -1, 0))
                     locNrLanc = funInsereMovimento(locAlmoxarifado, 7, msknrNota.Text, CInt(.cdMaterial), locDtMovimento, Math.Round(locCusto, 4), Math.Round(locQtde * locCusto, 2),
                                                    locQtde, 0D, cdFornecedor:=locFornecedor, qtdeComprada:=locQtde, vlPrecoUnitario:=locUnitario, nrNota:=msknrNota.Text,
                                                    nrSerie:=locSerie, dtEmissao:=locDtEmissao, inAplicacaoImediata:=If(locAplicacaoNota, -1, 0))
                     supExecutaParametros("UPDATE Movimento SET inIncideDesconto = @p0, inIncideIPI = @p1, perIPI = @p2 WHERE nrLancamento = @p3",
-                                         .inDesconto.Value = "S", Val(.perIPI & "") <> 0, CDec(Val(.perIPI & "")), locNrLanc)
+                                         If(.inDesconto.Value = "S", -1, 0), If(Val(.perIPI & "") <> 0, -1, 0), CDec(Val(.perIPI & "")), locNrLanc)
                     .nrLancamento = locNrLanc
 
                     ' What entered goes to its physical locations and lots (none when it is applied at once).
