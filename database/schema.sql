@@ -369,6 +369,7 @@ ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS perIPI numeric(22,8);
 ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdTqCombustivel integer;
 ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS vlCustoMedioContabilizado numeric(22,8);
 ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS nrBaixaInservivel integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS dsJustificativaBaixa varchar(255);
 CREATE TABLE IF NOT EXISTS SolicitacaoTransferencia (cdAlmoxarifadoSolicitante integer NOT NULL, nrSolicitacao varchar(20) NOT NULL);
 CREATE TABLE IF NOT EXISTS ControleLancamento (idControle integer PRIMARY KEY, nrUltimoLancamento bigint NOT NULL DEFAULT 0);
 CREATE TABLE IF NOT EXISTS NumeracaoDocumento (tpDocumento varchar(2) NOT NULL, cdAlmoxarifado integer NOT NULL, nrAno integer NOT NULL, nrUltimo bigint NOT NULL DEFAULT 0, PRIMARY KEY (tpDocumento, cdAlmoxarifado, nrAno));
