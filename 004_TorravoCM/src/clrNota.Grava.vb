@@ -77,7 +77,7 @@ Partial Public Class clrNota
                                  locAlmoxarifado, msknrNota.Text, locSerie, locFornecedor, locDtEmissao, TryParseDecimal(txtvlTotalProduto.Text), TryParseDecimal(txtvlDesconto.Text),
                                  TryParseDecimal(txtvlIPI.Text), TryParseDecimal(txtvlFrete.Text), TryParseDecimal(txtvlDespesa.Text), locDtMovimento, TryParseDecimal(txtvlTotalNota.Text),
                                  TryParseDecimal(txtvlBaseDesconto.Text), TryParseDecimal(txtvlBaseIPI.Text), TryParseDecimal(txtVlArredondamentoNota.Text),
-                                 If(Val(mskcdCFOP.Text) = 0, CObj(DBNull.Value), CObj(CInt(Val(mskcdCFOP.Text)))), glfPkNFe, CInt(Val(mskNrOrdem.Text)), CLng(Val(mskNrNFe.Text)))
+                                 CInt(Val(mskcdCFOP.Text)), glfPkNFe, CInt(Val(mskNrOrdem.Text)), CLng(Val(mskNrNFe.Text)))
             If glfPkNFe > 0 Then
                 supExecutaParametros("UPDATE NFE SET FK_NFE_NFSE_SITUACAO = 7, CD_USUARIO_PROCESSAMENTO = @p0, DT_PROCESSAMENTO = @p1, HR_PROCESSAMENTO = @p2 WHERE PKID = @p3",
                                      glbCdUsuario, Now.ToString("MM-dd-yyyy"), Now.ToString("HH:mm:ss"), glfPkNFe)
