@@ -2,9 +2,11 @@
 ' (with their management unit, the session user's permission and the movement date), units of
 ' measure, materials (an opening balance recorded as Implantação do Saldo records it: a movement of
 ' operation 0 and the product's own recalculation), suppliers, órgãos requisitantes, projects and
-' reasons. Each code is the next free one. Dispose removes them, and with a storeroom, material or
-' supplier every row of any table that names it (movements, balances, notas, requisições ...).
-' Also the small helpers the tests share: reading a value, typing into a field, clicking a button.
+' reasons; general parameters. Each code is the next free one. Dispose removes them (and gives the
+' parameters back their values), and with a storeroom, material or supplier every row of any table
+' that names it (movements, balances, notas, requisições ...).
+' Also the small helpers the tests share: reading a value, typing into a field, clicking a button,
+' answering the reversal's dialog (DadosEstorno).
 Imports System.Windows.Forms
 Imports Xunit
 
@@ -13,6 +15,8 @@ Friend Class Cadastros
 
     ''' <summary>What was written, in order: the table's key column and the code.</summary>
     Private ReadOnly glfEscritos As New List(Of KeyValuePair(Of String, Integer))
+    ''' <summary>The general parameters changed, with the values they had.</summary>
+    Private ReadOnly glfParametros As New Dictionary(Of String, String)
 
     ''' <summary>The first value of the first row (Nothing when there is none).</summary>
     Friend Shared Function Valor(parSQL As String, ParamArray parValores() As Object) As Object
@@ -145,11 +149,20 @@ Friend Class Cadastros
         Return Insere("Motivo", "cdMotivo", "dsMotivo", "'Motivo de teste'")
     End Function
 
+    ''' <summary>Sets a general parameter as Parâmetros Gerais saves it; Dispose gives it back its value.</summary>
+    Friend Sub Parametro(parNome As String, parValor As Object)
+        If Not glfParametros.ContainsKey(parNome) Then glfParametros(parNome) = [AS].Comum.modXLIB.funLeParametro(parNome)
+        Assert.True([AS].Comum.modXLIB.funGravaParametro(parNome, parValor))
+    End Sub
+
     ''' <summary>
     ''' Removes what was written, last first; a storeroom, material or supplier from every table with
     ''' that column.
     ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        For Each locParametro In glfParametros
+            [AS].Comum.modXLIB.funGravaParametro(locParametro.Key, locParametro.Value)
+        Next
         For i As Integer = glfEscritos.Count - 1 To 0 Step -1
             Dim locTabela As String = glfEscritos(i).Key.Split("."c)(0)
             Dim locCampo As String = glfEscritos(i).Key.Split("."c)(1)
@@ -163,6 +176,37 @@ Friend Class Cadastros
             Next
             If locTabela = "Localizacao" Then SULibrary.modSUSQL.supExecutaParametros("DELETE FROM UsuarioOrgao WHERE cdOrgao = @p0", "T" & glfEscritos(i).Value)
         Next
+    End Sub
+
+End Class
+
+''' <summary>
+''' Answers the reversal's dialog (frmDadosEstorno, shown modal) while it is in use: the date it
+''' proposes stays, the justification is typed and Estorna clicked.
+''' </summary>
+Friend Class DadosEstorno
+    Implements IDisposable
+
+    Private ReadOnly glfTimer As New Timer() With {.Interval = 100}
+    Private ReadOnly glfRespondidos As New HashSet(Of Form)
+
+    Friend Sub New(parJustificativa As String)
+        AddHandler glfTimer.Tick, Sub()
+                                      Dim locDialogo = Application.OpenForms.OfType(Of Torravo.CM.frmDadosEstorno)().FirstOrDefault(Function(f) f.Visible AndAlso Not glfRespondidos.Contains(f))
+                                      If locDialogo Is Nothing Then Return
+                                      glfRespondidos.Add(locDialogo)
+                                      ' Its first paint clears it and proposes the date.
+                                      locDialogo.Refresh()
+                                      Programa.ProcessaEventos()
+                                      Cadastros.Digita(locDialogo, locDialogo.mskJustificativa, parJustificativa, locDialogo.sbbButtonBar)
+                                      locDialogo.sbbButtonBar.Buttons("Estorna").PerformClick()
+                                  End Sub
+        glfTimer.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        glfTimer.Stop()
+        glfTimer.Dispose()
     End Sub
 
 End Class

@@ -16,37 +16,6 @@ Public Class ImplantacaoSaldoRegrasTests
         Cadastros.Digita(parTela, parTela.mskcdMaterial, CStr(parMaterial), parTela.txtqtdeMaterial)
     End Sub
 
-    ''' <summary>
-    ''' Answers the reversal's dialog (frmDadosEstorno, shown modal) while it is in use: the date it
-    ''' proposes stays, the justification is typed and Estorna clicked.
-    ''' </summary>
-    Private Class DadosEstorno
-        Implements IDisposable
-
-        Private ReadOnly glfTimer As New Timer() With {.Interval = 100}
-        Private ReadOnly glfRespondidos As New HashSet(Of Form)
-
-        Friend Sub New(parJustificativa As String)
-            AddHandler glfTimer.Tick, Sub()
-                                          Dim locDialogo = Application.OpenForms.OfType(Of Torravo.CM.frmDadosEstorno)().FirstOrDefault(Function(f) f.Visible AndAlso Not glfRespondidos.Contains(f))
-                                          If locDialogo Is Nothing Then Return
-                                          glfRespondidos.Add(locDialogo)
-                                          ' Its first paint clears it and proposes the date.
-                                          locDialogo.Refresh()
-                                          Programa.ProcessaEventos()
-                                          Cadastros.Digita(locDialogo, locDialogo.mskJustificativa, parJustificativa, locDialogo.sbbButtonBar)
-                                          locDialogo.sbbButtonBar.Buttons("Estorna").PerformClick()
-                                      End Sub
-            glfTimer.Start()
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            glfTimer.Stop()
-            glfTimer.Dispose()
-        End Sub
-
-    End Class
-
     <Fact>
     Public Sub RefusesWhatTheOpeningBalanceMayNotTakeAndReversesIt()
         Programa.IniciaSessao()
