@@ -747,3 +747,235 @@ ALTER TABLE MovimentoBloqueio ADD COLUMN IF NOT EXISTS cdMaterial integer;
 ALTER TABLE MovimentoBloqueio ADD COLUMN IF NOT EXISTS dtMovtoRet timestamp;
 ALTER TABLE MovimentoBloqueio ADD COLUMN IF NOT EXISTS qtdeMaterial numeric(22,8);
 ALTER TABLE MovimentoBloqueio ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8);
+
+-- ---------------------------------------------------------------- tables and columns the jobs reach
+-- Operação Fiscal (002 clrcfop): the CFOP code and its description (txtCFOP holds up to 500).
+CREATE TABLE IF NOT EXISTS OperacaoFiscal (cdCFOP integer PRIMARY KEY);
+ALTER TABLE OperacaoFiscal ADD COLUMN IF NOT EXISTS dsCFOP varchar(500);
+
+-- Exclusive materials: the órgãos that alone may request a material (requisições, Órgão
+-- Requisitante, Produtos Exclusivos, reports of materials).
+CREATE TABLE IF NOT EXISTS ProdutoOrgao (cdMaterial integer NOT NULL, cdLocalReduzido integer NOT NULL);
+
+-- Log of the changes of the consumption quotas (002 clrCotasConsumo): one row a change, numbered
+-- by nrSequencia; a material row holds cdMaterial/qtMaterial, a class row cdClasse/vlClasse.
+CREATE TABLE IF NOT EXISTS CotasConsumoAutorizacao (nrSequencia integer PRIMARY KEY);
+ALTER TABLE CotasConsumoAutorizacao ADD COLUMN IF NOT EXISTS cdUsuario integer;
+ALTER TABLE CotasConsumoAutorizacao ADD COLUMN IF NOT EXISTS dtMovimento timestamp;
+ALTER TABLE CotasConsumoAutorizacao ADD COLUMN IF NOT EXISTS cdLocal varchar(30);
+ALTER TABLE CotasConsumoAutorizacao ADD COLUMN IF NOT EXISTS cdMaterial integer;
+ALTER TABLE CotasConsumoAutorizacao ADD COLUMN IF NOT EXISTS qtMaterial numeric(22,8);
+ALTER TABLE CotasConsumoAutorizacao ADD COLUMN IF NOT EXISTS cdClasse varchar(30);
+ALTER TABLE CotasConsumoAutorizacao ADD COLUMN IF NOT EXISTS vlClasse numeric(18,2);
+ALTER TABLE CotasConsumoAutorizacao ADD COLUMN IF NOT EXISTS nrAno integer;
+ALTER TABLE CotasConsumoAutorizacao ADD COLUMN IF NOT EXISTS nrMes integer;
+ALTER TABLE CotasConsumoAutorizacao ADD COLUMN IF NOT EXISTS tpMovimento varchar(1);
+
+-- Labels (002 clrParametroEtiqueta, 003 clrRelatorioMaterialEtiqueta): the layout of a label
+-- report, the catalogue of the fields a label may show and the fields placed on each report.
+ALTER TABLE ParametroEtiqueta ADD COLUMN IF NOT EXISTS nrLinhaEtiqueta integer;
+ALTER TABLE ParametroEtiqueta ADD COLUMN IF NOT EXISTS nrColunaEtiqueta integer;
+ALTER TABLE ParametroEtiqueta ADD COLUMN IF NOT EXISTS nrOcorrenciaEtiqueta integer;
+ALTER TABLE ParametroEtiqueta ADD COLUMN IF NOT EXISTS nrLinhaEntreEtiqueta integer;
+ALTER TABLE ParametroEtiqueta ADD COLUMN IF NOT EXISTS nrColunaEntreEtiqueta integer;
+ALTER TABLE ParametroEtiqueta ADD COLUMN IF NOT EXISTS nrVias integer;
+ALTER TABLE ParametroEtiqueta ADD COLUMN IF NOT EXISTS cdTipoImpressora integer;
+ALTER TABLE ParametroEtiqueta ADD COLUMN IF NOT EXISTS cdTipoImpressao integer;
+ALTER TABLE ParametroEtiqueta ADD COLUMN IF NOT EXISTS nrEtiquetaVertical integer;
+CREATE TABLE IF NOT EXISTS CampoEtiqueta (nrCampoBoletim integer PRIMARY KEY);
+ALTER TABLE CampoEtiqueta ADD COLUMN IF NOT EXISTS dsLabelTela varchar(60);
+ALTER TABLE CampoEtiqueta ADD COLUMN IF NOT EXISTS dsLabelRelatorio varchar(60);
+ALTER TABLE CampoEtiqueta ADD COLUMN IF NOT EXISTS tpCampo varchar(1);
+ALTER TABLE CampoEtiqueta ADD COLUMN IF NOT EXISTS vlTamanhoCampo integer;
+ALTER TABLE CampoEtiqueta ADD COLUMN IF NOT EXISTS vlDecimaisCampo integer;
+ALTER TABLE CampoEtiqueta ADD COLUMN IF NOT EXISTS idConsistencia varchar(10);
+ALTER TABLE CampoEtiqueta ADD COLUMN IF NOT EXISTS dsIdentificacaoCampo varchar(60);
+CREATE TABLE IF NOT EXISTS PosicaoCampoEtiqueta (cdRelatorio integer NOT NULL, nrCampoBoletim integer NOT NULL);
+ALTER TABLE PosicaoCampoEtiqueta ADD COLUMN IF NOT EXISTS nrLinha integer;
+ALTER TABLE PosicaoCampoEtiqueta ADD COLUMN IF NOT EXISTS nrColuna integer;
+ALTER TABLE PosicaoCampoEtiqueta ADD COLUMN IF NOT EXISTS dsConteudoInformado varchar(255);
+ALTER TABLE PosicaoCampoEtiqueta ADD COLUMN IF NOT EXISTS vlTamanhoCampo integer;
+ALTER TABLE PosicaoCampoEtiqueta ADD COLUMN IF NOT EXISTS vlDecimaisCampo integer;
+ALTER TABLE PosicaoCampoEtiqueta ADD COLUMN IF NOT EXISTS inImprimeDescricao integer DEFAULT 0;
+ALTER TABLE PosicaoCampoEtiqueta ADD COLUMN IF NOT EXISTS inMascaraCampo varchar(1);
+
+-- Address tables of Consulta/Impressão de Tabelas (003) and of the suppliers' addresses.
+ALTER TABLE Pais ADD COLUMN IF NOT EXISTS sgPais varchar(3);
+ALTER TABLE Municipio ADD COLUMN IF NOT EXISTS sgMunicipio varchar(10);
+ALTER TABLE Logradouro ADD COLUMN IF NOT EXISTS naLogradouro varchar(30);
+ALTER TABLE TipoLogradouro ADD COLUMN IF NOT EXISTS nmTipoLogradouro varchar(30);
+CREATE TABLE IF NOT EXISTS PosicaoLogradouro (cdPais integer NOT NULL, cdUF integer NOT NULL, cdMunicipio integer NOT NULL, cdLogradouro integer NOT NULL, nrSegmento integer NOT NULL, PRIMARY KEY (cdPais, cdUF, cdMunicipio, cdLogradouro, nrSegmento));
+ALTER TABLE PosicaoLogradouro ADD COLUMN IF NOT EXISTS dsSegmento varchar(60);
+ALTER TABLE PosicaoLogradouro ADD COLUMN IF NOT EXISTS cdBairro integer;
+ALTER TABLE PosicaoLogradouro ADD COLUMN IF NOT EXISTS cdCEP integer;
+ALTER TABLE PosicaoLogradouro ADD COLUMN IF NOT EXISTS cdTipoLogradouro integer;
+CREATE TABLE IF NOT EXISTS Banco (cdBanco integer PRIMARY KEY);
+ALTER TABLE Banco ADD COLUMN IF NOT EXISTS nmBanco varchar(60);
+CREATE TABLE IF NOT EXISTS Agencia (cdBanco integer NOT NULL, cdAgencia integer NOT NULL, PRIMARY KEY (cdBanco, cdAgencia));
+ALTER TABLE Agencia ADD COLUMN IF NOT EXISTS dgAgencia varchar(2);
+ALTER TABLE Agencia ADD COLUMN IF NOT EXISTS nmAgencia varchar(60);
+
+-- Signatures of the TCE/RJ Modelo 24 and Modelo 30 reports (003 clsRodapeRelatorioModelo24TCERJ,
+-- clsRodapeRelatorioModelo30TCERJ): one row each, its ID read back through @@IDENTITY.
+CREATE TABLE IF NOT EXISTS RODAPE_RELATORIO_MODELO24_TCE_RJ (ID serial PRIMARY KEY);
+ALTER TABLE RODAPE_RELATORIO_MODELO24_TCE_RJ ADD COLUMN IF NOT EXISTS NOME_RESPONSAVEL_SUBSTITUIDO varchar(100);
+ALTER TABLE RODAPE_RELATORIO_MODELO24_TCE_RJ ADD COLUMN IF NOT EXISTS MATRICULA_RESPONSAVEL_SUBSTITUIDO varchar(30);
+ALTER TABLE RODAPE_RELATORIO_MODELO24_TCE_RJ ADD COLUMN IF NOT EXISTS DATA_RESPONSAVEL_SUBSTITUIDO timestamp;
+ALTER TABLE RODAPE_RELATORIO_MODELO24_TCE_RJ ADD COLUMN IF NOT EXISTS NOME_RESPONSAVEL_SUBSTITUTO varchar(100);
+ALTER TABLE RODAPE_RELATORIO_MODELO24_TCE_RJ ADD COLUMN IF NOT EXISTS MATRICULA_RESPONSAVEL_SUBSTITUTO varchar(30);
+ALTER TABLE RODAPE_RELATORIO_MODELO24_TCE_RJ ADD COLUMN IF NOT EXISTS DATA_RESPONSAVEL_SUBSTITUTO timestamp;
+ALTER TABLE RODAPE_RELATORIO_MODELO24_TCE_RJ ADD COLUMN IF NOT EXISTS NOME_RESPONSAVEL_CONTABIL varchar(100);
+ALTER TABLE RODAPE_RELATORIO_MODELO24_TCE_RJ ADD COLUMN IF NOT EXISTS MATRICULA_RESPONSAVEL_CONTABIL varchar(30);
+ALTER TABLE RODAPE_RELATORIO_MODELO24_TCE_RJ ADD COLUMN IF NOT EXISTS CRC_RJ_RESPONSAVEL_CONTABIL varchar(30);
+ALTER TABLE RODAPE_RELATORIO_MODELO24_TCE_RJ ADD COLUMN IF NOT EXISTS DATA_RESPONSAVEL_CONTABIL timestamp;
+ALTER TABLE RODAPE_RELATORIO_MODELO24_TCE_RJ ADD COLUMN IF NOT EXISTS FL_POSSUI_PARIDADE smallint;
+ALTER TABLE RODAPE_RELATORIO_MODELO24_TCE_RJ ADD COLUMN IF NOT EXISTS DS_DECLARACAO varchar(1000);
+CREATE TABLE IF NOT EXISTS RODAPE_RELATORIO_MODELO30_TCE_RJ (ID serial PRIMARY KEY);
+ALTER TABLE RODAPE_RELATORIO_MODELO30_TCE_RJ ADD COLUMN IF NOT EXISTS NOME_RESPONSAVEL_ALMOXARIFADO varchar(100);
+ALTER TABLE RODAPE_RELATORIO_MODELO30_TCE_RJ ADD COLUMN IF NOT EXISTS MATRICULA_RESPONSAVEL_ALMOXARIFADO varchar(30);
+ALTER TABLE RODAPE_RELATORIO_MODELO30_TCE_RJ ADD COLUMN IF NOT EXISTS DATA_RESPONSAVEL_ALMOXARIFADO timestamp;
+ALTER TABLE RODAPE_RELATORIO_MODELO30_TCE_RJ ADD COLUMN IF NOT EXISTS NOME_RESPONSAVEL_CONTABIL varchar(100);
+ALTER TABLE RODAPE_RELATORIO_MODELO30_TCE_RJ ADD COLUMN IF NOT EXISTS MATRICULA_RESPONSAVEL_CONTABIL varchar(30);
+ALTER TABLE RODAPE_RELATORIO_MODELO30_TCE_RJ ADD COLUMN IF NOT EXISTS CRC_RJ_RESPONSAVEL_CONTABIL varchar(30);
+ALTER TABLE RODAPE_RELATORIO_MODELO30_TCE_RJ ADD COLUMN IF NOT EXISTS DATA_RESPONSAVEL_CONTABIL timestamp;
+ALTER TABLE RODAPE_RELATORIO_MODELO30_TCE_RJ ADD COLUMN IF NOT EXISTS FL_POSSUI_PARIDADE smallint;
+
+-- Future transfers (004 Transferência, Recebimento, Cancelamento do Recebimento): the transfer sent
+-- (pending until fully received), its receipts, the storerooms' transfer document, the
+-- cancellations and the movements each cancellation made. Movimento.ID is the movement's own key
+-- (CANCELAMENTO_TRANSF_MOVIMENTO.ID_MOVIMENTO); MovimentoEstorno holds every column of Movimento,
+-- as the reversals copy a movement with the column list of Movimento (funRetornaCamposTabela).
+CREATE TABLE IF NOT EXISTS TransferenciaFuturaEnvio (ID serial PRIMARY KEY);
+ALTER TABLE TransferenciaFuturaEnvio ADD COLUMN IF NOT EXISTS cdAlmoxarifadoOrigem integer;
+ALTER TABLE TransferenciaFuturaEnvio ADD COLUMN IF NOT EXISTS cdAlmoxarifadoDestino integer;
+ALTER TABLE TransferenciaFuturaEnvio ADD COLUMN IF NOT EXISTS nrTransfEnvio varchar(20);
+ALTER TABLE TransferenciaFuturaEnvio ADD COLUMN IF NOT EXISTS idPendente smallint;
+ALTER TABLE TransferenciaFuturaEnvio ADD COLUMN IF NOT EXISTS dtEmissao timestamp;
+CREATE TABLE IF NOT EXISTS TransferenciaFuturaRecebimento (cdAlmoxarifadoOrigem integer NOT NULL, cdAlmoxarifadoDestino integer NOT NULL, nrTransfEnvio varchar(20) NOT NULL, nrTransfRecebimento varchar(20) NOT NULL);
+CREATE TABLE IF NOT EXISTS TRANSFERENCIA_ALMOXARIFADO (ID serial PRIMARY KEY);
+ALTER TABLE TRANSFERENCIA_ALMOXARIFADO ADD COLUMN IF NOT EXISTS CODIGO_ALMOXARIFADO_ORIGEM integer;
+ALTER TABLE TRANSFERENCIA_ALMOXARIFADO ADD COLUMN IF NOT EXISTS CODIGO_ALMOXARIFADO_DESTINO integer;
+ALTER TABLE TRANSFERENCIA_ALMOXARIFADO ADD COLUMN IF NOT EXISTS NUMERO_DOCUMENTO varchar(20);
+ALTER TABLE TRANSFERENCIA_ALMOXARIFADO ADD COLUMN IF NOT EXISTS DS_OBSERVACAO_TRANSFERENCIA varchar(500);
+CREATE TABLE IF NOT EXISTS CANCELAMENTO_TRANSFERENCIA (ID serial PRIMARY KEY);
+ALTER TABLE CANCELAMENTO_TRANSFERENCIA ADD COLUMN IF NOT EXISTS ID_TRANSFERENCIAFUTURAENVIO integer;
+ALTER TABLE CANCELAMENTO_TRANSFERENCIA ADD COLUMN IF NOT EXISTS NUMERO_DOCUMENTO varchar(20);
+ALTER TABLE CANCELAMENTO_TRANSFERENCIA ADD COLUMN IF NOT EXISTS DATA_MOVIMENTO timestamp;
+ALTER TABLE CANCELAMENTO_TRANSFERENCIA ADD COLUMN IF NOT EXISTS DATA_EMISSAO timestamp;
+ALTER TABLE CANCELAMENTO_TRANSFERENCIA ADD COLUMN IF NOT EXISTS DATA_CANCELAMENTO timestamp;
+ALTER TABLE CANCELAMENTO_TRANSFERENCIA ADD COLUMN IF NOT EXISTS CODIGO_USUARIO integer;
+ALTER TABLE CANCELAMENTO_TRANSFERENCIA ADD COLUMN IF NOT EXISTS OBSERVACAO varchar(500);
+CREATE TABLE IF NOT EXISTS CANCELAMENTO_TRANSF_MOVIMENTO (ID serial PRIMARY KEY);
+ALTER TABLE CANCELAMENTO_TRANSF_MOVIMENTO ADD COLUMN IF NOT EXISTS ID_CANCELAMENTO_TRANSFERENCIA integer;
+ALTER TABLE CANCELAMENTO_TRANSF_MOVIMENTO ADD COLUMN IF NOT EXISTS ID_MOVIMENTO integer;
+ALTER TABLE SolicitacaoTransferencia ADD COLUMN IF NOT EXISTS cdAlmoxarifadoSolicitado integer;
+ALTER TABLE SolicitacaoTransferencia ADD COLUMN IF NOT EXISTS nrTransfEnvio varchar(20);
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS ID serial;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS ID_TRANSFERENCIA_ALMOXARIFADO integer;
+ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS nrLancamentoContabil integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS ID integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS ID_TRANSFERENCIA_ALMOXARIFADO integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS nrLancamentoContabil integer;
+ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS dsJustificativaBaixa varchar(255);
+
+-- Multi-user control: Pedido de Bens and de Obras lock this table for the length of their
+-- transaction (LOCK TABLE); it holds nothing.
+CREATE TABLE IF NOT EXISTS CtrlMultiUsuario ();
+
+-- Commitments of a note's items, their settlement by the accounting system and the conference of
+-- the note (004 Conferência da Nota, Nota, Devolução; 003 Consulta de Nota, Movimento por Período).
+CREATE TABLE IF NOT EXISTS ItemNotaEmpenho (cdAlmoxarifado integer NOT NULL, cdFornecedor integer NOT NULL, nrNota varchar(20) NOT NULL, nrSerie varchar(10), cdMaterial integer NOT NULL);
+ALTER TABLE ItemNotaEmpenho ADD COLUMN IF NOT EXISTS nrEmpenho varchar(20);
+ALTER TABLE ItemNotaEmpenho ADD COLUMN IF NOT EXISTS qtdeEmpenho numeric(22,8);
+CREATE TABLE IF NOT EXISTS MovimentoLiquidacaoEmp (nrLancamento integer NOT NULL);
+ALTER TABLE MovimentoLiquidacaoEmp ADD COLUMN IF NOT EXISTS inConferencia smallint DEFAULT 0;
+ALTER TABLE MovimentoLiquidacaoEmp ADD COLUMN IF NOT EXISTS vlDevolucao numeric(18,2) DEFAULT 0;
+ALTER TABLE MovimentoLiquidacaoEmp ADD COLUMN IF NOT EXISTS chMovimentoCP integer;
+CREATE TABLE IF NOT EXISTS MovimentoConferencia (nrLancamento integer NOT NULL);
+ALTER TABLE MovimentoConferencia ADD COLUMN IF NOT EXISTS dtConferencia timestamp;
+ALTER TABLE MovimentoConferencia ADD COLUMN IF NOT EXISTS cdUsuarioResponsavel integer;
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS vlLiquidado numeric(18,2);
+ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS ID serial;
+CREATE TABLE IF NOT EXISTS ARQUIVO_NOTAFISCAL (FK_NOTAFISCAL integer NOT NULL);
+
+-- The management unit of a note of goods (004 Recepção de Bens, 003 TCE/RJ), and the receipt
+-- numbering of notes by storeroom and year (004 Nota/Doação, 002 Parâmetros Gerais).
+CREATE TABLE IF NOT EXISTS NotaFiscalBens_UG_TCE (cdAlmoxarifado integer NOT NULL, cdFornecedor integer NOT NULL, nrNota varchar(20) NOT NULL, nrSerie varchar(10), cdUG integer);
+CREATE TABLE IF NOT EXISTS AlmoxarifadoNrOrdemNota (dtAno integer NOT NULL, cdAlmoxarifado integer NOT NULL, PRIMARY KEY (dtAno, cdAlmoxarifado));
+ALTER TABLE AlmoxarifadoNrOrdemNota ADD COLUMN IF NOT EXISTS nrOrdemNota integer;
+
+-- Manufacturers (002 Fabricante): CNPJ and CEP as numbers (Val), the rest as typed.
+ALTER TABLE Fabricante ADD COLUMN IF NOT EXISTS nrCNPJ numeric(14,0);
+ALTER TABLE Fabricante ADD COLUMN IF NOT EXISTS nrFoneFabricante varchar(30);
+ALTER TABLE Fabricante ADD COLUMN IF NOT EXISTS nmPessoaContato varchar(100);
+ALTER TABLE Fabricante ADD COLUMN IF NOT EXISTS dsLogradouro varchar(60);
+ALTER TABLE Fabricante ADD COLUMN IF NOT EXISTS nrCEPFabricante integer;
+ALTER TABLE Fabricante ADD COLUMN IF NOT EXISTS sgFabricante varchar(5);
+ALTER TABLE Fabricante ADD COLUMN IF NOT EXISTS nmCidadeFabricante varchar(30);
+ALTER TABLE Fabricante ADD COLUMN IF NOT EXISTS sgUFFabricante varchar(2);
+
+-- Classes of goods and works (levels as Classificacao has them), physical places' level, the
+-- storekeeper flag of a permission ('S'/'N'), stock parameters, the IPI of a material.
+ALTER TABLE Classificacao_Bens ADD COLUMN IF NOT EXISTS inNatureza varchar(1);
+ALTER TABLE Classificacao_Bens ADD COLUMN IF NOT EXISTS nrNivel integer;
+ALTER TABLE Classificacao_Obras ADD COLUMN IF NOT EXISTS inNatureza varchar(1);
+ALTER TABLE Classificacao_Obras ADD COLUMN IF NOT EXISTS nrNivel integer;
+ALTER TABLE LocalFisico ADD COLUMN IF NOT EXISTS nrNivel integer;
+ALTER TABLE PermissaoAlmoxarifado ADD COLUMN IF NOT EXISTS inAlmoxarife varchar(1);
+ALTER TABLE ParametroEstoque ADD COLUMN IF NOT EXISTS qtdeEstoqueMedio numeric(22,8) DEFAULT 0;
+ALTER TABLE ParametroEstoque ADD COLUMN IF NOT EXISTS perReposicao numeric(22,8) DEFAULT 0;
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS perIPI numeric(22,8);
+ALTER TABLE Produto ADD COLUMN IF NOT EXISTS inIncideIPI smallint;
+ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS vlUltimaCompra numeric(22,8);
+
+-- Suppliers as the Fornecedor consulta and its detailed report read them: person kind (1 CPF,
+-- 2 CNPJ, else a foreign document number), registrations, address and contacts.
+ALTER TABLE Fornecedor ADD COLUMN IF NOT EXISTS inPessoaFisicaJuridica smallint;
+ALTER TABLE Fornecedor ADD COLUMN IF NOT EXISTS NrDocumentoEstrangeiro bigint;
+ALTER TABLE Fornecedor ADD COLUMN IF NOT EXISTS nrInscricaoEstadual varchar(20);
+ALTER TABLE Fornecedor ADD COLUMN IF NOT EXISTS nrInscricaoMunicipal varchar(20);
+ALTER TABLE Fornecedor ADD COLUMN IF NOT EXISTS inContribuinte varchar(1);
+ALTER TABLE EnderecoFornecedor ADD COLUMN IF NOT EXISTS cdPais integer;
+ALTER TABLE EnderecoFornecedor ADD COLUMN IF NOT EXISTS cdUF integer;
+ALTER TABLE EnderecoFornecedor ADD COLUMN IF NOT EXISTS cdMunicipio integer;
+ALTER TABLE EnderecoFornecedor ADD COLUMN IF NOT EXISTS cdLogradouro integer DEFAULT 0;
+ALTER TABLE EnderecoFornecedor ADD COLUMN IF NOT EXISTS nrSegmento integer;
+ALTER TABLE EnderecoFornecedor ADD COLUMN IF NOT EXISTS nrImovel varchar(10);
+ALTER TABLE EnderecoFornecedor ADD COLUMN IF NOT EXISTS dsComplementoLogradouro varchar(60);
+ALTER TABLE EnderecoFornecedor ADD COLUMN IF NOT EXISTS dsEndereco varchar(100);
+ALTER TABLE EnderecoFornecedor ADD COLUMN IF NOT EXISTS cdCEP integer;
+ALTER TABLE EnderecoFornecedor ADD COLUMN IF NOT EXISTS nmBairro varchar(60);
+ALTER TABLE ContatosFornecedor ADD COLUMN IF NOT EXISTS cdTipoContato integer;
+ALTER TABLE ContatosFornecedor ADD COLUMN IF NOT EXISTS dsNumDescContato varchar(100);
+ALTER TABLE ContatosFornecedor ADD COLUMN IF NOT EXISTS nmPessoaContato varchar(100);
+CREATE TABLE IF NOT EXISTS TipoContato (cdTipoContato integer PRIMARY KEY);
+ALTER TABLE TipoContato ADD COLUMN IF NOT EXISTS inPadrao varchar(1);
+
+-- A storeroom's situation and validity: the reports join the storeroom's current row
+-- (idSituacao -1 at its dtVigencia); a storeroom the register writes is current.
+ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS idSituacao integer DEFAULT -1;
+ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS dtVigencia timestamp DEFAULT '1900-01-01';
+
+-- The processing time of an electronic note is written as text 'hh:mm:ss' (CONVERT style 108).
+ALTER TABLE NFSE ADD COLUMN IF NOT EXISTS HR_PROCESSAMENTO varchar(8);
+
+-- Columns whose type an earlier schema gave otherwise than the code writes: the application of
+-- a note or order ('C' consumo, 'B' bens, 'O' obras), write-off, receipt and requisition numbers
+-- ('n/yyyy'), the processing time of an NF-e. Changed once on an existing database.
+DO $$
+DECLARE c record;
+BEGIN
+  FOR c IN SELECT * FROM (VALUES ('notafiscal', 'inaplicacao', 'varchar(1)', 'NULL'), ('pedido', 'inaplicacao', 'varchar(1)', 'NULL'),
+                                 ('movimento', 'nrbaixainservivel', 'varchar(20)', 'nrbaixainservivel::text'),
+                                 ('movimentoestorno', 'nrbaixainservivel', 'varchar(20)', 'nrbaixainservivel::text'),
+                                 ('baixainservivel', 'nrbaixainservivel', 'varchar(20)', 'nrbaixainservivel::text'),
+                                 ('recibo', 'nrrecibo', 'varchar(20)', 'nrrecibo::text'), ('recibo', 'nrrequisicao', 'varchar(15)', 'nrrequisicao::text'),
+                                 ('nfe', 'hr_processamento', 'varchar(8)', 'to_char(hr_processamento, ''HH24:MI:SS'')')) AS v(tabela, coluna, tipo, valor)
+  LOOP
+    -- the numbers an application column held can't be read as 'C', 'B' or 'O': they go
+    IF EXISTS (SELECT 1 FROM information_schema.columns WHERE table_schema = current_schema() AND table_name = c.tabela
+               AND column_name = c.coluna AND data_type <> 'character varying') THEN
+      EXECUTE format('ALTER TABLE %I ALTER COLUMN %I TYPE %s USING %s', c.tabela, c.coluna, c.tipo, c.valor);
+    END IF;
+  END LOOP;
+END $$;
