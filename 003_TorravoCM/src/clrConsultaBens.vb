@@ -39,7 +39,7 @@ Public Class clrConsultaBens
             ' asset" message as an unknown code.
             glbSQL = glbSQL & " AND tpMaterial = 2"
 
-            If (supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, SULibrary.TipoRecordset.SSUMA_RECORDSET_OPEN_KEYSET, glbPlataforma, locRsProd) = 0) Then
+            If (supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, SULibrary.TipoRecordset.SSUMA_RECORDSET_OPEN_KEYSET, glbPlataforma, locRsProd)) Then
                 ' The pointer is restored and the recordset closed here because the early exit
                 ' skips the cleanup below.
                 If locRsProd.EOF Then
