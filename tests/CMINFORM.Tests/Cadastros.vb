@@ -18,7 +18,7 @@ Public Class Cadastros
     Private ReadOnly glfCodigos As New Dictionary(Of String, List(Of Integer))(StringComparer.OrdinalIgnoreCase)
     Private glfUnidadeGestora As Integer
     Private glfUnidadeMedida As Integer
-    Private glfClasse As Integer
+    Private ReadOnly glfClasses As New Dictionary(Of Integer, Integer)
 
     ''' <summary>The first column of the first row of a query, or Nothing.</summary>
     Public Shared Function Valor(parSQL As String, ParamArray parValores() As Object) As Object
@@ -82,22 +82,34 @@ Public Class Cadastros
         End Get
     End Property
 
-    ''' <summary>The (analytic) classification of this set's materials; its code (unmasked, as stored) is "9" and its reduced code in four digits.</summary>
+    ''' <summary>The (analytic) classification of this set's consumption materials; its code (unmasked, as stored) is "9" and its reduced code in four digits.</summary>
     Public ReadOnly Property Classe As Integer
         Get
-            If glfClasse = 0 Then
-                glfClasse = Novo("Classificacao", "cdClasseReduzido")
-                Executa("INSERT INTO Classificacao (cdClasseReduzido, cdClassificacao, dsClassificacao, inNatureza, nrNivel) VALUES (@p0, @p1, @p2, 'A', 1)", glfClasse, Codigo(glfClasse), "CLASSE DE TESTE " & glfClasse)
-            End If
-            Return glfClasse
+            Return ClasseDoTipo(1)
         End Get
     End Property
 
-    ''' <summary>A material (tpMaterial 1 consumo, 2 bens, 3 obras) of the set's unit and class, stocked, unblocked, without lots or places.</summary>
+    '''
+    ''' The classification of this set's materials of a type: 1 consumo (Classificacao), 2 bens
+    ''' (Classificacao_Bens), 3 obras (Classificacao_Obras); a reduced code used in none of the three.
+    '''
+    Public Function ClasseDoTipo(parTipo As Integer) As Integer
+        If Not glfClasses.ContainsKey(parTipo) Then
+            Dim locCodigo As Integer = CInt(Valor("SELECT COALESCE(MAX(c), 0) + 1 FROM (SELECT cdClasseReduzido AS c FROM Classificacao UNION ALL SELECT cdClasseReduzido FROM Classificacao_Bens UNION ALL SELECT cdClasseReduzido FROM Classificacao_Obras) t"))
+            Lembra("cdClasseReduzido", locCodigo)
+            Executa("INSERT INTO " & {"Classificacao", "Classificacao_Bens", "Classificacao_Obras"}(parTipo - 1) & " (cdClasseReduzido, cdClassificacao, dsClassificacao) VALUES (@p0, @p1, @p2)",
+                    locCodigo, Codigo(locCodigo), "CLASSE DE TESTE " & locCodigo)
+            If parTipo = 1 Then Executa("UPDATE Classificacao SET inNatureza = 'A', nrNivel = 1 WHERE cdClasseReduzido = @p0", locCodigo)
+            glfClasses(parTipo) = locCodigo
+        End If
+        Return glfClasses(parTipo)
+    End Function
+
+    ''' <summary>A material (tpMaterial 1 consumo, 2 bens, 3 obras) of the set's unit and class of its type, stocked, unblocked, without lots or places.</summary>
     Public Function Material(parDescricao As String, Optional parTipo As Integer = 1) As Integer
         Dim locCodigo As Integer = Novo("Produto", "cdMaterial")
         Executa("INSERT INTO Produto (cdMaterial, daMaterial, dsMaterial, tpMaterial, cdUnidadeMedida, cdClasseReduzido, inControleLocalFisico, inControleVencimento, cdLocalFisico, inBloqueio, inEstocavel)" &
-                " VALUES (@p0, @p1, @p1, @p2, @p3, @p4, 0, 0, 0, 0, -1)", locCodigo, parDescricao, parTipo, UnidadeMedida, Classe)
+                " VALUES (@p0, @p1, @p1, @p2, @p3, @p4, 0, 0, 0, 0, -1)", locCodigo, parDescricao, parTipo, UnidadeMedida, ClasseDoTipo(parTipo))
         Return locCodigo
     End Function
 
