@@ -487,7 +487,7 @@ Saida:
             Call supTornaLabelTransparente(Form)
             Call supAtribuiPermissaoBotoes(Form)
 
-            ' Columns 11 and 12 show purchases and balance. These are formatted with the same
+            ' Columns 11 and 12 show balance and purchases. These are formatted with the same
             ' quantity mask in ConsultaMaterial.
             trgSaldoProduto.Column(11).Mask = glbMascaraQtdeMaterial.Mascara
             trgSaldoProduto.Column(12).Mask = glbMascaraQtdeMaterial.Mascara
@@ -749,9 +749,9 @@ Saida:
                     Value = glfConsumoMedio(Row).mediaAritmetica
                 Case 10
                     Value = glfConsumoMedio(Row).mediaPonderada
-                Case 12
-                    Value = glfConsumoMedio(Row).sldQuantidade
                 Case 11
+                    Value = glfConsumoMedio(Row).sldQuantidade
+                Case 12
                     Value = glfConsumoMedio(Row).sldCompras
             End Select
 
