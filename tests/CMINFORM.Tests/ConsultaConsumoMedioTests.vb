@@ -1,0 +1,45 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>
+''' Consultas > Consumo Médio (mnuCSaldoMedio, frmConsultaConsumoMedio): each material's exits in
+''' the period averaged over its months and over the months it moved, with the warehouse's stock.
+''' </summary>
+Public Class ConsultaConsumoMedioTests
+
+    <Fact>
+    Public Sub MostraAsMediasDoPeriodoEOEstoqueAtual()
+        Dim locLinhas As New List(Of String)
+        Dim locEsperadas As New List(Of String)
+        Dim locMensagens() As String = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
+                            Dim locRequisitante = locDados.Requisitante("SECRETARIA DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            locDados.Saldo(locAlmox, locPapel, 50, 125)
+                            ' Three months; 10 requisitioned in the first, 20 in the last: 30 / 3 months and 30 / 2 months moved.
+                            Dim locInicio = New Date(Today.Year, Today.Month, 1).AddMonths(-2)
+                            locDados.Requisicao(locAlmox, locRequisitante, "1/" & locInicio.Year, locInicio.AddDays(4), locPapel, 10, 2.5D)
+                            locDados.Requisicao(locAlmox, locRequisitante, "2/" & Today.Year, Today, locPapel, 20, 2.5D)
+                            locEsperadas.Add(locDados.UnidadeGestora.ToString("0000") & "|ALMOXARIFADO CENTRAL DE TESTE|PAPEL A4 DE TESTE|UT|10,00|15,00|50,0000|0,0000")
+
+                            Dim locMensagensAntes = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmConsultaConsumoMedio)(locMdi.mnuCSaldoMedio)
+                            Sessao.Digita(locForm, locForm.mskdtInicio, locInicio.ToString("ddMMyyyy"), locForm.mskdtFim)
+                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskUnidadeGestora)
+                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
+                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdProduto)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                            locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoProduto, 2, 4, 7, 8, 9, 10, 11, 12))
+                            locMensagens = Sessao.MensagensDesde(locMensagensAntes)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperadas, locLinhas)
+    End Sub
+
+End Class
