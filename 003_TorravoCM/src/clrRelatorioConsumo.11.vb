@@ -296,7 +296,7 @@ Partial Public Class clrRelatorioConsumo
 			If matTexto(iUltLinha).Numero <> 0 Then
 
 				SULibrary.modSUPRINT.supImprimeLinha(matTexto(iUltLinha).Texto, "<CR>")
-				' The description is wrapped at width 27, and the wrapped result goes into
+				' The description is wrapped at width 27, and its error number goes into
 				' modRotinas.glbErro.
 				modRotinas.glbErro = SULibrary.modSUPRINT.supWordWrapString(matTexto(iUltLinha).Titulo, 27, 17, True)
 			Else

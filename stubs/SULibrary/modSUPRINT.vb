@@ -3,7 +3,8 @@
 ' which is shown when the report ends. A page holds glbLinhasPorPagina lines: a heading (the
 ' header text the report gives, <@...@> parts one per line, the date and the page number), then
 ' the report's lines. supMontaLinha places a text at a column of a line; supImprimeLinha prints it
-' ("<N>" bold and "<CR>" attributes of the printer have no meaning in text and are dropped).
+' ("<N>" bold has no meaning in text and is dropped; a line printed with "<CR>", a carriage return
+' without a line feed, is printed over by the next line, as on paper).
 Imports System.Text
 
 Namespace Global.SULibrary
@@ -25,6 +26,8 @@ Namespace Global.SULibrary
         Private glfNumeroRelatorio As Integer
         Private glfPagina As Integer
         Private glfEmAndamento As Boolean
+        ''' <summary>A line printed with "&lt;CR&gt;", waiting for the next line to be printed over it.</summary>
+        Private glfLinhaSobreposta As String
 
         ''' <summary>Starts report parRelatorio with the header text parCabecalho; True when it can be printed.</summary>
         Public Function supInicializaRelatorio(parRelatorio As Integer, parCabecalho As String, Optional parDono As Object = Nothing) As Boolean
@@ -47,6 +50,7 @@ Namespace Global.SULibrary
             glbRelatorioCancelado = False
             glbSaltouPagina = False
             glfEmAndamento = True
+            glfLinhaSobreposta = Nothing
             NovaPagina()
             glbSaltouPagina = True
             Return True
@@ -68,14 +72,27 @@ Namespace Global.SULibrary
             parLinha = locLinha.Substring(0, locInicio) & locTexto & locLinha.Substring(locInicio + parTamanho)
         End Sub
 
-        ''' <summary>Prints the line (a new page first when this one is full).</summary>
+        ''' <summary>
+        ''' Prints the line (a new page first when this one is full); with "&lt;CR&gt;" it stays on the
+        ''' carriage: the next line is printed over it (its blanks leave this one's characters).
+        ''' </summary>
         Public Sub supImprimeLinha(parLinha As Object, Optional parAtributos As Object = "")
             If Not glfEmAndamento Then Exit Sub
-            If glbLinhasRestantes <= 0 Then NovaPagina()
             Dim locLinha As String = If(parLinha Is Nothing OrElse TypeOf parLinha Is DBNull, "", CStr(parLinha))
+            Dim locRetorno As Boolean = (CStr(If(parAtributos, "")) & locLinha).Contains("<CR>")
             For Each locMarca As String In {"<N>", "<CR>", "</N>"}
                 locLinha = locLinha.Replace(locMarca, "")
             Next
+            If glfLinhaSobreposta IsNot Nothing Then
+                Dim locSobre As Char() = glfLinhaSobreposta.PadRight(locLinha.Length).ToCharArray()
+                For i As Integer = 0 To locLinha.Length - 1
+                    If locLinha(i) <> " "c Then locSobre(i) = locLinha(i)
+                Next
+                locLinha = New String(locSobre)
+                glfLinhaSobreposta = Nothing
+            End If
+            If locRetorno Then glfLinhaSobreposta = locLinha : Exit Sub
+            If glbLinhasRestantes <= 0 Then NovaPagina()
             glfPaginas.AppendLine(locLinha.TrimEnd())
             glbLinhasRestantes -= 1
             glbSaltouPagina = glbLinhasRestantes <= 0
@@ -84,15 +101,17 @@ Namespace Global.SULibrary
         ''' <summary>Ends the page and starts another.</summary>
         Public Sub supNovaPagina()
             If Not glfEmAndamento Then Exit Sub
+            If glfLinhaSobreposta IsNot Nothing Then supImprimeLinha("")
             NovaPagina()
             glbSaltouPagina = True
         End Sub
 
         ''' <summary>
         ''' Breaks a text into lines of at most parLargura characters (at blanks when parPalavras) and
-        ''' prints them from column parColuna. Returns the text of the last line.
+        ''' prints them from column parColuna. Returns the error number, 0 (the callers keep it in
+        ''' glbErro As Integer).
         ''' </summary>
-        Public Function supWordWrapString(parTexto As Object, parLargura As Integer, parColuna As Integer, parPalavras As Boolean) As String
+        Public Function supWordWrapString(parTexto As Object, parLargura As Integer, parColuna As Integer, parPalavras As Boolean) As Integer
             Dim locTexto As String = If(parTexto Is Nothing OrElse TypeOf parTexto Is DBNull, "", CStr(parTexto)).Trim()
             Dim locUltima As String = ""
             Do While locTexto <> ""
@@ -107,12 +126,13 @@ Namespace Global.SULibrary
                 supImprimeLinha(locLinha, "")
                 locTexto = locTexto.Substring(locCorte).TrimStart()
             Loop
-            Return locUltima
+            Return 0
         End Function
 
         ''' <summary>Ends the report: its pages are written to a text file beside the program, which is then shown.</summary>
         Public Sub supFinalizaRelatorio(Optional parDono As Object = Nothing)
             If Not glfEmAndamento Then Exit Sub
+            If glfLinhaSobreposta IsNot Nothing Then supImprimeLinha("")
             glfEmAndamento = False
             If glfJanelaCancela IsNot Nothing AndAlso Not glfJanelaCancela.IsDisposed Then glfJanelaCancela.Close()
             Dim locArquivo As String = IO.Path.Combine(supCaminhoAplicacao(), "RELATORIO_" & glfNumeroRelatorio & "_" & Now.ToString("yyyyMMdd_HHmmss") & ".txt")
