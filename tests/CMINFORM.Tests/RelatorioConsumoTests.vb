@@ -1,0 +1,46 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>
+''' Relatórios > Consumo por Requisitante (mnuRConsumo): a warehouse's deliveries of the period by
+''' requester (órgão) and material, with quantities requested, delivered, held back and returned,
+''' the value, the requester's total and the grand total.
+''' </summary>
+Public Class RelatorioConsumoTests
+
+    <Fact>
+    Public Sub ImprimeOConsumoDoRequisitantePorMaterialComTotais()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            ' Requesters' codes of one level of five digits, as Cadastros writes them.
+                            locDados.Parametro("dsMascaraLocalizacao", "99999")
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
+                            Dim locRequisitante = locDados.Requisitante("ORGAO DE TESTE")
+                            locDados.Requisicao(locAlmoxarifado, locRequisitante, "601", Today, locPapel, 3, 2.5D)
+                            locDados.Requisicao(locAlmoxarifado, locRequisitante, "601", Today, locCaneta, 2, 1.5D)
+                            locEsperado = {Cadastros.Codigo(locRequisitante) & " - ORGAO DE TESTE 10,50",
+                                           locPapel.ToString("000000") & " PAPEL A4 DE TESTE UT 3,0000 3,0000 0,0000 0,0000 7,50",
+                                           locCaneta.ToString("000000") & " CANETA AZUL DE TESTE UT 2,0000 2,0000 0,0000 0,0000 3,00",
+                                           "TOTAL GERAL 10,50"}
+
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmRelatorioConsumo)(locMdi.mnuRConsumo)
+                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locLinhas = Sessao.Relatorio()
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+    End Sub
+
+End Class
