@@ -270,8 +270,8 @@ trata_erro:
                 Exit Sub
             End If
 
-            ' The code is padded with "0" to the full mask before lookup.
-            mskCdClassificacao.Text = supCompletaMascara(mskCdClassificacao.Text, glbMascClasseBens, "0")
+            ' The code is padded with "0" to the material classification mask before lookup.
+            mskCdClassificacao.Text = supCompletaMascara(mskCdClassificacao.Text, clsClassificacaoMaterial.Mascara, "0")
 
             If clsClassificacaoMaterial.InicializaContainer(mskCdClassificacao.Text) Then
                 mskDsClassificacao.Text = clsClassificacaoMaterial.dsClassificacao
