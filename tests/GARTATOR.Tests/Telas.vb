@@ -144,6 +144,40 @@ Friend Module Telas
         SULibrary.modSUSQL.supExecutaParametros(parSQL, parValores)
     End Sub
 
+    ''' <summary>
+    ''' Sets general parameters (pairs of key and value) as Parâmetros Gerais saves them, with the
+    ''' program's globals read again; Dispose puts the former values back.
+    ''' </summary>
+    Friend Function Parametros(ParamArray parPares() As String) As IDisposable
+        Dim locAntes As New List(Of String())
+        For i As Integer = 0 To parPares.Length - 1 Step 2
+            locAntes.Add({parPares(i), CStr(Valor("SELECT dsValor FROM ParametrosGerais WHERE dsChave = @p0", parPares(i)))})
+            [AS].Comum.modXLIB.funGravaParametro(parPares(i), parPares(i + 1))
+        Next
+        Assert.True(CM.Comum.modCMLIB.fugCarregaParametrosGlobais())
+        Return New Restauracao(Sub()
+                                   For Each locPar In locAntes
+                                       If locPar(1) Is Nothing Then
+                                           Executa("DELETE FROM ParametrosGerais WHERE dsChave = @p0", locPar(0))
+                                       Else
+                                           [AS].Comum.modXLIB.funGravaParametro(locPar(0), locPar(1))
+                                       End If
+                                   Next
+                                   CM.Comum.modCMLIB.fugCarregaParametrosGlobais()
+                               End Sub)
+    End Function
+
+    Private Class Restauracao
+        Implements IDisposable
+        Private ReadOnly glfAcao As Action
+        Friend Sub New(parAcao As Action)
+            glfAcao = parAcao
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            glfAcao()
+        End Sub
+    End Class
+
     ''' <summary>The next free code of a table (MAX + 1, at least parMinimo).</summary>
     Friend Function Proximo(parTabela As String, parCampo As String, Optional parMinimo As Integer = 1) As Integer
         Return Math.Max(parMinimo, CInt(Valor("SELECT COALESCE(MAX(" & parCampo & "), 0) + 1 FROM " & parTabela)))
