@@ -108,6 +108,13 @@ Friend Module Telas
         Programa.ProcessaEventos()
     End Sub
 
+    ''' <summary>Double-clicks a cell of the grid (row and column from 1).</summary>
+    Friend Sub DuploClique(parGrade As DataGridView, parLinha As Integer, parColuna As Integer)
+        parGrade.CurrentCell = parGrade.Rows(parLinha - 1).Cells(parColuna - 1)
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(parGrade, {New DataGridViewCellEventArgs(parColuna - 1, parLinha - 1)})
+        Programa.ProcessaEventos()
+    End Sub
+
     ''' <summary>The texts of the grid's cells, each row as its cells joined by "|".</summary>
     Friend Function Celulas(parGrade As DataGridView) As List(Of String)
         Return parGrade.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.FormattedValue)))).ToList()
