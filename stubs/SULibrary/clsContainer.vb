@@ -200,7 +200,9 @@ Namespace Global.SULibrary
             Return glfLinhas(glfAtual - 1)(parIndice)
         End Function
 
+        ''' <summary>Sets a field of the current row; on an empty container the first row is started (the footers of TCE/RJ set their fields before Grava inserts the row).</summary>
         Friend Sub AtribuiValor(parIndice As Integer, parValor As Object)
+            If glfLinhas.Count = 0 Then Insert()
             If glfAtual < 1 OrElse glfAtual > glfLinhas.Count Then Throw New InvalidOperationException("Nenhum registro corrente no container.")
             glfLinhas(glfAtual - 1)(parIndice) = If(parValor, DBNull.Value)
         End Sub
