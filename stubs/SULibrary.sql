@@ -36,3 +36,10 @@ CREATE TABLE IF NOT EXISTS Arquivos (
   inCompactado    boolean,
   sbArquivo       bytea
 );
+
+-- The data sources each formatted document's template uses (modSUFormatacao.supUtilizaQuery);
+-- the templates are not here. A document without rows uses every source. TCE/RJ 2017: model 17
+-- (document 37) takes the unit, model 21's footer and the model's name; model 20 (document 38)
+-- the unit, model 24's footer and the name (clrRelatorioTCERJ2017.ImprimeDocumentoFormatado).
+CREATE TABLE IF NOT EXISTS sulib_documento_query (cddocumento integer NOT NULL, nrquery integer NOT NULL, PRIMARY KEY (cddocumento, nrquery));
+INSERT INTO sulib_documento_query (cddocumento, nrquery) VALUES (37, 25), (37, 26), (37, 28), (38, 25), (38, 27), (38, 28) ON CONFLICT DO NOTHING;

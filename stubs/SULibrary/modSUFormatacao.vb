@@ -1,7 +1,7 @@
 ' Stands in for SULibrary.modSUFormatacao and the rest of SULibrary's printing: formatted documents
 ' (supInicializaImpressaoFormatacao ... supFinalizaImpressaoFormatacao), which in the original fill
 ' a stored Word template with the data sources the template names. There are no templates here:
-' every data source is used (supUtilizaQuery), the rows each one loads (supCreateRecordsetMatrizSnapshot)
+' the sources a template uses are listed in a table (supUtilizaQuery), the rows each one loads (supCreateRecordsetMatrizSnapshot)
 ' are written, source after source, to a text file beside the program, shown at the end. Also the
 ' detail line of column reports (glbColunas, supMontaImprimeLinhaDetalhe), the printer settings
 ' of a report (there is no printer: a text file), and smaller helpers the reports use.
@@ -47,9 +47,16 @@ Namespace Global.SULibrary
             Return True
         End Function
 
-        ''' <summary>Whether the document uses data source parQuery: with no template, every source is used.</summary>
+        ''' <summary>
+        ''' Whether the document's template uses data source parQuery, as the table
+        ''' sulib_documento_query lists them (stubs/SULibrary.sql); a document it does not list uses
+        ''' every source.
+        ''' </summary>
         Public Function supUtilizaQuery(parQuery As Integer) As Boolean
-            Return glfDocumento IsNot Nothing
+            If glfDocumento Is Nothing Then Return False
+            Dim locRs As DAORecordset = Nothing
+            If Not supCreateRecordsetParametros("SELECT COUNT(*), COUNT(*) FILTER (WHERE nrquery = @p1) FROM sulib_documento_query WHERE cddocumento = @p0", locRs, glfNumeroDocumento, parQuery) Then Return False
+            Return CInt(locRs(0).Value) = 0 OrElse CInt(locRs(1).Value) > 0
         End Function
 
         ''' <summary>Loads the rows of a data source into the document; parUltimo gets the upper bound of its rows (-1 when none).</summary>
