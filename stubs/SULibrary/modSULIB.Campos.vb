@@ -39,7 +39,9 @@ Namespace Global.SULibrary
                 supVoltaCampo(parCampo)
                 Return False
             End If
-            If Not Date.TryParse(locTexto, CultureInfo.GetCultureInfo("pt-BR"), DateTimeStyles.None, locData) OrElse locData.Year < 1753 Then
+            ' A month/year field (MM/YYYY) holds the first day of its month.
+            If Not Date.TryParse(locTexto, CultureInfo.GetCultureInfo("pt-BR"), DateTimeStyles.None, locData) AndAlso
+               Not Date.TryParseExact(CStr(If(LePropriedade(parCampo, "FormattedText"), "")).Trim(), "MM/yyyy", CultureInfo.InvariantCulture, DateTimeStyles.None, locData) OrElse locData.Year < 1753 Then
                 supSMsgBox("Data inválida no campo " & NomeCampo(parCampo) & ".", MsgBoxStyle.Exclamation)
                 supVoltaCampo(parCampo)
                 Return False
