@@ -1,0 +1,63 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>
+''' Relatórios > Consumo Mensal: por Requisitante (mnuRConsumoMensal) a requester's consumption of
+''' a material month by month with its total and monthly average; por Almoxarifado
+''' (mnuRConsumoMensalAlmox) a warehouse's opening balance, entries and exits of each month, the
+''' closing balance and the average exit.
+''' </summary>
+Public Class RelatorioConsumoMensalTests
+
+    <Fact>
+    Public Sub ImprimeOConsumoMesAMesComTotalEMedia()
+        Dim locRequisitante As List(Of String) = Nothing
+        Dim locAlmoxarifado As List(Of String) = Nothing
+        Dim locEsperadoRequisitante As String() = Nothing
+        Dim locEsperadoAlmoxarifado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            locDados.Parametro("dsMascaraLocalizacao", "99999")
+                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locOrgao = locDados.Requisitante("ORGAO DE TESTE")
+                            Dim locMesPassado = New Date(Today.Year, Today.Month, 1).AddMonths(-1)
+                            ' Last month: 10 bought, 2 delivered; this month 3 delivered (balance 5).
+                            Cadastros.Executa("UPDATE Movimento SET sldQuantidade = 10 WHERE nrLancamento = @p0", locDados.Nota(locAlmox, locDados.Fornecedor("FORNECEDOR DE TESTE"), "501", locMesPassado, locPapel, 10, 2.5D))
+                            Cadastros.Executa("UPDATE Movimento SET sldQuantidade = 8 WHERE nrLancamento = @p0", locDados.Requisicao(locAlmox, locOrgao, "601", locMesPassado.AddDays(1), locPapel, 2, 2.5D))
+                            Cadastros.Executa("UPDATE Movimento SET sldQuantidade = 5 WHERE nrLancamento = @p0", locDados.Requisicao(locAlmox, locOrgao, "602", Today, locPapel, 3, 2.5D))
+                            locEsperadoRequisitante = {"REQUISITANTE: " & Cadastros.Codigo(locOrgao) & "-ORGAO DE TESTE",
+                                                       locPapel.ToString("00000000") & "-PAPEL A4 DE TESTE | UNIDADE | 2,0000 | 3,0000 | | 5,00 | 2,50 |"}
+                            locEsperadoAlmoxarifado = {"ALMOXARIFADO: " & locAlmox & " - ALMOXARIFADO DE TESTE",
+                                                       locPapel.ToString("000000") & "-PAPEL A4 DE TESTE |UT | 0,0000| 10,0000| 2,0000| 0,0000| 3,0000| 5,0000| 2,5000|"}
+                            Dim locInicial = locMesPassado.ToString("MM/yyyy")
+                            Dim locFinal = Today.ToString("MM/yyyy")
+
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmRelatorioConsumoComparativoMensal)(locMdi.mnuRConsumoMensal)
+                            Sessao.Digita(locForm, locForm.mskdtInicial, locInicial, locForm.mskdtFinal)
+                            Sessao.Digita(locForm, locForm.mskdtFinal, locFinal, locForm.mskcdMaterial)
+                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskcdLocalReduzido)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locRequisitante = Sessao.Relatorio()
+                            locForm.Close()
+
+                            Dim locForm2 = Sessao.Abre(Of frmRelatorioConsumoComparativoMensal2)(locMdi.mnuRConsumoMensalAlmox)
+                            Sessao.Digita(locForm2, locForm2.mskdtInicial, locInicial, locForm2.mskdtFinal)
+                            Sessao.Digita(locForm2, locForm2.mskdtFinal, locFinal, locForm2.mskcdAlmoxarifado)
+                            Sessao.Digita(locForm2, locForm2.mskcdAlmoxarifado, CStr(locAlmox), locForm2.mskcdMaterial)
+                            Sessao.Aperta(locForm2.sbbButtonBar, "Imprime")
+                            locAlmoxarifado = Sessao.Relatorio()
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm2.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperadoRequisitante, locRequisitante.Where(Function(l) locEsperadoRequisitante.Contains(l)).ToArray())
+        Assert.Equal(locEsperadoAlmoxarifado, locAlmoxarifado.Where(Function(l) locEsperadoAlmoxarifado.Contains(l)).ToArray())
+    End Sub
+
+End Class
