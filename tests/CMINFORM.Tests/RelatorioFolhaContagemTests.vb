@@ -1,0 +1,47 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>
+''' Relatórios > Folha de Contagem (mnuRFolha): a warehouse's materials under each physical place,
+''' with blanks to write the count in, and (Valor checked) the balance and value on record.
+''' </summary>
+Public Class RelatorioFolhaContagemTests
+
+    <Fact>
+    Public Sub ImprimeOsMateriaisPorLocalFisicoComSaldo()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
+                            Dim locLocal = locDados.Novo("LocalFisico", "cdLocalFisicoReduzido")
+                            Cadastros.Executa("INSERT INTO LocalFisico (cdLocalFisicoReduzido, cdLocalFisico, dsLocalFisico, inNatureza) VALUES (@p0, @p1, 'PRATELEIRA DE TESTE', 'A')", locLocal, Cadastros.Codigo(locLocal))
+                            locDados.Saldo(locAlmoxarifado, locPapel, 7, 17.5D)
+                            locDados.Saldo(locAlmoxarifado, locCaneta, 4, 6D)
+                            Cadastros.Executa("INSERT INTO SaldoLocalFisico (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, sldQuantidade, sldValor) VALUES (@p0, @p1, @p2, 7, 17.5)", locAlmoxarifado, locPapel, locLocal)
+                            Cadastros.Executa("INSERT INTO SaldoLocalFisico (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, sldQuantidade, sldValor) VALUES (@p0, @p1, @p2, 4, 6)", locAlmoxarifado, locCaneta, locLocal)
+                            locEsperado = {"ALMOXARIFADO: " & locAlmoxarifado.ToString("0000") & " - ALMOXARIFADO DE TESTE",
+                                           "LOCAL FISICO: " & Cadastros.Codigo(locLocal) & " - PRATELEIRA DE TESTE",
+                                           locPapel.ToString("000000") & " PAPEL A4 DE TESTE UT ______________ ______________ 7,0000 17,50",
+                                           locCaneta.ToString("000000") & " CANETA AZUL DE TESTE UT ______________ ______________ 4,0000 6,00"}
+
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmFolhaContagem)(locMdi.mnuRFolha)
+                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdLocalFisico)
+                            locForm.chkValor.Value = 1
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locLinhas = Sessao.Relatorio()
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+    End Sub
+
+End Class
