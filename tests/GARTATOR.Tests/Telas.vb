@@ -68,6 +68,12 @@ Friend Module Telas
     ''' </summary>
     Friend Sub Digita(parTela As Form, parCampo As String, parTexto As String, Optional parProximo As String = "sbbButtonBar")
         Dim locCampo = Campo(parTela, parCampo)
+        ' A field on another tab: the user opens its tab first.
+        Dim locPai As Control = locCampo.Parent
+        While locPai IsNot Nothing
+            If TypeOf locPai Is TabPage AndAlso TypeOf locPai.Parent Is TabControl Then DirectCast(locPai.Parent, TabControl).SelectedTab = DirectCast(locPai, TabPage)
+            locPai = locPai.Parent
+        End While
         parTela.ActiveControl = locCampo
         Programa.ProcessaEventos()
         locCampo.Text = parTexto
@@ -158,7 +164,8 @@ Friend Module Telas
     Friend Function Parametros(ParamArray parPares() As String) As IDisposable
         Dim locAntes As New List(Of String())
         For i As Integer = 0 To parPares.Length - 1 Step 2
-            locAntes.Add({parPares(i), CStr(Valor("SELECT dsValor FROM ParametrosGerais WHERE dsChave = @p0", parPares(i)))})
+            Dim locValor = Valor("SELECT dsValor FROM ParametrosGerais WHERE dsChave = @p0", parPares(i))
+            locAntes.Add({parPares(i), If(locValor Is Nothing, Nothing, CStr(locValor))})
             [AS].Comum.modXLIB.funGravaParametro(parPares(i), parPares(i + 1))
         Next
         Assert.True(CM.Comum.modCMLIB.fugCarregaParametrosGlobais())
