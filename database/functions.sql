@@ -5,15 +5,32 @@
 -- ISNULL(x, y): y when x is NULL.
 CREATE OR REPLACE FUNCTION isnull(anycompatible, anycompatible) RETURNS anycompatible
   LANGUAGE sql IMMUTABLE AS 'SELECT coalesce($1, $2)';
+-- SQL Server's ISNULL takes the type of x: a text column with a number (ISNULL(NFE.NR_NFE, 0))
+-- gives text, a date with a number (COALESCE(dtBloqueio, 0), which the data layer hands here) a
+-- date, the number counting days from 1900-01-01 as SQL Server converts it.
+CREATE OR REPLACE FUNCTION isnull(varchar, integer) RETURNS varchar
+  LANGUAGE sql IMMUTABLE AS 'SELECT coalesce($1, $2::varchar)';
+CREATE OR REPLACE FUNCTION isnull(varchar, varchar) RETURNS varchar
+  LANGUAGE sql IMMUTABLE AS 'SELECT coalesce($1, $2)';
+CREATE OR REPLACE FUNCTION isnull(timestamp, integer) RETURNS timestamp
+  LANGUAGE sql IMMUTABLE AS $$SELECT coalesce($1, timestamp '1900-01-01' + make_interval(days => $2))$$;
 
 -- IIF(condition, a, b) (SQL Server 2012, Access IIf).
 CREATE OR REPLACE FUNCTION iif(boolean, anycompatible, anycompatible) RETURNS anycompatible
   LANGUAGE sql IMMUTABLE AS 'SELECT CASE WHEN $1 THEN $2 ELSE $3 END';
--- Access's IIf mixing a number and a text (a Variant there): the text, for Val.
-CREATE OR REPLACE FUNCTION iif(boolean, integer, text) RETURNS text
+-- Text results, as literals give them ('Consumo', 'Obras e Serviços'): text, never cast to a number.
+CREATE OR REPLACE FUNCTION iif(boolean, text, text) RETURNS text
+  LANGUAGE sql IMMUTABLE AS 'SELECT CASE WHEN $1 THEN $2 ELSE $3 END';
+-- Access's IIf mixing a number and a text column (a Variant there: Val(IIF(dsValor = '', 0, dsValor))):
+-- the text, for Val. Declared on varchar so that text literals never choose it.
+DROP FUNCTION IF EXISTS iif(boolean, integer, text);
+DROP FUNCTION IF EXISTS iif(boolean, text, integer);
+CREATE OR REPLACE FUNCTION iif(boolean, integer, varchar) RETURNS text
   LANGUAGE sql IMMUTABLE AS 'SELECT CASE WHEN $1 THEN $2::text ELSE $3 END';
-CREATE OR REPLACE FUNCTION iif(boolean, text, integer) RETURNS text
-  LANGUAGE sql IMMUTABLE AS 'SELECT CASE WHEN $1 THEN $2 ELSE $3::text END';
+
+-- Access's CStr(x).
+CREATE OR REPLACE FUNCTION cstr(anyelement) RETURNS text
+  LANGUAGE sql IMMUTABLE AS 'SELECT $1::text';
 
 -- Access's Val(x): the number the text begins with (blanks skipped), 0 when none.
 CREATE OR REPLACE FUNCTION val(text) RETURNS numeric
@@ -63,6 +80,10 @@ CREATE OR REPLACE FUNCTION charindex(text, text, integer) RETURNS integer
 -- ROUND(float, n): PostgreSQL rounds only numeric to n places.
 CREATE OR REPLACE FUNCTION round(double precision, integer) RETURNS numeric
   LANGUAGE sql IMMUTABLE AS 'SELECT round($1::numeric, $2)';
+-- ROUND(x, n, f): a third argument other than 0 truncates; the places beyond the value's own
+-- are not kept (ROUND(x, 28, 1) stays readable as a .NET Decimal).
+CREATE OR REPLACE FUNCTION round(numeric, integer, integer) RETURNS numeric
+  LANGUAGE sql IMMUTABLE AS 'SELECT trim_scale(CASE WHEN $3 = 0 THEN round($1, $2) ELSE trunc($1, $2) END)';
 
 -- text + text: SQL Server's string concatenation.
 CREATE OR REPLACE FUNCTION sulib_concatena(text, text) RETURNS text
@@ -144,3 +165,78 @@ CREATE VIEW sysobjects AS
   SELECT p.oid::integer, p.proname::citext, 'P'::char(2), 'P'::char(2), NULL::timestamp
     FROM pg_proc p JOIN pg_namespace n ON n.oid = p.pronamespace
    WHERE p.prokind = 'p' AND n.nspname NOT IN ('pg_catalog', 'information_schema');
+
+-- Text compared with a number: SQL Server converts the text to the number
+-- (right(mesAnoSaldo, 4) <= 2026, ParametrosGerais.dsValor = cdAlmoxarifado). Text that is no
+-- number matches nothing.
+CREATE OR REPLACE FUNCTION sulib_numero(text) RETURNS numeric
+  LANGUAGE sql IMMUTABLE AS $$SELECT CASE WHEN $1 ~ '^\s*[-+]?([0-9]+\.?[0-9]*|\.[0-9]+)\s*$' THEN trim($1)::numeric END$$;
+DO $$
+DECLARE o record;
+BEGIN
+  FOR o IN SELECT * FROM (VALUES ('=', 'eq'), ('<>', 'ne'), ('<', 'lt'), ('<=', 'le'), ('>', 'gt'), ('>=', 'ge')) AS v(op, nome) LOOP
+    EXECUTE format('CREATE OR REPLACE FUNCTION sulib_texto_%s_numero(text, numeric) RETURNS boolean LANGUAGE sql IMMUTABLE AS %L', o.nome, 'SELECT sulib_numero($1) ' || o.op || ' $2');
+    EXECUTE format('CREATE OR REPLACE FUNCTION sulib_numero_%s_texto(numeric, text) RETURNS boolean LANGUAGE sql IMMUTABLE AS %L', o.nome, 'SELECT $1 ' || o.op || ' sulib_numero($2)');
+    IF NOT EXISTS (SELECT 1 FROM pg_operator WHERE oprname = o.op AND oprleft = 'text'::regtype AND oprright = 'numeric'::regtype) THEN
+      EXECUTE format('CREATE OPERATOR %s (LEFTARG = text, RIGHTARG = numeric, FUNCTION = sulib_texto_%s_numero)', o.op, o.nome);
+    END IF;
+    IF NOT EXISTS (SELECT 1 FROM pg_operator WHERE oprname = o.op AND oprleft = 'numeric'::regtype AND oprright = 'text'::regtype) THEN
+      EXECUTE format('CREATE OPERATOR %s (LEFTARG = numeric, RIGHTARG = text, FUNCTION = sulib_numero_%s_texto)', o.op, o.nome);
+    END IF;
+  END LOOP;
+END $$;
+
+-- A date compared with a number (CASE COALESCE(dtBloqueio, 0) WHEN 0): the number as SQL Server
+-- converts it to a date, days from 1900-01-01.
+CREATE OR REPLACE FUNCTION sulib_data_eq_numero(timestamp, integer) RETURNS boolean
+  LANGUAGE sql IMMUTABLE AS $$SELECT $1 = timestamp '1900-01-01' + make_interval(days => $2)$$;
+DO $$
+BEGIN
+  IF NOT EXISTS (SELECT 1 FROM pg_operator WHERE oprname = '=' AND oprleft = 'timestamp'::regtype AND oprright = 'integer'::regtype) THEN
+    CREATE OPERATOR = (LEFTARG = timestamp, RIGHTARG = integer, FUNCTION = sulib_data_eq_numero);
+  END IF;
+END $$;
+
+-- Access's True and False written into a yes/no column (NotaFiscal.inDoacao = True) and compared
+-- with it: -1 and 0, as the column holds them.
+CREATE OR REPLACE FUNCTION sulib_sim_nao(boolean) RETURNS smallint
+  LANGUAGE sql IMMUTABLE AS 'SELECT CASE WHEN $1 THEN -1 ELSE 0 END::smallint';
+CREATE OR REPLACE FUNCTION sulib_sim_nao_eq(smallint, boolean) RETURNS boolean
+  LANGUAGE sql IMMUTABLE AS 'SELECT $1 = sulib_sim_nao($2)';
+CREATE OR REPLACE FUNCTION sulib_sim_nao_ne(smallint, boolean) RETURNS boolean
+  LANGUAGE sql IMMUTABLE AS 'SELECT $1 <> sulib_sim_nao($2)';
+DO $$
+BEGIN
+  IF NOT EXISTS (SELECT 1 FROM pg_cast WHERE castsource = 'boolean'::regtype AND casttarget = 'smallint'::regtype) THEN
+    CREATE CAST (boolean AS smallint) WITH FUNCTION sulib_sim_nao(boolean) AS ASSIGNMENT;
+  END IF;
+  IF NOT EXISTS (SELECT 1 FROM pg_operator WHERE oprname = '=' AND oprleft = 'smallint'::regtype AND oprright = 'boolean'::regtype) THEN
+    CREATE OPERATOR = (LEFTARG = smallint, RIGHTARG = boolean, FUNCTION = sulib_sim_nao_eq);
+  END IF;
+  IF NOT EXISTS (SELECT 1 FROM pg_operator WHERE oprname = '<>' AND oprleft = 'smallint'::regtype AND oprright = 'boolean'::regtype) THEN
+    CREATE OPERATOR <> (LEFTARG = smallint, RIGHTARG = boolean, FUNCTION = sulib_sim_nao_ne);
+  END IF;
+END $$;
+
+-- A date written as text into a date column (DT_PROCESSAMENTO = CONVERT(VARCHAR(10), GETDATE(), 110),
+-- or a text parameter): read as SQL Server reads it (the connection's DateStyle is MDY).
+DO $$
+BEGIN
+  IF NOT EXISTS (SELECT 1 FROM pg_cast WHERE castsource = 'text'::regtype AND casttarget = 'timestamp'::regtype) THEN
+    CREATE CAST (text AS timestamp) WITH INOUT AS ASSIGNMENT;
+  END IF;
+  IF NOT EXISTS (SELECT 1 FROM pg_cast WHERE castsource = 'varchar'::regtype AND casttarget = 'timestamp'::regtype) THEN
+    CREATE CAST (varchar AS timestamp) WITH INOUT AS ASSIGNMENT;
+  END IF;
+END $$;
+
+-- SQL Server Agent (msdb), which is not here: it is never running and holds no job. The
+-- Agendamento de Recálculo screen reads its jobs, schedules and history (none) and asks which
+-- jobs run now (sp_help_job: none).
+CREATE SCHEMA IF NOT EXISTS msdb;
+CREATE TABLE IF NOT EXISTS msdb.sysjobs (job_id uuid PRIMARY KEY, name varchar(128));
+CREATE TABLE IF NOT EXISTS msdb.sysjobschedules (schedule_id integer, job_id uuid, freq_type integer, freq_interval integer, active_start_time integer);
+CREATE TABLE IF NOT EXISTS msdb.sysschedules (schedule_id integer PRIMARY KEY, freq_type integer, freq_interval integer, active_start_time integer);
+CREATE TABLE IF NOT EXISTS msdb.sysjobhistory (job_id uuid, run_date integer, run_time integer, message varchar(4000));
+CREATE OR REPLACE PROCEDURE msdb.sp_help_job(execution_status integer DEFAULT NULL)
+  LANGUAGE sql AS 'SELECT 1 WHERE false';

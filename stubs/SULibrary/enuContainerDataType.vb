@@ -26,7 +26,7 @@ Namespace Global.SULibrary
         ctvtBoolean = 5
         ctvtString = 1
         Currency = 3
-        cWord = 2
+        cWord = 1
         Data = 4
         DataHora = 4
         DateTime = 4

@@ -6,7 +6,11 @@
 ' here only what a function can't do: TOP n, [names], "text", N'text', #dates#, '> =' as '>=', CONVERT(type, x,
 ' style), CAST types, dateparts as words, @@IDENTITY/@@VERSION, dbo. prefixes, OUTER/CROSS APPLY,
 ' SET NOCOUNT, LIKE without regard to case, DELETE without FROM, IF NOT EXISTS ... CREATE TABLE, COLLATE,
-' EXEC[UTE] procedure @a = v, ... as CALL procedure(a => v, ...), a table's name alone as SELECT * FROM it.
+' EXEC[UTE] procedure @a = v, ... as CALL procedure(a => v, ...) (also a batch that begins with the
+' procedure's name; numbers and True/False given as literals of the parameter's type), a table's name
+' alone as SELECT * FROM it, IF EXISTS (...) DROP TABLE, a number run into a word, Access's #n#
+' numbers and * in LIKE patterns, COALESCE(x, n) as ISNULL(x, n), the ORDER BY of a UNION by column
+' names, msdb.dbo.X as msdb.X.
 Imports System.Text
 Imports System.Globalization
 
@@ -60,9 +64,13 @@ Namespace Global.SULibrary
             If locUteis.Count = 1 AndAlso (locUteis(0).Tipo = TipoToken.Palavra OrElse locUteis(0).Tipo = TipoToken.Identificador) AndAlso Not locUteis(0).Texto.StartsWith("@") AndAlso Not glfComandos.Contains(locUteis(0).Texto) Then
                 locTokens = Tokeniza("SELECT * FROM " & parSQL.Trim())
             End If
+            SeparaNumeros(locTokens)
+            ChamadaSemExecute(locTokens)
             TrocaPalavras(locTokens)
             TrocaExecute(locTokens)
             TrocaComandos(locTokens)
+            TrocaCoalesce(locTokens)
+            TrocaOrdemUniao(locTokens)
             TrocaConvert(locTokens)
             TrocaCast(locTokens)
             TrocaPartesData(locTokens)
@@ -115,6 +123,11 @@ Namespace Global.SULibrary
                     If j < 0 Then j = n
                     locTokens.Add(New Token(TipoToken.Identificador, Identificador(parSQL.Substring(i + 1, Math.Max(0, j - i - 1)))))
                     i = Math.Min(j + 1, n)
+                ElseIf c = "#"c AndAlso System.Text.RegularExpressions.Regex.IsMatch(parSQL.Substring(i), "^#\d+(\.\d+)?#") Then
+                    ' Access's #n# number (between #5# And #10#).
+                    Dim locFim As Integer = parSQL.IndexOf("#"c, i + 1)
+                    locTokens.Add(New Token(TipoToken.Numero, parSQL.Substring(i + 1, locFim - i - 1)))
+                    i = locFim + 1
                 ElseIf c = "#"c AndAlso DataAccess(parSQL, i) IsNot Nothing Then
                     Dim locFim As Integer = parSQL.IndexOf("#"c, i + 1)
                     locTokens.Add(New Token(TipoToken.Texto, DataAccess(parSQL, i)))
@@ -130,6 +143,8 @@ Namespace Global.SULibrary
                 ElseIf Char.IsDigit(c) OrElse (c = "."c AndAlso i + 1 < n AndAlso Char.IsDigit(parSQL(i + 1))) Then
                     Dim j As Integer = i + 1
                     While j < n AndAlso (Char.IsDigit(parSQL(j)) OrElse parSQL(j) = "."c) : j += 1 : End While
+                    Dim locExpoente = System.Text.RegularExpressions.Regex.Match(parSQL.Substring(j), "^[eE][-+]?\d+")
+                    If locExpoente.Success Then j += locExpoente.Length
                     locTokens.Add(New Token(TipoToken.Numero, parSQL.Substring(i, j - i))) : i = j
                 Else
                     Dim locDois As String = If(i + 1 < n, parSQL.Substring(i, 2), "")
@@ -252,6 +267,13 @@ Namespace Global.SULibrary
                     t.Texto = "version()"
                 ElseIf t.Is("LIKE") Then
                     t.Texto = "ILIKE"
+                    ' Access's * in a pattern (Like '1.2*') is %; a backslash is no escape in T-SQL.
+                    Dim p As Integer = Proximo(parTokens, i + 1)
+                    If p < parTokens.Count AndAlso parTokens(p).Tipo = TipoToken.Texto Then
+                        If parTokens(p).Texto.Contains("*") AndAlso Not parTokens(p).Texto.Contains("%") Then parTokens(p).Texto = parTokens(p).Texto.Replace("*", "%")
+                        Dim q As Integer = Proximo(parTokens, p + 1)
+                        If parTokens(p).Texto.Contains("\") AndAlso Not (q < parTokens.Count AndAlso parTokens(q).Is("ESCAPE")) Then parTokens.Insert(p + 1, New Token(TipoToken.Simbolo, " ESCAPE ''"))
+                    End If
                 ElseIf t.Tipo = TipoToken.Palavra AndAlso t.Texto.StartsWith("#") AndAlso t.Texto.Length > 1 Then
                     ' #temporary tables: PostgreSQL names can't start with #.
                     t.Texto = "tmp_" & t.Texto.TrimStart("#"c)
@@ -270,6 +292,8 @@ Namespace Global.SULibrary
                         If a >= 0 AndAlso parTokens(a).Sym(".") Then
                             Dim b As Integer = Anterior(parTokens, a - 1)
                             If b >= 0 AndAlso (parTokens(b).Tipo = TipoToken.Palavra OrElse parTokens(b).Tipo = TipoToken.Identificador) AndAlso Not parTokens(b).Is("msdb") AndAlso Not parTokens(b).Is("master") Then locDe = b Else locDe = -1
+                            ' msdb.dbo.X is X of the schema msdb (SQL Server Agent's stand-in, database/functions.sql).
+                            If b >= 0 AndAlso parTokens(b).Is("msdb") Then locDe = i
                         End If
                         If locDe >= 0 Then
                             parTokens.RemoveRange(locDe, p - locDe + 1)
@@ -305,6 +329,11 @@ Namespace Global.SULibrary
                 Dim a As Integer = Anterior(parTokens, i - 1)
                 Dim p As Integer = Proximo(parTokens, i + 1)
                 If (a >= 0 AndAlso Not parTokens(a).Sym(";")) OrElse p >= parTokens.Count OrElse parTokens(p).Tipo <> TipoToken.Palavra OrElse parTokens(p).Texto.StartsWith("@") Then i += 1 : Continue While
+                ' the procedure's name, schema included (msdb.sp_help_job)
+                Dim locProcedimento As String = parTokens(p).Texto
+                While p + 2 < parTokens.Count AndAlso parTokens(p + 1).Sym(".") AndAlso parTokens(p + 2).Tipo = TipoToken.Palavra
+                    locProcedimento &= "." & parTokens(p + 2).Texto : p += 2
+                End While
                 Dim locFim As Integer = p + 1
                 While locFim < parTokens.Count AndAlso Not parTokens(locFim).Sym(";") : locFim += 1 : End While
                 Dim locArgs As New List(Of String)
@@ -322,6 +351,8 @@ Namespace Global.SULibrary
                             Dim locValor As String = String.Join(" ", locUteis.Select(Function(t) t.Texto))
                             Dim locData = System.Text.RegularExpressions.Regex.Match(locValor, "^'(\d{1,2})/(\d{1,2})/(\d{4})'$")
                             If locData.Success Then locValor = "'" & locData.Groups(3).Value & "-" & locData.Groups(1).Value.PadLeft(2, "0"c) & "-" & locData.Groups(2).Value.PadLeft(2, "0"c) & "'"
+                            ' A number or True/False takes the parameter's type, as SQL Server converts it (a bit given 0).
+                            If System.Text.RegularExpressions.Regex.IsMatch(locValor, "^(-\s*)?[0-9.]+$|^(?i:true|false)$") Then locValor = "'" & locValor.Replace(" ", "") & "'"
                             locArgs.Add(locNome & locValor)
                         End If
                         locAtual.Clear()
@@ -331,7 +362,7 @@ Namespace Global.SULibrary
                         locAtual.Add(parTokens(j))
                     End If
                 Next
-                Substitui(parTokens, i, locFim - 1, "CALL " & parTokens(p).Texto & "(" & String.Join(", ", locArgs) & ")")
+                Substitui(parTokens, i, locFim - 1, "CALL " & locProcedimento & "(" & String.Join(", ", locArgs) & ")")
                 i += 1
             End While
         End Sub
@@ -368,10 +399,70 @@ Namespace Global.SULibrary
                             parTokens.RemoveRange(i, c - i)
                             Continue While
                         End If
+                    ElseIf p < parTokens.Count AndAlso parTokens(p).Is("EXISTS") AndAlso q < parTokens.Count AndAlso parTokens(q).Sym("(") Then
+                        ' IF EXISTS (... sysobjects ...) DROP TABLE x: DROP TABLE IF EXISTS x.
+                        Dim f As Integer = FechaParentese(parTokens, q)
+                        Dim c As Integer = Proximo(parTokens, f + 1)
+                        Dim d As Integer = If(c < parTokens.Count, Proximo(parTokens, c + 1), parTokens.Count)
+                        If d < parTokens.Count AndAlso parTokens(c).Is("DROP") AndAlso parTokens(d).Is("TABLE") Then
+                            parTokens.Insert(d + 1, New Token(TipoToken.Simbolo, " IF EXISTS"))
+                            parTokens.RemoveRange(i, c - i)
+                            Continue While
+                        End If
                     End If
                 End If
                 i += 1
             End While
+        End Sub
+
+        ''' <summary>A number run into a word, which T-SQL reads apart ("9311UNION", "97210AND"): a blank between.</summary>
+        Private Sub SeparaNumeros(parTokens As List(Of Token))
+            For i As Integer = parTokens.Count - 2 To 0 Step -1
+                If parTokens(i).Tipo = TipoToken.Numero AndAlso parTokens(i + 1).Tipo = TipoToken.Palavra Then parTokens.Insert(i + 1, New Token(TipoToken.Espaco, " "))
+            Next
+        End Sub
+
+        ''' <summary>A batch that begins with a procedure's name and its @arguments (MSDB.DBO.sp_help_job @execution_status = 1) runs it, as EXEC does.</summary>
+        Private Sub ChamadaSemExecute(parTokens As List(Of Token))
+            Dim p As Integer = Proximo(parTokens, 0)
+            If p >= parTokens.Count OrElse parTokens(p).Tipo <> TipoToken.Palavra OrElse parTokens(p).Texto.StartsWith("@") Then Return
+            If {"SET", "DECLARE", "SELECT", "PRINT", "RETURN", "IF", "WHILE", "EXEC", "EXECUTE", "INSERT", "UPDATE", "DELETE", "FETCH", "OPEN", "CLOSE", "DEALLOCATE"}.Contains(parTokens(p).Texto.ToUpperInvariant()) Then Return
+            Dim q As Integer = p
+            While q + 2 < parTokens.Count AndAlso parTokens(q + 1).Sym(".") AndAlso parTokens(q + 2).Tipo = TipoToken.Palavra : q += 2 : End While
+            Dim r As Integer = Proximo(parTokens, q + 1)
+            If r < parTokens.Count AndAlso parTokens(r).Tipo = TipoToken.Palavra AndAlso parTokens(r).Texto.StartsWith("@") AndAlso Not parTokens(r).Texto.StartsWith("@@") Then
+                parTokens.Insert(p, New Token(TipoToken.Palavra, "EXEC"))
+                parTokens.Insert(p + 1, New Token(TipoToken.Espaco, " "))
+            End If
+        End Sub
+
+        ''' <summary>COALESCE(x, n) with a number n: ISNULL(x, n), which converts n to x's type as SQL Server does (a date given 0).</summary>
+        Private Sub TrocaCoalesce(parTokens As List(Of Token))
+            For i As Integer = 0 To parTokens.Count - 1
+                If Not parTokens(i).Is("COALESCE") Then Continue For
+                Dim a As Integer = Proximo(parTokens, i + 1)
+                If a >= parTokens.Count OrElse Not parTokens(a).Sym("(") Then Continue For
+                Dim locArgs As List(Of String) = Argumentos(parTokens, a, FechaParentese(parTokens, a))
+                If locArgs.Count = 2 AndAlso System.Text.RegularExpressions.Regex.IsMatch(locArgs(1), "^-?\s*[0-9]+$") Then parTokens(i).Texto = "isnull"
+            Next
+        End Sub
+
+        ''' <summary>The ORDER BY of a UNION names its columns by their names alone (ORDER BY MOVIMENTO.nrLancamento: nrLancamento), as PostgreSQL reads them.</summary>
+        Private Sub TrocaOrdemUniao(parTokens As List(Of Token))
+            Dim locNivel As Integer = 0
+            Dim locUniao As Boolean = False
+            Dim locOrdem As Integer = -1
+            For i As Integer = 0 To parTokens.Count - 1
+                If parTokens(i).Sym("(") Then locNivel += 1
+                If parTokens(i).Sym(")") Then locNivel -= 1
+                If locNivel = 0 AndAlso parTokens(i).Is("UNION") Then locUniao = True
+                If locNivel = 0 AndAlso locUniao AndAlso parTokens(i).Is("ORDER") Then locOrdem = i
+            Next
+            If locOrdem < 0 Then Return
+            For i As Integer = parTokens.Count - 3 To locOrdem Step -1
+                If (parTokens(i).Tipo = TipoToken.Palavra OrElse parTokens(i).Tipo = TipoToken.Identificador) AndAlso parTokens(i + 1).Sym(".") AndAlso
+                   (parTokens(i + 2).Tipo = TipoToken.Palavra OrElse parTokens(i + 2).Tipo = TipoToken.Identificador) Then parTokens.RemoveRange(i, 2)
+            Next
         End Sub
 
         ''' <summary>CONVERT(type, expr [, style]) as CAST or to_char/to_timestamp with the style's pattern.</summary>
