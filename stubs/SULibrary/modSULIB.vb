@@ -251,11 +251,22 @@ Namespace Global.SULibrary
 
         ' ---------------------------------------------------------------- fields of the screens
 
+        ' True while supVoltaCampo puts the focus back: the field the user had moved to is left then
+        ' without its checks (they would send the focus back to it, and the two fields back and forth).
+        Private glfVoltandoCampo As Boolean
+
         ''' <summary>Puts the focus back on the field (and selects its text).</summary>
         Public Sub supVoltaCampo(parCampo As Object)
             Dim locControle As Control = TryCast(parCampo, Control)
             If locControle Is Nothing Then Exit Sub
-            If locControle.CanFocus Then locControle.Focus()
+            If locControle.CanFocus Then
+                glfVoltandoCampo = True
+                Try
+                    locControle.Focus()
+                Finally
+                    glfVoltandoCampo = False
+                End Try
+            End If
             supSelecionaCampo(parCampo)
         End Sub
 
@@ -269,9 +280,10 @@ Namespace Global.SULibrary
 
         ''' <summary>
         ''' Whether the Leave of a field should be handled: not while its form is closing or gone,
-        ''' nor for a disabled field.
+        ''' nor for a disabled field, nor while supVoltaCampo takes the focus back from it.
         ''' </summary>
         Public Function supValidaCampo(parCampo As Object) As Boolean
+            If glfVoltandoCampo Then Return False
             Dim locControle As Control = TryCast(parCampo, Control)
             If locControle Is Nothing Then Return True
             If locControle.IsDisposed OrElse Not locControle.Enabled Then Return False
