@@ -18,8 +18,11 @@ CREATE OR REPLACE FUNCTION isnull(timestamp, integer) RETURNS timestamp
 -- IIF(condition, a, b) (SQL Server 2012, Access IIf).
 CREATE OR REPLACE FUNCTION iif(boolean, anycompatible, anycompatible) RETURNS anycompatible
   LANGUAGE sql IMMUTABLE AS 'SELECT CASE WHEN $1 THEN $2 ELSE $3 END';
--- Text results, as literals give them ('Consumo', 'Obras e Serviços'): text, never cast to a number.
+-- Text results, as literals and text columns give them (IIF(x = 'O', 'Obras e Serviços', dsAlmoxarifado)):
+-- text, never cast to a number.
 CREATE OR REPLACE FUNCTION iif(boolean, text, text) RETURNS text
+  LANGUAGE sql IMMUTABLE AS 'SELECT CASE WHEN $1 THEN $2 ELSE $3 END';
+CREATE OR REPLACE FUNCTION iif(boolean, varchar, varchar) RETURNS varchar
   LANGUAGE sql IMMUTABLE AS 'SELECT CASE WHEN $1 THEN $2 ELSE $3 END';
 -- Access's IIf mixing a number and a text column (a Variant there: Val(IIF(dsValor = '', 0, dsValor))):
 -- the text, for Val. Declared on varchar so that text literals never choose it.

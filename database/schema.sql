@@ -980,3 +980,12 @@ BEGIN
     END IF;
   END LOOP;
 END $$;
+
+-- The receipt counter of a storeroom (004 Nota with immediate application and a receipt number
+-- typed: UPDATE ProximoRecibo), the accounting entries of the storeroom's movements (002
+-- Almoxarifado changing its management unit, 004 reversal of a write-off: MovimentoContabilCP).
+CREATE TABLE IF NOT EXISTS ProximoRecibo (cdAlmoxarifado integer NOT NULL, dtAno integer NOT NULL DEFAULT 0, PRIMARY KEY (cdAlmoxarifado, dtAno));
+ALTER TABLE ProximoRecibo ADD COLUMN IF NOT EXISTS nrRecibo integer;
+CREATE TABLE IF NOT EXISTS MovimentoContabilCP (cdAlmoxarifado integer NOT NULL, nrLancamentoContabil integer NOT NULL, AnoExercicioContabil integer NOT NULL);
+ALTER TABLE MovimentoContabilCP ADD COLUMN IF NOT EXISTS nrLancamentoContabilCP integer;
+ALTER TABLE MovimentoContabilCP ADD COLUMN IF NOT EXISTS vlLancamento numeric(18,2);
