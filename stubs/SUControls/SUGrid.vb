@@ -342,8 +342,9 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        ' The text of a cell: the bound field of the line's record, then what Fetch and
-        ' FetchUnBound give (a number in a Numeric column's mask). While they run, ColumnText and Recordset refer to that line.
+        ' The text of a cell: the bound field of the line's record, then what Fetch and (for a
+        ' column no field fills) FetchUnBound give; a number in a Numeric column's mask. While
+        ' they run, ColumnText and Recordset refer to that line.
         Private Function FetchText(ByVal row As Integer, ByVal col As Integer) As String
             Dim v As String = BoundText(row, col)
             Dim r As Integer = row
@@ -353,7 +354,7 @@ Namespace Global.SUControls
             Try
                 RaiseEvent Fetch(r, c, v)
                 Dim bookmark As Object = row
-                RaiseEvent FetchUnBound(r, c, bookmark, v)
+                If Not Vinculada(col) Then RaiseEvent FetchUnBound(r, c, bookmark, v)
             Finally
                 mFetchRow = before
             End Try
@@ -386,6 +387,12 @@ Namespace Global.SUControls
                 mRs.MoveNext()
             Next
         End Sub
+
+        ' True when a field of the bound recordset fills the column (FetchUnBound is for the others).
+        Private Function Vinculada(ByVal col As Integer) As Boolean
+            If mRs Is Nothing OrElse col < 1 OrElse col > Cols.Count OrElse Cols(col - 1).Field = "" Then Return False
+            Return mRs.Fields.Cast(Of VBLibrary.DAOField)().Any(Function(fld) String.Equals(fld.Name, Cols(col - 1).Field, StringComparison.OrdinalIgnoreCase))
+        End Function
 
         Private Function BoundText(ByVal row As Integer, ByVal col As Integer) As String
             If mRs Is Nothing OrElse col < 1 OrElse col > Cols.Count OrElse Cols(col - 1).Field = "" Then Return ""
