@@ -148,6 +148,39 @@ Public Class Cadastros
         Return locCodigo
     End Function
 
+    ''' <summary>A row of a table of a code and a description (Categoria, Motivo ...); returns its code.</summary>
+    Public Function Tabela(parTabela As String, parCampoCodigo As String, parCampoDescricao As String, parDescricao As String) As Integer
+        Dim locCodigo As Integer = Novo(parTabela, parCampoCodigo)
+        Executa("INSERT INTO " & parTabela & " (" & parCampoCodigo & ", " & parCampoDescricao & ") VALUES (@p0, @p1)", locCodigo, parDescricao)
+        Return locCodigo
+    End Function
+
+    ''' <summary>A physical place (analytic LocalFisico) of code "9" and its reduced code in four digits.</summary>
+    Public Function LocalFisico(parDescricao As String) As Integer
+        Dim locCodigo As Integer = Novo("LocalFisico", "cdLocalFisicoReduzido")
+        Executa("INSERT INTO LocalFisico (cdLocalFisicoReduzido, cdLocalFisico, dsLocalFisico, inNatureza, nrNivel) VALUES (@p0, @p1, @p2, 'A', 1)", locCodigo, Codigo(locCodigo), parDescricao)
+        Return locCodigo
+    End Function
+
+    '''
+    ''' An address chain under a new country (returned): PAIS DE TESTE (PT), its state 1 ESTADO DE TESTE
+    ''' (ET), municipality 1 MUNICIPIO DE TESTE (MT), district 1 BAIRRO DE TESTE, street 1 LOGRADOURO DE
+    ''' TESTE (LOG TESTE) of a new street type (TipoLogradouro, in parTipo: RUA DE TESTE, R.) and its
+    ''' segment 1 SEGMENTO DE TESTE, CEP 20000000.
+    '''
+    Public Function Endereco(Optional ByRef parTipo As Integer = 0) As Integer
+        Dim locPais As Integer = Novo("Pais", "cdPais")
+        parTipo = Novo("TipoLogradouro", "cdTipoLogradouro")
+        Executa("INSERT INTO Pais (cdPais, nmPais, sgPais) VALUES (@p0, 'PAIS DE TESTE', 'PT')", locPais)
+        Executa("INSERT INTO UnidadeFederacao (cdPais, cdUF, nmUF, sgUF) VALUES (@p0, 1, 'ESTADO DE TESTE', 'ET')", locPais)
+        Executa("INSERT INTO Municipio (cdPais, cdUF, cdMunicipio, nmMunicipio, sgMunicipio) VALUES (@p0, 1, 1, 'MUNICIPIO DE TESTE', 'MT')", locPais)
+        Executa("INSERT INTO Bairro (cdPais, cdUF, cdMunicipio, cdBairro, nmBairro) VALUES (@p0, 1, 1, 1, 'BAIRRO DE TESTE')", locPais)
+        Executa("INSERT INTO TipoLogradouro (cdTipoLogradouro, nmTipoLogradouro, naTipoLogradouro) VALUES (@p0, 'RUA DE TESTE', 'R.')", parTipo)
+        Executa("INSERT INTO Logradouro (cdPais, cdUF, cdMunicipio, cdLogradouro, nmLogradouro, naLogradouro, cdTipoLogradouro, cdBairro) VALUES (@p0, 1, 1, 1, 'LOGRADOURO DE TESTE', 'LOG TESTE', @p1, 1)", locPais, parTipo)
+        Executa("INSERT INTO PosicaoLogradouro (cdPais, cdUF, cdMunicipio, cdLogradouro, nrSegmento, dsSegmento, cdBairro, cdCEP, cdTipoLogradouro) VALUES (@p0, 1, 1, 1, 1, 'SEGMENTO DE TESTE', 1, 20000000, @p1)", locPais, parTipo)
+        Return locPais
+    End Function
+
     ''' <summary>A requester (órgão requisitante, an analytic Localizacao of this year), its code (unmasked) "9" and its reduced code in four digits.</summary>
     Public Function Requisitante(parDescricao As String) As Integer
         Dim locCodigo As Integer = Novo("Localizacao", "cdLocalReduzido")

@@ -45,6 +45,61 @@ Public Class ConsultaTabelasTests
         Assert.Equal({"9311 ALMOXARIFADO CENTRAL DE TESTE", "9312 ALMOXARIFADO DA SAUDE DE TESTE"}, locLinhas.ToArray())
     End Sub
 
+    ''' <summary>Every other entry of Consultas > Tabelas lists its own table: the test's row shows with its columns.</summary>
+    <Fact>
+    Public Sub CadaEntradaListaSuaTabela()
+        Dim locFaltando As New List(Of String)
+        Dim locMensagens() As String = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locTipo As Integer
+                            Dim locPais = locDados.Endereco(locTipo)
+                            Dim locCategoria = locDados.Tabela("Categoria", "cdCategoria", "dsCategoria", "CATEGORIA DE TESTE")
+                            Dim locMotivo = locDados.Tabela("Motivo", "cdMotivo", "dsMotivo", "MOTIVO DE TESTE")
+                            Dim locProjeto = locDados.Projeto("PROJETO DE TESTE")
+                            Dim locLocal = locDados.LocalFisico("LOCAL FISICO DE TESTE")
+                            Dim locRequisitante = locDados.Requisitante("ORGAO DE TESTE")
+                            Cadastros.Executa("UPDATE Localizacao SET dsResponsavel = 'RESPONSAVEL DE TESTE' WHERE cdLocalReduzido = @p0", locRequisitante)
+                            Dim locClasses = {1, 2, 3}.Select(Function(t) locDados.ClasseDoTipo(t)).ToArray()
+                            Dim locUnidade = locDados.UnidadeMedida
+                            Dim locClasse = Function(c As Integer) Cadastros.Codigo(c) & "|" & Cadastros.Codigo(c) & "|" & c & "|CLASSE DE TESTE " & c
+
+                            Dim locEntradas As New List(Of Tuple(Of Windows.Forms.ToolStripItem, String))
+                            locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCBairro, "1|BAIRRO DE TESTE|MUNICIPIO DE TESTE|ET|PT"))
+                            locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCCategoria, locCategoria & "|CATEGORIA DE TESTE"))
+                            locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCCMaterial, locClasse(locClasses(0))))
+                            locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCCBens, locClasse(locClasses(1))))
+                            locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCCObras, locClasse(locClasses(2))))
+                            locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCLocalFisico, Cadastros.Codigo(locLocal) & "|LOCAL FISICO DE TESTE"))
+                            locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCLocalizacao, Cadastros.Codigo(locRequisitante) & "|" & Cadastros.Codigo(locRequisitante) & "|" & locRequisitante & "|ORGAO DE TESTE|RESPONSAVEL DE TESTE|REQ" & locRequisitante))
+                            locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCLogradouro, "1|LOGRADOURO DE TESTE|LOG TESTE|MUNICIPIO DE TESTE|ET|PT"))
+                            locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCMotivoMovimentacao, locMotivo & "|MOTIVO DE TESTE"))
+                            locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCMunicipio, "1|MUNICIPIO DE TESTE|MT|ET|PT"))
+                            locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCPais, locPais & "|PAIS DE TESTE|PT"))
+                            locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCPosicaoLogradouro, "1|RUA DE TESTE|LOGRADOURO DE TESTE|SEGMENTO DE TESTE|BAIRRO DE TESTE|20000000|MUNICIPIO DE TESTE|ET|PT"))
+                            locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCProjeto, locProjeto & "|PROJETO DE TESTE"))
+                            locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCTipoLogradouro, locTipo & "|RUA DE TESTE|R."))
+                            locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCUnidadeFederacao, "1|ESTADO DE TESTE|ET|PT"))
+                            locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCUnidadeMedida, locUnidade & "|UNIDADE DE TESTE|UT"))
+
+                            Dim locInicio = Sessao.Mensagens.Count
+                            For Each locEntrada In locEntradas
+                                Dim locForm = Sessao.Abre(Of frmConsultaTabelas)(locEntrada.Item1)
+                                Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                Dim locColunas = Enumerable.Range(1, locEntrada.Item2.Split("|"c).Length).ToArray()
+                                Dim locLinhas = Sessao.Linhas(locForm.trgConsulta, locColunas)
+                                If Not locLinhas.Contains(locEntrada.Item2) Then locFaltando.Add(locEntrada.Item1.Name & ": " & locEntrada.Item2 & " em " & String.Join(" / ", locLinhas))
+                                locForm.Close()
+                            Next
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Empty(locFaltando)
+    End Sub
+
     ''' <summary>The test's warehouses and every permission of the test user.</summary>
     Private Shared Sub RemoveAlmoxarifados()
         supExecutaParametros("DELETE FROM PermissaoAlmoxarifado WHERE cdUsuario = @p0 OR cdAlmoxarifado IN (9311, 9312, 9313)", Sessao.UsuarioTeste)
