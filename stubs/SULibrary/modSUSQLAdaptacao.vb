@@ -146,8 +146,6 @@ Namespace Global.SULibrary
                     Dim locExpoente = System.Text.RegularExpressions.Regex.Match(parSQL.Substring(j), "^[eE][-+]?\d+")
                     If locExpoente.Success Then j += locExpoente.Length
                     locTokens.Add(New Token(TipoToken.Numero, parSQL.Substring(i, j - i))) : i = j
-                    ' "1AND": T-SQL reads a number against a word; PostgreSQL 15 wants a blank between.
-                    If j < n AndAlso Char.IsLetter(parSQL(j)) Then locTokens.Add(New Token(TipoToken.Espaco, " "))
                 Else
                     Dim locDois As String = If(i + 1 < n, parSQL.Substring(i, 2), "")
                     ' T-SQL also reads "> =", "< =", "! =", "< >" with blanks inside as one operator.
