@@ -107,7 +107,7 @@ Public Class clrConsultaMaterial
 
                 ' The LEFT JOIN still returns one row for a product without stock parameters, with
                 ' an empty warehouse code; the grid then stays empty.
-                If rsDados.Fields("cdAlmoxarifado").Value.ToString <> "" Then
+                If CStr(rsDados.Fields("cdAlmoxarifado").Value) <> "" Then
                     ' intX matches the new upper bound only while the array starts at (0), as
                     ' InicializaObjetos leaves it.
                     intX = 0
