@@ -124,6 +124,12 @@ Public Class Cadastros
         Return "9" & parReduzido.ToString("0000")
     End Function
 
+    ''' <summary>The stock levels of a material in a warehouse (ParametroEstoque; warehouse 0 holds the default of every warehouse).</summary>
+    Public Sub NiveisEstoque(parAlmoxarifado As Integer, parMaterial As Integer, parMinimo As Decimal, parMedio As Decimal, parMaximo As Decimal, Optional parPercentualReposicao As Decimal = 0)
+        Executa("INSERT INTO ParametroEstoque (cdAlmoxarifado, cdMaterial, qtdeEstoqueMinimo, qtdeEstoqueMedio, qtdeEstoqueMaximo, perReposicao) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)",
+                parAlmoxarifado, parMaterial, parMinimo, parMedio, parMaximo, parPercentualReposicao)
+    End Sub
+
     ''' <summary>A supplier.</summary>
     Public Function Fornecedor(parNome As String) As Integer
         Dim locCodigo As Integer = Novo("Fornecedor", "cdFornecedor")

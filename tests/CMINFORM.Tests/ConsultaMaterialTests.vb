@@ -1,0 +1,46 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Consultas > Material (mnuCMaterial, frmConsultaMaterial): a consumption material's register, its stock levels by warehouse and its months of stock control.</summary>
+Public Class ConsultaMaterialTests
+
+    <Fact>
+    Public Sub MostraOMaterialComSeusNiveisDeEstoque()
+        Dim locTela As New List(Of String)
+        Dim locEsperadas As New List(Of String)
+        Dim locMensagens() As String = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
+                            Dim locLocal = locDados.LocalFisico("PRATELEIRA DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Cadastros.Executa("UPDATE Produto SET dsMaterial = 'PAPEL A4 BRANCO 75G DE TESTE', perIPI = 5, inIncideIPI = -1, cdLocalFisico = @p1, inControleLocalFisico = -1 WHERE cdMaterial = @p0", locPapel, locLocal)
+                            locDados.NiveisEstoque(0, locPapel, 2, 4, 8, 10)
+                            locDados.NiveisEstoque(locAlmox, locPapel, 5, 10, 30, 20)
+                            Cadastros.Executa("INSERT INTO ParametroEstoqueMeses (cdMaterial, cdAlmoxarifado, numeroMesesEstoqueMaximo, numeroMesesEstoqueMinimo, numeroMesesCalculoMediaConsumo) VALUES (@p0, @p1, 6, 2, 12)", locPapel, locAlmox)
+                            locEsperadas.Add("PAPEL A4 BRANCO 75G DE TESTE|PAPEL A4 DE TESTE|CLASSE DE TESTE " & locDados.Classe & "|UNIDADE DE TESTE|5,00|" & locLocal & "|PRATELEIRA DE TESTE|IPI|LOCAL|ESTOCAVEL")
+                            locEsperadas.Add("0 - Controle Geral|2|4|8|10")
+                            locEsperadas.Add(locAlmox & " - ALMOXARIFADO CENTRAL DE TESTE|5|10|30|20")
+                            locEsperadas.Add(locAlmox & "-ALMOXARIFADO CENTRAL DE TESTE|6|2|12")
+
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmConsultaMaterial)(locMdi.mnuCMaterial)
+                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgAlmoxarifado)
+                            locTela.Add(String.Join("|", locForm.lbldsMaterial.Caption, locForm.lbldaMaterial.Caption, locForm.lbldsClassificacao.Caption, locForm.lbldsUnidadeMedida.Caption,
+                                                    locForm.lblperIPI.Caption, locForm.lblcdLocalFisico.Caption, locForm.lbldsLocalFisico.Caption,
+                                                    If(locForm.chkinIncideIPI.Checked, "IPI", ""), If(locForm.chkinControleLocalFisico.Checked, "LOCAL", ""), If(locForm.chkinEstocavel.Checked, "ESTOCAVEL", "")))
+                            ' The levels come as the database gives them (the scale of its column): read as numbers.
+                            locTela.AddRange(Sessao.Linhas(locForm.trgAlmoxarifado, 1, 2, 3, 4, 5).OrderBy(Function(l) Val(l)).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 0, c, CDec(c).ToString("0.##"))))))
+                            locForm.trgParametrosConsumoMensal.Refresh(0)
+                            locTela.AddRange(Sessao.Linhas(locForm.trgParametrosConsumoMensal, 1, 2, 3, 4))
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperadas, locTela)
+    End Sub
+
+End Class
