@@ -118,20 +118,25 @@ Namespace Global.CM.Comum
         erroSefaz236_ChavedeAcessoComDigitosVerificadoresdaChaveIncorretos = 15
     End Enum
 
-    ''' <summary>Operação do movimento para a contabilização (clsEngrenagemCM).</summary>
+    ''' <summary>
+    ''' Operação do movimento (Movimento.cdOperacao, como as telas a marcam nos chk*.Tag: 0 implantação,
+    ''' 1 requisição, 2 aplicação imediata, 3 devolução de requisição, 4 devolução de nota, 5 e 6
+    ''' transferência de saída e de entrada, 7 nota de compra, 8 e 9 acerto de inventário de entrada e
+    ''' de saída, 15 baixa de inservível) e da contabilização (clsEngrenagemCM).
+    ''' </summary>
     Public Enum Enum_TipoOperacao
-        NotaFiscal = 1
-        Requisicao = 2
-        RequisicaoImediato = 3
-        DevolucaoRequisicao = 4
-        DevolucaoNota = 5
-        TransferenciaSaida = 6
-        TransfSaida = 6
-        TransferenciaEntrada = 7
-        Implantacao = 8
-        EntradaInventario = 9
-        InventarioEntrada = 9
-        InventarioSaida = 10
+        NotaFiscal = 7
+        Requisicao = 1
+        RequisicaoImediato = 2
+        DevolucaoRequisicao = 3
+        DevolucaoNota = 4
+        TransferenciaSaida = 5
+        TransfSaida = 5
+        TransferenciaEntrada = 6
+        Implantacao = 0
+        EntradaInventario = 8
+        InventarioEntrada = 8
+        InventarioSaida = 9
         EntradaInvAjuste = 11
         SaidaInvAjuste = 12
         Acertos = 13
