@@ -108,16 +108,14 @@ Namespace Global.CM.Comum
             Return funDecimalValor(funUltimaCompra(parcdFornecedor, parcdMaterial, "qtdeEntrada"))
         End Function
 
-        ''' <summary>Valor total da última compra do material ao fornecedor.</summary>
+        ''' <summary>Valor total da última compra do material ao fornecedor (a quantidade pelo preço unitário, vlCustoItem).</summary>
         Public Function funProcuraValorUltimaCompra(ByVal parcdFornecedor As Object, ByVal parcdMaterial As Object) As Decimal
-            Return funDecimalValor(funUltimaCompra(parcdFornecedor, parcdMaterial, "vlCustoItem"))
+            Return funDecimalValor(funUltimaCompra(parcdFornecedor, parcdMaterial, "qtdeEntrada * vlCustoItem"))
         End Function
 
-        ''' <summary>Custo unitário da última compra do material ao fornecedor.</summary>
+        ''' <summary>Custo unitário da última compra do material ao fornecedor (vlCustoItem, como o Histórico de Preços o lê).</summary>
         Public Function funProcuraCustoUltimaCompra(ByVal parcdFornecedor As Object, ByVal parcdMaterial As Object) As Decimal
-            Dim vlQuantidade As Decimal = funProcuraQtdeUltimaCompra(parcdFornecedor, parcdMaterial)
-            If vlQuantidade = 0 Then Return 0
-            Return Math.Round(funProcuraValorUltimaCompra(parcdFornecedor, parcdMaterial) / vlQuantidade, 4)
+            Return funDecimalValor(funUltimaCompra(parcdFornecedor, parcdMaterial, "vlCustoItem"))
         End Function
 
         ''' <summary>Número da nota da última compra do material ao fornecedor.</summary>
