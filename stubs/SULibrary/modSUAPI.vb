@@ -1,9 +1,9 @@
 ' Stands in for the Windows API declarations SULibrary gave the programs (user32, hhctrl.ocx) and
 ' their constants. Mono has no user32: the functions the programs reach get a managed body over
 ' Windows Forms (FindWindow looks among this program's open windows, SetWindowLong's
-' GWL_HWNDPARENT sets the owner form, GetKeyState answers for Shift/Ctrl/Alt, HtmlHelp has no help
-' viewer); the menu walk (GetMenuItemCount, GetMenuString, GetSubMenu) stays a plain declaration,
-' which nothing starts.
+' GWL_HWNDPARENT sets the owner form, GetKeyState answers for Shift/Ctrl/Alt, HtmlHelp opens the
+' help file with the system's viewer or says it is missing); the menu walk (GetMenuItemCount,
+' GetMenuString, GetSubMenu) stays a plain declaration, which nothing starts.
 Namespace Global.SULibrary
 
     Public Module modSUAPI
@@ -44,9 +44,21 @@ Namespace Global.SULibrary
             End Select
         End Function
 
-        ''' <summary>Help viewer of the original (hhctrl.ocx); there is none here: nothing is shown, 0 is returned.</summary>
+        ''' <summary>
+        ''' Help viewer of the original (hhctrl.ocx), managed: the help file the caller names is opened
+        ''' with the system's viewer when it is there (the viewer's process id is returned); when it is
+        ''' not, the user is told so and 0 is returned.
+        ''' </summary>
         Public Function HtmlHelp(ByVal hwndCaller As Integer, ByVal pszFile As String, ByVal uCommand As Integer, ByVal dwData As Integer) As Integer
-            Return 0
+            Dim locArquivo As String = If(pszFile, "").Trim()
+            If locArquivo <> "" AndAlso Not IO.Path.IsPathRooted(locArquivo) Then locArquivo = IO.Path.Combine(supCaminhoAplicacao(), locArquivo)
+            If locArquivo = "" OrElse Not IO.File.Exists(locArquivo) Then
+                supSMsgBox("Arquivo de ajuda não encontrado" & If(locArquivo = "", ".", ": " & locArquivo), MsgBoxStyle.Exclamation)
+                Return 0
+            End If
+            Using locVisualizador As Process = Process.Start(New ProcessStartInfo(locArquivo) With {.UseShellExecute = True})
+                Return If(locVisualizador Is Nothing, 0, locVisualizador.Id)
+            End Using
         End Function
 
     End Module
