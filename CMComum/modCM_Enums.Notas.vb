@@ -113,10 +113,13 @@ Namespace Global.CM.Comum
         Estorno = 2
     End Enum
 
-    ''' <summary>Grupo das contas do material (a da despesa ou a do estoque).</summary>
+    ''' <summary>
+    ''' Grupo das contas do material (a da despesa ou a do estoque). A Requisição AF o passa como o
+    ''' tipo do material de consumo que requisita (funProcuraDsProduto, funProcuraDaProduto): Despesa é 1.
+    ''' </summary>
     Public Enum enuGrupoContasTipo
-        Estoque = 1
-        Despesa = 2
+        Despesa = 1
+        Estoque = 2
     End Enum
 
     ''' <summary>Lançamentos contábeis das telas de movimento (clsEngrenagemCM.InsereLancamento).</summary>

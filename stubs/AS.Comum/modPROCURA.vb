@@ -45,12 +45,15 @@ Namespace Global.AS.Comum
             End Select
         End Function
 
-        ''' <summary>Full description (dsMaterial) of material parMaterial (daMaterial when it has none).</summary>
+        ''' <summary>
+        ''' Full description (dsMaterial) of material parMaterial (daMaterial when it has none), when it
+        ''' is of type parTipo (1 consumption, 2 goods, 3 works; 0 any); "" when it is not.
+        ''' </summary>
         Public Function funProcuraDsProduto(ByVal parMaterial As Object, Optional ByVal parTipo As Object = 1) As String
             Dim locChave As Object = modXLIB.ChaveNumerica(parMaterial)
             If locChave Is Nothing Then Return ""
             Dim locRs As DAORecordset = Nothing
-            If Not supCreateRecordsetParametros("SELECT dsMaterial, daMaterial FROM Produto WHERE cdMaterial = @p0", locRs, locChave) Then Return ""
+            If Not supCreateRecordsetParametros("SELECT dsMaterial, daMaterial FROM Produto WHERE cdMaterial = @p0 AND (@p1 = 0 OR tpMaterial = @p1)", locRs, locChave, CInt(Val(If(parTipo, 0)))) Then Return ""
             If locRs.EOF Then Return ""
             Dim locDs As Object = locRs("dsMaterial").Value
             If TypeOf locDs Is DBNull OrElse Trim(CStr(locDs)) = "" Then locDs = locRs("daMaterial").Value
