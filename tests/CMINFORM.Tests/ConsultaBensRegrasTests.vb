@@ -1,0 +1,28 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Consultas > Bens (frmConsultaBens): a consumption material is not a good; the screen says so and shows nothing.</summary>
+Public Class ConsultaBensRegrasTests
+
+    <Fact>
+    Public Sub UmMaterialDeConsumoERecusadoComAMensagemDaTela()
+        Dim locDescricao As String = Nothing
+        Dim locMensagens() As String = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE", 1)
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmConsultaBens)(locMdi.mnuCBens)
+                            Sessao.Digita(locForm, locForm.mskcdProduto, CStr(locPapel), locForm.chkBloqueio)
+                            locDescricao = locForm.lbldsProduto.Caption
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Equal({"Produto não cadastrado ou não é Bem Patrimonial."}, locMensagens)
+        Assert.Equal("", locDescricao)
+    End Sub
+
+End Class
