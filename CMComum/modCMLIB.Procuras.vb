@@ -231,23 +231,23 @@ Namespace Global.CM.Comum
 
 #Region "Endereços dos fornecedores"
 
-        ''' <summary>O CEP do logradouro.</summary>
+        ''' <summary>O CEP do segmento do logradouro (PosicaoLogradouro; sem segmento, o primeiro).</summary>
         Public Function funProcuracdCEP(ByVal parcdPais As Object, ByVal parcdUF As Object, ByVal parcdMunicipio As Object, ByVal parcdLogradouro As Object, Optional ByVal parnrSegmento As Object = Nothing) As String
-            Return funValorConsulta("SELECT cdCEP FROM Logradouro WHERE cdPais = @p0 AND cdUF = @p1 AND cdMunicipio = @p2 AND cdLogradouro = @p3" &
+            Return funValorConsulta("SELECT cdCEP FROM PosicaoLogradouro WHERE cdPais = @p0 AND cdUF = @p1 AND cdMunicipio = @p2 AND cdLogradouro = @p3" &
                                     " AND (@p4 < 0 OR COALESCE(nrSegmento, 0) = @p4) ORDER BY nrSegmento LIMIT 1",
                                     funNumero(parcdPais), funNumero(parcdUF), funNumero(parcdMunicipio), funNumero(parcdLogradouro), If(parnrSegmento Is Nothing OrElse TypeOf parnrSegmento Is DBNull, -1, funNumero(parnrSegmento)))
         End Function
 
-        ''' <summary>O bairro do logradouro.</summary>
+        ''' <summary>O bairro do segmento do logradouro (PosicaoLogradouro).</summary>
         Public Function funProcuracdBairro(ByVal parcdPais As Object, ByVal parcdUF As Object, ByVal parcdMunicipio As Object, ByVal parcdLogradouro As Object, Optional ByVal parnrSegmento As Object = Nothing) As Integer
-            Return funNumero(funValor("SELECT cdBairro FROM Logradouro WHERE cdPais = @p0 AND cdUF = @p1 AND cdMunicipio = @p2 AND cdLogradouro = @p3" &
+            Return funNumero(funValor("SELECT cdBairro FROM PosicaoLogradouro WHERE cdPais = @p0 AND cdUF = @p1 AND cdMunicipio = @p2 AND cdLogradouro = @p3" &
                                     " AND (@p4 < 0 OR COALESCE(nrSegmento, 0) = @p4) ORDER BY nrSegmento LIMIT 1",
                                       funNumero(parcdPais), funNumero(parcdUF), funNumero(parcdMunicipio), funNumero(parcdLogradouro), If(parnrSegmento Is Nothing OrElse TypeOf parnrSegmento Is DBNull, -1, funNumero(parnrSegmento))))
         End Function
 
-        ''' <summary>O tipo do logradouro (código).</summary>
+        ''' <summary>O tipo (código) do segmento do logradouro (PosicaoLogradouro).</summary>
         Public Function funProcuracdTipoLogradouro(ByVal parcdPais As Object, ByVal parcdUF As Object, ByVal parcdMunicipio As Object, ByVal parcdLogradouro As Object, Optional ByVal parnrSegmento As Object = Nothing) As Integer
-            Return funNumero(funValor("SELECT cdTipoLogradouro FROM Logradouro WHERE cdPais = @p0 AND cdUF = @p1 AND cdMunicipio = @p2 AND cdLogradouro = @p3" &
+            Return funNumero(funValor("SELECT cdTipoLogradouro FROM PosicaoLogradouro WHERE cdPais = @p0 AND cdUF = @p1 AND cdMunicipio = @p2 AND cdLogradouro = @p3" &
                                     " AND (@p4 < 0 OR COALESCE(nrSegmento, 0) = @p4) ORDER BY nrSegmento LIMIT 1",
                                       funNumero(parcdPais), funNumero(parcdUF), funNumero(parcdMunicipio), funNumero(parcdLogradouro), If(parnrSegmento Is Nothing OrElse TypeOf parnrSegmento Is DBNull, -1, funNumero(parnrSegmento))))
         End Function
