@@ -24,14 +24,14 @@ Public Class ConsultaMaterialFornecedorTests
                             locDados.Fornece(locGrafica, locPapel)
                             locDados.Nota(locAlmox, locPapelaria, "101", Today.AddDays(-20), locPapel, 4, 3)
                             locDados.Nota(locAlmox, locPapelaria, "102", Today.AddDays(-2), locPapel, 10, 2.5D)
-                            locEsperadas.Add("PAPEL A4 DE TESTE|PAPELARIA DE TESTE|" & Today.AddDays(-2).ToString("dd/MM/yyyy") & "|10,0000")
-                            locEsperadas.Add("PAPEL A4 DE TESTE|GRAFICA DE TESTE||0,0000")
+                            locEsperadas.Add("PAPEL A4 DE TESTE|PAPELARIA DE TESTE|" & Today.AddDays(-2).ToString("dd/MM/yyyy") & "|10,0000|25,00|2,5000")
+                            locEsperadas.Add("PAPEL A4 DE TESTE|GRAFICA DE TESTE||0,0000|0,00|0,0000")
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmConsultaMaterialFornecedor)(locMdi.mnuConsultaFornecedorMaterial)
                             Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgMaterialFornecedor)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgMaterialFornecedor, 3, 5, 6, 7))
+                            locLinhas.AddRange(Sessao.Linhas(locForm.trgMaterialFornecedor, 3, 5, 6, 7, 8, 9))
                             locMensagens = Sessao.MensagensDesde(locInicio)
                             locForm.Close()
                         End Using
@@ -55,14 +55,14 @@ Public Class ConsultaMaterialFornecedorTests
                             Dim locPapelaria = locDados.Fornecedor("PAPELARIA DE TESTE")
                             locDados.Fornece(locPapelaria, locPapel, locCaneta)
                             locDados.Nota(locAlmox, locPapelaria, "102", Today.AddDays(-2), locPapel, 10, 2.5D)
-                            locEsperadas.Add("PAPELARIA DE TESTE|PAPEL A4 DE TESTE|" & Today.AddDays(-2).ToString("dd/MM/yyyy") & "|10,0000")
-                            locEsperadas.Add("PAPELARIA DE TESTE|CANETA AZUL DE TESTE||0,0000")
+                            locEsperadas.Add("PAPELARIA DE TESTE|PAPEL A4 DE TESTE|" & Today.AddDays(-2).ToString("dd/MM/yyyy") & "|10,0000|25,00|2,5000")
+                            locEsperadas.Add("PAPELARIA DE TESTE|CANETA AZUL DE TESTE||0,0000|0,00|0,0000")
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmConsultaFornecedorMaterial)(locMdi.mnuConsultaMaterialFornecedor)
                             Sessao.Digita(locForm, locForm.mskcdFornecedor, CStr(locPapelaria), locForm.trgFornecedorMaterial)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgFornecedorMaterial, 3, 5, 6, 7))
+                            locLinhas.AddRange(Sessao.Linhas(locForm.trgFornecedorMaterial, 3, 5, 6, 7, 8, 9))
                             locMensagens = Sessao.MensagensDesde(locInicio)
                             locForm.Close()
                         End Using

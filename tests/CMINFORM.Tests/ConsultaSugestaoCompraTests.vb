@@ -1,0 +1,41 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Consultas > Sugestão de Compra (mnuCSugestao): the materials at or below their minimum, with the quantity to buy (minimum plus its reorder percentage, less the balance).</summary>
+Public Class ConsultaSugestaoCompraTests
+
+    <Fact>
+    Public Sub SugereComprarOQueFaltaParaOMinimoMaisAReposicao()
+        Dim locLinhas As New List(Of String)
+        Dim locEsperadas As New List(Of String)
+        Dim locMensagens() As String = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
+                            locDados.Saldo(locAlmox, locPapel, 3, 6)
+                            locDados.Saldo(locAlmox, locCaneta, 20, 20)
+                            ' Paper: minimum 5 plus 20% is 6, less 3 in stock: buy 3. The pen is above its minimum.
+                            locDados.NiveisEstoque(locAlmox, locPapel, 5, 10, 30, 20)
+                            locDados.NiveisEstoque(locAlmox, locCaneta, 5, 10, 30)
+                            locEsperadas.Add(locDados.UnidadeGestora.ToString("0000") & "|ALMOXARIFADO CENTRAL DE TESTE|" & locPapel & "|PAPEL A4 DE TESTE|UT|3|5|3")
+
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmConsultaSugestaoCompra)(locMdi.mnuCSugestao)
+                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
+                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.chkBloqueado)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                            ' Quantities come in the scale of their columns: read as numbers.
+                            locLinhas.AddRange(Sessao.Linhas(locForm.trgSugestaoCompra, 1, 3, 4, 5, 6, 7, 8, 9).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i < 5, c, CDec(c).ToString("0.##"))))))
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperadas, locLinhas)
+    End Sub
+
+End Class
