@@ -144,6 +144,19 @@ Friend Module Sessao
         Return locTexto.Split({vbCrLf}, StringSplitOptions.None).Select(Function(l) Text.RegularExpressions.Regex.Replace(l.Trim(), " {2,}", " ")).ToList()
     End Function
 
+    ''' <summary>
+    ''' The entity of another state (parameter UF, through parDados so it is given back): the
+    ''' start-up enables the menus of its state's audit court (parMenus) and disables those of the
+    ''' others, as when the program starts for it.
+    ''' </summary>
+    Public Sub Entidade(parDados As Cadastros, parUF As String, ParamArray parMenus() As ToolStripItem)
+        parDados.Parametro("UF", parUF)
+        For Each locMenu In parMenus
+            locMenu.Enabled = True
+        Next
+        Call New Torravo.CM.clsInicializacao().AjustaMenuPorClienteInformacao(Inicia(), Nothing)
+    End Sub
+
     ''' <summary>The messages shown since parInicio (a count of Mensagens taken before).</summary>
     Public Function MensagensDesde(parInicio As Integer) As String()
         Return Mensagens.Skip(parInicio).ToArray()
