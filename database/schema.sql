@@ -877,7 +877,6 @@ ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS nrLancamentoContabil integer;
 ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS ID integer;
 ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS ID_TRANSFERENCIA_ALMOXARIFADO integer;
 ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS nrLancamentoContabil integer;
-ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS dsJustificativaBaixa varchar(255);
 
 -- Multi-user control: Pedido de Bens and de Obras lock this table for the length of their
 -- transaction (LOCK TABLE); it holds nothing.
