@@ -352,7 +352,9 @@ Namespace Global.VBLibrary
 
         ''' <summary>
         ''' VB6 AppActivate: brings to the front the window with that title — a form of this program, or the
-        ''' main window of another process; like VB6, fails (error 5) when there is none.
+        ''' main window of another process (the manager's, handed on by supChamaModulo, is known while it
+        ''' runs, though another process's window can't be brought forward here); like VB6, fails (error
+        ''' 5) when there is none.
         ''' </summary>
         Public Sub AppActivate6(ByVal Title As String, Optional ByVal Wait As Boolean = False)
             For Each f As Form In Application.OpenForms
@@ -362,6 +364,7 @@ Namespace Global.VBLibrary
                     Return
                 End If
             Next
+            If SULibrary.modSULIB.supAplicacaoAtiva(Title, True) Then Return
             AppActivate(Title)
         End Sub
 
