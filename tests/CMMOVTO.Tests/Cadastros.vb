@@ -96,6 +96,11 @@ Friend Class Cadastros
     End Property
     Private glfLocalFisico As Integer
 
+    ''' <summary>Another analytic physical place.</summary>
+    Friend Function OutroLocalFisico() As Integer
+        Return Insere("LocalFisico", "cdLocalFisicoReduzido", "cdLocalFisico, dsLocalFisico, inNatureza", "@p1, 'Outro local de teste', 'A'", "LT" & Proximo("LocalFisico", "cdLocalFisicoReduzido"))
+    End Function
+
     ''' <summary>A stockable material of the type given (1 consumo, 2 bens, 3 obras) kept at LocalFisico, without lots or place control.</summary>
     Friend Function Material(parUnidade As Integer, Optional parTipo As Integer = 1) As Integer
         Dim locLocal As Integer = LocalFisico
