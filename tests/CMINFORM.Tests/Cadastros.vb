@@ -18,7 +18,7 @@ Public Class Cadastros
     Private ReadOnly glfCodigos As New Dictionary(Of String, List(Of Integer))(StringComparer.OrdinalIgnoreCase)
     Private glfUnidadeGestora As Integer
     Private glfUnidadeMedida As Integer
-    Private glfClasse As Integer
+    Private ReadOnly glfClasses As New Dictionary(Of Integer, Integer)
 
     ''' <summary>The first column of the first row of a query, or Nothing.</summary>
     Public Shared Function Valor(parSQL As String, ParamArray parValores() As Object) As Object
@@ -82,22 +82,34 @@ Public Class Cadastros
         End Get
     End Property
 
-    ''' <summary>The (analytic) classification of this set's materials; its code is "9.9." and its reduced code.</summary>
+    ''' <summary>The (analytic) classification of this set's consumption materials; its code (unmasked, as stored) is "9" and its reduced code in four digits.</summary>
     Public ReadOnly Property Classe As Integer
         Get
-            If glfClasse = 0 Then
-                glfClasse = Novo("Classificacao", "cdClasseReduzido")
-                Executa("INSERT INTO Classificacao (cdClasseReduzido, cdClassificacao, dsClassificacao, inNatureza, nrNivel) VALUES (@p0, @p1, @p2, 'A', 1)", glfClasse, "9.9." & glfClasse, "CLASSE DE TESTE " & glfClasse)
-            End If
-            Return glfClasse
+            Return ClasseDoTipo(1)
         End Get
     End Property
 
-    ''' <summary>A material (tpMaterial 1 consumo, 2 bens, 3 obras) of the set's unit and class, stocked, unblocked, without lots or places.</summary>
+    '''
+    ''' The classification of this set's materials of a type: 1 consumo (Classificacao), 2 bens
+    ''' (Classificacao_Bens), 3 obras (Classificacao_Obras); a reduced code used in none of the three.
+    '''
+    Public Function ClasseDoTipo(parTipo As Integer) As Integer
+        If Not glfClasses.ContainsKey(parTipo) Then
+            Dim locCodigo As Integer = CInt(Valor("SELECT COALESCE(MAX(c), 0) + 1 FROM (SELECT cdClasseReduzido AS c FROM Classificacao UNION ALL SELECT cdClasseReduzido FROM Classificacao_Bens UNION ALL SELECT cdClasseReduzido FROM Classificacao_Obras) t"))
+            Lembra("cdClasseReduzido", locCodigo)
+            Executa("INSERT INTO " & {"Classificacao", "Classificacao_Bens", "Classificacao_Obras"}(parTipo - 1) & " (cdClasseReduzido, cdClassificacao, dsClassificacao) VALUES (@p0, @p1, @p2)",
+                    locCodigo, Codigo(locCodigo), "CLASSE DE TESTE " & locCodigo)
+            If parTipo = 1 Then Executa("UPDATE Classificacao SET inNatureza = 'A', nrNivel = 1 WHERE cdClasseReduzido = @p0", locCodigo)
+            glfClasses(parTipo) = locCodigo
+        End If
+        Return glfClasses(parTipo)
+    End Function
+
+    ''' <summary>A material (tpMaterial 1 consumo, 2 bens, 3 obras) of the set's unit and class of its type, stocked, unblocked, without lots or places.</summary>
     Public Function Material(parDescricao As String, Optional parTipo As Integer = 1) As Integer
         Dim locCodigo As Integer = Novo("Produto", "cdMaterial")
         Executa("INSERT INTO Produto (cdMaterial, daMaterial, dsMaterial, tpMaterial, cdUnidadeMedida, cdClasseReduzido, inControleLocalFisico, inControleVencimento, cdLocalFisico, inBloqueio, inEstocavel)" &
-                " VALUES (@p0, @p1, @p1, @p2, @p3, @p4, 0, 0, 0, 0, -1)", locCodigo, parDescricao, parTipo, UnidadeMedida, Classe)
+                " VALUES (@p0, @p1, @p1, @p2, @p3, @p4, 0, 0, 0, 0, -1)", locCodigo, parDescricao, parTipo, UnidadeMedida, ClasseDoTipo(parTipo))
         Return locCodigo
     End Function
 
@@ -107,6 +119,17 @@ Public Class Cadastros
                 parAlmoxarifado, parMaterial, parQuantidade, parValor, If(parQuantidade = 0, 0D, Math.Round(parValor / parQuantidade, 8)), Today)
     End Sub
 
+    ''' <summary>The structured code (of a class, a requester) the set gives a reduced code: "9" and the code in four digits.</summary>
+    Public Shared Function Codigo(parReduzido As Integer) As String
+        Return "9" & parReduzido.ToString("0000")
+    End Function
+
+    ''' <summary>The stock levels of a material in a warehouse (ParametroEstoque; warehouse 0 holds the default of every warehouse).</summary>
+    Public Sub NiveisEstoque(parAlmoxarifado As Integer, parMaterial As Integer, parMinimo As Decimal, parMedio As Decimal, parMaximo As Decimal, Optional parPercentualReposicao As Decimal = 0)
+        Executa("INSERT INTO ParametroEstoque (cdAlmoxarifado, cdMaterial, qtdeEstoqueMinimo, qtdeEstoqueMedio, qtdeEstoqueMaximo, perReposicao) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)",
+                parAlmoxarifado, parMaterial, parMinimo, parMedio, parMaximo, parPercentualReposicao)
+    End Sub
+
     ''' <summary>A supplier.</summary>
     Public Function Fornecedor(parNome As String) As Integer
         Dim locCodigo As Integer = Novo("Fornecedor", "cdFornecedor")
@@ -114,11 +137,61 @@ Public Class Cadastros
         Return locCodigo
     End Function
 
-    ''' <summary>A requester (órgão requisitante, an analytic Localizacao of this year), its code "9.9." and its reduced code.</summary>
+    ''' <summary>The supplier supplies the given materials (MaterialFornecedor).</summary>
+    Public Sub Fornece(parFornecedor As Integer, ParamArray parMateriais() As Integer)
+        For Each locMaterial In parMateriais
+            Executa("INSERT INTO MaterialFornecedor (cdFornecedor, cdMaterial) VALUES (@p0, @p1)", parFornecedor, locMaterial)
+        Next
+    End Sub
+
+    ''' <summary>A manufacturer of the given materials.</summary>
+    Public Function Fabricante(parNome As String, ParamArray parMateriais() As Integer) As Integer
+        Dim locCodigo As Integer = Novo("Fabricante", "cdFabricante")
+        Executa("INSERT INTO Fabricante (cdFabricante, dsFabricante) VALUES (@p0, @p1)", locCodigo, parNome)
+        For Each locMaterial In parMateriais
+            Executa("INSERT INTO FabricanteMaterial (cdFabricante, cdMaterial) VALUES (@p0, @p1)", locCodigo, locMaterial)
+        Next
+        Return locCodigo
+    End Function
+
+    ''' <summary>A row of a table of a code and a description (Categoria, Motivo ...); returns its code.</summary>
+    Public Function Tabela(parTabela As String, parCampoCodigo As String, parCampoDescricao As String, parDescricao As String) As Integer
+        Dim locCodigo As Integer = Novo(parTabela, parCampoCodigo)
+        Executa("INSERT INTO " & parTabela & " (" & parCampoCodigo & ", " & parCampoDescricao & ") VALUES (@p0, @p1)", locCodigo, parDescricao)
+        Return locCodigo
+    End Function
+
+    ''' <summary>A physical place (analytic LocalFisico) of code "9" and its reduced code in four digits.</summary>
+    Public Function LocalFisico(parDescricao As String) As Integer
+        Dim locCodigo As Integer = Novo("LocalFisico", "cdLocalFisicoReduzido")
+        Executa("INSERT INTO LocalFisico (cdLocalFisicoReduzido, cdLocalFisico, dsLocalFisico, inNatureza, nrNivel) VALUES (@p0, @p1, @p2, 'A', 1)", locCodigo, Codigo(locCodigo), parDescricao)
+        Return locCodigo
+    End Function
+
+    '''
+    ''' An address chain under a new country (returned): PAIS DE TESTE (PT), its state 1 ESTADO DE TESTE
+    ''' (ET), municipality 1 MUNICIPIO DE TESTE (MT), district 1 BAIRRO DE TESTE, street 1 LOGRADOURO DE
+    ''' TESTE (LOG TESTE) of a new street type (TipoLogradouro, in parTipo: RUA DE TESTE, R.) and its
+    ''' segment 1 SEGMENTO DE TESTE, CEP 20000000.
+    '''
+    Public Function Endereco(Optional ByRef parTipo As Integer = 0) As Integer
+        Dim locPais As Integer = Novo("Pais", "cdPais")
+        parTipo = Novo("TipoLogradouro", "cdTipoLogradouro")
+        Executa("INSERT INTO Pais (cdPais, nmPais, sgPais) VALUES (@p0, 'PAIS DE TESTE', 'PT')", locPais)
+        Executa("INSERT INTO UnidadeFederacao (cdPais, cdUF, nmUF, sgUF) VALUES (@p0, 1, 'ESTADO DE TESTE', 'ET')", locPais)
+        Executa("INSERT INTO Municipio (cdPais, cdUF, cdMunicipio, nmMunicipio, sgMunicipio) VALUES (@p0, 1, 1, 'MUNICIPIO DE TESTE', 'MT')", locPais)
+        Executa("INSERT INTO Bairro (cdPais, cdUF, cdMunicipio, cdBairro, nmBairro) VALUES (@p0, 1, 1, 1, 'BAIRRO DE TESTE')", locPais)
+        Executa("INSERT INTO TipoLogradouro (cdTipoLogradouro, nmTipoLogradouro, naTipoLogradouro) VALUES (@p0, 'RUA DE TESTE', 'R.')", parTipo)
+        Executa("INSERT INTO Logradouro (cdPais, cdUF, cdMunicipio, cdLogradouro, nmLogradouro, naLogradouro, cdTipoLogradouro, cdBairro) VALUES (@p0, 1, 1, 1, 'LOGRADOURO DE TESTE', 'LOG TESTE', @p1, 1)", locPais, parTipo)
+        Executa("INSERT INTO PosicaoLogradouro (cdPais, cdUF, cdMunicipio, cdLogradouro, nrSegmento, dsSegmento, cdBairro, cdCEP, cdTipoLogradouro) VALUES (@p0, 1, 1, 1, 1, 'SEGMENTO DE TESTE', 1, 20000000, @p1)", locPais, parTipo)
+        Return locPais
+    End Function
+
+    ''' <summary>A requester (órgão requisitante, an analytic Localizacao of this year), its code (unmasked) "9" and its reduced code in four digits.</summary>
     Public Function Requisitante(parDescricao As String) As Integer
         Dim locCodigo As Integer = Novo("Localizacao", "cdLocalReduzido")
         Executa("INSERT INTO Localizacao (cdLocalReduzido, dtAno, cdLocalizacao, dsLocalizacao, inNatureza, nrNivel, sgLocalizacao) VALUES (@p0, @p1, @p2, @p3, 'A', 1, @p4)",
-                locCodigo, Today.Year, "9.9." & locCodigo, parDescricao, "REQ" & locCodigo)
+                locCodigo, Today.Year, Codigo(locCodigo), parDescricao, "REQ" & locCodigo)
         Return locCodigo
     End Function
 
@@ -131,20 +204,25 @@ Public Class Cadastros
 
     ''' <summary>
     ''' A movement of a material in a warehouse; parCampos are further column names and values in
-    ''' pairs. The quantity goes in as entry or exit by the operation (funProcuraEntradaSaida);
+    ''' pairs (a column given there replaces the one set here). The quantity goes in as entry or exit by the operation (funProcuraEntradaSaida);
     ''' vlCustoItem is the unit cost. Returns its nrLancamento.
     ''' </summary>
     Public Function Movimento(parAlmoxarifado As Integer, parMaterial As Integer, parOperacao As Integer, parData As Date, parQuantidade As Decimal, parCustoUnitario As Decimal, ParamArray parCampos() As Object) As Integer
         Dim locLancamento As Integer = Novo("Movimento", "nrLancamento")
         Dim locEntrada As Boolean = CM.Comum.modCMLIB.funProcuraEntradaSaida(parOperacao) = "E"
-        Dim locColunas As String = "nrLancamento, cdAlmoxarifado, cdMaterial, cdOperacao, dtMovimento, qtdeEntrada, qtdeSaida, vlCustoItem, vlCustoMedio, vlPrecoUnitario"
+        Dim locColunas As New List(Of String) From {"nrLancamento", "cdAlmoxarifado", "cdMaterial", "cdOperacao", "dtMovimento", "qtdeEntrada", "qtdeSaida", "vlCustoItem", "vlCustoMedio", "vlPrecoUnitario"}
         Dim locValores As New List(Of Object) From {locLancamento, parAlmoxarifado, parMaterial, parOperacao, parData, If(locEntrada, parQuantidade, 0D), If(locEntrada, 0D, parQuantidade), parCustoUnitario, parCustoUnitario, parCustoUnitario}
         For locI As Integer = 0 To parCampos.Length - 2 Step 2
-            locColunas &= ", " & CStr(parCampos(locI))
-            locValores.Add(parCampos(locI + 1))
+            Dim locPosicao As Integer = locColunas.FindIndex(Function(c) String.Equals(c, CStr(parCampos(locI)), StringComparison.OrdinalIgnoreCase))
+            If locPosicao < 0 Then
+                locColunas.Add(CStr(parCampos(locI)))
+                locValores.Add(parCampos(locI + 1))
+            Else
+                locValores(locPosicao) = parCampos(locI + 1)
+            End If
         Next
         Dim locParametros As String = String.Join(", ", Enumerable.Range(0, locValores.Count).Select(Function(i) "@p" & i))
-        Executa("INSERT INTO Movimento (" & locColunas & ") VALUES (" & locParametros & ")", locValores.ToArray())
+        Executa("INSERT INTO Movimento (" & String.Join(", ", locColunas) & ") VALUES (" & locParametros & ")", locValores.ToArray())
         Return locLancamento
     End Function
 
@@ -186,8 +264,25 @@ Public Class Cadastros
         Executa("INSERT INTO MaterialVencimento (cdAlmoxarifado, cdMaterial, nrLote, dtValidade, sldQuantidade) VALUES (@p0, @p1, @p2, @p3, @p4)", parAlmoxarifado, parMaterial, parLote, parValidade, parQuantidade)
     End Sub
 
-    ''' <summary>Deletes every row, in every table, that carries one of the remembered codes in its column.</summary>
+    ''' <summary>The general parameters changed by Parametro, with the values they had (Nothing: no row).</summary>
+    Private ReadOnly glfParametros As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+
+    ''' <summary>Sets a general parameter (ParametrosGerais) and reloads the globals as the program does; Dispose gives the old value back.</summary>
+    Public Sub Parametro(parChave As String, parValor As String)
+        If Not glfParametros.ContainsKey(parChave) Then glfParametros(parChave) = Valor("SELECT dsValor FROM ParametrosGerais WHERE dsChave = @p0", parChave)
+        Executa("DELETE FROM ParametrosGerais WHERE dsChave = @p0", parChave)
+        Executa("INSERT INTO ParametrosGerais (dsChave, dsValor) VALUES (@p0, @p1)", parChave, parValor)
+        CM.Comum.modCMLIB.fugCarregaParametrosGlobais()
+    End Sub
+
+    ''' <summary>Deletes every row, in every table, that carries one of the remembered codes in its column; gives the parameters their old values.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        For Each locParametro In glfParametros
+            Executa("DELETE FROM ParametrosGerais WHERE dsChave = @p0", locParametro.Key)
+            If locParametro.Value IsNot Nothing Then Executa("INSERT INTO ParametrosGerais (dsChave, dsValor) VALUES (@p0, @p1)", locParametro.Key, locParametro.Value)
+        Next
+        If glfParametros.Count > 0 Then CM.Comum.modCMLIB.fugCarregaParametrosGlobais()
+        glfParametros.Clear()
         Dim locTabelas As New List(Of String())
         Dim locRs As VBLibrary.DAORecordset = Nothing
         If supCreateRecordsetParametros("SELECT c.table_name, c.column_name FROM information_schema.columns c JOIN information_schema.tables t ON t.table_name = c.table_name AND t.table_schema = c.table_schema" &
