@@ -490,14 +490,14 @@ sbbButtonBar_Grava_Fim:
 
 Trata_Erro:
 
-        ' Result 1 retries the failing statement. Result 2 clears the form and then retries it.
+        ' Result 1 retries the failing statement. Result 2 clears the form and leaves.
         Select Case supVerificaErro(Err)
             Case 1
                 Resume
             Case 2
                 VB6Methods.DoEvents6()
                 Call supLimpaForm(Me.Form)
-                Resume
+                Exit Sub
             Case Else
                 Exit Sub
         End Select
