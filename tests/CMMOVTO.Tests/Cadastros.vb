@@ -66,6 +66,29 @@ Friend Class Cadastros
         Programa.ProcessaEventos()
     End Sub
 
+    ''' <summary>Presses a key on a control, as the keyboard raises its KeyDown (Insert on a grid adds a line).</summary>
+    Friend Shared Sub Tecla(parControle As Control, parTecla As Keys)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(parControle, {New KeyEventArgs(parTecla)})
+        Programa.ProcessaEventos()
+    End Sub
+
+    ''' <summary>The table inside a screen's grid, focused as when the user enters it.</summary>
+    Friend Shared Function Grade(parTela As Form, parGrade As SUControls.SUGrid) As DataGridView
+        parTela.ActiveControl = parGrade
+        Programa.ProcessaEventos()
+        Return parGrade.Controls.OfType(Of DataGridView)().Single()
+    End Function
+
+    ''' <summary>Types into a cell of the grid (line and column from 1) and leaves it, so the grid's CellValidate runs.</summary>
+    Friend Shared Sub DigitaCelula(parGrade As DataGridView, parLinha As Integer, parColuna As Integer, parTexto As String)
+        parGrade.CurrentCell = parGrade.Rows(parLinha - 1).Cells(parColuna - 1)
+        Assert.True(parGrade.BeginEdit(True), "The cell " & parLinha & "," & parColuna & " is not editable.")
+        parGrade.EditingControl.Text = parTexto
+        parGrade.NotifyCurrentCellDirty(True)
+        parGrade.EndEdit()
+        Programa.ProcessaEventos()
+    End Sub
+
     Private Function Insere(parTabela As String, parCampo As String, parColunas As String, parValores As String, ParamArray parOutros() As Object) As Integer
         Dim locCodigo As Integer = Proximo(parTabela, parCampo)
         Dim locParametros As New List(Of Object) From {locCodigo}
