@@ -6,6 +6,7 @@
 ' here only what a function can't do: TOP n, [names], "text", N'text', #dates#, '> =' as '>=', CONVERT(type, x,
 ' style), CAST types, dateparts as words, @@IDENTITY/@@VERSION, dbo. prefixes, OUTER/CROSS APPLY,
 ' SET NOCOUNT, LIKE without regard to case, DELETE without FROM, IF NOT EXISTS ... CREATE TABLE, COLLATE,
+' DROP PROCEDURE of a procedure not there,
 ' EXEC[UTE] procedure @a = v, ... as CALL procedure(a => v, ...) (also a batch that begins with the
 ' procedure's name; numbers and True/False given as literals of the parameter's type), a table's name
 ' alone as SELECT * FROM it, IF EXISTS (...) DROP TABLE, a number run into a word, Access's #n#
@@ -380,6 +381,11 @@ Namespace Global.SULibrary
                     If p < parTokens.Count AndAlso (parTokens(p).Tipo = TipoToken.Palavra OrElse parTokens(p).Tipo = TipoToken.Identificador) AndAlso Not parTokens(p).Is("FROM") Then
                         parTokens.Insert(i + 1, New Token(TipoToken.Simbolo, " FROM"))
                     End If
+                ElseIf t.Is("DROP") Then
+                    ' DROP PROCEDURE x: the callers ignore a failure and create it again (IF EXISTS).
+                    Dim p As Integer = Proximo(parTokens, i + 1)
+                    Dim q As Integer = If(p < parTokens.Count, Proximo(parTokens, p + 1), parTokens.Count)
+                    If q < parTokens.Count AndAlso parTokens(p).Is("PROCEDURE") AndAlso Not parTokens(q).Is("IF") Then parTokens.Insert(p + 1, New Token(TipoToken.Simbolo, " IF EXISTS"))
                 ElseIf t.Is("COLLATE") Then
                     Dim p As Integer = Proximo(parTokens, i + 1)
                     If p < parTokens.Count AndAlso parTokens(p).Tipo = TipoToken.Palavra Then
