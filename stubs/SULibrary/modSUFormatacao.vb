@@ -28,10 +28,10 @@ Namespace Global.SULibrary
         ''' <summary>Upper bound of the rows the last supCreateRecordsetMatrizSnapshot loaded.</summary>
         Public UBoundGlbMatrizSnapShot As Integer
 
-        ''' <summary>The text file the report goes to (the file of the last report).</summary>
+        ''' <summary>The text file the report being printed (or the last one) goes to, its path written with backslashes as the callers look for them.</summary>
         Public ReadOnly Property glbNomeArquivoDisco As String
             Get
-                Return If(glbArquivoRelatorio <> "", glbArquivoRelatorio, IO.Path.Combine(supCaminhoAplicacao(), "RELATORIO.txt"))
+                Return If(glbArquivoRelatorio <> "", glbArquivoRelatorio, IO.Path.Combine(supCaminhoAplicacao(), "RELATORIO.txt")).Replace(IO.Path.DirectorySeparatorChar, "\"c)
             End Get
         End Property
 

@@ -51,6 +51,8 @@ Namespace Global.SULibrary
             glbSaltouPagina = False
             glfEmAndamento = True
             glfLinhaSobreposta = Nothing
+            ' Named now: glbNomeArquivoDisco gives the report being printed its file.
+            glbArquivoRelatorio = IO.Path.Combine(supCaminhoAplicacao(), "RELATORIO_" & glfNumeroRelatorio & "_" & Now.ToString("yyyyMMdd_HHmmss") & ".txt")
             NovaPagina()
             glbSaltouPagina = True
             Return True
@@ -135,9 +137,8 @@ Namespace Global.SULibrary
             If glfLinhaSobreposta IsNot Nothing Then supImprimeLinha("")
             glfEmAndamento = False
             If glfJanelaCancela IsNot Nothing AndAlso Not glfJanelaCancela.IsDisposed Then glfJanelaCancela.Close()
-            Dim locArquivo As String = IO.Path.Combine(supCaminhoAplicacao(), "RELATORIO_" & glfNumeroRelatorio & "_" & Now.ToString("yyyyMMdd_HHmmss") & ".txt")
+            Dim locArquivo As String = glbArquivoRelatorio
             IO.File.WriteAllText(locArquivo, glfPaginas.ToString(), Encoding.UTF8)
-            glbArquivoRelatorio = locArquivo
             If supAmbienteDesktop() Then MostraRelatorio(locArquivo, parDono)
         End Sub
 
@@ -162,7 +163,7 @@ Namespace Global.SULibrary
             End Get
         End Property
 
-        ''' <summary>The text file the last report was written to.</summary>
+        ''' <summary>The text file of the report being printed, or of the last one.</summary>
         Friend glbArquivoRelatorio As String = ""
 
         ''' <summary>Another header for the report being printed, from its next page on.</summary>
