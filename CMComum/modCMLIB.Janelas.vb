@@ -220,10 +220,10 @@ Namespace Global.CM.Comum
                                      " (m.dtMovimento < locdtInicio AND (parPorAno = 0 OR m.dtMovimento >= date_trunc('year', locdtInicio))) AS anterior," &
                                      " (m.dtMovimento >= locdtInicio) AS periodo," &
                                      " COALESCE(m.qtdeEntrada, 0) AS qtdeEntrada, COALESCE(m.qtdeSaida, 0) AS qtdeSaida," &
-                                     " CASE WHEN COALESCE(m.qtdeEntrada, 0) > 0 THEN COALESCE(m.vlCustoItem, 0) ELSE 0 END AS valorEntrada," &
-                                     " CASE WHEN COALESCE(m.qtdeSaida, 0) > 0 THEN COALESCE(m.vlCustoItem, 0) ELSE 0 END AS valorSaida," &
+                                     " COALESCE(m.qtdeEntrada, 0) * COALESCE(m.vlCustoItem, 0) AS valorEntrada," &
+                                     " COALESCE(m.qtdeSaida, 0) * COALESCE(m.vlCustoItem, 0) AS valorSaida," &
                                      " COALESCE(m.qtdeEntrada, 0) - COALESCE(m.qtdeSaida, 0) AS qtde," &
-                                     " CASE WHEN COALESCE(m.qtdeEntrada, 0) > 0 THEN COALESCE(m.vlCustoItem, 0) WHEN COALESCE(m.qtdeSaida, 0) > 0 THEN -COALESCE(m.vlCustoItem, 0) ELSE 0 END AS valor" &
+                                     " (COALESCE(m.qtdeEntrada, 0) - COALESCE(m.qtdeSaida, 0)) * COALESCE(m.vlCustoItem, 0) AS valor" &
                                      " FROM Movimento m WHERE m.cdAlmoxarifado = parcdAlmoxarifado AND m.dtMovimento < locdtFim + interval '1 day') a" &
                                      " INNER JOIN Produto p ON p.cdMaterial = a.cdMaterial LEFT JOIN Classificacao c ON c.cdClasseReduzido = p.cdClasseReduzido" &
                                      " WHERE (parcdClasseReduzido = 0 OR p.cdClasseReduzido = parcdClasseReduzido)" &
