@@ -1,0 +1,77 @@
+Imports Xunit
+
+''' <summary>
+''' Movimentações\Nota de Compra (frmNota, clrNota): a supplier's invoice typed with its items enters
+''' them into the storeroom (operation 7) at their cost, under the next receipt number of the
+''' storeroom (the numbering Parâmetros Gerais turns on).
+''' </summary>
+Public Class NotaCompraTests
+
+    ''' <summary>Opens the screen and types the invoice's header: storeroom, movement date, supplier, number, series, issue date.</summary>
+    Friend Shared Function AbreNota(parAlmox As Integer, parFornecedor As Integer, parNrNota As String) As Torravo.CM.frmNota
+        Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuDigNota.PerformClick()
+        Programa.ProcessaEventos()
+        Dim locTela = Torravo.CM.My.MyProject.Forms.frmNota
+        locTela.Refresh()
+        Programa.ProcessaEventos()
+        Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskNrOrdem)
+        Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.mskNrNFe)
+        Cadastros.Digita(locTela, locTela.mskcdFornecedor, CStr(parFornecedor), locTela.msknrNota)
+        Cadastros.Digita(locTela, locTela.msknrNota, parNrNota, locTela.txtnrSerie)
+        Cadastros.Digita(locTela, locTela.txtnrSerie, "1", locTela.mskdtEmissao)
+        Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.chkConferenciaNota)
+        Return locTela
+    End Function
+
+    ''' <summary>Types an item (material, quantity, unit price) and leaves its last field, which adds it to the grid.</summary>
+    Friend Shared Sub Item(parTela As Torravo.CM.frmNota, parMaterial As Integer, parQtde As String, parPreco As String)
+        Cadastros.Digita(parTela, parTela.mskcdMaterial, CStr(parMaterial), parTela.mskcdFabricante)
+        Cadastros.Digita(parTela, parTela.txtqtdeMaterial, parQtde, parTela.txtvlPrecoUnitario)
+        Cadastros.Digita(parTela, parTela.txtvlPrecoUnitario, parPreco, parTela.txtPerIPI)
+        parTela.ActiveControl = parTela.chkinDesconto
+        Programa.ProcessaEventos()
+        parTela.ActiveControl = parTela.chkFoco
+        Programa.ProcessaEventos()
+    End Sub
+
+    ''' <summary>
+    ''' Records, through the screen, the invoice parNrNota of two items: parMaterial1 4 × 3,00 and
+    ''' parMaterial2 2 × 5,00 (total 22,00). Gives the screen's messages.
+    ''' </summary>
+    Friend Shared Function GravaNota(parCadastros As Cadastros, parAlmox As Integer, parFornecedor As Integer, parNrNota As String, parMaterial1 As Integer, parMaterial2 As Integer) As List(Of String)
+        parCadastros.Parametro("inNrOrdemNotaRecebimento", -1)
+        Using locMensagens As New Mensagens()
+            Dim locTela = AbreNota(parAlmox, parFornecedor, parNrNota)
+            Item(locTela, parMaterial1, "4", "3,00")
+            Item(locTela, parMaterial2, "2", "5,00")
+            Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+            locTela.Close()
+            Return locMensagens.Textos
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub RecordsTheEntryOfTwoMaterialsAndTheirAverageCost()
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Using locCadastros As New Cadastros()
+                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                 Dim locUnidade As Integer = locCadastros.Unidade()
+                                 Dim locMaterial1 As Integer = locCadastros.Material(locUnidade)
+                                 Dim locMaterial2 As Integer = locCadastros.Material(locUnidade)
+                                 locCadastros.Saldo(locAlmox, locMaterial1, 10, 2.5D)
+                                 Dim locFornecedor As Integer = locCadastros.Fornecedor()
+
+                                 Assert.Equal({"Nota fiscal gravada sob número de ordem 1."}, GravaNota(locCadastros, locAlmox, locFornecedor, "123", locMaterial1, locMaterial2))
+
+                                 Assert.Equal({"1|22"}, Cadastros.Linhas("SELECT nrOrdemNota, vlTotalNota FROM NotaFiscal WHERE cdAlmoxarifado = @p0 AND nrNota = '123'", locAlmox))
+                                 Assert.Equal({locMaterial1 & "|4|12", locMaterial2 & "|2|10"},
+                                              Cadastros.Linhas("SELECT cdMaterial, qtdeEntrada, vlCustoItem FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 7 ORDER BY cdMaterial", locAlmox))
+                                 ' The first material's average cost takes in the purchase: (25 + 12) / 14.
+                                 Assert.Equal({locMaterial1 & "|14|37|2.6429", locMaterial2 & "|2|10|5"},
+                                              Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor, vlCustoMedio FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
+                             End Using
+                         End Sub)
+    End Sub
+
+End Class
