@@ -187,13 +187,20 @@ Public Class Cadastros
         Return locPais
     End Function
 
-    ''' <summary>A requester (órgão requisitante, an analytic Localizacao of this year), its code (unmasked) "9" and its reduced code in four digits.</summary>
-    Public Function Requisitante(parDescricao As String) As Integer
+    ''' <summary>A requester (órgão requisitante, an analytic Localizacao of this year, or synthetic with parSintetico), its code (unmasked) "9" and its reduced code in four digits.</summary>
+    Public Function Requisitante(parDescricao As String, Optional parSintetico As Boolean = False) As Integer
         Dim locCodigo As Integer = Novo("Localizacao", "cdLocalReduzido")
-        Executa("INSERT INTO Localizacao (cdLocalReduzido, dtAno, cdLocalizacao, dsLocalizacao, inNatureza, nrNivel, sgLocalizacao) VALUES (@p0, @p1, @p2, @p3, 'A', 1, @p4)",
-                locCodigo, Today.Year, Codigo(locCodigo), parDescricao, "REQ" & locCodigo)
+        Executa("INSERT INTO Localizacao (cdLocalReduzido, dtAno, cdLocalizacao, dsLocalizacao, inNatureza, nrNivel, sgLocalizacao) VALUES (@p0, @p1, @p2, @p3, @p4, 1, @p5)",
+                locCodigo, Today.Year, Codigo(locCodigo), parDescricao, If(parSintetico, "S", "A"), "REQ" & locCodigo)
         Return locCodigo
     End Function
+
+    ''' <summary>The materials only the requester may requisition (ProdutoOrgao).</summary>
+    Public Sub Exclusivo(parRequisitante As Integer, ParamArray parMateriais() As Integer)
+        For Each locMaterial In parMateriais
+            Executa("INSERT INTO ProdutoOrgao (cdLocalReduzido, cdMaterial) VALUES (@p0, @p1)", parRequisitante, locMaterial)
+        Next
+    End Sub
 
     ''' <summary>A project.</summary>
     Public Function Projeto(parDescricao As String) As Integer
@@ -256,6 +263,12 @@ Public Class Cadastros
     Public Sub Transferencia(parOrigem As Integer, parDestino As Integer, parMaterial As Integer, parData As Date, parQuantidade As Decimal, parCustoUnitario As Decimal)
         Movimento(parOrigem, parMaterial, 5, parData, parQuantidade, parCustoUnitario, "cdAlmoxarifadoOrigem", parOrigem, "cdAlmoxarifadoDestino", parDestino, "qtdeTransferida", parQuantidade)
         Movimento(parDestino, parMaterial, 6, parData, parQuantidade, parCustoUnitario, "cdAlmoxarifadoOrigem", parOrigem, "cdAlmoxarifadoDestino", parDestino, "qtdeTransferida", parQuantidade)
+    End Sub
+
+    ''' <summary>The balance of a material at a physical place of a warehouse (SaldoLocalFisico); the material is marked as controlled by place.</summary>
+    Public Sub SaldoLocal(parAlmoxarifado As Integer, parMaterial As Integer, parLocal As Integer, parQuantidade As Decimal, parValor As Decimal)
+        Executa("UPDATE Produto SET inControleLocalFisico = -1 WHERE cdMaterial = @p0", parMaterial)
+        Executa("INSERT INTO SaldoLocalFisico (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, sldQuantidade, sldValor) VALUES (@p0, @p1, @p2, @p3, @p4)", parAlmoxarifado, parMaterial, parLocal, parQuantidade, parValor)
     End Sub
 
     ''' <summary>A lot of a material in a warehouse, with its expiry date and balance (the material is marked as controlled by lot).</summary>

@@ -105,6 +105,11 @@ Friend Module Sessao
         Return locForm
     End Function
 
+    ''' <summary>A control of a screen by its name (for the screens the program keeps Friend).</summary>
+    Public Function Controle(Of T As Control)(parForm As Form, parNome As String) As T
+        Return DirectCast(parForm.Controls.Find(parNome, True).First(), T)
+    End Function
+
     ''' <summary>Types text into a field and leaves it for the next one, as the user does with Tab (so Leave and Validate run).</summary>
     Public Sub Digita(parForm As Form, parCampo As Control, parTexto As String, parProximo As Control)
         parForm.ActiveControl = parCampo
