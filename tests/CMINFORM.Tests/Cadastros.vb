@@ -212,13 +212,13 @@ Public Class Cadastros
     ''' <summary>
     ''' A movement of a material in a warehouse; parCampos are further column names and values in
     ''' pairs (a column given there replaces the one set here). The quantity goes in as entry or exit by the operation (funProcuraEntradaSaida);
-    ''' vlCustoItem is the unit cost. Returns its nrLancamento.
+    ''' vlCustoItem is the unit cost; the document texts not given are " ", as the program writes them. Returns its nrLancamento.
     ''' </summary>
     Public Function Movimento(parAlmoxarifado As Integer, parMaterial As Integer, parOperacao As Integer, parData As Date, parQuantidade As Decimal, parCustoUnitario As Decimal, ParamArray parCampos() As Object) As Integer
         Dim locLancamento As Integer = Novo("Movimento", "nrLancamento")
         Dim locEntrada As Boolean = CM.Comum.modCMLIB.funProcuraEntradaSaida(parOperacao) = "E"
-        Dim locColunas As New List(Of String) From {"nrLancamento", "cdAlmoxarifado", "cdMaterial", "cdOperacao", "dtMovimento", "qtdeEntrada", "qtdeSaida", "vlCustoItem", "vlCustoMedio", "vlPrecoUnitario"}
-        Dim locValores As New List(Of Object) From {locLancamento, parAlmoxarifado, parMaterial, parOperacao, parData, If(locEntrada, parQuantidade, 0D), If(locEntrada, 0D, parQuantidade), parCustoUnitario, parCustoUnitario, parCustoUnitario}
+        Dim locColunas As New List(Of String) From {"nrLancamento", "cdAlmoxarifado", "cdMaterial", "cdOperacao", "dtMovimento", "qtdeEntrada", "qtdeSaida", "vlCustoItem", "vlCustoMedio", "vlPrecoUnitario", "nrDocumento", "nrNota", "nrSerie", "nrRequisicao", "nrRecibo"}
+        Dim locValores As New List(Of Object) From {locLancamento, parAlmoxarifado, parMaterial, parOperacao, parData, If(locEntrada, parQuantidade, 0D), If(locEntrada, 0D, parQuantidade), parCustoUnitario, parCustoUnitario, parCustoUnitario, " ", " ", " ", " ", " "}
         For locI As Integer = 0 To parCampos.Length - 2 Step 2
             Dim locPosicao As Integer = locColunas.FindIndex(Function(c) String.Equals(c, CStr(parCampos(locI)), StringComparison.OrdinalIgnoreCase))
             If locPosicao < 0 Then

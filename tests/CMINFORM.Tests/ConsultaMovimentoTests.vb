@@ -1,0 +1,67 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Consultas > Movimento (mnuConsultaMovimento, frmConsultaMovimento): the movements of a warehouse in a period, of the chosen operations.</summary>
+Public Class ConsultaMovimentoTests
+
+    <Fact>
+    Public Sub ListaOsMovimentosDoPeriodo()
+        Dim locLinhas As New List(Of String)
+        Dim locEsperadas As New List(Of String)
+        Dim locMensagens() As String = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locFornecedor = locDados.Fornecedor("PAPELARIA DE TESTE")
+                            Dim locRequisitante = locDados.Requisitante("SECRETARIA DE TESTE")
+                            Dim locDia = New Date(Today.Year, Today.Month, 1)
+                            Dim locNota = locDados.Nota(locAlmox, locFornecedor, "123", locDia, locPapel, 10, 2.5D)
+                            Dim locEntrega = locDados.Requisicao(locAlmox, locRequisitante, "7/" & Today.Year, locDia, locPapel, 4, 2.5D)
+                            ' Before the period: not listed.
+                            locDados.Nota(locAlmox, locFornecedor, "99", locDia.AddDays(-1), locPapel, 1, 2.5D)
+                            Dim locUG = locDados.UnidadeGestora
+                            locEsperadas.Add(locNota & "|" & locUG & "|" & locAlmox & "|" & locDia.ToString("dd/MM/yyyy") & "|" & locPapel & "|" & locFornecedor & "|123/1|Nota de Compra|10,0000|2,5000|25,00")
+                            locEsperadas.Add(locEntrega & "|" & locUG & "|" & locAlmox & "|" & locDia.ToString("dd/MM/yyyy") & "|" & locPapel & "|0|7/" & Today.Year & "|Entrega Material|4,0000|2,5000|10,00")
+
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmConsultaMovimento)(locMdi.mnuConsultaMovimento)
+                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskCdAlmoxarifado)
+                            Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskPeriodoInicial)
+                            Sessao.Digita(locForm, locForm.mskPeriodoInicial, locDia.ToString("ddMMyyyy"), locForm.mskPeriodoFinal)
+                            Sessao.Digita(locForm, locForm.mskPeriodoFinal, Today.ToString("ddMMyyyy"), locForm.chkEntradas)
+                            locForm.chkEntradas.Value = 1
+                            locForm.chkSaidas.Value = 1
+                            locForm.chkOriginais.Value = 1
+                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                            locLinhas.AddRange(Sessao.Linhas(locForm.trgMovimentos, 1, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11))
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperadas, locLinhas)
+    End Sub
+
+    <Fact>
+    Public Sub RecusaPeriodoInvertidoENenhumaOperacao()
+        Dim locMensagens() As String = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Dim locInicio = Sessao.Mensagens.Count
+                        Dim locForm = Sessao.Abre(Of frmConsultaMovimento)(locMdi.mnuConsultaMovimento)
+                        Sessao.Digita(locForm, locForm.mskPeriodoInicial, Today.ToString("ddMMyyyy"), locForm.mskPeriodoFinal)
+                        Sessao.Digita(locForm, locForm.mskPeriodoFinal, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.chkEntradas)
+                        locForm.chkEntradas.Value = 0
+                        locForm.chkSaidas.Value = 0
+                        Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                        locMensagens = Sessao.MensagensDesde(locInicio)
+                        locForm.Close()
+                    End Sub)
+
+        Assert.Equal({"Data inicial não pode ser maior que data final!", "Deve ser selecionado pelo menos um tipo de operação."}, locMensagens)
+    End Sub
+
+End Class
