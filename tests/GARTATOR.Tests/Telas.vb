@@ -24,9 +24,9 @@ Friend Module Telas
         Next
     End Function
 
-    ''' <summary>The open windows other than the test's own and the message boxes.</summary>
+    ''' <summary>The open windows other than the test's own (never shown) and the message boxes.</summary>
     Friend Function Janelas() As List(Of Form)
-        Return Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType() IsNot GetType(Form) AndAlso f.GetType().Name <> "MessageBoxForm").ToList()
+        Return Application.OpenForms.Cast(Of Form)().Where(Function(f) (f.Visible OrElse f.GetType() IsNot GetType(Form)) AndAlso f.GetType().Name <> "MessageBoxForm").ToList()
     End Function
 
     ''' <summary>Clicks the menu entry and returns the screen it opened, drawn once (its first paint prepares the controller).</summary>
