@@ -3,8 +3,8 @@ Imports Xunit
 
 ''' <summary>
 ''' Relatórios > Documentos (frmRelatorioVariavel): the reprint of each kind of document of the
-''' movement (requisição, devolução de entrega, devolução de nota, transferência, acerto, nota de
-''' recebimento) over a period, by the formatted document (parameter inImprime* 2): the document
+''' movement (requisição, recibo, devolução de entrega, devolução de nota, transferência, pedido,
+''' acerto, nota de recebimento) over a period, by the formatted document (parameter inImprime* 2): the document
 ''' holds the rows of the one written in the period.
 ''' </summary>
 Public Class RelatorioVariavelTests
@@ -22,18 +22,24 @@ Public Class RelatorioVariavelTests
                             Dim locFornecedor = locDados.Fornecedor("FORNECEDOR DE TESTE")
                             Dim locRequisitante = locDados.Requisitante("ORGAO DE TESTE")
                             locDados.Requisicao(locAlmoxarifado, locRequisitante, "71", Today, locMaterial, 3, 2.5D)
+                            locDados.Movimento(locAlmoxarifado, locMaterial, 1, Today, 4, 2.5D, "nrDocumento", "72", "nrRecibo", "72", "cdOrgaoReduzido", locRequisitante)
+                            Cadastros.Executa("INSERT INTO Recibo (cdAlmoxarifado, nrRecibo, cdLocalReduzido, nrRequisicao, dtMovimento, dtRecibo) VALUES (@p0, '72', @p1, '72', @p2, @p2)", locAlmoxarifado, locRequisitante, Today)
                             locDados.Movimento(locAlmoxarifado, locMaterial, 3, Today, 1, 2.5D, "nrDocumento", "73", "cdOrgaoReduzido", locRequisitante)
                             locDados.Movimento(locAlmoxarifado, locMaterial, 4, Today, 2, 2.5D, "nrDocumento", "74", "cdFornecedor", locFornecedor)
                             locDados.Movimento(locAlmoxarifado, locMaterial, 5, Today, 6, 2.5D, "nrDocumento", "75", "cdAlmoxarifadoOrigem", locAlmoxarifado, "cdAlmoxarifadoDestino", locOutro)
+                            Cadastros.Executa("INSERT INTO Pedido (cdAlmoxarifado, nrPedido, dtPedido, dtEmissao, dtMovimento, inAplicacao) VALUES (@p0, '76', @p1, @p1, @p1, 'C')", locAlmoxarifado, Today)
+                            Cadastros.Executa("INSERT INTO ItemPedido (cdAlmoxarifado, nrPedido, cdMaterial, qtdePedida, qtdeRecebida) VALUES (@p0, '76', @p1, 8, 0)", locAlmoxarifado, locMaterial)
                             locDados.Movimento(locAlmoxarifado, locMaterial, 8, Today, 9, 2.5D, "nrDocumento", "77")
                             locDados.Nota(locAlmoxarifado, locFornecedor, "78", Today, locMaterial, 10, 2.5D)
                             Cadastros.Executa("UPDATE NotaFiscal SET nrOrdemNota = 78 WHERE cdAlmoxarifado = @p0", locAlmoxarifado)
 
                             ' Entry, its print parameter, the document kind chosen and what its document must hold.
                             Dim locEntradas = {Tuple.Create(CType(locMdi.mnuRequisicaoR, Windows.Forms.ToolStripItem), "inImprimeRequisicao", 0, "R"),
+                                               Tuple.Create(CType(locMdi.mnuReciboR, Windows.Forms.ToolStripItem), "inImprimeRecibo", 0, "E"),
                                                Tuple.Create(CType(locMdi.mnuEntregaR, Windows.Forms.ToolStripItem), "inImprimeDevRequisicao", -1, "D"),
                                                Tuple.Create(CType(locMdi.mnuDevolucaoR, Windows.Forms.ToolStripItem), "inImprimeDevNota", -1, "N"),
                                                Tuple.Create(CType(locMdi.mnuTransferenciaR, Windows.Forms.ToolStripItem), "inImprimeTransferencia", -1, "T"),
+                                               Tuple.Create(CType(locMdi.mnuPedidoR, Windows.Forms.ToolStripItem), "inImprimePedido", 0, "P"),
                                                Tuple.Create(CType(locMdi.mnuAcertoR, Windows.Forms.ToolStripItem), "inImprimeAcerto", 0, "A"),
                                                Tuple.Create(CType(locMdi.mnuReeNotaRecebimento, Windows.Forms.ToolStripItem), "inImprimeNotaRecebimento", 0, "O")}
                             For Each locEntrada In locEntradas
@@ -54,6 +60,8 @@ Public Class RelatorioVariavelTests
 
         Dim locEsperado As New Dictionary(Of String, String()) From {
             {"R", {"nrrequisicao: 71", "dsmaterial: PAPEL A4 DE TESTE", "qtdesaida: 3,"}},
+            {"E", {"nrrecibo: 72", "dsmaterial: PAPEL A4 DE TESTE", "qtdesaida: 4,"}},
+            {"P", {"nrpedido: 76", "dsmaterial: PAPEL A4 DE TESTE", "qtdepedida: 8"}},
             {"D", {"nrdocumento: 73", "dsmaterial: PAPEL A4 DE TESTE", "qtdeentrada: 1,"}},
             {"N", {"nrdocumento: 74", "dsmaterial: PAPEL A4 DE TESTE", "qtdesaida: 2,"}},
             {"T", {"nrdocumento: 75", "dsmaterial: PAPEL A4 DE TESTE", "qtdesaida: 6,"}},
