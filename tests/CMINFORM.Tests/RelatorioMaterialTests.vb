@@ -1,0 +1,41 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>
+''' Relatórios > Material de Consumo (mnuRMaterial): the materials of a classification with their
+''' unit and, per warehouse, the stock control points (maximum, average, minimum, reorder %), and
+''' the count listed.
+''' </summary>
+Public Class RelatorioMaterialTests
+
+    <Fact>
+    Public Sub ImprimeOsMateriaisDaClassificacaoComSeusPontosDeControle()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
+                            Cadastros.Executa("INSERT INTO ParametroEstoque (cdAlmoxarifado, cdMaterial, qtdeEstoqueMinimo, qtdeEstoqueMaximo, qtdeEstoqueMedio, perReposicao) VALUES (@p0, @p1, 10, 50, 30, 20)", locAlmoxarifado, locPapel)
+
+                            locEsperado = {locDados.UnidadeGestora.ToString("0000") & " " & locAlmoxarifado & " " & locPapel & " PAPEL A4 DE TESTE UT S 50,00 30,00 10,00 20,00 N N",
+                                           locCaneta & " CANETA AZUL DE TESTE UT S N N",
+                                           "Quantidade Listada: 2"}
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmRelatorioMaterial)(locMdi.mnuRMaterial)
+                            Sessao.Digita(locForm, locForm.mskcdClasseReduzido, CStr(locDados.Classe), locForm.mskcdProduto)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locLinhas = Sessao.Relatorio()
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+    End Sub
+
+End Class

@@ -1,0 +1,44 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>
+''' Relatórios > Saldo de Materiais (mnuRSMaterial): each material of a classification with its
+''' quantity and value summed over the user's warehouses, its average cost, and the total value.
+''' </summary>
+Public Class RelatorioSaldoMaterialTests
+
+    <Fact>
+    Public Sub ImprimeOSaldoDeCadaMaterialEOValorTotal()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locCentral = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
+                            Dim locSaude = locDados.Almoxarifado("ALMOXARIFADO DA SAUDE DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
+                            locDados.Saldo(locCentral, locPapel, 7, 17.5D)
+                            locDados.Saldo(locSaude, locPapel, 2, 5D)
+                            locDados.Saldo(locCentral, locCaneta, 4, 6D)
+
+                            Cadastros.Executa("UPDATE Saldo SET vlUltimaCompra = 2.75 WHERE cdMaterial = @p0", locPapel)
+                            locEsperado = {locPapel.ToString("000000") & " PAPEL A4 DE TESTE UT 9,0000 22,50 2,5000 2,75",
+                                           locCaneta.ToString("000000") & " CANETA AZUL DE TESTE UT 4,0000 6,00 1,5000",
+                                           "Valor Total: R$ 28,50"}
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmRelatorioSaldoMaterial)(locMdi.mnuRSMaterial)
+                            Sessao.Digita(locForm, locForm.mskcdClasseReduzido, CStr(locDados.Classe), locForm.mskcdMaterial)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locLinhas = Sessao.Relatorio()
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+    End Sub
+
+End Class
