@@ -10,8 +10,8 @@
 ' EXEC[UTE] procedure @a = v, ... as CALL procedure(a => v, ...) (also a batch that begins with the
 ' procedure's name; numbers and True/False given as literals of the parameter's type), a table's name
 ' alone as SELECT * FROM it, IF EXISTS (...) DROP TABLE, a number run into a word, Access's #n#
-' numbers and * in LIKE patterns, COALESCE(x, n) as ISNULL(x, n), the ORDER BY of a UNION by column
-' names, msdb.dbo.X as msdb.X.
+' numbers and * in LIKE patterns, COALESCE(x, n) as ISNULL(x, n), a bare number among a CASE's
+' results as an untyped literal, the ORDER BY of a UNION by column names, msdb.dbo.X as msdb.X.
 Imports System.Text
 Imports System.Globalization
 
@@ -71,6 +71,7 @@ Namespace Global.SULibrary
             TrocaExecute(locTokens)
             TrocaComandos(locTokens)
             TrocaCoalesce(locTokens)
+            TrocaCaseNumeros(locTokens)
             TrocaOrdemUniao(locTokens)
             TrocaConvert(locTokens)
             TrocaCast(locTokens)
@@ -450,6 +451,45 @@ Namespace Global.SULibrary
                 If a >= parTokens.Count OrElse Not parTokens(a).Sym("(") Then Continue For
                 Dim locArgs As List(Of String) = Argumentos(parTokens, a, FechaParentese(parTokens, a))
                 If locArgs.Count = 2 AndAlso System.Text.RegularExpressions.Regex.IsMatch(locArgs(1), "^-?\s*[0-9]+$") Then parTokens(i).Texto = "isnull"
+            Next
+        End Sub
+
+        '''
+        ''' A CASE whose results mix an expression with a bare number (THEN RIGHT('0000' + ...) ELSE 0,
+        ''' which T-SQL reads by type precedence) gives the number as an untyped literal ('0'), so it
+        ''' takes the type of the other results, as PostgreSQL wants one type for them all.
+        '''
+        Private Sub TrocaCaseNumeros(parTokens As List(Of Token))
+            For i As Integer = 0 To parTokens.Count - 1
+                If Not parTokens(i).Is("CASE") Then Continue For
+                ' The results of this CASE: the tokens after each THEN/ELSE up to the next WHEN, ELSE or END of it.
+                Dim locResultados As New List(Of List(Of Integer))
+                Dim locAtual As List(Of Integer) = Nothing
+                Dim locCase As Integer = 0, locParentese As Integer = 0
+                For j As Integer = i + 1 To parTokens.Count - 1
+                    Dim t As Token = parTokens(j)
+                    If t.Tipo = TipoToken.Espaco Then Continue For
+                    If locCase = 0 AndAlso locParentese = 0 AndAlso (t.Is("WHEN") OrElse t.Is("ELSE") OrElse t.Is("THEN") OrElse t.Is("END")) Then
+                        locAtual = Nothing
+                        If t.Is("THEN") OrElse t.Is("ELSE") Then
+                            locAtual = New List(Of Integer)
+                            locResultados.Add(locAtual)
+                        End If
+                        If t.Is("END") Then Exit For
+                        Continue For
+                    End If
+                    If t.Is("CASE") Then locCase += 1
+                    If t.Is("END") Then locCase -= 1
+                    If t.Sym("(") Then locParentese += 1
+                    If t.Sym(")") Then locParentese -= 1
+                    If locAtual IsNot Nothing Then locAtual.Add(j)
+                Next
+                Dim locNumero = Function(r As List(Of Integer)) r.Count = 1 AndAlso parTokens(r(0)).Tipo = TipoToken.Numero
+                Dim locLiteral = Function(r As List(Of Integer)) locNumero(r) OrElse (r.Count = 1 AndAlso (parTokens(r(0)).Tipo = TipoToken.Texto OrElse parTokens(r(0)).Is("NULL")))
+                If Not locResultados.Any(Function(r) locNumero(r)) OrElse locResultados.All(Function(r) locLiteral(r)) Then Continue For
+                For Each r In locResultados.Where(Function(x) locNumero(x))
+                    parTokens(r(0)) = New Token(TipoToken.Texto, "'" & parTokens(r(0)).Texto & "'")
+                Next
             Next
         End Sub
 
