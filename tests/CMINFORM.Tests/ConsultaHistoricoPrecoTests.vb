@@ -1,0 +1,44 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Consultas > Histórico de Preços (mnuConsultaHistoricoPreco): a material's purchases in a period, with supplier, note, quantity and prices.</summary>
+Public Class ConsultaHistoricoPrecoTests
+
+    <Fact>
+    Public Sub MostraAsComprasDoMaterialNoPeriodo()
+        Dim locLinhas As New List(Of String)
+        Dim locEsperadas As New List(Of String)
+        Dim locMensagens() As String = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locPapelaria = locDados.Fornecedor("PAPELARIA DE TESTE")
+                            Dim locGrafica = locDados.Fornecedor("GRAFICA DE TESTE")
+                            Dim locInicio = Today.AddDays(-20)
+                            locDados.Nota(locAlmox, locPapelaria, "101", locInicio.AddDays(2), locPapel, 4, 3)
+                            locDados.Nota(locAlmox, locGrafica, "202", Today, locPapel, 10, 2.5D)
+                            ' Before the period: not listed.
+                            locDados.Nota(locAlmox, locGrafica, "55", locInicio.AddDays(-1), locPapel, 1, 9)
+                            locEsperadas.Add("Material|PAPEL A4 DE TESTE|" & locInicio.AddDays(2).ToString("dd/MM/yyyy") & "|PAPELARIA DE TESTE|101|1|UT|4|3|12")
+                            locEsperadas.Add("Material|PAPEL A4 DE TESTE|" & Today.ToString("dd/MM/yyyy") & "|GRAFICA DE TESTE|202|1|UT|10|2,5|25")
+
+                            Dim locAntes = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmConsultaHistoricoPreco)(locMdi.mnuConsultaHistoricoPreco)
+                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskcdFornecedor)
+                            Sessao.Digita(locForm, locForm.mskdtInicio, locInicio.ToString("ddMMyyyy"), locForm.mskdtFim)
+                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.sbbButtonBar)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                            ' Quantities and prices as numbers (their masks are the program's), dates as dates.
+                            locLinhas.AddRange(Sessao.Linhas(locForm.trgMovimento, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 2, CDate(c).ToString("dd/MM/yyyy"), If(i > 6, CDec(c).ToString("0.##"), c))))))
+                            locMensagens = Sessao.MensagensDesde(locAntes)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperadas, locLinhas)
+    End Sub
+
+End Class
