@@ -1,7 +1,8 @@
 ' Stands in for the controls SULibrary.WebApi gives a screen controller on the web, where there is
 ' no window (Windows Forms can't start on a server without a display): each ISU* property or field
 ' of the controller gets one of these, named after it, holding the value the call carries (text
-' for a mask or label, True/False for an option button, or an object setting its properties by
+' for a mask or label, True/False for an option button (the screen's option buttons are one
+' group: one set True unchecks the others), or an object setting its properties by
 ' name: {"Text": "...", "Caption": "...", "Columns": 3}) and answering its state after the event.
 ' A grid answers its rows' cells as its Fetch handler gives them, for columns 1 to Columns.
 Imports System.Reflection
@@ -91,7 +92,25 @@ Namespace Global.SULibrary.WebApi.ApiGeneration
         Public Event Click As EventHandler Implements ISUOptionButton.Click
         Public Event Leave As EventHandler Implements ISUOptionButton.Leave
 
+        Private glfValor As Boolean
+
+        ''' <summary>The option buttons of the screen, one group (the desktop groups them by their frame, which the web does not know).</summary>
+        Friend Property Grupo As IEnumerable(Of OpcaoWeb)
+
+        ''' <summary>True unchecks the other option buttons of the group, as a click does.</summary>
         Public Property Value As Boolean Implements ISUOptionButton.Value
+            Get
+                Return glfValor
+            End Get
+            Set(value As Boolean)
+                glfValor = value
+                If value AndAlso Grupo IsNot Nothing Then
+                    For Each locOutra As OpcaoWeb In Grupo.Where(Function(o) o IsNot Me)
+                        locOutra.glfValor = False
+                    Next
+                End If
+            End Set
+        End Property
 
         Public Property Checked As Boolean Implements ISUOptionButton.Checked
             Get

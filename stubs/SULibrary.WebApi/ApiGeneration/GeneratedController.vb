@@ -145,6 +145,8 @@ Namespace Global.SULibrary.WebApi.ApiGeneration
                 Dim locControle As ControleWeb = Controle(locCampo.FieldType, locCampo.Name)
                 If locControle IsNot Nothing Then locCampo.SetValue(Controlador, locControle)
             Next
+            Dim locOpcoes As List(Of OpcaoWeb) = Controles.Values.OfType(Of OpcaoWeb)().ToList()
+            locOpcoes.ForEach(Sub(o) o.Grupo = locOpcoes)
         End Sub
 
         ''' <summary>A web control of the ISU* type parTipo, named parNome (Nothing for other types).</summary>
