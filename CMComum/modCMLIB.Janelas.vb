@@ -217,7 +217,7 @@ Namespace Global.CM.Comum
                                      " SUM(CASE WHEN a.periodo THEN a.qtdeSaida ELSE 0 END), SUM(CASE WHEN a.periodo THEN a.valorSaida ELSE 0 END)," &
                                      " SUM(CASE WHEN a.anterior OR a.periodo THEN a.qtde ELSE 0 END), SUM(CASE WHEN a.anterior OR a.periodo THEN a.valor ELSE 0 END)" &
                                      " FROM (SELECT m.cdMaterial," &
-                                     " (m.dtMovimento < locdtInicio AND (parPorAno = 0 OR m.dtMovimento >= date_trunc('year', locdtInicio))) AS anterior," &
+                                     " (m.dtMovimento < locdtInicio) AS anterior," &
                                      " (m.dtMovimento >= locdtInicio) AS periodo," &
                                      " COALESCE(m.qtdeEntrada, 0) AS qtdeEntrada, COALESCE(m.qtdeSaida, 0) AS qtdeSaida," &
                                      " COALESCE(m.qtdeEntrada, 0) * COALESCE(m.vlCustoItem, 0) AS valorEntrada," &
