@@ -119,6 +119,12 @@ Public Class Cadastros
                 parAlmoxarifado, parMaterial, parQuantidade, parValor, If(parQuantidade = 0, 0D, Math.Round(parValor / parQuantidade, 8)), Today)
     End Sub
 
+    ''' <summary>The closing balance of a material in a warehouse for the month of parMes (SaldoMensal, mesAnoSaldo mmyyyy as the month turn writes it).</summary>
+    Public Sub SaldoMensal(parAlmoxarifado As Integer, parMaterial As Integer, parMes As Date, parQuantidade As Decimal, parValor As Decimal)
+        Executa("INSERT INTO SaldoMensal (cdAlmoxarifado, cdMaterial, mesAnoSaldo, sldQuantidade, sldValor, vlCustoMedio) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)",
+                parAlmoxarifado, parMaterial, CInt(parMes.ToString("MMyyyy")), parQuantidade, parValor, If(parQuantidade = 0, 0D, Math.Round(parValor / parQuantidade, 8)))
+    End Sub
+
     ''' <summary>The structured code (of a class, a requester) the set gives a reduced code: "9" and the code in four digits.</summary>
     Public Shared Function Codigo(parReduzido As Integer) As String
         Return "9" & parReduzido.ToString("0000")
