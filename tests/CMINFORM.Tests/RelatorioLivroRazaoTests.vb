@@ -1,0 +1,79 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>
+''' Relatórios > Livro Razão (mnuLivroRazao): for each consumption material, its movements of the
+''' period, each with its date, the operation's name, the document, the quantity in or out and
+''' the stock after it.
+''' </summary>
+Public Class RelatorioLivroRazaoTests
+
+    <Fact>
+    Public Sub ImprimeOsMovimentosDoMaterialComOEstoque()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locMensagens As String() = Nothing
+        Dim locEsperado As String() = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locMesPassado = New Date(Today.Year, Today.Month, 1).AddMonths(-1)
+                            Cadastros.Executa("UPDATE Movimento SET sldQuantidade = 10 WHERE nrLancamento = @p0", locDados.Nota(locAlmox, locDados.Fornecedor("FORNECEDOR DE TESTE"), "501", locMesPassado, locPapel, 10, 2.5D))
+                            Cadastros.Executa("UPDATE Movimento SET sldQuantidade = 7 WHERE nrLancamento = @p0", locDados.Requisicao(locAlmox, locDados.Requisitante("ORGAO DE TESTE"), "601", Today, locPapel, 3, 2.5D))
+                            locEsperado = {"Período.........: " & locMesPassado.ToString("dd/MM/yyyy") & " até " & Today.ToString("dd/MM/yyyy"),
+                                           "Almoxarifado....: " & locAlmox & "-ALMOXARIFADO DE TESTE",
+                                           locPapel & " - PAPEL A4 DE TESTE",
+                                           locMesPassado.ToString("dd/MM/yyyy") & " Nota Fiscal 501 10,0000 0,0000 0,0000 10,0000 _______________",
+                                           Today.ToString("dd/MM/yyyy") & " Requisição 601 0,0000 3,0000 0,0000 7,0000 _______________"}
+
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmLivroRazao)(locMdi.mnuLivroRazao)
+                            Sessao.Digita(locForm, locForm.mskdtInicial, locMesPassado.ToString("ddMMyyyy"), locForm.mskdtFinal)
+                            Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.mskUnidadeGestora)
+                            Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskClassificacao)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locLinhas = Sessao.Relatorio()
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' The screen's refusals: a final date before the initial one, a material that is not for
+    ''' consumption, and a period without movements (nothing printed).
+    ''' </summary>
+    <Fact>
+    Public Sub RecusaPeriodoInvertidoBemESemMovimento()
+        Dim locMensagens As String() = Nothing
+        Dim locRelatorio As List(Of String) = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locBem = locDados.Material("MESA DE TESTE", 2)
+
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmLivroRazao)(locMdi.mnuLivroRazao)
+                            Sessao.Digita(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"), locForm.mskdtFinal)
+                            Sessao.Digita(locForm, locForm.mskdtFinal, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.mskUnidadeGestora)
+                            Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.mskUnidadeGestora)
+                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locBem), locForm.mskCdAlmoxarifado)
+                            Sessao.Digita(locForm, locForm.mskcdMaterial, "", locForm.mskCdAlmoxarifado)
+                            Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskClassificacao)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locRelatorio = Sessao.Relatorio()
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Equal({"Data final não pode ser menor que a data inicial!", "Produto não é material de consumo.", "Não existe movimento para esse filtro!"}, locMensagens)
+        Assert.Empty(locRelatorio)
+    End Sub
+
+End Class
