@@ -50,6 +50,9 @@ Namespace Global.VBLibrary
         Public Function DateDiff6(ByVal Interval As String, ByVal Date1 As Object, ByVal Date2 As Object,
                                   Optional ByVal DayOfWeek As FirstDayOfWeek = FirstDayOfWeek.Sunday,
                                   Optional ByVal WeekOfYear As FirstWeekOfYear = FirstWeekOfYear.Jan1) As Long
+            ' Days as VB6 counts them, from one date's day to the other's whatever their times
+            ' (Microsoft.VisualBasic takes whole 24-hour spans: tomorrow's date against now gives 0).
+            If Interval = "d" OrElse Interval = "y" Then Return DateDiff(Interval, CDate(Plain(Date1)).Date, CDate(Plain(Date2)).Date, DayOfWeek, WeekOfYear)
             Return DateDiff(Interval, Plain(Date1), Plain(Date2), DayOfWeek, WeekOfYear)
         End Function
 
