@@ -1,0 +1,94 @@
+Imports System.Windows.Forms
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>
+''' Relatórios > Prestação de contas > Ficha de Movimentação TCM/CE (mnuFichaMovimentacaoTCMCE):
+''' for each warehouse and material, the balance before the period, each movement of the period
+''' (entry or exit, quantity, value, operation, document, requester or supplier) and the balance
+''' at its end. The entry is enabled only for an entity of Ceará, which the tests' entity is not:
+''' the tests run its handler as the entry's Click does.
+''' </summary>
+Public Class RelatorioFichaMovimentacaoTCMCETests
+
+    ''' <summary>Runs the entry's handler as mdiPrincipal's Click does and returns the screen it opened.</summary>
+    Private Shared Function Abre(parMdi As mdiPrincipal) As FrmFichaMovimentoTCMCE
+        parMdi.Controlador.mnuMenu = parMdi.mnuFichaMovimentacaoTCMCE
+        parMdi.Controlador.mnuFichaMovimentacaoTCMCE_Click()
+        Application.DoEvents()
+        Return Application.OpenForms.OfType(Of FrmFichaMovimentoTCMCE)().Last()
+    End Function
+
+    <Fact>
+    Public Sub ImprimeSaldoInicialMovimentosESaldoFinal()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locMensagens As String() = Nothing
+        Dim locEsperado As String() = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locMesPassado = New Date(Today.Year, Today.Month, 1).AddMonths(-1)
+                            Cadastros.Executa("UPDATE Movimento SET sldQuantidade = 10, sldValor = 25 WHERE nrLancamento = @p0", locDados.Nota(locAlmox, locDados.Fornecedor("FORNECEDOR DE TESTE"), "501", locMesPassado, locPapel, 10, 2.5D))
+                            Cadastros.Executa("UPDATE Movimento SET sldQuantidade = 7, sldValor = 17.5 WHERE nrLancamento = @p0", locDados.Requisicao(locAlmox, locDados.Requisitante("ORGAO DE TESTE"), "601", Today, locPapel, 3, 2.5D))
+                            locEsperado = {"Período de: " & locMesPassado.AddDays(1).ToString("dd/MM/yyyy") & " até: " & Today.ToString("dd/MM/yyyy"),
+                                           "Almoxarifado ALMOXARIFADO DE TESTE",
+                                           "Material - " & locPapel & " PAPEL A4 DE TESTE",
+                                           "Saldo Inicial Quantidade: 10,00 Valor: 25,00",
+                                           Today.ToString("dd/MM/yyyy") & " S 3,00 7,50 Requisição 601 ORGAO DE TESTE",
+                                           "Saldo Final Quantidade: 7,00 Valor: 17,50"}
+
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Abre(locMdi)
+                            Sessao.Digita(locForm, locForm.mskDtInicial, locMesPassado.AddDays(1).ToString("ddMMyyyy"), locForm.mskDtFinal)
+                            Sessao.Digita(locForm, locForm.mskDtFinal, Today.ToString("ddMMyyyy"), locForm.mskCdAlmoxarifado)
+                            Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskClassificacao)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locLinhas = Sessao.Relatorio()
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l) OrElse l.Contains("Nota Fiscal")).ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' The screen's refusals: a final date after today, a final date alone, an initial date after
+    ''' the final one, and a period without movements (nothing printed).
+    ''' </summary>
+    <Fact>
+    Public Sub RecusaDatasForaDeOrdemESemMovimento()
+        Dim locMensagens As String() = Nothing
+        Dim locRelatorio As List(Of String) = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Abre(locMdi)
+                            Sessao.Digita(locForm, locForm.mskDtFinal, Today.AddDays(1).ToString("ddMMyyyy"), locForm.mskCdAlmoxarifado)
+                            Sessao.Digita(locForm, locForm.mskDtFinal, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.mskCdAlmoxarifado)
+                            Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskClassificacao)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            Sessao.Digita(locForm, locForm.mskDtInicial, Today.ToString("ddMMyyyy"), locForm.mskDtFinal)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            Sessao.Digita(locForm, locForm.mskDtInicial, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.mskDtFinal)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locRelatorio = Sessao.Relatorio()
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Equal({"A data final não pode ser maior que a data corrente.",
+                      "Não é permitida a emissão do relatório somente com a data final preenchida.",
+                      "A data inicial não pode ser maior que a data final.",
+                      "Não existem movimentações a serem listadas."}, locMensagens)
+        Assert.Empty(locRelatorio)
+    End Sub
+
+End Class
