@@ -105,6 +105,11 @@ Friend Module Sessao
         Return locForm
     End Function
 
+    ''' <summary>A control of a screen by its name (for the screens the program keeps Friend).</summary>
+    Public Function Controle(Of T As Control)(parForm As Form, parNome As String) As T
+        Return DirectCast(parForm.Controls.Find(parNome, True).First(), T)
+    End Function
+
     ''' <summary>Types text into a field and leaves it for the next one, as the user does with Tab (so Leave and Validate run).</summary>
     Public Sub Digita(parForm As Form, parCampo As Control, parTexto As String, parProximo As Control)
         parForm.ActiveControl = parCampo
@@ -143,6 +148,19 @@ Friend Module Sessao
         locJanela.Close()
         Return locTexto.Split({vbCrLf}, StringSplitOptions.None).Select(Function(l) Text.RegularExpressions.Regex.Replace(l.Trim(), " {2,}", " ")).ToList()
     End Function
+
+    ''' <summary>
+    ''' The entity of another state (parameter UF, through parDados so it is given back): the
+    ''' start-up enables the menus of its state's audit court (parMenus) and disables those of the
+    ''' others, as when the program starts for it.
+    ''' </summary>
+    Public Sub Entidade(parDados As Cadastros, parUF As String, ParamArray parMenus() As ToolStripItem)
+        parDados.Parametro("UF", parUF)
+        For Each locMenu In parMenus
+            locMenu.Enabled = True
+        Next
+        Call New Torravo.CM.clsInicializacao().AjustaMenuPorClienteInformacao(Inicia(), Nothing)
+    End Sub
 
     ''' <summary>The messages shown since parInicio (a count of Mensagens taken before).</summary>
     Public Function MensagensDesde(parInicio As Integer) As String()
