@@ -119,10 +119,22 @@ Public Class Cadastros
                 parAlmoxarifado, parMaterial, parQuantidade, parValor, If(parQuantidade = 0, 0D, Math.Round(parValor / parQuantidade, 8)), Today)
     End Sub
 
+    ''' <summary>The closing balance of a material in a warehouse for the month of parMes (SaldoMensal, mesAnoSaldo mmyyyy as the month turn writes it).</summary>
+    Public Sub SaldoMensal(parAlmoxarifado As Integer, parMaterial As Integer, parMes As Date, parQuantidade As Decimal, parValor As Decimal)
+        Executa("INSERT INTO SaldoMensal (cdAlmoxarifado, cdMaterial, mesAnoSaldo, sldQuantidade, sldValor, vlCustoMedio) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)",
+                parAlmoxarifado, parMaterial, CInt(parMes.ToString("MMyyyy")), parQuantidade, parValor, If(parQuantidade = 0, 0D, Math.Round(parValor / parQuantidade, 8)))
+    End Sub
+
     ''' <summary>The structured code (of a class, a requester) the set gives a reduced code: "9" and the code in four digits.</summary>
     Public Shared Function Codigo(parReduzido As Integer) As String
         Return "9" & parReduzido.ToString("0000")
     End Function
+
+    ''' <summary>The stock levels of a material in a warehouse (ParametroEstoque; warehouse 0 holds the default of every warehouse).</summary>
+    Public Sub NiveisEstoque(parAlmoxarifado As Integer, parMaterial As Integer, parMinimo As Decimal, parMedio As Decimal, parMaximo As Decimal, Optional parPercentualReposicao As Decimal = 0)
+        Executa("INSERT INTO ParametroEstoque (cdAlmoxarifado, cdMaterial, qtdeEstoqueMinimo, qtdeEstoqueMedio, qtdeEstoqueMaximo, perReposicao) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)",
+                parAlmoxarifado, parMaterial, parMinimo, parMedio, parMaximo, parPercentualReposicao)
+    End Sub
 
     ''' <summary>A supplier.</summary>
     Public Function Fornecedor(parNome As String) As Integer
@@ -148,13 +160,53 @@ Public Class Cadastros
         Return locCodigo
     End Function
 
-    ''' <summary>A requester (órgão requisitante, an analytic Localizacao of this year), its code (unmasked) "9" and its reduced code in four digits.</summary>
-    Public Function Requisitante(parDescricao As String) As Integer
-        Dim locCodigo As Integer = Novo("Localizacao", "cdLocalReduzido")
-        Executa("INSERT INTO Localizacao (cdLocalReduzido, dtAno, cdLocalizacao, dsLocalizacao, inNatureza, nrNivel, sgLocalizacao) VALUES (@p0, @p1, @p2, @p3, 'A', 1, @p4)",
-                locCodigo, Today.Year, Codigo(locCodigo), parDescricao, "REQ" & locCodigo)
+    ''' <summary>A row of a table of a code and a description (Categoria, Motivo ...); returns its code.</summary>
+    Public Function Tabela(parTabela As String, parCampoCodigo As String, parCampoDescricao As String, parDescricao As String) As Integer
+        Dim locCodigo As Integer = Novo(parTabela, parCampoCodigo)
+        Executa("INSERT INTO " & parTabela & " (" & parCampoCodigo & ", " & parCampoDescricao & ") VALUES (@p0, @p1)", locCodigo, parDescricao)
         Return locCodigo
     End Function
+
+    ''' <summary>A physical place (analytic LocalFisico) of code "9" and its reduced code in four digits.</summary>
+    Public Function LocalFisico(parDescricao As String) As Integer
+        Dim locCodigo As Integer = Novo("LocalFisico", "cdLocalFisicoReduzido")
+        Executa("INSERT INTO LocalFisico (cdLocalFisicoReduzido, cdLocalFisico, dsLocalFisico, inNatureza, nrNivel) VALUES (@p0, @p1, @p2, 'A', 1)", locCodigo, Codigo(locCodigo), parDescricao)
+        Return locCodigo
+    End Function
+
+    '''
+    ''' An address chain under a new country (returned): PAIS DE TESTE (PT), its state 1 ESTADO DE TESTE
+    ''' (ET), municipality 1 MUNICIPIO DE TESTE (MT), district 1 BAIRRO DE TESTE, street 1 LOGRADOURO DE
+    ''' TESTE (LOG TESTE) of a new street type (TipoLogradouro, in parTipo: RUA DE TESTE, R.) and its
+    ''' segment 1 SEGMENTO DE TESTE, CEP 20000000.
+    '''
+    Public Function Endereco(Optional ByRef parTipo As Integer = 0) As Integer
+        Dim locPais As Integer = Novo("Pais", "cdPais")
+        parTipo = Novo("TipoLogradouro", "cdTipoLogradouro")
+        Executa("INSERT INTO Pais (cdPais, nmPais, sgPais) VALUES (@p0, 'PAIS DE TESTE', 'PT')", locPais)
+        Executa("INSERT INTO UnidadeFederacao (cdPais, cdUF, nmUF, sgUF) VALUES (@p0, 1, 'ESTADO DE TESTE', 'ET')", locPais)
+        Executa("INSERT INTO Municipio (cdPais, cdUF, cdMunicipio, nmMunicipio, sgMunicipio) VALUES (@p0, 1, 1, 'MUNICIPIO DE TESTE', 'MT')", locPais)
+        Executa("INSERT INTO Bairro (cdPais, cdUF, cdMunicipio, cdBairro, nmBairro) VALUES (@p0, 1, 1, 1, 'BAIRRO DE TESTE')", locPais)
+        Executa("INSERT INTO TipoLogradouro (cdTipoLogradouro, nmTipoLogradouro, naTipoLogradouro) VALUES (@p0, 'RUA DE TESTE', 'R.')", parTipo)
+        Executa("INSERT INTO Logradouro (cdPais, cdUF, cdMunicipio, cdLogradouro, nmLogradouro, naLogradouro, cdTipoLogradouro, cdBairro) VALUES (@p0, 1, 1, 1, 'LOGRADOURO DE TESTE', 'LOG TESTE', @p1, 1)", locPais, parTipo)
+        Executa("INSERT INTO PosicaoLogradouro (cdPais, cdUF, cdMunicipio, cdLogradouro, nrSegmento, dsSegmento, cdBairro, cdCEP, cdTipoLogradouro) VALUES (@p0, 1, 1, 1, 1, 'SEGMENTO DE TESTE', 1, 20000000, @p1)", locPais, parTipo)
+        Return locPais
+    End Function
+
+    ''' <summary>A requester (órgão requisitante, an analytic Localizacao of this year, or synthetic with parSintetico), its code (unmasked) "9" and its reduced code in four digits.</summary>
+    Public Function Requisitante(parDescricao As String, Optional parSintetico As Boolean = False) As Integer
+        Dim locCodigo As Integer = Novo("Localizacao", "cdLocalReduzido")
+        Executa("INSERT INTO Localizacao (cdLocalReduzido, dtAno, cdLocalizacao, dsLocalizacao, inNatureza, nrNivel, sgLocalizacao) VALUES (@p0, @p1, @p2, @p3, @p4, 1, @p5)",
+                locCodigo, Today.Year, Codigo(locCodigo), parDescricao, If(parSintetico, "S", "A"), "REQ" & locCodigo)
+        Return locCodigo
+    End Function
+
+    ''' <summary>The materials only the requester may requisition (ProdutoOrgao).</summary>
+    Public Sub Exclusivo(parRequisitante As Integer, ParamArray parMateriais() As Integer)
+        For Each locMaterial In parMateriais
+            Executa("INSERT INTO ProdutoOrgao (cdLocalReduzido, cdMaterial) VALUES (@p0, @p1)", parRequisitante, locMaterial)
+        Next
+    End Sub
 
     ''' <summary>A project.</summary>
     Public Function Projeto(parDescricao As String) As Integer
@@ -166,13 +218,13 @@ Public Class Cadastros
     ''' <summary>
     ''' A movement of a material in a warehouse; parCampos are further column names and values in
     ''' pairs (a column given there replaces the one set here). The quantity goes in as entry or exit by the operation (funProcuraEntradaSaida);
-    ''' vlCustoItem is the unit cost. Returns its nrLancamento.
+    ''' vlCustoItem is the unit cost; the document texts not given are " ", as the program writes them. Returns its nrLancamento.
     ''' </summary>
     Public Function Movimento(parAlmoxarifado As Integer, parMaterial As Integer, parOperacao As Integer, parData As Date, parQuantidade As Decimal, parCustoUnitario As Decimal, ParamArray parCampos() As Object) As Integer
         Dim locLancamento As Integer = Novo("Movimento", "nrLancamento")
         Dim locEntrada As Boolean = CM.Comum.modCMLIB.funProcuraEntradaSaida(parOperacao) = "E"
-        Dim locColunas As New List(Of String) From {"nrLancamento", "cdAlmoxarifado", "cdMaterial", "cdOperacao", "dtMovimento", "qtdeEntrada", "qtdeSaida", "vlCustoItem", "vlCustoMedio", "vlPrecoUnitario"}
-        Dim locValores As New List(Of Object) From {locLancamento, parAlmoxarifado, parMaterial, parOperacao, parData, If(locEntrada, parQuantidade, 0D), If(locEntrada, 0D, parQuantidade), parCustoUnitario, parCustoUnitario, parCustoUnitario}
+        Dim locColunas As New List(Of String) From {"nrLancamento", "cdAlmoxarifado", "cdMaterial", "cdOperacao", "dtMovimento", "qtdeEntrada", "qtdeSaida", "vlCustoItem", "vlCustoMedio", "vlPrecoUnitario", "nrDocumento", "nrNota", "nrSerie", "nrRequisicao", "nrRecibo"}
+        Dim locValores As New List(Of Object) From {locLancamento, parAlmoxarifado, parMaterial, parOperacao, parData, If(locEntrada, parQuantidade, 0D), If(locEntrada, 0D, parQuantidade), parCustoUnitario, parCustoUnitario, parCustoUnitario, " ", " ", " ", " ", " "}
         For locI As Integer = 0 To parCampos.Length - 2 Step 2
             Dim locPosicao As Integer = locColunas.FindIndex(Function(c) String.Equals(c, CStr(parCampos(locI)), StringComparison.OrdinalIgnoreCase))
             If locPosicao < 0 Then
@@ -217,6 +269,12 @@ Public Class Cadastros
     Public Sub Transferencia(parOrigem As Integer, parDestino As Integer, parMaterial As Integer, parData As Date, parQuantidade As Decimal, parCustoUnitario As Decimal)
         Movimento(parOrigem, parMaterial, 5, parData, parQuantidade, parCustoUnitario, "cdAlmoxarifadoOrigem", parOrigem, "cdAlmoxarifadoDestino", parDestino, "qtdeTransferida", parQuantidade)
         Movimento(parDestino, parMaterial, 6, parData, parQuantidade, parCustoUnitario, "cdAlmoxarifadoOrigem", parOrigem, "cdAlmoxarifadoDestino", parDestino, "qtdeTransferida", parQuantidade)
+    End Sub
+
+    ''' <summary>The balance of a material at a physical place of a warehouse (SaldoLocalFisico); the material is marked as controlled by place.</summary>
+    Public Sub SaldoLocal(parAlmoxarifado As Integer, parMaterial As Integer, parLocal As Integer, parQuantidade As Decimal, parValor As Decimal)
+        Executa("UPDATE Produto SET inControleLocalFisico = -1 WHERE cdMaterial = @p0", parMaterial)
+        Executa("INSERT INTO SaldoLocalFisico (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, sldQuantidade, sldValor) VALUES (@p0, @p1, @p2, @p3, @p4)", parAlmoxarifado, parMaterial, parLocal, parQuantidade, parValor)
     End Sub
 
     ''' <summary>A lot of a material in a warehouse, with its expiry date and balance (the material is marked as controlled by lot).</summary>
