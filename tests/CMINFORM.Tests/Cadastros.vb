@@ -265,6 +265,15 @@ Public Class Cadastros
                          "qtdeRequisitada", parQuantidade, "qtdeFornecida", parQuantidade, "vlFornecido", Math.Round(parQuantidade * parCustoUnitario, 2))
     End Function
 
+    ''' <summary>A purchase order (Pedido, of consumption materials) with an item of a material for a requester: the quantity ordered and the quantity received so far.</summary>
+    Public Sub Pedido(parAlmoxarifado As Integer, parNumero As String, parData As Date, parRequisitante As Integer, parMaterial As Integer, parPedida As Decimal, parRecebida As Decimal, Optional parRequisicao As String = " ")
+        If Valor("SELECT 1 FROM Pedido WHERE cdAlmoxarifado = @p0 AND nrPedido = @p1", parAlmoxarifado, parNumero) Is Nothing Then
+            Executa("INSERT INTO Pedido (cdAlmoxarifado, nrPedido, dtPedido, dtEmissao, dtMovimento, inAplicacao, nrProcesso, dtAnoProcesso, cdTipoProcesso) VALUES (@p0, @p1, @p2, @p2, @p2, 'C', 0, 0, 0)", parAlmoxarifado, parNumero, parData)
+        End If
+        Executa("INSERT INTO ItemPedido (cdAlmoxarifado, nrPedido, cdMaterial, nrRequisicao, cdLocalReduzido, dtCompra, qtdePedida, qtdeRecebida) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7)",
+                parAlmoxarifado, parNumero, parMaterial, parRequisicao, parRequisitante, parData, parPedida, parRecebida)
+    End Sub
+
     ''' <summary>A transfer of a material between two warehouses: the exit (5) in the origin and the entry (6) in the destination.</summary>
     Public Sub Transferencia(parOrigem As Integer, parDestino As Integer, parMaterial As Integer, parData As Date, parQuantidade As Decimal, parCustoUnitario As Decimal)
         Movimento(parOrigem, parMaterial, 5, parData, parQuantidade, parCustoUnitario, "cdAlmoxarifadoOrigem", parOrigem, "cdAlmoxarifadoDestino", parDestino, "qtdeTransferida", parQuantidade)

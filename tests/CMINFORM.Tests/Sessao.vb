@@ -125,6 +125,15 @@ Friend Module Sessao
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Clicks a line of a grid (from 1), as the user does with the mouse: the line becomes current and the grid's Click runs.</summary>
+    Public Sub Clica(parGrade As SUControls.SUGrid, parLinha As Integer)
+        parGrade.RowIndex = parLinha
+        Dim locTabela = DirectCast(GetType(SUControls.SUGrid).GetField("_dgv", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(parGrade), DataGridView)
+        Dim locColuna As Integer = locTabela.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.Visible).Index
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(locTabela, {New DataGridViewCellEventArgs(locColuna, parLinha - 1)})
+        Application.DoEvents()
+    End Sub
+
     ''' <summary>The grid's lines, each the texts of the given columns (from 1) joined by "|".</summary>
     Public Function Linhas(parGrade As SUControls.SUGrid, ParamArray parColunas() As Integer) As List(Of String)
         Dim locLinhas As New List(Of String)
