@@ -64,8 +64,10 @@ Partial Public Class clrRequisicaoAF
             End If
             If glbinRequisicaoGeral = 0 AndAlso InStr(txtnrRequisicao.Text, "/") = 0 Then txtnrRequisicao.Text &= "/" & Format6(mskdtMovimento.FormattedText, "yyyy", 0, 0)
 
-            supExecutaParametros("INSERT INTO Requisicao (cdAlmoxarifado, nrRequisicao, inAplicacao, cdLocalReduzido, cdProjeto, dtMovimento, dtRequisicao, idOrigem, dsObservacao)" &
-                                 " VALUES (@p0, @p1, 'E', @p2, @p3, @p4, @p5, 0, ' ')",
+            ' A requisition of this screen is the AF system's: only this screen and Entrega de
+            ' Materiais (AF) take it again (funSistemaDestinoReciboEntrega "AF"), the CM screens refuse it.
+            supExecutaParametros("INSERT INTO Requisicao (cdAlmoxarifado, nrRequisicao, inAplicacao, cdLocalReduzido, cdProjeto, dtMovimento, dtRequisicao, idOrigem, dsObservacao, dsSistemaDestino)" &
+                                 " VALUES (@p0, @p1, 'E', @p2, @p3, @p4, @p5, 0, ' ', 'AF')",
                                  locAlmoxarifado, txtnrRequisicao.Text, CInt(mskcdLocalReduzido.Text), CInt(mskcdProjeto.Text), locDtMovimento, CDate(mskdtEmissao.FormattedText).Date)
 
             For locIndice = 1 To UBound6(locMaterial, 1)
