@@ -927,6 +927,9 @@ ALTER TABLE ParametroEstoque ADD COLUMN IF NOT EXISTS perReposicao numeric(22,8)
 ALTER TABLE Produto ADD COLUMN IF NOT EXISTS perIPI numeric(22,8);
 ALTER TABLE Produto ADD COLUMN IF NOT EXISTS inIncideIPI smallint;
 ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS vlUltimaCompra numeric(22,8);
+-- Entrega de Materiais keeps the pending requisitions and the quantity still to deliver by material (clrEntregaMaterial.3.vb:786).
+ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS qtdeRequisicaoPendente numeric(22,8) DEFAULT 0;
+ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS qtdePedida numeric(22,8) DEFAULT 0;
 
 -- Suppliers as the Fornecedor consulta and its detailed report read them: person kind (1 CPF,
 -- 2 CNPJ, else a foreign document number), registrations, address and contacts.
