@@ -163,6 +163,8 @@ Namespace Global.AS.Comum
             Select Case TipoSQL(parTipo)
                 Case "N"
                     If locVazio Then Return "NULL"
+                    ' A document number given as a number ("77/2026") is compared as the text it is.
+                    If TypeOf parValor Is String AndAlso Not IsNumeric(parValor) Then Return "'" & Replace(CStr(parValor), "'", "''") & "'"
                     Return supConverteNumeroFormatoAmericano(parValor)
                 Case "D"
                     If locVazio OrElse Not IsDate(parValor) Then Return "NULL"
