@@ -177,10 +177,12 @@ Friend Class Cadastros
         Return Insere("Motivo", "cdMotivo", "dsMotivo", "'Motivo de teste'")
     End Function
 
-    ''' <summary>Sets a general parameter as Parâmetros Gerais saves it; Dispose gives it back its value.</summary>
+    ''' <summary>Sets a general parameter as Parâmetros Gerais saves it (the globals read again); Dispose gives it back its value.</summary>
     Friend Sub Parametro(parNome As String, parValor As Object)
         If Not glfParametros.ContainsKey(parNome) Then glfParametros(parNome) = [AS].Comum.modXLIB.funLeParametro(parNome)
         Assert.True([AS].Comum.modXLIB.funGravaParametro(parNome, parValor))
+        ' The programs hold the parameters in globals, read again as at the start.
+        Assert.True(CM.Comum.modCMLIB.fugCarregaParametrosGlobais())
     End Sub
 
     ''' <summary>
@@ -191,6 +193,7 @@ Friend Class Cadastros
         For Each locParametro In glfParametros
             [AS].Comum.modXLIB.funGravaParametro(locParametro.Key, locParametro.Value)
         Next
+        If glfParametros.Count > 0 Then CM.Comum.modCMLIB.fugCarregaParametrosGlobais()
         For i As Integer = glfEscritos.Count - 1 To 0 Step -1
             Dim locTabela As String = glfEscritos(i).Key.Split("."c)(0)
             Dim locCampo As String = glfEscritos(i).Key.Split("."c)(1)

@@ -9,6 +9,62 @@ Imports Xunit
 ''' </summary>
 Public Class RequisicaoTests
 
+    ''' <summary>
+    ''' Types a requisition of consumption materials into its screen (Requisição de Materiais de
+    ''' Consumo, or Digitação da Requisição of the AF integration) and records it; returns the
+    ''' number the screen's message gives.
+    ''' </summary>
+    Friend Shared Function DigitaRequisicao(parAF As Boolean, parAlmox As Integer, parOrgao As Integer, parProjeto As Integer, parMateriais As Integer(), parQuantidades As Integer()) As String
+        Using locMensagens As New Mensagens(DialogResult.No)
+            Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
+            Dim locTela As Object
+            If parAF Then
+                locMdi.mnuDReqAFcetil.PerformClick()
+                locTela = Torravo.CM.My.MyProject.Forms.frmRequisicaoAF
+            Else
+                locMdi.mnuDReqMaterial.PerformClick()
+                locTela = Torravo.CM.My.MyProject.Forms.frmRequisicao
+            End If
+            Programa.ProcessaEventos()
+            locTela.Refresh()
+            Programa.ProcessaEventos()
+            Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskdtMovimento)
+            Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrRequisicao)
+            Cadastros.Digita(locTela, locTela.txtnrRequisicao, "", locTela.mskdtEmissao)
+            Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdLocalReduzido)
+            Cadastros.Digita(locTela, locTela.mskcdLocalReduzido, CStr(parOrgao), locTela.mskcdProjeto)
+            Cadastros.Digita(locTela, locTela.mskcdProjeto, CStr(parProjeto), locTela.mskcdMaterial)
+            For i As Integer = 0 To parMateriais.Length - 1
+                Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(parMateriais(i)), locTela.txtqtdePedida)
+                Cadastros.Digita(locTela, locTela.txtqtdePedida, CStr(parQuantidades(i)), locTela.mskcdMaterial)
+            Next
+            Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+            locTela.Close()
+            Dim locTexto As String = locMensagens.Textos.Single()
+            Dim locInicio As String = If(parAF, "Requisição gravada sob número ", "Requisição cadastrada sob número ")
+            Assert.StartsWith(locInicio, locTexto)
+            Return locTexto.Substring(locInicio.Length).TrimEnd("."c)
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' The AF integration switched on as Parâmetros Gerais does (the parameter restored by the
+    ''' register's Dispose), with the AF menu entries a start with it on leaves enabled.
+    ''' </summary>
+    Friend Shared Sub IntegracaoAF(parCadastros As Cadastros)
+        parCadastros.Parametro("inIntegradoAF", -1)
+        Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
+        For Each locMenu In {locMdi.mnuAFcetil, locMdi.mnuDReqAFcetil, locMdi.mnuEntregaAFcetil}
+            locMenu.Enabled = True
+        Next
+    End Sub
+
+    ''' <summary>The menu as the start leaves it without the AF integration.</summary>
+    Friend Shared Sub SemIntegracaoAF()
+        Call New CM.Comum.clsInicializacao().AjustaMenuPorClienteMovimento(Torravo.CM.My.MyProject.Forms.mdiPrincipal)
+    End Sub
+
+
     <Fact>
     Public Sub RecordsARequisitionOfTwoMaterials()
         Programa.IniciaSessao()
@@ -23,34 +79,14 @@ Public Class RequisicaoTests
                                      locCadastros.Saldo(locAlmox, locMaterial, 10D, 2.5D)
                                  Next
 
-                                 Using locMensagens As New Mensagens(DialogResult.No)
-                                     Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
-                                     locMdi.mnuDReqMaterial.PerformClick()
-                                     Programa.ProcessaEventos()
-                                     Dim locTela = Torravo.CM.My.MyProject.Forms.frmRequisicao
-                                     locTela.Refresh()
-                                     Programa.ProcessaEventos()
-                                     Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox), locTela.mskdtMovimento)
-                                     Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrRequisicao)
-                                     Cadastros.Digita(locTela, locTela.txtnrRequisicao, "", locTela.mskdtEmissao)
-                                     Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdLocalReduzido)
-                                     Cadastros.Digita(locTela, locTela.mskcdLocalReduzido, CStr(locOrgao), locTela.mskcdProjeto)
-                                     Cadastros.Digita(locTela, locTela.mskcdProjeto, CStr(locProjeto), locTela.mskcdMaterial)
-                                     For i As Integer = 0 To 1
-                                         Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMateriais(i)), locTela.txtqtdePedida)
-                                         Cadastros.Digita(locTela, locTela.txtqtdePedida, CStr(3 + i), locTela.mskcdMaterial)
-                                     Next
-                                     Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
-                                     Dim locNumero As String = "1/" & Today.Year
-                                     Assert.Equal({"Requisição cadastrada sob número " & locNumero & "."}, locMensagens.Textos)
-                                     locTela.Close()
+                                 Dim locNumero As String = DigitaRequisicao(False, locAlmox, locOrgao, locProjeto, locMateriais, {3, 4})
+                                 Assert.Equal("1/" & Today.Year, locNumero)
 
-                                     Assert.Equal(locOrgao & "|" & locProjeto & "|E", Cadastros.Linhas("SELECT cdLocalReduzido, cdProjeto, inAplicacao FROM Requisicao WHERE cdAlmoxarifado = @p0 AND nrRequisicao = @p1", locAlmox, locNumero).Single())
-                                     Assert.Equal({locMateriais(0) & "|3|3|3|7", locMateriais(1) & "|4|4|4|6"},
-                                                  Cadastros.Linhas("SELECT cdMaterial, qtdeRequisitada, qtdeFornecida, qtdeSaida, sldQuantidade FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1 AND nrDocumento = @p1 ORDER BY cdMaterial", locAlmox, locNumero))
-                                     Assert.Equal({locMateriais(0) & "|7|17.5", locMateriais(1) & "|6|15"},
-                                                  Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
-                                 End Using
+                                 Assert.Equal(locOrgao & "|" & locProjeto & "|E", Cadastros.Linhas("SELECT cdLocalReduzido, cdProjeto, inAplicacao FROM Requisicao WHERE cdAlmoxarifado = @p0 AND nrRequisicao = @p1", locAlmox, locNumero).Single())
+                                 Assert.Equal({locMateriais(0) & "|3|3|3|7", locMateriais(1) & "|4|4|4|6"},
+                                              Cadastros.Linhas("SELECT cdMaterial, qtdeRequisitada, qtdeFornecida, qtdeSaida, sldQuantidade FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1 AND nrDocumento = @p1 ORDER BY cdMaterial", locAlmox, locNumero))
+                                 Assert.Equal({locMateriais(0) & "|7|17.5", locMateriais(1) & "|6|15"},
+                                              Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
                              End Using
                          End Sub)
     End Sub
@@ -108,6 +144,39 @@ Public Class RequisicaoTests
                                      If locNumero IsNot Nothing Then SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Requisicao WHERE nrRequisicao = @p0 AND inAplicacao = @p1", locNumero, parAplicacao)
                                  End Try
                              End Using
+                         End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' GOVBR AF\Digitação da Requisição (frmRequisicaoAF), with the AF integration on: a requisition
+    ''' of two materials released to AF is recorded as the AF system's (dsSistemaDestino) and, without
+    ''' pending requisitions, delivered at once.
+    ''' </summary>
+    <Fact>
+    Public Sub RecordsARequisitionOfTheAFSystem()
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Try
+                                 Using locCadastros As New Cadastros()
+                                     Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                     Dim locUnidade As Integer = locCadastros.Unidade()
+                                     Dim locMateriais = {locCadastros.Material(locUnidade), locCadastros.Material(locUnidade)}
+                                     Dim locOrgao As Integer = locCadastros.Orgao()
+                                     Dim locProjeto As Integer = locCadastros.Projeto()
+                                     For Each locMaterial In locMateriais
+                                         locCadastros.Saldo(locAlmox, locMaterial, 10D, 2.5D)
+                                         SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET inLiberaAF = -1 WHERE cdMaterial = @p0", locMaterial)
+                                     Next
+                                     IntegracaoAF(locCadastros)
+
+                                     Dim locNumero As String = DigitaRequisicao(True, locAlmox, locOrgao, locProjeto, locMateriais, {3, 4})
+                                     Assert.Equal("AF|" & locOrgao, Cadastros.Linhas("SELECT dsSistemaDestino, cdLocalReduzido FROM Requisicao WHERE cdAlmoxarifado = @p0 AND nrRequisicao = @p1", locAlmox, locNumero).Single())
+                                     Assert.Equal({locMateriais(0) & "|3|3|7", locMateriais(1) & "|4|4|6"},
+                                                  Cadastros.Linhas("SELECT cdMaterial, qtdeRequisitada, qtdeSaida, sldQuantidade FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1 AND nrDocumento = @p1 ORDER BY cdMaterial", locAlmox, locNumero))
+                                 End Using
+                             Finally
+                                 SemIntegracaoAF()
+                             End Try
                          End Sub)
     End Sub
 

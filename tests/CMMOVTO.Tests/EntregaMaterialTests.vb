@@ -1,0 +1,103 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' Requisições\Entrega de Materiais (frmEntregaMaterial) and GOVBR AF\Entrega de Materiais
+''' (frmEntregaMaterialAF): with pending requisitions (the parameter as Parâmetros Gerais sets it), a
+''' requisition typed in its requisition screen takes nothing from the stock; the delivery of part
+''' of it records the receipt (Recibo) and the movements of operation 1 that take the quantities
+''' out of the balances.
+''' </summary>
+Public Class EntregaMaterialTests
+
+    ''' <summary>Types the delivery of the quantities given for the requisition's materials and records it; returns the screen's messages.</summary>
+    Friend Shared Function Entrega(parAF As Boolean, parAlmox As Integer, parRequisicao As String, parMateriais As Integer(), parQuantidades As Integer()) As List(Of String)
+        Using locMensagens As New Mensagens(DialogResult.No)
+            Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
+            Dim locTela As Object
+            If parAF Then
+                locMdi.mnuEntregaAFcetil.PerformClick()
+                locTela = Torravo.CM.My.MyProject.Forms.frmEntregaMaterialAF
+            Else
+                locMdi.mnuEntrega.PerformClick()
+                locTela = Torravo.CM.My.MyProject.Forms.frmEntregaMaterial
+            End If
+            Programa.ProcessaEventos()
+            locTela.Refresh()
+            Programa.ProcessaEventos()
+            Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskdtMovimento)
+            Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrRequisicao)
+            Cadastros.Digita(locTela, locTela.txtnrRequisicao, parRequisicao, locTela.txtnrRecibo)
+            Cadastros.Digita(locTela, locTela.txtnrRecibo, "", locTela.mskdtEmissao)
+            Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdMaterial)
+            For i As Integer = 0 To parMateriais.Length - 1
+                Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(parMateriais(i)), locTela.txtqtdeFornecida)
+                Cadastros.Digita(locTela, locTela.txtqtdeFornecida, CStr(parQuantidades(i)), If(parAF, locTela.trgMaterial, locTela.chkZerarSaldoRemanescente))
+            Next
+            Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+            locTela.Close()
+            Return locMensagens.Textos
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub DeliversPartOfARequisitionTypedInTheRequisitionScreen()
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Using locCadastros As New Cadastros()
+                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                 Dim locUnidade As Integer = locCadastros.Unidade()
+                                 Dim locMateriais = {locCadastros.Material(locUnidade), locCadastros.Material(locUnidade)}
+                                 For Each locMaterial In locMateriais
+                                     locCadastros.Saldo(locAlmox, locMaterial, 10D, 2.5D)
+                                 Next
+                                 locCadastros.Parametro("inRequisicaoPendente", -1)
+                                 Dim locRequisicao As String = RequisicaoTests.DigitaRequisicao(False, locAlmox, locCadastros.Orgao(), locCadastros.Projeto(), locMateriais, {3, 4})
+                                 ' A pending requisition leaves the balances as they were.
+                                 Assert.Equal({"10", "10"}, Cadastros.Linhas("SELECT sldQuantidade FROM Saldo WHERE cdAlmoxarifado = @p0", locAlmox))
+
+                                 Dim locTexto As String = Entrega(False, locAlmox, locRequisicao, locMateriais, {2, 4}).Single()
+                                 Assert.StartsWith("Recibo de Entrega gravado sob número ", locTexto)
+                                 Dim locRecibo As String = locTexto.Substring("Recibo de Entrega gravado sob número ".Length).TrimEnd("."c)
+                                 Assert.Equal(locRequisicao, Cadastros.Valor("SELECT nrRequisicao FROM Recibo WHERE cdAlmoxarifado = @p0 AND nrRecibo = @p1", locAlmox, locRecibo))
+                                 Assert.Equal({locMateriais(0) & "|2|8", locMateriais(1) & "|4|6"},
+                                              Cadastros.Linhas("SELECT cdMaterial, qtdeFornecida, sldQuantidade FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1 AND nrRecibo = @p1 ORDER BY cdMaterial", locAlmox, locRecibo))
+                                 Assert.Equal({locMateriais(0) & "|8|20", locMateriais(1) & "|6|15"},
+                                              Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
+                             End Using
+                         End Sub)
+    End Sub
+
+    ''' <summary>The AF screens: the requisition typed in Digitação da Requisição (AF) is the AF system's and its delivery screen takes it.</summary>
+    <Fact>
+    Public Sub DeliversARequisitionOfTheAFSystem()
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Try
+                                 Using locCadastros As New Cadastros()
+                                     Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                     Dim locUnidade As Integer = locCadastros.Unidade()
+                                     Dim locMateriais = {locCadastros.Material(locUnidade), locCadastros.Material(locUnidade)}
+                                     For Each locMaterial In locMateriais
+                                         locCadastros.Saldo(locAlmox, locMaterial, 10D, 2.5D)
+                                         SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET inLiberaAF = -1 WHERE cdMaterial = @p0", locMaterial)
+                                     Next
+                                     RequisicaoTests.IntegracaoAF(locCadastros)
+                                     locCadastros.Parametro("inRequisicaoPendente", -1)
+                                     Dim locRequisicao As String = RequisicaoTests.DigitaRequisicao(True, locAlmox, locCadastros.Orgao(), locCadastros.Projeto(), locMateriais, {3, 4})
+
+                                     Dim locMensagens = Entrega(True, locAlmox, locRequisicao, locMateriais, {2, 4})
+                                     Dim locRecibo As String = CStr(Cadastros.Valor("SELECT nrRecibo FROM Recibo WHERE cdAlmoxarifado = @p0 AND nrRequisicao = @p1", locAlmox, locRequisicao))
+                                     Assert.Contains("Recibo número " & locRecibo & " gravado.", locMensagens)
+                                     Assert.Equal({locMateriais(0) & "|2|8", locMateriais(1) & "|4|6"},
+                                                  Cadastros.Linhas("SELECT cdMaterial, qtdeFornecida, sldQuantidade FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1 AND nrRecibo = @p1 ORDER BY cdMaterial", locAlmox, locRecibo))
+                                     Assert.Equal({locMateriais(0) & "|8|20", locMateriais(1) & "|6|15"},
+                                                  Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
+                                 End Using
+                             Finally
+                                 RequisicaoTests.SemIntegracaoAF()
+                             End Try
+                         End Sub)
+    End Sub
+
+End Class
