@@ -41,6 +41,10 @@ CREATE OR REPLACE FUNCTION val(text) RETURNS numeric
 CREATE OR REPLACE FUNCTION val(numeric) RETURNS numeric
   LANGUAGE sql IMMUTABLE AS 'SELECT coalesce($1, 0)';
 
+-- Access's Mid(text, start, length).
+CREATE OR REPLACE FUNCTION mid(text, integer, integer) RETURNS text
+  LANGUAGE sql IMMUTABLE AS 'SELECT substr($1, $2, $3)';
+
 -- GETDATE(): now, without time zone, as SQL Server's datetime.
 CREATE OR REPLACE FUNCTION getdate() RETURNS timestamp
   LANGUAGE sql STABLE AS 'SELECT localtimestamp(3)::timestamp';
