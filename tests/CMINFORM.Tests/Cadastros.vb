@@ -283,6 +283,28 @@ Public Class Cadastros
         Executa("INSERT INTO MaterialVencimento (cdAlmoxarifado, cdMaterial, nrLote, dtValidade, sldQuantidade) VALUES (@p0, @p1, @p2, @p3, @p4)", parAlmoxarifado, parMaterial, parLote, parValidade, parQuantidade)
     End Sub
 
+    '''
+    ''' The system's label (parameter cdEtiquetaMaterial), from notas fiscais or from the register:
+    ''' one label across, 40 columns wide, a line for each column of its selection named in
+    ''' parCampos (ParametroEtiqueta, CampoEtiqueta, PosicaoCampoEtiqueta, of codes no report or field
+    ''' table uses). Returns its cdRelatorio.
+    '''
+    Public Function Etiqueta(parNotaFiscal As Boolean, ParamArray parCampos() As String) As Integer
+        Dim locCodigo As Integer = CInt(Valor("SELECT COALESCE(MAX(c), 0) + 1 FROM (SELECT cdRelatorio AS c FROM ParametroEtiqueta UNION ALL SELECT cdRelatorio FROM ParametrosRelatorio UNION ALL SELECT cdRelatorio FROM ParametroRelatorioVariavel) t"))
+        Lembra("cdRelatorio", locCodigo)
+        Executa("INSERT INTO ParametroEtiqueta (cdRelatorio, nmRelatorio, nrLinhaEtiqueta, nrColunaEtiqueta, nrOcorrenciaEtiqueta, nrLinhaEntreEtiqueta, nrColunaEntreEtiqueta, nrVias, nrEtiquetaVertical, inNotaFiscal)" &
+                " VALUES (@p0, 'ETIQUETA DE TESTE', @p1, 40, 1, 1, 0, 1, 1, @p2)", locCodigo, parCampos.Length, If(parNotaFiscal, -1, 0))
+        Dim locCampo As Integer = CInt(Valor("SELECT COALESCE(MAX(c), 0) FROM (SELECT nrCampoBoletim AS c FROM CampoEtiqueta UNION ALL SELECT nrCampoBoletim FROM CampoRelatorioVariavel) t"))
+        For locLinha As Integer = 1 To parCampos.Length
+            locCampo += 1
+            Lembra("nrCampoBoletim", locCampo)
+            Executa("INSERT INTO CampoEtiqueta (nrCampoBoletim, dsLabelRelatorio, tpCampo, dsIdentificacaoCampo) VALUES (@p0, @p1, 'A', @p1)", locCampo, parCampos(locLinha - 1))
+            Executa("INSERT INTO PosicaoCampoEtiqueta (cdRelatorio, nrCampoBoletim, nrLinha, nrColuna, vlTamanhoCampo) VALUES (@p0, @p1, @p2, 1, 40)", locCodigo, locCampo, locLinha)
+        Next
+        Parametro("cdEtiquetaMaterial", CStr(locCodigo))
+        Return locCodigo
+    End Function
+
     ''' <summary>The general parameters changed by Parametro, with the values they had (Nothing: no row).</summary>
     Private ReadOnly glfParametros As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
 
