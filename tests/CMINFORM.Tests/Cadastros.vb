@@ -240,12 +240,12 @@ Public Class Cadastros
     End Function
 
     ''' <summary>
-    ''' A purchase note of one material: NotaFiscal, its ItemNota and the entry (operation 7).
+    ''' A purchase note of one consumption material: NotaFiscal, its ItemNota and the entry (operation 7).
     ''' Returns the movement's nrLancamento.
     ''' </summary>
     Public Function Nota(parAlmoxarifado As Integer, parFornecedor As Integer, parNumero As String, parData As Date, parMaterial As Integer, parQuantidade As Decimal, parPreco As Decimal) As Integer
         Dim locTotal As Decimal = Math.Round(parQuantidade * parPreco, 2)
-        Executa("INSERT INTO NotaFiscal (cdAlmoxarifado, cdFornecedor, nrNota, nrSerie, dtEmissao, dtMovimento, vlTotalProduto, vlTotalNota, inDoacao) VALUES (@p0, @p1, @p2, '1', @p3, @p3, @p4, @p4, 0)",
+        Executa("INSERT INTO NotaFiscal (cdAlmoxarifado, cdFornecedor, nrNota, nrSerie, dtEmissao, dtMovimento, vlTotalProduto, vlTotalNota, inDoacao, inAplicacao) VALUES (@p0, @p1, @p2, '1', @p3, @p3, @p4, @p4, 0, 'C')",
                 parAlmoxarifado, parFornecedor, parNumero, parData, locTotal)
         Executa("INSERT INTO ItemNota (cdAlmoxarifado, cdFornecedor, nrNota, nrSerie, cdMaterial, qtdeMaterial, vlPrecoUnitario) VALUES (@p0, @p1, @p2, '1', @p3, @p4, @p5)",
                 parAlmoxarifado, parFornecedor, parNumero, parMaterial, parQuantidade, parPreco)
