@@ -6,7 +6,7 @@
 ' here only what a function can't do: TOP n, [names], "text", N'text', #dates#, '> =' as '>=', CONVERT(type, x,
 ' style), CAST types, dateparts as words, @@IDENTITY/@@VERSION, dbo. prefixes, OUTER/CROSS APPLY,
 ' SET NOCOUNT, LIKE without regard to case, DELETE without FROM, IF NOT EXISTS ... CREATE TABLE, COLLATE,
-' DROP PROCEDURE of a procedure not there,
+' DROP PROCEDURE of a procedure not there, IF OBJECT_ID(...) IS NOT NULL DROP TABLE,
 ' EXEC[UTE] procedure @a = v, ... as CALL procedure(a => v, ...) (also a batch that begins with the
 ' procedure's name; numbers and True/False given as literals of the parameter's type), a table's name
 ' alone as SELECT * FROM it, IF EXISTS (...) DROP TABLE, a number run into a word, Access's #n#
@@ -411,6 +411,25 @@ Namespace Global.SULibrary
                         Dim c As Integer = Proximo(parTokens, f + 1)
                         Dim d As Integer = If(c < parTokens.Count, Proximo(parTokens, c + 1), parTokens.Count)
                         If d < parTokens.Count AndAlso parTokens(c).Is("DROP") AndAlso parTokens(d).Is("TABLE") Then
+                            parTokens.Insert(d + 1, New Token(TipoToken.Simbolo, " IF EXISTS"))
+                            parTokens.RemoveRange(i, c - i)
+                            Continue While
+                        End If
+                    ElseIf p < parTokens.Count AndAlso parTokens(p).Is("OBJECT_ID") AndAlso q < parTokens.Count AndAlso parTokens(q).Sym("(") Then
+                        ' IF OBJECT_ID('tempdb..x') IS NOT NULL BEGIN DROP TABLE x END: DROP TABLE IF EXISTS x.
+                        Dim c As Integer = FechaParentese(parTokens, q)
+                        For Each locPalavra As String In {"IS", "NOT", "NULL"}
+                            c = Proximo(parTokens, c + 1)
+                            If c >= parTokens.Count OrElse Not parTokens(c).Is(locPalavra) Then Exit For
+                        Next
+                        c = Proximo(parTokens, c + 1)
+                        Dim b As Integer = c
+                        If c < parTokens.Count AndAlso parTokens(c).Is("BEGIN") Then c = Proximo(parTokens, c + 1)
+                        Dim d As Integer = If(c < parTokens.Count, Proximo(parTokens, c + 1), parTokens.Count)
+                        Dim e As Integer = If(d < parTokens.Count, Proximo(parTokens, d + 1), parTokens.Count)
+                        Dim g As Integer = If(e < parTokens.Count, Proximo(parTokens, e + 1), parTokens.Count)
+                        If d < parTokens.Count AndAlso parTokens(c).Is("DROP") AndAlso parTokens(d).Is("TABLE") Then
+                            If b <> c AndAlso g < parTokens.Count AndAlso parTokens(g).Is("END") Then parTokens.RemoveAt(g)
                             parTokens.Insert(d + 1, New Token(TipoToken.Simbolo, " IF EXISTS"))
                             parTokens.RemoveRange(i, c - i)
                             Continue While
