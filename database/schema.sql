@@ -988,3 +988,24 @@ ALTER TABLE ProximoRecibo ADD COLUMN IF NOT EXISTS nrRecibo integer;
 CREATE TABLE IF NOT EXISTS MovimentoContabilCP (cdAlmoxarifado integer NOT NULL, nrLancamentoContabil integer NOT NULL, AnoExercicioContabil integer NOT NULL);
 ALTER TABLE MovimentoContabilCP ADD COLUMN IF NOT EXISTS nrLancamentoContabilCP integer;
 ALTER TABLE MovimentoContabilCP ADD COLUMN IF NOT EXISTS vlLancamento numeric(18,2);
+-- What a nota received against each order or contract item (004 clsItemEntregueService, read back when a
+-- nota is viewed or reversed) and the orders a nota served (clsNotaFiscalPedidoService; the Pedido screens
+-- refuse to change an order already served).
+CREATE TABLE IF NOT EXISTS ItemEntregue (cdAlmoxarifado integer NOT NULL, nrPedido varchar(15), cdMaterial integer NOT NULL, cdFornecedor integer, nrNota varchar(20), nrSerie varchar(10));
+ALTER TABLE ItemEntregue ADD COLUMN IF NOT EXISTS nrRequisicao varchar(15);
+ALTER TABLE ItemEntregue ADD COLUMN IF NOT EXISTS qtdeRecebida numeric(22,8) DEFAULT 0;
+ALTER TABLE ItemEntregue ADD COLUMN IF NOT EXISTS nrInstrumentoContratual integer DEFAULT 0;
+ALTER TABLE ItemEntregue ADD COLUMN IF NOT EXISTS dtAnoInstrumentoContratual integer DEFAULT 0;
+ALTER TABLE ItemEntregue ADD COLUMN IF NOT EXISTS LoteAC integer DEFAULT 0;
+ALTER TABLE ItemEntregue ADD COLUMN IF NOT EXISTS nrItemAC integer DEFAULT 0;
+CREATE TABLE IF NOT EXISTS NotaFiscalPedido (cdAlmoxarifado integer NOT NULL, nrNota varchar(20), nrSerie varchar(10), cdFornecedor integer, nrPedido varchar(15));
+-- The purchase processes of a nota's items (004 clrNota.funProcesso writes and reads them back).
+CREATE TABLE IF NOT EXISTS NotaProcesso (cdAlmoxarifado integer NOT NULL, cdFornecedor integer NOT NULL, nrNota varchar(20) NOT NULL, nrSerie varchar(10), nrPedido varchar(15));
+ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS nrAutorizacao varchar(20);
+ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS cdMaterial integer;
+ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS qtdeMaterial numeric(22,8);
+ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS dtAnoProcesso integer;
+ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS nrProcesso integer;
+ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS nrModalidade integer;
+ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS cdTipoProcesso integer;
+ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS cdTipoModalidade integer;
