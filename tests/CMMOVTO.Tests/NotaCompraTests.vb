@@ -3,7 +3,7 @@ Imports Xunit
 ''' <summary>
 ''' Movimentações\Nota de Compra (frmNota, clrNota): a supplier's invoice typed with its items enters
 ''' them into the storeroom (operation 7) at their cost, under the next receipt number of the
-''' storeroom (the numbering Parâmetros Gerais turns on).
+''' storeroom (the numbering Parâmetros Gerais turns on); its reversal takes them out again.
 ''' </summary>
 Public Class NotaCompraTests
 
@@ -69,6 +69,50 @@ Public Class NotaCompraTests
                                               Cadastros.Linhas("SELECT cdMaterial, qtdeEntrada, vlCustoItem FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 7 ORDER BY cdMaterial", locAlmox))
                                  ' The first material's average cost takes in the purchase: (25 + 12) / 14.
                                  Assert.Equal({locMaterial1 & "|14|37|2.6429", locMaterial2 & "|2|10|5"},
+                                              Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor, vlCustoMedio FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
+                             End Using
+                         End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RefusesAnUnknownSupplierOrMaterialAndAZeroQuantityAndReversesANota()
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Using locCadastros As New Cadastros()
+                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                 Dim locUnidade As Integer = locCadastros.Unidade()
+                                 Dim locMaterial1 As Integer = locCadastros.Material(locUnidade)
+                                 Dim locMaterial2 As Integer = locCadastros.Material(locUnidade)
+                                 locCadastros.Saldo(locAlmox, locMaterial1, 10, 2.5D)
+                                 Dim locFornecedor As Integer = locCadastros.Fornecedor()
+                                 GravaNota(locCadastros, locAlmox, locFornecedor, "123", locMaterial1, locMaterial2)
+
+                                 Using locMensagens As New Mensagens()
+                                     AbreNota(locAlmox, locFornecedor + 1, "124").Close()
+                                     Assert.Equal("Fornecedor não cadastrado.", locMensagens.Textos.First())
+
+                                     locMensagens.Textos.Clear()
+                                     Dim locTela = AbreNota(locAlmox, locFornecedor, "124")
+                                     Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial2 + 1), locTela.mskcdFabricante)
+                                     Assert.Equal("Material não cadastrado ou não é Material de Consumo.", locMensagens.Textos.First())
+                                     locMensagens.Textos.Clear()
+                                     Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial1), locTela.mskcdFabricante)
+                                     Cadastros.Digita(locTela, locTela.txtqtdeMaterial, "0", locTela.txtvlPrecoUnitario)
+                                     Assert.Equal("O campo ""Quantidade:"" deve ser preenchido com um valor numérico diferente de zero.", locMensagens.Textos.First())
+                                     locTela.Close()
+
+                                     ' The nota typed again is shown; its reversal takes out what it brought in.
+                                     locMensagens.Textos.Clear()
+                                     locTela = AbreNota(locAlmox, locFornecedor, "123")
+                                     Assert.Equal({"Nota já digitada para este fornecedor. Deseja Visualizar?"}, locMensagens.Textos)
+                                     Using New DadosEstorno("Estorno de teste")
+                                         Cadastros.Clica(locTela, locTela.sbbButtonBar, "Estorna")
+                                     End Using
+                                     locTela.Close()
+                                 End Using
+                                 Assert.Equal(0, CInt(Cadastros.Valor("SELECT COUNT(*) FROM NotaFiscal WHERE cdAlmoxarifado = @p0", locAlmox)))
+                                 Assert.Equal({locMaterial1 & "|7|4", locMaterial2 & "|7|2"}, Cadastros.Linhas("SELECT cdMaterial, cdOperacao, qtdeEntrada FROM MovimentoEstorno WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
+                                 Assert.Equal({locMaterial1 & "|10|25|2.5", locMaterial2 & "|0|0|0"},
                                               Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor, vlCustoMedio FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
                              End Using
                          End Sub)
