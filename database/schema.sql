@@ -927,6 +927,8 @@ ALTER TABLE ParametroEstoque ADD COLUMN IF NOT EXISTS perReposicao numeric(22,8)
 ALTER TABLE Produto ADD COLUMN IF NOT EXISTS perIPI numeric(22,8);
 ALTER TABLE Produto ADD COLUMN IF NOT EXISTS inIncideIPI smallint;
 ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS vlUltimaCompra numeric(22,8);
+ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS dtUltimaCompra timestamp;
+ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS cdUltimoFornecedor integer;
 
 -- Suppliers as the Fornecedor consulta and its detailed report read them: person kind (1 CPF,
 -- 2 CNPJ, else a foreign document number), registrations, address and contacts.
