@@ -1,8 +1,9 @@
 ' Part of CMComum, the product's shared code: CM.Comum.modRECALC, the recalculation of the stock
 ' movements. Each MOVIMENTO row keeps the balance after it (sldQuantidade, sldValor) and the average
-' cost (vlCustoMedio); an entry keeps its own value (vlCustoItem), an exit is valued at the average
-' cost of the moment. Recalculating a material from a date walks its movements in order
-' (dtMovimento, nrLancamento), rewrites those columns and leaves the final balance in SALDO.
+' cost (vlCustoMedio); vlCustoItem is the line's unit cost: an entry keeps its own (its value is the
+' quantity times it), an exit is valued at the average cost of the moment. Recalculating a material
+' from a date walks its movements in order (dtMovimento, nrLancamento), rewrites those columns and
+' leaves the final balance in SALDO.
 Imports SULibrary
 Imports SULibrary.modSULIB
 Imports SULibrary.modSUSQL
@@ -83,7 +84,7 @@ Namespace Global.CM.Comum
                 For Each vlLinha As clsLinhaMovimento In vlLinhas
                     If vlLinha.qtdeEntrada <> 0 Then
                         vlSldQuantidade += vlLinha.qtdeEntrada
-                        vlSldValor += vlLinha.vlCustoItem
+                        vlSldValor += Math.Round(vlLinha.qtdeEntrada * vlLinha.vlCustoItem, 2)
                     End If
                     If vlLinha.qtdeSaida <> 0 Then
                         If vlLinha.qtdeSaida > vlSldQuantidade Then
@@ -93,13 +94,10 @@ Namespace Global.CM.Comum
                             Return False
                         End If
                         ' A saída que zera o saldo leva todo o valor restante, sem deixar resíduo.
-                        If vlLinha.qtdeSaida = vlSldQuantidade Then
-                            vlLinha.vlCustoItem = vlSldValor
-                        Else
-                            vlLinha.vlCustoItem = Math.Round(vlLinha.qtdeSaida * vlCustoMedio, 2)
-                        End If
+                        Dim vlValorSaida As Decimal = If(vlLinha.qtdeSaida = vlSldQuantidade, vlSldValor, Math.Round(vlLinha.qtdeSaida * vlCustoMedio, 2))
+                        vlLinha.vlCustoItem = If(vlLinha.qtdeSaida = vlSldQuantidade, Math.Round(vlValorSaida / vlLinha.qtdeSaida, 8), vlCustoMedio)
                         vlSldQuantidade -= vlLinha.qtdeSaida
-                        vlSldValor -= vlLinha.vlCustoItem
+                        vlSldValor -= vlValorSaida
                     End If
                     If vlSldQuantidade > 0 Then
                         vlCustoMedio = Math.Round(vlSldValor / vlSldQuantidade, 8)

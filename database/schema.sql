@@ -1011,3 +1011,7 @@ ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS nrProcesso integer;
 ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS nrModalidade integer;
 ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS cdTipoProcesso integer;
 ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS cdTipoModalidade integer;
+-- vlCustoItem is a line's unit cost (the first commit writes prices and average costs there, 003's
+-- Balancete prints it as 'Vl. Unit.' with 8 decimals): as many decimals as vlCustoMedio.
+ALTER TABLE Movimento ALTER COLUMN vlCustoItem TYPE numeric(22,8);
+ALTER TABLE MovimentoEstorno ALTER COLUMN vlCustoItem TYPE numeric(22,8);

@@ -70,7 +70,7 @@ Partial Public Class clrBaixaInservivel
 
             For locIndice = 1 To UBound(locMaterialInservivel)
                 With locMaterialInservivel(locIndice)
-                    locNrLanc = funInsereMovimento(locAlmoxarifado, 15, msknrBaixa.Text, .cdMaterial, locDtMovimento, .vlCustoMedio, Math.Round(.qtdMaterial * .vlCustoMedio, 2),
+                    locNrLanc = funInsereMovimento(locAlmoxarifado, 15, msknrBaixa.Text, .cdMaterial, locDtMovimento, .vlCustoMedio, .vlCustoMedio,
                                                    0, .qtdMaterial, cdMotivo:=CInt(Val(mskcdMotivo.Text)), qtdeDevolvida:=.qtdMaterial)
                     supExecutaParametros("UPDATE Movimento SET nrBaixaInservivel = @p0, vlCustoMedioContabilizado = @p1, dsJustificativaBaixa = @p2 WHERE nrLancamento = @p3",
                                          msknrBaixa.Text, .vlLiquido, .dsJustificativa & "", locNrLanc)

@@ -4,7 +4,7 @@
 ' the first commit's controller lacks them. Written from the controller around them: a return is
 ' one Movimento row of operation 4 per material of the grid under the return's number, with the
 ' note it returns (nrNota/nrSerie), the supplier, the quantity (qtdeDevolvida, leaving stock) and
-' its value (vlCustoItem), and its physical locations (read back by txtnrDevolucao_Leave).
+' its unit cost (vlCustoItem), and its physical locations (read back by txtnrDevolucao_Leave).
 Imports [AS].Comum
 Imports CM.Comum
 Imports SULibrary
@@ -45,9 +45,8 @@ Partial Public Class clrDevolucaoNota
                 With locMaterial(locIndice)
                     locQtde = CDec(Val(.qtdeMaterial))
                     If CInt(Val(.cdMaterial)) = 0 OrElse locQtde = 0 Then Continue For
-                    locValor = CDec(Val(.vlCustoItem))
-                    locNrLanc = funInsereMovimento(locAlmoxarifado, 4, txtnrDevolucao.Text, CInt(.cdMaterial), locDtMovimento,
-                                                   If(locQtde <> 0, Math.Round(locValor / locQtde, 4), 0D), locValor, 0, locQtde,
+                    locValor = TryParseDecimal(.vlCustoItem)
+                    locNrLanc = funInsereMovimento(locAlmoxarifado, 4, txtnrDevolucao.Text, CInt(.cdMaterial), locDtMovimento, locValor, locValor, 0, locQtde,
                                                    cdMotivo:=CInt(Val(mskcdMotivo.Text)), cdFornecedor:=CInt(Val(mskcdFornecedor.Text)), qtdeDevolvida:=locQtde,
                                                    nrNota:= .nrDocumento, nrSerie:= .nrSerie, dtEmissao:=mskdtEmissao.FormattedText,
                                                    inAplicacaoImediata:=CInt(Val(.inAplicacao & "")))
@@ -56,7 +55,7 @@ Partial Public Class clrDevolucaoNota
                     For i As Integer = 1 To UBound(locMaterialLocalFisico)
                         If locMaterialLocalFisico(i).cdMaterial = CInt(.cdMaterial) AndAlso Trim(locMaterialLocalFisico(i).qtdeMaterial & "") <> "" Then
                             subMovimentaLocalFisico(locAlmoxarifado, CInt(.cdMaterial), CInt(Val(locMaterialLocalFisico(i).cdLocalFisicoReduzido & "")), locDtMovimento, locNrLanc,
-                                                    If(locQtde <> 0, locValor / locQtde, 0D), CDec(locMaterialLocalFisico(i).qtdeMaterial), False)
+                                                    locValor, CDec(locMaterialLocalFisico(i).qtdeMaterial), False)
                         End If
                     Next
                     For i As Integer = 1 To UBound(locMaterialVencimento)

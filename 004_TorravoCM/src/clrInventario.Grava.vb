@@ -151,7 +151,7 @@ Desfaz:
                              " cdAlmoxarifadoOrigem, cdAlmoxarifadoDestino, inIncideDesconto, inAplicacaoImediata, sldQuantidade, sldValor, dtEmissao, cdOrgaoReduzido," &
                              " qtdeEntrada, qtdeSaida, cdTqCombustivel, inIncideIPI, perIPI, vlFornecido)" &
                              " VALUES (@p0, 8, @p1, 0, @p2, @p3, @p4, @p5, @p6, @p7, 0, 0, 0, 0, 0, @p5, ' ', ' ', ' ', ' ', 0, 0, 0, 0, 0, 0, @p3, 0, @p8, 0, 0, 0, 0, 0)",
-                             pcdAlmoxarifado, locNrAutorizacao, pcdMaterial, locDtMovimento, locNrLancamento, pvlCustoMedio, locValor, CInt(Val(mskcdMotivo.Text)), pQtdeOperacao)
+                             pcdAlmoxarifado, locNrAutorizacao, pcdMaterial, locDtMovimento, locNrLancamento, pvlCustoMedio, pvlCustoMedio, CInt(Val(mskcdMotivo.Text)), pQtdeOperacao)
 
         ' The quantity at its physical location.
         supExecutaParametros("INSERT INTO MovimentoLocalFisico (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, dtMovimento, nrLancamento, vlCusto, qtdeEntrada, qtdeSaida, sldQuantidade)" &

@@ -78,7 +78,7 @@ Partial Public Class clrSaldo
                                           " vlPrecoUnitario, nrNota, nrSerie, nrRequisicao, nrRecibo, cdAlmoxarifadoOrigem, cdAlmoxarifadoDestino," &
                                           " inIncideDesconto, inAplicacaoImediata, sldQuantidade, sldValor, dtEmissao, cdOrgaoReduzido, qtdeEntrada, qtdeSaida," &
                                           " cdTqCombustivel, inIncideIPI, perIPI, vlFornecido)" &
-                                          " VALUES (@p0, 0, ' ', 0, @p1, @p2, @p3, @p4, @p5, @p6, 0, 0, 0, 0, 0, 0, ' ', ' ', ' ', ' ', 0, 0, 0, 0, @p7, @p5, @p2, 0, @p7, 0, 0, 0, 0, 0)",
+                                          " VALUES (@p0, 0, ' ', 0, @p1, @p2, @p3, @p4, @p4, @p6, 0, 0, 0, 0, 0, 0, ' ', ' ', ' ', ' ', 0, 0, 0, 0, @p7, @p5, @p2, 0, @p7, 0, 0, 0, 0, 0)",
                                           locAlmoxarifado, locMaterial, locDtMovimento.Date, locNrLanc, locCusto, locValor, CInt(Val(mskcdMotivo.Text)), locQtde)
 
             ' Balances of the material in the storeroom, from its movements.

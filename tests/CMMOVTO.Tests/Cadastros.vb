@@ -1,8 +1,8 @@
 ' The register rows the CMMOVTO tests write before driving a screen, and their removal: storerooms
 ' (with their management unit, the session user's permission and the movement date), units of
 ' measure, materials (an opening balance recorded as Implantação do Saldo records it: a movement of
-' operation 0 and the product's own recalculation), suppliers, órgãos requisitantes, projects and
-' reasons; general parameters. Each code is the next free one. Dispose removes them (and gives the
+' operation 0 and the product's own recalculation), suppliers, CFOPs, órgãos requisitantes, projects
+' and reasons; general parameters. Each code is the next free one. Dispose removes them (and gives the
 ' parameters back their values), and with a storeroom, material or supplier every row of any table
 ' that names it (movements, balances, notas, requisições ...).
 ' Also the small helpers the tests share: reading a value, typing into a field, clicking a button,
@@ -152,7 +152,7 @@ Friend Class Cadastros
                                                 parAlmox, locLocal, parMaterial, parQtde, Math.Round(parQtde * parCusto, 2))
         SULibrary.modSUSQL.supExecutaParametros("INSERT INTO Movimento (nrLancamento, cdAlmoxarifado, cdMaterial, cdOperacao, dtMovimento, qtdeEntrada, qtdeSaida, vlCustoItem, vlCustoMedio, cdFornecedor, cdOrgaoReduzido)" &
                                                 " VALUES (@p0, @p1, @p2, 0, @p3, @p4, 0, @p5, @p6, 0, 0)",
-                                                locLancamento, parAlmox, parMaterial, locData, parQtde, Math.Round(parQtde * parCusto, 2), parCusto)
+                                                locLancamento, parAlmox, parMaterial, locData, parQtde, parCusto, parCusto)
         Assert.True(CM.Comum.modRECALC.funRecalculaMovimento(parAlmox, parMaterial, locData, locMensagem), locMensagem)
         SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET sldQuantidade = S.q, sldValor = S.v, vlCustoMedio = CASE WHEN S.q = 0 THEN 0 ELSE ROUND(S.v / S.q, 4) END" &
                                                 " FROM (SELECT SUM(sldQuantidade) AS q, SUM(sldValor) AS v FROM Saldo WHERE cdMaterial = @p0) S WHERE cdMaterial = @p0", parMaterial)
@@ -167,6 +167,11 @@ Friend Class Cadastros
         Dim locCodigo As Integer = Proximo("Localizacao", "cdLocalReduzido")
         SULibrary.modSUSQL.supExecutaParametros("INSERT INTO UsuarioOrgao (cdUsuario, cdOrgao, dtAno) VALUES (@p0, @p1, @p2)", SULibrary.modSULIB.glbCdUsuario, "T" & locCodigo, Today.Year)
         Return Insere("Localizacao", "cdLocalReduzido", "dtAno, cdLocalizacao, dsLocalizacao, inNatureza", "@p1, @p2, 'Órgão de teste', 'A'", Today.Year, "T" & locCodigo)
+    End Function
+
+    ''' <summary>An operação fiscal (CFOP) of entry.</summary>
+    Friend Function CFOP() As Integer
+        Return Insere("OperacaoFiscal", "cdCFOP", "dsCFOP", "'Operação de teste'")
     End Function
 
     Friend Function Projeto() As Integer

@@ -67,7 +67,7 @@ Public Class DevolucaoNotaTests
                                  End Using
 
                                  ' Each leaves at the average cost of the moment, which stays as it was.
-                                 Assert.Equal({locMaterial1 & "|1/" & Today.Year & "|123|1|2.64", locMaterial2 & "|1/" & Today.Year & "|123|1|5"},
+                                 Assert.Equal({locMaterial1 & "|1/" & Today.Year & "|123|1|2.6429", locMaterial2 & "|1/" & Today.Year & "|123|1|5"},
                                               Cadastros.Linhas("SELECT cdMaterial, nrDocumento, nrNota, qtdeSaida, vlCustoItem FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 4 ORDER BY cdMaterial", locAlmox))
                                  Assert.Equal({locMaterial1 & "|13|34.36|2.6431", locMaterial2 & "|1|5|5"}, Saldos(locAlmox))
                              End Using
@@ -123,7 +123,7 @@ Public Class DevolucaoNotaTests
                                      locTela.Close()
                                  End Using
                                  Assert.Equal(0, CInt(Cadastros.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 4", locAlmox)))
-                                 Assert.Equal({"4|4|12"}, Cadastros.Linhas("SELECT cdOperacao, qtdeSaida, vlCustoItem FROM MovimentoEstorno WHERE cdAlmoxarifado = @p0", locAlmox))
+                                 Assert.Equal({"4|4|3"}, Cadastros.Linhas("SELECT cdOperacao, qtdeSaida, vlCustoItem FROM MovimentoEstorno WHERE cdAlmoxarifado = @p0", locAlmox))
                                  Assert.Equal(locDepoisDaNota, Saldos(locAlmox))
                              End Using
                          End Sub)

@@ -62,8 +62,8 @@ Public Class InventarioTests
                                          locTela.Close()
                                      End Using
 
-                                     ' An entry adjustment (8) valued at the average cost and an exit adjustment (9).
-                                     Assert.Equal({locMaterial1 & "|8|3|0|7.5", locMaterial2 & "|9|0|1|1.25"},
+                                     ' An entry adjustment (8) and an exit adjustment (9), each at the average cost.
+                                     Assert.Equal({locMaterial1 & "|8|3|0|2.5", locMaterial2 & "|9|0|1|1.25"},
                                                   Cadastros.Linhas("SELECT cdMaterial, cdOperacao, qtdeEntrada, qtdeSaida, vlCustoItem FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao <> 0 ORDER BY nrLancamento", locAlmox))
                                      Assert.Equal({locMaterial1 & "|13|32.5|2.5", locMaterial2 & "|3|3.75|1.25"},
                                                   Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor, vlCustoMedio FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))

@@ -65,7 +65,7 @@ Public Class NotaCompraTests
                                  Assert.Equal({"Nota fiscal gravada sob número de ordem 1."}, GravaNota(locCadastros, locAlmox, locFornecedor, "123", locMaterial1, locMaterial2))
 
                                  Assert.Equal({"1|22"}, Cadastros.Linhas("SELECT nrOrdemNota, vlTotalNota FROM NotaFiscal WHERE cdAlmoxarifado = @p0 AND nrNota = '123'", locAlmox))
-                                 Assert.Equal({locMaterial1 & "|4|12", locMaterial2 & "|2|10"},
+                                 Assert.Equal({locMaterial1 & "|4|3", locMaterial2 & "|2|5"},
                                               Cadastros.Linhas("SELECT cdMaterial, qtdeEntrada, vlCustoItem FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 7 ORDER BY cdMaterial", locAlmox))
                                  ' The first material's average cost takes in the purchase: (25 + 12) / 14.
                                  Assert.Equal({locMaterial1 & "|14|37|2.6429", locMaterial2 & "|2|10|5"},

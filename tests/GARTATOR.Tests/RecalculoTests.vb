@@ -15,7 +15,7 @@ Public Class RecalculoTests
         Dim locLancamento As Integer = Telas.Proximo("Movimento", "nrLancamento")
         Telas.Executa("INSERT INTO Almoxarifado (cdAlmoxarifado, dsAlmoxarifado) VALUES (@p0, 'Teste Recalculo')", locAlmoxarifado)
         Telas.Executa("INSERT INTO Produto (cdMaterial, dsMaterial, tpMaterial) VALUES (@p0, 'Teste Recalculo', 1)", locMaterial)
-        Telas.Executa("INSERT INTO Movimento (nrLancamento, cdAlmoxarifado, cdMaterial, dtMovimento, qtdeEntrada, qtdeSaida, vlCustoItem) VALUES (@p0, @p1, @p2, '2024-03-05', 10, 0, 25), (@p0 + 1, @p1, @p2, '2024-03-06', 0, @p3, 0)",
+        Telas.Executa("INSERT INTO Movimento (nrLancamento, cdAlmoxarifado, cdMaterial, dtMovimento, qtdeEntrada, qtdeSaida, vlCustoItem) VALUES (@p0, @p1, @p2, '2024-03-05', 10, 0, 2.5), (@p0 + 1, @p1, @p2, '2024-03-06', 0, @p3, 0)",
                       locLancamento, locAlmoxarifado, locMaterial, parSaida)
         Telas.Executa("INSERT INTO Saldo (cdAlmoxarifado, cdMaterial, sldQuantidade, sldValor, vlCustoMedio) VALUES (@p0, @p1, 99, 99, 1)", locAlmoxarifado, locMaterial)
         Try
