@@ -49,7 +49,8 @@ End Class
 ''' <summary>
 ''' The rules frmTabelas rests on: a stored code typed in loads its description and Grava changes
 ''' it; Exclui is refused while a movement uses the reason, a requisition the project, or the
-''' warehouse has movements; an unused row is deleted once confirmed.
+''' warehouse has movements; an unused reason, and an unused warehouse with its permissions, are
+''' deleted once confirmed.
 ''' </summary>
 Public Class TabelasRegrasTests
 
@@ -63,8 +64,8 @@ Public Class TabelasRegrasTests
                              Dim locLancamento As Integer = Telas.Proximo("Movimento", "nrLancamento")
                              Telas.Executa("INSERT INTO Motivo (cdMotivo, dsMotivo) VALUES (@p0, 'Teste Tabelas usado'), (@p0 + 1, 'Teste Tabelas livre')", locMotivo)
                              Telas.Executa("INSERT INTO Projeto (cdProjeto, dsProjeto) VALUES (@p0, 'Teste Tabelas usado')", locProjeto)
-                             Telas.Executa("INSERT INTO Almoxarifado (cdAlmoxarifado, dsAlmoxarifado) VALUES (@p0, 'Teste Tabelas usado')", locAlmoxarifado)
-                             Telas.Executa("INSERT INTO PermissaoAlmoxarifado (cdUsuario, cdAlmoxarifado) VALUES (@p0, @p1)", SULibrary.modSULIB.glbCdUsuario, locAlmoxarifado)
+                             Telas.Executa("INSERT INTO Almoxarifado (cdAlmoxarifado, dsAlmoxarifado) VALUES (@p0, 'Teste Tabelas usado'), (@p0 + 1, 'Teste Tabelas livre')", locAlmoxarifado)
+                             Telas.Executa("INSERT INTO PermissaoAlmoxarifado (cdUsuario, cdAlmoxarifado) VALUES (@p0, @p1), (@p0, @p1 + 1)", SULibrary.modSULIB.glbCdUsuario, locAlmoxarifado)
                              Telas.Executa("INSERT INTO Movimento (nrLancamento, cdAlmoxarifado, cdMotivo) VALUES (@p0, @p1, @p2)", locLancamento, locAlmoxarifado, locMotivo)
                              Telas.Executa("INSERT INTO Requisicao (cdAlmoxarifado, nrRequisicao, cdProjeto) VALUES (@p0, 'T1/2024', @p1)", locAlmoxarifado, locProjeto)
                              Try
@@ -96,12 +97,22 @@ Public Class TabelasRegrasTests
                                      Assert.Equal({"Confirma a exclusão do registro?"}, locMensagens.Textos)
                                      Assert.Equal({locMotivo & "|Teste Tabelas usado"}, Telas.Linhas("SELECT cdMotivo, dsMotivo FROM Motivo WHERE cdMotivo >= @p0 ORDER BY 1", locMotivo))
                                      locMotivos.Close()
+
+                                     ' The unused warehouse is deleted with its permissions.
+                                     locMensagens.Textos.Clear()
+                                     Dim locAlmoxarifados = Telas.Abre("mnuAlmoxarifado")
+                                     Telas.Digita(locAlmoxarifados, "mskcdTabela", CStr(locAlmoxarifado + 1), "dsTabela")
+                                     Telas.Clica(locAlmoxarifados, "Exclui")
+                                     Assert.Equal({"Confirma a exclusão do registro?"}, locMensagens.Textos)
+                                     Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmoxarifado + 1)))
+                                     Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM PermissaoAlmoxarifado WHERE cdAlmoxarifado = @p0", locAlmoxarifado + 1)))
+                                     locAlmoxarifados.Close()
                                  End Using
                              Finally
                                  Telas.Executa("DELETE FROM Requisicao WHERE cdAlmoxarifado = @p0", locAlmoxarifado)
                                  Telas.Executa("DELETE FROM Movimento WHERE nrLancamento = @p0", locLancamento)
-                                 Telas.Executa("DELETE FROM PermissaoAlmoxarifado WHERE cdAlmoxarifado = @p0", locAlmoxarifado)
-                                 Telas.Executa("DELETE FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmoxarifado)
+                                 Telas.Executa("DELETE FROM PermissaoAlmoxarifado WHERE cdAlmoxarifado IN (@p0, @p0 + 1)", locAlmoxarifado)
+                                 Telas.Executa("DELETE FROM Almoxarifado WHERE cdAlmoxarifado IN (@p0, @p0 + 1)", locAlmoxarifado)
                                  Telas.Executa("DELETE FROM Projeto WHERE cdProjeto = @p0", locProjeto)
                                  Telas.Executa("DELETE FROM Motivo WHERE cdMotivo IN (@p0, @p0 + 1)", locMotivo)
                              End Try
