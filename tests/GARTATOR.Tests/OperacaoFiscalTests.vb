@@ -1,0 +1,66 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' Tabelas\Operação Fiscal: two fiscal operations (CFOP) typed into frmCFOP are saved and read back;
+''' one that a nota fiscal uses is not deleted (the screen lists the notes), an unused one is.
+''' </summary>
+Public Class OperacaoFiscalTests
+
+    Private Shared ReadOnly glfCodigos As Integer() = {9971, 9972}
+
+    Private Shared Sub Apaga()
+        Telas.Executa("DELETE FROM NotaFiscal WHERE cdCFOP IN (@p0, @p1)", glfCodigos(0), glfCodigos(1))
+        Telas.Executa("DELETE FROM OperacaoFiscal WHERE cdCFOP IN (@p0, @p1)", glfCodigos(0), glfCodigos(1))
+    End Sub
+
+    <Fact>
+    Public Sub SavesTwoOperationsTypedIntoTheScreen()
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Apaga()
+                             Try
+                                 Using locMensagens As New Mensagens()
+                                     Dim locTela = Telas.Abre("mnuOperacaoFiscal")
+                                     For Each locCodigo In glfCodigos
+                                         Telas.Digita(locTela, "mskcdCFOP", CStr(locCodigo), "txtCFOP")
+                                         Telas.Digita(locTela, "txtCFOP", "Teste CFOP " & locCodigo)
+                                         Telas.Clica(locTela, "Grava")
+                                     Next
+                                     Assert.Empty(locMensagens.Textos)
+                                     locTela.Close()
+                                 End Using
+                                 Assert.Equal(glfCodigos.Select(Function(c) c & "|Teste CFOP " & c), Telas.Linhas("SELECT cdCFOP, dsCFOP FROM OperacaoFiscal WHERE cdCFOP IN (@p0, @p1) ORDER BY 1", glfCodigos(0), glfCodigos(1)))
+                             Finally
+                                 Apaga()
+                             End Try
+                         End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DeletesOnlyAnOperationNoNoteUses()
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Apaga()
+                             Telas.Executa("INSERT INTO OperacaoFiscal (cdCFOP, dsCFOP) VALUES (@p0, 'Teste CFOP usada'), (@p1, 'Teste CFOP livre')", glfCodigos(0), glfCodigos(1))
+                             Telas.Executa("INSERT INTO NotaFiscal (cdAlmoxarifado, cdFornecedor, nrNota, nrSerie, cdCFOP) VALUES (1, 77, 'T123', 'U', @p0)", glfCodigos(0))
+                             Try
+                                 Using locMensagens As New Mensagens(DialogResult.Yes)
+                                     Dim locTela = Telas.Abre("mnuOperacaoFiscal")
+                                     Telas.Digita(locTela, "mskcdCFOP", CStr(glfCodigos(0)), "txtCFOP")
+                                     Telas.Clica(locTela, "Exclui")
+                                     Telas.Clica(locTela, "Limpa")
+                                     Telas.Digita(locTela, "mskcdCFOP", CStr(glfCodigos(1)), "txtCFOP")
+                                     Telas.Clica(locTela, "Exclui")
+                                     Assert.Equal({"Confirma a exclusão do registro?", "Existe nota fiscal vinculada a este código de operação fiscal. Operação cancelada." & vbCrLf & "Fornecedor: 77 Nota: T123 Serie: U" & vbCrLf,
+                                                   "Confirma a exclusão do registro?"}, locMensagens.Textos)
+                                     locTela.Close()
+                                 End Using
+                                 Assert.Equal({glfCodigos(0) & "|Teste CFOP usada"}, Telas.Linhas("SELECT cdCFOP, dsCFOP FROM OperacaoFiscal WHERE cdCFOP IN (@p0, @p1)", glfCodigos(0), glfCodigos(1)))
+                             Finally
+                                 Apaga()
+                             End Try
+                         End Sub)
+    End Sub
+
+End Class
