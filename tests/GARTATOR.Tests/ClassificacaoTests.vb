@@ -86,3 +86,98 @@ Public Class ClassificacaoRegrasTests
     End Sub
 
 End Class
+
+''' <summary>
+''' Tabelas\Classificação\Bens Patrimoniais and Obras e Serviços (frmClassificacaoBens,
+''' frmClassificacaoObras): with their masks set in Parâmetros Gerais, a first level and a code below
+''' it are saved (the first becomes synthetic) and read back; a class with levels below it, or one a
+''' good or work uses, is not deleted, an unused one is; a code whose level above is missing is refused.
+''' </summary>
+Public Class ClassificacaoBensObrasTests
+
+    Private Shared Sub Apaga(parTabela As String)
+        Telas.Executa("DELETE FROM Produto WHERE dsMaterial = 'Teste Classe item'")
+        Telas.Executa("DELETE FROM " & parTabela & " WHERE dsClassificacao LIKE 'Teste Classe%'")
+    End Sub
+
+    Private Shared Sub Grava(parMenu As String, parTabela As String, parMascara As String)
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Apaga(parTabela)
+                             Using Telas.Parametros(parMascara, "#.##")
+                                 Try
+                                     Using locMensagens As New Mensagens()
+                                         Dim locTela = Telas.Abre(parMenu)
+                                         For Each locClasse In {New String() {"7", "Teste Classe grupo"}, New String() {"7.01", "Teste Classe item"}}
+                                             Telas.Digita(locTela, "TxtCdClassificacao", locClasse(0), "TxtDsClassificacao")
+                                             Telas.Digita(locTela, "TxtDsClassificacao", locClasse(1))
+                                             Telas.Clica(locTela, "Grava")
+                                         Next
+                                         Assert.Empty(locMensagens.Textos)
+                                         locTela.Close()
+                                     End Using
+                                     Assert.Equal({"7|Teste Classe grupo|S|1", "701|Teste Classe item|A|2"},
+                                                  Telas.Linhas("SELECT cdClassificacao, dsClassificacao, inNatureza, nrNivel FROM " & parTabela & " WHERE dsClassificacao LIKE 'Teste Classe%' ORDER BY 1"))
+                                 Finally
+                                     Apaga(parTabela)
+                                 End Try
+                             End Using
+                         End Sub)
+    End Sub
+
+    Private Shared Sub Regras(parMenu As String, parTabela As String, parMascara As String, parTipo As Integer, parMensagens As String())
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Apaga(parTabela)
+                             Dim locReduzido As Integer = Telas.Proximo(parTabela, "cdClasseReduzido")
+                             Telas.Executa("INSERT INTO " & parTabela & " (cdClasseReduzido, cdClassificacao, dsClassificacao, inNatureza, nrNivel) VALUES" &
+                                           " (@p0, '7', 'Teste Classe grupo', 'S', 1), (@p0 + 1, '701', 'Teste Classe usada', 'A', 2), (@p0 + 2, '702', 'Teste Classe livre', 'A', 2)", locReduzido)
+                             Telas.Executa("INSERT INTO Produto (cdMaterial, dsMaterial, tpMaterial, cdClasseReduzido) VALUES (@p0, 'Teste Classe item', @p1, @p2)", Telas.Proximo("Produto", "cdMaterial"), parTipo, locReduzido + 1)
+                             Using Telas.Parametros(parMascara, "#.##")
+                                 Try
+                                     Using locMensagens As New Mensagens(DialogResult.Yes)
+                                         Dim locTela = Telas.Abre(parMenu)
+                                         For Each locCodigo In {"7", "7.01", "7.02"}
+                                             Telas.Digita(locTela, "TxtCdClassificacao", locCodigo, "TxtDsClassificacao")
+                                             Telas.Clica(locTela, "Exclui")
+                                             If locCodigo <> "7.02" Then Telas.Clica(locTela, "Limpa")
+                                         Next
+                                         Telas.Digita(locTela, "TxtCdClassificacao", "8.01", "TxtDsClassificacao")
+                                         Assert.Equal(parMensagens, locMensagens.Textos)
+                                         locTela.Close()
+                                     End Using
+                                     Assert.Equal({"7", "701"}, Telas.Linhas("SELECT cdClassificacao FROM " & parTabela & " WHERE dsClassificacao LIKE 'Teste Classe%' ORDER BY 1"))
+                                 Finally
+                                     Apaga(parTabela)
+                                 End Try
+                             End Using
+                         End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SavesTwoLevelsOfClassesOfGoods()
+        Grava("mnuClasseBem", "Classificacao_Bens", "dsMascaraClassificacaoBens")
+    End Sub
+
+    <Fact>
+    Public Sub SavesTwoLevelsOfClassesOfWorks()
+        Grava("mnuClasseObra", "Classificacao_Obras", "dsMascaraClassificacaoObras")
+    End Sub
+
+    <Fact>
+    Public Sub KeepsTheClassesOfGoodsInUse()
+        Regras("mnuClasseBem", "Classificacao_Bens", "dsMascaraClassificacaoBens", 2,
+               {"Confirma a exclusão do registro?", "Não podem ser excluídas as classificações que possuem subníveis cadastrados!",
+                "Confirma a exclusão do registro?", "Não podem ser excluídas as classificações que possuem bens cadastrados!",
+                "Confirma a exclusão do registro?", "Nível superior não cadastrado!"})
+    End Sub
+
+    <Fact>
+    Public Sub KeepsTheClassesOfWorksInUse()
+        Regras("mnuClasseObra", "Classificacao_Obras", "dsMascaraClassificacaoObras", 3,
+               {"Confirma a exclusão do registro?", "Não podem ser excluídas as classificações que possuem subníveis cadastrados.",
+                "Confirma a exclusão do registro?", "Não podem ser excluídas as classificações que possuem obras cadastradas.",
+                "Confirma a exclusão do registro?", "Nível superior não cadastrado!"})
+    End Sub
+
+End Class
