@@ -499,6 +499,7 @@ ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS numeroMesesEstoqueMinimo integ
 ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS numeroMesesCalculoMediaConsumo integer NOT NULL DEFAULT 0;
 
 CREATE TABLE IF NOT EXISTS UnidadeGestoraXAlmoxarifado (cdUnidadeGestora integer NOT NULL, cdAlmoxarifado integer NOT NULL, PRIMARY KEY (cdUnidadeGestora, cdAlmoxarifado));
+ALTER TABLE UnidadeGestoraXAlmoxarifado ADD COLUMN IF NOT EXISTS dtVigencia timestamp;
 
 CREATE TABLE IF NOT EXISTS Saldo (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, PRIMARY KEY (cdAlmoxarifado, cdMaterial));
 ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0;
