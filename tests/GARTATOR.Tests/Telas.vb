@@ -96,11 +96,13 @@ Friend Module Telas
         Programa.ProcessaEventos()
     End Sub
 
-    ''' <summary>The table of the screen's grid (the DataGridView inside the SUGrid), focused as when the user enters it.</summary>
-    Friend Function Grade(parTela As Form, parNome As String) As DataGridView
+    ''' <summary>The table of the screen's grid (the DataGridView inside the SUGrid), focused as when the user enters it (unless only read).</summary>
+    Friend Function Grade(parTela As Form, parNome As String, Optional parEntra As Boolean = True) As DataGridView
         Dim locGrade = Campo(parTela, parNome)
-        parTela.ActiveControl = locGrade
-        Programa.ProcessaEventos()
+        If parEntra Then
+            parTela.ActiveControl = locGrade
+            Programa.ProcessaEventos()
+        End If
         Return locGrade.Controls.OfType(Of DataGridView)().Single()
     End Function
 
