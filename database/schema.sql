@@ -499,6 +499,7 @@ ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS numeroMesesEstoqueMinimo integ
 ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS numeroMesesCalculoMediaConsumo integer NOT NULL DEFAULT 0;
 
 CREATE TABLE IF NOT EXISTS UnidadeGestoraXAlmoxarifado (cdUnidadeGestora integer NOT NULL, cdAlmoxarifado integer NOT NULL, PRIMARY KEY (cdUnidadeGestora, cdAlmoxarifado));
+ALTER TABLE UnidadeGestoraXAlmoxarifado ADD COLUMN IF NOT EXISTS dtVigencia timestamp;
 
 CREATE TABLE IF NOT EXISTS Saldo (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, PRIMARY KEY (cdAlmoxarifado, cdMaterial));
 ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0;
@@ -927,6 +928,11 @@ ALTER TABLE ParametroEstoque ADD COLUMN IF NOT EXISTS perReposicao numeric(22,8)
 ALTER TABLE Produto ADD COLUMN IF NOT EXISTS perIPI numeric(22,8);
 ALTER TABLE Produto ADD COLUMN IF NOT EXISTS inIncideIPI smallint;
 ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS vlUltimaCompra numeric(22,8);
+ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS dtUltimaCompra timestamp;
+ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS cdUltimoFornecedor integer;
+-- Entrega de Materiais keeps the pending requisitions and the quantity still to deliver by material (clrEntregaMaterial.3.vb:786).
+ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS qtdeRequisicaoPendente numeric(22,8) DEFAULT 0;
+ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS qtdePedida numeric(22,8) DEFAULT 0;
 
 -- Suppliers as the Fornecedor consulta and its detailed report read them: person kind (1 CPF,
 -- 2 CNPJ, else a foreign document number), registrations, address and contacts.
@@ -988,3 +994,28 @@ ALTER TABLE ProximoRecibo ADD COLUMN IF NOT EXISTS nrRecibo integer;
 CREATE TABLE IF NOT EXISTS MovimentoContabilCP (cdAlmoxarifado integer NOT NULL, nrLancamentoContabil integer NOT NULL, AnoExercicioContabil integer NOT NULL);
 ALTER TABLE MovimentoContabilCP ADD COLUMN IF NOT EXISTS nrLancamentoContabilCP integer;
 ALTER TABLE MovimentoContabilCP ADD COLUMN IF NOT EXISTS vlLancamento numeric(18,2);
+-- What a nota received against each order or contract item (004 clsItemEntregueService, read back when a
+-- nota is viewed or reversed) and the orders a nota served (clsNotaFiscalPedidoService; the Pedido screens
+-- refuse to change an order already served).
+CREATE TABLE IF NOT EXISTS ItemEntregue (cdAlmoxarifado integer NOT NULL, nrPedido varchar(15), cdMaterial integer NOT NULL, cdFornecedor integer, nrNota varchar(20), nrSerie varchar(10));
+ALTER TABLE ItemEntregue ADD COLUMN IF NOT EXISTS nrRequisicao varchar(15);
+ALTER TABLE ItemEntregue ADD COLUMN IF NOT EXISTS qtdeRecebida numeric(22,8) DEFAULT 0;
+ALTER TABLE ItemEntregue ADD COLUMN IF NOT EXISTS nrInstrumentoContratual integer DEFAULT 0;
+ALTER TABLE ItemEntregue ADD COLUMN IF NOT EXISTS dtAnoInstrumentoContratual integer DEFAULT 0;
+ALTER TABLE ItemEntregue ADD COLUMN IF NOT EXISTS LoteAC integer DEFAULT 0;
+ALTER TABLE ItemEntregue ADD COLUMN IF NOT EXISTS nrItemAC integer DEFAULT 0;
+CREATE TABLE IF NOT EXISTS NotaFiscalPedido (cdAlmoxarifado integer NOT NULL, nrNota varchar(20), nrSerie varchar(10), cdFornecedor integer, nrPedido varchar(15));
+-- The purchase processes of a nota's items (004 clrNota.funProcesso writes and reads them back).
+CREATE TABLE IF NOT EXISTS NotaProcesso (cdAlmoxarifado integer NOT NULL, cdFornecedor integer NOT NULL, nrNota varchar(20) NOT NULL, nrSerie varchar(10), nrPedido varchar(15));
+ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS nrAutorizacao varchar(20);
+ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS cdMaterial integer;
+ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS qtdeMaterial numeric(22,8);
+ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS dtAnoProcesso integer;
+ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS nrProcesso integer;
+ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS nrModalidade integer;
+ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS cdTipoProcesso integer;
+ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS cdTipoModalidade integer;
+-- vlCustoItem is a line's unit cost (the first commit writes prices and average costs there, 003's
+-- Balancete prints it as 'Vl. Unit.' with 8 decimals): as many decimals as vlCustoMedio.
+ALTER TABLE Movimento ALTER COLUMN vlCustoItem TYPE numeric(22,8);
+ALTER TABLE MovimentoEstorno ALTER COLUMN vlCustoItem TYPE numeric(22,8);
