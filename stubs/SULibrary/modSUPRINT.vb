@@ -76,11 +76,14 @@ Namespace Global.SULibrary
 
         ''' <summary>
         ''' Prints the line (a new page first when this one is full); with "&lt;CR&gt;" it stays on the
-        ''' carriage: the next line is printed over it (its blanks leave this one's characters).
+        ''' carriage: the next line is printed over it (its blanks leave this one's characters). The
+        ''' caller's variable is emptied.
         ''' </summary>
-        Public Sub supImprimeLinha(parLinha As Object, Optional parAtributos As Object = "")
+        Public Sub supImprimeLinha(ByRef parLinha As Object, Optional parAtributos As Object = "")
             If Not glfEmAndamento Then Exit Sub
             Dim locLinha As String = If(parLinha Is Nothing OrElse TypeOf parLinha Is DBNull, "", CStr(parLinha))
+            ' The caller's line is emptied once printed: it builds the next one over it (supMontaLinha).
+            parLinha = ""
             Dim locRetorno As Boolean = (CStr(If(parAtributos, "")) & locLinha).Contains("<CR>")
             For Each locMarca As String In {"<N>", "<CR>", "</N>"}
                 locLinha = locLinha.Replace(locMarca, "")
