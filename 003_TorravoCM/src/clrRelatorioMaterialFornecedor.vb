@@ -638,6 +638,13 @@ ErrorHandler:
 
             Do While Not locRecordset.EOF
 
+                If locCodigoFornecedor = 0 Then
+                    supImprimeLinha("", "")
+                    supImprimeLinha(locCliente, "")
+                    supImprimeLinha("", "")
+                    locCont = locCont + 1
+                End If
+
                 ' -1 marks that at least one movement was printed, so a product total line
                 ' only appears for materials with movements in the period.
                 lnpProduto = -1
