@@ -1,0 +1,41 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Relatórios > Pontos de Controle do Estoque (mnuREstoqueMaximo): a warehouse's materials at or below their minimum stock, with their control points.</summary>
+Public Class RelatorioEstoqueMaximoTests
+
+    <Fact>
+    Public Sub ImprimeOsMateriaisNoPontoDeReposicao()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
+                            locDados.Saldo(locAlmoxarifado, locPapel, 7, 17.5D)
+                            locDados.Saldo(locAlmoxarifado, locCaneta, 40, 60D)
+                            Cadastros.Executa("INSERT INTO ParametroEstoque (cdAlmoxarifado, cdMaterial, qtdeEstoqueMinimo, qtdeEstoqueMaximo, qtdeEstoqueMedio, perReposicao) VALUES (@p0, @p1, 10, 50, 30, 20)", locAlmoxarifado, locPapel)
+                            Cadastros.Executa("INSERT INTO ParametroEstoque (cdAlmoxarifado, cdMaterial, qtdeEstoqueMinimo, qtdeEstoqueMaximo, qtdeEstoqueMedio, perReposicao) VALUES (@p0, @p1, 10, 50, 30, 20)", locAlmoxarifado, locCaneta)
+                            ' The pen's 40 are above its minimum: it does not show. The paper's reorder point is 10 + 20 %.
+                            locEsperado = {"ALMOXARIFADO: " & locAlmoxarifado.ToString("0000") & " - ALMOXARIFADO DE TESTE",
+                                           locPapel.ToString("000000") & " - PAPEL A4 DE TESTE UT 7,0000 10,0000 30,0000 50,0000 12,00 Abaixo Estoque Mínimo",
+                                           "Quantidade Listada no ALMOXARIFADO DE TESTE: 1",
+                                           "Quantidade Geral Listada: 1"}
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmRelatorioEstoqueMaximo)(locMdi.mnuREstoqueMaximo)
+                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locLinhas = Sessao.Relatorio()
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+    End Sub
+
+End Class

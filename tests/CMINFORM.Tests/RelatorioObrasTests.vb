@@ -1,0 +1,34 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Relatórios > Obras e Serviços (mnuRObras): the register of the works and services of a classification.</summary>
+Public Class RelatorioObrasTests
+
+    <Fact>
+    Public Sub ImprimeAsObrasDaClassificacao()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locPintura = locDados.Material("PINTURA DE PAREDE DE TESTE", 3)
+                            Dim locReparo = locDados.Material("REPARO ELETRICO DE TESTE", 3)
+                            locEsperado = {locPintura & " PINTURA DE PAREDE DE TESTE PINTURA DE PAREDE DE TESTE UT",
+                                           locReparo & " REPARO ELETRICO DE TESTE REPARO ELETRICO DE TESTE UT",
+                                           "Quantidade Listada: 2"}
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmRelatorioObras)(locMdi.mnuRObras)
+                            Sessao.Digita(locForm, locForm.mskcdClasseReduzido, CStr(locDados.ClasseDoTipo(3)), locForm.mskcdProduto)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locLinhas = Sessao.Relatorio()
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+    End Sub
+
+End Class

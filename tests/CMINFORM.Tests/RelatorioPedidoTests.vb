@@ -1,0 +1,39 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Relatórios > Pedido (mnuRPedido): a warehouse's purchase orders of the period with their items, ordered and received.</summary>
+Public Class RelatorioPedidoTests
+
+    <Fact>
+    Public Sub ImprimeOsPedidosDoAlmoxarifadoNoPeriodo()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
+                            Cadastros.Executa("INSERT INTO Pedido (cdAlmoxarifado, nrPedido, dtPedido, dtEmissao, dtMovimento, inAplicacao, nrProcesso, dtAnoProcesso) VALUES (@p0, @p1, @p2, @p2, @p2, @p3, 7, @p4)", locAlmoxarifado, "76", Today, "C", Today.Year)
+                            Cadastros.Executa("INSERT INTO ItemPedido (cdAlmoxarifado, nrPedido, cdMaterial, qtdePedida, qtdeRecebida) VALUES (@p0, @p1, @p2, 8, 3)", locAlmoxarifado, "76", locPapel)
+                            Cadastros.Executa("INSERT INTO ItemPedido (cdAlmoxarifado, nrPedido, cdMaterial, qtdePedida, qtdeRecebida) VALUES (@p0, @p1, @p2, 5, 5)", locAlmoxarifado, "76", locCaneta)
+                            locEsperado = {locDados.UnidadeGestora.ToString("0000") & " " & locAlmoxarifado & " - ALMOXARIFADO DE TESTE 76 " & Today.ToString("dd/MM/yyyy") & " 7 " & Today.Year,
+                                           locPapel & " - PAPEL A4 DE TESTE UT 8,0000 3,0000 5,0000",
+                                           locCaneta & " - CANETA AZUL DE TESTE UT 5,0000 5,0000 0,0000",
+                                           "Quantidade de Pedidos Listados: 1"}
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmRelatorioPedido)(locMdi.mnuRPedido)
+                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskdtInicial)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locLinhas = Sessao.Relatorio()
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+    End Sub
+
+End Class
