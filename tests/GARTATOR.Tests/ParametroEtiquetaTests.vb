@@ -1,0 +1,53 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' Parâmetros\Etiqueta de Material: a label layout typed into frmParametroEtiqueta (code, name, size,
+''' labels per line, copies, printer and print types) is saved in ParametroEtiqueta and loaded again;
+''' the layout set as the default one in Parâmetros Gerais is not deleted, another one is.
+''' </summary>
+Public Class ParametroEtiquetaTests
+
+    <Fact>
+    Public Sub SavesALabelLayoutAndKeepsTheDefaultOne()
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Dim locCodigo As Integer = Telas.Proximo("ParametroEtiqueta", "cdRelatorio")
+                             Try
+                                 Using Telas.Parametros("cdEtiquetaMaterial", CStr(locCodigo))
+                                     Using locMensagens As New Mensagens(DialogResult.Yes)
+                                         Dim locTela = Telas.Abre("mnuEtiquetaF")
+                                         Telas.Digita(locTela, "mskcdRelatorio", CStr(locCodigo), "txtnmRelatorio")
+                                         Telas.Digita(locTela, "txtnmRelatorio", "Teste Etiqueta gondola", "msknrLinhaEtiqueta")
+                                         Telas.Digita(locTela, "msknrLinhaEtiqueta", "6", "msknrColunaEtiqueta")
+                                         Telas.Digita(locTela, "msknrColunaEtiqueta", "40", "msknrOcorrEtiqueta")
+                                         Telas.Digita(locTela, "msknrOcorrEtiqueta", "3", "mskNumeroVias")
+                                         Telas.Digita(locTela, "mskNumeroVias", "2", "cboTipoImpressora")
+                                         Telas.Digita(locTela, "cboTipoImpressora", "Matricial", "cboTipoImpressao")
+                                         Telas.Digita(locTela, "cboTipoImpressao", "Um oitavo")
+                                         Telas.Clica(locTela, "Grava")
+                                         Assert.Empty(locMensagens.Textos)
+                                         Assert.Equal({"Teste Etiqueta gondola|6|40|3|2|2|8"}, Telas.Linhas("SELECT nmRelatorio, nrLinhaEtiqueta, nrColunaEtiqueta, nrOcorrenciaEtiqueta, nrVias, cdTipoImpressora, cdTipoImpressao FROM ParametroEtiqueta WHERE cdRelatorio = @p0", locCodigo))
+
+                                         ' Loaded again; the default layout is not deleted, another one is.
+                                         Telas.Executa("INSERT INTO ParametroEtiqueta (cdRelatorio, nmRelatorio) VALUES (@p0 + 1, 'Teste Etiqueta outra')", locCodigo)
+                                         Telas.Digita(locTela, "mskcdRelatorio", CStr(locCodigo), "txtnmRelatorio")
+                                         Assert.Equal("Teste Etiqueta gondola", Telas.Campo(locTela, "txtnmRelatorio").Text)
+                                         Assert.Equal("Matricial", Telas.Campo(locTela, "cboTipoImpressora").Text)
+                                         Telas.Clica(locTela, "Exclui")
+                                         Telas.Clica(locTela, "Limpa")
+                                         Telas.Digita(locTela, "mskcdRelatorio", CStr(locCodigo + 1), "txtnmRelatorio")
+                                         Telas.Clica(locTela, "Exclui")
+                                         Assert.Equal({"Etiqueta definida como padrão na customização do sistema, não poderá ser excluída!", "Confirma a exclusão do registro?"}, locMensagens.Textos)
+                                         locTela.Close()
+                                     End Using
+                                 End Using
+                                 Assert.Equal({CStr(locCodigo)}, Telas.Linhas("SELECT cdRelatorio FROM ParametroEtiqueta WHERE nmRelatorio LIKE 'Teste Etiqueta%'"))
+                             Finally
+                                 Telas.Executa("DELETE FROM PosicaoCampoEtiqueta WHERE cdRelatorio IN (@p0, @p0 + 1)", locCodigo)
+                                 Telas.Executa("DELETE FROM ParametroEtiqueta WHERE cdRelatorio IN (@p0, @p0 + 1)", locCodigo)
+                             End Try
+                         End Sub)
+    End Sub
+
+End Class
