@@ -1,0 +1,51 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' Tabelas\Cotas de Consumo: for an órgão typed into frmCotasConsumo (with the órgão and classification masks set in
+''' Parâmetros Gerais) the month's quotas of two materials typed in are saved in CotasConsumo, each
+''' with its authorisation record, and read back; a material of another kind is refused with the
+''' screen's message.
+''' </summary>
+Public Class CotasConsumoTests
+
+    <Fact>
+    Public Sub SavesTheMonthsQuotasOfTwoMaterialsForAnOrgao()
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Dim locReduzido As Integer = Telas.Proximo("Localizacao", "cdLocalReduzido")
+                             Dim locMaterial As Integer = Telas.Proximo("Produto", "cdMaterial")
+                             Dim locSequencia As Integer = Telas.Proximo("CotasConsumoAutorizacao", "nrSequencia")
+                             Telas.Executa("INSERT INTO Localizacao (cdLocalReduzido, dtAno, cdLocalizacao, dsLocalizacao, dsResponsavel, sgLocalizacao, inNatureza, nrNivel) VALUES (@p0, 0, '4', 'Teste Cotas secretaria', ' ', ' ', 'A', 1)", locReduzido)
+                             Telas.Executa("INSERT INTO Produto (cdMaterial, daMaterial, dsMaterial, tpMaterial, cdClasseReduzido) VALUES (@p0, 'Teste Cotas papel', 'Teste Cotas papel', 1, 0), (@p0 + 1, 'Teste Cotas caneta', 'Teste Cotas caneta', 1, 0), (@p0 + 2, 'Teste Cotas mesa', 'Teste Cotas mesa', 2, 0)", locMaterial)
+                             Try
+                                 Using Telas.Parametros("dsMascaraLocalizacao", "#.##", "dsMascaraClassificacao", "#.##.###", "inControlaOrgaoAno", "0")
+                                     Using locMensagens As New Mensagens()
+                                         Dim locTela = Telas.Abre("mnuCotasConsumo")
+                                         Telas.Digita(locTela, "txtcdLocalizacao", "4", "mskcdProduto")
+                                         Assert.Equal("Teste Cotas secretaria", Telas.Campo(locTela, "txtdsLocalizacao").Text)
+                                         Telas.Digita(locTela, "mskcdProduto", CStr(locMaterial + 2), "txtQuantidade")
+                                         Assert.Equal({"Este produto é um Bem Patrimonial."}, locMensagens.Textos)
+                                         For Each locCota In {New Integer() {locMaterial, 30}, New Integer() {locMaterial + 1, 12}}
+                                             Telas.Digita(locTela, "mskcdProduto", CStr(locCota(0)), "txtQuantidade")
+                                             Telas.Digita(locTela, "txtQuantidade", CStr(locCota(1)), "mskcdProduto")
+                                         Next
+                                         Telas.Clica(locTela, "Grava")
+                                         Assert.Equal({"Este produto é um Bem Patrimonial."}, locMensagens.Textos)
+                                         locTela.Close()
+                                     End Using
+                                 End Using
+                                 Dim locMes As Integer = Today.Month
+                                 Assert.Equal({locMaterial & "|4|" & locMes & "|30.00000000", locMaterial + 1 & "|4|" & locMes & "|12.00000000"},
+                                              Telas.Linhas("SELECT cdMaterial, cdLocalizacao, nrMes, qtCota FROM CotasConsumo WHERE cdLocalReduzido = @p0 ORDER BY cdMaterial", locReduzido))
+                                 Assert.Equal({locMaterial & "|I", locMaterial + 1 & "|I"}, Telas.Linhas("SELECT cdMaterial, tpMovimento FROM CotasConsumoAutorizacao WHERE cdLocal = '4' AND nrSequencia >= @p0 ORDER BY cdMaterial", locSequencia))
+                             Finally
+                                 Telas.Executa("DELETE FROM CotasConsumoAutorizacao WHERE cdLocal = '4' AND nrSequencia >= @p0", locSequencia)
+                                 Telas.Executa("DELETE FROM CotasConsumo WHERE cdLocalReduzido = @p0", locReduzido)
+                                 Telas.Executa("DELETE FROM Produto WHERE cdMaterial BETWEEN @p0 AND @p0 + 2", locMaterial)
+                                 Telas.Executa("DELETE FROM Localizacao WHERE cdLocalReduzido = @p0", locReduzido)
+                             End Try
+                         End Sub)
+    End Sub
+
+End Class
