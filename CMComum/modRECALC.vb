@@ -108,10 +108,11 @@ Namespace Global.CM.Comum
                                          vlSldQuantidade, vlSldValor, vlCustoMedio, vlLinha.vlCustoItem, vlLinha.nrLancamento)
                 Next
 
-                ' Saldo final do material no almoxarifado.
+                ' Saldo final do material no almoxarifado (um material sem movimento nele não ganha saldo).
                 If supExecutaParametros("UPDATE Saldo SET sldQuantidade = @p0, sldValor = @p1, vlCustoMedio = @p2," &
                                         " dtUltimoMovimento = COALESCE(@p3, dtUltimoMovimento) WHERE cdAlmoxarifado = @p4 AND cdMaterial = @p5",
-                                        vlSldQuantidade, vlSldValor, vlCustoMedio, vlDtUltimo, parcdAlmoxarifado, parcdMaterial) = 0 Then
+                                        vlSldQuantidade, vlSldValor, vlCustoMedio, vlDtUltimo, parcdAlmoxarifado, parcdMaterial) = 0 AndAlso
+                   (vlLinhas.Count > 0 OrElse vlSldQuantidade <> 0) Then
                     supExecutaParametros("INSERT INTO Saldo (cdAlmoxarifado, cdMaterial, sldQuantidade, sldValor, vlCustoMedio, dtUltimoMovimento) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)",
                                          parcdAlmoxarifado, parcdMaterial, vlSldQuantidade, vlSldValor, vlCustoMedio, vlDtUltimo)
                 End If
