@@ -1,0 +1,100 @@
+Imports Xunit
+
+''' <summary>
+''' Movimentações\Acerto do Inventário (frmAcertoVenc, clrAcertoVenc): a material's balance is set to
+''' the quantity counted; the difference enters (operation 8) or leaves (operation 9) at the average
+''' cost under the storeroom's next adjustment number of the year.
+''' </summary>
+Public Class AcertoInventarioTests
+
+    ''' <summary>Types the adjustment's header (storeroom, date, number, reason) and the material; gives the balance the screen shows.</summary>
+    Private Shared Function Acerto(parTela As Torravo.CM.frmAcertoVenc, parAlmox As Integer, parNrAcerto As String, parMotivo As Integer, parMaterial As Integer) As String
+        Cadastros.Digita(parTela, parTela.mskcdAlmoxarifado, CStr(parAlmox), parTela.mskdtMovimento)
+        Cadastros.Digita(parTela, parTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), parTela.msknrAcerto)
+        Cadastros.Digita(parTela, parTela.msknrAcerto, parNrAcerto, parTela.mskcdMotivo)
+        Cadastros.Digita(parTela, parTela.mskcdMotivo, CStr(parMotivo), parTela.mskcdMaterial)
+        Cadastros.Digita(parTela, parTela.mskcdMaterial, CStr(parMaterial), parTela.mskAlterarSaldo)
+        Return parTela.msksldQuantidade.Text
+    End Function
+
+    Private Shared Function Abre() As Torravo.CM.frmAcertoVenc
+        Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuAcerto.PerformClick()
+        Programa.ProcessaEventos()
+        Dim locTela = Torravo.CM.My.MyProject.Forms.frmAcertoVenc
+        locTela.Refresh()
+        Programa.ProcessaEventos()
+        Return locTela
+    End Function
+
+    <Fact>
+    Public Sub SetsTheBalancesOfTwoMaterialsToTheirCount()
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Using locCadastros As New Cadastros(), locMensagens As New Mensagens()
+                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                 Dim locUnidade As Integer = locCadastros.Unidade()
+                                 Dim locMaterial1 As Integer = locCadastros.Material(locUnidade)
+                                 Dim locMaterial2 As Integer = locCadastros.Material(locUnidade)
+                                 locCadastros.Saldo(locAlmox, locMaterial1, 10, 2.5D)
+                                 locCadastros.Saldo(locAlmox, locMaterial2, 4, 1.25D)
+                                 Dim locMotivo As Integer = locCadastros.Motivo()
+                                 Dim locTela = Abre()
+                                 ' 13 counted where 10 were, 3 where 4 were.
+                                 Assert.Equal("10,0000", Acerto(locTela, locAlmox, "", locMotivo, locMaterial1))
+                                 Cadastros.Digita(locTela, locTela.mskAlterarSaldo, "13", locTela.trgMaterial)
+                                 Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                 Acerto(locTela, locAlmox, "", locMotivo, locMaterial2)
+                                 Cadastros.Digita(locTela, locTela.mskAlterarSaldo, "3", locTela.trgMaterial)
+                                 Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                 Assert.Equal({"Acerto de Inventário gravado sob o número 1/" & Today.Year & ".", "Acerto de Inventário gravado sob o número 2/" & Today.Year & "."}, locMensagens.Textos)
+                                 locTela.Close()
+
+                                 Assert.Equal({locMaterial1 & "|8|1/" & Today.Year & "|3|0|2.5", locMaterial2 & "|9|2/" & Today.Year & "|0|1|1.25"},
+                                              Cadastros.Linhas("SELECT cdMaterial, cdOperacao, nrDocumento, qtdeEntrada, qtdeSaida, vlCustoItem FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao <> 0 ORDER BY nrLancamento", locAlmox))
+                                 Assert.Equal({locMaterial1 & "|13|32.5|2.5", locMaterial2 & "|3|3.75|1.25"},
+                                              Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor, vlCustoMedio FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
+                             End Using
+                         End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RefusesAnUnknownMaterialOrReasonAndReversesAnAdjustment()
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Using locCadastros As New Cadastros(), locMensagens As New Mensagens()
+                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                 Dim locMaterial As Integer = locCadastros.Material(locCadastros.Unidade())
+                                 locCadastros.Saldo(locAlmox, locMaterial, 10, 2.5D)
+                                 Dim locMotivo As Integer = locCadastros.Motivo()
+                                 Dim locTela = Abre()
+                                 Acerto(locTela, locAlmox, "", locMotivo + 1, locMaterial + 1)
+                                 Assert.Equal("Motivo não cadastrado.", locMensagens.Textos.First())
+                                 locMensagens.Textos.Clear()
+                                 Cadastros.Digita(locTela, locTela.mskcdMotivo, CStr(locMotivo), locTela.mskcdMaterial)
+                                 Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial + 1), locTela.mskAlterarSaldo)
+                                 Assert.Equal("Material não cadastro.", locMensagens.Textos.First())
+                                 locMensagens.Textos.Clear()
+                                 locTela.Close()
+
+                                 locTela = Abre()
+                                 Acerto(locTela, locAlmox, "", locMotivo, locMaterial)
+                                 Cadastros.Digita(locTela, locTela.mskAlterarSaldo, "7", locTela.trgMaterial)
+                                 Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                 Assert.Equal({locMaterial & "|7|17.5|2.5"}, Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor, vlCustoMedio FROM Saldo WHERE cdAlmoxarifado = @p0", locAlmox))
+                                 locMensagens.Textos.Clear()
+                                 Acerto(locTela, locAlmox, "1/" & Today.Year, locMotivo, locMaterial)
+                                 ' Typed again with its number, the adjustment may be reversed.
+                                 Assert.True(locTela.sbbButtonBar.Buttons("Estorna").Enabled)
+                                 Using New DadosEstorno("Estorno de teste")
+                                     Cadastros.Clica(locTela, locTela.sbbButtonBar, "Estorna")
+                                 End Using
+                                 Assert.StartsWith("O estorno deste Acerto de Saldo irá alterar o saldo do material.", locMensagens.Textos.Single())
+                                 Assert.EndsWith("Confirma a Estorno?", locMensagens.Textos.Single())
+                                 locTela.Close()
+                                 Assert.Equal({locMaterial & "|10|25|2.5"}, Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor, vlCustoMedio FROM Saldo WHERE cdAlmoxarifado = @p0", locAlmox))
+                                 Assert.Equal({"9|3|2.5"}, Cadastros.Linhas("SELECT cdOperacao, qtdeSaida, vlCustoItem FROM MovimentoEstorno WHERE cdAlmoxarifado = @p0", locAlmox))
+                             End Using
+                         End Sub)
+    End Sub
+
+End Class
