@@ -240,7 +240,7 @@ Public Class Cadastros
     End Function
 
     ''' <summary>
-    ''' A purchase note of one material: NotaFiscal, its ItemNota and the entry (operation 7).
+    ''' A purchase note of one consumption material: NotaFiscal, its ItemNota and the entry (operation 7).
     ''' Returns the movement's nrLancamento.
     ''' </summary>
     Public Function Nota(parAlmoxarifado As Integer, parFornecedor As Integer, parNumero As String, parData As Date, parMaterial As Integer, parQuantidade As Decimal, parPreco As Decimal) As Integer
@@ -265,6 +265,15 @@ Public Class Cadastros
                          "qtdeRequisitada", parQuantidade, "qtdeFornecida", parQuantidade, "vlFornecido", Math.Round(parQuantidade * parCustoUnitario, 2))
     End Function
 
+    ''' <summary>A purchase order (Pedido, of consumption materials) with an item of a material for a requester: the quantity ordered and the quantity received so far.</summary>
+    Public Sub Pedido(parAlmoxarifado As Integer, parNumero As String, parData As Date, parRequisitante As Integer, parMaterial As Integer, parPedida As Decimal, parRecebida As Decimal, Optional parRequisicao As String = " ")
+        If Valor("SELECT 1 FROM Pedido WHERE cdAlmoxarifado = @p0 AND nrPedido = @p1", parAlmoxarifado, parNumero) Is Nothing Then
+            Executa("INSERT INTO Pedido (cdAlmoxarifado, nrPedido, dtPedido, dtEmissao, dtMovimento, inAplicacao, nrProcesso, dtAnoProcesso, cdTipoProcesso) VALUES (@p0, @p1, @p2, @p2, @p2, 'C', 0, 0, 0)", parAlmoxarifado, parNumero, parData)
+        End If
+        Executa("INSERT INTO ItemPedido (cdAlmoxarifado, nrPedido, cdMaterial, nrRequisicao, cdLocalReduzido, dtCompra, qtdePedida, qtdeRecebida) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7)",
+                parAlmoxarifado, parNumero, parMaterial, parRequisicao, parRequisitante, parData, parPedida, parRecebida)
+    End Sub
+
     ''' <summary>A transfer of a material between two warehouses: the exit (5) in the origin and the entry (6) in the destination.</summary>
     Public Sub Transferencia(parOrigem As Integer, parDestino As Integer, parMaterial As Integer, parData As Date, parQuantidade As Decimal, parCustoUnitario As Decimal)
         Movimento(parOrigem, parMaterial, 5, parData, parQuantidade, parCustoUnitario, "cdAlmoxarifadoOrigem", parOrigem, "cdAlmoxarifadoDestino", parDestino, "qtdeTransferida", parQuantidade)
@@ -282,6 +291,28 @@ Public Class Cadastros
         Executa("UPDATE Produto SET inControleVencimento = -1 WHERE cdMaterial = @p0", parMaterial)
         Executa("INSERT INTO MaterialVencimento (cdAlmoxarifado, cdMaterial, nrLote, dtValidade, sldQuantidade) VALUES (@p0, @p1, @p2, @p3, @p4)", parAlmoxarifado, parMaterial, parLote, parValidade, parQuantidade)
     End Sub
+
+    '''
+    ''' The system's label (parameter cdEtiquetaMaterial), from notas fiscais or from the register:
+    ''' one label across, 40 columns wide, a line for each column of its selection named in
+    ''' parCampos (ParametroEtiqueta, CampoEtiqueta, PosicaoCampoEtiqueta, of codes no report or field
+    ''' table uses). Returns its cdRelatorio.
+    '''
+    Public Function Etiqueta(parNotaFiscal As Boolean, ParamArray parCampos() As String) As Integer
+        Dim locCodigo As Integer = CInt(Valor("SELECT COALESCE(MAX(c), 0) + 1 FROM (SELECT cdRelatorio AS c FROM ParametroEtiqueta UNION ALL SELECT cdRelatorio FROM ParametrosRelatorio UNION ALL SELECT cdRelatorio FROM ParametroRelatorioVariavel) t"))
+        Lembra("cdRelatorio", locCodigo)
+        Executa("INSERT INTO ParametroEtiqueta (cdRelatorio, nmRelatorio, nrLinhaEtiqueta, nrColunaEtiqueta, nrOcorrenciaEtiqueta, nrLinhaEntreEtiqueta, nrColunaEntreEtiqueta, nrVias, nrEtiquetaVertical, inNotaFiscal)" &
+                " VALUES (@p0, 'ETIQUETA DE TESTE', @p1, 40, 1, 1, 0, 1, 1, @p2)", locCodigo, parCampos.Length, If(parNotaFiscal, -1, 0))
+        Dim locCampo As Integer = CInt(Valor("SELECT COALESCE(MAX(c), 0) FROM (SELECT nrCampoBoletim AS c FROM CampoEtiqueta UNION ALL SELECT nrCampoBoletim FROM CampoRelatorioVariavel) t"))
+        For locLinha As Integer = 1 To parCampos.Length
+            locCampo += 1
+            Lembra("nrCampoBoletim", locCampo)
+            Executa("INSERT INTO CampoEtiqueta (nrCampoBoletim, dsLabelRelatorio, tpCampo, dsIdentificacaoCampo) VALUES (@p0, @p1, 'A', @p1)", locCampo, parCampos(locLinha - 1))
+            Executa("INSERT INTO PosicaoCampoEtiqueta (cdRelatorio, nrCampoBoletim, nrLinha, nrColuna, vlTamanhoCampo) VALUES (@p0, @p1, @p2, 1, 40)", locCodigo, locCampo, locLinha)
+        Next
+        Parametro("cdEtiquetaMaterial", CStr(locCodigo))
+        Return locCodigo
+    End Function
 
     ''' <summary>The general parameters changed by Parametro, with the values they had (Nothing: no row).</summary>
     Private ReadOnly glfParametros As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
