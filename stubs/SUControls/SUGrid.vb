@@ -294,8 +294,23 @@ Namespace Global.SUControls
                 Return dgv.CurrentCell.RowIndex + 1
             End Get
             Set(ByVal value As Integer)
+                ' 0 leaves the grid without a current line; moving to another line raises
+                ' RowChange, as a click on it does (a program sets 0 and then 1 to have the first
+                ' line's details shown).
+                If value = 0 AndAlso dgv.CurrentCell IsNot Nothing Then
+                    mFilling = True
+                    Try
+                        dgv.CurrentCell = Nothing
+                    Finally
+                        mFilling = False
+                    End Try
+                    mLastRow = -1
+                    Return
+                End If
                 If value < 1 OrElse value > dgv.RowCount Then Return
+                Dim locAntes As Integer = mLastRow
                 MoveTo(value, ColumnIndex)
+                If mLastRow <> locAntes Then RaiseEvent RowChange(Me, EventArgs.Empty)
             End Set
         End Property
 
