@@ -1,0 +1,164 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' Movimento\Transferências: Transferência de Almoxarifado (frmTransferencia), immediate or future
+''' (through the transfer storeroom, inTransferencia -1); Recebimento da Transferência
+''' (frmConfirmaTransferencia) of a future transfer at its destination; and Cancelamento do
+''' Recebimento (frmCancelaRecebimentoTransferencia), which gives back to the origin what was not
+''' received. Movements of operation 5 (out) and 6 (in) and the balances are read back.
+''' </summary>
+Public Class TransferenciaTests
+
+    ''' <summary>Types a transfer of 3 of each material and records it; returns the screen's messages.</summary>
+    Private Shared Function Transfere(parFutura As Boolean, parOrigem As Integer, parDestino As Integer, parMateriais As Integer()) As List(Of String)
+        Using locMensagens As New Mensagens(DialogResult.No)
+            Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuTransfere.PerformClick()
+            Programa.ProcessaEventos()
+            Dim locTela = Torravo.CM.My.MyProject.Forms.frmTransferencia
+            locTela.Refresh()
+            Programa.ProcessaEventos()
+            If parFutura Then locTela.optFutura.Checked = True
+            Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(parOrigem), locTela.mskdtMovimento)
+            Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrDocumento)
+            Cadastros.Digita(locTela, locTela.txtnrDocumento, "", locTela.mskdtEmissao)
+            Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdAlmoxarifadoDestino)
+            Cadastros.Digita(locTela, locTela.mskcdAlmoxarifadoDestino, CStr(parDestino), locTela.trgMaterial)
+            Dim locGrade = Cadastros.Grade(locTela, locTela.trgMaterial)
+            For i As Integer = 1 To parMateriais.Length
+                Cadastros.Tecla(locGrade, Keys.Insert)
+                Cadastros.DigitaCelula(locGrade, i, 1, CStr(parMateriais(i - 1)))
+                Cadastros.DigitaCelula(locGrade, i, 6, "3")
+            Next
+            Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+            locTela.Close()
+            Return locMensagens.Textos
+        End Using
+    End Function
+
+    ''' <summary>Receives 2 of each material of the pending future transfer from the origin; returns the screen's messages.</summary>
+    Private Shared Function Recebe(parOrigem As Integer, parDestino As Integer) As List(Of String)
+        Using locMensagens As New Mensagens(DialogResult.No)
+            Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuRecebeTransferencia.PerformClick()
+            Programa.ProcessaEventos()
+            Dim locTela = Torravo.CM.My.MyProject.Forms.frmConfirmaTransferencia
+            locTela.Refresh()
+            Programa.ProcessaEventos()
+            Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(parDestino), locTela.txtnrAutorizacao)
+            Cadastros.Digita(locTela, locTela.txtnrAutorizacao, "", locTela.mskdtMovimento)
+            Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.mskdtEmissao)
+            Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdAlmoxarifadoOrigem)
+            Cadastros.Digita(locTela, locTela.mskcdAlmoxarifadoOrigem, CStr(parOrigem), locTela.msknrTransf)
+            Cadastros.Digita(locTela, locTela.msknrTransf, "", locTela.trgTransferencias)
+            Dim locGrade = Cadastros.Grade(locTela, locTela.trgMaterial)
+            For i As Integer = 1 To locGrade.RowCount
+                Cadastros.DigitaCelula(locGrade, i, 6, "2")
+            Next
+            Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+            locTela.Close()
+            Return locMensagens.Textos
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' The storerooms, two materials with 10 at 2,50 in the origin, and the transfer storeroom; the
+    ''' transfers' own rows (not a storeroom's table) are removed after the test.
+    ''' </summary>
+    Private Shared Sub Executa(parTeste As Action(Of Integer, Integer, Integer, Integer()))
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Using locCadastros As New Cadastros()
+                                 Dim locOrigem As Integer = locCadastros.Almoxarifado()
+                                 Dim locDestino As Integer = locCadastros.Almoxarifado()
+                                 Dim locTransito As Integer = locCadastros.Almoxarifado()
+                                 SULibrary.modSUSQL.supExecutaParametros("UPDATE Almoxarifado SET inTransferencia = -1 WHERE cdAlmoxarifado = @p0", locTransito)
+                                 Dim locUnidade As Integer = locCadastros.Unidade()
+                                 Dim locMateriais = {locCadastros.Material(locUnidade), locCadastros.Material(locUnidade)}
+                                 For Each locMaterial In locMateriais
+                                     locCadastros.Saldo(locOrigem, locMaterial, 10D, 2.5D)
+                                 Next
+                                 Try
+                                     parTeste(locOrigem, locDestino, locTransito, locMateriais)
+                                 Finally
+                                     For Each locSQL In {"DELETE FROM CANCELAMENTO_TRANSF_MOVIMENTO WHERE ID_CANCELAMENTO_TRANSFERENCIA IN (SELECT C.ID FROM CANCELAMENTO_TRANSFERENCIA C JOIN TransferenciaFuturaEnvio T ON T.ID = C.ID_TRANSFERENCIAFUTURAENVIO WHERE T.cdAlmoxarifadoOrigem = @p0)",
+                                                         "DELETE FROM CANCELAMENTO_TRANSFERENCIA WHERE ID_TRANSFERENCIAFUTURAENVIO IN (SELECT ID FROM TransferenciaFuturaEnvio WHERE cdAlmoxarifadoOrigem = @p0)",
+                                                         "DELETE FROM TransferenciaFuturaEnvio WHERE cdAlmoxarifadoOrigem = @p0",
+                                                         "DELETE FROM TransferenciaFuturaRecebimento WHERE cdAlmoxarifadoOrigem = @p0",
+                                                         "DELETE FROM TRANSFERENCIA_ALMOXARIFADO WHERE CODIGO_ALMOXARIFADO_ORIGEM = @p0"}
+                                         SULibrary.modSUSQL.supExecutaParametros(locSQL, locOrigem)
+                                     Next
+                                 End Try
+                             End Using
+                         End Sub)
+    End Sub
+
+    Private Shared Function Saldos(ParamArray parAlmoxarifados() As Integer) As List(Of String)
+        Return Cadastros.Linhas("SELECT cdAlmoxarifado, cdMaterial, sldQuantidade FROM Saldo WHERE cdAlmoxarifado IN (@p0, @p1, @p2) AND sldQuantidade <> 0 ORDER BY 1, 2",
+                                parAlmoxarifados(0), parAlmoxarifados(1), parAlmoxarifados(2))
+    End Function
+
+    <Fact>
+    Public Sub TransfersTwoMaterialsAtOnce()
+        Executa(Sub(locOrigem, locDestino, locTransito, locMateriais)
+                    Dim locNumero As String = "1/" & Today.Year
+                    Assert.Equal({"Transferência gravada sob número " & locNumero & "."}, Transfere(False, locOrigem, locDestino, locMateriais))
+                    Assert.Equal({locOrigem & "|" & locMateriais(0) & "|5|3|7", locOrigem & "|" & locMateriais(1) & "|5|3|7",
+                                  locDestino & "|" & locMateriais(0) & "|6|3|3", locDestino & "|" & locMateriais(1) & "|6|3|3"},
+                                 Cadastros.Linhas("SELECT cdAlmoxarifado, cdMaterial, cdOperacao, qtdeTransferida, sldQuantidade FROM Movimento WHERE nrDocumento = @p0 AND cdAlmoxarifadoOrigem = @p1 AND cdAlmoxarifadoDestino = @p2 ORDER BY 1, 2",
+                                                  locNumero, locOrigem, locDestino))
+                    Assert.Equal({locOrigem & "|" & locMateriais(0) & "|7", locOrigem & "|" & locMateriais(1) & "|7",
+                                  locDestino & "|" & locMateriais(0) & "|3", locDestino & "|" & locMateriais(1) & "|3"}, Saldos(locOrigem, locDestino, locTransito))
+                End Sub)
+    End Sub
+
+    ''' <summary>A future transfer typed in the transfer screen waits in the transfer storeroom; its destination receives part of it.</summary>
+    <Fact>
+    Public Sub ReceivesPartOfAFutureTransfer()
+        Executa(Sub(locOrigem, locDestino, locTransito, locMateriais)
+                    Dim locNumero As String = "1/" & Today.Year
+                    Assert.Equal({"Transferência gravada sob número " & locNumero & "."}, Transfere(True, locOrigem, locDestino, locMateriais))
+                    Assert.Equal(locDestino & "|-1", Cadastros.Linhas("SELECT cdAlmoxarifadoDestino, idPendente FROM TransferenciaFuturaEnvio WHERE cdAlmoxarifadoOrigem = @p0 AND nrTransfEnvio = @p1", locOrigem, locNumero).Single())
+                    Assert.Equal({locOrigem & "|" & locMateriais(0) & "|7", locOrigem & "|" & locMateriais(1) & "|7",
+                                  locTransito & "|" & locMateriais(0) & "|3", locTransito & "|" & locMateriais(1) & "|3"}, Saldos(locOrigem, locDestino, locTransito))
+
+                    Assert.Equal("Recebimento da Trasferência de Número: " & locNumero & ".", Recebe(locOrigem, locDestino).First())
+                    Assert.Equal(locNumero, Cadastros.Valor("SELECT nrTransfRecebimento FROM TransferenciaFuturaRecebimento WHERE cdAlmoxarifadoOrigem = @p0 AND nrTransfEnvio = @p1", locOrigem, locNumero))
+                    Assert.Equal({locOrigem & "|" & locMateriais(0) & "|7", locOrigem & "|" & locMateriais(1) & "|7",
+                                  locDestino & "|" & locMateriais(0) & "|2", locDestino & "|" & locMateriais(1) & "|2",
+                                  locTransito & "|" & locMateriais(0) & "|1", locTransito & "|" & locMateriais(1) & "|1"}, Saldos(locOrigem, locDestino, locTransito))
+                End Sub)
+    End Sub
+
+    ''' <summary>The cancellation of what was not received gives it back to the origin and closes the transfer.</summary>
+    <Fact>
+    Public Sub CancelsWhatWasNotReceived()
+        Executa(Sub(locOrigem, locDestino, locTransito, locMateriais)
+                    Transfere(True, locOrigem, locDestino, locMateriais)
+                    Recebe(locOrigem, locDestino)
+
+                    Using locMensagens As New Mensagens(DialogResult.No)
+                        Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuCancelRecebeTr.PerformClick()
+                        Programa.ProcessaEventos()
+                        Dim locTela = Torravo.CM.My.MyProject.Forms.frmCancelaRecebimentoTransferencia
+                        locTela.Refresh()
+                        Programa.ProcessaEventos()
+                        Cadastros.Digita(locTela, locTela.mskcdAlmoxOrigem, CStr(locOrigem), locTela.mskDocCancelamento)
+                        Cadastros.Digita(locTela, locTela.mskDocCancelamento, "", locTela.mskdtMovimento)
+                        Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.mskdtEmissao)
+                        Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdAlmoxDestino)
+                        Cadastros.Clica(locTela, locTela.sbbButtonBar, "Consulta")
+                        ' The transfer listed is chosen (Space on its line) and the cancellation recorded.
+                        Cadastros.Tecla(Cadastros.Grade(locTela, locTela.trgTransferencias), Keys.Space)
+                        Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                        locTela.Close()
+                        Assert.StartsWith("Cancelamento gravado com sucesso.", locMensagens.Textos.Single())
+                    End Using
+
+                    Assert.Equal("0", CStr(Cadastros.Valor("SELECT idPendente FROM TransferenciaFuturaEnvio WHERE cdAlmoxarifadoOrigem = @p0", locOrigem)))
+                    Assert.Equal(1L, CLng(Cadastros.Valor("SELECT COUNT(*) FROM CANCELAMENTO_TRANSFERENCIA C JOIN TransferenciaFuturaEnvio T ON T.ID = C.ID_TRANSFERENCIAFUTURAENVIO WHERE T.cdAlmoxarifadoOrigem = @p0", locOrigem)))
+                    Assert.Equal({locOrigem & "|" & locMateriais(0) & "|8", locOrigem & "|" & locMateriais(1) & "|8",
+                                  locDestino & "|" & locMateriais(0) & "|2", locDestino & "|" & locMateriais(1) & "|2"}, Saldos(locOrigem, locDestino, locTransito))
+                End Sub)
+    End Sub
+
+End Class
