@@ -325,12 +325,13 @@ Namespace Global.SUControls
             End Try
         End Sub
 
-        ' The text of a column in the current line.
+        ' The text of a column in the current line (while a line is fetched, of that line: a column a
+        ' field fills gives the field, whose cell may not be filled yet).
         Public Property ColumnText(ByVal Col As Integer) As String Implements ISUGrid.ColumnText
             Get
                 Dim r As Integer = If(mFetchRow > 0, mFetchRow, RowIndex)
                 If r < 1 OrElse r > dgv.RowCount OrElse Col < 1 OrElse Col > dgv.ColumnCount Then Return ""
-                If mFetchRow > 0 Then Return CStr(If(dgv.Rows(r - 1).Cells(Col - 1).Value, ""))
+                If mFetchRow > 0 Then Return If(Vinculada(Col), BoundText(r, Col), CStr(If(dgv.Rows(r - 1).Cells(Col - 1).Value, "")))
                 If dgv.IsCurrentCellInEditMode AndAlso dgv.CurrentCell.ColumnIndex = Col - 1 AndAlso dgv.EditingControl IsNot Nothing Then Return dgv.EditingControl.Text
                 Return CStr(If(dgv.Rows(r - 1).Cells(Col - 1).Value, ""))
             End Get
