@@ -456,7 +456,7 @@ Inherits SUControlador
             ElseIf col = 5 Then
                 ' The total is quantity times the text shown in column 6. It reads that displayed
                 ' text, not the raw cost field.
-                Value = trgItemTransferencia.ColumnText(4) * Val(trgItemTransferencia.ColumnText(6))
+                Value = trgItemTransferencia.ColumnText(4) * CDbl(trgItemTransferencia.ColumnText(6))
                 'VALOR TOTAL DO MATERIAL
             ElseIf col = 6 Then
                 ' Shown with thousands separators and four decimals.
