@@ -274,10 +274,10 @@ Public Class Cadastros
                 parAlmoxarifado, parNumero, parMaterial, parRequisicao, parRequisitante, parData, parPedida, parRecebida)
     End Sub
 
-    ''' <summary>A transfer of a material between two warehouses: the exit (5) in the origin and the entry (6) in the destination.</summary>
-    Public Sub Transferencia(parOrigem As Integer, parDestino As Integer, parMaterial As Integer, parData As Date, parQuantidade As Decimal, parCustoUnitario As Decimal)
-        Movimento(parOrigem, parMaterial, 5, parData, parQuantidade, parCustoUnitario, "cdAlmoxarifadoOrigem", parOrigem, "cdAlmoxarifadoDestino", parDestino, "qtdeTransferida", parQuantidade)
-        Movimento(parDestino, parMaterial, 6, parData, parQuantidade, parCustoUnitario, "cdAlmoxarifadoOrigem", parOrigem, "cdAlmoxarifadoDestino", parDestino, "qtdeTransferida", parQuantidade)
+    ''' <summary>A transfer of a material between two warehouses (its document number in parDocumento): the exit (5) in the origin and the entry (6) in the destination.</summary>
+    Public Sub Transferencia(parOrigem As Integer, parDestino As Integer, parMaterial As Integer, parData As Date, parQuantidade As Decimal, parCustoUnitario As Decimal, Optional parDocumento As String = " ")
+        Movimento(parOrigem, parMaterial, 5, parData, parQuantidade, parCustoUnitario, "cdAlmoxarifadoOrigem", parOrigem, "cdAlmoxarifadoDestino", parDestino, "qtdeTransferida", parQuantidade, "nrDocumento", parDocumento)
+        Movimento(parDestino, parMaterial, 6, parData, parQuantidade, parCustoUnitario, "cdAlmoxarifadoOrigem", parOrigem, "cdAlmoxarifadoDestino", parDestino, "qtdeTransferida", parQuantidade, "nrDocumento", parDocumento)
     End Sub
 
     ''' <summary>The balance of a material at a physical place of a warehouse (SaldoLocalFisico); the material is marked as controlled by place.</summary>

@@ -1,0 +1,46 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Consultas > Transferência (mnuCTransferencia, frmConsultaTransferencia): the transfers of a period between the user's warehouses, and a transfer's items.</summary>
+Public Class ConsultaTransferenciaTests
+
+    <Fact>
+    Public Sub ListaAsTransferenciasDoPeriodoEOsItens()
+        Dim locTransferencias As New List(Of String)
+        Dim locItens As New List(Of String)
+        Dim locEsperadas As New List(Of String)
+        Dim locMensagens() As String = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locCentral = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
+                            Dim locSaude = locDados.Almoxarifado("ALMOXARIFADO DA SAUDE DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locDia = New Date(Today.Year, Today.Month, 1)
+                            locDados.Transferencia(locCentral, locSaude, locPapel, locDia, 4, 2.5D, "T1/" & Today.Year)
+                            ' Before the period: not listed.
+                            locDados.Transferencia(locCentral, locSaude, locPapel, locDia.AddDays(-1), 1, 2.5D, "T0/" & Today.Year)
+                            locEsperadas.Add("T1/" & Today.Year & "|ALMOXARIFADO CENTRAL DE TESTE|ALMOXARIFADO DA SAUDE DE TESTE|" & locDia.ToString("dd/MM/yyyy"))
+                            locEsperadas.Add(locPapel & "|PAPEL A4 DE TESTE|UT|4|10|2,5")
+
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmConsultaTransferencia)(locMdi.mnuCTransferencia)
+                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifadoOrigem)
+                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifadoOrigem, CStr(locCentral), locForm.mskdtInicio)
+                            Sessao.Digita(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim)
+                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskcdAlmoxarifadoDestino)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                            locTransferencias.AddRange(Sessao.Linhas(locForm.trgTransferencia, 1, 3, 5, 6).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 3, CDate(c).ToString("dd/MM/yyyy"), c)))))
+                            locForm.picConsulta.SelectedIndex = 1
+                            System.Windows.Forms.Application.DoEvents()
+                            locItens.AddRange(Sessao.Linhas(locForm.trgItemTransferencia, 1, 2, 3, 4, 5, 6).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i > 2, CDec(c).ToString("0.##"), c)))))
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperadas, locTransferencias.Concat(locItens))
+    End Sub
+
+End Class
