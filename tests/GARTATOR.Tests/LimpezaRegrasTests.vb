@@ -8,13 +8,6 @@ Imports Xunit
 ''' </summary>
 Public Class LimpezaRegrasTests
 
-    Private Shared Sub Digita(parTela As Form, parCampo As Control, parTexto As String, parProximo As Control)
-        parTela.ActiveControl = parCampo
-        parCampo.Text = parTexto
-        parTela.ActiveControl = parProximo
-        Programa.ProcessaEventos()
-    End Sub
-
     <Fact>
     Public Sub TheReferenceMonthIsRefusedWhenIncompleteAndSetsTheCutOffWhenWhole()
         Programa.IniciaSessao()
@@ -24,12 +17,12 @@ Public Class LimpezaRegrasTests
                                  Programa.NaTelaModal(Of Torravo.CM.frmLimpeza)(
                                      Sub() locMdi.mnuLimpeza.PerformClick(),
                                      Sub(locTela)
-                                         Digita(locTela, locTela.mskDataReferencia, "01/20", locTela.sbbButtonBar)
+                                         Telas.Digita(locTela, "mskDataReferencia", "01/20", "sbbButtonBar")
                                          Assert.Equal({"M0006 - Data inválida!"}, locMensagens.Textos)
                                          Assert.Equal("", locTela.mskdtMovimento.Text)
 
                                          locMensagens.Textos.Clear()
-                                         Digita(locTela, locTela.mskDataReferencia, "02/2024", locTela.sbbButtonBar)
+                                         Telas.Digita(locTela, "mskDataReferencia", "02/2024", "sbbButtonBar")
                                          Assert.Empty(locMensagens.Textos)
                                          Assert.Equal("29/02/2024", locTela.mskdtMovimento.Text)
                                          Assert.True(locTela.sbbButtonBar.Buttons("Grava").Enabled)

@@ -9,79 +9,50 @@ Imports Xunit
 ''' </summary>
 Public Class UnidadeMedidaRegrasTests
 
-    Private Shared Function Valor(parSQL As String, ParamArray parValores() As Object) As Object
-        Dim locRs As VBLibrary.DAORecordset = Nothing
-        Assert.True(SULibrary.modSUSQL.supCreateRecordsetParametros(parSQL, locRs, parValores))
-        Dim locValor As Object = If(locRs.EOF, Nothing, locRs(0).Value)
-        locRs.Close()
-        Return locValor
-    End Function
-
-    ''' <summary>Types text into a field and leaves it, as the user does with Tab.</summary>
-    Private Shared Sub Digita(parTela As Form, parCampo As Control, parTexto As String, parProximo As Control)
-        parTela.ActiveControl = parCampo
-        parCampo.Text = parTexto
-        parTela.ActiveControl = parProximo
-        Programa.ProcessaEventos()
-    End Sub
-
-    ''' <summary>Clicks a button of the bar; as with the mouse, the bar takes the focus from the field first.</summary>
-    Private Shared Sub Clica(parTela As Torravo.CM.frmUnidadeMedida, parBotao As String)
-        parTela.ActiveControl = parTela.sbbButtonBar
-        Programa.ProcessaEventos()
-        parTela.sbbButtonBar.Buttons(parBotao).PerformClick()
-        Programa.ProcessaEventos()
-    End Sub
-
     <Fact>
     Public Sub UpdatesAnExistingUnitAndDeletesItOnlyWhenNoMaterialUsesIt()
         Programa.IniciaSessao()
         Programa.Executa(Sub()
                              ' Two units of the test; the second is the unit of a material.
-                             Dim locLivre As Integer = CInt(Valor("SELECT COALESCE(MAX(cdUnidadeMedida), 0) + 1 FROM UnidadeMedida"))
+                             Dim locLivre As Integer = CInt(Telas.Valor("SELECT COALESCE(MAX(cdUnidadeMedida), 0) + 1 FROM UnidadeMedida"))
                              Dim locUsada As Integer = locLivre + 1
-                             Dim locMaterial As Integer = CInt(Valor("SELECT COALESCE(MAX(cdMaterial), 0) + 1 FROM Produto"))
+                             Dim locMaterial As Integer = CInt(Telas.Valor("SELECT COALESCE(MAX(cdMaterial), 0) + 1 FROM Produto"))
                              SULibrary.modSUSQL.supExecutaParametros("INSERT INTO UnidadeMedida (cdUnidadeMedida, dsUnidadeMedida, sgUnidadeMedida) VALUES (@p0, 'Teste UM livre', @p1)", locLivre, "L" & (locLivre Mod 1000))
                              SULibrary.modSUSQL.supExecutaParametros("INSERT INTO UnidadeMedida (cdUnidadeMedida, dsUnidadeMedida, sgUnidadeMedida) VALUES (@p0, 'Teste UM usada', @p1)", locUsada, "U" & (locUsada Mod 1000))
                              SULibrary.modSUSQL.supExecutaParametros("INSERT INTO Produto (cdMaterial, daMaterial, dsMaterial, tpMaterial, cdUnidadeMedida) VALUES (@p0, 'Material de teste UM', 'Material de teste UM', 1, @p1)", locMaterial, locUsada)
-                             Dim locTotal As Integer = CInt(Valor("SELECT COUNT(*) FROM UnidadeMedida"))
+                             Dim locTotal As Integer = CInt(Telas.Valor("SELECT COUNT(*) FROM UnidadeMedida"))
                              Try
                                  Using locMensagens As New Mensagens()
-                                     Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
-                                     locMdi.mnuUnidadeMedida.PerformClick()
-                                     Programa.ProcessaEventos()
-                                     Dim locTela = Torravo.CM.My.MyProject.Forms.frmUnidadeMedida
-                                     locTela.Refresh()
-                                     Programa.ProcessaEventos()
+                                     Dim locTela = Telas.Abre("mnuUnidadeMedida")
 
                                      ' The typed code loads the stored unit; Grava changes that row, and adds none.
-                                     Digita(locTela, locTela.mskcdUnidadeMedida, CStr(locLivre), locTela.txtdsUnidadeMedida)
-                                     Assert.Equal("Teste UM livre", locTela.txtdsUnidadeMedida.Text)
-                                     Assert.Equal("L" & (locLivre Mod 1000), locTela.txtsgUnidadeMedida.Text)
+                                     Telas.Digita(locTela, "mskcdUnidadeMedida", CStr(locLivre), "txtdsUnidadeMedida")
+                                     Assert.Equal("Teste UM livre", Telas.Campo(locTela, "txtdsUnidadeMedida").Text)
+                                     Assert.Equal("L" & (locLivre Mod 1000), Telas.Campo(locTela, "txtsgUnidadeMedida").Text)
                                      ' Another unit's abbreviation is refused on leaving the field.
-                                     Digita(locTela, locTela.txtsgUnidadeMedida, "U" & (locUsada Mod 1000), locTela.txtdsUnidadeMedida)
+                                     Telas.Digita(locTela, "txtsgUnidadeMedida", "U" & (locUsada Mod 1000), "txtdsUnidadeMedida")
                                      Assert.Equal({"A sigla U" & (locUsada Mod 1000) & " já está cadastrada para a Unidade de Medida " & locUsada & "."}, locMensagens.Textos)
                                      locMensagens.Textos.Clear()
-                                     Digita(locTela, locTela.txtsgUnidadeMedida, "L" & (locLivre Mod 1000), locTela.txtdsUnidadeMedida)
-                                     Digita(locTela, locTela.txtdsUnidadeMedida, "Teste UM alterada", locTela.txtsgUnidadeMedida)
-                                     Clica(locTela, "Grava")
+                                     Telas.Digita(locTela, "txtsgUnidadeMedida", "L" & (locLivre Mod 1000), "txtdsUnidadeMedida")
+                                     Telas.Digita(locTela, "txtdsUnidadeMedida", "Teste UM alterada", "txtsgUnidadeMedida")
+                                     Telas.Clica(locTela, "Grava")
                                      Assert.Empty(locMensagens.Textos)
-                                     Assert.Equal("Teste UM alterada", CStr(Valor("SELECT dsUnidadeMedida FROM UnidadeMedida WHERE cdUnidadeMedida = @p0", locLivre)))
-                                     Assert.Equal(locTotal, CInt(Valor("SELECT COUNT(*) FROM UnidadeMedida")))
+                                     Assert.Equal("Teste UM alterada", CStr(Telas.Valor("SELECT dsUnidadeMedida FROM UnidadeMedida WHERE cdUnidadeMedida = @p0", locLivre)))
+                                     Assert.Equal(locTotal, CInt(Telas.Valor("SELECT COUNT(*) FROM UnidadeMedida")))
 
                                      ' The unit of a material is not deleted: the integrity check says why.
-                                     Digita(locTela, locTela.mskcdUnidadeMedida, CStr(locUsada), locTela.txtdsUnidadeMedida)
-                                     Clica(locTela, "Exclui")
+                                     Telas.Digita(locTela, "mskcdUnidadeMedida", CStr(locUsada), "txtdsUnidadeMedida")
+                                     Telas.Clica(locTela, "Exclui")
                                      Assert.Equal({"A Unidade de Medida " & locUsada & " está vinculada a 1 material(is)." & vbCrLf & "Exclusão não permitida."}, locMensagens.Textos)
-                                     Assert.Equal(1, CInt(Valor("SELECT COUNT(*) FROM UnidadeMedida WHERE cdUnidadeMedida = @p0", locUsada)))
+                                     Assert.Equal(1, CInt(Telas.Valor("SELECT COUNT(*) FROM UnidadeMedida WHERE cdUnidadeMedida = @p0", locUsada)))
 
                                      ' An unused unit is deleted once confirmed.
-                                     Clica(locTela, "Limpa")
+                                     Telas.Clica(locTela, "Limpa")
                                      locMensagens.Textos.Clear()
-                                     Digita(locTela, locTela.mskcdUnidadeMedida, CStr(locLivre), locTela.txtdsUnidadeMedida)
-                                     Clica(locTela, "Exclui")
+                                     Telas.Digita(locTela, "mskcdUnidadeMedida", CStr(locLivre), "txtdsUnidadeMedida")
+                                     Telas.Clica(locTela, "Exclui")
                                      Assert.Equal({"Confirma a exclusão do registro?"}, locMensagens.Textos)
-                                     Assert.Equal(0, CInt(Valor("SELECT COUNT(*) FROM UnidadeMedida WHERE cdUnidadeMedida = @p0", locLivre)))
+                                     Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM UnidadeMedida WHERE cdUnidadeMedida = @p0", locLivre)))
                                      locTela.Close()
                                  End Using
                              Finally

@@ -21,14 +21,6 @@ Public Class UnidadeMedidaTests
         Return locTela
     End Function
 
-    ''' <summary>Types text into a field and leaves it, as the user does with Tab.</summary>
-    Private Shared Sub Digita(parTela As Form, parCampo As Control, parTexto As String, parProximo As Control)
-        parTela.ActiveControl = parCampo
-        parCampo.Text = parTexto
-        parTela.ActiveControl = parProximo
-        Programa.ProcessaEventos()
-    End Sub
-
     ''' <summary>The stored units (description|abbreviation) whose description starts with parDescricao or whose abbreviation is parSigla.</summary>
     Private Shared Function Unidades(parDescricao As String, Optional parSigla As String = "") As List(Of String)
         Dim locLista As New List(Of String)
@@ -59,11 +51,10 @@ Public Class UnidadeMedidaTests
                              Using locMensagens As New Mensagens()
                                  Dim locTela = AbreTela()
                                  For Each locUnidade In locDigitadas
-                                     Digita(locTela, locTela.mskcdUnidadeMedida, "", locTela.txtdsUnidadeMedida)
-                                     Digita(locTela, locTela.txtdsUnidadeMedida, locUnidade(0), locTela.txtsgUnidadeMedida)
-                                     Digita(locTela, locTela.txtsgUnidadeMedida, locUnidade(1), locTela.mskcdUnidadeMedida)
-                                     locTela.sbbButtonBar.Buttons("Grava").PerformClick()
-                                     Programa.ProcessaEventos()
+                                     Telas.Digita(locTela, "mskcdUnidadeMedida", "", "txtdsUnidadeMedida")
+                                     Telas.Digita(locTela, "txtdsUnidadeMedida", locUnidade(0), "txtsgUnidadeMedida")
+                                     Telas.Digita(locTela, "txtsgUnidadeMedida", locUnidade(1), "mskcdUnidadeMedida")
+                                     Telas.Clica(locTela, "Grava")
                                  Next
                                  ' Each save tells the code it gave, and nothing else is said.
                                  Assert.Equal(2, locMensagens.Textos.Count)
@@ -83,11 +74,10 @@ Public Class UnidadeMedidaTests
         Programa.Executa(Sub()
                              Using locMensagens As New Mensagens()
                                  Dim locTela = AbreTela()
-                                 Digita(locTela, locTela.mskcdUnidadeMedida, "", locTela.txtdsUnidadeMedida)
-                                 Digita(locTela, locTela.txtsgUnidadeMedida, locSigla, locTela.mskcdUnidadeMedida)
+                                 Telas.Digita(locTela, "mskcdUnidadeMedida", "", "txtdsUnidadeMedida")
+                                 Telas.Digita(locTela, "txtsgUnidadeMedida", locSigla, "mskcdUnidadeMedida")
                                  locMensagens.Textos.Clear()
-                                 locTela.sbbButtonBar.Buttons("Grava").PerformClick()
-                                 Programa.ProcessaEventos()
+                                 Telas.Clica(locTela, "Grava")
                                  ' The screen's own refusal: the description field (caption "Nome:") must be filled.
                                  Assert.Contains(locMensagens.Textos, Function(t) t.Contains("""Nome:""") AndAlso t.Contains("deve ser preenchido"))
                                  locTela.Close()

@@ -10,13 +10,6 @@ Public Class ViradaMensalTests
 
     Private Const ALMOXARIFADO As Integer = 9901
 
-    Private Shared Function Valor(parSQL As String, ParamArray parValores() As Object) As Object
-        Dim locRs As VBLibrary.DAORecordset = Nothing
-        Assert.True(SULibrary.modSUSQL.supCreateRecordsetParametros(parSQL, locRs, parValores))
-        Valor = If(locRs.EOF, Nothing, locRs(0).Value)
-        locRs.Close()
-    End Function
-
     ' The test's warehouse: March 2024 open, one material with 5 units worth 50.
     Private Shared Sub PreparaAlmoxarifado()
         ApagaAlmoxarifado()
@@ -53,8 +46,8 @@ Public Class ViradaMensalTests
 
                                  locTela.sbbButtonBar.Buttons("Grava").PerformClick()
                                  Programa.ProcessaEventos()
-                                 Assert.Equal(CDate("2024-04-01"), CDate(Valor("SELECT dtMovimento FROM DataMovimento WHERE cdAlmoxarifado = @p0", ALMOXARIFADO)))
-                                 Assert.Equal(5D, CDec(Valor("SELECT sldQuantidade FROM SaldoMensal WHERE cdAlmoxarifado = @p0 AND mesAnoSaldo = 32024 AND cdMaterial = 1", ALMOXARIFADO)))
+                                 Assert.Equal(CDate("2024-04-01"), CDate(Telas.Valor("SELECT dtMovimento FROM DataMovimento WHERE cdAlmoxarifado = @p0", ALMOXARIFADO)))
+                                 Assert.Equal(5D, CDec(Telas.Valor("SELECT sldQuantidade FROM SaldoMensal WHERE cdAlmoxarifado = @p0 AND mesAnoSaldo = 32024 AND cdMaterial = 1", ALMOXARIFADO)))
 
                                  ' The month is closed: the same warehouse now opens on April, and Exclui reopens March.
                                  locTela.ActiveControl = locTela.mskcdAlmoxarifado
@@ -64,8 +57,8 @@ Public Class ViradaMensalTests
                                  Assert.Equal("01/04/2024", locTela.mskdtMovimento.Text)
                                  locTela.sbbButtonBar.Buttons("Exclui").PerformClick()
                                  Programa.ProcessaEventos()
-                                 Assert.Equal(CDate("2024-03-01"), CDate(Valor("SELECT dtMovimento FROM DataMovimento WHERE cdAlmoxarifado = @p0", ALMOXARIFADO)))
-                                 Assert.Null(Valor("SELECT sldQuantidade FROM SaldoMensal WHERE cdAlmoxarifado = @p0", ALMOXARIFADO))
+                                 Assert.Equal(CDate("2024-03-01"), CDate(Telas.Valor("SELECT dtMovimento FROM DataMovimento WHERE cdAlmoxarifado = @p0", ALMOXARIFADO)))
+                                 Assert.Null(Telas.Valor("SELECT sldQuantidade FROM SaldoMensal WHERE cdAlmoxarifado = @p0", ALMOXARIFADO))
 
                                  Assert.DoesNotContain(locMensagens.Textos, Function(t) t.StartsWith("Erro"))
                                  locTela.Close()
