@@ -161,4 +161,39 @@ Public Class TransferenciaTests
                 End Sub)
     End Sub
 
+    ''' <summary>Transferência de Almoxarifado - Global (frmTransferenciaGlobal): the whole balance of every material of a class goes to the destination.</summary>
+    <Fact>
+    Public Sub TransfersTheWholeBalanceOfAClass()
+        Executa(Sub(locOrigem, locDestino, locTransito, locMateriais)
+                    Dim locClasse As Integer = Cadastros.Proximo("Classificacao", "cdClasseReduzido")
+                    SULibrary.modSUSQL.supExecutaParametros("INSERT INTO Classificacao (cdClasseReduzido, cdClassificacao, dsClassificacao) VALUES (@p0, @p1, 'Classe de teste')", locClasse, "9" & locClasse)
+                    Try
+                        SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET cdClasseReduzido = @p0 WHERE cdMaterial IN (@p1, @p2)", locClasse, locMateriais(0), locMateriais(1))
+                        Using locMensagens As New Mensagens(DialogResult.No)
+                            Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuTransfereGlobal.PerformClick()
+                            Programa.ProcessaEventos()
+                            Dim locTela = Torravo.CM.My.MyProject.Forms.frmTransferenciaGlobal
+                            locTela.Refresh()
+                            Programa.ProcessaEventos()
+                            Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(locOrigem), locTela.mskdtMovimento)
+                            Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrDocumento)
+                            Cadastros.Digita(locTela, locTela.txtnrDocumento, "", locTela.mskdtEmissao)
+                            Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdAlmoxarifadoDestino)
+                            Cadastros.Digita(locTela, locTela.mskcdAlmoxarifadoDestino, CStr(locDestino), locTela.mskcdClasseReduzido)
+                            Cadastros.Digita(locTela, locTela.mskcdClasseReduzido, CStr(locClasse), locTela.trgMaterial)
+                            Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                            locTela.Close()
+                            Assert.Equal({"Transferência gravada sob número 1/" & Today.Year & "."}, locMensagens.Textos)
+                        End Using
+                        Assert.Equal({locOrigem & "|" & locMateriais(0) & "|5|10", locOrigem & "|" & locMateriais(1) & "|5|10",
+                                      locDestino & "|" & locMateriais(0) & "|6|10", locDestino & "|" & locMateriais(1) & "|6|10"},
+                                     Cadastros.Linhas("SELECT cdAlmoxarifado, cdMaterial, cdOperacao, qtdeTransferida FROM Movimento WHERE cdOperacao IN (5, 6) AND cdAlmoxarifadoOrigem = @p0 ORDER BY 1, 2", locOrigem))
+                        Assert.Equal({locDestino & "|" & locMateriais(0) & "|10", locDestino & "|" & locMateriais(1) & "|10"}, Saldos(locOrigem, locDestino, locTransito))
+                    Finally
+                        SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET cdClasseReduzido = NULL WHERE cdClasseReduzido = @p0", locClasse)
+                        SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Classificacao WHERE cdClasseReduzido = @p0", locClasse)
+                    End Try
+                End Sub)
+    End Sub
+
 End Class
