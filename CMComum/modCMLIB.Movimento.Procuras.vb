@@ -127,13 +127,17 @@ Namespace Global.CM.Comum
         End Sub
 
         ''' <summary>
-        ''' Descrição do órgão requisitante em algum dos anos do período (o mais recente); "" quando o
-        ''' órgão não está cadastrado nesses anos.
+        ''' O órgão requisitante como funProcuraLocalizacao_CM o dá (natureza, código, espaço e
+        ''' descrição), no ano mais recente do período em que está cadastrado (sem o controle por ano, em
+        ''' qualquer um); "" quando não está.
         ''' </summary>
         Public Function funProcuraLocalizacaoReqPendente(ByVal parcdLocalReduzido As Object, ByVal parAnoInicial As Object, ByVal parAnoFinal As Object) As String
-            If Not [AS].Comum.modXLIB.glbInControlaOrgaoAno Then Return funProcuraDsLocal(parcdLocalReduzido, 0)
-            Return funTexto(funValor("SELECT dsLocalizacao FROM Localizacao WHERE cdLocalReduzido = @p0 AND dtAno BETWEEN @p1 AND @p2 ORDER BY dtAno DESC LIMIT 1",
-                                     funNumero(parcdLocalReduzido), funNumero(parAnoInicial), funNumero(parAnoFinal)))
+            If Not [AS].Comum.modXLIB.glbInControlaOrgaoAno Then Return [AS].Comum.modXLIB.funProcuraLocalizacao_CM(parcdLocalReduzido, 0, "TODOS")
+            For vlAno As Integer = funNumero(parAnoFinal) To funNumero(parAnoInicial) Step -1
+                Dim vlOrgao As String = [AS].Comum.modXLIB.funProcuraLocalizacao_CM(parcdLocalReduzido, vlAno, "TODOS")
+                If vlOrgao <> "" Then Return vlOrgao
+            Next
+            Return ""
         End Function
 
         ''' <summary>O pedido de compra que atende à requisição ("" quando nenhum).</summary>
