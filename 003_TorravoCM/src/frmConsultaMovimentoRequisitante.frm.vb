@@ -645,7 +645,7 @@ TrataErro:
                     Else
                         ' Total is quantity (column 19) times unit price (column 22); 4 and 2.5
                         ' give 10.
-                        Value = CStr(Val(trgMovimento.ColumnText(19)) * Val(trgMovimento.ColumnText(22)))
+                        Value = CStr(CDbl(trgMovimento.ColumnText(19)) * CDbl(trgMovimento.ColumnText(22)))
                     End If
 
                 Case 23
