@@ -19,6 +19,8 @@ Public Class Cadastros
     Private glfUnidadeGestora As Integer
     Private glfUnidadeMedida As Integer
     Private ReadOnly glfClasses As New Dictionary(Of Integer, Integer)
+    ''' <summary>Deletes of rows no remembered code reaches, run by Dispose.</summary>
+    Private ReadOnly glfLimpezas As New List(Of Action)
 
     ''' <summary>The first column of the first row of a query, or Nothing.</summary>
     Public Shared Function Valor(parSQL As String, ParamArray parValores() As Object) As Object
@@ -201,6 +203,13 @@ Public Class Cadastros
         Return locCodigo
     End Function
 
+    ''' <summary>The test user may use the requester (UsuarioOrgao, by its structured code, this year).</summary>
+    Public Sub PermiteOrgao(parRequisitante As Integer)
+        Dim locCodigo As String = CStr(Valor("SELECT cdLocalizacao FROM Localizacao WHERE cdLocalReduzido = @p0", parRequisitante))
+        Executa("INSERT INTO UsuarioOrgao (cdUsuario, cdOrgao, dtAno) VALUES (@p0, @p1, @p2)", Sessao.UsuarioTeste, locCodigo, Today.Year)
+        glfLimpezas.Add(Sub() Executa("DELETE FROM UsuarioOrgao WHERE cdUsuario = @p0 AND cdOrgao = @p1", Sessao.UsuarioTeste, locCodigo))
+    End Sub
+
     ''' <summary>The materials only the requester may requisition (ProdutoOrgao).</summary>
     Public Sub Exclusivo(parRequisitante As Integer, ParamArray parMateriais() As Integer)
         For Each locMaterial In parMateriais
@@ -254,15 +263,15 @@ Public Class Cadastros
 
     ''' <summary>
     ''' A requisition of one material by a requester, delivered in full: Requisicao and its delivery
-    ''' (operation 1). Returns the movement's nrLancamento.
+    ''' (operation 1), under the delivery's receipt number parRecibo. Returns the movement's nrLancamento.
     ''' </summary>
-    Public Function Requisicao(parAlmoxarifado As Integer, parRequisitante As Integer, parNumero As String, parData As Date, parMaterial As Integer, parQuantidade As Decimal, parCustoUnitario As Decimal, Optional parProjeto As Integer = 0) As Integer
+    Public Function Requisicao(parAlmoxarifado As Integer, parRequisitante As Integer, parNumero As String, parData As Date, parMaterial As Integer, parQuantidade As Decimal, parCustoUnitario As Decimal, Optional parProjeto As Integer = 0, Optional parRecibo As String = " ") As Integer
         If Valor("SELECT 1 FROM Requisicao WHERE cdAlmoxarifado = @p0 AND nrRequisicao = @p1", parAlmoxarifado, parNumero) Is Nothing Then
             Executa("INSERT INTO Requisicao (cdAlmoxarifado, nrRequisicao, cdLocalReduzido, cdProjeto, dtRequisicao, dtMovimento, inAplicacao) VALUES (@p0, @p1, @p2, @p3, @p4, @p4, 'C')",
                     parAlmoxarifado, parNumero, parRequisitante, parProjeto, parData)
         End If
         Return Movimento(parAlmoxarifado, parMaterial, 1, parData, parQuantidade, parCustoUnitario, "cdOrgaoReduzido", parRequisitante, "nrRequisicao", parNumero, "nrDocumento", parNumero,
-                         "qtdeRequisitada", parQuantidade, "qtdeFornecida", parQuantidade, "vlFornecido", Math.Round(parQuantidade * parCustoUnitario, 2))
+                         "qtdeRequisitada", parQuantidade, "qtdeFornecida", parQuantidade, "vlFornecido", Math.Round(parQuantidade * parCustoUnitario, 2), "nrRecibo", parRecibo)
     End Function
 
     ''' <summary>A purchase order (Pedido, of consumption materials) with an item of a material for a requester: the quantity ordered and the quantity received so far.</summary>
@@ -348,6 +357,10 @@ Public Class Cadastros
             supExecutaParametros("DELETE FROM " & locTabela(0) & " WHERE " & locTabela(1) & " = ANY(@p0)", New Object() {glfCodigos(locChave).ToArray()})
         Next
         glfCodigos.Clear()
+        For Each locLimpeza In glfLimpezas
+            locLimpeza()
+        Next
+        glfLimpezas.Clear()
     End Sub
 
 End Class
