@@ -1,0 +1,96 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>
+''' Relatórios > Histórico de Requisição (mnuHistoricoRequisicao): the purchase requisitions of the
+''' period and what followed them: the purchase orders with their materials, the notes that served
+''' the first order, and the delivery receipts. It prints under the report settings of report 26
+''' (ParametrosRelatorio), which it borrows and gives back.
+''' </summary>
+Public Class RelatorioHistoricoRequisicaoTests
+
+    ''' <summary>Runs parAcao with report 26 in ParametrosRelatorio (written first when missing, then removed).</summary>
+    Private Shared Sub ComRelatorio26(parAcao As Action)
+        Dim locNovo As Boolean = Cadastros.Valor("SELECT 1 FROM ParametrosRelatorio WHERE cdRelatorio = 26") Is Nothing
+        If locNovo Then Cadastros.Executa("INSERT INTO ParametrosRelatorio (cdRelatorio, nmRelatorio, dsCabecalho1, dsNomeArquivo) VALUES (26, 'HISTORICO', 'HISTORICO', 'REL26.REL')")
+        Try
+            parAcao()
+        Finally
+            If locNovo Then Cadastros.Executa("DELETE FROM ParametrosRelatorio WHERE cdRelatorio = 26")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ImprimeARequisicaoOPedidoANotaEORecibo()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locMensagens As String() = Nothing
+        Dim locPapel As Integer
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            ComRelatorio26(Sub()
+                                               Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                                               locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                                               Dim locOrgao = locDados.Requisitante("ORGAO DE TESTE")
+                                               Cadastros.Executa("INSERT INTO Requisicao (cdAlmoxarifado, nrRequisicao, cdLocalReduzido, dtRequisicao, dtMovimento, inAplicacao) VALUES (@p0, '701', @p1, @p2, @p2, 'E')", locAlmox, locOrgao, Today)
+                                               Cadastros.Executa("INSERT INTO Pedido (cdAlmoxarifado, nrPedido, dtPedido, dtEmissao, inAplicacao, nrPesquisa, nrProcesso) VALUES (@p0, '801', @p1, @p1, 'C', 0, 0)", locAlmox, Today)
+                                               Cadastros.Executa("INSERT INTO ItemPedido (cdAlmoxarifado, nrPedido, cdMaterial, nrRequisicao, qtdePedida) VALUES (@p0, '801', @p1, '701', 5)", locAlmox, locPapel)
+                                               Cadastros.Executa("INSERT INTO NotaFiscalPedido (cdAlmoxarifado, nrNota, nrSerie, cdFornecedor, nrPedido) VALUES (@p0, '501', '1', @p1, '801')", locAlmox, locDados.Fornecedor("FORNECEDOR DE TESTE"))
+                                               Cadastros.Executa("INSERT INTO Recibo (cdAlmoxarifado, nrRecibo, nrRequisicao, cdLocalReduzido, dtRecibo) VALUES (@p0, '901', '701', @p1, @p2)", locAlmox, locOrgao, Today)
+
+                                               Dim locInicio = Sessao.Mensagens.Count
+                                               Dim locForm = Sessao.Abre(Of frmRelHistoricoRequisicao)(locMdi.mnuHistoricoRequisicao)
+                                               Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.txtnrRequisicao)
+                                               Sessao.Digita(locForm, locForm.mskdtInicial, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.mskdtFinal)
+                                               Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkTipoProduto0)
+                                               Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                               locLinhas = Sessao.Relatorio()
+                                               locMensagens = Sessao.MensagensDesde(locInicio)
+                                               locForm.Close()
+                                           End Sub)
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Dim locEsperado = {"Requisição Nº: 701 - Material de Consumo", "801 " & locPapel & " - PAPEL A4 DE TESTE", "501", "901"}
+        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' The screen's refusals: a period that ends before it begins, a period without requisitions,
+    ''' and the report's settings missing (report 26 not in ParametrosRelatorio).
+    ''' </summary>
+    <Fact>
+    Public Sub RecusaPeriodoInvertidoSemHistoricoESemORelatorio()
+        Dim locMensagens As New List(Of String)
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Cadastros.Executa("INSERT INTO Requisicao (cdAlmoxarifado, nrRequisicao, cdLocalReduzido, dtRequisicao, dtMovimento, inAplicacao) VALUES (@p0, '701', @p1, @p2, @p2, 'E')", locAlmox, locDados.Requisitante("ORGAO DE TESTE"), Today)
+                            Dim locRelatorio26 As Object = Cadastros.Valor("SELECT dsNomeArquivo FROM ParametrosRelatorio WHERE cdRelatorio = 26")
+                            Cadastros.Executa("DELETE FROM ParametrosRelatorio WHERE cdRelatorio = 26")
+                            Try
+                                Dim locInicio = Sessao.Mensagens.Count
+                                Dim locForm = Sessao.Abre(Of frmRelHistoricoRequisicao)(locMdi.mnuHistoricoRequisicao)
+                                Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.txtnrRequisicao)
+                                Sessao.Digita(locForm, locForm.mskdtInicial, Today.AddDays(-3).ToString("ddMMyyyy"), locForm.mskdtFinal)
+                                Sessao.Digita(locForm, locForm.mskdtFinal, Today.AddDays(-4).ToString("ddMMyyyy"), locForm.chkTipoProduto0)
+                                Sessao.Digita(locForm, locForm.mskdtFinal, Today.AddDays(-2).ToString("ddMMyyyy"), locForm.chkTipoProduto0)
+                                Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.txtnrRequisicao)
+                                Sessao.Digita(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"), locForm.mskdtFinal)
+                                Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkTipoProduto0)
+                                Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
+                                locForm.Close()
+                            Finally
+                                If locRelatorio26 IsNot Nothing Then Cadastros.Executa("INSERT INTO ParametrosRelatorio (cdRelatorio, nmRelatorio, dsCabecalho1, dsNomeArquivo) VALUES (26, 'HISTORICO', 'HISTORICO', @p0)", locRelatorio26)
+                            End Try
+                        End Using
+                    End Sub)
+
+        Assert.Equal({"O período final deve ser maior que o inicial!", "Não existe histórico de requisição!", "Relatório não cadastrado !"}, locMensagens)
+    End Sub
+
+End Class
