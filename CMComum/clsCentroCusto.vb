@@ -172,7 +172,7 @@ Namespace Global.CM.Comum
             Dim vlSQL As New System.Text.StringBuilder
             vlSQL.Append("SELECT CC.CODIGO AS CODIGO_CENTRO_CUSTO, CC.DESCRICAO AS DESCRICAO_CENTRO_CUSTO, CC.NOME_RESPONSAVEL")
             If Not parSintetico Then vlSQL.Append(", M.cdMaterial, P.dsMaterial")
-            vlSQL.Append(", SUM(M.qtdeSaida) AS qtdeConsumida, SUM(M.vlCustoItem) AS vlConsumido")
+            vlSQL.Append(", SUM(M.qtdeSaida) AS qtdeConsumida, SUM(M.qtdeSaida * M.vlCustoItem) AS vlConsumido")
             vlSQL.Append(" FROM Movimento M")
             vlSQL.Append(" JOIN Localizacao L ON L.cdLocalReduzido = M.cdOrgaoReduzido")
             vlSQL.Append(" JOIN CENTRO_CUSTO_LOCALIZACAO CCL ON CCL.FK_LOCALIZACAO = L.ID")
