@@ -89,7 +89,7 @@ Namespace Global.CM.Comum
                 Dim vlColuna As Integer = vlIndice
                 ' Colunas de valores (não os códigos e números de documento) são somadas.
                 vlNumericas(vlIndice) = vlLinhas.Any(Function(l) l(vlColuna) <> "") AndAlso vlLinhas.All(Function(l) l(vlColuna) = "" OrElse IsNumeric(l(vlColuna))) AndAlso
-                                        Not (LCase(vlCampos(vlIndice)).StartsWith("cd") OrElse LCase(vlCampos(vlIndice)).StartsWith("nr") OrElse LCase(vlCampos(vlIndice)).StartsWith("ano"))
+                                        Not (LCase(vlCampos(vlIndice)).StartsWith("cd") OrElse LCase(vlCampos(vlIndice)).StartsWith("nr") OrElse LCase(vlCampos(vlIndice)).StartsWith("ano") OrElse LCase(vlCampos(vlIndice)).StartsWith("codigo"))
             Next
             For Each vlLinha As String() In vlLinhas
                 If glbSaltouPagina Then supImprimeLinha(vlCabecalho)
