@@ -305,6 +305,31 @@ Public Class Cadastros
         Return locCodigo
     End Function
 
+    ''' <summary>Rows of tables keyed by a serial ID (table and ID), which Dispose removes, the last written first.</summary>
+    Private ReadOnly glfIds As New List(Of KeyValuePair(Of String, Integer))
+
+    ''' <summary>Writes a row of a table keyed by a serial ID (INSERT ... with parameters @p0 ...) and returns its ID; Dispose removes it.</summary>
+    Public Function ComId(parTabela As String, parColunas As String, ParamArray parValores() As Object) As Integer
+        Dim locId As Integer = CInt(Valor("INSERT INTO " & parTabela & " (" & parColunas & ") VALUES (" & String.Join(", ", Enumerable.Range(0, parValores.Length).Select(Function(i) "@p" & i)) & ") RETURNING ID", parValores))
+        glfIds.Add(New KeyValuePair(Of String, Integer)(parTabela, locId))
+        Return locId
+    End Function
+
+    '''
+    ''' A cost centre (CENTRO_CUSTO) of code parCodigo under this year's mask (a mask "99.99" is
+    ''' written when the year has none), to which the requesters parRequisitantes belong
+    ''' (CENTRO_CUSTO_LOCALIZACAO). Returns its ID.
+    '''
+    Public Function CentroCusto(parCodigo As String, parDescricao As String, ParamArray parRequisitantes() As Integer) As Integer
+        Dim locMascara As Object = Valor("SELECT MIN(ID) FROM CENTRO_CUSTO_MASCARA WHERE ANO_EXERCICIO = @p0", Today.Year)
+        If locMascara Is Nothing Then locMascara = ComId("CENTRO_CUSTO_MASCARA", "ANO_EXERCICIO, MASCARA", Today.Year, "99.99")
+        Dim locCentro As Integer = ComId("CENTRO_CUSTO", "FK_CENTRO_CUSTO_MASCARA, CODIGO, DESCRICAO, NOME_RESPONSAVEL", CInt(locMascara), parCodigo, parDescricao, "RESPONSAVEL DE TESTE")
+        For Each locRequisitante In parRequisitantes
+            ComId("CENTRO_CUSTO_LOCALIZACAO", "FK_CENTRO_CUSTO, FK_LOCALIZACAO", locCentro, CInt(Valor("SELECT ID FROM Localizacao WHERE cdLocalReduzido = @p0", locRequisitante)))
+        Next
+        Return locCentro
+    End Function
+
     ''' <summary>The general parameters changed by Parametro, with the values they had (Nothing: no row).</summary>
     Private ReadOnly glfParametros As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
 
@@ -316,7 +341,7 @@ Public Class Cadastros
         CM.Comum.modCMLIB.fugCarregaParametrosGlobais()
     End Sub
 
-    ''' <summary>Deletes every row, in every table, that carries one of the remembered codes in its column; gives the parameters their old values.</summary>
+    ''' <summary>Deletes every row, in every table, that carries one of the remembered codes in its column, and the rows written by ComId; gives the parameters their old values.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each locParametro In glfParametros
             Executa("DELETE FROM ParametrosGerais WHERE dsChave = @p0", locParametro.Key)
@@ -324,6 +349,10 @@ Public Class Cadastros
         Next
         If glfParametros.Count > 0 Then CM.Comum.modCMLIB.fugCarregaParametrosGlobais()
         glfParametros.Clear()
+        For locIndice As Integer = glfIds.Count - 1 To 0 Step -1
+            Executa("DELETE FROM " & glfIds(locIndice).Key & " WHERE ID = @p0", glfIds(locIndice).Value)
+        Next
+        glfIds.Clear()
         Dim locTabelas As New List(Of String())
         Dim locRs As VBLibrary.DAORecordset = Nothing
         If supCreateRecordsetParametros("SELECT c.table_name, c.column_name FROM information_schema.columns c JOIN information_schema.tables t ON t.table_name = c.table_name AND t.table_schema = c.table_schema" &
