@@ -66,7 +66,7 @@ Partial Public Class clrDevolucaoRequisicao
                                          " cdAlmoxarifadoOrigem, cdAlmoxarifadoDestino, inIncideDesconto, inAplicacaoImediata, sldQuantidade, sldValor, dtEmissao, cdOrgaoReduzido," &
                                          " qtdeEntrada, qtdeSaida, cdTqCombustivel, inIncideIPI, perIPI, vlFornecido)" &
                                          " VALUES (@p0, 3, @p1, 0, @p2, @p3, @p4, @p5, @p6, @p7, 0, 0, @p8, 0, 0, 0, ' ', ' ', @p9, @p10, 0, 0, 0, 0, 0, 0, @p11, @p12, @p8, 0, 0, 0, 0, 0)",
-                                         locAlmoxarifado, txtnrDevolucao.Text, CInt(.cdMaterial), locDtMovimento, locnrLancamento, locCusto, Math.Round(CDec(.qtdeDevolvida) * locCusto, 2),
+                                         locAlmoxarifado, txtnrDevolucao.Text, CInt(.cdMaterial), locDtMovimento, locnrLancamento, locCusto, locCusto,
                                          CInt(Val(mskcdMotivo.Text)), CDec(.qtdeDevolvida), locRequisicao, locRecibo, CDate(mskdtEmissao.FormattedText).Date, CInt(Val(mskcdLocalReduzido.Text)))
 
                     supExecutaParametros("UPDATE Movimento SET qtdeDevolvida = COALESCE(qtdeDevolvida, 0) + @p0 WHERE nrLancamento = (SELECT MAX(nrLancamento) FROM Movimento" &

@@ -49,7 +49,7 @@ Partial Public Class clrEntregaMaterialAF
                     locQtde = CDec(Val(.qtdeFornecida))
                     If CInt(Val(.cdMaterial)) = 0 OrElse locQtde = 0 Then Continue For
                     locCusto = funProcuravlCustoMedioSaldoData(locAlmoxarifado, CInt(.cdMaterial), locDtMovimento, 0)
-                    locNrLanc = funInsereMovimento(locAlmoxarifado, 1, txtnrRequisicao.Text, CInt(.cdMaterial), locDtMovimento, locCusto, Math.Round(locQtde * locCusto, 2), 0, locQtde,
+                    locNrLanc = funInsereMovimento(locAlmoxarifado, 1, txtnrRequisicao.Text, CInt(.cdMaterial), locDtMovimento, locCusto, locCusto, 0, locQtde,
                                                    qtdeRequisitada:=CDec(Val(.qtdePedida)), qtdeFornecida:=locQtde, nrRequisicao:=txtnrRequisicao.Text, nrRecibo:=txtnrRecibo.Text,
                                                    dtEmissao:=mskdtEmissao.FormattedText, cdOrgaoReduzido:=locOrgao)
                     supExecutaParametros("UPDATE Movimento SET cdTqCombustivel = @p0 WHERE nrLancamento = @p1", CInt(Val(.cdTanqueCombustivel & "")), locNrLanc)

@@ -75,7 +75,7 @@ Partial Public Class clrRequisicaoAF
                     locQtde = CDec(.qtdePedida)
                     locCusto = If(locEntregue, funProcuravlCustoMedioSaldoData(locAlmoxarifado, CInt(.cdMaterial), locDtMovimento, 0), 0D)
                     locNrLanc = funInsereMovimento(locAlmoxarifado, 1, txtnrRequisicao.Text, CInt(.cdMaterial), locDtMovimento, locCusto,
-                                                   If(locEntregue, Math.Round(locQtde * locCusto, 2), 0D), 0D, If(locEntregue, locQtde, 0D),
+                                                   locCusto, 0D, If(locEntregue, locQtde, 0D),
                                                    qtdeRequisitada:=locQtde, qtdeFornecida:=If(locEntregue, locQtde, 0D), dtEmissao:=mskdtEmissao.FormattedText,
                                                    cdOrgaoReduzido:=CInt(mskcdLocalReduzido.Text))
                     supExecutaParametros("UPDATE Movimento SET cdTqCombustivel = @p0 WHERE nrLancamento = @p1", CInt(Val(.cdTanqueCombustivel & "")), locNrLanc)
