@@ -1,10 +1,10 @@
 ' The register rows the CMMOVTO tests write before driving a screen, and their removal: storerooms
 ' (with their management unit, the session user's permission and the movement date), units of
 ' measure, materials (an opening balance recorded as Implantação do Saldo records it: a movement of
-' operation 0 and the product's own recalculation), suppliers, CFOPs, órgãos requisitantes, projects
-' and reasons; general parameters. Each code is the next free one. Dispose removes them (and gives the
-' parameters back their values), and with a storeroom, material or supplier every row of any table
-' that names it (movements, balances, notas, requisições ...).
+' operation 0 and the product's own recalculation; lots), suppliers, CFOPs, órgãos requisitantes,
+' projects and reasons; general parameters. Each code is the next free one. Dispose removes them
+' (and gives the parameters back their values), and with a storeroom, material or supplier every row
+' of any table that names it (movements, balances, notas, requisições ...).
 ' Also the small helpers the tests share: reading a value, typing into a field, clicking a button,
 ' answering the reversal's dialog (DadosEstorno).
 Imports System.Windows.Forms
@@ -156,6 +156,20 @@ Friend Class Cadastros
         Assert.True(CM.Comum.modRECALC.funRecalculaMovimento(parAlmox, parMaterial, locData, locMensagem), locMensagem)
         SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET sldQuantidade = S.q, sldValor = S.v, vlCustoMedio = CASE WHEN S.q = 0 THEN 0 ELSE ROUND(S.v / S.q, 4) END" &
                                                 " FROM (SELECT SUM(sldQuantidade) AS q, SUM(sldValor) AS v FROM Saldo WHERE cdMaterial = @p0) S WHERE cdMaterial = @p0", parMaterial)
+    End Sub
+
+    ''' <summary>
+    ''' Puts the material under lot control and gives it a lot in the storeroom with its balance, as
+    ''' the implantation records a lot (MaterialVencimento, and MovimentoVencimento under the
+    ''' material's opening balance there).
+    ''' </summary>
+    Friend Sub Lote(parAlmox As Integer, parMaterial As Integer, parLote As String, parValidade As Date, parQtde As Decimal)
+        SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET inControleVencimento = -1 WHERE cdMaterial = @p0", parMaterial)
+        SULibrary.modSUSQL.supExecutaParametros("INSERT INTO MaterialVencimento (cdAlmoxarifado, cdMaterial, nrLote, dtValidade, DATA_FABRICACAO, sldQuantidade) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)",
+                                                parAlmox, parMaterial, parLote, parValidade, parValidade.AddYears(-1), parQtde)
+        SULibrary.modSUSQL.supExecutaParametros("INSERT INTO MovimentoVencimento (cdAlmoxarifado, cdMaterial, nrLote, dtValidade, sldQuantidade, nrLancamento, dtMovimento, qtdeMovimentada, cdOperacao)" &
+                                                " SELECT @p0, @p1, @p2, @p3, @p4, nrLancamento, dtMovimento, @p4, 99 FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdMaterial = @p1 AND cdOperacao = 0",
+                                                parAlmox, parMaterial, parLote, parValidade, parQtde)
     End Sub
 
     Friend Function Fornecedor() As Integer
