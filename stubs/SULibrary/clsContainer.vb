@@ -185,9 +185,9 @@ Namespace Global.SULibrary
             Next
         End Sub
 
-        ''' <summary>Appends the current row of another container (fields of the same names).</summary>
+        ''' <summary>Copies the current row of another container (fields of the same names) into the current row (the caller inserts it first); on an empty container a row is started.</summary>
         Public Sub LoadRecordFromContainer(parOutro As clsContainer)
-            Insert()
+            If glfAtual < 1 OrElse glfAtual > glfLinhas.Count Then Insert()
             For i As Integer = 0 To parOutro.glfNomes.Count - 1
                 If glfIndice.ContainsKey(parOutro.glfNomes(i)) Then glfLinhas(glfAtual - 1)(glfIndice(parOutro.glfNomes(i))) = parOutro.Valor(i)
             Next
