@@ -19,6 +19,8 @@ Public Class Cadastros
     Private glfUnidadeGestora As Integer
     Private glfUnidadeMedida As Integer
     Private ReadOnly glfClasses As New Dictionary(Of Integer, Integer)
+    ''' <summary>Deletes of rows no remembered code reaches, run by Dispose.</summary>
+    Private ReadOnly glfLimpezas As New List(Of Action)
 
     ''' <summary>The first column of the first row of a query, or Nothing.</summary>
     Public Shared Function Valor(parSQL As String, ParamArray parValores() As Object) As Object
@@ -201,6 +203,13 @@ Public Class Cadastros
         Return locCodigo
     End Function
 
+    ''' <summary>The test user may use the requester (UsuarioOrgao, by its structured code, this year).</summary>
+    Public Sub PermiteOrgao(parRequisitante As Integer)
+        Dim locCodigo As String = CStr(Valor("SELECT cdLocalizacao FROM Localizacao WHERE cdLocalReduzido = @p0", parRequisitante))
+        Executa("INSERT INTO UsuarioOrgao (cdUsuario, cdOrgao, dtAno) VALUES (@p0, @p1, @p2)", Sessao.UsuarioTeste, locCodigo, Today.Year)
+        glfLimpezas.Add(Sub() Executa("DELETE FROM UsuarioOrgao WHERE cdUsuario = @p0 AND cdOrgao = @p1", Sessao.UsuarioTeste, locCodigo))
+    End Sub
+
     ''' <summary>The materials only the requester may requisition (ProdutoOrgao).</summary>
     Public Sub Exclusivo(parRequisitante As Integer, ParamArray parMateriais() As Integer)
         For Each locMaterial In parMateriais
@@ -254,15 +263,15 @@ Public Class Cadastros
 
     ''' <summary>
     ''' A requisition of one material by a requester, delivered in full: Requisicao and its delivery
-    ''' (operation 1). Returns the movement's nrLancamento.
+    ''' (operation 1), under the delivery's receipt number parRecibo. Returns the movement's nrLancamento.
     ''' </summary>
-    Public Function Requisicao(parAlmoxarifado As Integer, parRequisitante As Integer, parNumero As String, parData As Date, parMaterial As Integer, parQuantidade As Decimal, parCustoUnitario As Decimal, Optional parProjeto As Integer = 0) As Integer
+    Public Function Requisicao(parAlmoxarifado As Integer, parRequisitante As Integer, parNumero As String, parData As Date, parMaterial As Integer, parQuantidade As Decimal, parCustoUnitario As Decimal, Optional parProjeto As Integer = 0, Optional parRecibo As String = " ") As Integer
         If Valor("SELECT 1 FROM Requisicao WHERE cdAlmoxarifado = @p0 AND nrRequisicao = @p1", parAlmoxarifado, parNumero) Is Nothing Then
             Executa("INSERT INTO Requisicao (cdAlmoxarifado, nrRequisicao, cdLocalReduzido, cdProjeto, dtRequisicao, dtMovimento, inAplicacao) VALUES (@p0, @p1, @p2, @p3, @p4, @p4, 'C')",
                     parAlmoxarifado, parNumero, parRequisitante, parProjeto, parData)
         End If
         Return Movimento(parAlmoxarifado, parMaterial, 1, parData, parQuantidade, parCustoUnitario, "cdOrgaoReduzido", parRequisitante, "nrRequisicao", parNumero, "nrDocumento", parNumero,
-                         "qtdeRequisitada", parQuantidade, "qtdeFornecida", parQuantidade, "vlFornecido", Math.Round(parQuantidade * parCustoUnitario, 2))
+                         "qtdeRequisitada", parQuantidade, "qtdeFornecida", parQuantidade, "vlFornecido", Math.Round(parQuantidade * parCustoUnitario, 2), "nrRecibo", parRecibo)
     End Function
 
     ''' <summary>A purchase order (Pedido, of consumption materials) with an item of a material for a requester: the quantity ordered and the quantity received so far.</summary>
@@ -314,6 +323,31 @@ Public Class Cadastros
         Return locCodigo
     End Function
 
+    ''' <summary>Rows of tables keyed by a serial ID (table and ID), which Dispose removes, the last written first.</summary>
+    Private ReadOnly glfIds As New List(Of KeyValuePair(Of String, Integer))
+
+    ''' <summary>Writes a row of a table keyed by a serial ID (INSERT ... with parameters @p0 ...) and returns its ID; Dispose removes it.</summary>
+    Public Function ComId(parTabela As String, parColunas As String, ParamArray parValores() As Object) As Integer
+        Dim locId As Integer = CInt(Valor("INSERT INTO " & parTabela & " (" & parColunas & ") VALUES (" & String.Join(", ", Enumerable.Range(0, parValores.Length).Select(Function(i) "@p" & i)) & ") RETURNING ID", parValores))
+        glfIds.Add(New KeyValuePair(Of String, Integer)(parTabela, locId))
+        Return locId
+    End Function
+
+    '''
+    ''' A cost centre (CENTRO_CUSTO) of code parCodigo under this year's mask (a mask "99.99" is
+    ''' written when the year has none), to which the requesters parRequisitantes belong
+    ''' (CENTRO_CUSTO_LOCALIZACAO). Returns its ID.
+    '''
+    Public Function CentroCusto(parCodigo As String, parDescricao As String, ParamArray parRequisitantes() As Integer) As Integer
+        Dim locMascara As Object = Valor("SELECT MIN(ID) FROM CENTRO_CUSTO_MASCARA WHERE ANO_EXERCICIO = @p0", Today.Year)
+        If locMascara Is Nothing Then locMascara = ComId("CENTRO_CUSTO_MASCARA", "ANO_EXERCICIO, MASCARA", Today.Year, "99.99")
+        Dim locCentro As Integer = ComId("CENTRO_CUSTO", "FK_CENTRO_CUSTO_MASCARA, CODIGO, DESCRICAO, NOME_RESPONSAVEL", CInt(locMascara), parCodigo, parDescricao, "RESPONSAVEL DE TESTE")
+        For Each locRequisitante In parRequisitantes
+            ComId("CENTRO_CUSTO_LOCALIZACAO", "FK_CENTRO_CUSTO, FK_LOCALIZACAO", locCentro, CInt(Valor("SELECT ID FROM Localizacao WHERE cdLocalReduzido = @p0", locRequisitante)))
+        Next
+        Return locCentro
+    End Function
+
     ''' <summary>The general parameters changed by Parametro, with the values they had (Nothing: no row).</summary>
     Private ReadOnly glfParametros As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
 
@@ -325,7 +359,7 @@ Public Class Cadastros
         CM.Comum.modCMLIB.fugCarregaParametrosGlobais()
     End Sub
 
-    ''' <summary>Deletes every row, in every table, that carries one of the remembered codes in its column; gives the parameters their old values.</summary>
+    ''' <summary>Deletes every row, in every table, that carries one of the remembered codes in its column, and the rows written by ComId; gives the parameters their old values.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each locParametro In glfParametros
             Executa("DELETE FROM ParametrosGerais WHERE dsChave = @p0", locParametro.Key)
@@ -333,6 +367,10 @@ Public Class Cadastros
         Next
         If glfParametros.Count > 0 Then CM.Comum.modCMLIB.fugCarregaParametrosGlobais()
         glfParametros.Clear()
+        For locIndice As Integer = glfIds.Count - 1 To 0 Step -1
+            Executa("DELETE FROM " & glfIds(locIndice).Key & " WHERE ID = @p0", glfIds(locIndice).Value)
+        Next
+        glfIds.Clear()
         Dim locTabelas As New List(Of String())
         Dim locRs As VBLibrary.DAORecordset = Nothing
         If supCreateRecordsetParametros("SELECT c.table_name, c.column_name FROM information_schema.columns c JOIN information_schema.tables t ON t.table_name = c.table_name AND t.table_schema = c.table_schema" &
@@ -348,6 +386,10 @@ Public Class Cadastros
             supExecutaParametros("DELETE FROM " & locTabela(0) & " WHERE " & locTabela(1) & " = ANY(@p0)", New Object() {glfCodigos(locChave).ToArray()})
         Next
         glfCodigos.Clear()
+        For Each locLimpeza In glfLimpezas
+            locLimpeza()
+        Next
+        glfLimpezas.Clear()
     End Sub
 
 End Class
