@@ -77,10 +77,10 @@ Namespace Global.CM.Comum
 
         ''' <summary>
         ''' Descrição do órgão (Localizacao) pelo código reduzido, na estrutura do ano informado; sem
-        ''' controle de órgão por ano, a estrutura é única (dtAno 0).
+        ''' controle de órgão por ano (ano 0), a do ano mais recente (o cadastro grava o ano corrente).
         ''' </summary>
         Public Function funProcuraDsLocal(ByVal parcdLocalReduzido As Object, ByVal pardtAno As Object) As String
-            Return funValorConsulta("SELECT dsLocalizacao FROM Localizacao WHERE cdLocalReduzido = @p0 AND dtAno IN (@p1, 0) ORDER BY dtAno DESC LIMIT 1",
+            Return funValorConsulta("SELECT dsLocalizacao FROM Localizacao WHERE cdLocalReduzido = @p0 AND (@p1 = 0 OR dtAno IN (@p1, 0)) ORDER BY dtAno DESC LIMIT 1",
                                     funCodigo(parcdLocalReduzido), funCodigo(pardtAno))
         End Function
 
