@@ -420,11 +420,11 @@ Partial Public Class clrRequisicao
                 chkEntregaImediata.Enabled = False
 
                 mskcdAlmoxarifado.Enabled = False
-                txtnrRequisicao_Leave()
                 ' For immediate delivery the requisition number is filled in through
-                ' txtnrRequisicao_Leave before the store room is locked. The movement date is
-                ' set here and set again below.
+                ' txtnrRequisicao_Leave, which checks the movement date's lock: the date is set
+                ' first (and set again below).
                 mskdtMovimento.Text = funProcuraDtMovimento(CShort(mskcdAlmoxarifado.Text))
+                txtnrRequisicao_Leave()
 
             Else
                 txtnrRequisicao.Enabled = True
