@@ -120,9 +120,9 @@ Module modINFORM
         Return If(parValor Is Nothing OrElse IsDBNull(parValor), 0D, CDec(parValor))
     End Function
 
-    ''' <summary>A quantity as Val reads it back: no thousands separator, a point for decimals.</summary>
+    ''' <summary>A quantity as the grid shows it, in the screen's culture and the column's mask (no thousands separator, so Val still reads its whole part).</summary>
     Private Function Numero(ByVal parValor As Object) As String
-        Return ValorOuZero(parValor).ToString(Globalization.CultureInfo.InvariantCulture)
+        Return CStr(ValorOuZero(parValor))
     End Function
 #End Region
 
