@@ -56,7 +56,16 @@ Namespace Global.SUControls
 
         Private Sub EndQuiet(ByVal sender As Object, ByVal e As EventArgs)
             RemoveHandler Application.Idle, AddressOf EndQuiet
-            mQuiet = False
+            If mQuiet Then mQuiet = False : EnterFocused()
+        End Sub
+
+        ' When the quiet ends, the field that holds the focus gets its Enter, as VB6 gives the first
+        ' field its GotFocus once the form is shown.
+        Private Sub EnterFocused()
+            Dim c As Control = ActiveControl
+            If c IsNot Nothing AndAlso c.ContainsFocus AndAlso Not mClosed Then
+                GetType(Control).GetMethod("OnEnter", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+            End If
         End Sub
 
         Friend Shared Function Quiet(ByVal c As Control) As Boolean
@@ -400,7 +409,7 @@ Namespace Global.SUControls
             Finally
                 mInPaint = False
                 mPainted = True
-                mQuiet = False
+                If mQuiet Then mQuiet = False : EnterFocused()
             End Try
             If mRepaint Then mRepaint = False : Invalidate()
         End Sub
