@@ -216,18 +216,32 @@ Namespace Global.CM.Comum
 
         ''' <summary>
         ''' Preenche a grade de saldos por local físico do almoxarifado (a partir da posição 1) com as
-        ''' linhas da consulta; a descrição do local vem da tabela LocalFisico.
+        ''' linhas da consulta, uma por local (as linhas de um mesmo local, uma por material, somadas);
+        ''' a descrição do local vem da tabela LocalFisico.
         ''' </summary>
         Public Sub subMontaTrueGridLocalFisico(ByVal parRecordset As DAORecordset, ByRef parLocais() As typLocalFisicoMaterial, ByVal parcdAlmoxarifado As Object,
                                                ByVal parIndice As Object, ByVal parcdUnidadeGestora As Object)
             Dim vlLista As New List(Of typLocalFisicoMaterial) From {New typLocalFisicoMaterial}
+            Dim vlSomas As New Dictionary(Of String, Decimal())
             Do While Not parRecordset.EOF
                 Dim vlCodigo As String = CStr(If(funCampoRS(parRecordset, "cdLocalFisico"), ""))
-                Dim vlDescricao As String = funTexto(funValor("SELECT dsLocalFisico FROM LocalFisico WHERE cdLocalFisico = @p0 LIMIT 1", vlCodigo))
-                vlLista.Add(New typLocalFisicoMaterial With {
-                    .LocalFisico = supEditaMascara(vlCodigo, glbMascLocalFisico) & If(vlDescricao <> "", " - " & vlDescricao, ""),
-                    .sldQuantidade = funFormataQuantidade(funCampoRS(parRecordset, "SaldoQtdade", "sldQuantidade")),
-                    .sldValor = funFormataValor(funCampoRS(parRecordset, "SaldoValor", "sldValor"))})
+                Dim vlQuantidade As Object = funCampoRS(parRecordset, "SaldoQtdade", "sldQuantidade")
+                Dim vlValor As Object = funCampoRS(parRecordset, "SaldoValor", "sldValor")
+                If vlSomas.ContainsKey(vlCodigo) AndAlso vlQuantidade IsNot Nothing Then
+                    Dim vlSoma() As Decimal = vlSomas(vlCodigo)
+                    vlSoma(0) += CDec(vlQuantidade) : vlSoma(1) += CDec(If(vlValor, 0D))
+                    Dim vlIndice As Integer = vlLista.FindIndex(Function(l) l.LocalFisico IsNot Nothing AndAlso l.LocalFisico.StartsWith(supEditaMascara(vlCodigo, glbMascLocalFisico)))
+                    Dim vlLinha As typLocalFisicoMaterial = vlLista(vlIndice)
+                    vlLinha.sldQuantidade = funFormataQuantidade(vlSoma(0)) : vlLinha.sldValor = funFormataValor(vlSoma(1))
+                    vlLista(vlIndice) = vlLinha
+                Else
+                    If vlQuantidade IsNot Nothing Then vlSomas(vlCodigo) = {CDec(vlQuantidade), CDec(If(vlValor, 0D))}
+                    Dim vlDescricao As String = funTexto(funValor("SELECT dsLocalFisico FROM LocalFisico WHERE cdLocalFisico = @p0 LIMIT 1", vlCodigo))
+                    vlLista.Add(New typLocalFisicoMaterial With {
+                        .LocalFisico = supEditaMascara(vlCodigo, glbMascLocalFisico) & If(vlDescricao <> "", " - " & vlDescricao, ""),
+                        .sldQuantidade = funFormataQuantidade(vlQuantidade),
+                        .sldValor = funFormataValor(vlValor)})
+                End If
                 parRecordset.MoveNext()
             Loop
             parRecordset.Close()
