@@ -1,0 +1,44 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Relatórios > Baixa de Inservível (mnuRBaixaInservivel): a warehouse's write-offs of unusable material in the period, with quantities and values.</summary>
+Public Class RelatorioBaixaInservivelTests
+
+    <Fact>
+    Public Sub ImprimeAsBaixasDoPeriodo()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
+                            Dim locInicial = New Date(Today.Year, Today.Month, 1).ToString("dd/MM/yyyy")
+                            Dim locFinal = Today.ToString("dd/MM/yyyy")
+                            Dim locMotivo = locDados.Novo("Motivo", "cdMotivo")
+                            Cadastros.Executa("INSERT INTO Motivo (cdMotivo, dsMotivo) VALUES (@p0, @p1)", locMotivo, "MATERIAL DANIFICADO DE TESTE")
+                            Cadastros.Executa("INSERT INTO BaixaInservivel (cdAlmoxarifado, nrBaixaInservivel, dtMovimento, cdMotivo) VALUES (@p0, @p1, @p2, @p3)", locAlmoxarifado, "1/" & Today.Year, Today, locMotivo)
+                            locDados.Movimento(locAlmoxarifado, locCaneta, 15, Today, 3, 1.5D, "nrDocumento", "1/" & Today.Year, "nrBaixaInservivel", "1/" & Today.Year, "dsJustificativaBaixa", "QUEBRADA")
+                            locDados.Movimento(locAlmoxarifado, locPapel, 15, Today, 2, 2.5D, "nrDocumento", "1/" & Today.Year, "nrBaixaInservivel", "1/" & Today.Year, "dsJustificativaBaixa", "MOLHADO")
+                            ' 3 pens at 1,50 and 2 sheets at 2,50 written off.
+                            locEsperado = {locAlmoxarifado & " - ALMOXARIFADO DE TESTE | 5,00 | 9,50",
+                                           "Valor Total das Baixas | 9,50"}
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmRelBaixaInservivel)(locMdi.mnuRBaixaInservivel)
+                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskdtInicial)
+                            Sessao.Digita(locForm, locForm.mskdtInicial, locInicial, locForm.mskdtFinal)
+                            Sessao.Digita(locForm, locForm.mskdtFinal, locFinal, locForm.mskcdClasseReduzido)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locLinhas = Sessao.Relatorio()
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+    End Sub
+
+End Class

@@ -1,0 +1,43 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Relatórios > Consumo Médio (mnuRSaldoMedio): a warehouse's materials with their consumption in the period and its monthly average against the stock.</summary>
+Public Class RelatorioConsumoMedioTests
+
+    <Fact>
+    Public Sub ImprimeOConsumoMedioDoPeriodo()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
+                            Dim locInicial = New Date(Today.Year, Today.Month, 1).ToString("dd/MM/yyyy")
+                            Dim locFinal = Today.ToString("dd/MM/yyyy")
+                            locDados.Saldo(locAlmoxarifado, locPapel, 7, 17.5D)
+                            locDados.Requisicao(locAlmoxarifado, locDados.Requisitante("ORGAO DE TESTE"), "601", Today, locPapel, 3, 2.5D)
+                            Cadastros.Executa("INSERT INTO ParametroEstoque (cdAlmoxarifado, cdMaterial, qtdeEstoqueMinimo, qtdeEstoqueMaximo, qtdeEstoqueMedio, perReposicao) VALUES (@p0, @p1, 10, 50, 30, 20)", locAlmoxarifado, locPapel)
+                            ' 3 delivered in the one month of the period: average 3; 7 in stock.
+                            locEsperado = {"Almoxarifado: " & locAlmoxarifado.ToString("00000") & " - ALMOXARIFADO DE TESTE Período de " & locInicial & " até " & locFinal,
+                                           locPapel.ToString("00000") & " PAPEL A4 DE TESTE UT 0,0000",
+                                           "10,0000 30,0000 50,0000 3,00 3,00 0,0000 0,0000 3,0000 7,0000"}
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmRelatorioConsumoMedio)(locMdi.mnuRSaldoMedio)
+                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskdtInicio)
+                            Sessao.Digita(locForm, locForm.mskdtInicio, locInicial, locForm.mskdtFim)
+                            Sessao.Digita(locForm, locForm.mskdtFim, locFinal, locForm.mskcdProduto)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locLinhas = Sessao.Relatorio()
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+    End Sub
+
+End Class

@@ -1,0 +1,42 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Relatórios > Saldo por Local Físico (mnuRSaldoLocalFisico): a warehouse's balances by physical place.</summary>
+Public Class RelatorioSaldoLocalFisicoTests
+
+    <Fact>
+    Public Sub ImprimeOSaldoDeCadaLocalFisico()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
+                            Dim locInicial = New Date(Today.Year, Today.Month, 1).ToString("dd/MM/yyyy")
+                            Dim locFinal = Today.ToString("dd/MM/yyyy")
+                            Dim locLocal = locDados.Novo("LocalFisico", "cdLocalFisicoReduzido")
+                            Cadastros.Executa("INSERT INTO LocalFisico (cdLocalFisicoReduzido, cdLocalFisico, dsLocalFisico, inNatureza) VALUES (@p0, @p1, @p2, @p3)", locLocal, Cadastros.Codigo(locLocal), "PRATELEIRA DE TESTE", "A")
+                            locDados.Saldo(locAlmoxarifado, locPapel, 7, 17.5D)
+                            locDados.Saldo(locAlmoxarifado, locCaneta, 4, 6D)
+                            Cadastros.Executa("INSERT INTO SaldoLocalFisico (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, sldQuantidade, sldValor) VALUES (@p0, @p1, @p2, 7, 17.5)", locAlmoxarifado, locPapel, locLocal)
+                            Cadastros.Executa("INSERT INTO SaldoLocalFisico (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, sldQuantidade, sldValor) VALUES (@p0, @p1, @p2, 4, 6)", locAlmoxarifado, locCaneta, locLocal)
+                            ' One line a place: the two materials' balances there summed.
+                            locEsperado = {Cadastros.Codigo(locLocal) & " - PRATELEIRA DE TESTE 11,0000 23,50"}
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmRelatorioSaldoLocalFisico)(locMdi.mnuRSaldoLocalFisico)
+                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.txtcdLocalFisico)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locLinhas = Sessao.Relatorio()
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+    End Sub
+
+End Class

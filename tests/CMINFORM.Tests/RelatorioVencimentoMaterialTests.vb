@@ -1,0 +1,43 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Relatórios > Validade de Produtos (mnuRMaterialVenc): a warehouse's lots whose expiry falls in the period, with their balances.</summary>
+Public Class RelatorioVencimentoMaterialTests
+
+    <Fact>
+    Public Sub ImprimeOsLotesQueVencemNoPeriodo()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
+                            Dim locInicial = New Date(Today.Year, Today.Month, 1).ToString("dd/MM/yyyy")
+                            Dim locFinal = Today.ToString("dd/MM/yyyy")
+                            locDados.Saldo(locAlmoxarifado, locPapel, 7, 17.5D)
+                            locDados.Lote(locAlmoxarifado, locPapel, "L1", Today.AddDays(10), 4)
+                            locDados.Lote(locAlmoxarifado, locPapel, "L2", Today.AddDays(40), 3)
+                            locFinal = Today.AddDays(20).ToString("dd/MM/yyyy")
+                            ' L2 expires after the period.
+                            locEsperado = {locDados.UnidadeGestora & " - UNIDADE GESTORA DE TEST " & locAlmoxarifado & " - ALMOXARIFADO DE TESTE " & locPapel & " - PAPEL A4 DE TESTE UT L1 " & Today.AddDays(10).ToString("dd/MM/yyyy") & " 4,0000"}
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmRelatorioVencimentoMaterial)(locMdi.mnuRMaterialVenc)
+                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
+                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskdtInicial)
+                            Sessao.Digita(locForm, locForm.mskdtInicial, locInicial, locForm.mskdtFinal)
+                            Sessao.Digita(locForm, locForm.mskdtFinal, locFinal, locForm.mskcdClasseReduzido)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locLinhas = Sessao.Relatorio()
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+    End Sub
+
+End Class

@@ -1,0 +1,50 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Relatórios > Validade de Produtos por Local Físico (mnuRValLocal): a warehouse's lots expiring in the period under their physical place.</summary>
+Public Class RelatorioVencimentoPorLocalTests
+
+    <Fact>
+    Public Sub ImprimeOsLotesPorLocalFisico()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
+                            Dim locInicial = New Date(Today.Year, Today.Month, 1).ToString("dd/MM/yyyy")
+                            Dim locFinal = Today.ToString("dd/MM/yyyy")
+                            Dim locLocal = locDados.Novo("LocalFisico", "cdLocalFisicoReduzido")
+                            Cadastros.Executa("INSERT INTO LocalFisico (cdLocalFisicoReduzido, cdLocalFisico, dsLocalFisico, inNatureza) VALUES (@p0, @p1, @p2, @p3)", locLocal, Cadastros.Codigo(locLocal), "PRATELEIRA DE TESTE", "A")
+                            locDados.Saldo(locAlmoxarifado, locPapel, 7, 17.5D)
+                            locDados.Lote(locAlmoxarifado, locPapel, "L1", Today.AddDays(10), 4)
+                            locDados.Lote(locAlmoxarifado, locPapel, "L2", Today.AddDays(40), 3)
+                            ' The lots' movements at the place: L1 in with 6 and 2 out, L2 in with 3 (it expires after the period).
+                            For Each locMovimento In {Tuple.Create("L1", 10, 6D), Tuple.Create("L1", 10, -2D), Tuple.Create("L2", 40, 3D)}
+                                Cadastros.Executa("INSERT INTO MovimentoLoteLocal (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, nrLancamento, nrLote, dtValidade, qtdeMovimentada) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6)",
+                                                  locAlmoxarifado, locPapel, locLocal, locDados.Novo("Movimento", "nrLancamento"), locMovimento.Item1, Today.AddDays(locMovimento.Item2), locMovimento.Item3)
+                            Next
+                            locFinal = Today.AddDays(20).ToString("dd/MM/yyyy")
+                            locEsperado = {"Local Físico: " & locLocal & " - PRATELEIRA DE TESTE",
+                                           locDados.UnidadeGestora.ToString("0000") & " " & locAlmoxarifado & " - ALMOXARIFADO D " & locPapel & " - PAPEL A4 DE TESTE UT L1 " & Today.AddDays(10).ToString("dd/MM/yyyy") & " 4,0000"}
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmRelVencimentoPorLocal)(locMdi.mnuRValLocal)
+                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
+                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskdtInicial)
+                            Sessao.Digita(locForm, locForm.mskdtInicial, locInicial, locForm.mskdtFinal)
+                            Sessao.Digita(locForm, locForm.mskdtFinal, locFinal, locForm.mskcdClasseReduzido)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locLinhas = Sessao.Relatorio()
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+    End Sub
+
+End Class
