@@ -59,7 +59,7 @@ Partial Public Class clrGerenciaNFE
 
         'Se a critica for razão social divergente, mas a consulta vai ser feita em arquivos diretamente do 
         'diretório, abrindo o XML é facil identificar a critica sobre a NF-e
-        If cboSituacao.ItemData(cboSituacao.ListIndex) = enumSituacaoArquivoNF.criticas And cboCritica.ItemData(cboCritica.ListIndex) <> -99 Then
+        If cboSituacao.ItemData(cboSituacao.ListIndex) = enumSituacaoArquivoNF.criticas And cboCritica.ItemData(cboCritica.ListIndex) <> 99 Then
             ' Used only for the critiques situation when a specific critique is chosen (item data
             ' other than -99). It keeps invoices that have at least one NFE_CRITICA row with that
             ' critique code.
@@ -71,9 +71,9 @@ Partial Public Class clrGerenciaNFE
             strConsulta = strConsulta & " )"
         End If
 
-        ' The invoice type filter is skipped for files still to be imported, and also when the
-        ' type combo holds -99.
-        If cboTpNFE_NFSE.ItemData(cboTpNFE_NFSE.ListIndex) <> -99 And cboSituacao.ItemData(cboSituacao.ListIndex) <> enumSituacaoArquivoNF.paraImportacao Then
+        ' The invoice type filter is skipped for files still to be imported, and also for "Todos"
+        ' (99, as funCarregaTipoNF gives it).
+        If cboTpNFE_NFSE.ItemData(cboTpNFE_NFSE.ListIndex) <> 99 And cboSituacao.ItemData(cboSituacao.ListIndex) <> enumSituacaoArquivoNF.paraImportacao Then
             strConsulta = strConsulta & " AND FK_NFE_TIPO = " & cboTpNFE_NFSE.ItemData(cboTpNFE_NFSE.ListIndex)
         End If
 
