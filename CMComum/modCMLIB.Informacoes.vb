@@ -78,11 +78,9 @@ Namespace Global.CM.Comum
             Return False
         End Function
 
-        ''' <summary>True quando o texto é um mês/ano válido (mm/aaaa); senão informa o usuário.</summary>
+        ''' <summary>True quando o texto é um mês/ano válido (mm/aaaa); a mensagem da recusa é a de quem chama.</summary>
         Public Function funConsisteMesAno(ByVal parMesAno As String) As Boolean
-            If funValidaMesAno(parMesAno) Then Return True
-            supSMsgBox("Mês/ano inválido.", MsgBoxStyle.Exclamation)
-            Return False
+            Return funValidaMesAno(parMesAno)
         End Function
 
         ''' <summary>True quando o texto é um mês/ano válido (mm/aaaa ou mmaaaa).</summary>
