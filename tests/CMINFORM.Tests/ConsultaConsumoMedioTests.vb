@@ -42,4 +42,27 @@ Public Class ConsultaConsumoMedioTests
         Assert.Equal(locEsperadas, locLinhas)
     End Sub
 
+    <Fact>
+    Public Sub ExigeAUnidadeGestoraERecusaAlmoxarifadoSemPermissao()
+        Dim locMensagens() As String = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
+                            Dim locAlheio = locDados.Almoxarifado("ALMOXARIFADO DE OUTRO USUARIO")
+                            Cadastros.Executa("DELETE FROM PermissaoAlmoxarifado WHERE cdAlmoxarifado = @p0", locAlheio)
+
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmConsultaConsumoMedio)(locMdi.mnuCSaldoMedio)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
+                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlheio), locForm.mskcdProduto)
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Equal({"Este campo tem conteúdo obrigatório.", "M0002 - Acesso não permitido a este almoxarifado!"}, locMensagens)
+    End Sub
+
 End Class

@@ -55,4 +55,23 @@ Public Class ConsultaConsumoRequisitanteTests
         Assert.Equal(locEsperadas, locMateriais.Concat(locClasses))
     End Sub
 
+    <Fact>
+    Public Sub EmMesesRecusaUmMesInvalido()
+        Dim locMensagens() As String = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Dim locInicio = Sessao.Mensagens.Count
+                        Dim locForm = Sessao.Abre(Of frmConsultaConsumoRequisitante)(locMdi.mnuCConsumoRequisitante)
+                        locForm.optTipoValores1.Checked = True
+                        System.Windows.Forms.Application.DoEvents()
+                        Sessao.Digita(locForm, locForm.mskdtInicio, "13" & Today.Year, locForm.mskdtFim)
+                        Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                        locMensagens = Sessao.MensagensDesde(locInicio)
+                        locForm.Close()
+                    End Sub)
+
+        ' Refused on leaving the field and again at Consulta.
+        Assert.Equal({"Período inválido !", "Período inválido !"}, locMensagens)
+    End Sub
+
 End Class

@@ -43,4 +43,28 @@ Public Class ConsultaMaterialTests
         Assert.Equal(locEsperadas, locTela)
     End Sub
 
+    <Fact>
+    Public Sub SemNiveisDeEstoqueMostraOCadastroERecusaOutroTipo()
+        Dim locTela As New List(Of String)
+        Dim locMensagens() As String = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locMesa = locDados.Material("MESA DE TESTE", 2)
+
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmConsultaMaterial)(locMdi.mnuCMaterial)
+                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locMesa), locForm.trgAlmoxarifado)
+                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgAlmoxarifado)
+                            locTela.Add(locForm.lbldaMaterial.Caption & "|" & locForm.trgAlmoxarifado.Rows)
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Equal({"Produto não cadastrado ou não é material de consumo!"}, locMensagens)
+        Assert.Equal({"PAPEL A4 DE TESTE|0"}, locTela)
+    End Sub
+
 End Class
