@@ -1,0 +1,28 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Impressão de Tabelas: a table without rows (Agência) is refused with the screen's message.</summary>
+Public Class ImpressaoTabelasRegrasTests
+
+    <Fact>
+    Public Sub TabelaVaziaERecusadaComSuaMensagem()
+        Dim locMensagens As New List(Of String)
+        Dim locRelatorio As List(Of String) = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmImprimeTabelas)(locMdi.mnuRelatorioAgencia)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locRelatorio = Sessao.Relatorio()
+                            locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Equal({"Não há Agências cadastradas."}, locMensagens.ToArray())
+        Assert.Empty(locRelatorio)
+    End Sub
+
+End Class

@@ -1,0 +1,37 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Consumo por Requisitante: by classification with two product types, an unknown warehouse and a warehouse without consumption are refused with the screen's messages.</summary>
+Public Class RelatorioConsumoRegrasTests
+
+    <Fact>
+    Public Sub DoisTiposPorClassificacaoAlmoxarifadoDesconhecidoESemConsumo()
+        Dim locMensagens As New List(Of String)
+        Dim locRelatorio As List(Of String) = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmRelatorioConsumo)(locMdi.mnuRConsumo)
+                            locForm.chkTipoProduto1.Value = 1
+                            locForm.optTipoRelatorio1.Value = True
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locForm.chkTipoProduto1.Value = 0
+                            locForm.optTipoRelatorio0.Value = True
+                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, "99999", locForm.mskcdClasseReduzido)
+                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locRelatorio = Sessao.Relatorio()
+                            locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Equal({"Para a impressão por Classificação ou Produto por Classificação é necessário optar somente por um Tipo de Produto !",
+                      "Almoxarifado não cadastrado !",
+                      "Não existe Consumo para a seleção!"}, locMensagens.ToArray())
+        Assert.Empty(locRelatorio)
+    End Sub
+
+End Class

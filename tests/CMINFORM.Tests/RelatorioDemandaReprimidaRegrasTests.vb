@@ -1,0 +1,35 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Demanda Reprimida: by classification with two product types and a material without requisitions are refused with the screen's messages.</summary>
+Public Class RelatorioDemandaReprimidaRegrasTests
+
+    <Fact>
+    Public Sub DoisTiposPorClassificacaoESemConsumo()
+        Dim locMensagens As New List(Of String)
+        Dim locRelatorio As List(Of String) = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmRelatorioDemandaReprimida)(locMdi.mnuRDemandaReprimida)
+                            locForm.chkTipoProduto1.Value = 1
+                            locForm.optTipoRelatorio1.Value = True
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locForm.chkTipoProduto1.Value = 0
+                            locForm.optTipoRelatorio0.Value = True
+                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locDados.Material("PAPEL A4 DE TESTE")), locForm.mskcdLocalReduzido)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locRelatorio = Sessao.Relatorio()
+                            locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Equal({"Para a impressão por Classificação ou Produto por Classificação é necessário optar somente por um Tipo de Produto !",
+                      "Não existe Consumo para a seleção!"}, locMensagens.ToArray())
+        Assert.Empty(locRelatorio)
+    End Sub
+
+End Class

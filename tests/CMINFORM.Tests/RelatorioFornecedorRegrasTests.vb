@@ -1,0 +1,34 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Fornecedor: a backwards code range and a range without suppliers are refused with the screen's messages.</summary>
+Public Class RelatorioFornecedorRegrasTests
+
+    <Fact>
+    Public Sub IntervaloAoContrarioESemFornecedores()
+        Dim locMensagens As New List(Of String)
+        Dim locRelatorio As List(Of String) = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmRelatorioFornecedor)(locMdi.mnuRFornecedor)
+                            Sessao.Digita(locForm, locForm.mskcdFornecedorInicial, "99998", locForm.mskcdFornecedorFinal)
+                            Sessao.Digita(locForm, locForm.mskcdFornecedorFinal, "99997", locForm.optFornecedorNumerico)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            Sessao.Digita(locForm, locForm.mskcdFornecedorFinal, "99999", locForm.optFornecedorNumerico)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locRelatorio = Sessao.Relatorio()
+                            locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Equal({"O fornecedor final deve ser maior que o incial!",
+                      "O fornecedor final deve ser maior que o incial!",
+                      "Não existem Fornecedores para o intervalo!"}, locMensagens.ToArray())
+        Assert.Empty(locRelatorio)
+    End Sub
+
+End Class

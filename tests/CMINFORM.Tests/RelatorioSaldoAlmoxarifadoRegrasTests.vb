@@ -1,0 +1,33 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Saldo por Almoxarifado: the management unit left empty and a warehouse without balances are refused with the screen's messages.</summary>
+Public Class RelatorioSaldoAlmoxarifadoRegrasTests
+
+    <Fact>
+    Public Sub SemUnidadeGestoraESemSaldo()
+        Dim locMensagens As New List(Of String)
+        Dim locRelatorio As List(Of String) = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmRelatorioSaldoAlmoxarifado)(locMdi.mnuRSAlmoxarifado)
+                            ' Leaving the management unit empty.
+                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, "", locForm.mskcdAlmoxarifado)
+                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
+                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locRelatorio = Sessao.Relatorio()
+                            locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Equal({"Este campo tem conteúdo obrigatório.",
+                      "Não existe saldo para a seleção."}, locMensagens.ToArray())
+        Assert.Empty(locRelatorio)
+    End Sub
+
+End Class
