@@ -64,4 +64,45 @@ Public Class ConsultaMovimentoTests
         Assert.Equal({"Data inicial não pode ser maior que data final!", "Deve ser selecionado pelo menos um tipo de operação."}, locMensagens)
     End Sub
 
+    <Fact>
+    Public Sub ComOsEstornadosMostraOOriginalEOEstorno()
+        Dim locLinhas As New List(Of String)
+        Dim locEsperadas As New List(Of String)
+        Dim locMensagens() As String = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locFornecedor = locDados.Fornecedor("PAPELARIA DE TESTE")
+                            Dim locDia = New Date(Today.Year, Today.Month, 1)
+                            ' A note entered on the 1st and reversed today: the movement moves to MovimentoEstorno.
+                            Dim locNota = locDados.Nota(locAlmox, locFornecedor, "123", locDia, locPapel, 10, 2.5D)
+                            Cadastros.Executa("INSERT INTO MovimentoEstorno (nrLancamento, cdAlmoxarifado, cdMaterial, dtMovimento, cdOperacao, nrDocumento, nrNota, nrSerie, nrRecibo, cdFornecedor, qtdeEntrada, qtdeSaida, vlCustoItem, vlCustoMedio, dtEstorno, dsJustificativaEstorno)" &
+                                              " SELECT nrLancamento, cdAlmoxarifado, cdMaterial, dtMovimento, cdOperacao, nrDocumento, nrNota, nrSerie, nrRecibo, cdFornecedor, qtdeEntrada, qtdeSaida, vlCustoItem, vlCustoMedio, @p1, 'NOTA LANCADA EM DUPLICIDADE' FROM Movimento WHERE nrLancamento = @p0", locNota, Today)
+                            Cadastros.Executa("DELETE FROM Movimento WHERE nrLancamento = @p0", locNota)
+                            locEsperadas.Add(locNota & "|" & locDia.ToString("dd/MM/yyyy") & "|123/1|Nota de Compra|10,0000|25,00")
+                            locEsperadas.Add(locNota & "|" & Today.ToString("dd/MM/yyyy") & "|123/1|Estorno de Nota de Compra|10,0000|25,00")
+
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmConsultaMovimento)(locMdi.mnuConsultaMovimento)
+                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskCdAlmoxarifado)
+                            Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskPeriodoInicial)
+                            Sessao.Digita(locForm, locForm.mskPeriodoInicial, locDia.ToString("ddMMyyyy"), locForm.mskPeriodoFinal)
+                            Sessao.Digita(locForm, locForm.mskPeriodoFinal, Today.ToString("ddMMyyyy"), locForm.chkEntradas)
+                            locForm.chkEntradas.Value = 1
+                            locForm.chkSaidas.Value = 1
+                            locForm.chkOriginais.Value = 1
+                            locForm.chkEstornados.Value = 1
+                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                            locLinhas.AddRange(Sessao.Linhas(locForm.trgMovimentos, 1, 4, 7, 8, 9, 11))
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperadas, locLinhas)
+    End Sub
+
 End Class
