@@ -39,7 +39,8 @@ Namespace Global.VBLibrary
             If TypeOf Expression Is Date Then Return FormatDate(CDate(Expression), Style, DayOfWeek, WeekOfYear)
             Dim isText As Boolean = TypeOf Expression Is String OrElse TypeOf Expression Is Char
             If IsDateStyle(Style) Then
-                If isText AndAlso IsDate(Expression) Then Return FormatDate(CDate(Expression), Style, DayOfWeek, WeekOfYear)
+                Dim d As Date
+                If isText AndAlso TextDate(CStr(Expression), d) Then Return FormatDate(d, Style, DayOfWeek, WeekOfYear)
                 If IsNumeric(Expression) Then Return FormatDate(Date.FromOADate(CDbl(Expression)), Style, DayOfWeek, WeekOfYear)
                 Return CStr(Expression)
             End If
@@ -264,9 +265,11 @@ Namespace Global.VBLibrary
             Return New String(c, Number)
         End Function
 
-        ''' <summary>VB6 CDate: text in the locale's form, a Date, or a number of days (OLE date).</summary>
+        ''' <summary>VB6 CDate: text in the locale's form (or day and month the other way round), a Date, or a number of days (OLE date).</summary>
         Public Function CDate6(ByVal Expression As Object) As Date
             Expression = Plain(Expression)
+            Dim d As Date
+            If TypeOf Expression Is String AndAlso TextDate(CStr(Expression), d) Then Return d
             If TypeOf Expression Is String OrElse TypeOf Expression Is Date OrElse Expression Is Nothing Then Return CDate(Expression)
             If IsNumeric(Expression) Then Return Date.FromOADate(CDbl(Expression))
             Return CDate(Expression)
@@ -305,7 +308,10 @@ Namespace Global.VBLibrary
         End Function
 
         Public Function IsDate6(ByVal Expression As Object) As Boolean
-            Return IsDate(Plain(Expression))
+            Dim d As Date
+            Expression = Plain(Expression)
+            If TypeOf Expression Is String Then Return TextDate(CStr(Expression), d)
+            Return IsDate(Expression)
         End Function
 
         ''' <summary>

@@ -106,7 +106,7 @@ Public Class RelatorioInventarioTests
                         End Using
                     End Sub)
 
-        Assert.Equal({"Data Inválida.", "Produto não é material de consumo.", "Não existem dados a imprimir !", "O ano não pode ser menor que 1753."}, locMensagens)
+        Assert.Equal({"Data inválida.", "Produto não é material de consumo.", "Não existem dados a imprimir !", "O ano não pode ser menor que 1753."}, locMensagens)
         Assert.Empty(locRelatorio)
     End Sub
 

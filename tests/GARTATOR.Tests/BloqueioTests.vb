@@ -3,7 +3,7 @@ Imports Xunit
 
 ''' <summary>
 ''' Suporte\Bloqueio de Movimentação: a warehouse typed into frmBloqueio is blocked up to the month
-''' typed (kept as its last day, the movements recalculated) with the reason logged in
+''' typed (kept as its last day, the movements recalculated from that day) with the reason logged in
 ''' MovimentoBloqueio; the block and its reason come back when the warehouse is typed again, and
 ''' Desbloqueio clears it. A warehouse the user may not use, and a date left as it was, are refused
 ''' with the screen's messages.
@@ -31,6 +31,7 @@ Public Class BloqueioTests
                                      Assert.Empty(locMensagens.Textos)
                                      Assert.Equal({"2024-03-31"}, Telas.Linhas("SELECT to_char(dtBloqueio, 'YYYY-MM-DD') FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmoxarifado))
                                      Assert.Equal({"1|2024-03-31|Teste Bloqueio fechamento"}, Telas.Linhas("SELECT inTipoMovimento, to_char(dtBloqueio, 'YYYY-MM-DD'), dsMotivo FROM MovimentoBloqueio WHERE cdAlmoxarifado = @p0", locAlmoxarifado))
+                                     Assert.Equal({"Recálculo do movimento a partir de 31/03/2024 - almoxarifado " & locAlmoxarifado}, Telas.Linhas("SELECT dsMensagem FROM MensagemErro WHERE dsFuncao = 'Recalculo' AND dsMensagem LIKE 'Recálculo do movimento%'"))
 
                                      ' Typed again: the block and its reason come back; the same date is refused; Desbloqueio clears it.
                                      Telas.Digita(locTela, "mskcdAlmoxarifado", CStr(locAlmoxarifado))
