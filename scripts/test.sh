@@ -10,6 +10,7 @@ dotnet build CM.sln -nologo -v:q
 export MONO_IOMAP=all LANG=pt_BR.UTF-8
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48*/xunit.console.exe 2>/dev/null | head -1 || true)
 status=0
+unfinished=""
 log=$(mktemp)
 for proj in tests/*/*.vbproj tests/*/*.csproj; do
   [ -f "$proj" ] || continue
@@ -18,9 +19,11 @@ for proj in tests/*/*.vbproj tests/*/*.csproj; do
   if ! xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$dll" -parallel none -noshadow 2>&1 | tee -a "$log"; then
     status=1
   fi
+  grep -qE "^ +$name +Total:" "$log" || unfinished="$unfinished $name"
 done
-# One closing line for all the test assemblies: "N passed, N failed".
+# One closing line for all the test assemblies: "N passed, N failed" (and those that printed no
+# summary: their process ended before it, e.g. no display).
 grep -oE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' "$log" |
-  awk -F'[:,] *' '{t+=$2; e+=$4; f+=$6; s+=$8} END {printf "%d passed, %d failed, %d skipped\n", t-e-f-s, e+f, s}'
+  awk -F'[:,] *' -v u="$unfinished" '{t+=$2; e+=$4; f+=$6; s+=$8} END {printf "%d passed, %d failed, %d skipped%s\n", t-e-f-s, e+f, s, u == "" ? "" : ", did not finish:" u}'
 rm -f "$log"
 exit $status
