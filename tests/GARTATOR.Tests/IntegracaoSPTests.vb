@@ -25,7 +25,7 @@ Public Class IntegracaoSPTests
         Programa.IniciaSessao()
         Programa.Executa(Sub()
                              Dim locAntes = Telas.Linhas("SELECT idIntegracao, dsCaminho FROM IntegraParametrosCMSP")
-                             Dim locPasta As String = IO.Path.Combine(IO.Path.GetTempPath(), "cm-teste-sp")
+                             Dim locPasta As String = IO.Path.Combine(IO.Path.GetTempPath(), "cm-teste-sp-" & Process.GetCurrentProcess().Id)
                              IO.Directory.CreateDirectory(locPasta)
                              ' The SP system's INI points at a database, as GARTATOR.INI does.
                              IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GARTATOR.INI"), IO.Path.Combine(locPasta, "SPcetil.INI"), True)
