@@ -39,11 +39,11 @@ Namespace Global.Torravo.CM
 
         ''' <summary>
         ''' True quando outra instância deste sistema (mesmo CodigoIdentificadorSistema) já está em
-        ''' execução nesta máquina. A instância em execução fica registrada num arquivo com seu número
-        ''' de processo na pasta temporária.
+        ''' execução desta instalação. A instância em execução fica registrada num arquivo com seu
+        ''' número de processo na pasta do programa.
         ''' </summary>
         Public Function VerificaExistenciaInstanciaAnterior() As Boolean
-            Dim vlArquivo As String = Path.Combine(Path.GetTempPath(), "CM_" & CodigoIdentificadorSistema & ".pid")
+            Dim vlArquivo As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "CM_" & CodigoIdentificadorSistema & ".pid")
             Dim vlAtual As Integer = Process.GetCurrentProcess().Id
             Try
                 If File.Exists(vlArquivo) Then

@@ -16,7 +16,7 @@ Public Class VoltarTests
         Dim locAberto As Boolean
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
-                        Dim locArquivo = IO.Path.Combine(IO.Path.GetTempPath(), "CM_" & Torravo.CM.modRotinas.glbGenericas.CodigoIdentificadorSistema & ".pid")
+                        Dim locArquivo = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "CM_" & Torravo.CM.modRotinas.glbGenericas.CodigoIdentificadorSistema & ".pid")
                         Dim locAnterior As String = If(IO.File.Exists(locArquivo), IO.File.ReadAllText(locArquivo), Nothing)
                         Dim locInicio = Sessao.Mensagens.Count
                         Try
