@@ -1,0 +1,33 @@
+Imports Torravo.CM
+Imports Xunit
+
+''' <summary>Pedido por Produto: a material without orders in the period is refused with the screen's message.</summary>
+Public Class RelatorioPedidoMaterialRegrasTests
+
+    <Fact>
+    Public Sub MaterialSemPedidos()
+        Dim locMensagens As New List(Of String)
+        Dim locRelatorio As List(Of String) = Nothing
+        Sessao.Tela(Sub()
+                        Dim locMdi = Sessao.Inicia()
+                        Using locDados As New Cadastros()
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locAnterior = New Date(Today.Year, Today.Month, 1).AddMonths(-1).ToString("dd/MM/yyyy")
+                            Dim locFinal = Today.ToString("dd/MM/yyyy")
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmRelatorioPedidoMaterial)(locMdi.mnuRPedidoMaterial)
+                            Sessao.Digita(locForm, locForm.mskcdProduto, CStr(locDados.Material("PAPEL A4 DE TESTE")), locForm.mskdtInicial)
+                            Sessao.Digita(locForm, locForm.mskdtInicial, locAnterior, locForm.mskdtFinal)
+                            Sessao.Digita(locForm, locForm.mskdtFinal, locFinal, locForm.sbbButtonBar)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locRelatorio = Sessao.Relatorio()
+                            locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
+                            locForm.Close()
+                        End Using
+                    End Sub)
+
+        Assert.Equal({"Não existem Pedidos para a seleção!"}, locMensagens.ToArray())
+        Assert.Empty(locRelatorio)
+    End Sub
+
+End Class
