@@ -1,6 +1,6 @@
 ' Stands in for SUControls.SUMask / ISUMask: the edit field of the screens. A caption at the
 ' left, the text box (input shaped by Mask: digit/character templates such as "##/##/####" or
-' "00.000.###/####-##", dates "DD/MM/YYYY", numbers "#,##0.00"), an optional small lookup button
+' "00.000.###/####-##", dates "DD/MM/YYYY", times "HH:MM", numbers "#,##0.00"), an optional small lookup button
 ' (HelpButton) that raises ButtonClick, and a Description shown at the right. KeyDown/KeyPress
 ' are raised VB6-style (ByRef KeyCode/Shift, KeyAscii; setting them to 0 swallows the key).
 Namespace Global.SUControls
@@ -284,8 +284,9 @@ Namespace Global.SUControls
         End Sub
 
 #Region "Mask"
+        ' A date or time template: "DD/MM/YYYY", "MM/YYYY", "YYYY", "HH:MM".
         Private Function IsDateMask() As Boolean
-            Return mMask.IndexOfAny("DdMmYy".ToCharArray()) >= 0 AndAlso mMask.Trim("DdMmYy/-. ".ToCharArray()) = ""
+            Return mMask.IndexOfAny("DdMmYyHh".ToCharArray()) >= 0 AndAlso mMask.Trim("DdMmYyHh/-.: ".ToCharArray()) = ""
         End Function
 
         ' A number format: only #, 0, "," and "." with a comma ("#,##0.00", "#0,00"), or a single
@@ -304,7 +305,7 @@ Namespace Global.SUControls
 
         Private Function Template() As String
             If IsDateMask() Then
-                Return New String(mMask.Select(Function(c) If("DdMmYy".IndexOf(c) >= 0, "#"c, c)).ToArray())
+                Return New String(mMask.Select(Function(c) If("DdMmYyHh".IndexOf(c) >= 0, "#"c, c)).ToArray())
             End If
             Return mMask
         End Function
