@@ -38,6 +38,27 @@ Namespace Global.SUControls
             End Set
         End Property
 
+        Protected Overrides Sub WndProc(ByRef m As Message)
+            If m.Msg = &H201 Then TomaFoco() ' WM_LBUTTONDOWN
+            MyBase.WndProc(m)
+        End Sub
+
+        ' Takes the focus as a pressed button does in .NET: the bar is the form's active control
+        ' while the field left runs its Leave, and for a button that causes no validation (Limpa ...)
+        ' the field is not checked (SULibrary's supValidaCampo), as VB6 raised no Validate for it.
+        Friend Sub TomaFoco()
+            Dim locForm As Form = FindForm()
+            If locForm Is Nothing OrElse Not CanSelect Then Return
+            SemValidacao = Not CausesValidation
+            Try
+                locForm.ActiveControl = Parent
+            Finally
+                SemValidacao = False
+            End Try
+        End Sub
+
+        Friend Shared SemValidacao As Boolean
+
         Public Sub New()
             TextImageRelation = TextImageRelation.ImageAboveText
             FlatStyle = FlatStyle.Standard
@@ -211,6 +232,7 @@ Namespace Global.SUControls
                 For Each b As SUButtonBarButton In mButtons
                     If b.Enabled AndAlso b.Visible AndAlso Not String.IsNullOrEmpty(b.AccessKey) AndAlso
                        Char.ToUpperInvariant(b.AccessKey(0)) = Char.ToUpperInvariant(charCode) Then
+                        b.TomaFoco()
                         b.Focus()
                         b.PerformClick()
                         Return True

@@ -280,10 +280,11 @@ Namespace Global.SULibrary
 
         ''' <summary>
         ''' Whether the Leave of a field should be handled: not while its form is closing or gone,
-        ''' nor for a disabled field, nor while supVoltaCampo takes the focus back from it.
+        ''' nor for a disabled field, nor while supVoltaCampo takes the focus back from it, nor when
+        ''' the focus goes to a bar button that causes no validation (Limpa ...).
         ''' </summary>
         Public Function supValidaCampo(parCampo As Object) As Boolean
-            If glfVoltandoCampo Then Return False
+            If glfVoltandoCampo OrElse SUControls.SUButtonBarButton.SemValidacao Then Return False
             Dim locControle As Control = TryCast(parCampo, Control)
             If locControle Is Nothing Then Return True
             If locControle.IsDisposed OrElse Not locControle.Enabled Then Return False

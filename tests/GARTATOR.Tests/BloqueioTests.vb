@@ -6,7 +6,7 @@ Imports Xunit
 ''' typed (kept as its last day, the movements recalculated from that day) with the reason logged in
 ''' MovimentoBloqueio; the block and its reason come back when the warehouse is typed again, and
 ''' Desbloqueio clears it. A warehouse the user may not use, and a date left as it was, are refused
-''' with the screen's messages.
+''' with the screen's messages; Limpa clears the screen without refusing the field left again.
 ''' </summary>
 Public Class BloqueioTests
 
@@ -21,7 +21,10 @@ Public Class BloqueioTests
                                  Using locMensagens As New Mensagens()
                                      Dim locTela = Telas.Abre("mnuBloqueio")
                                      Telas.Digita(locTela, "mskcdAlmoxarifado", CStr(locAlmoxarifado + 1))
+                                     ' Limpa (no validation) clears the screen without refusing the field again.
+                                     Telas.Clica(locTela, "Limpa")
                                      Assert.Equal({"Acesso não permitido a este almoxarifado."}, locMensagens.Textos)
+                                     Assert.NotEqual(CStr(locAlmoxarifado + 1), Telas.Campo(locTela, "mskcdAlmoxarifado").Text)
                                      locMensagens.Textos.Clear()
                                      Telas.Digita(locTela, "mskcdAlmoxarifado", CStr(locAlmoxarifado), "mskdtBloqueio")
                                      DirectCast(Telas.Campo(locTela, "optBloqueio"), RadioButton).Checked = True

@@ -81,13 +81,13 @@ Friend Module Telas
         Programa.ProcessaEventos()
     End Sub
 
-    ''' <summary>Presses a button of the bar; as with the mouse, the bar takes the focus from the field first.</summary>
+    ''' <summary>Presses a button of the bar with the mouse: pressed, it takes the focus from the field; released, it clicks.</summary>
     Friend Sub Clica(parTela As Form, parBotao As String)
-        Dim locBarra = Barra(parTela)
-        parTela.ActiveControl = locBarra
-        Programa.ProcessaEventos()
-        locBarra.Buttons(parBotao).PerformClick()
-        Programa.ProcessaEventos()
+        Dim locBotao As Control = Barra(parTela).Buttons(parBotao)
+        For Each locMensagem In {&H201, &H202} ' WM_LBUTTONDOWN, WM_LBUTTONUP at (5, 5)
+            GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(locBotao, {Message.Create(locBotao.Handle, locMensagem, New IntPtr(If(locMensagem = &H201, 1, 0)), New IntPtr(&H50005))})
+            Programa.ProcessaEventos()
+        Next
     End Sub
 
     ''' <summary>Presses a key on a control, as the keyboard raises its KeyDown.</summary>
