@@ -173,6 +173,19 @@ CREATE VIEW sysobjects AS
     FROM pg_proc p JOIN pg_namespace n ON n.oid = p.pronamespace
    WHERE p.prokind = 'p' AND n.nspname NOT IN ('pg_catalog', 'information_schema');
 
+-- SQL Server's INFORMATION_SCHEMA (the data layer reads INFORMATION_SCHEMA.X as sulib_information_schema.X):
+-- the connected database's own tables, i.e. the first schema of its search path (CMVELHO.INI's
+-- connection has its own), names compared without regard to case.
+CREATE SCHEMA IF NOT EXISTS sulib_information_schema;
+DROP VIEW IF EXISTS sulib_information_schema.tables, sulib_information_schema.columns;
+CREATE VIEW sulib_information_schema.tables AS
+  SELECT table_catalog, table_schema, table_name::citext AS table_name, table_type
+    FROM information_schema.tables WHERE table_schema = current_schema();
+CREATE VIEW sulib_information_schema.columns AS
+  SELECT table_catalog, table_schema, table_name::citext AS table_name, column_name, ordinal_position,
+         column_default, is_nullable, data_type, character_maximum_length, numeric_precision, numeric_scale
+    FROM information_schema.columns WHERE table_schema = current_schema();
+
 -- Text compared with a number: SQL Server converts the text to the number
 -- (right(mesAnoSaldo, 4) <= 2026, ParametrosGerais.dsValor = cdAlmoxarifado). Text that is no
 -- number matches nothing.

@@ -506,6 +506,8 @@ ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0
 ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS sldValor numeric(18,2) DEFAULT 0;
 ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS vlCustoMedio numeric(22,8) DEFAULT 0;
 
+-- The last movement number, kept by Limpeza de Movimentação (002 clrLimpeza reads, empties and writes it).
+CREATE TABLE IF NOT EXISTS ProximoMovimento (nrMovimento integer);
 CREATE TABLE IF NOT EXISTS SaldoMensal (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, mesAnoSaldo integer NOT NULL, PRIMARY KEY (cdAlmoxarifado, cdMaterial, mesAnoSaldo));
 ALTER TABLE SaldoMensal ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0;
 ALTER TABLE SaldoMensal ADD COLUMN IF NOT EXISTS sldValor numeric(18,2) DEFAULT 0;

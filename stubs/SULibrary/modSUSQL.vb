@@ -55,9 +55,11 @@ Namespace Global.SULibrary
                     Return False
                 End If
                 Dim locConnect As String = "ODBC"
-                For Each locChave As String In {"DSN", "SERVER", "PORT", "DATABASE", "UID", "PWD"}
+                For Each locChave As String In {"DSN", "SERVER", "PORT", "DATABASE", "UID", "PWD", "SCHEMA"}
                     locConnect &= ";" & locChave & "=" & supLeINI(locArquivo, parSecao, locChave)
                 Next
+                ' A second database of the server (CMVELHO.INI: SCHEMA, no DATABASE) is a schema of the program's.
+                If supLeINI(locArquivo, parSecao, "DATABASE") = "" AndAlso glbDataBaseODBC IsNot Nothing Then locConnect &= ";DATABASE=" & glbDataBaseODBC.Name
                 parDatabase = New DAODatabase(locConnect)
                 glbPlataforma = 2
                 Return True

@@ -5,13 +5,14 @@
 ' datepart, year/month/day, charindex, `+` on text, sysobjects) is in database/functions.sql;
 ' here only what a function can't do: TOP n, [names], "text", N'text', #dates#, '> =' as '>=', CONVERT(type, x,
 ' style), CAST types, dateparts as words, @@IDENTITY/@@VERSION, dbo. prefixes, OUTER/CROSS APPLY,
-' SET NOCOUNT, LIKE without regard to case, DELETE without FROM, IF NOT EXISTS ... CREATE TABLE, COLLATE,
+' SET NOCOUNT, LIKE without regard to case, DELETE without FROM or with *, IF NOT EXISTS ... CREATE TABLE, COLLATE,
 ' DROP PROCEDURE of a procedure not there, IF OBJECT_ID(...) IS NOT NULL DROP TABLE,
 ' EXEC[UTE] procedure @a = v, ... as CALL procedure(a => v, ...) (also a batch that begins with the
 ' procedure's name; numbers and True/False given as literals of the parameter's type), a table's name
 ' alone as SELECT * FROM it, IF EXISTS (...) DROP TABLE, a number run into a word, Access's #n#
 ' numbers and * in LIKE patterns, COALESCE(x, n) as ISNULL(x, n), a bare number among a CASE's
-' results as an untyped literal, the ORDER BY of a UNION by column names, msdb.dbo.X as msdb.X.
+' results as an untyped literal, the ORDER BY of a UNION by column names, msdb.dbo.X as msdb.X,
+' base.dbo.X as public.X, SET IDENTITY_INSERT, INFORMATION_SCHEMA as the connected database's.
 Imports System.Text
 Imports System.Globalization
 
@@ -297,14 +298,32 @@ Namespace Global.SULibrary
                             ' msdb.dbo.X is X of the schema msdb (SQL Server Agent's stand-in, database/functions.sql).
                             If b >= 0 AndAlso parTokens(b).Is("msdb") Then locDe = i
                         End If
-                        If locDe >= 0 Then
+                        If locDe >= 0 AndAlso locDe < i Then
+                            ' base.dbo.X: X of the program's own database (the schema public), also
+                            ' from the connection to a second database (CMVELHO.INI: its schema).
+                            parTokens(i).Texto = "public"
+                            parTokens.RemoveRange(locDe, i - locDe)
+                            i = locDe + 1
+                            Continue While
+                        ElseIf locDe >= 0 Then
                             parTokens.RemoveRange(locDe, p - locDe + 1)
                             i = locDe
                             Continue While
                         End If
                     End If
+                ElseIf t.Is("INFORMATION_SCHEMA") Then
+                    t.Texto = "sulib_information_schema"
                 ElseIf t.Is("SET") Then
                     Dim p As Integer = Proximo(parTokens, i + 1)
+                    If p < parTokens.Count AndAlso parTokens(p).Is("IDENTITY_INSERT") Then
+                        ' SET IDENTITY_INSERT t ON/OFF: PostgreSQL takes the values given for a serial column.
+                        Dim q As Integer = p
+                        While q < parTokens.Count - 1 AndAlso Not (parTokens(q).Is("ON") OrElse parTokens(q).Is("OFF"))
+                            q += 1
+                        End While
+                        parTokens.RemoveRange(i, q - i + 1)
+                        Continue While
+                    End If
                     If p < parTokens.Count AndAlso parTokens(p).Is("NOCOUNT") Then
                         Dim q As Integer = Proximo(parTokens, p + 1)
                         If q < parTokens.Count Then
@@ -370,7 +389,7 @@ Namespace Global.SULibrary
         End Sub
 
         ''' <summary>
-        ''' Statement forms of T-SQL: DELETE without FROM; "IF NOT EXISTS (... sysobjects ...) CREATE
+        ''' Statement forms of T-SQL: DELETE without FROM (and Access's DELETE * FROM); "IF NOT EXISTS (... sysobjects ...) CREATE
         ''' TABLE x" as CREATE TABLE IF NOT EXISTS; COLLATE with SQL Server's collations (dropped).
         ''' </summary>
         Private Sub TrocaComandos(parTokens As List(Of Token))
@@ -379,6 +398,7 @@ Namespace Global.SULibrary
                 Dim t As Token = parTokens(i)
                 If t.Is("DELETE") Then
                     Dim p As Integer = Proximo(parTokens, i + 1)
+                    If p < parTokens.Count AndAlso parTokens(p).Sym("*") Then parTokens.RemoveAt(p) : p = Proximo(parTokens, i + 1) ' Access's DELETE * FROM
                     If p < parTokens.Count AndAlso (parTokens(p).Tipo = TipoToken.Palavra OrElse parTokens(p).Tipo = TipoToken.Identificador) AndAlso Not parTokens(p).Is("FROM") Then
                         parTokens.Insert(i + 1, New Token(TipoToken.Simbolo, " FROM"))
                     End If

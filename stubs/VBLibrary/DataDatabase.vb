@@ -18,7 +18,7 @@ Namespace Global.VBLibrary
         ''' <summary>Seconds a statement may run; 0 waits without limit.</summary>
         Public Property QueryTimeout As Integer = 60
 
-        ''' <summary>Opens the database named by an ODBC connect string (SERVER, PORT, DATABASE, UID, PWD).</summary>
+        ''' <summary>Opens the database named by an ODBC connect string (SERVER, PORT, DATABASE, UID, PWD; SCHEMA: its tables read first).</summary>
         Public Sub New(parConnect As String)
             Dim locChaves As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
             For Each locParte As String In parConnect.Split(";"c)
@@ -32,6 +32,7 @@ Namespace Global.VBLibrary
             locConstrutor.Database = locValor("DATABASE", "")
             locConstrutor.Username = locValor("UID", "")
             locConstrutor.Password = locValor("PWD", "")
+            If locValor("SCHEMA", "") <> "" Then locConstrutor.SearchPath = locValor("SCHEMA", "") & ", public"
             glfNome = locConstrutor.Database
             glfConnect = "ODBC;DSN=" & locValor("DSN", glfNome) & ";UID=" & locConstrutor.Username & ";PWD=" & locConstrutor.Password &
                          ";SERVER=" & locConstrutor.Host & ";PORT=" & locConstrutor.Port & ";DATABASE=" & glfNome & ";"

@@ -4,21 +4,29 @@ Imports Xunit
 ''' <summary>
 ''' Suporte\Limpeza de Movimentação (frmLimpeza, modal): with a reference month and a reason typed, the
 ''' checks pass (balances implanted, the warehouses on the same movement month, the cut-off before the
-''' last month turn) and the cleaning stops where it opens the database of old movements: CMVELHO.INI,
-''' which names it, is not here (the code's own message); nothing is removed. A cut-off after a
-''' warehouse's movement date is refused with the screen's message.
+''' last month turn) and the movements up to the month's last day are removed: the tables are emptied and
+''' what follows the cut-off is copied back from CMVELHO, the copy of the database taken before the
+''' cleaning (CMVELHO.INI: the schema cmvelho), and each material's balance of the month (SaldoMensal)
+''' opens its movements on the cut-off; the balances (Saldo) are kept. A cut-off after a warehouse's
+''' movement date is refused with the screen's message.
 ''' </summary>
 Public Class LimpezaTests
 
-    Private Shared Function Limpa(parMes As String) As List(Of String)
+    Private Shared Function Limpa(parMes As String, parConfere As Action(Of Integer)) As List(Of String)
         Dim locAlmoxarifado As Integer = Telas.Proximo("Almoxarifado", "cdAlmoxarifado")
         Dim locMotivo As Integer = Telas.Proximo("Motivo", "cdMotivo")
         Dim locLancamento As Integer = Telas.Proximo("Movimento", "nrLancamento")
         Telas.Executa("INSERT INTO Almoxarifado (cdAlmoxarifado, dsAlmoxarifado, cdUnidadeGestora) VALUES (@p0, 'Teste Limpeza', 1)", locAlmoxarifado)
         Telas.Executa("INSERT INTO DataMovimento (cdAlmoxarifado, dtMovimento) VALUES (@p0, '2024-06-15')", locAlmoxarifado)
         Telas.Executa("INSERT INTO Saldo (cdAlmoxarifado, cdMaterial, sldQuantidade, sldValor, vlCustoMedio) VALUES (@p0, 1, 5, 50, 10)", locAlmoxarifado)
-        Telas.Executa("INSERT INTO Movimento (nrLancamento, cdAlmoxarifado, cdMaterial, dtMovimento, qtdeEntrada, vlCustoItem) VALUES (@p0, @p1, 1, '2024-02-10', 5, 50)", locLancamento, locAlmoxarifado)
+        Telas.Executa("INSERT INTO Movimento (nrLancamento, cdAlmoxarifado, cdMaterial, cdOperacao, dtMovimento, qtdeEntrada, qtdeSaida, vlCustoItem) VALUES (@p0, @p1, 1, 1, '2024-02-10', 7, 0, 10), (@p0 + 1, @p1, 1, 3, '2024-04-20', 0, 2, 10)", locLancamento, locAlmoxarifado)
+        Telas.Executa("INSERT INTO SaldoMensal (cdAlmoxarifado, cdMaterial, mesAnoSaldo, sldQuantidade, sldValor, vlCustoMedio) VALUES (@p0, 1, 32024, 7, 70, 10)", locAlmoxarifado)
         Telas.Executa("INSERT INTO Motivo (cdMotivo, dsMotivo) VALUES (@p0, 'Teste Limpeza')", locMotivo)
+        ' CMVELHO, the copy of the database taken before the cleaning.
+        Telas.Executa("DROP SCHEMA IF EXISTS cmvelho CASCADE; CREATE SCHEMA cmvelho")
+        For Each locTabela In {"Requisicao", "Recibo", "NotaFiscal", "SaldoMensal", "SaldoLocalFisicoMensal", "Movimento", "MovimentoLocalFisico", "MovimentoVencimento"}
+            Telas.Executa("CREATE TABLE cmvelho." & locTabela & " AS SELECT * FROM " & locTabela)
+        Next
         Try
             Using locMensagens As New Mensagens(DialogResult.Yes)
                 Programa.NaTelaModal(Of Torravo.CM.frmLimpeza)(Sub() Telas.Menu("mnuLimpeza").PerformClick(),
@@ -28,28 +36,36 @@ Public Class LimpezaTests
                                                                   Assert.Equal("Teste Limpeza", Telas.Campo(locTela, "lbldsMotivo").Text)
                                                                   Telas.Clica(locTela, "Grava")
                                                               End Sub)
-                Assert.Equal(1, CInt(Telas.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0", locAlmoxarifado)))
+                parConfere(locAlmoxarifado)
                 Return locMensagens.Textos
             End Using
         Finally
-            For Each locTabela In {"Movimento", "Saldo", "DataMovimento", "Almoxarifado"}
+            For Each locTabela In {"Movimento", "Saldo", "SaldoMensal", "DataMovimento", "Almoxarifado"}
                 Telas.Executa("DELETE FROM " & locTabela & " WHERE cdAlmoxarifado = @p0", locAlmoxarifado)
             Next
             Telas.Executa("DELETE FROM Motivo WHERE cdMotivo = @p0", locMotivo)
+            Telas.Executa("DROP SCHEMA cmvelho CASCADE")
         End Try
     End Function
 
     <Fact>
-    Public Sub StopsWhereTheDatabaseOfOldMovementsIsOpened()
+    Public Sub RemovesTheMovementsUpToTheCutOffAndKeepsTheBalances()
         Programa.IniciaSessao()
-        Programa.Executa(Sub() Assert.Equal({"Arquivo de inicialização CMVELHO.INI não localizado."}, Limpa("03/2024")))
+        Programa.Executa(Sub()
+                             Dim locTextos = Limpa("03/2024", Sub(parAlmoxarifado)
+                                                                  Assert.Equal({"0|2024-03-31|7.00000000|0.00000000|70.00", "3|2024-04-20|0.00000000|2.00000000|"},
+                                                                               Telas.Linhas("SELECT cdOperacao, to_char(dtMovimento, 'YYYY-MM-DD'), qtdeEntrada, qtdeSaida, CASE cdOperacao WHEN 0 THEN sldValor END FROM Movimento WHERE cdAlmoxarifado = @p0 ORDER BY dtMovimento", parAlmoxarifado))
+                                                                  Assert.Equal({"5.00000000|50.00"}, Telas.Linhas("SELECT sldQuantidade, sldValor FROM Saldo WHERE cdAlmoxarifado = @p0", parAlmoxarifado))
+                                                              End Sub)
+                             Assert.Equal({"Término da Limpeza do Banco de dados !"}, locTextos)
+                         End Sub)
     End Sub
 
     <Fact>
     Public Sub RefusesACutOffAfterAWarehousesMovementDate()
         Programa.IniciaSessao()
         Programa.Executa(Sub()
-                             Dim locTextos = Limpa("07/2024")
+                             Dim locTextos = Limpa("07/2024", Sub(parAlmoxarifado) Assert.Equal(2, CInt(Telas.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0", parAlmoxarifado))))
                              Assert.Single(locTextos)
                              Assert.StartsWith("Data Limite da Limpeza não pode ser maior que a data de Movimento do Almoxarifado ", locTextos(0))
                              Assert.EndsWith(", que é de 15/06/2024!", locTextos(0))
