@@ -28,8 +28,7 @@ Public Class BloqueioTests
                                      locMensagens.Textos.Clear()
                                      Telas.Digita(locTela, "mskcdAlmoxarifado", CStr(locAlmoxarifado), "mskdtBloqueio")
                                      DirectCast(Telas.Campo(locTela, "optBloqueio"), RadioButton).Checked = True
-                                     Telas.Digita(locTela, "mskdtBloqueio", "03/2024", "txtdsMotivo")
-                                     Telas.Digita(locTela, "txtdsMotivo", "Teste Bloqueio fechamento")
+                                     Telas.Preenche(locTela, "mskdtBloqueio", "03/2024", "txtdsMotivo", "Teste Bloqueio fechamento")
                                      Telas.Clica(locTela, "Grava")
                                      Assert.Empty(locMensagens.Textos)
                                      Assert.Equal({"2024-03-31"}, Telas.Linhas("SELECT to_char(dtBloqueio, 'YYYY-MM-DD') FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmoxarifado))

@@ -22,14 +22,7 @@ Public Class CentroCustoTests
         Programa.Executa(Sub()
                              Apaga()
                              Try
-                                 Using locMensagens As New Mensagens()
-                                     Dim locTela = Telas.Abre("mnuCentroCMascara")
-                                     Telas.Digita(locTela, "mskdtAnoExercicio", CStr(ANO), "mskMascara")
-                                     Telas.Digita(locTela, "mskMascara", "9.99.999")
-                                     Telas.Clica(locTela, "Grava")
-                                     Assert.Equal({"Máscara gravada com sucesso."}, locMensagens.Textos)
-                                     locTela.Close()
-                                 End Using
+                                 Assert.Equal({"Máscara gravada com sucesso."}, Telas.GravaRegistros("mnuCentroCMascara", {"mskdtAnoExercicio", "mskMascara"}, {CStr(ANO), "9.99.999"}))
                                  Assert.Equal("#.##.###", Telas.Valor("SELECT MASCARA FROM CENTRO_CUSTO_MASCARA WHERE ANO_EXERCICIO = @p0", ANO))
                              Finally
                                  Apaga()
@@ -44,18 +37,8 @@ Public Class CentroCustoTests
                              Apaga()
                              Telas.Executa("INSERT INTO CENTRO_CUSTO_MASCARA (ANO_EXERCICIO, MASCARA) VALUES (@p0, '#.##.###')", ANO)
                              Try
-                                 Using locMensagens As New Mensagens()
-                                     Dim locTela = Telas.Abre("mnuCentroCusto")
-                                     For Each locCentro In {New String() {"1", "Teste CC Administracao", "Ana"}, New String() {"1.02", "Teste CC Compras", "Rui"}}
-                                         Telas.Digita(locTela, "mskdtAnoExercicio", CStr(ANO), "mskCdCentroCusto")
-                                         Telas.Digita(locTela, "mskCdCentroCusto", locCentro(0), "mskDsCentroCusto")
-                                         Telas.Digita(locTela, "mskDsCentroCusto", locCentro(1), "mskdsResponsavel")
-                                         Telas.Digita(locTela, "mskdsResponsavel", locCentro(2))
-                                         Telas.Clica(locTela, "Grava")
-                                     Next
-                                     Assert.Empty(locMensagens.Textos)
-                                     locTela.Close()
-                                 End Using
+                                 Assert.Empty(Telas.GravaRegistros("mnuCentroCusto", {"mskdtAnoExercicio", "mskCdCentroCusto", "mskDsCentroCusto", "mskdsResponsavel"},
+                                                                   {CStr(ANO), "1", "Teste CC Administracao", "Ana"}, {CStr(ANO), "1.02", "Teste CC Compras", "Rui"}))
                                  Assert.Equal({"1|Teste CC Administracao|Ana", "102|Teste CC Compras|Rui"},
                                               Telas.Linhas("SELECT CODIGO, DESCRICAO, NOME_RESPONSAVEL FROM CENTRO_CUSTO C JOIN CENTRO_CUSTO_MASCARA M ON M.ID = C.FK_CENTRO_CUSTO_MASCARA WHERE M.ANO_EXERCICIO = @p0 ORDER BY CODIGO", ANO))
                              Finally
@@ -87,15 +70,13 @@ Public Class CentroCustoRegrasTests
                                      Telas.Digita(locTela, "mskdtAnoExercicio", CStr(CentroCustoTests.ANO + 1))
                                      Assert.Equal({"Não há máscara de centro de custo cadastrada para o exercício " & CentroCustoTests.ANO + 1 & "."}, locMensagens.Textos)
                                      locMensagens.Textos.Clear()
-                                     Telas.Digita(locTela, "mskdtAnoExercicio", CStr(CentroCustoTests.ANO), "mskCdCentroCusto")
-                                     Telas.Digita(locTela, "mskCdCentroCusto", "2.01", "mskDsCentroCusto")
-                                     Telas.Digita(locTela, "mskDsCentroCusto", "Teste CC sem pai")
+                                     Telas.Preenche(locTela, "mskdtAnoExercicio", CStr(CentroCustoTests.ANO), "mskCdCentroCusto", "2.01",
+                                                    "mskDsCentroCusto", "Teste CC sem pai")
                                      Telas.Clica(locTela, "Grava")
                                      Assert.Equal({"Nível superior (2) não cadastrado."}, locMensagens.Textos)
                                      locMensagens.Textos.Clear()
                                      Telas.Clica(locTela, "Limpa")
-                                     Telas.Digita(locTela, "mskdtAnoExercicio", CStr(CentroCustoTests.ANO), "mskCdCentroCusto")
-                                     Telas.Digita(locTela, "mskCdCentroCusto", "1", "mskDsCentroCusto")
+                                     Telas.Preenche(locTela, "mskdtAnoExercicio", CStr(CentroCustoTests.ANO), "mskCdCentroCusto", "1", "mskDsCentroCusto")
                                      Assert.Equal("Teste CC pai", Telas.Campo(locTela, "mskDsCentroCusto").Text)
                                      Telas.Clica(locTela, "Exclui")
                                      Assert.Equal({"Existe(m) centro(s) de custo em nível abaixo deste. Exclusão não permitida."}, locMensagens.Textos)

@@ -19,16 +19,7 @@ Public Class ClassificacaoTests
                              Apaga()
                              Using Telas.Parametros("dsMascaraClassificacao", "#.##.###", "dsMascaraClassificacaoBens", "##.##")
                                  Try
-                                     Using locMensagens As New Mensagens()
-                                         Dim locTela = Telas.Abre("mnuClasseMaterial")
-                                         For Each locClasse In {New String() {"9", "Teste Classe grupo"}, New String() {"9.01", "Teste Classe item"}}
-                                             Telas.Digita(locTela, "mskCdClassificacao", locClasse(0), "mskDsClassificacao")
-                                             Telas.Digita(locTela, "mskDsClassificacao", locClasse(1))
-                                             Telas.Clica(locTela, "Grava")
-                                         Next
-                                         Assert.Empty(locMensagens.Textos)
-                                         locTela.Close()
-                                     End Using
+                                     Assert.Empty(Telas.GravaRegistros("mnuClasseMaterial", {"mskCdClassificacao", "mskDsClassificacao"}, {"9", "Teste Classe grupo"}, {"9.01", "Teste Classe item"}))
                                      Assert.Equal({"9|Teste Classe grupo|S|1", "901|Teste Classe item|A|2"},
                                                   Telas.Linhas("SELECT cdClassificacao, dsClassificacao, inNatureza, nrNivel FROM Classificacao WHERE dsClassificacao LIKE 'Teste Classe%' ORDER BY 1"))
                                  Finally
@@ -59,11 +50,8 @@ Public Class ClassificacaoRegrasTests
                                  Try
                                      Using locMensagens As New Mensagens(DialogResult.Yes)
                                          Dim locTela = Telas.Abre("mnuClasseMaterial")
-                                         For Each locCodigo In {"8", "8.01"}
-                                             Telas.Digita(locTela, "mskCdClassificacao", locCodigo, "mskDsClassificacao")
-                                             Telas.Clica(locTela, "Exclui")
-                                             Telas.Clica(locTela, "Limpa")
-                                         Next
+                                         Telas.Exclui(locTela, "mskCdClassificacao", "mskDsClassificacao", "8", "8.01")
+                                         Telas.Clica(locTela, "Limpa")
                                          Assert.Equal({"Não podem ser excluídas as classificações que possuem subníveis cadastrados.",
                                                        "Há materiais vinculados a esta classificação. Operação não permitida." & vbCrLf & "Materiais vinculados:" & vbCrLf & locMaterial & " - Teste Classe material"}, locMensagens.Textos)
                                          locMensagens.Textos.Clear()
@@ -106,16 +94,7 @@ Public Class ClassificacaoBensObrasTests
                              Apaga(parTabela)
                              Using Telas.Parametros(parMascara, "#.##")
                                  Try
-                                     Using locMensagens As New Mensagens()
-                                         Dim locTela = Telas.Abre(parMenu)
-                                         For Each locClasse In {New String() {"7", "Teste Classe grupo"}, New String() {"7.01", "Teste Classe item"}}
-                                             Telas.Digita(locTela, "TxtCdClassificacao", locClasse(0), "TxtDsClassificacao")
-                                             Telas.Digita(locTela, "TxtDsClassificacao", locClasse(1))
-                                             Telas.Clica(locTela, "Grava")
-                                         Next
-                                         Assert.Empty(locMensagens.Textos)
-                                         locTela.Close()
-                                     End Using
+                                     Assert.Empty(Telas.GravaRegistros(parMenu, {"TxtCdClassificacao", "TxtDsClassificacao"}, {"7", "Teste Classe grupo"}, {"7.01", "Teste Classe item"}))
                                      Assert.Equal({"7|Teste Classe grupo|S|1", "701|Teste Classe item|A|2"},
                                                   Telas.Linhas("SELECT cdClassificacao, dsClassificacao, inNatureza, nrNivel FROM " & parTabela & " WHERE dsClassificacao LIKE 'Teste Classe%' ORDER BY 1"))
                                  Finally
@@ -137,11 +116,7 @@ Public Class ClassificacaoBensObrasTests
                                  Try
                                      Using locMensagens As New Mensagens(DialogResult.Yes)
                                          Dim locTela = Telas.Abre(parMenu)
-                                         For Each locCodigo In {"7", "7.01", "7.02"}
-                                             Telas.Digita(locTela, "TxtCdClassificacao", locCodigo, "TxtDsClassificacao")
-                                             Telas.Clica(locTela, "Exclui")
-                                             If locCodigo <> "7.02" Then Telas.Clica(locTela, "Limpa")
-                                         Next
+                                         Telas.Exclui(locTela, "TxtCdClassificacao", "TxtDsClassificacao", "7", "7.01", "7.02")
                                          Telas.Digita(locTela, "TxtCdClassificacao", "8.01", "TxtDsClassificacao")
                                          Assert.Equal(parMensagens, locMensagens.Textos)
                                          locTela.Close()

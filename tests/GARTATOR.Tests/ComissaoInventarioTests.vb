@@ -13,16 +13,8 @@ Public Class CargoIntegranteTests
         Programa.Executa(Sub()
                              Dim locCodigo As Integer = Telas.Proximo("CARGO", "CODIGO_CARGO")
                              Try
-                                 Using locMensagens As New Mensagens()
-                                     Dim locTela = Telas.Abre("mnuCargo")
-                                     For Each locCargo In {"Teste Cargo presidente", "Teste Cargo membro"}
-                                         Telas.Digita(locTela, "mskCodigo", "", "txtDescricao")
-                                         Telas.Digita(locTela, "txtDescricao", locCargo)
-                                         Telas.Clica(locTela, "Grava")
-                                     Next
-                                     Assert.Equal({"Cargo " & locCodigo & " gravado com sucesso.", "Cargo " & locCodigo + 1 & " gravado com sucesso."}, locMensagens.Textos)
-                                     locTela.Close()
-                                 End Using
+                                 Assert.Equal({"Cargo " & locCodigo & " gravado com sucesso.", "Cargo " & locCodigo + 1 & " gravado com sucesso."},
+                                              Telas.GravaRegistros("mnuCargo", {"mskCodigo", "txtDescricao"}, {"", "Teste Cargo presidente"}, {"", "Teste Cargo membro"}))
                                  Assert.Equal({locCodigo & "|Teste Cargo presidente", locCodigo + 1 & "|Teste Cargo membro"},
                                               Telas.Linhas("SELECT CODIGO_CARGO, DESCRICAO FROM CARGO WHERE CODIGO_CARGO >= @p0 ORDER BY 1", locCodigo))
                              Finally
@@ -38,17 +30,8 @@ Public Class CargoIntegranteTests
                              Dim locCodigo As Integer = Telas.Proximo("INTEGRANTE", "CODIGO_INTEGRANTE")
                              Telas.Executa("DELETE FROM INTEGRANTE WHERE CPF IN ('11144477735', '52998224725')")
                              Try
-                                 Using locMensagens As New Mensagens()
-                                     Dim locTela = Telas.Abre("mnuIntegrante")
-                                     For Each locIntegrante In {New String() {"Teste Integrante Ana", "111.444.777-35"}, New String() {"Teste Integrante Rui", "529.982.247-25"}}
-                                         Telas.Digita(locTela, "mskCdIntegrante", "", "txtNome")
-                                         Telas.Digita(locTela, "txtNome", locIntegrante(0), "mskNrCPF")
-                                         Telas.Digita(locTela, "mskNrCPF", locIntegrante(1))
-                                         Telas.Clica(locTela, "Grava")
-                                     Next
-                                     Assert.Equal({"Integrante " & locCodigo & " gravado com sucesso.", "Integrante " & locCodigo + 1 & " gravado com sucesso."}, locMensagens.Textos)
-                                     locTela.Close()
-                                 End Using
+                                 Assert.Equal({"Integrante " & locCodigo & " gravado com sucesso.", "Integrante " & locCodigo + 1 & " gravado com sucesso."},
+                                              Telas.GravaRegistros("mnuIntegrante", {"mskCdIntegrante", "txtNome", "mskNrCPF"}, {"", "Teste Integrante Ana", "111.444.777-35"}, {"", "Teste Integrante Rui", "529.982.247-25"}))
                                  Assert.Equal({locCodigo & "|Teste Integrante Ana|11144477735", locCodigo + 1 & "|Teste Integrante Rui|52998224725"},
                                               Telas.Linhas("SELECT CODIGO_INTEGRANTE, NOME_INTEGRANTE, CPF FROM INTEGRANTE WHERE CODIGO_INTEGRANTE >= @p0 ORDER BY 1", locCodigo))
                              Finally
@@ -77,11 +60,9 @@ Public Class ComissaoInventarioTests
                              Try
                                  Using locMensagens As New Mensagens()
                                      Dim locTela = Telas.Abre("mnuComissaoInvetario")
-                                     Telas.Digita(locTela, "mskNrPortaria", "T-77/2024", "mskDtPublicacao")
-                                     Telas.Digita(locTela, "mskDtPublicacao", "02/01/2024", "mskdtInicio")
-                                     Telas.Digita(locTela, "mskdtInicio", "03/01/2024", "mskdtFinal")
-                                     Telas.Digita(locTela, "mskdtFinal", "31/12/2024", "mskNomeComissao")
-                                     Telas.Digita(locTela, "mskNomeComissao", "Teste Comissao anual", "tgrIntegranteComissao")
+                                     Telas.Preenche(locTela, "mskNrPortaria", "T-77/2024", "mskDtPublicacao", "02/01/2024",
+                                                    "mskdtInicio", "03/01/2024", "mskdtFinal", "31/12/2024", "mskNomeComissao", "Teste Comissao anual",
+                                                    "tgrIntegranteComissao")
                                      Dim locGrade = Telas.Grade(locTela, "tgrIntegranteComissao")
                                      Telas.Tecla(locGrade, Keys.Insert)
                                      Telas.DigitaCelula(locGrade, 1, 1, CStr(locIntegrante))
@@ -175,10 +156,8 @@ Public Class ComissaoInventarioRegrasTests
         ComComissao(Sub(parCargo, parIntegrante)
                         Using locMensagens As New Mensagens()
                             Dim locTela = Telas.Abre("mnuComissaoInvetario")
-                            Telas.Digita(locTela, "mskNrPortaria", "T-79/2024", "mskDtPublicacao")
-                            Telas.Digita(locTela, "mskDtPublicacao", "02/01/2024", "mskdtInicio")
-                            Telas.Digita(locTela, "mskdtInicio", "03/01/2024", "mskdtFinal")
-                            Telas.Digita(locTela, "mskdtFinal", "02/01/2024")
+                            Telas.Preenche(locTela, "mskNrPortaria", "T-79/2024", "mskDtPublicacao", "02/01/2024", "mskdtInicio", "03/01/2024",
+                                           "mskdtFinal", "02/01/2024")
                             Telas.Clica(locTela, "Grava")
                             Telas.Digita(locTela, "mskdtFinal", "31/12/2024")
                             Telas.Clica(locTela, "Grava")

@@ -27,8 +27,7 @@ Public Class CotasConsumoTests
                                          Telas.Digita(locTela, "mskcdProduto", CStr(locMaterial + 2), "txtQuantidade")
                                          Assert.Equal({"Este produto é um Bem Patrimonial."}, locMensagens.Textos)
                                          For Each locCota In {New Integer() {locMaterial, 30}, New Integer() {locMaterial + 1, 12}}
-                                             Telas.Digita(locTela, "mskcdProduto", CStr(locCota(0)), "txtQuantidade")
-                                             Telas.Digita(locTela, "txtQuantidade", CStr(locCota(1)), "mskcdProduto")
+                                             Telas.Preenche(locTela, "mskcdProduto", CStr(locCota(0)), "txtQuantidade", CStr(locCota(1)), "mskcdProduto")
                                          Next
                                          Telas.Clica(locTela, "Grava")
                                          Assert.Equal({"Este produto é um Bem Patrimonial."}, locMensagens.Textos)

@@ -15,9 +15,8 @@ Public Class FabricanteRegrasTests
                              Try
                                  Using locMensagens As New Mensagens()
                                      Dim locTela = Telas.Abre("mnuFabricante")
-                                     Telas.Digita(locTela, "mskcdFabricante", CStr(locExistente + 1), "mskdsFabricante")
-                                     Telas.Digita(locTela, "mskdsFabricante", "OUTRO FABRICANTE DE TESTE", "msknrCNPJ")
-                                     Telas.Digita(locTela, "msknrCNPJ", "11.222.333/0001-81")
+                                     Telas.Preenche(locTela, "mskcdFabricante", CStr(locExistente + 1), "mskdsFabricante", "OUTRO FABRICANTE DE TESTE",
+                                                    "msknrCNPJ", "11.222.333/0001-81")
                                      Assert.Equal({"CNPJ já cadastrado para o Fabricante: " & locExistente & " - FABRICANTE DE TESTE."}, locMensagens.Textos)
                                      locTela.Close()
                                  End Using

@@ -16,15 +16,9 @@ Public Class FabricanteTests
                              Try
                                  Using locMensagens As New Mensagens()
                                      Dim locTela = Telas.Abre("mnuFabricante")
-                                     Telas.Digita(locTela, "mskcdFabricante", CStr(locCodigo), "mskdsFabricante")
-                                     Telas.Digita(locTela, "mskdsFabricante", "TESTE FABRICANTE LTDA", "msknrCNPJ")
-                                     Telas.Digita(locTela, "msknrCNPJ", "11.444.777/0001-61", "mskSigla")
-                                     Telas.Digita(locTela, "mskSigla", "TFL", "msknrTelefone")
-                                     Telas.Digita(locTela, "msknrTelefone", "1133334444", "mskContato")
-                                     Telas.Digita(locTela, "mskContato", "Ana", "mskCEP")
-                                     Telas.Digita(locTela, "mskCEP", "01310-100", "mskCidade")
-                                     Telas.Digita(locTela, "mskCidade", "Sao Paulo", "msksgUF")
-                                     Telas.Digita(locTela, "msksgUF", "SP")
+                                     Telas.Preenche(locTela, "mskcdFabricante", CStr(locCodigo), "mskdsFabricante", "TESTE FABRICANTE LTDA",
+                                                    "msknrCNPJ", "11.444.777/0001-61", "mskSigla", "TFL", "msknrTelefone", "1133334444",
+                                                    "mskContato", "Ana", "mskCEP", "01310-100", "mskCidade", "Sao Paulo", "msksgUF", "SP")
                                      Telas.Clica(locTela, "Grava")
                                      Assert.Equal({"Fabricante cadastrado sob número " & locCodigo & "."}, locMensagens.Textos)
                                      locTela.Close()
@@ -47,11 +41,7 @@ Public Class FabricanteTests
                              Try
                                  Using locMensagens As New Mensagens(DialogResult.Yes)
                                      Dim locTela = Telas.Abre("mnuFabricante")
-                                     Telas.Digita(locTela, "mskcdFabricante", CStr(locCodigo), "mskdsFabricante")
-                                     Telas.Clica(locTela, "Exclui")
-                                     Telas.Clica(locTela, "Limpa")
-                                     Telas.Digita(locTela, "mskcdFabricante", CStr(locCodigo + 1), "mskdsFabricante")
-                                     Telas.Clica(locTela, "Exclui")
+                                     Telas.Exclui(locTela, "mskcdFabricante", "mskdsFabricante", CStr(locCodigo), CStr(locCodigo + 1))
                                      Assert.Equal({"Existe(m) material(is) vinculado(s) a este fabricante. Exclusão não permitida.", "Confirma a exclusão do registro?"}, locMensagens.Textos)
                                      locTela.Close()
                                  End Using

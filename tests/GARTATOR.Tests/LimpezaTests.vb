@@ -31,8 +31,7 @@ Public Class LimpezaTests
             Using locMensagens As New Mensagens(DialogResult.Yes)
                 Programa.NaTelaModal(Of Torravo.CM.frmLimpeza)(Sub() Telas.Menu("mnuLimpeza").PerformClick(),
                                                               Sub(locTela)
-                                                                  Telas.Digita(locTela, "mskDataReferencia", parMes, "mskcdMotivo")
-                                                                  Telas.Digita(locTela, "mskcdMotivo", CStr(locMotivo))
+                                                                  Telas.Preenche(locTela, "mskDataReferencia", parMes, "mskcdMotivo", CStr(locMotivo))
                                                                   Assert.Equal("Teste Limpeza", Telas.Campo(locTela, "lbldsMotivo").Text)
                                                                   Telas.Clica(locTela, "Grava")
                                                               End Sub)

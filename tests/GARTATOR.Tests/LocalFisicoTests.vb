@@ -21,16 +21,7 @@ Public Class LocalFisicoTests
                              Apaga()
                              Using Telas.Parametros("dsMascaraLocalFisico", "##.##")
                                  Try
-                                     Using locMensagens As New Mensagens()
-                                         Dim locTela = Telas.Abre("mnuLocalFisico")
-                                         For Each locLocal In {New String() {"97", "Teste Local deposito"}, New String() {"97.01", "Teste Local prateleira"}}
-                                             Telas.Digita(locTela, "txtcdLocalFisico", locLocal(0), "txtdsLocalFisico")
-                                             Telas.Digita(locTela, "txtdsLocalFisico", locLocal(1))
-                                             Telas.Clica(locTela, "Grava")
-                                         Next
-                                         Assert.Empty(locMensagens.Textos)
-                                         locTela.Close()
-                                     End Using
+                                     Assert.Empty(Telas.GravaRegistros("mnuLocalFisico", {"txtcdLocalFisico", "txtdsLocalFisico"}, {"97", "Teste Local deposito"}, {"97.01", "Teste Local prateleira"}))
                                      Assert.Equal({"97|Teste Local deposito|S|1", "9701|Teste Local prateleira|A|2"},
                                                   Telas.Linhas("SELECT cdLocalFisico, dsLocalFisico, inNatureza, nrNivel FROM LocalFisico WHERE dsLocalFisico LIKE 'Teste Local%' ORDER BY 1"))
                                  Finally
@@ -54,11 +45,7 @@ Public Class LocalFisicoTests
                                  Try
                                      Using locMensagens As New Mensagens(DialogResult.Yes)
                                          Dim locTela = Telas.Abre("mnuLocalFisico")
-                                         For Each locCodigo In {"97", "97.01", "97.02", "97.03"}
-                                             Telas.Digita(locTela, "txtcdLocalFisico", locCodigo, "txtdsLocalFisico")
-                                             Telas.Clica(locTela, "Exclui")
-                                             If locCodigo <> "97.03" Then Telas.Clica(locTela, "Limpa")
-                                         Next
+                                         Telas.Exclui(locTela, "txtcdLocalFisico", "txtdsLocalFisico", "97", "97.01", "97.02", "97.03")
                                          Telas.Digita(locTela, "txtcdLocalFisico", "98.01", "txtdsLocalFisico")
                                          Assert.Equal({"Confirma a exclusão do registro?", "Não podem ser excluídos os locais físicos que possuem subníveis cadastrados!",
                                                        "Confirma a exclusão do registro?", "Não podem ser excluídos os locais físicos que possuem movimentações cadastradas!",

@@ -19,18 +19,8 @@ Public Class LocalizacaoTests
                              Apaga()
                              Using Telas.Parametros("dsMascaraLocalizacao", "#.##.##", "inControlaOrgaoAno", "0")
                                  Try
-                                     Using locMensagens As New Mensagens()
-                                         Dim locTela = Telas.Abre("mnuLocalizacao")
-                                         For Each locOrgao In {New String() {"6", "Teste Orgao secretaria", "Ana", "SEC"}, New String() {"6.01", "Teste Orgao setor", "Rui", "SET"}}
-                                             Telas.Digita(locTela, "txtcdLocalizacao", locOrgao(0), "txtdsLocalizacao")
-                                             Telas.Digita(locTela, "txtdsLocalizacao", locOrgao(1), "txtdsResponsavel")
-                                             Telas.Digita(locTela, "txtdsResponsavel", locOrgao(2), "txtSigla")
-                                             Telas.Digita(locTela, "txtSigla", locOrgao(3))
-                                             Telas.Clica(locTela, "Grava")
-                                         Next
-                                         Assert.Empty(locMensagens.Textos)
-                                         locTela.Close()
-                                     End Using
+                                     Assert.Empty(Telas.GravaRegistros("mnuLocalizacao", {"txtcdLocalizacao", "txtdsLocalizacao", "txtdsResponsavel", "txtSigla"},
+                                                                       {"6", "Teste Orgao secretaria", "Ana", "SEC"}, {"6.01", "Teste Orgao setor", "Rui", "SET"}))
                                      Assert.Equal({"6|Teste Orgao secretaria|Ana|SEC|S|1", "601|Teste Orgao setor|Rui|SET|A|2"},
                                                   Telas.Linhas("SELECT cdLocalizacao, dsLocalizacao, dsResponsavel, sgLocalizacao, inNatureza, nrNivel FROM Localizacao WHERE dsLocalizacao LIKE 'Teste Orgao%' ORDER BY 1"))
                                  Finally

@@ -16,23 +16,10 @@ Public Class MdiPrincipalTests
                              Dim locTopo = locMenu.Items.Cast(Of ToolStripItem)().Select(Function(i) i.Name).ToList()
                              Assert.Equal({"mnuTabelas", "mnuModulos", "mnuSuporte", "mnuAjuda"}, locTopo)
 
-                             Dim locUnidade = Itens(locMenu.Items).Single(Function(i) i.Name = "mnuUnidadeMedida")
+                             Dim locUnidade = Telas.Menu("mnuUnidadeMedida")
                              Assert.True(locUnidade.Enabled)
                              Assert.Same(locMdi.mnuTabelas, locUnidade.OwnerItem)
                          End Sub)
     End Sub
-
-    ''' <summary>Every entry of the menu, at any depth.</summary>
-    Private Shared Iterator Function Itens(parItens As ToolStripItemCollection) As IEnumerable(Of ToolStripItem)
-        For Each locItem As ToolStripItem In parItens
-            Yield locItem
-            Dim locSubmenu = TryCast(locItem, ToolStripDropDownItem)
-            If locSubmenu IsNot Nothing Then
-                For Each locFilho In Itens(locSubmenu.DropDownItems)
-                    Yield locFilho
-                Next
-            End If
-        Next
-    End Function
 
 End Class

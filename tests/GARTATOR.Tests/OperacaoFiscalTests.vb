@@ -20,16 +20,7 @@ Public Class OperacaoFiscalTests
         Programa.Executa(Sub()
                              Apaga()
                              Try
-                                 Using locMensagens As New Mensagens()
-                                     Dim locTela = Telas.Abre("mnuOperacaoFiscal")
-                                     For Each locCodigo In glfCodigos
-                                         Telas.Digita(locTela, "mskcdCFOP", CStr(locCodigo), "txtCFOP")
-                                         Telas.Digita(locTela, "txtCFOP", "Teste CFOP " & locCodigo)
-                                         Telas.Clica(locTela, "Grava")
-                                     Next
-                                     Assert.Empty(locMensagens.Textos)
-                                     locTela.Close()
-                                 End Using
+                                 Assert.Empty(Telas.GravaRegistros("mnuOperacaoFiscal", {"mskcdCFOP", "txtCFOP"}, glfCodigos.Select(Function(c) {CStr(c), "Teste CFOP " & c}).ToArray()))
                                  Assert.Equal(glfCodigos.Select(Function(c) c & "|Teste CFOP " & c), Telas.Linhas("SELECT cdCFOP, dsCFOP FROM OperacaoFiscal WHERE cdCFOP IN (@p0, @p1) ORDER BY 1", glfCodigos(0), glfCodigos(1)))
                              Finally
                                  Apaga()
@@ -47,11 +38,7 @@ Public Class OperacaoFiscalTests
                              Try
                                  Using locMensagens As New Mensagens(DialogResult.Yes)
                                      Dim locTela = Telas.Abre("mnuOperacaoFiscal")
-                                     Telas.Digita(locTela, "mskcdCFOP", CStr(glfCodigos(0)), "txtCFOP")
-                                     Telas.Clica(locTela, "Exclui")
-                                     Telas.Clica(locTela, "Limpa")
-                                     Telas.Digita(locTela, "mskcdCFOP", CStr(glfCodigos(1)), "txtCFOP")
-                                     Telas.Clica(locTela, "Exclui")
+                                     Telas.Exclui(locTela, "mskcdCFOP", "txtCFOP", CStr(glfCodigos(0)), CStr(glfCodigos(1)))
                                      Assert.Equal({"Confirma a exclusão do registro?", "Existe nota fiscal vinculada a este código de operação fiscal. Operação cancelada." & vbCrLf & "Fornecedor: 77 Nota: T123 Serie: U" & vbCrLf,
                                                    "Confirma a exclusão do registro?"}, locMensagens.Textos)
                                      locTela.Close()

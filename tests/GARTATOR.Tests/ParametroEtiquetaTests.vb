@@ -17,14 +17,9 @@ Public Class ParametroEtiquetaTests
                                  Using Telas.Parametros("cdEtiquetaMaterial", CStr(locCodigo))
                                      Using locMensagens As New Mensagens(DialogResult.Yes)
                                          Dim locTela = Telas.Abre("mnuEtiquetaF")
-                                         Telas.Digita(locTela, "mskcdRelatorio", CStr(locCodigo), "txtnmRelatorio")
-                                         Telas.Digita(locTela, "txtnmRelatorio", "Teste Etiqueta gondola", "msknrLinhaEtiqueta")
-                                         Telas.Digita(locTela, "msknrLinhaEtiqueta", "6", "msknrColunaEtiqueta")
-                                         Telas.Digita(locTela, "msknrColunaEtiqueta", "40", "msknrOcorrEtiqueta")
-                                         Telas.Digita(locTela, "msknrOcorrEtiqueta", "3", "mskNumeroVias")
-                                         Telas.Digita(locTela, "mskNumeroVias", "2", "cboTipoImpressora")
-                                         Telas.Digita(locTela, "cboTipoImpressora", "Matricial", "cboTipoImpressao")
-                                         Telas.Digita(locTela, "cboTipoImpressao", "Um oitavo")
+                                         Telas.Preenche(locTela, "mskcdRelatorio", CStr(locCodigo), "txtnmRelatorio", "Teste Etiqueta gondola",
+                                                        "msknrLinhaEtiqueta", "6", "msknrColunaEtiqueta", "40", "msknrOcorrEtiqueta", "3",
+                                                        "mskNumeroVias", "2", "cboTipoImpressora", "Matricial", "cboTipoImpressao", "Um oitavo")
                                          Telas.Clica(locTela, "Grava")
                                          Assert.Empty(locMensagens.Textos)
                                          Assert.Equal({"Teste Etiqueta gondola|6|40|3|2|2|8"}, Telas.Linhas("SELECT nmRelatorio, nrLinhaEtiqueta, nrColunaEtiqueta, nrOcorrenciaEtiqueta, nrVias, cdTipoImpressora, cdTipoImpressao FROM ParametroEtiqueta WHERE cdRelatorio = @p0", locCodigo))

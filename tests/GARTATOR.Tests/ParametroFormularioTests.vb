@@ -31,11 +31,9 @@ Public Class ParametroFormularioTests
                                          Dim locTela = Telas.Abre(locEntrada(0))
                                          Assert.Equal(locEntrada(2), locTela.Text)
                                          Dim locProximo As Integer = CInt(Telas.Valor("SELECT COALESCE(MAX(cdRelatorio), 0) + 1 FROM ParametroRelatorioVariavel WHERE tpRelatorio = @p0", locEntrada(1)))
-                                         Telas.Digita(locTela, "mskcdRelatorio", CStr(locProximo), "txtnmRelatorio")
-                                         Telas.Digita(locTela, "txtnmRelatorio", "Teste Formulario " & locEntrada(1), "msknrLinha")
-                                         Telas.Digita(locTela, "msknrLinha", "40", "msknrColuna")
-                                         Telas.Digita(locTela, "msknrColuna", "80", "msknrOcorrencia")
-                                         Telas.Digita(locTela, "msknrOcorrencia", "2")
+                                         Telas.Preenche(locTela, "mskcdRelatorio", CStr(locProximo),
+                                                        "txtnmRelatorio", "Teste Formulario " & locEntrada(1), "msknrLinha", "40", "msknrColuna", "80",
+                                                        "msknrOcorrencia", "2")
                                          Telas.Clica(locTela, "Grava")
                                          locTela.Close()
                                          Assert.Equal({"Teste Formulario " & locEntrada(1) & "|40|80|2"}, Telas.Linhas("SELECT nmRelatorio, nrLinhaGuia, nrColunaGuia, nrOcorrenciaGuia FROM ParametroRelatorioVariavel WHERE tpRelatorio = @p0 AND cdRelatorio = @p1", locEntrada(1), locProximo))

@@ -19,8 +19,7 @@ Public Class PermissaoAcessoTests
                              Try
                                  Using locMensagens As New Mensagens()
                                      Dim locTela = Telas.Abre("mnuPermissaoAcesso")
-                                     Telas.Digita(locTela, "mskcdUsuario", CStr(locUsuario), "mskcdAlmoxarifado")
-                                     Telas.Digita(locTela, "mskcdAlmoxarifado", CStr(locAlmoxarifado + 2), "chkUsuarioAlmoxarife")
+                                     Telas.Preenche(locTela, "mskcdUsuario", CStr(locUsuario), "mskcdAlmoxarifado", CStr(locAlmoxarifado + 2), "chkUsuarioAlmoxarife")
                                      Assert.Equal({"Almoxarifado não cadastrado."}, locMensagens.Textos)
                                      Dim locAlmoxarife = DirectCast(Telas.Campo(locTela, "chkUsuarioAlmoxarife"), CheckBox)
                                      For Each locCaso In {New Object() {locAlmoxarifado, True}, New Object() {locAlmoxarifado + 1, False}}

@@ -30,8 +30,7 @@ Public Class TabelasTests
                                      Using locMensagens As New Mensagens()
                                          Dim locTela = Telas.Abre(locTabela(0))
                                          Assert.Equal(locTabela(4), locTela.Text)
-                                         Telas.Digita(locTela, "mskcdTabela", CStr(locCodigo), "dsTabela")
-                                         Telas.Digita(locTela, "dsTabela", "Teste Tabelas " & locTabela(1))
+                                         Telas.Preenche(locTela, "mskcdTabela", CStr(locCodigo), "dsTabela", "Teste Tabelas " & locTabela(1))
                                          Telas.Clica(locTela, "Grava")
                                          Assert.Equal({locTabela(4) & " cadastrado sob o código " & locCodigo & "."}, locMensagens.Textos)
                                          locTela.Close()
@@ -86,8 +85,7 @@ Public Class TabelasRegrasTests
 
                                      ' The unused reason: its description changed, then deleted.
                                      Dim locMotivos = Telas.Abre("mnuMotivoMovimentacao")
-                                     Telas.Digita(locMotivos, "mskcdTabela", CStr(locMotivo + 1), "dsTabela")
-                                     Telas.Digita(locMotivos, "dsTabela", "Teste Tabelas alterado")
+                                     Telas.Preenche(locMotivos, "mskcdTabela", CStr(locMotivo + 1), "dsTabela", "Teste Tabelas alterado")
                                      locMensagens.Textos.Clear()
                                      Telas.Clica(locMotivos, "Grava")
                                      Assert.Empty(locMensagens.Textos)

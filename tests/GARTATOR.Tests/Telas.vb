@@ -81,6 +81,39 @@ Friend Module Telas
         Programa.ProcessaEventos()
     End Sub
 
+    ''' <summary>Types the fields given as pairs of name and text, in order, each left to the next one (the last to the button bar, or to a field named after the last pair).</summary>
+    Friend Sub Preenche(parTela As Form, ParamArray parPares() As String)
+        For i As Integer = 0 To parPares.Length - 2 Step 2
+            Digita(parTela, parPares(i), parPares(i + 1), If(i + 2 < parPares.Length, parPares(i + 2), "sbbButtonBar"))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Opens the screen of parMenu and saves each record with Grava: its texts typed into parCampos,
+    ''' in order, as Preenche does. Returns the messages shown; the screen is closed after.
+    ''' </summary>
+    Friend Function GravaRegistros(parMenu As String, parCampos As String(), ParamArray parRegistros As String()()) As List(Of String)
+        Using locMensagens As New Mensagens()
+            Dim locTela = Abre(parMenu)
+            For Each locRegistro In parRegistros
+                Preenche(locTela, parCampos.Zip(locRegistro, Function(c, t) {c, t}).SelectMany(Function(p) p).ToArray())
+                Clica(locTela, "Grava")
+            Next
+            Dim locTextos = locMensagens.Textos.ToList()
+            locTela.Close()
+            Return locTextos
+        End Using
+    End Function
+
+    ''' <summary>Types each code into parCampo (left to parProximo) and presses Exclui; Limpa between one code and the next.</summary>
+    Friend Sub Exclui(parTela As Form, parCampo As String, parProximo As String, ParamArray parCodigos() As String)
+        For i As Integer = 0 To parCodigos.Length - 1
+            If i > 0 Then Clica(parTela, "Limpa")
+            Digita(parTela, parCampo, parCodigos(i), parProximo)
+            Clica(parTela, "Exclui")
+        Next
+    End Sub
+
     ''' <summary>Presses a button of the bar with the mouse: pressed, it takes the focus from the field; released, it clicks.</summary>
     Friend Sub Clica(parTela As Form, parBotao As String)
         Dim locBotao As Control = Barra(parTela).Buttons(parBotao)

@@ -15,20 +15,15 @@ Public Class UnidadeGestoraTests
                              Try
                                  Using locMensagens As New Mensagens()
                                      Dim locTela = Telas.Abre("mnuUnidadeGestora")
-                                     Telas.Digita(locTela, "mskcdUG", CStr(locCodigo), "mskExercicio")
-                                     Telas.Digita(locTela, "mskExercicio", "01/01/2024", "txtdsUG")
-                                     Telas.Digita(locTela, "txtdsUG", "Teste UG Fundo", "mskNrCNPJ")
-                                     Telas.Digita(locTela, "mskNrCNPJ", "11222333000181", "cboTipoInstituicao")
-                                     Telas.Digita(locTela, "cboTipoInstituicao", "7 - Fundo", "cboSituacao")
-                                     Telas.Digita(locTela, "cboSituacao", "Ativado")
+                                     Telas.Preenche(locTela, "mskcdUG", CStr(locCodigo), "mskExercicio", "01/01/2024", "txtdsUG", "Teste UG Fundo",
+                                                    "mskNrCNPJ", "11222333000181", "cboTipoInstituicao", "7 - Fundo", "cboSituacao", "Ativado")
                                      Telas.Clica(locTela, "Grava")
                                      Assert.Equal({"Unidade Gestora cadastrada sob o código " & locCodigo.ToString("0000") & "."}, locMensagens.Textos)
                                      Assert.Equal({"Teste UG Fundo|7|0|11222333000181"}, Telas.Linhas("SELECT dsUnidadeGestora, idTipoInstituicao, idSituacao, nrCNPJ FROM UnidadeGestora WHERE cdUnidadeGestora = @p0 AND dtVigencia = '2024-01-01'", locCodigo))
 
                                      ' The stored unit comes back on its code and date.
                                      locMensagens.Textos.Clear()
-                                     Telas.Digita(locTela, "mskcdUG", CStr(locCodigo), "mskExercicio")
-                                     Telas.Digita(locTela, "mskExercicio", "01/01/2024", "txtdsUG")
+                                     Telas.Preenche(locTela, "mskcdUG", CStr(locCodigo), "mskExercicio", "01/01/2024", "txtdsUG")
                                      Assert.Empty(locMensagens.Textos)
                                      Assert.Equal("Teste UG Fundo", Telas.Campo(locTela, "txtdsUG").Text)
                                      Assert.Equal("7 - Fundo", Telas.Campo(locTela, "cboTipoInstituicao").Text)
@@ -62,17 +57,12 @@ Public Class UnidadeGestoraRegrasTests
                              Try
                                  Using locMensagens As New Mensagens()
                                      Dim locTela = Telas.Abre("mnuUnidadeGestora")
-                                     Telas.Digita(locTela, "mskcdUG", CStr(locUG + 1), "mskExercicio")
-                                     Telas.Digita(locTela, "mskExercicio", "01/01/2024", "txtdsUG")
-                                     Telas.Digita(locTela, "txtdsUG", "Teste UG outra", "mskNrCNPJ")
-                                     Telas.Digita(locTela, "mskNrCNPJ", "11222333000180", "cboTipoInstituicao")
-                                     Telas.Digita(locTela, "mskNrCNPJ", "11222333000181", "cboTipoInstituicao")
-                                     Telas.Digita(locTela, "cboTipoInstituicao", "1 - Adm.Direta - Prefeitura", "cboSituacao")
-                                     Telas.Digita(locTela, "cboSituacao", "Ativado")
+                                     Telas.Preenche(locTela, "mskcdUG", CStr(locUG + 1), "mskExercicio", "01/01/2024", "txtdsUG", "Teste UG outra",
+                                                    "mskNrCNPJ", "11222333000180", "cboTipoInstituicao")
+                                     Telas.Preenche(locTela, "mskNrCNPJ", "11222333000181", "cboTipoInstituicao", "1 - Adm.Direta - Prefeitura", "cboSituacao", "Ativado")
                                      Telas.Clica(locTela, "Grava")
                                      Telas.Clica(locTela, "Limpa")
-                                     Telas.Digita(locTela, "mskcdUG", CStr(locUG), "mskExercicio")
-                                     Telas.Digita(locTela, "mskExercicio", "01/01/2024", "txtdsUG")
+                                     Telas.Preenche(locTela, "mskcdUG", CStr(locUG), "mskExercicio", "01/01/2024", "txtdsUG")
                                      Telas.Digita(locTela, "cboSituacao", "Desativado")
                                      Telas.Clica(locTela, "Grava")
                                      Assert.Equal({"CNPJ inválido.", "Já existe uma Unidade Gestora cadastrada como Administração Direta. ",

@@ -14,12 +14,12 @@ Public Class UnidadeMedidaRegrasTests
         Programa.IniciaSessao()
         Programa.Executa(Sub()
                              ' Two units of the test; the second is the unit of a material.
-                             Dim locLivre As Integer = CInt(Telas.Valor("SELECT COALESCE(MAX(cdUnidadeMedida), 0) + 1 FROM UnidadeMedida"))
+                             Dim locLivre As Integer = Telas.Proximo("UnidadeMedida", "cdUnidadeMedida")
                              Dim locUsada As Integer = locLivre + 1
-                             Dim locMaterial As Integer = CInt(Telas.Valor("SELECT COALESCE(MAX(cdMaterial), 0) + 1 FROM Produto"))
-                             SULibrary.modSUSQL.supExecutaParametros("INSERT INTO UnidadeMedida (cdUnidadeMedida, dsUnidadeMedida, sgUnidadeMedida) VALUES (@p0, 'Teste UM livre', @p1)", locLivre, "L" & (locLivre Mod 1000))
-                             SULibrary.modSUSQL.supExecutaParametros("INSERT INTO UnidadeMedida (cdUnidadeMedida, dsUnidadeMedida, sgUnidadeMedida) VALUES (@p0, 'Teste UM usada', @p1)", locUsada, "U" & (locUsada Mod 1000))
-                             SULibrary.modSUSQL.supExecutaParametros("INSERT INTO Produto (cdMaterial, daMaterial, dsMaterial, tpMaterial, cdUnidadeMedida) VALUES (@p0, 'Material de teste UM', 'Material de teste UM', 1, @p1)", locMaterial, locUsada)
+                             Dim locMaterial As Integer = Telas.Proximo("Produto", "cdMaterial")
+                             Telas.Executa("INSERT INTO UnidadeMedida (cdUnidadeMedida, dsUnidadeMedida, sgUnidadeMedida) VALUES (@p0, 'Teste UM livre', @p1)", locLivre, "L" & (locLivre Mod 1000))
+                             Telas.Executa("INSERT INTO UnidadeMedida (cdUnidadeMedida, dsUnidadeMedida, sgUnidadeMedida) VALUES (@p0, 'Teste UM usada', @p1)", locUsada, "U" & (locUsada Mod 1000))
+                             Telas.Executa("INSERT INTO Produto (cdMaterial, daMaterial, dsMaterial, tpMaterial, cdUnidadeMedida) VALUES (@p0, 'Material de teste UM', 'Material de teste UM', 1, @p1)", locMaterial, locUsada)
                              Dim locTotal As Integer = CInt(Telas.Valor("SELECT COUNT(*) FROM UnidadeMedida"))
                              Try
                                  Using locMensagens As New Mensagens()
@@ -33,8 +33,8 @@ Public Class UnidadeMedidaRegrasTests
                                      Telas.Digita(locTela, "txtsgUnidadeMedida", "U" & (locUsada Mod 1000), "txtdsUnidadeMedida")
                                      Assert.Equal({"A sigla U" & (locUsada Mod 1000) & " já está cadastrada para a Unidade de Medida " & locUsada & "."}, locMensagens.Textos)
                                      locMensagens.Textos.Clear()
-                                     Telas.Digita(locTela, "txtsgUnidadeMedida", "L" & (locLivre Mod 1000), "txtdsUnidadeMedida")
-                                     Telas.Digita(locTela, "txtdsUnidadeMedida", "Teste UM alterada", "txtsgUnidadeMedida")
+                                     Telas.Preenche(locTela, "txtsgUnidadeMedida", "L" & (locLivre Mod 1000),
+                                                    "txtdsUnidadeMedida", "Teste UM alterada", "txtsgUnidadeMedida")
                                      Telas.Clica(locTela, "Grava")
                                      Assert.Empty(locMensagens.Textos)
                                      Assert.Equal("Teste UM alterada", CStr(Telas.Valor("SELECT dsUnidadeMedida FROM UnidadeMedida WHERE cdUnidadeMedida = @p0", locLivre)))
@@ -56,8 +56,8 @@ Public Class UnidadeMedidaRegrasTests
                                      locTela.Close()
                                  End Using
                              Finally
-                                 SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Produto WHERE cdMaterial = @p0", locMaterial)
-                                 SULibrary.modSUSQL.supExecutaParametros("DELETE FROM UnidadeMedida WHERE cdUnidadeMedida IN (@p0, @p1)", locLivre, locUsada)
+                                 Telas.Executa("DELETE FROM Produto WHERE cdMaterial = @p0", locMaterial)
+                                 Telas.Executa("DELETE FROM UnidadeMedida WHERE cdUnidadeMedida IN (@p0, @p1)", locLivre, locUsada)
                              End Try
                          End Sub)
     End Sub

@@ -8,36 +8,14 @@ Imports Xunit
 ''' </summary>
 Public Class UnidadeMedidaTests
 
-    Private Shared Function AbreTela() As Torravo.CM.frmUnidadeMedida
-        Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
-        locMdi.mnuUnidadeMedida.PerformClick()
-        Programa.ProcessaEventos()
-        Dim locTela = Torravo.CM.My.MyProject.Forms.frmUnidadeMedida
-        ' The screen is drawn (its first paint clears it and prepares the controller).
-        locTela.Refresh()
-        Programa.ProcessaEventos()
-        Assert.True(locTela.Visible)
-        Assert.Same(locMdi, locTela.MdiParent)
-        Return locTela
-    End Function
-
     ''' <summary>The stored units (description|abbreviation) whose description starts with parDescricao or whose abbreviation is parSigla.</summary>
     Private Shared Function Unidades(parDescricao As String, Optional parSigla As String = "") As List(Of String)
-        Dim locLista As New List(Of String)
-        Dim locRs As VBLibrary.DAORecordset = Nothing
-        Assert.True(SULibrary.modSUSQL.supCreateRecordsetParametros("SELECT dsUnidadeMedida, sgUnidadeMedida FROM UnidadeMedida WHERE dsUnidadeMedida LIKE @p0 OR sgUnidadeMedida = @p1 ORDER BY cdUnidadeMedida",
-                                                                    locRs, parDescricao & "%", parSigla))
-        Do Until locRs.EOF
-            locLista.Add(CStr(locRs("dsUnidadeMedida").Value) & "|" & CStr(locRs("sgUnidadeMedida").Value))
-            locRs.MoveNext()
-        Loop
-        locRs.Close()
-        Return locLista
+        Return Telas.Linhas("SELECT dsUnidadeMedida, sgUnidadeMedida FROM UnidadeMedida WHERE dsUnidadeMedida LIKE @p0 OR sgUnidadeMedida = @p1 ORDER BY cdUnidadeMedida", parDescricao & "%", parSigla)
     End Function
 
     ' Removes the units these tests write (description "Teste UM ...").
     Private Shared Sub ApagaUnidadesDeTeste()
-        SULibrary.modSUSQL.supExecutaParametros("DELETE FROM UnidadeMedida WHERE dsUnidadeMedida LIKE @p0", "Teste UM %")
+        Telas.Executa("DELETE FROM UnidadeMedida WHERE dsUnidadeMedida LIKE @p0", "Teste UM %")
     End Sub
 
     <Fact>
@@ -49,11 +27,11 @@ Public Class UnidadeMedidaTests
         Programa.Executa(Sub()
                              ApagaUnidadesDeTeste()
                              Using locMensagens As New Mensagens()
-                                 Dim locTela = AbreTela()
+                                 Dim locTela = Telas.Abre("mnuUnidadeMedida")
+                                 Assert.Same(Torravo.CM.My.MyProject.Forms.mdiPrincipal, locTela.MdiParent)
                                  For Each locUnidade In locDigitadas
-                                     Telas.Digita(locTela, "mskcdUnidadeMedida", "", "txtdsUnidadeMedida")
-                                     Telas.Digita(locTela, "txtdsUnidadeMedida", locUnidade(0), "txtsgUnidadeMedida")
-                                     Telas.Digita(locTela, "txtsgUnidadeMedida", locUnidade(1), "mskcdUnidadeMedida")
+                                     Telas.Preenche(locTela, "mskcdUnidadeMedida", "", "txtdsUnidadeMedida", locUnidade(0),
+                                                    "txtsgUnidadeMedida", locUnidade(1), "mskcdUnidadeMedida")
                                      Telas.Clica(locTela, "Grava")
                                  Next
                                  ' Each save tells the code it gave, and nothing else is said.
@@ -73,7 +51,7 @@ Public Class UnidadeMedidaTests
         Dim locSigla As String = "V" & Now.ToString("ff")
         Programa.Executa(Sub()
                              Using locMensagens As New Mensagens()
-                                 Dim locTela = AbreTela()
+                                 Dim locTela = Telas.Abre("mnuUnidadeMedida")
                                  Telas.Digita(locTela, "mskcdUnidadeMedida", "", "txtdsUnidadeMedida")
                                  Telas.Digita(locTela, "txtsgUnidadeMedida", locSigla, "mskcdUnidadeMedida")
                                  locMensagens.Textos.Clear()

@@ -13,14 +13,14 @@ Public Class ViradaMensalTests
     ' The test's warehouse: March 2024 open, one material with 5 units worth 50.
     Private Shared Sub PreparaAlmoxarifado()
         ApagaAlmoxarifado()
-        SULibrary.modSUSQL.supExecutaParametros("INSERT INTO Almoxarifado (cdAlmoxarifado, dsAlmoxarifado) VALUES (@p0, @p1)", ALMOXARIFADO, "Teste Virada")
-        SULibrary.modSUSQL.supExecutaParametros("INSERT INTO DataMovimento (cdAlmoxarifado, dtMovimento) VALUES (@p0, @p1)", ALMOXARIFADO, New Date(2024, 3, 15))
-        SULibrary.modSUSQL.supExecutaParametros("INSERT INTO Saldo (cdAlmoxarifado, cdMaterial, sldQuantidade, sldValor, vlCustoMedio) VALUES (@p0, 1, 5, 50, 10)", ALMOXARIFADO)
+        Telas.Executa("INSERT INTO Almoxarifado (cdAlmoxarifado, dsAlmoxarifado) VALUES (@p0, @p1)", ALMOXARIFADO, "Teste Virada")
+        Telas.Executa("INSERT INTO DataMovimento (cdAlmoxarifado, dtMovimento) VALUES (@p0, @p1)", ALMOXARIFADO, New Date(2024, 3, 15))
+        Telas.Executa("INSERT INTO Saldo (cdAlmoxarifado, cdMaterial, sldQuantidade, sldValor, vlCustoMedio) VALUES (@p0, 1, 5, 50, 10)", ALMOXARIFADO)
     End Sub
 
     Private Shared Sub ApagaAlmoxarifado()
         For Each locTabela In {"SaldoMensal", "SaldoLocalFisicoMensal", "Saldo", "DataMovimento", "Almoxarifado"}
-            SULibrary.modSUSQL.supExecutaParametros("DELETE FROM " & locTabela & " WHERE cdAlmoxarifado = @p0", ALMOXARIFADO)
+            Telas.Executa("DELETE FROM " & locTabela & " WHERE cdAlmoxarifado = @p0", ALMOXARIFADO)
         Next
     End Sub
 
@@ -30,33 +30,20 @@ Public Class ViradaMensalTests
         Programa.Executa(Sub()
                              PreparaAlmoxarifado()
                              Using locMensagens As New Mensagens(DialogResult.Yes)
-                                 Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
-                                 locMdi.mnuVirada.PerformClick()
-                                 Programa.ProcessaEventos()
-                                 Dim locTela = Torravo.CM.My.MyProject.Forms.frmViradaMensal
-                                 locTela.Refresh()
-                                 Programa.ProcessaEventos()
+                                 Dim locTela = Telas.Abre("mnuVirada")
                                  Assert.Equal("Virada Mensal", locTela.Text)
 
-                                 locTela.ActiveControl = locTela.mskcdAlmoxarifado
-                                 locTela.mskcdAlmoxarifado.Text = CStr(ALMOXARIFADO)
-                                 locTela.ActiveControl = locTela.mskdtMovimento
-                                 Programa.ProcessaEventos()
-                                 Assert.Equal("15/03/2024", locTela.mskdtMovimento.Text)
+                                 Telas.Digita(locTela, "mskcdAlmoxarifado", CStr(ALMOXARIFADO), "mskdtMovimento")
+                                 Assert.Equal("15/03/2024", Telas.Campo(locTela, "mskdtMovimento").Text)
 
-                                 locTela.sbbButtonBar.Buttons("Grava").PerformClick()
-                                 Programa.ProcessaEventos()
+                                 Telas.Clica(locTela, "Grava")
                                  Assert.Equal(CDate("2024-04-01"), CDate(Telas.Valor("SELECT dtMovimento FROM DataMovimento WHERE cdAlmoxarifado = @p0", ALMOXARIFADO)))
                                  Assert.Equal(5D, CDec(Telas.Valor("SELECT sldQuantidade FROM SaldoMensal WHERE cdAlmoxarifado = @p0 AND mesAnoSaldo = 32024 AND cdMaterial = 1", ALMOXARIFADO)))
 
                                  ' The month is closed: the same warehouse now opens on April, and Exclui reopens March.
-                                 locTela.ActiveControl = locTela.mskcdAlmoxarifado
-                                 locTela.mskcdAlmoxarifado.Text = CStr(ALMOXARIFADO)
-                                 locTela.ActiveControl = locTela.mskdtMovimento
-                                 Programa.ProcessaEventos()
-                                 Assert.Equal("01/04/2024", locTela.mskdtMovimento.Text)
-                                 locTela.sbbButtonBar.Buttons("Exclui").PerformClick()
-                                 Programa.ProcessaEventos()
+                                 Telas.Digita(locTela, "mskcdAlmoxarifado", CStr(ALMOXARIFADO), "mskdtMovimento")
+                                 Assert.Equal("01/04/2024", Telas.Campo(locTela, "mskdtMovimento").Text)
+                                 Telas.Clica(locTela, "Exclui")
                                  Assert.Equal(CDate("2024-03-01"), CDate(Telas.Valor("SELECT dtMovimento FROM DataMovimento WHERE cdAlmoxarifado = @p0", ALMOXARIFADO)))
                                  Assert.Null(Telas.Valor("SELECT sldQuantidade FROM SaldoMensal WHERE cdAlmoxarifado = @p0", ALMOXARIFADO))
 
