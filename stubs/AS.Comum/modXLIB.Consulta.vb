@@ -47,7 +47,8 @@ Namespace Global.AS.Comum
     End Enum
 
     Public Enum enuTabela
-        Material = 1
+        ' Materials of any type, as funProcuraDaProduto reads them (Nota de Obras names its order's items).
+        Material = 0
         UnidadeGestora = 78
         ItemPedido_PedidoCompra = 88
     End Enum
