@@ -59,4 +59,65 @@ Public Class AlteracaoRequisicaoPendenteTests
                          End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Opens the screen, types the storeroom and today's movement period, lists the pending
+    ''' requisitions (second tab) and shows the items of the one listed (third tab).
+    ''' </summary>
+    Friend Shared Function AbreItens(parAlmox As Integer) As Torravo.CM.frmAlteraReqPendente
+        Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuAltReqPen.PerformClick()
+        Programa.ProcessaEventos()
+        Dim locTela = Torravo.CM.My.MyProject.Forms.frmAlteraReqPendente
+        locTela.Refresh()
+        Programa.ProcessaEventos()
+        Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskdtMovtoIni)
+        Cadastros.Digita(locTela, locTela.mskdtMovtoIni, Today.ToString("dd/MM/yyyy"), locTela.mskdtMovtoFim)
+        Cadastros.Digita(locTela, locTela.mskdtMovtoFim, Today.ToString("dd/MM/yyyy"), locTela.mskdtEmissaoIni)
+        locTela.tabPrincipal.SelectedIndex = 1
+        Programa.ProcessaEventos()
+        locTela.tabPrincipal.SelectedIndex = 2
+        Programa.ProcessaEventos()
+        Return locTela
+    End Function
+
+    ''' <summary>
+    ''' More than is pending is refused; with nothing delivered and every pending quantity zeroed,
+    ''' the requisition is deleted (after the screen says so and the deletion is confirmed).
+    ''' </summary>
+    <Fact>
+    Public Sub RefusesMoreThanPendingAndDeletesARequisitionWithAllPendingZeroed()
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Using locCadastros As New Cadastros()
+                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                 Dim locUnidade As Integer = locCadastros.Unidade()
+                                 Dim locMateriais = {locCadastros.Material(locUnidade), locCadastros.Material(locUnidade)}
+                                 For Each locMaterial In locMateriais
+                                     locCadastros.Saldo(locAlmox, locMaterial, 10D, 2.5D)
+                                 Next
+                                 locCadastros.Parametro("inRequisicaoPendente", -1)
+                                 Dim locRequisicao As String = RequisicaoTests.DigitaRequisicao(False, locAlmox, locCadastros.Orgao(), locCadastros.Projeto(), locMateriais, {3, 4})
+
+                                 Using locMensagens As New Mensagens()
+                                     Dim locTela = AbreItens(locAlmox)
+                                     Dim locGrade = Cadastros.Grade(locTela, locTela.trgItensRequisicao)
+                                     Cadastros.DigitaCelula(locGrade, 1, 6, "5")
+                                     Assert.Equal({"Quantidade informada não pode ser maior que a quantidade pendente."}, locMensagens.Textos)
+                                     ' The cell stays in edit for the quantity to be typed again.
+                                     locMensagens.Textos.Clear()
+                                     locGrade.EditingControl.Text = "0"
+                                     locGrade.EndEdit()
+                                     Programa.ProcessaEventos()
+                                     Cadastros.DigitaCelula(locGrade, 2, 6, "0")
+                                     locTela.cmdGrava.PerformClick()
+                                     Programa.ProcessaEventos()
+                                     Assert.Equal("A requisição será excluída porque nenhum item foi entregue ainda e as pendências estão zeradas.", locMensagens.Textos.First())
+                                     locTela.Close()
+                                 End Using
+
+                                 Assert.Equal(0, CInt(Cadastros.Valor("SELECT COUNT(*) FROM Requisicao WHERE cdAlmoxarifado = @p0", locAlmox)))
+                                 Assert.Equal(0, CInt(Cadastros.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1", locAlmox)))
+                             End Using
+                         End Sub)
+    End Sub
+
 End Class
