@@ -47,8 +47,7 @@ Namespace Global.AS.Comum
     End Enum
 
     Public Enum enuTabela
-        ' Materials of any type, as funProcuraDaProduto reads them (Nota de Obras names its order's items).
-        Material = 0
+        Material = 1
         UnidadeGestora = 78
         ItemPedido_PedidoCompra = 88
     End Enum

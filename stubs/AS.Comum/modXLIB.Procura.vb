@@ -10,9 +10,9 @@ Imports VBLibrary
 
 Namespace Global.AS.Comum
 
-    ''' <summary>Materials of any type, as funProcuraDaProduto reads them.</summary>
+    ''' <summary>Table read by funProcuraDaProduto (the materials' table).</summary>
     Public Enum enuTabelaProduto
-        Material = 0
+        Material = 1
     End Enum
 
     ''' <summary>Kind of database object asked of fugExisteViewTabela.</summary>
@@ -62,14 +62,9 @@ Namespace Global.AS.Comum
             Return DescricaoPorCodigo("SELECT dsAlmoxarifado FROM Almoxarifado WHERE cdAlmoxarifado = @p0", parCodigo)
         End Function
 
-        ''' <summary>
-        ''' Short description (daMaterial) of material parCodigo when it is of type parTabela (1
-        ''' consumption, 2 goods, 3 works; 0 any), as funProcuraDsProduto; "" when it is not.
-        ''' </summary>
+        ''' <summary>Short description (daMaterial) of material parCodigo; the table and option arguments name the materials' table.</summary>
         Public Function funProcuraDaProduto(ByVal parCodigo As Object, Optional ByVal parTabela As Object = 1, Optional ByVal parOpcao As Object = 0) As String
-            Dim locChave As Object = ChaveNumerica(parCodigo)
-            If locChave Is Nothing Then Return ""
-            Return TextoConsulta("SELECT daMaterial FROM Produto WHERE cdMaterial = @p0 AND (@p1 = 0 OR tpMaterial = @p1)", locChave, CInt(Val(If(parTabela, 0))))
+            Return DescricaoPorCodigo("SELECT daMaterial FROM Produto WHERE cdMaterial = @p0", parCodigo)
         End Function
 
         ''' <summary>Description of physical place parCodigo (its reduced code).</summary>
