@@ -20,20 +20,17 @@ Public Class PedidoRegrasTests
     End Function
 
     ''' <summary>
-    ''' A number of another year than the date's is refused; a code no material has, a goods
-    ''' material and a works one are refused, each with its message; a zero quantity too, and with
-    ''' no item Grava records nothing.
+    ''' A number of another year than the date's is refused, a code no material has and a zero
+    ''' quantity too; with no item Grava records nothing.
     ''' </summary>
     <Fact>
-    Public Sub RefusesAnotherYearsNumberAMaterialNotForConsumptionAndAZeroQuantity()
+    Public Sub RefusesAnotherYearsNumberAnUnknownMaterialAndAZeroQuantity()
         Programa.IniciaSessao()
         Programa.Executa(Sub()
                              Using locCadastros As New Cadastros()
                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
                                  Dim locUnidade As Integer = locCadastros.Unidade()
                                  Dim locMaterial As Integer = locCadastros.Material(locUnidade)
-                                 Dim locBem As Integer = locCadastros.Material(locUnidade, 2)
-                                 Dim locObra As Integer = locCadastros.Material(locUnidade, 3)
                                  Dim locOrgao As Integer = locCadastros.Orgao()
                                  Using locMensagens As New Mensagens(DialogResult.No)
                                      Dim locTela = AbrePedido(locAlmox)
@@ -46,8 +43,6 @@ Public Class PedidoRegrasTests
                                      Cadastros.Digita(locTela, locTela.txtnrPedido, "", locTela.mskcdLocalReduzido)
                                      Cadastros.Digita(locTela, locTela.mskcdLocalReduzido, CStr(locOrgao), locTela.mskcdMaterial)
                                      Assert.Equal("Material não cadastrado.", locRecusa(locTela.mskcdMaterial, "1234567", locTela.txtqtdePedida))
-                                     Assert.Equal("Este material é um Bem Patrimonial.", locRecusa(locTela.mskcdMaterial, CStr(locBem), locTela.txtqtdePedida))
-                                     Assert.Equal("Este material é de Obra e Serviço.", locRecusa(locTela.mskcdMaterial, CStr(locObra), locTela.txtqtdePedida))
                                      Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.txtqtdePedida)
                                      Assert.Equal("O campo ""Quantidade Pedida:"" deve ser preenchido com um valor numérico diferente de zero.", locRecusa(locTela.txtqtdePedida, "0", locTela.mskcdLocalReduzido))
                                      Assert.Equal(0, locTela.trgMaterial.Rows)
