@@ -27,10 +27,9 @@ Public Class ConsultaConsumoMedioTests
 
                             Dim locMensagensAntes = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmConsultaConsumoMedio)(locMdi.mnuCSaldoMedio)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, locInicio.ToString("ddMMyyyy"), locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskUnidadeGestora)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdProduto)
+                            Sessao.Preenche(locForm, locForm.mskdtInicio, locInicio.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
+                                            locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado, CStr(locAlmox),
+                                            locForm.mskcdProduto)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoProduto, 2, 4, 7, 8, 9, 10, 11, 12))
                             locMensagens = Sessao.MensagensDesde(locMensagensAntes)
@@ -55,8 +54,8 @@ Public Class ConsultaConsumoMedioTests
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmConsultaConsumoMedio)(locMdi.mnuCSaldoMedio)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlheio), locForm.mskcdProduto)
+                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                            locForm.mskcdAlmoxarifado, CStr(locAlheio), locForm.mskcdProduto)
                             locMensagens = Sessao.MensagensDesde(locInicio)
                             locForm.Close()
                         End Using

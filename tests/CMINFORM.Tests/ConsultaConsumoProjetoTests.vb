@@ -31,9 +31,8 @@ Public Class ConsultaConsumoProjetoTests
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmConsultaConsumoProjeto)(locMdi.mnuConsumoPr)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskcdProjeto)
-                            Sessao.Digita(locForm, locForm.mskcdProjeto, CStr(locProjeto), locForm.mskcdMaterial)
+                            Sessao.Preenche(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
+                                            locForm.mskcdProjeto, CStr(locProjeto), locForm.mskcdMaterial)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locForm.picConsulta.SelectedIndex = 1
                             System.Windows.Forms.Application.DoEvents()

@@ -37,9 +37,8 @@ Public Class ConsultaConsumoRequisitanteTests
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmConsultaConsumoRequisitante)(locMdi.mnuCConsumoRequisitante)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskcdLocalReduzido)
-                            Sessao.Digita(locForm, locForm.mskcdLocalReduzido, CStr(locRequisitante), locForm.mskcdMaterial)
+                            Sessao.Preenche(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
+                                            locForm.mskcdLocalReduzido, CStr(locRequisitante), locForm.mskcdMaterial)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locMateriais.AddRange(Sessao.Linhas(locForm.trgConsumoMaterial, 2, 3, 4, 5, 6, 7, 8, 9, 10))
                             ' The classes on their own tab, as the user opens it.

@@ -24,9 +24,8 @@ Public Class ConsultaDemandaReprimidaTests
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmConsultaDemandaReprimida)(locMdi.mnuDemandaReprimida)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskcdLocalReduzido)
-                            Sessao.Digita(locForm, locForm.mskcdLocalReduzido, CStr(locRequisitante), locForm.mskcdMaterial)
+                            Sessao.Preenche(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
+                                            locForm.mskcdLocalReduzido, CStr(locRequisitante), locForm.mskcdMaterial)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locForm.picConsulta.SelectedIndex = 1
                             System.Windows.Forms.Application.DoEvents()

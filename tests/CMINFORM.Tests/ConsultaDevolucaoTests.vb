@@ -25,10 +25,9 @@ Public Class ConsultaDevolucaoTests
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmConsultaDevolucao)(locMdi.mnuCDevolucao)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.sbbButtonBar)
+                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                            locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
+                                            locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.sbbButtonBar)
                             locForm.optDevolucao0.Checked = True
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locDevolucoes.AddRange(Sessao.Linhas(locForm.trgDevolucao, 1, 3, 4, 5, 6, 9, 12).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 6, CDate(c).ToString("dd/MM/yyyy"), c)))))

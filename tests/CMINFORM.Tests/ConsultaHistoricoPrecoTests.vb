@@ -27,8 +27,8 @@ Public Class ConsultaHistoricoPrecoTests
                             Dim locAntes = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmConsultaHistoricoPreco)(locMdi.mnuConsultaHistoricoPreco)
                             Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskcdFornecedor)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, locInicio.ToString("ddMMyyyy"), locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.sbbButtonBar)
+                            Sessao.Preenche(locForm, locForm.mskdtInicio, locInicio.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
+                                            locForm.sbbButtonBar)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             ' Quantities and prices as numbers (their masks are the program's), dates as dates.
                             locLinhas.AddRange(Sessao.Linhas(locForm.trgMovimento, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 2, CDate(c).ToString("dd/MM/yyyy"), If(i > 6, CDec(c).ToString("0.##"), c))))))

@@ -22,15 +22,15 @@ Public Class ConsultaMaterialVencimentoTests
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmConsultaMaterialVencimento)(locMdi.mnuConsultaMaterialVencimento)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdMaterial)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, Today.ToString("ddMMyyyy"), locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.AddMonths(1).ToString("ddMMyyyy"), locForm.chkinVencido)
+                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                            locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdMaterial)
+                            Sessao.Preenche(locForm, locForm.mskdtInicio, Today.ToString("ddMMyyyy"),
+                                            locForm.mskdtFim, Today.AddMonths(1).ToString("ddMMyyyy"), locForm.chkinVencido)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locPeriodo.AddRange(Sessao.Linhas(locForm.trgMaterialVencimento, 1, 2, 3, 4, 5, 6))
                             Sessao.Aperta(locForm.sbbButtonBar, "Limpa")
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdMaterial)
+                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                            locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdMaterial)
                             locForm.chkinVencido.Value = 1
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locVencidos.AddRange(Sessao.Linhas(locForm.trgMaterialVencimento, 1, 2, 3, 4, 5, 6))

@@ -27,9 +27,8 @@ Public Class ConsultaMovimentoMaterialTests
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmConsultaMovimentoMaterial)(locMdi.mnuConsultaMovimentoMaterial)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskdtInicio)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.cboAlmoxarifado)
+                            Sessao.Preenche(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
+                                            locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.cboAlmoxarifado)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             ' Dates as dates, quantities and values as numbers.
                             locLinhas.AddRange(Sessao.Linhas(locForm.trgMovimento, 1, 2, 4, 5, 6, 7, 8, 9, 10, 11).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 0, CDate(c).ToString("dd/MM/yyyy"), If(i >= 5 AndAlso i <> 6, CDec(c).ToString("0.##"), c))))))

@@ -25,8 +25,8 @@ Public Class ConsultaMovimentoRequisitanteTests
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmConsultaMovimentoRequisitante)(locMdi.mnuConsultaMovimentoRequisitante)
                             Sessao.Digita(locForm, locForm.mskcdLocalReduzido, CStr(locRequisitante), locForm.mskcdMaterial)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.cboAlmoxarifado)
+                            Sessao.Preenche(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
+                                            locForm.cboAlmoxarifado)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locLinhas.AddRange(Sessao.Linhas(locForm.trgMovimento, 1, 3, 4, 9, 11, 12, 19, 20, 21, 23).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 0, CDate(c).ToString("dd/MM/yyyy"), If(i >= 6 AndAlso i <> 7, CDec(c).ToString("0.##"), c))))))
                             locMensagens = Sessao.MensagensDesde(locInicio)

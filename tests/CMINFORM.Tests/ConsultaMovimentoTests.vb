@@ -27,10 +27,9 @@ Public Class ConsultaMovimentoTests
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmConsultaMovimento)(locMdi.mnuConsultaMovimento)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskCdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskPeriodoInicial)
-                            Sessao.Digita(locForm, locForm.mskPeriodoInicial, locDia.ToString("ddMMyyyy"), locForm.mskPeriodoFinal)
-                            Sessao.Digita(locForm, locForm.mskPeriodoFinal, Today.ToString("ddMMyyyy"), locForm.chkEntradas)
+                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                            locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskPeriodoInicial, locDia.ToString("ddMMyyyy"),
+                                            locForm.mskPeriodoFinal, Today.ToString("ddMMyyyy"), locForm.chkEntradas)
                             locForm.chkEntradas.Value = 1
                             locForm.chkSaidas.Value = 1
                             locForm.chkOriginais.Value = 1
@@ -52,8 +51,8 @@ Public Class ConsultaMovimentoTests
                         Dim locMdi = Sessao.Inicia()
                         Dim locInicio = Sessao.Mensagens.Count
                         Dim locForm = Sessao.Abre(Of frmConsultaMovimento)(locMdi.mnuConsultaMovimento)
-                        Sessao.Digita(locForm, locForm.mskPeriodoInicial, Today.ToString("ddMMyyyy"), locForm.mskPeriodoFinal)
-                        Sessao.Digita(locForm, locForm.mskPeriodoFinal, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.chkEntradas)
+                        Sessao.Preenche(locForm, locForm.mskPeriodoInicial, Today.ToString("ddMMyyyy"),
+                                        locForm.mskPeriodoFinal, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.chkEntradas)
                         locForm.chkEntradas.Value = 0
                         locForm.chkSaidas.Value = 0
                         Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
@@ -86,10 +85,9 @@ Public Class ConsultaMovimentoTests
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmConsultaMovimento)(locMdi.mnuConsultaMovimento)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskCdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskPeriodoInicial)
-                            Sessao.Digita(locForm, locForm.mskPeriodoInicial, locDia.ToString("ddMMyyyy"), locForm.mskPeriodoFinal)
-                            Sessao.Digita(locForm, locForm.mskPeriodoFinal, Today.ToString("ddMMyyyy"), locForm.chkEntradas)
+                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                            locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskPeriodoInicial, locDia.ToString("ddMMyyyy"),
+                                            locForm.mskPeriodoFinal, Today.ToString("ddMMyyyy"), locForm.chkEntradas)
                             locForm.chkEntradas.Value = 1
                             locForm.chkSaidas.Value = 1
                             locForm.chkOriginais.Value = 1

@@ -25,10 +25,9 @@ Public Class ConsultaNotaCompraTests
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmConsultaNotaCompra)(locMdi.mnuCNota)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskcdFornecedor)
+                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                            locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
+                                            locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskcdFornecedor)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locNotas.AddRange(Sessao.Linhas(locForm.trgNotaCompra, 3, 4, 6, 7, 8, 10, 11).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 6, CDate(c).ToString("dd/MM/yyyy"), c)))))
                             locForm.trgNotaCompra.RowIndex = 1

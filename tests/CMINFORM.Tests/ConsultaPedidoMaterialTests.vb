@@ -26,9 +26,8 @@ Public Class ConsultaPedidoMaterialTests
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmConsultaPedidoMaterial)(locMdi.mnuCPedidoMaterial)
-                            Sessao.Digita(locForm, locForm.mskcdProduto, CStr(locPapel), locForm.mskdtInicio)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskcdClasseReduzido)
+                            Sessao.Preenche(locForm, locForm.mskcdProduto, CStr(locPapel), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
+                                            locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskcdClasseReduzido)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locPedidos.AddRange(Sessao.Linhas(locForm.trgPedido, 1, 4, 5, 6).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 3, CDate(c).ToString("dd/MM/yyyy"), c)))))
                             Sessao.Clica(locForm.trgPedido, 1)

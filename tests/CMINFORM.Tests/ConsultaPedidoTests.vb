@@ -28,10 +28,9 @@ Public Class ConsultaPedidoTests
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmConsultaPedido)(locMdi.mnuCPedido)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.txtnrPedido)
+                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                            locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
+                                            locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.txtnrPedido)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locPedidos.AddRange(Sessao.Linhas(locForm.trgPedido, 1, 4, 5, 6, 7).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 4, CDate(c).ToString("dd/MM/yyyy"), c)))))
                             locForm.picConsulta.SelectedIndex = 1

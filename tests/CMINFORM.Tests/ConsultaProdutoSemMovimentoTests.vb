@@ -26,10 +26,9 @@ Public Class ConsultaProdutoSemMovimentoTests
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmConsultaProdutoSemMovimento)(locMdi.mnuCProdutoSemMovimento)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.chkTipoProduto0)
+                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                            locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
+                                            locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.chkTipoProduto0)
                             ' Without a type of product nothing is queried.
                             locForm.chkTipoProduto0.Value = 0
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")

@@ -30,10 +30,9 @@ Public Class ConsultaRequisicaoTests
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmConsultaRequisicao)(locMdi.mnuConsultaRequisicao)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.txtnrRequisicao)
+                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                            locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
+                                            locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.txtnrRequisicao)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locRequisicoes.AddRange(Sessao.Linhas(locForm.trgRequisicao, 1, 4, 5, 6, 7, 9, 10).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 6, CDate(c).ToString("dd/MM/yyyy"), c)))))
                             Sessao.Clica(locForm.trgRequisicao, 1)

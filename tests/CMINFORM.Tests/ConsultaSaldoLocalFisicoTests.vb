@@ -27,9 +27,10 @@ Public Class ConsultaSaldoLocalFisicoTests
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of Form)(locMdi.mnuConsultaSLocalFisico)
-                            Sessao.Digita(locForm, Sessao.Controle(Of SUMask)(locForm, "mskUnidadeGestora"), CStr(locDados.UnidadeGestora), Sessao.Controle(Of SUMask)(locForm, "mskcdAlmoxarifado"))
-                            Sessao.Digita(locForm, Sessao.Controle(Of SUMask)(locForm, "mskcdAlmoxarifado"), CStr(locAlmox), Sessao.Controle(Of SUMask)(locForm, "mskcdMaterial"))
-                            Sessao.Digita(locForm, Sessao.Controle(Of SUMask)(locForm, "mskcdMaterial"), CStr(locPapel), Sessao.Controle(Of SUMask)(locForm, "txtcdLocalFisico"))
+                            Sessao.Preenche(locForm, Sessao.Controle(Of SUMask)(locForm, "mskUnidadeGestora"), CStr(locDados.UnidadeGestora),
+                                            Sessao.Controle(Of SUMask)(locForm, "mskcdAlmoxarifado"), CStr(locAlmox),
+                                            Sessao.Controle(Of SUMask)(locForm, "mskcdMaterial"), CStr(locPapel),
+                                            Sessao.Controle(Of SUMask)(locForm, "txtcdLocalFisico"))
                             Sessao.Aperta(Sessao.Controle(Of SUButtonBar)(locForm, "sbbButtonBar"), "Consulta")
                             locLinhas.AddRange(Sessao.Linhas(Sessao.Controle(Of SUGrid)(locForm, "trgSaldoLocalFisico"), 2, 3, 4))
                             locMensagens = Sessao.MensagensDesde(locInicio)

@@ -24,8 +24,8 @@ Public Class ConsultaSugestaoCompraTests
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmConsultaSugestaoCompra)(locMdi.mnuCSugestao)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.chkBloqueado)
+                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                            locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.chkBloqueado)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             ' Quantities come in the scale of their columns: read as numbers.
                             locLinhas.AddRange(Sessao.Linhas(locForm.trgSugestaoCompra, 1, 3, 4, 5, 6, 7, 8, 9).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i < 5, c, CDec(c).ToString("0.##"))))))

@@ -25,10 +25,9 @@ Public Class ConsultaTransferenciaTests
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmConsultaTransferencia)(locMdi.mnuCTransferencia)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifadoOrigem)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifadoOrigem, CStr(locCentral), locForm.mskdtInicio)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskcdAlmoxarifadoDestino)
+                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                            locForm.mskcdAlmoxarifadoOrigem, CStr(locCentral), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
+                                            locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskcdAlmoxarifadoDestino)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locTransferencias.AddRange(Sessao.Linhas(locForm.trgTransferencia, 1, 3, 5, 6).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 3, CDate(c).ToString("dd/MM/yyyy"), c)))))
                             locForm.picConsulta.SelectedIndex = 1

@@ -22,14 +22,11 @@ Public Class CurvaABCTests
                             locEsperadas.Add(locPapel.ToString("000000") & " PAPEL A4 DE TESTE 50,00 50,00 83,33 50,00 83,33")
                             locEsperadas.Add(locCaneta.ToString("000000") & " CANETA AZUL DE TESTE 100,00 10,00 16,67 60,00 100,00")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmCurvaABC)(locMdi.mnuCurvaABC)
-                            locForm.optMaterial.Checked = True
-                            Sessao.Digita(locForm, locForm.mskcdClasseReduzido, CStr(locDados.Classe), locForm.mskdtInicial)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmCurvaABC)(locMdi.mnuCurvaABC, locMensagens,
+                                Sub(locForm)
+                                    locForm.optMaterial.Checked = True
+                                    Sessao.Digita(locForm, locForm.mskcdClasseReduzido, CStr(locDados.Classe), locForm.mskdtInicial)
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -6,18 +6,15 @@ Public Class ImpressaoTabelasRegrasTests
 
     <Fact>
     Public Sub TabelaVaziaERecusadaComSuaMensagem()
-        Dim locMensagens As New List(Of String)
+        Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
                         Using locDados As New Cadastros()
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmImprimeTabelas)(locMdi.mnuRelatorioAgencia)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locRelatorio = Sessao.Relatorio()
-                            locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
-                            locForm.Close()
+                            locRelatorio = Sessao.Imprime(Of frmImprimeTabelas)(locMdi.mnuRelatorioAgencia, locMensagens,
+                                Sub(locForm)
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -25,15 +25,11 @@ Public Class RelatorioBaixaInservivelTests
                             ' 3 pens at 1,50 and 2 sheets at 2,50 written off.
                             locEsperado = {locAlmoxarifado & " - ALMOXARIFADO DE TESTE | 5,00 | 9,50",
                                            "Valor Total das Baixas | 9,50"}
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelBaixaInservivel)(locMdi.mnuRBaixaInservivel)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskdtInicial)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, locInicial, locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, locFinal, locForm.mskcdClasseReduzido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelBaixaInservivel)(locMdi.mnuRBaixaInservivel, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskdtInicial, locInicial,
+                                                    locForm.mskdtFinal, locFinal, locForm.mskcdClasseReduzido)
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -31,13 +31,7 @@ Public Class RelatorioBalanceteTests
                             locDados.SaldoMensal(locAlmox, locMaterial, locDezembro, 10, 25)
                             locDados.SaldoMensal(locAlmox, locMaterial, Today, 7, 17.5D)
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmBalancete)(parMenu(locMdi))
-                            parPreenche(locForm, locAlmox)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmBalancete)(parMenu(locMdi), locMensagens, Sub(locForm) parPreenche(locForm, locAlmox))
                         End Using
                     End Sub)
         parMensagens = locMensagens
@@ -90,8 +84,7 @@ Public Class RelatorioBalanceteTests
         Dim locMaterial As Integer
         Dim locLinhas = Imprime(Function(m) m.mnuRBalancetePeriodo,
                                 Sub(f, a)
-                                    Sessao.Digita(f, f.locdtInicio, "0101" & Today.Year, f.locdtFim)
-                                    Sessao.Digita(f, f.locdtFim, Today.ToString("ddMMyyyy"), f.mskCdUnidadeGestora)
+                                    Sessao.Preenche(f, f.locdtInicio, "0101" & Today.Year, f.locdtFim, Today.ToString("ddMMyyyy"), f.mskCdUnidadeGestora)
                                     Sessao.Digita(f, f.mskcdAlmoxarifado, CStr(a), f.mskcdClasseReduzido)
                                 End Sub, locMensagens, locMaterial)
 
@@ -119,8 +112,7 @@ Public Class RelatorioBalanceteTests
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmBalancete)(locMdi.mnuRBalancetePeriodo)
-                            Sessao.Digita(locForm, locForm.locdtInicio, "1001" & Today.Year, locForm.locdtFim)
-                            Sessao.Digita(locForm, locForm.locdtFim, "0101" & Today.Year, locForm.mskCdUnidadeGestora)
+                            Sessao.Preenche(locForm, locForm.locdtInicio, "1001" & Today.Year, locForm.locdtFim, "0101" & Today.Year, locForm.mskCdUnidadeGestora)
                             locPeriodo = Sessao.MensagensDesde(locInicio)
                             locForm.Close()
 

@@ -17,13 +17,8 @@ Public Class RelatorioBensTests
                             locEsperado = {locMesa & " MESA DE ESCRITORIO DE TESTE MESA DE ESCRITORIO DE TESTE UT",
                                            locCadeira & " CADEIRA GIRATORIA DE TESTE CADEIRA GIRATORIA DE TESTE UT",
                                            "Quantidade Listada: 2"}
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioBens)(locMdi.mnuRBens)
-                            Sessao.Digita(locForm, locForm.mskcdClasseReduzido, CStr(locDados.ClasseDoTipo(2)), locForm.mskcdProduto)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelatorioBens)(locMdi.mnuRBens, locMensagens,
+                                Sub(locForm) Sessao.Digita(locForm, locForm.mskcdClasseReduzido, CStr(locDados.ClasseDoTipo(2)), locForm.mskcdProduto))
                         End Using
                     End Sub)
 

@@ -25,16 +25,13 @@ Public Class RelatorioConsumoCentroCustoTests
                             locDados.Requisicao(locAlmox, locOrgao, "602", Today, locPapel, 2, 2.5D)
                             locDados.Requisicao(locAlmox, locOrgao, "603", Today, locCaneta, 4, 1.5D)
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelConsumoCentroCusto)(locMdi.mnuRelConsumoCentroC)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdProduto)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, Today.ToString("ddMMyyyy"), locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskCdCentroCusto)
-                            locForm.optAnalitico.Value = True
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelConsumoCentroCusto)(locMdi.mnuRelConsumoCentroC, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdProduto)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicio, Today.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
+                                                    locForm.mskCdCentroCusto)
+                                    locForm.optAnalitico.Value = True
+                                End Sub)
                         End Using
                     End Sub)
 
@@ -63,21 +60,15 @@ Public Class RelatorioConsumoCentroCustoTests
                             locDados.CentroCusto("9901", "CENTRO DE CUSTO DE TESTE", locOrgao)
                             locDados.Requisicao(locAlmox, locOrgao, "601", Today, locPapel, 3, 2.5D)
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelConsumoCentroCusto)(locMdi.mnuRelConsumoCentroC)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdProduto)
-                            Sessao.Digita(locForm, locForm.mskcdProduto, CStr(locBem), locForm.mskdtInicio)
-                            Sessao.Digita(locForm, locForm.mskcdProduto, "", locForm.mskdtInicio)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, Today.ToString("ddMMyyyy"), locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.mskCdCentroCusto)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskCdCentroCusto)
-                            Sessao.Digita(locForm, locForm.mskCdCentroCusto, "9999", locForm.mskUnidadeGestora)
-                            Sessao.Digita(locForm, locForm.mskCdCentroCusto, "9901", locForm.mskUnidadeGestora)
-                            locForm.optSintetico.Value = True
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelConsumoCentroCusto)(locMdi.mnuRelConsumoCentroC, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdProduto, CStr(locBem), locForm.mskdtInicio)
+                                    Sessao.Preenche(locForm, locForm.mskcdProduto, "", locForm.mskdtInicio, Today.ToString("ddMMyyyy"),
+                                                    locForm.mskdtFim, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.mskCdCentroCusto)
+                                    Sessao.Preenche(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskCdCentroCusto, "9999", locForm.mskUnidadeGestora)
+                                    Sessao.Digita(locForm, locForm.mskCdCentroCusto, "9901", locForm.mskUnidadeGestora)
+                                    locForm.optSintetico.Value = True
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -34,15 +34,12 @@ Public Class RelatorioConsumoLoteTests
                                            "ORGAO DE TESTE 3,0000 1,0000 2,50 5,00",
                                            "TOTAL DO PRODUTO: 5,00"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelConsumoLote)(locMdi.mnuRelConsumoLote)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdMaterial)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"), locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkinVencido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelConsumoLote)(locMdi.mnuRelConsumoLote, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdMaterial)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"), locForm.mskdtFinal, Today.ToString("ddMMyyyy"),
+                                                    locForm.chkinVencido)
+                                End Sub)
                         End Using
                     End Sub)
 
@@ -67,21 +64,16 @@ Public Class RelatorioConsumoLoteTests
                             Dim locBem = locDados.Material("MESA DE TESTE", 2)
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelConsumoLote)(locMdi.mnuRelConsumoLote)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.msknrLote)
-                            Sessao.Digita(locForm, locForm.msknrLote, "L-01", locForm.mskdtInicial)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locBem), locForm.msknrLote)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.msknrLote)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, "", locForm.mskdtInicial)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"), locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.chkinVencido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkinVencido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locRelatorio = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locRelatorio = Sessao.Imprime(Of frmRelConsumoLote)(locMdi.mnuRelConsumoLote, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.msknrLote, "L-01", locForm.mskdtInicial)
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locBem), locForm.msknrLote)
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.msknrLote)
+                                    Sessao.Preenche(locForm, locForm.mskcdMaterial, "", locForm.mskdtInicial, Today.ToString("ddMMyyyy"),
+                                                    locForm.mskdtFinal, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.chkinVencido)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                    Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkinVencido)
+                                End Sub)
                         End Using
                     End Sub)
 

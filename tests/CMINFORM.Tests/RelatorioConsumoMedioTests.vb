@@ -24,15 +24,11 @@ Public Class RelatorioConsumoMedioTests
                             locEsperado = {"Almoxarifado: " & locAlmoxarifado.ToString("00000") & " - ALMOXARIFADO DE TESTE Período de " & locInicial & " até " & locFinal,
                                            locPapel.ToString("00000") & " PAPEL A4 DE TESTE UT 0,0000",
                                            "10,0000 30,0000 50,0000 3,00 3,00 0,0000 0,0000 3,0000 7,0000"}
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioConsumoMedio)(locMdi.mnuRSaldoMedio)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskdtInicio)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, locInicial, locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, locFinal, locForm.mskcdProduto)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelatorioConsumoMedio)(locMdi.mnuRSaldoMedio, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskdtInicio, locInicial,
+                                                    locForm.mskdtFim, locFinal, locForm.mskcdProduto)
+                                End Sub)
                         End Using
                     End Sub)
 

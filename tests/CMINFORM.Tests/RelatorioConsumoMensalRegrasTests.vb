@@ -14,16 +14,16 @@ Public Class RelatorioConsumoMensalRegrasTests
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmRelatorioConsumoComparativoMensal)(locMdi.mnuRConsumoMensal)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, Today.ToString("MM/yyyy"), locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, Today.AddMonths(-1).ToString("MM/yyyy"), locForm.mskcdMaterial)
+                            Sessao.Preenche(locForm, locForm.mskdtInicial, Today.ToString("MM/yyyy"),
+                                            locForm.mskdtFinal, Today.AddMonths(-1).ToString("MM/yyyy"), locForm.mskcdMaterial)
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            Sessao.Digita(locForm, locForm.mskdtInicial, Today.AddYears(-16).ToString("MM/yyyy"), locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("MM/yyyy"), locForm.mskcdMaterial)
+                            Sessao.Preenche(locForm, locForm.mskdtInicial, Today.AddYears(-16).ToString("MM/yyyy"),
+                                            locForm.mskdtFinal, Today.ToString("MM/yyyy"), locForm.mskcdMaterial)
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                             locForm.Close()
                             Dim locForm2 = Sessao.Abre(Of frmRelatorioConsumoComparativoMensal2)(locMdi.mnuRConsumoMensalAlmox)
-                            Sessao.Digita(locForm2, locForm2.mskdtInicial, Today.ToString("MM/yyyy"), locForm2.mskdtFinal)
-                            Sessao.Digita(locForm2, locForm2.mskdtFinal, Today.AddMonths(-1).ToString("MM/yyyy"), locForm2.mskcdAlmoxarifado)
+                            Sessao.Preenche(locForm2, locForm2.mskdtInicial, Today.ToString("MM/yyyy"),
+                                            locForm2.mskdtFinal, Today.AddMonths(-1).ToString("MM/yyyy"), locForm2.mskcdAlmoxarifado)
                             Sessao.Aperta(locForm2.sbbButtonBar, "Imprime")
                             locForm2.Close()
                             locRelatorio = Sessao.Relatorio()

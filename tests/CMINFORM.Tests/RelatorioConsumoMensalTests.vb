@@ -37,17 +37,15 @@ Public Class RelatorioConsumoMensalTests
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmRelatorioConsumoComparativoMensal)(locMdi.mnuRConsumoMensal)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, locInicial, locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, locFinal, locForm.mskcdMaterial)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskcdLocalReduzido)
+                            Sessao.Preenche(locForm, locForm.mskdtInicial, locInicial, locForm.mskdtFinal, locFinal,
+                                            locForm.mskcdMaterial, CStr(locPapel), locForm.mskcdLocalReduzido)
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                             locRequisitante = Sessao.Relatorio()
                             locForm.Close()
 
                             Dim locForm2 = Sessao.Abre(Of frmRelatorioConsumoComparativoMensal2)(locMdi.mnuRConsumoMensalAlmox)
-                            Sessao.Digita(locForm2, locForm2.mskdtInicial, locInicial, locForm2.mskdtFinal)
-                            Sessao.Digita(locForm2, locForm2.mskdtFinal, locFinal, locForm2.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm2, locForm2.mskcdAlmoxarifado, CStr(locAlmox), locForm2.mskcdMaterial)
+                            Sessao.Preenche(locForm2, locForm2.mskdtInicial, locInicial, locForm2.mskdtFinal, locFinal,
+                                            locForm2.mskcdAlmoxarifado, CStr(locAlmox), locForm2.mskcdMaterial)
                             Sessao.Aperta(locForm2.sbbButtonBar, "Imprime")
                             locAlmoxarifado = Sessao.Relatorio()
                             locMensagens = Sessao.MensagensDesde(locInicio)

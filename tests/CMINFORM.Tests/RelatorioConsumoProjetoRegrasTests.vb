@@ -6,21 +6,18 @@ Public Class RelatorioConsumoProjetoRegrasTests
 
     <Fact>
     Public Sub ProjetoDesconhecidoESemConsumo()
-        Dim locMensagens As New List(Of String)
+        Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
                         Using locDados As New Cadastros()
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioConsumoProjeto)(locMdi.mnuConsumoPrR)
-                            Sessao.Digita(locForm, locForm.mskcdProjeto, "99999", locForm.mskcdMaterial)
-                            Sessao.Digita(locForm, locForm.mskcdProjeto, "", locForm.mskcdMaterial)
-                            Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locRelatorio = Sessao.Relatorio()
-                            locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
-                            locForm.Close()
+                            locRelatorio = Sessao.Imprime(Of frmRelatorioConsumoProjeto)(locMdi.mnuConsumoPrR, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdProjeto, "99999", locForm.mskcdMaterial)
+                                    Sessao.Digita(locForm, locForm.mskcdProjeto, "", locForm.mskcdMaterial)
+                                    Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido)
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -6,25 +6,22 @@ Public Class RelatorioConsumoRegrasTests
 
     <Fact>
     Public Sub DoisTiposPorClassificacaoAlmoxarifadoDesconhecidoESemConsumo()
-        Dim locMensagens As New List(Of String)
+        Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
                         Using locDados As New Cadastros()
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioConsumo)(locMdi.mnuRConsumo)
-                            locForm.chkTipoProduto1.Value = 1
-                            locForm.optTipoRelatorio1.Value = True
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locForm.chkTipoProduto1.Value = 0
-                            locForm.optTipoRelatorio0.Value = True
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, "99999", locForm.mskcdClasseReduzido)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locRelatorio = Sessao.Relatorio()
-                            locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
-                            locForm.Close()
+                            locRelatorio = Sessao.Imprime(Of frmRelatorioConsumo)(locMdi.mnuRConsumo, locMensagens,
+                                Sub(locForm)
+                                    locForm.chkTipoProduto1.Value = 1
+                                    locForm.optTipoRelatorio1.Value = True
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                    locForm.chkTipoProduto1.Value = 0
+                                    locForm.optTipoRelatorio0.Value = True
+                                    Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, "99999", locForm.mskcdClasseReduzido)
+                                    Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido)
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -6,24 +6,21 @@ Public Class RelatorioDemandaReprimidaRegrasTests
 
     <Fact>
     Public Sub DoisTiposPorClassificacaoESemConsumo()
-        Dim locMensagens As New List(Of String)
+        Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
                         Using locDados As New Cadastros()
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioDemandaReprimida)(locMdi.mnuRDemandaReprimida)
-                            locForm.chkTipoProduto1.Value = 1
-                            locForm.optTipoRelatorio1.Value = True
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locForm.chkTipoProduto1.Value = 0
-                            locForm.optTipoRelatorio0.Value = True
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locDados.Material("PAPEL A4 DE TESTE")), locForm.mskcdLocalReduzido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locRelatorio = Sessao.Relatorio()
-                            locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
-                            locForm.Close()
+                            locRelatorio = Sessao.Imprime(Of frmRelatorioDemandaReprimida)(locMdi.mnuRDemandaReprimida, locMensagens,
+                                Sub(locForm)
+                                    locForm.chkTipoProduto1.Value = 1
+                                    locForm.optTipoRelatorio1.Value = True
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                    locForm.chkTipoProduto1.Value = 0
+                                    locForm.optTipoRelatorio0.Value = True
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locDados.Material("PAPEL A4 DE TESTE")), locForm.mskcdLocalReduzido)
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -27,13 +27,8 @@ Public Class RelatorioDemandaReprimidaTests
                                            locPapel.ToString("000000") & " PAPEL A4 DE TESTE UT 5,00 3,00 2,00 0,00 5,00",
                                            "TOTAL GERAL 5,00"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioDemandaReprimida)(locMdi.mnuRDemandaReprimida)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskcdLocalReduzido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelatorioDemandaReprimida)(locMdi.mnuRDemandaReprimida, locMensagens,
+                                Sub(locForm) Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskcdLocalReduzido))
                         End Using
                     End Sub)
 

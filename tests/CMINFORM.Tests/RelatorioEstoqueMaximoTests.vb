@@ -24,13 +24,8 @@ Public Class RelatorioEstoqueMaximoTests
                                            locPapel.ToString("000000") & " - PAPEL A4 DE TESTE UT 7,0000 10,0000 30,0000 50,0000 12,00 Abaixo Estoque Mínimo",
                                            "Quantidade Listada no ALMOXARIFADO DE TESTE: 1",
                                            "Quantidade Geral Listada: 1"}
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioEstoqueMaximo)(locMdi.mnuREstoqueMaximo)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelatorioEstoqueMaximo)(locMdi.mnuREstoqueMaximo, locMensagens,
+                                Sub(locForm) Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido))
                         End Using
                     End Sub)
 

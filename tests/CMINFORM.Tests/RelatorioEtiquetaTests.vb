@@ -28,8 +28,7 @@ Public Class RelatorioEtiquetaTests
                             Dim locInicio = Sessao.Mensagens.Count
                             locDados.Etiqueta(False, "cdMaterial", "daMaterial", "dsAlmoxarifado")
                             Dim locForm = Sessao.Abre(Of frmRelatorioMaterialEtiqueta)(locMdi.mnuEtqCad)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado2, CStr(locAlmox), locForm.mskQtdEtiqueta)
-                            Sessao.Digita(locForm, locForm.mskQtdEtiqueta, "3", locForm.mskcdClasseReduzido)
+                            Sessao.Preenche(locForm, locForm.mskcdAlmoxarifado2, CStr(locAlmox), locForm.mskQtdEtiqueta, "3", locForm.mskcdClasseReduzido)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locGradeCadastro = Sessao.Linhas(locForm.trgMaterial, 1, 2, 3)
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
@@ -38,10 +37,8 @@ Public Class RelatorioEtiquetaTests
 
                             locDados.Etiqueta(True, "cdMaterial", "dsMaterial", "nmFornecedor", "nrNota")
                             locForm = Sessao.Abre(Of frmRelatorioMaterialEtiqueta)(locMdi.mnuEtqNF)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdFornecedor)
-                            Sessao.Digita(locForm, locForm.mskcdFornecedor, CStr(locFornecedor), locForm.mskNrNota)
-                            Sessao.Digita(locForm, locForm.mskNrNota, "501", locForm.mskNrSerie)
-                            Sessao.Digita(locForm, locForm.mskNrSerie, "1", locForm.mskUnidadeGestora)
+                            Sessao.Preenche(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdFornecedor, CStr(locFornecedor),
+                                            locForm.mskNrNota, "501", locForm.mskNrSerie, "1", locForm.mskUnidadeGestora)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locGradeNota = Sessao.Linhas(locForm.trgMaterial, 1, 2, 3)
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
@@ -78,17 +75,14 @@ Public Class RelatorioEtiquetaTests
                             locDados.Etiqueta(True, "cdMaterial")
                             Dim locForm = Sessao.Abre(Of frmRelatorioMaterialEtiqueta)(locMdi.mnuEtqCad)
                             locTitulo = locForm.Text
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdFornecedor)
-                            Sessao.Digita(locForm, locForm.mskcdFornecedor, CStr(locFornecedor), locForm.mskNrNota)
-                            Sessao.Digita(locForm, locForm.mskNrNota, "999", locForm.mskNrSerie)
-                            Sessao.Digita(locForm, locForm.mskNrSerie, "1", locForm.mskUnidadeGestora)
+                            Sessao.Preenche(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdFornecedor, CStr(locFornecedor),
+                                            locForm.mskNrNota, "999", locForm.mskNrSerie, "1", locForm.mskUnidadeGestora)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locForm.Close()
 
                             locDados.Etiqueta(False, "cdMaterial")
                             locForm = Sessao.Abre(Of frmRelatorioMaterialEtiqueta)(locMdi.mnuEtqCad)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado2, CStr(locAlmox), locForm.mskQtdEtiqueta)
-                            Sessao.Digita(locForm, locForm.mskQtdEtiqueta, "1", locForm.mskcdClasseReduzido)
+                            Sessao.Preenche(locForm, locForm.mskcdAlmoxarifado2, CStr(locAlmox), locForm.mskQtdEtiqueta, "1", locForm.mskcdClasseReduzido)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locMensagens = Sessao.MensagensDesde(locInicio)
                             locForm.Close()

@@ -39,15 +39,12 @@ Public Class RelatorioFichaMovimentacaoTCMCETests
                                            Today.ToString("dd/MM/yyyy") & " S 3,00 7,50 Requisição 601 ORGAO DE TESTE",
                                            "Saldo Final Quantidade: 7,00 Valor: 17,50"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Abre(locMdi)
-                            Sessao.Digita(locForm, locForm.mskDtInicial, locMesPassado.AddDays(1).ToString("ddMMyyyy"), locForm.mskDtFinal)
-                            Sessao.Digita(locForm, locForm.mskDtFinal, Today.ToString("ddMMyyyy"), locForm.mskCdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskClassificacao)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Function() Abre(locMdi), locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskDtInicial, locMesPassado.AddDays(1).ToString("ddMMyyyy"),
+                                                    locForm.mskDtFinal, Today.ToString("ddMMyyyy"), locForm.mskCdAlmoxarifado, CStr(locAlmox),
+                                                    locForm.mskClassificacao)
+                                End Sub)
                         End Using
                     End Sub)
 
@@ -68,19 +65,16 @@ Public Class RelatorioFichaMovimentacaoTCMCETests
                         Using locDados As New Cadastros()
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Abre(locMdi)
-                            Sessao.Digita(locForm, locForm.mskDtFinal, Today.AddDays(1).ToString("ddMMyyyy"), locForm.mskCdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskDtFinal, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.mskCdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskClassificacao)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            Sessao.Digita(locForm, locForm.mskDtInicial, Today.ToString("ddMMyyyy"), locForm.mskDtFinal)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            Sessao.Digita(locForm, locForm.mskDtInicial, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.mskDtFinal)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locRelatorio = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locRelatorio = Sessao.Imprime(Function() Abre(locMdi), locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskDtFinal, Today.AddDays(1).ToString("ddMMyyyy"), locForm.mskCdAlmoxarifado)
+                                    Sessao.Preenche(locForm, locForm.mskDtFinal, Today.AddDays(-1).ToString("ddMMyyyy"),
+                                                    locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskClassificacao)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                    Sessao.Digita(locForm, locForm.mskDtInicial, Today.ToString("ddMMyyyy"), locForm.mskDtFinal)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                    Sessao.Digita(locForm, locForm.mskDtInicial, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.mskDtFinal)
+                                End Sub)
                         End Using
                     End Sub)
 

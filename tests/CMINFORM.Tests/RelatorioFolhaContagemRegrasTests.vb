@@ -6,19 +6,14 @@ Public Class RelatorioFolhaContagemRegrasTests
 
     <Fact>
     Public Sub SemSaldoNoLocal()
-        Dim locMensagens As New List(Of String)
+        Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
                         Using locDados As New Cadastros()
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmFolhaContagem)(locMdi.mnuRFolha)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdLocalFisico)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locRelatorio = Sessao.Relatorio()
-                            locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
-                            locForm.Close()
+                            locRelatorio = Sessao.Imprime(Of frmFolhaContagem)(locMdi.mnuRFolha, locMensagens,
+                                Sub(locForm) Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdLocalFisico))
                         End Using
                     End Sub)
 

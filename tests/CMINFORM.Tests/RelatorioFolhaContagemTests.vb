@@ -29,14 +29,11 @@ Public Class RelatorioFolhaContagemTests
                                            locPapel.ToString("000000") & " PAPEL A4 DE TESTE UT ______________ ______________ 7,0000 17,50",
                                            locCaneta.ToString("000000") & " CANETA AZUL DE TESTE UT ______________ ______________ 4,0000 6,00"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmFolhaContagem)(locMdi.mnuRFolha)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdLocalFisico)
-                            locForm.chkValor.Value = 1
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmFolhaContagem)(locMdi.mnuRFolha, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdLocalFisico)
+                                    locForm.chkValor.Value = 1
+                                End Sub)
                         End Using
                     End Sub)
 

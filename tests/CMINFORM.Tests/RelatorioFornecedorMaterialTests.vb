@@ -29,13 +29,8 @@ Public Class RelatorioFornecedorMaterialTests
                                            locDistribuidora & " - DISTRIBUIDORA DE TESTE 502 " & locData & " 4,0000 12,00 3,0000",
                                            "Total de produtos listados: 1"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelFornecedorMaterial)(locMdi.mnuRForMaterial)
-                            Sessao.Digita(locForm, locForm.mskcdProduto, CStr(locPapel), locForm.mskcdClasseReduzido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelFornecedorMaterial)(locMdi.mnuRForMaterial, locMensagens,
+                                Sub(locForm) Sessao.Digita(locForm, locForm.mskcdProduto, CStr(locPapel), locForm.mskcdClasseReduzido))
                         End Using
                     End Sub)
 

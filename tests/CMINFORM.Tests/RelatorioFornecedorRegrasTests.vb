@@ -6,22 +6,18 @@ Public Class RelatorioFornecedorRegrasTests
 
     <Fact>
     Public Sub IntervaloAoContrarioESemFornecedores()
-        Dim locMensagens As New List(Of String)
+        Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
                         Using locDados As New Cadastros()
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioFornecedor)(locMdi.mnuRFornecedor)
-                            Sessao.Digita(locForm, locForm.mskcdFornecedorInicial, "99998", locForm.mskcdFornecedorFinal)
-                            Sessao.Digita(locForm, locForm.mskcdFornecedorFinal, "99997", locForm.optFornecedorNumerico)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            Sessao.Digita(locForm, locForm.mskcdFornecedorFinal, "99999", locForm.optFornecedorNumerico)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locRelatorio = Sessao.Relatorio()
-                            locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
-                            locForm.Close()
+                            locRelatorio = Sessao.Imprime(Of frmRelatorioFornecedor)(locMdi.mnuRFornecedor, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskcdFornecedorInicial, "99998", locForm.mskcdFornecedorFinal, "99997", locForm.optFornecedorNumerico)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                    Sessao.Digita(locForm, locForm.mskcdFornecedorFinal, "99999", locForm.optFornecedorNumerico)
+                                End Sub)
                         End Using
                     End Sub)
 

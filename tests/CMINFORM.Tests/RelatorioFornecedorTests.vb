@@ -18,14 +18,11 @@ Public Class RelatorioFornecedorTests
                                            locSegundo & " DISTRIBUIDORA DE TESTE DISTRIBUIDORA DE TESTE",
                                            "Quantidade Listada: 2"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioFornecedor)(locMdi.mnuRFornecedor)
-                            Sessao.Digita(locForm, locForm.mskcdFornecedorInicial, CStr(locPrimeiro), locForm.mskcdFornecedorFinal)
-                            Sessao.Digita(locForm, locForm.mskcdFornecedorFinal, CStr(locSegundo), locForm.optFornecedorNumerico)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelatorioFornecedor)(locMdi.mnuRFornecedor, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskcdFornecedorInicial, CStr(locPrimeiro), locForm.mskcdFornecedorFinal, CStr(locSegundo),
+                                                    locForm.optFornecedorNumerico)
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -22,13 +22,8 @@ Public Class RelatorioHistoricoPrecoTests
                                            Today.ToString("dd/MM/yyyy") & " FORNECEDOR DE TESTE 502 1 4,0000 3,0000 12,0000",
                                            "Total de produtos listados: 1"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioHistoricoPreco)(locMdi.mnuRHistoricoPreco)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskcdFornecedor)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelatorioHistoricoPreco)(locMdi.mnuRHistoricoPreco, locMensagens,
+                                Sub(locForm) Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskcdFornecedor))
                         End Using
                     End Sub)
 

@@ -38,15 +38,12 @@ Public Class RelatorioHistoricoRequisicaoTests
                                                Cadastros.Executa("INSERT INTO NotaFiscalPedido (cdAlmoxarifado, nrNota, nrSerie, cdFornecedor, nrPedido) VALUES (@p0, '501', '1', @p1, '801')", locAlmox, locDados.Fornecedor("FORNECEDOR DE TESTE"))
                                                Cadastros.Executa("INSERT INTO Recibo (cdAlmoxarifado, nrRecibo, nrRequisicao, cdLocalReduzido, dtRecibo) VALUES (@p0, '901', '701', @p1, @p2)", locAlmox, locOrgao, Today)
 
-                                               Dim locInicio = Sessao.Mensagens.Count
-                                               Dim locForm = Sessao.Abre(Of frmRelHistoricoRequisicao)(locMdi.mnuHistoricoRequisicao)
-                                               Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.txtnrRequisicao)
-                                               Sessao.Digita(locForm, locForm.mskdtInicial, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.mskdtFinal)
-                                               Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkTipoProduto0)
-                                               Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                                               locLinhas = Sessao.Relatorio()
-                                               locMensagens = Sessao.MensagensDesde(locInicio)
-                                               locForm.Close()
+                                               locLinhas = Sessao.Imprime(Of frmRelHistoricoRequisicao)(locMdi.mnuHistoricoRequisicao, locMensagens,
+                                                   Sub(locForm)
+                                                       Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.txtnrRequisicao)
+                                                       Sessao.Preenche(locForm, locForm.mskdtInicial, Today.AddDays(-1).ToString("ddMMyyyy"),
+                                                                       locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkTipoProduto0)
+                                                   End Sub)
                                            End Sub)
                         End Using
                     End Sub)
@@ -74,13 +71,13 @@ Public Class RelatorioHistoricoRequisicaoTests
                                 Dim locInicio = Sessao.Mensagens.Count
                                 Dim locForm = Sessao.Abre(Of frmRelHistoricoRequisicao)(locMdi.mnuHistoricoRequisicao)
                                 Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.txtnrRequisicao)
-                                Sessao.Digita(locForm, locForm.mskdtInicial, Today.AddDays(-3).ToString("ddMMyyyy"), locForm.mskdtFinal)
-                                Sessao.Digita(locForm, locForm.mskdtFinal, Today.AddDays(-4).ToString("ddMMyyyy"), locForm.chkTipoProduto0)
+                                Sessao.Preenche(locForm, locForm.mskdtInicial, Today.AddDays(-3).ToString("ddMMyyyy"),
+                                                locForm.mskdtFinal, Today.AddDays(-4).ToString("ddMMyyyy"), locForm.chkTipoProduto0)
                                 Sessao.Digita(locForm, locForm.mskdtFinal, Today.AddDays(-2).ToString("ddMMyyyy"), locForm.chkTipoProduto0)
                                 Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                                 Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.txtnrRequisicao)
-                                Sessao.Digita(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"), locForm.mskdtFinal)
-                                Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkTipoProduto0)
+                                Sessao.Preenche(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"),
+                                                locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkTipoProduto0)
                                 Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                                 locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
                                 locForm.Close()

@@ -28,14 +28,11 @@ Public Class RelatorioInventarioTests
                             locDados.SaldoMensal(locAlmox, locPapel, parMes, 10, 25)
                             locMaterial = locPapel & "PAPEL A4 DE TESTE CLASSE DE TESTE " & locDados.Classe
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmInventarioMensal)(parMenu(locMdi))
-                            Sessao.Digita(locForm, locForm.mskDataReferencia, parReferencia, locForm.mskUnidadeGestora)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdClasseReduzido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmInventarioMensal)(parMenu(locMdi), locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskDataReferencia, parReferencia, locForm.mskUnidadeGestora)
+                                    Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdClasseReduzido)
+                                End Sub)
                         End Using
                     End Sub)
         parMensagens = locMensagens
@@ -93,8 +90,7 @@ Public Class RelatorioInventarioTests
                             Sessao.Digita(locForm, locForm.mskDataReferencia, "13" & Today.Year, locForm.mskUnidadeGestora)
                             Sessao.Digita(locForm, locForm.mskDataReferencia, Today.ToString("MMyyyy"), locForm.mskUnidadeGestora)
                             Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locBem), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, "", locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdClasseReduzido)
+                            Sessao.Preenche(locForm, locForm.mskcdMaterial, "", locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdClasseReduzido)
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                             locRelatorio = Sessao.Relatorio()
                             locForm.Close()

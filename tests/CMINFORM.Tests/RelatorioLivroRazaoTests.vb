@@ -27,15 +27,12 @@ Public Class RelatorioLivroRazaoTests
                                            locMesPassado.ToString("dd/MM/yyyy") & " Nota Fiscal 501 10,0000 0,0000 0,0000 10,0000 _______________",
                                            Today.ToString("dd/MM/yyyy") & " Requisição 601 0,0000 3,0000 0,0000 7,0000 _______________"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmLivroRazao)(locMdi.mnuLivroRazao)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, locMesPassado.ToString("ddMMyyyy"), locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.mskUnidadeGestora)
-                            Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskClassificacao)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmLivroRazao)(locMdi.mnuLivroRazao, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicial, locMesPassado.ToString("ddMMyyyy"),
+                                                    locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.mskUnidadeGestora)
+                                    Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskClassificacao)
+                                End Sub)
                         End Using
                     End Sub)
 
@@ -57,18 +54,14 @@ Public Class RelatorioLivroRazaoTests
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locBem = locDados.Material("MESA DE TESTE", 2)
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmLivroRazao)(locMdi.mnuLivroRazao)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"), locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.mskUnidadeGestora)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.mskUnidadeGestora)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locBem), locForm.mskCdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, "", locForm.mskCdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskClassificacao)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locRelatorio = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locRelatorio = Sessao.Imprime(Of frmLivroRazao)(locMdi.mnuLivroRazao, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"),
+                                                    locForm.mskdtFinal, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.mskUnidadeGestora)
+                                    Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.mskUnidadeGestora)
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locBem), locForm.mskCdAlmoxarifado)
+                                    Sessao.Preenche(locForm, locForm.mskcdMaterial, "", locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskClassificacao)
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -6,7 +6,7 @@ Public Class RelatorioMaterialFornecedorRegrasTests
 
     <Fact>
     Public Sub IntervaloEPeriodoAoContrarioESemCompras()
-        Dim locMensagens As New List(Of String)
+        Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
@@ -14,21 +14,16 @@ Public Class RelatorioMaterialFornecedorRegrasTests
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locAnterior = New Date(Today.Year, Today.Month, 1).AddMonths(-1).ToString("dd/MM/yyyy")
                             Dim locFinal = Today.ToString("dd/MM/yyyy")
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioMaterialFornecedor)(locMdi.mnuRMaterialF)
-                            Dim locFornecedor = locDados.Fornecedor("PAPELARIA DE TESTE")
-                            Sessao.Digita(locForm, locForm.mskcdFornecedorInicial, CStr(locFornecedor + 1), locForm.mskcdFornecedorFinal)
-                            Sessao.Digita(locForm, locForm.mskcdFornecedorFinal, CStr(locFornecedor), locForm.mskdtInicial)
-                            Sessao.Digita(locForm, locForm.mskcdFornecedorInicial, CStr(locFornecedor), locForm.mskcdFornecedorFinal)
-                            Sessao.Digita(locForm, locForm.mskcdFornecedorFinal, CStr(locFornecedor), locForm.mskdtInicial)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, locFinal, locForm.mskDtFinal)
-                            Sessao.Digita(locForm, locForm.mskDtFinal, locAnterior, locForm.sbbButtonBar)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, locAnterior, locForm.mskDtFinal)
-                            Sessao.Digita(locForm, locForm.mskDtFinal, locFinal, locForm.sbbButtonBar)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locRelatorio = Sessao.Relatorio()
-                            locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
-                            locForm.Close()
+                            locRelatorio = Sessao.Imprime(Of frmRelatorioMaterialFornecedor)(locMdi.mnuRMaterialF, locMensagens,
+                                Sub(locForm)
+                                    Dim locFornecedor = locDados.Fornecedor("PAPELARIA DE TESTE")
+                                    Sessao.Preenche(locForm, locForm.mskcdFornecedorInicial, CStr(locFornecedor + 1),
+                                                    locForm.mskcdFornecedorFinal, CStr(locFornecedor), locForm.mskdtInicial)
+                                    Sessao.Preenche(locForm, locForm.mskcdFornecedorInicial, CStr(locFornecedor),
+                                                    locForm.mskcdFornecedorFinal, CStr(locFornecedor), locForm.mskdtInicial, locFinal,
+                                                    locForm.mskDtFinal, locAnterior, locForm.sbbButtonBar)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicial, locAnterior, locForm.mskDtFinal, locFinal, locForm.sbbButtonBar)
+                                End Sub)
                         End Using
                     End Sub)
 

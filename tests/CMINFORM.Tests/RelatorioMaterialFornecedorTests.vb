@@ -38,14 +38,11 @@ Public Class RelatorioMaterialFornecedorTests
                                            "Total Geral: 37,00",
                                            "Total de Fornecedores Listados: 2"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioMaterialFornecedor)(locMdi.mnuRMaterialF)
-                            Sessao.Digita(locForm, locForm.mskcdFornecedorInicial, CStr(locPapelaria), locForm.mskcdFornecedorFinal)
-                            Sessao.Digita(locForm, locForm.mskcdFornecedorFinal, CStr(locDistribuidora), locForm.mskcdProduto)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelatorioMaterialFornecedor)(locMdi.mnuRMaterialF, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskcdFornecedorInicial, CStr(locPapelaria),
+                                                    locForm.mskcdFornecedorFinal, CStr(locDistribuidora), locForm.mskcdProduto)
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -24,13 +24,8 @@ Public Class RelatorioMaterialTests
                             locEsperado = {locDados.UnidadeGestora.ToString("0000") & " " & locAlmoxarifado & " " & locPapel & " PAPEL A4 DE TESTE UT S 50,00 30,00 10,00 20,00 N N",
                                            locCaneta & " CANETA AZUL DE TESTE UT S N N",
                                            "Quantidade Listada: 2"}
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioMaterial)(locMdi.mnuRMaterial)
-                            Sessao.Digita(locForm, locForm.mskcdClasseReduzido, CStr(locDados.Classe), locForm.mskcdProduto)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelatorioMaterial)(locMdi.mnuRMaterial, locMensagens,
+                                Sub(locForm) Sessao.Digita(locForm, locForm.mskcdClasseReduzido, CStr(locDados.Classe), locForm.mskcdProduto))
                         End Using
                     End Sub)
 

@@ -40,13 +40,8 @@ Public Class RelatorioMovimentoPeriodoTests
                                            "ENTRADAS (A + D + G + H + I) ....... 31,00",
                                            "SAIDAS (B + C + E + F + J + K) ... 12,50"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmMovimentoPeriodo)(locMdi.mnuRPeriodo)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locCentral), locForm.mskcdClasseReduzido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmMovimentoPeriodo)(locMdi.mnuRPeriodo, locMensagens,
+                                Sub(locForm) Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locCentral), locForm.mskcdClasseReduzido))
                         End Using
                     End Sub)
 

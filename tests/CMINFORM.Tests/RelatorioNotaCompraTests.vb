@@ -25,13 +25,8 @@ Public Class RelatorioNotaCompraTests
                                            locCaneta & " CANETA AZUL DE TESTE UT 4,0000 1,5000 6,00",
                                            "TOTAL GERAL 31,00"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioNotaCompra)(locMdi.mnuRNota)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdCategoria)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelatorioNotaCompra)(locMdi.mnuRNota, locMensagens,
+                                Sub(locForm) Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdCategoria))
                         End Using
                     End Sub)
 

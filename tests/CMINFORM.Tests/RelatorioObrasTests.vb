@@ -17,13 +17,8 @@ Public Class RelatorioObrasTests
                             locEsperado = {locPintura & " PINTURA DE PAREDE DE TESTE PINTURA DE PAREDE DE TESTE UT",
                                            locReparo & " REPARO ELETRICO DE TESTE REPARO ELETRICO DE TESTE UT",
                                            "Quantidade Listada: 2"}
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioObras)(locMdi.mnuRObras)
-                            Sessao.Digita(locForm, locForm.mskcdClasseReduzido, CStr(locDados.ClasseDoTipo(3)), locForm.mskcdProduto)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelatorioObras)(locMdi.mnuRObras, locMensagens,
+                                Sub(locForm) Sessao.Digita(locForm, locForm.mskcdClasseReduzido, CStr(locDados.ClasseDoTipo(3)), locForm.mskcdProduto))
                         End Using
                     End Sub)
 

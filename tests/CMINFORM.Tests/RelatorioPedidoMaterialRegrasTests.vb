@@ -6,7 +6,7 @@ Public Class RelatorioPedidoMaterialRegrasTests
 
     <Fact>
     Public Sub MaterialSemPedidos()
-        Dim locMensagens As New List(Of String)
+        Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
@@ -14,15 +14,11 @@ Public Class RelatorioPedidoMaterialRegrasTests
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locAnterior = New Date(Today.Year, Today.Month, 1).AddMonths(-1).ToString("dd/MM/yyyy")
                             Dim locFinal = Today.ToString("dd/MM/yyyy")
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioPedidoMaterial)(locMdi.mnuRPedidoMaterial)
-                            Sessao.Digita(locForm, locForm.mskcdProduto, CStr(locDados.Material("PAPEL A4 DE TESTE")), locForm.mskdtInicial)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, locAnterior, locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, locFinal, locForm.sbbButtonBar)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locRelatorio = Sessao.Relatorio()
-                            locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
-                            locForm.Close()
+                            locRelatorio = Sessao.Imprime(Of frmRelatorioPedidoMaterial)(locMdi.mnuRPedidoMaterial, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskcdProduto, CStr(locDados.Material("PAPEL A4 DE TESTE")),
+                                                    locForm.mskdtInicial, locAnterior, locForm.mskdtFinal, locFinal, locForm.sbbButtonBar)
+                                End Sub)
                         End Using
                     End Sub)
 

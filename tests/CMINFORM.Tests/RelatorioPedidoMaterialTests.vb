@@ -24,13 +24,8 @@ Public Class RelatorioPedidoMaterialTests
                                            locAlmoxarifado & " - ALMOXARIFADO DE TESTE 77 " & Today.ToString("dd/MM/yyyy") & " 8 " & CStr(Today.Year).Substring(0, 2),
                                            locPapel & " - PAPEL A4 DE TESTE UT 4,0000 0,0000",
                                            "Quantidade de Pedidos Listados: 2"}
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioPedidoMaterial)(locMdi.mnuRPedidoMaterial)
-                            Sessao.Digita(locForm, locForm.mskcdProduto, CStr(locPapel), locForm.mskcdClasseReduzido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelatorioPedidoMaterial)(locMdi.mnuRPedidoMaterial, locMensagens,
+                                Sub(locForm) Sessao.Digita(locForm, locForm.mskcdProduto, CStr(locPapel), locForm.mskcdClasseReduzido))
                         End Using
                     End Sub)
 

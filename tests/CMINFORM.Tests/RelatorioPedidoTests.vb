@@ -22,13 +22,8 @@ Public Class RelatorioPedidoTests
                                            locPapel & " - PAPEL A4 DE TESTE UT 8,0000 3,0000 5,0000",
                                            locCaneta & " - CANETA AZUL DE TESTE UT 5,0000 5,0000 0,0000",
                                            "Quantidade de Pedidos Listados: 1"}
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioPedido)(locMdi.mnuRPedido)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskdtInicial)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelatorioPedido)(locMdi.mnuRPedido, locMensagens,
+                                Sub(locForm) Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskdtInicial))
                         End Using
                     End Sub)
 

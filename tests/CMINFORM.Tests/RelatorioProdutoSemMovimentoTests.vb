@@ -25,15 +25,11 @@ Public Class RelatorioProdutoSemMovimentoTests
                             locEsperado = {locAlmoxarifado.ToString("00000") & " - ALMOXARIFADO DE TESTE PERÍODO DE " & locInicial & " até " & locFinal,
                                            locCaneta.ToString("00000") & " - CANETA AZUL DE TESTE 1,40 4,0000 UT 1,50 6,00",
                                            "Quantidade Listada: 1 Valor Total: 6,00"}
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioProdutoSemMovimento)(locMdi.mnuRProdutoSMovimento)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskdtInicio)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, locInicial, locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, locFinal, locForm.mskcdClasseReduzido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelatorioProdutoSemMovimento)(locMdi.mnuRProdutoSMovimento, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskdtInicio, locInicial,
+                                                    locForm.mskdtFim, locFinal, locForm.mskcdClasseReduzido)
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -6,33 +6,26 @@ Public Class RelatorioRequisicaoAgrupadaRegrasTests
 
     <Fact>
     Public Sub SemAlmoxarifadoSemRequisicoesENenhumaEscolhida()
-        Dim locMensagens As New List(Of String)
+        Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
                         Using locDados As New Cadastros()
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelRequisicaoAgrupada)(locMdi.mnuRelRequisiAgrupada)
-                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
-                            Dim locData = Today.ToString("dd/MM/yyyy")
-                            ' The warehouse left empty.
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, "", locForm.mskcdMaterial)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdMaterial)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskdtInicial)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, locData, locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, locData, locForm.cmdRequisicoes)
-                            locForm.cmdRequisicoes.PerformClick()
-                            Cadastros.Executa("UPDATE Movimento SET nrRequisicao = ' ' WHERE nrLancamento = @p0", locDados.Requisicao(locAlmoxarifado, locDados.Requisitante("ORGAO DE TESTE"), "601", Today, locPapel, 3, 2.5D))
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdMaterial)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskdtInicial)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, locData, locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, locData, locForm.cmdRequisicoes)
-                            locForm.cmdRequisicoes.PerformClick()
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locRelatorio = Sessao.Relatorio()
-                            locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
-                            locForm.Close()
+                            locRelatorio = Sessao.Imprime(Of frmRelRequisicaoAgrupada)(locMdi.mnuRelRequisiAgrupada, locMensagens,
+                                Sub(locForm)
+                                    Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                                    Dim locData = Today.ToString("dd/MM/yyyy")
+                                    ' The warehouse left empty.
+                                    Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, "", locForm.mskcdMaterial)
+                                    Sessao.Preenche(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdMaterial, CStr(locPapel),
+                                                    locForm.mskdtInicial, locData, locForm.mskdtFinal, locData, locForm.cmdRequisicoes)
+                                    locForm.cmdRequisicoes.PerformClick()
+                                    Cadastros.Executa("UPDATE Movimento SET nrRequisicao = ' ' WHERE nrLancamento = @p0", locDados.Requisicao(locAlmoxarifado, locDados.Requisitante("ORGAO DE TESTE"), "601", Today, locPapel, 3, 2.5D))
+                                    Sessao.Preenche(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdMaterial, CStr(locPapel),
+                                                    locForm.mskdtInicial, locData, locForm.mskdtFinal, locData, locForm.cmdRequisicoes)
+                                    locForm.cmdRequisicoes.PerformClick()
+                                End Sub)
                         End Using
                     End Sub)
 

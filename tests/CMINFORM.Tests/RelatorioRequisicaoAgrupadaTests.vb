@@ -32,26 +32,21 @@ Public Class RelatorioRequisicaoAgrupadaTests
                                            "601 " & locData & " " & locPapel.ToString("000000") & " PAPEL A4 DE TESTE UT 3,0000 ORGAO DE TESTE ____________________",
                                            "602 " & locData & " " & locPapel.ToString("000000") & " PAPEL A4 DE TESTE UT 5,0000 OUTRO ORGAO DE TESTE ____________________"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelRequisicaoAgrupada)(locMdi.mnuRelRequisiAgrupada)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdMaterial)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskdtInicial)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, locData, locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, locData, locForm.cmdRequisicoes)
-                            locForm.cmdRequisicoes.PerformClick()
-                            Windows.Forms.Application.DoEvents()
-                            For locItem As Integer = 0 To locForm.lstRequisicoes.Items.Count - 1
-                                locLista.Add(Text.RegularExpressions.Regex.Replace(CStr(locForm.lstRequisicoes.Items(locItem)).Trim(), " {2,}", " "))
-                            Next
-                            ' The first two are picked.
-                            If locLista.Count > 1 Then
-                                locForm.lstRequisicoes.SetSelected(0, True)
-                                locForm.lstRequisicoes.SetSelected(1, True)
-                            End If
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelRequisicaoAgrupada)(locMdi.mnuRelRequisiAgrupada, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdMaterial, CStr(locPapel),
+                                                    locForm.mskdtInicial, locData, locForm.mskdtFinal, locData, locForm.cmdRequisicoes)
+                                    locForm.cmdRequisicoes.PerformClick()
+                                    Windows.Forms.Application.DoEvents()
+                                    For locItem As Integer = 0 To locForm.lstRequisicoes.Items.Count - 1
+                                        locLista.Add(Text.RegularExpressions.Regex.Replace(CStr(locForm.lstRequisicoes.Items(locItem)).Trim(), " {2,}", " "))
+                                    Next
+                                    ' The first two are picked.
+                                    If locLista.Count > 1 Then
+                                        locForm.lstRequisicoes.SetSelected(0, True)
+                                        locForm.lstRequisicoes.SetSelected(1, True)
+                                    End If
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -29,15 +29,12 @@ Public Class RelatorioRequisicaoTests
                                            "Valor Total Entregue............... : 13,50",
                                            "Total de Requisições Listadas...... : 1"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelRequisicao)(locMdi.mnuRelRequisicao)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.txtnrRequisicao)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"), locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkAtendida)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelRequisicao)(locMdi.mnuRelRequisicao, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.txtnrRequisicao)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"), locForm.mskdtFinal, Today.ToString("ddMMyyyy"),
+                                                    locForm.chkAtendida)
+                                End Sub)
                         End Using
                     End Sub)
 
@@ -58,20 +55,17 @@ Public Class RelatorioRequisicaoTests
                         Using locDados As New Cadastros()
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelRequisicao)(locMdi.mnuRelRequisicao)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.txtnrRequisicao)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"), locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.chkAtendida)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkAtendida)
-                            locForm.chkAtendida.Value = 0
-                            locForm.chkPendente.Value = 0
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locForm.chkAtendida.Value = 1
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locRelatorio = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locRelatorio = Sessao.Imprime(Of frmRelRequisicao)(locMdi.mnuRelRequisicao, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.txtnrRequisicao)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"),
+                                                    locForm.mskdtFinal, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.chkAtendida)
+                                    Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkAtendida)
+                                    locForm.chkAtendida.Value = 0
+                                    locForm.chkPendente.Value = 0
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                    locForm.chkAtendida.Value = 1
+                                End Sub)
                         End Using
                     End Sub)
 

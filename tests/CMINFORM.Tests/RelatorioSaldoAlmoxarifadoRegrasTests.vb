@@ -6,22 +6,19 @@ Public Class RelatorioSaldoAlmoxarifadoRegrasTests
 
     <Fact>
     Public Sub SemUnidadeGestoraESemSaldo()
-        Dim locMensagens As New List(Of String)
+        Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
                         Using locDados As New Cadastros()
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioSaldoAlmoxarifado)(locMdi.mnuRSAlmoxarifado)
-                            ' Leaving the management unit empty.
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, "", locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locRelatorio = Sessao.Relatorio()
-                            locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
-                            locForm.Close()
+                            locRelatorio = Sessao.Imprime(Of frmRelatorioSaldoAlmoxarifado)(locMdi.mnuRSAlmoxarifado, locMensagens,
+                                Sub(locForm)
+                                    ' Leaving the management unit empty.
+                                    Sessao.Digita(locForm, locForm.mskUnidadeGestora, "", locForm.mskcdAlmoxarifado)
+                                    Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                    locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido)
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -27,13 +27,8 @@ Public Class RelatorioSaldoAlmoxarifadoTests
                                            locPapel.ToString("000000") & " PAPEL A4 DE TESTE UT 2,0000 5,00 2,5000",
                                            "Total ALMOXARIFADO DA SAUDE DE TESTE 5,00"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioSaldoAlmoxarifado)(locMdi.mnuRSAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelatorioSaldoAlmoxarifado)(locMdi.mnuRSAlmoxarifado, locMensagens,
+                                Sub(locForm) Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado))
                         End Using
                     End Sub)
 

@@ -25,13 +25,8 @@ Public Class RelatorioSaldoLocalFisicoTests
                             Cadastros.Executa("INSERT INTO SaldoLocalFisico (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, sldQuantidade, sldValor) VALUES (@p0, @p1, @p2, 4, 6)", locAlmoxarifado, locCaneta, locLocal)
                             ' One line a place: the two materials' balances there summed.
                             locEsperado = {Cadastros.Codigo(locLocal) & " - PRATELEIRA DE TESTE 11,0000 23,50"}
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioSaldoLocalFisico)(locMdi.mnuRSaldoLocalFisico)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.txtcdLocalFisico)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelatorioSaldoLocalFisico)(locMdi.mnuRSaldoLocalFisico, locMensagens,
+                                Sub(locForm) Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.txtcdLocalFisico))
                         End Using
                     End Sub)
 

@@ -27,13 +27,8 @@ Public Class RelatorioSaldoMaterialTests
                             locEsperado = {locPapel.ToString("000000") & " PAPEL A4 DE TESTE UT 9,0000 22,50 2,5000 2,75",
                                            locCaneta.ToString("000000") & " CANETA AZUL DE TESTE UT 4,0000 6,00 1,5000",
                                            "Valor Total: R$ 28,50"}
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioSaldoMaterial)(locMdi.mnuRSMaterial)
-                            Sessao.Digita(locForm, locForm.mskcdClasseReduzido, CStr(locDados.Classe), locForm.mskcdMaterial)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelatorioSaldoMaterial)(locMdi.mnuRSMaterial, locMensagens,
+                                Sub(locForm) Sessao.Digita(locForm, locForm.mskcdClasseReduzido, CStr(locDados.Classe), locForm.mskcdMaterial))
                         End Using
                     End Sub)
 

@@ -22,13 +22,8 @@ Public Class RelatorioSaldoVirtualTests
                             locEsperado = {"Material de Consumo " & locPapel.ToString("000000") & " PAPEL A4 DE TESTE UT 9,0000 0,0000",
                                            "Material de Consumo " & locCaneta.ToString("000000") & " CANETA AZUL DE TESTE UT 4,0000 0,0000"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioSaldoVirtual)(locMdi.mnuRSVirtual)
-                            Sessao.Digita(locForm, locForm.txtcdClassificacao, Cadastros.Codigo(locDados.Classe), locForm.mskcdProduto)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelatorioSaldoVirtual)(locMdi.mnuRSVirtual, locMensagens,
+                                Sub(locForm) Sessao.Digita(locForm, locForm.txtcdClassificacao, Cadastros.Codigo(locDados.Classe), locForm.mskcdProduto))
                         End Using
                     End Sub)
 

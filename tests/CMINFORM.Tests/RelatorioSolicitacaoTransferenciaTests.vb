@@ -30,16 +30,13 @@ Public Class RelatorioSolicitacaoTransferenciaTests
                             locDados.Movimento(locSolicitado, locPapel, 5, Today, 5, 2.5D, "cdAlmoxarifadoOrigem", locSolicitado, "cdAlmoxarifadoDestino", locSolicitante, "nrDocumento", "801", "qtdeTransferida", 5D)
                             Cadastros.Executa("INSERT INTO SolicitacaoTransferencia (cdAlmoxarifadoSolicitante, nrSolicitacao, cdAlmoxarifadoSolicitado, nrTransfEnvio) VALUES (@p0, '702', @p1, '801')", locSolicitante, locSolicitado)
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelSolicitaTransf)(locMdi.mnuSolicitacaoTransf)
-                            Sessao.Digita(locForm, locForm.mskSolicitante, CStr(locSolicitante), locForm.mskSolicitado)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"), locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.mskCdMaterial)
-                            parPreenche(locForm, locSolicitado)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelSolicitaTransf)(locMdi.mnuSolicitacaoTransf, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskSolicitante, CStr(locSolicitante), locForm.mskSolicitado)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"), locForm.mskdtFinal, Today.ToString("ddMMyyyy"),
+                                                    locForm.mskCdMaterial)
+                                    parPreenche(locForm, locSolicitado)
+                                End Sub)
                         End Using
                     End Sub)
         parMensagens = locMensagens

@@ -53,24 +53,23 @@ Public Class RelatorioTCERJ2017Tests
                                            Cadastros.Executa("UPDATE Movimento SET sldQuantidade = 14, vlCustoMedio = 2.5 WHERE nrLancamento = @p0", locDados.Nota(locAlmox, locDados.Fornecedor("OUTRO FORNECEDOR"), "501", locMesPassado, locPapel, 10, 2.5D))
                                            Cadastros.Executa("UPDATE Movimento SET sldQuantidade = 11, vlCustoMedio = 2.5 WHERE nrLancamento = @p0", locDados.Requisicao(locAlmox, locDados.Requisitante("ORGAO DE TESTE"), "601", Today, locPapel, 3, 2.5D))
 
-                                           Dim locInicio = Sessao.Mensagens.Count
-                                           Dim locForm = Abre(locMdi)
-                                           Sessao.Digita(locForm, locForm.mskModelo21Exercicio, CStr(Today.Year), locForm.mskModelo21UnidadeGestora)
-                                           Sessao.Digita(locForm, locForm.mskModelo21UnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskModelo21AutenticacaoNome)
-                                           Sessao.Digita(locForm, locForm.mskModelo21AutenticacaoNome, "FULANO DE TAL", locForm.mskModelo21AutenticacaoMatricula)
-                                           Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                                           locDocumento = Sessao.Relatorio()
+                                           locRelatorio = Sessao.Imprime(Function() Abre(locMdi), locMensagens,
+                                               Sub(locForm)
+                                                   Sessao.Preenche(locForm, locForm.mskModelo21Exercicio, CStr(Today.Year),
+                                                                   locForm.mskModelo21UnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                                   locForm.mskModelo21AutenticacaoNome, "FULANO DE TAL",
+                                                                   locForm.mskModelo21AutenticacaoMatricula)
+                                                   Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                                   locDocumento = Sessao.Relatorio()
 
-                                           locForm.optModelo27.Checked = True
-                                           Application.DoEvents()
-                                           Sessao.Digita(locForm, locForm.mskModelo30FiltroDataFinal, Today.ToString("ddMMyyyy"), locForm.mskModelo30FiltroDataInicial)
-                                           Sessao.Digita(locForm, locForm.mskModelo30FiltroDataInicial, locMesPassado.ToString("ddMMyyyy"), locForm.mskModelo30FiltroUnidadeGestora)
-                                           Sessao.Digita(locForm, locForm.mskModelo30FiltroUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskModelo30FiltroAlmoxarifado)
-                                           Sessao.Digita(locForm, locForm.mskModelo30FiltroAlmoxarifado, CStr(locAlmox), locForm.mskModelo30ResponsavelAlmoxarifadoNome)
-                                           Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                                           locRelatorio = Sessao.Relatorio()
-                                           locMensagens = Sessao.MensagensDesde(locInicio)
-                                           locForm.Close()
+                                                   locForm.optModelo27.Checked = True
+                                                   Application.DoEvents()
+                                                   Sessao.Preenche(locForm, locForm.mskModelo30FiltroDataFinal, Today.ToString("ddMMyyyy"),
+                                                                   locForm.mskModelo30FiltroDataInicial, locMesPassado.ToString("ddMMyyyy"),
+                                                                   locForm.mskModelo30FiltroUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                                   locForm.mskModelo30FiltroAlmoxarifado, CStr(locAlmox),
+                                                                   locForm.mskModelo30ResponsavelAlmoxarifadoNome)
+                                               End Sub)
                                        End Sub)
                         End Using
                     End Sub)
@@ -99,9 +98,10 @@ Public Class RelatorioTCERJ2017Tests
                                            Dim locInicio = Sessao.Mensagens.Count
                                            Dim locForm = Abre(locMdi)
                                            Sessao.Digita(locForm, locForm.mskModelo21Exercicio, CStr(Today.Year + 1), locForm.mskModelo21UnidadeGestora)
-                                           Sessao.Digita(locForm, locForm.mskModelo21Exercicio, CStr(Today.Year), locForm.mskModelo21UnidadeGestora)
-                                           Sessao.Digita(locForm, locForm.mskModelo21UnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskModelo21AutenticacaoNome)
-                                           Sessao.Digita(locForm, locForm.mskModelo21AutenticacaoNome, "CICRANO DE TAL", locForm.mskModelo21AutenticacaoMatricula)
+                                           Sessao.Preenche(locForm, locForm.mskModelo21Exercicio, CStr(Today.Year),
+                                                           locForm.mskModelo21UnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                           locForm.mskModelo21AutenticacaoNome, "CICRANO DE TAL",
+                                                           locForm.mskModelo21AutenticacaoMatricula)
                                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                                            Sessao.Relatorio()
 

@@ -45,16 +45,12 @@ Public Class RelatorioTCEROTests
                             locDados.Nota(locAlmox, locDados.Fornecedor("FORNECEDOR DE TESTE"), "501", locMesPassado, locPapel, 10, 2.5D)
                             locDados.Requisicao(locAlmox, locDados.Requisitante("ORGAO DE TESTE"), "601", Today, locPapel, 3, 2.5D)
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Abre(locMdi)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskDtFinal)
-                            Sessao.Digita(locForm, locForm.mskDtFinal, Today.ToString("ddMMyyyy"), locForm.mskTitularUn)
-                            Sessao.Digita(locForm, locForm.mskTitularUn, "FULANO DE TAL", locForm.mskCargoTitular)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Function() Abre(locMdi), locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                    locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskDtFinal, Today.ToString("ddMMyyyy"),
+                                                    locForm.mskTitularUn, "FULANO DE TAL", locForm.mskCargoTitular)
+                                End Sub)
                         End Using
                     End Sub)
 
@@ -82,11 +78,10 @@ Public Class RelatorioTCEROTests
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Abre(locMdi)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskDtFinal)
+                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                            locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskDtFinal)
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            Sessao.Digita(locForm, locForm.mskDtFinal, Today.ToString("ddMMyyyy"), locForm.mskTitularUn)
-                            Sessao.Digita(locForm, locForm.mskTitularUn, "BELTRANO DE TAL", locForm.mskCargoTitular)
+                            Sessao.Preenche(locForm, locForm.mskDtFinal, Today.ToString("ddMMyyyy"), locForm.mskTitularUn, "BELTRANO DE TAL", locForm.mskCargoTitular)
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                             Sessao.Relatorio()
                             locForm.Close()

@@ -25,8 +25,7 @@ Public Class RelatorioVariavelRegrasTests
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                             Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.cboTipoDocumento)
                             locForm.cboTipoDocumento.SelectedIndex = 0
-                            Sessao.Digita(locForm, locForm.mskPeriodo0, locHoje, locForm.mskPeriodo1)
-                            Sessao.Digita(locForm, locForm.mskPeriodo1, locOntem, locForm.sbbButtonBar)
+                            Sessao.Preenche(locForm, locForm.mskPeriodo0, locHoje, locForm.mskPeriodo1, locOntem, locForm.sbbButtonBar)
                             Sessao.Digita(locForm, locForm.mskPeriodo1, locHoje, locForm.sbbButtonBar)
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                             locForm.Close()
@@ -35,8 +34,7 @@ Public Class RelatorioVariavelRegrasTests
                             locForm = Sessao.Abre(Of FrmRelatorioVariavel)(locMdi.mnuRequisicaoR)
                             Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.cboTipoDocumento)
                             locForm.cboTipoDocumento.SelectedIndex = 0
-                            Sessao.Digita(locForm, locForm.mskPeriodo0, locHoje, locForm.mskPeriodo1)
-                            Sessao.Digita(locForm, locForm.mskPeriodo1, locHoje, locForm.sbbButtonBar)
+                            Sessao.Preenche(locForm, locForm.mskPeriodo0, locHoje, locForm.mskPeriodo1, locHoje, locForm.sbbButtonBar)
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                             locRelatorio = Sessao.Relatorio()
                             locMensagens.AddRange(Sessao.MensagensDesde(locInicio))

@@ -48,8 +48,8 @@ Public Class RelatorioVariavelTests
                                 Dim locForm = Sessao.Abre(Of FrmRelatorioVariavel)(locEntrada.Item1)
                                 Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.cboTipoDocumento)
                                 If locEntrada.Item3 >= 0 Then locForm.cboTipoDocumento.SelectedIndex = locEntrada.Item3
-                                Sessao.Digita(locForm, locForm.mskPeriodo0, Today.ToString("dd/MM/yyyy"), locForm.mskPeriodo1)
-                                Sessao.Digita(locForm, locForm.mskPeriodo1, Today.ToString("dd/MM/yyyy"), locForm.sbbButtonBar)
+                                Sessao.Preenche(locForm, locForm.mskPeriodo0, Today.ToString("dd/MM/yyyy"),
+                                                locForm.mskPeriodo1, Today.ToString("dd/MM/yyyy"), locForm.sbbButtonBar)
                                 Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                                 locDocumentos(locEntrada.Item4) = Sessao.Relatorio()
                                 locMensagens(locEntrada.Item4) = Sessao.MensagensDesde(locInicio)

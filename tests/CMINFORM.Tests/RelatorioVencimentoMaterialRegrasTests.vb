@@ -6,37 +6,10 @@ Public Class RelatorioVencimentoMaterialRegrasTests
 
     <Fact>
     Public Sub SemUnidadeGestoraPeriodoAoContrarioESemLotes()
-        Dim locMensagens As New List(Of String)
-        Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
-                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
-                            Dim locInicial = New Date(Today.Year, Today.Month, 1).ToString("dd/MM/yyyy")
-                            Dim locAnterior = New Date(Today.Year, Today.Month, 1).AddMonths(-1).ToString("dd/MM/yyyy")
-                            Dim locFinal = Today.ToString("dd/MM/yyyy")
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioVencimentoMaterial)(locMdi.mnuRMaterialVenc)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskdtInicial)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, locFinal, locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, locAnterior, locForm.sbbButtonBar)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            ' Then a period without movements.
-                            Sessao.Digita(locForm, locForm.mskdtInicial, locAnterior, locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, locAnterior, locForm.sbbButtonBar)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locRelatorio = Sessao.Relatorio()
-                            locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
-                            locForm.Close()
-                        End Using
-                    End Sub)
-
         Assert.Equal({"Este campo tem conteúdo obrigatório.",
                       "A data inicial não pode ser maior que a data final.",
-                      "Não existem dados para imprimir !"}, locMensagens.ToArray())
-        Assert.Empty(locRelatorio)
+                      "Não existem dados para imprimir !"},
+                     Sessao.RecusasDoPeriodo(Of frmRelatorioVencimentoMaterial)(Function(m) m.mnuRMaterialVenc, "mskdtInicial", "mskdtFinal", False, AddressOf Sessao.UnidadeGestoraEAlmoxarifado))
     End Sub
 
 End Class

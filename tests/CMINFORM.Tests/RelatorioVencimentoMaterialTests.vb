@@ -23,16 +23,12 @@ Public Class RelatorioVencimentoMaterialTests
                             locFinal = Today.AddDays(20).ToString("dd/MM/yyyy")
                             ' L2 expires after the period.
                             locEsperado = {locDados.UnidadeGestora & " - UNIDADE GESTORA DE TEST " & locAlmoxarifado & " - ALMOXARIFADO DE TESTE " & locPapel & " - PAPEL A4 DE TESTE UT L1 " & Today.AddDays(10).ToString("dd/MM/yyyy") & " 4,0000"}
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioVencimentoMaterial)(locMdi.mnuRMaterialVenc)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskdtInicial)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, locInicial, locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, locFinal, locForm.mskcdClasseReduzido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            locLinhas = Sessao.Imprime(Of frmRelatorioVencimentoMaterial)(locMdi.mnuRMaterialVenc, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                    locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskdtInicial, locInicial,
+                                                    locForm.mskdtFinal, locFinal, locForm.mskcdClasseReduzido)
+                                End Sub)
                         End Using
                     End Sub)
 

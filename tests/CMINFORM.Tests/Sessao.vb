@@ -6,6 +6,7 @@ Imports SULibrary.modSUSQL
 Imports CM.Comum
 Imports [AS].Comum.modXLIB
 Imports Torravo.CM
+Imports Xunit
 
 ''' <summary>
 ''' CMINFORM behind its licence check. modCMINFORM.Main opens the INI and the database, checks the
@@ -117,6 +118,89 @@ Friend Module Sessao
         parCampo.Text = parTexto
         parForm.ActiveControl = parProximo
         Application.DoEvents()
+    End Sub
+
+    ''' <summary>Types each field given with its text (control, text, control, text ...) and leaves it for the next one; the last control given is the one left to.</summary>
+    Public Sub Preenche(parForm As Form, ParamArray parCampos() As Object)
+        For locI As Integer = 0 To parCampos.Length - 3 Step 2
+            Digita(parForm, DirectCast(parCampos(locI), Control), CStr(parCampos(locI + 1)), DirectCast(parCampos(locI + 2), Control))
+        Next
+    End Sub
+
+    ''' <summary>Opens the screen of a menu entry (of type T), runs parAcao on it and closes it; parMensagens gets the messages shown meanwhile.</summary>
+    Public Sub NaTela(Of T As Form)(parMenu As ToolStripItem, ByRef parMensagens As String(), parAcao As Action(Of T))
+        NaTela(Function() Abre(Of T)(parMenu), parMensagens, parAcao)
+    End Sub
+
+    ''' <summary>Opens a screen with parAbre, runs parAcao on it and closes it; parMensagens gets the messages shown meanwhile.</summary>
+    Public Sub NaTela(Of T As Form)(parAbre As Func(Of T), ByRef parMensagens As String(), parAcao As Action(Of T))
+        Dim locInicio = Mensagens.Count
+        Dim locForm = parAbre()
+        parAcao(locForm)
+        parMensagens = MensagensDesde(locInicio)
+        locForm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Prints the report of a menu entry's screen (of type T): its filters typed by parPreenche (which
+    ''' may also print and be refused first), Imprime pressed, the screen closed. Returns the lines
+    ''' printed (Relatorio, empty when nothing was); parMensagens gets the messages shown meanwhile.
+    ''' </summary>
+    Public Function Imprime(Of T As Form)(parMenu As ToolStripItem, ByRef parMensagens As String(), parPreenche As Action(Of T)) As List(Of String)
+        Return Imprime(Function() Abre(Of T)(parMenu), parMensagens, parPreenche)
+    End Function
+
+    ''' <summary>Prints the report of the screen parAbre opens, as the other Imprime does.</summary>
+    Public Function Imprime(Of T As Form)(parAbre As Func(Of T), ByRef parMensagens As String(), parPreenche As Action(Of T)) As List(Of String)
+        Dim locLinhas As List(Of String) = Nothing
+        NaTela(parAbre, parMensagens, Sub(parForm)
+                                          parPreenche(parForm)
+                                          Aperta(Controle(Of SUControls.SUButtonBar)(parForm, "sbbButtonBar"), "Imprime")
+                                          locLinhas = Relatorio()
+                                      End Sub)
+        Return locLinhas
+    End Function
+
+    ''' <summary>
+    ''' A period report's refusals of its period (parInicial, parFinal: the names of its date fields),
+    ''' with a warehouse of a new set: the screen of the menu entry parMenu (of type T) opened, the
+    ''' warehouse typed into mskcdAlmoxarifado and left for the initial date (or what parAntes types
+    ''' instead), the period from today back to the first of last month printed, then the period from
+    ''' the first of last month to the same day (to today with parAteHoje) printed. Returns the
+    ''' messages shown; nothing may have been printed.
+    ''' </summary>
+    Public Function RecusasDoPeriodo(Of T As Form)(parMenu As Func(Of mdiPrincipal, ToolStripItem), parInicial As String, parFinal As String, Optional parAteHoje As Boolean = False, Optional parAntes As Action(Of T, Cadastros, Integer) = Nothing) As String()
+        Dim locMensagens As String() = Nothing
+        Dim locRelatorio As List(Of String) = Nothing
+        Tela(Sub()
+                 Dim locMdi = Inicia()
+                 Using locDados As New Cadastros()
+                     Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                     Dim locAnterior = New Date(Today.Year, Today.Month, 1).AddMonths(-1).ToString("dd/MM/yyyy")
+                     locRelatorio = Imprime(Of T)(parMenu(locMdi), locMensagens,
+                         Sub(parForm)
+                             Dim locInicial = Controle(Of Control)(parForm, parInicial)
+                             Dim locFinal = Controle(Of Control)(parForm, parFinal)
+                             Dim locBarra = Controle(Of SUControls.SUButtonBar)(parForm, "sbbButtonBar")
+                             If parAntes Is Nothing Then
+                                 Digita(parForm, Controle(Of Control)(parForm, "mskcdAlmoxarifado"), CStr(locAlmoxarifado), locInicial)
+                             Else
+                                 parAntes(parForm, locDados, locAlmoxarifado)
+                             End If
+                             Preenche(parForm, locInicial, Today.ToString("dd/MM/yyyy"), locFinal, locAnterior, locBarra)
+                             Aperta(locBarra, "Imprime")
+                             Preenche(parForm, locInicial, locAnterior, locFinal, If(parAteHoje, Today.ToString("dd/MM/yyyy"), locAnterior), locBarra)
+                         End Sub)
+                 End Using
+             End Sub)
+        Assert.Empty(locRelatorio)
+        Return locMensagens
+    End Function
+
+    ''' <summary>What RecusasDoPeriodo types first on the expiry reports: Imprime with nothing typed, then the set's management unit and the warehouse, left for the initial date.</summary>
+    Public Sub UnidadeGestoraEAlmoxarifado(parForm As Form, parDados As Cadastros, parAlmoxarifado As Integer)
+        Aperta(Controle(Of SUControls.SUButtonBar)(parForm, "sbbButtonBar"), "Imprime")
+        Preenche(parForm, Controle(Of Control)(parForm, "mskUnidadeGestora"), CStr(parDados.UnidadeGestora), Controle(Of Control)(parForm, "mskcdAlmoxarifado"), CStr(parAlmoxarifado), Controle(Of Control)(parForm, "mskdtInicial"))
     End Sub
 
     ''' <summary>Presses a button of a screen's button bar.</summary>
