@@ -12,12 +12,11 @@ Public Class ConsultaBensRegrasTests
                         Dim locMdi = Sessao.Inicia()
                         Using locDados As New Cadastros()
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE", 1)
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaBens)(locMdi.mnuCBens)
-                            Sessao.Digita(locForm, locForm.mskcdProduto, CStr(locPapel), locForm.chkBloqueio)
-                            locDescricao = locForm.lbldsProduto.Caption
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaBens)(locMdi.mnuCBens, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdProduto, CStr(locPapel), locForm.chkBloqueio)
+                                    locDescricao = locForm.lbldsProduto.Caption
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -16,13 +16,12 @@ Public Class ConsultaBensTests
                             Cadastros.Executa("UPDATE Produto SET dsMaterial = @p1, inBloqueio = -1 WHERE cdMaterial = @p0", locProduto, "MESA DE ESCRITORIO DE TESTE COMPLETA")
                             locEsperada = "MESA DE ESCRITORIO DE TESTE COMPLETA|MESA DE ESCRITORIO DE TESTE|CLASSE DE TESTE " & locDados.ClasseDoTipo(2) & "|UNIDADE DE TESTE|True"
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaBens)(locMdi.mnuCBens)
-                            Sessao.Digita(locForm, locForm.mskcdProduto, CStr(locProduto), locForm.chkBloqueio)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locTela.Add(String.Join("|", locForm.lbldsProduto.Caption, locForm.lbldaProduto.Caption, locForm.lbldsClassificacao.Caption, locForm.lbldsUnidadeMedida.Caption, locForm.chkBloqueio.Checked))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaBens)(locMdi.mnuCBens, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdProduto, CStr(locProduto), locForm.chkBloqueio)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locTela.Add(String.Join("|", locForm.lbldsProduto.Caption, locForm.lbldaProduto.Caption, locForm.lbldsClassificacao.Caption, locForm.lbldsUnidadeMedida.Caption, locForm.chkBloqueio.Checked))
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -51,13 +51,12 @@ Public Class ConsultaConsumoMedioTests
                             Dim locAlheio = locDados.Almoxarifado("ALMOXARIFADO DE OUTRO USUARIO")
                             Cadastros.Executa("DELETE FROM PermissaoAlmoxarifado WHERE cdAlmoxarifado = @p0", locAlheio)
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaConsumoMedio)(locMdi.mnuCSaldoMedio)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
-                                            locForm.mskcdAlmoxarifado, CStr(locAlheio), locForm.mskcdProduto)
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaConsumoMedio)(locMdi.mnuCSaldoMedio, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                    locForm.mskcdAlmoxarifado, CStr(locAlheio), locForm.mskcdProduto)
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -29,19 +29,18 @@ Public Class ConsultaConsumoProjetoTests
                             locEsperadas.Add(locProjeto & "|" & locCaneta & "|CANETA AZUL DE TESTE|UT|2,0000|2,0000||0,0000|-3,00")
                             locEsperadas.Add(locProjeto & "|" & Cadastros.Codigo(locDados.Classe) & " - CLASSE DE TESTE " & locDados.Classe & "|UT|5,0000|5,0000||0,0000|-10,50")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaConsumoProjeto)(locMdi.mnuConsumoPr)
-                            Sessao.Preenche(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
-                                            locForm.mskcdProjeto, CStr(locProjeto), locForm.mskcdMaterial)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locForm.picConsulta.SelectedIndex = 1
-                            System.Windows.Forms.Application.DoEvents()
-                            locMateriais.AddRange(Sessao.Linhas(locForm.trgProjetoMaterial, 2, 3, 4, 5, 6, 7, 8, 9, 10))
-                            locForm.picConsulta.SelectedIndex = 2
-                            System.Windows.Forms.Application.DoEvents()
-                            locClasses.AddRange(Sessao.Linhas(locForm.trgProjetoClasse, 2, 3, 4, 5, 6, 7, 8, 9))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaConsumoProjeto)(locMdi.mnuConsumoPr, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
+                                                    locForm.mskcdProjeto, CStr(locProjeto), locForm.mskcdMaterial)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locForm.picConsulta.SelectedIndex = 1
+                                    System.Windows.Forms.Application.DoEvents()
+                                    locMateriais.AddRange(Sessao.Linhas(locForm.trgProjetoMaterial, 2, 3, 4, 5, 6, 7, 8, 9, 10))
+                                    locForm.picConsulta.SelectedIndex = 2
+                                    System.Windows.Forms.Application.DoEvents()
+                                    locClasses.AddRange(Sessao.Linhas(locForm.trgProjetoClasse, 2, 3, 4, 5, 6, 7, 8, 9))
+                                End Sub)
                         End Using
                     End Sub)
 

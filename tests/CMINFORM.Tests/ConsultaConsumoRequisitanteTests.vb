@@ -35,18 +35,17 @@ Public Class ConsultaConsumoRequisitanteTests
                             locEsperadas.Add(locSecretaria & Cadastros.Codigo(locDados.Classe) & " - CLASSE DE TESTE " & locDados.Classe & "|UT|10,0000|10,0000||0,0000|-25,00")
                             locEsperadas.Add(locSecretaria & Cadastros.Codigo(locClasse2) & " - ESCRITA DE TESTE|UT|2,0000|2,0000||0,0000|-3,00")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaConsumoRequisitante)(locMdi.mnuCConsumoRequisitante)
-                            Sessao.Preenche(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
-                                            locForm.mskcdLocalReduzido, CStr(locRequisitante), locForm.mskcdMaterial)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locMateriais.AddRange(Sessao.Linhas(locForm.trgConsumoMaterial, 2, 3, 4, 5, 6, 7, 8, 9, 10))
-                            ' The classes on their own tab, as the user opens it.
-                            locForm.picConsulta.SelectedIndex = 2
-                            System.Windows.Forms.Application.DoEvents()
-                            locClasses.AddRange(Sessao.Linhas(locForm.trgConsumoClasse, 2, 3, 4, 5, 6, 7, 8, 9))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaConsumoRequisitante)(locMdi.mnuCConsumoRequisitante, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
+                                                    locForm.mskcdLocalReduzido, CStr(locRequisitante), locForm.mskcdMaterial)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locMateriais.AddRange(Sessao.Linhas(locForm.trgConsumoMaterial, 2, 3, 4, 5, 6, 7, 8, 9, 10))
+                                    ' The classes on their own tab, as the user opens it.
+                                    locForm.picConsulta.SelectedIndex = 2
+                                    System.Windows.Forms.Application.DoEvents()
+                                    locClasses.AddRange(Sessao.Linhas(locForm.trgConsumoClasse, 2, 3, 4, 5, 6, 7, 8, 9))
+                                End Sub)
                         End Using
                     End Sub)
 
@@ -59,14 +58,13 @@ Public Class ConsultaConsumoRequisitanteTests
         Dim locMensagens() As String = Nothing
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
-                        Dim locInicio = Sessao.Mensagens.Count
-                        Dim locForm = Sessao.Abre(Of frmConsultaConsumoRequisitante)(locMdi.mnuCConsumoRequisitante)
-                        locForm.optTipoValores1.Checked = True
-                        System.Windows.Forms.Application.DoEvents()
-                        Sessao.Digita(locForm, locForm.mskdtInicio, "13" & Today.Year, locForm.mskdtFim)
-                        Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                        locMensagens = Sessao.MensagensDesde(locInicio)
-                        locForm.Close()
+                        Sessao.NaTela(Of frmConsultaConsumoRequisitante)(locMdi.mnuCConsumoRequisitante, locMensagens,
+                            Sub(locForm)
+                                locForm.optTipoValores1.Checked = True
+                                System.Windows.Forms.Application.DoEvents()
+                                Sessao.Digita(locForm, locForm.mskdtInicio, "13" & Today.Year, locForm.mskdtFim)
+                                Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                            End Sub)
                     End Sub)
 
         ' Refused on leaving the field and again at Consulta.

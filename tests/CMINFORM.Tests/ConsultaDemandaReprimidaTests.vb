@@ -22,16 +22,15 @@ Public Class ConsultaDemandaReprimidaTests
                             Dim locSecretaria = Cadastros.Codigo(locRequisitante) & " - SECRETARIA DE TESTE|"
                             locEsperadas.Add(locSecretaria & locPapel & "|PAPEL A4 DE TESTE|UT|10,00|6,00|4,00|0,00|10,00")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaDemandaReprimida)(locMdi.mnuDemandaReprimida)
-                            Sessao.Preenche(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
-                                            locForm.mskcdLocalReduzido, CStr(locRequisitante), locForm.mskcdMaterial)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locForm.picConsulta.SelectedIndex = 1
-                            System.Windows.Forms.Application.DoEvents()
-                            locMateriais.AddRange(Sessao.Linhas(locForm.trgConsumoMaterial, 2, 3, 4, 5, 6, 7, 8, 9, 10))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaDemandaReprimida)(locMdi.mnuDemandaReprimida, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
+                                                    locForm.mskcdLocalReduzido, CStr(locRequisitante), locForm.mskcdMaterial)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locForm.picConsulta.SelectedIndex = 1
+                                    System.Windows.Forms.Application.DoEvents()
+                                    locMateriais.AddRange(Sessao.Linhas(locForm.trgConsumoMaterial, 2, 3, 4, 5, 6, 7, 8, 9, 10))
+                                End Sub)
                         End Using
                     End Sub)
 

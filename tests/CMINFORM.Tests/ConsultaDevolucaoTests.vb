@@ -23,19 +23,18 @@ Public Class ConsultaDevolucaoTests
                             locEsperadas.Add(locDados.UnidadeGestora.ToString("0000") & "|ALMOXARIFADO CENTRAL DE TESTE|D1/" & Today.Year & "|123|1|PAPELARIA DE TESTE|" & Today.ToString("dd/MM/yyyy"))
                             locEsperadas.Add(locPapel & "|PAPEL A4 DE TESTE|UT|10|3")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaDevolucao)(locMdi.mnuCDevolucao)
-                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
-                                            locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
-                                            locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.sbbButtonBar)
-                            locForm.optDevolucao0.Checked = True
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locDevolucoes.AddRange(Sessao.Linhas(locForm.trgDevolucao, 1, 3, 4, 5, 6, 9, 12).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 6, CDate(c).ToString("dd/MM/yyyy"), c)))))
-                            locForm.tabDevolucoes.SelectedIndex = 1
-                            System.Windows.Forms.Application.DoEvents()
-                            locItens.AddRange(Sessao.Linhas(locForm.trgItemDevolucao, 1, 2, 3, 5, 6).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i > 2, CDec(c).ToString("0.##"), c)))))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaDevolucao)(locMdi.mnuCDevolucao, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                    locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
+                                                    locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.sbbButtonBar)
+                                    locForm.optDevolucao0.Checked = True
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locDevolucoes.AddRange(Sessao.Linhas(locForm.trgDevolucao, 1, 3, 4, 5, 6, 9, 12).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 6, CDate(c).ToString("dd/MM/yyyy"), c)))))
+                                    locForm.tabDevolucoes.SelectedIndex = 1
+                                    System.Windows.Forms.Application.DoEvents()
+                                    locItens.AddRange(Sessao.Linhas(locForm.trgItemDevolucao, 1, 2, 3, 5, 6).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i > 2, CDec(c).ToString("0.##"), c)))))
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -22,14 +22,13 @@ Public Class ConsultaEstoqueMaximoTests
                             locDados.NiveisEstoque(locAlmox, locCaneta, 5, 10, 30)
                             locEsperadas.Add(locDados.UnidadeGestora.ToString("0000") & "|ALMOXARIFADO CENTRAL DE TESTE|" & locPapel & "|PAPEL A4 DE TESTE|UT|3,0000|5,0000|10,0000|30,0000|6,00")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaEstoqueMaximo)(locMdi.mnuCEstoqueMaximo)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            locForm.optPontoControle0.Checked = True
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgEstoqueMaximo, 1, 3, 4, 5, 6, 7, 8, 9, 10, 11))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaEstoqueMaximo)(locMdi.mnuCEstoqueMaximo, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
+                                    locForm.optPontoControle0.Checked = True
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgEstoqueMaximo, 1, 3, 4, 5, 6, 7, 8, 9, 10, 11))
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -20,15 +20,14 @@ Public Class ConsultaFabricanteProdutoTests
                             locEsperadas.Add(locFabricante & "|FABRICA DE PAPEIS DE TESTE|" & locPapel & "|PAPEL A4 DE TESTE")
                             locEsperadas.Add(locFabricante & "|FABRICA DE PAPEIS DE TESTE|" & locCaneta & "|CANETA AZUL DE TESTE")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaFabricanteProduto)(locMdi.mnuConsultaFabricanteProduto)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            Sessao.Digita(locForm, locForm.mskcdFabricante, CStr(locFabricante), locForm.mskcdMaterial)
-                            locForm.optOrdem2.Checked = True
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgFabricanteProduto, 1, 2, 3, 4))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaFabricanteProduto)(locMdi.mnuConsultaFabricanteProduto, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    Sessao.Digita(locForm, locForm.mskcdFabricante, CStr(locFabricante), locForm.mskcdMaterial)
+                                    locForm.optOrdem2.Checked = True
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgFabricanteProduto, 1, 2, 3, 4))
+                                End Sub)
                         End Using
                     End Sub)
 

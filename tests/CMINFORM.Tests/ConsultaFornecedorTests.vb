@@ -30,18 +30,17 @@ Public Class ConsultaFornecedorTests
                             locEsperadas.Add(locCategoria & "|PAPELARIA")
                             locEsperadas.Add(locPapel & "|PAPEL A4 DE TESTE")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaFornecedor)(locMdi.mnuConsultaFornecedor)
-                            Sessao.Digita(locForm, locForm.mskcdFornecedor, CStr(locFornecedor), locForm.sbbButtonBar)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locTela.Add(String.Join("|", locForm.lblnmFornecedor.Caption, locForm.lblnmFantasia.Caption, locForm.lblDescDocumento.Caption, locForm.lblCGCCPF.Caption,
-                                                    locForm.lblnrInscricaoEstadual.Caption, locForm.lblnrInscricaoMunicipal.Caption, locForm.lblnrTelefone.Caption, locForm.lblnmContato.Caption))
-                            locTela.Add(String.Join("|", locForm.lbldsEndereco.Caption, locForm.lbldsComplemento.Caption, locForm.lbldsBairro.Caption, locForm.lbldsMunicipio.Caption,
-                                                    locForm.lblsgUF.Caption, locForm.lblnmPais.Caption, locForm.lblcdCEP.Caption))
-                            locTela.AddRange(Sessao.Linhas(locForm.trgCategoria, 1, 2))
-                            locTela.AddRange(Sessao.Linhas(locForm.trgMaterial, 1, 2))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaFornecedor)(locMdi.mnuConsultaFornecedor, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdFornecedor, CStr(locFornecedor), locForm.sbbButtonBar)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locTela.Add(String.Join("|", locForm.lblnmFornecedor.Caption, locForm.lblnmFantasia.Caption, locForm.lblDescDocumento.Caption, locForm.lblCGCCPF.Caption,
+                                                            locForm.lblnrInscricaoEstadual.Caption, locForm.lblnrInscricaoMunicipal.Caption, locForm.lblnrTelefone.Caption, locForm.lblnmContato.Caption))
+                                    locTela.Add(String.Join("|", locForm.lbldsEndereco.Caption, locForm.lbldsComplemento.Caption, locForm.lbldsBairro.Caption, locForm.lbldsMunicipio.Caption,
+                                                            locForm.lblsgUF.Caption, locForm.lblnmPais.Caption, locForm.lblcdCEP.Caption))
+                                    locTela.AddRange(Sessao.Linhas(locForm.trgCategoria, 1, 2))
+                                    locTela.AddRange(Sessao.Linhas(locForm.trgMaterial, 1, 2))
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -22,13 +22,12 @@ Public Class ConsultaMaterialAlmoxarifadoTests
                             locEsperadas.Add("PAPEL A4 DE TESTE|UT|" & locUG & "|" & locSaude & " - ALMOXARIFADO DA SAUDE DE TESTE|7,0000|14,00|2,0000")
                             locEsperadas.Add("Total do Material||||17,0000|39,00|")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaMaterialAlmoxarifado)(locMdi.mnuConsultaMaterialAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgMaterialAlmoxarifado)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgMaterialAlmoxarifado, 2, 3, 4, 5, 6, 7, 8))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaMaterialAlmoxarifado)(locMdi.mnuConsultaMaterialAlmoxarifado, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgMaterialAlmoxarifado)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgMaterialAlmoxarifado, 2, 3, 4, 5, 6, 7, 8))
+                                End Sub)
                         End Using
                     End Sub)
 
@@ -46,13 +45,12 @@ Public Class ConsultaMaterialAlmoxarifadoTests
                             Dim locMesa = locDados.Material("MESA DE TESTE", 2)
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaMaterialAlmoxarifado)(locMdi.mnuConsultaMaterialAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locMesa), locForm.trgMaterialAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgMaterialAlmoxarifado)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaMaterialAlmoxarifado)(locMdi.mnuConsultaMaterialAlmoxarifado, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locMesa), locForm.trgMaterialAlmoxarifado)
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgMaterialAlmoxarifado)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                End Sub)
                         End Using
                     End Sub)
 

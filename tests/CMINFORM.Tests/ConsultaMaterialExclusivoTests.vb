@@ -22,13 +22,12 @@ Public Class ConsultaMaterialExclusivoTests
                             locEsperadas.Add(Cadastros.Codigo(locSecretaria) & " - SECRETARIA DE TESTE|")
                             locEsperadas.Add(Cadastros.Codigo(locSetor) & " - SETOR DE TESTE|" & locPapel & " - PAPEL A4 DE TESTE")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaMaterialExclusivo1)(locMdi.mnuConsultaMaterialExclusivo)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgMaterialExclusivo)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgMaterialExclusivo, 2, 3))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaMaterialExclusivo1)(locMdi.mnuConsultaMaterialExclusivo, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgMaterialExclusivo)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgMaterialExclusivo, 2, 3))
+                                End Sub)
                         End Using
                     End Sub)
 

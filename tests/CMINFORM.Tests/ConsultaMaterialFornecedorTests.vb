@@ -27,13 +27,12 @@ Public Class ConsultaMaterialFornecedorTests
                             locEsperadas.Add("PAPEL A4 DE TESTE|PAPELARIA DE TESTE|" & Today.AddDays(-2).ToString("dd/MM/yyyy") & "|10,0000|25,00|2,5000")
                             locEsperadas.Add("PAPEL A4 DE TESTE|GRAFICA DE TESTE||0,0000|0,00|0,0000")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaMaterialFornecedor)(locMdi.mnuConsultaFornecedorMaterial)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgMaterialFornecedor)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgMaterialFornecedor, 3, 5, 6, 7, 8, 9))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaMaterialFornecedor)(locMdi.mnuConsultaFornecedorMaterial, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgMaterialFornecedor)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgMaterialFornecedor, 3, 5, 6, 7, 8, 9))
+                                End Sub)
                         End Using
                     End Sub)
 
@@ -58,13 +57,12 @@ Public Class ConsultaMaterialFornecedorTests
                             locEsperadas.Add("PAPELARIA DE TESTE|PAPEL A4 DE TESTE|" & Today.AddDays(-2).ToString("dd/MM/yyyy") & "|10,0000|25,00|2,5000")
                             locEsperadas.Add("PAPELARIA DE TESTE|CANETA AZUL DE TESTE||0,0000|0,00|0,0000")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaFornecedorMaterial)(locMdi.mnuConsultaMaterialFornecedor)
-                            Sessao.Digita(locForm, locForm.mskcdFornecedor, CStr(locPapelaria), locForm.trgFornecedorMaterial)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgFornecedorMaterial, 3, 5, 6, 7, 8, 9))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaFornecedorMaterial)(locMdi.mnuConsultaMaterialFornecedor, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdFornecedor, CStr(locPapelaria), locForm.trgFornecedorMaterial)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgFornecedorMaterial, 3, 5, 6, 7, 8, 9))
+                                End Sub)
                         End Using
                     End Sub)
 

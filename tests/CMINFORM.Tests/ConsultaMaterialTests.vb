@@ -24,18 +24,17 @@ Public Class ConsultaMaterialTests
                             locEsperadas.Add(locAlmox & " - ALMOXARIFADO CENTRAL DE TESTE|5|10|30|20")
                             locEsperadas.Add(locAlmox & "-ALMOXARIFADO CENTRAL DE TESTE|6|2|12")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaMaterial)(locMdi.mnuCMaterial)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgAlmoxarifado)
-                            locTela.Add(String.Join("|", locForm.lbldsMaterial.Caption, locForm.lbldaMaterial.Caption, locForm.lbldsClassificacao.Caption, locForm.lbldsUnidadeMedida.Caption,
-                                                    locForm.lblperIPI.Caption, locForm.lblcdLocalFisico.Caption, locForm.lbldsLocalFisico.Caption,
-                                                    If(locForm.chkinIncideIPI.Checked, "IPI", ""), If(locForm.chkinControleLocalFisico.Checked, "LOCAL", ""), If(locForm.chkinEstocavel.Checked, "ESTOCAVEL", "")))
-                            ' The levels come as the database gives them (the scale of its column): read as numbers.
-                            locTela.AddRange(Sessao.Linhas(locForm.trgAlmoxarifado, 1, 2, 3, 4, 5).OrderBy(Function(l) Val(l)).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 0, c, CDec(c).ToString("0.##"))))))
-                            locForm.trgParametrosConsumoMensal.Refresh(0)
-                            locTela.AddRange(Sessao.Linhas(locForm.trgParametrosConsumoMensal, 1, 2, 3, 4))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaMaterial)(locMdi.mnuCMaterial, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgAlmoxarifado)
+                                    locTela.Add(String.Join("|", locForm.lbldsMaterial.Caption, locForm.lbldaMaterial.Caption, locForm.lbldsClassificacao.Caption, locForm.lbldsUnidadeMedida.Caption,
+                                                            locForm.lblperIPI.Caption, locForm.lblcdLocalFisico.Caption, locForm.lbldsLocalFisico.Caption,
+                                                            If(locForm.chkinIncideIPI.Checked, "IPI", ""), If(locForm.chkinControleLocalFisico.Checked, "LOCAL", ""), If(locForm.chkinEstocavel.Checked, "ESTOCAVEL", "")))
+                                    ' The levels come as the database gives them (the scale of its column): read as numbers.
+                                    locTela.AddRange(Sessao.Linhas(locForm.trgAlmoxarifado, 1, 2, 3, 4, 5).OrderBy(Function(l) Val(l)).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 0, c, CDec(c).ToString("0.##"))))))
+                                    locForm.trgParametrosConsumoMensal.Refresh(0)
+                                    locTela.AddRange(Sessao.Linhas(locForm.trgParametrosConsumoMensal, 1, 2, 3, 4))
+                                End Sub)
                         End Using
                     End Sub)
 
@@ -53,13 +52,12 @@ Public Class ConsultaMaterialTests
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locMesa = locDados.Material("MESA DE TESTE", 2)
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaMaterial)(locMdi.mnuCMaterial)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locMesa), locForm.trgAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgAlmoxarifado)
-                            locTela.Add(locForm.lbldaMaterial.Caption & "|" & locForm.trgAlmoxarifado.Rows)
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaMaterial)(locMdi.mnuCMaterial, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locMesa), locForm.trgAlmoxarifado)
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgAlmoxarifado)
+                                    locTela.Add(locForm.lbldaMaterial.Caption & "|" & locForm.trgAlmoxarifado.Rows)
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -20,22 +20,21 @@ Public Class ConsultaMaterialVencimentoTests
                             locDados.Lote(locAlmox, locVacina, "L0", locPassado, 2)
                             locDados.Lote(locAlmox, locVacina, "L9", Today.AddYears(2), 9)
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaMaterialVencimento)(locMdi.mnuConsultaMaterialVencimento)
-                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
-                                            locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdMaterial)
-                            Sessao.Preenche(locForm, locForm.mskdtInicio, Today.ToString("ddMMyyyy"),
-                                            locForm.mskdtFim, Today.AddMonths(1).ToString("ddMMyyyy"), locForm.chkinVencido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locPeriodo.AddRange(Sessao.Linhas(locForm.trgMaterialVencimento, 1, 2, 3, 4, 5, 6))
-                            Sessao.Aperta(locForm.sbbButtonBar, "Limpa")
-                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
-                                            locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdMaterial)
-                            locForm.chkinVencido.Value = 1
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locVencidos.AddRange(Sessao.Linhas(locForm.trgMaterialVencimento, 1, 2, 3, 4, 5, 6))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaMaterialVencimento)(locMdi.mnuConsultaMaterialVencimento, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                    locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdMaterial)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicio, Today.ToString("ddMMyyyy"),
+                                                    locForm.mskdtFim, Today.AddMonths(1).ToString("ddMMyyyy"), locForm.chkinVencido)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locPeriodo.AddRange(Sessao.Linhas(locForm.trgMaterialVencimento, 1, 2, 3, 4, 5, 6))
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Limpa")
+                                    Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                    locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdMaterial)
+                                    locForm.chkinVencido.Value = 1
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locVencidos.AddRange(Sessao.Linhas(locForm.trgMaterialVencimento, 1, 2, 3, 4, 5, 6))
+                                End Sub)
                         End Using
                     End Sub)
 

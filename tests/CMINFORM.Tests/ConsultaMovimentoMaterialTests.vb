@@ -25,15 +25,14 @@ Public Class ConsultaMovimentoMaterialTests
                             locEsperadas.Add(locData(locDia) & "|Nota de Compra|(F) " & locFornecedor & " - PAPELARIA DE TESTE|PAPEL A4 DE TESTE|UT|10|E|25|2,5|10")
                             locEsperadas.Add(locData(Today) & "|Entrega Material|(R) " & locRequisitante & " - SECRETARIA DE TESTE|PAPEL A4 DE TESTE|UT|4|S|10|2,5|6")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaMovimentoMaterial)(locMdi.mnuConsultaMovimentoMaterial)
-                            Sessao.Preenche(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
-                                            locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.cboAlmoxarifado)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            ' Dates as dates, quantities and values as numbers.
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgMovimento, 1, 2, 4, 5, 6, 7, 8, 9, 10, 11).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 0, CDate(c).ToString("dd/MM/yyyy"), If(i >= 5 AndAlso i <> 6, CDec(c).ToString("0.##"), c))))))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaMovimentoMaterial)(locMdi.mnuConsultaMovimentoMaterial, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
+                                                    locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.cboAlmoxarifado)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    ' Dates as dates, quantities and values as numbers.
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgMovimento, 1, 2, 4, 5, 6, 7, 8, 9, 10, 11).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 0, CDate(c).ToString("dd/MM/yyyy"), If(i >= 5 AndAlso i <> 6, CDec(c).ToString("0.##"), c))))))
+                                End Sub)
                         End Using
                     End Sub)
 

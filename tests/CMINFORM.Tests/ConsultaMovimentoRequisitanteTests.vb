@@ -22,15 +22,14 @@ Public Class ConsultaMovimentoRequisitanteTests
                             locDados.Requisicao(locAlmox, locOutro, "8/" & Today.Year, locDia, locPapel, 3, 2.5D)
                             locEsperadas.Add(locDia.ToString("dd/MM/yyyy") & "|Entrega Material|R7/" & Today.Year & "|" & locRequisitante & " - SECRETARIA DE TESTE|PAPEL A4 DE TESTE|UT|4|S|10|2,5")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaMovimentoRequisitante)(locMdi.mnuConsultaMovimentoRequisitante)
-                            Sessao.Digita(locForm, locForm.mskcdLocalReduzido, CStr(locRequisitante), locForm.mskcdMaterial)
-                            Sessao.Preenche(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
-                                            locForm.cboAlmoxarifado)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgMovimento, 1, 3, 4, 9, 11, 12, 19, 20, 21, 23).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 0, CDate(c).ToString("dd/MM/yyyy"), If(i >= 6 AndAlso i <> 7, CDec(c).ToString("0.##"), c))))))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaMovimentoRequisitante)(locMdi.mnuConsultaMovimentoRequisitante, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdLocalReduzido, CStr(locRequisitante), locForm.mskcdMaterial)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
+                                                    locForm.cboAlmoxarifado)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgMovimento, 1, 3, 4, 9, 11, 12, 19, 20, 21, 23).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 0, CDate(c).ToString("dd/MM/yyyy"), If(i >= 6 AndAlso i <> 7, CDec(c).ToString("0.##"), c))))))
+                                End Sub)
                         End Using
                     End Sub)
 
@@ -46,12 +45,11 @@ Public Class ConsultaMovimentoRequisitanteTests
                         Dim locMdi = Sessao.Inicia()
                         Using locDados As New Cadastros()
                             Dim locRequisitante = locDados.Requisitante("SECRETARIA DE TESTE")
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaMovimentoRequisitante)(locMdi.mnuConsultaMovimentoRequisitante)
-                            Sessao.Digita(locForm, locForm.mskcdLocalReduzido, CStr(locRequisitante), locForm.mskcdMaterial)
-                            locHabilitado = locForm.mskcdLocalReduzido.Enabled
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaMovimentoRequisitante)(locMdi.mnuConsultaMovimentoRequisitante, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdLocalReduzido, CStr(locRequisitante), locForm.mskcdMaterial)
+                                    locHabilitado = locForm.mskcdLocalReduzido.Enabled
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -25,18 +25,17 @@ Public Class ConsultaMovimentoTests
                             locEsperadas.Add(locNota & "|" & locUG & "|" & locAlmox & "|" & locDia.ToString("dd/MM/yyyy") & "|" & locPapel & "|" & locFornecedor & "|123/1|Nota de Compra|10,0000|2,5000|25,00")
                             locEsperadas.Add(locEntrega & "|" & locUG & "|" & locAlmox & "|" & locDia.ToString("dd/MM/yyyy") & "|" & locPapel & "|0|7/" & Today.Year & "|Entrega Material|4,0000|2,5000|10,00")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaMovimento)(locMdi.mnuConsultaMovimento)
-                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
-                                            locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskPeriodoInicial, locDia.ToString("ddMMyyyy"),
-                                            locForm.mskPeriodoFinal, Today.ToString("ddMMyyyy"), locForm.chkEntradas)
-                            locForm.chkEntradas.Value = 1
-                            locForm.chkSaidas.Value = 1
-                            locForm.chkOriginais.Value = 1
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgMovimentos, 1, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaMovimento)(locMdi.mnuConsultaMovimento, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                    locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskPeriodoInicial, locDia.ToString("ddMMyyyy"),
+                                                    locForm.mskPeriodoFinal, Today.ToString("ddMMyyyy"), locForm.chkEntradas)
+                                    locForm.chkEntradas.Value = 1
+                                    locForm.chkSaidas.Value = 1
+                                    locForm.chkOriginais.Value = 1
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgMovimentos, 1, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11))
+                                End Sub)
                         End Using
                     End Sub)
 
@@ -49,15 +48,14 @@ Public Class ConsultaMovimentoTests
         Dim locMensagens() As String = Nothing
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
-                        Dim locInicio = Sessao.Mensagens.Count
-                        Dim locForm = Sessao.Abre(Of frmConsultaMovimento)(locMdi.mnuConsultaMovimento)
-                        Sessao.Preenche(locForm, locForm.mskPeriodoInicial, Today.ToString("ddMMyyyy"),
-                                        locForm.mskPeriodoFinal, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.chkEntradas)
-                        locForm.chkEntradas.Value = 0
-                        locForm.chkSaidas.Value = 0
-                        Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                        locMensagens = Sessao.MensagensDesde(locInicio)
-                        locForm.Close()
+                        Sessao.NaTela(Of frmConsultaMovimento)(locMdi.mnuConsultaMovimento, locMensagens,
+                            Sub(locForm)
+                                Sessao.Preenche(locForm, locForm.mskPeriodoInicial, Today.ToString("ddMMyyyy"),
+                                                locForm.mskPeriodoFinal, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.chkEntradas)
+                                locForm.chkEntradas.Value = 0
+                                locForm.chkSaidas.Value = 0
+                                Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                            End Sub)
                     End Sub)
 
         Assert.Equal({"Data inicial não pode ser maior que data final!", "Deve ser selecionado pelo menos um tipo de operação."}, locMensagens)
@@ -83,19 +81,18 @@ Public Class ConsultaMovimentoTests
                             locEsperadas.Add(locNota & "|" & locDia.ToString("dd/MM/yyyy") & "|123/1|Nota de Compra|10,0000|25,00")
                             locEsperadas.Add(locNota & "|" & Today.ToString("dd/MM/yyyy") & "|123/1|Estorno de Nota de Compra|10,0000|25,00")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaMovimento)(locMdi.mnuConsultaMovimento)
-                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
-                                            locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskPeriodoInicial, locDia.ToString("ddMMyyyy"),
-                                            locForm.mskPeriodoFinal, Today.ToString("ddMMyyyy"), locForm.chkEntradas)
-                            locForm.chkEntradas.Value = 1
-                            locForm.chkSaidas.Value = 1
-                            locForm.chkOriginais.Value = 1
-                            locForm.chkEstornados.Value = 1
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgMovimentos, 1, 4, 7, 8, 9, 11))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaMovimento)(locMdi.mnuConsultaMovimento, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                    locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskPeriodoInicial, locDia.ToString("ddMMyyyy"),
+                                                    locForm.mskPeriodoFinal, Today.ToString("ddMMyyyy"), locForm.chkEntradas)
+                                    locForm.chkEntradas.Value = 1
+                                    locForm.chkSaidas.Value = 1
+                                    locForm.chkOriginais.Value = 1
+                                    locForm.chkEstornados.Value = 1
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgMovimentos, 1, 4, 7, 8, 9, 11))
+                                End Sub)
                         End Using
                     End Sub)
 

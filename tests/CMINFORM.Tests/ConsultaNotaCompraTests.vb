@@ -23,19 +23,18 @@ Public Class ConsultaNotaCompraTests
                             locDados.Nota(locAlmox, locFornecedor, "99", locDia.AddDays(-1), locPapel, 1, 2.5D)
                             locEsperadas.Add(locDados.UnidadeGestora.ToString("0000") & "|ALMOXARIFADO CENTRAL DE TESTE|PAPELARIA DE TESTE|Estoque|123|1|" & locDia.ToString("dd/MM/yyyy"))
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaNotaCompra)(locMdi.mnuCNota)
-                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
-                                            locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
-                                            locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskcdFornecedor)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locNotas.AddRange(Sessao.Linhas(locForm.trgNotaCompra, 3, 4, 6, 7, 8, 10, 11).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 6, CDate(c).ToString("dd/MM/yyyy"), c)))))
-                            locForm.trgNotaCompra.RowIndex = 1
-                            locForm.tabNotaCompra.SelectedIndex = 3
-                            System.Windows.Forms.Application.DoEvents()
-                            locItens.AddRange(Sessao.Linhas(locForm.trgItemNota, 1, 2, 3, 4, 5, 6).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i > 2, CDec(c).ToString("0.##"), c)))))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaNotaCompra)(locMdi.mnuCNota, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                    locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
+                                                    locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskcdFornecedor)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locNotas.AddRange(Sessao.Linhas(locForm.trgNotaCompra, 3, 4, 6, 7, 8, 10, 11).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 6, CDate(c).ToString("dd/MM/yyyy"), c)))))
+                                    locForm.trgNotaCompra.RowIndex = 1
+                                    locForm.tabNotaCompra.SelectedIndex = 3
+                                    System.Windows.Forms.Application.DoEvents()
+                                    locItens.AddRange(Sessao.Linhas(locForm.trgItemNota, 1, 2, 3, 4, 5, 6).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i > 2, CDec(c).ToString("0.##"), c)))))
+                                End Sub)
                         End Using
                     End Sub)
 

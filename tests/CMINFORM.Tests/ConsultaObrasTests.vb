@@ -16,13 +16,12 @@ Public Class ConsultaObrasTests
                             Cadastros.Executa("UPDATE Produto SET dsMaterial = @p1, inBloqueio = -1 WHERE cdMaterial = @p0", locProduto, "PINTURA DE PAREDE DE TESTE COMPLETA")
                             locEsperada = "PINTURA DE PAREDE DE TESTE COMPLETA|PINTURA DE PAREDE DE TESTE|CLASSE DE TESTE " & locDados.ClasseDoTipo(3) & "|UNIDADE DE TESTE|True"
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaObras)(locMdi.mnuCObras)
-                            Sessao.Digita(locForm, locForm.mskcdProduto, CStr(locProduto), locForm.chkBloqueio)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locTela.Add(String.Join("|", locForm.lbldsProduto.Caption, locForm.lbldaProduto.Caption, locForm.lbldsClassificacao.Caption, locForm.lbldsUnidadeMedida.Caption, locForm.chkBloqueio.Checked))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaObras)(locMdi.mnuCObras, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdProduto, CStr(locProduto), locForm.chkBloqueio)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locTela.Add(String.Join("|", locForm.lbldsProduto.Caption, locForm.lbldaProduto.Caption, locForm.lbldsClassificacao.Caption, locForm.lbldsUnidadeMedida.Caption, locForm.chkBloqueio.Checked))
+                                End Sub)
                         End Using
                     End Sub)
 

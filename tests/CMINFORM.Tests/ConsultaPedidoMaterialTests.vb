@@ -24,18 +24,17 @@ Public Class ConsultaPedidoMaterialTests
                             locEsperadas.Add(locDados.UnidadeGestora.ToString("0000") & "|ALMOXARIFADO CENTRAL DE TESTE|5/" & Today.Year & "|" & locDia.ToString("dd/MM/yyyy"))
                             locEsperadas.Add("1/" & Today.Year & "|" & locPapel & "|PAPEL A4 DE TESTE|UT|10|4")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaPedidoMaterial)(locMdi.mnuCPedidoMaterial)
-                            Sessao.Preenche(locForm, locForm.mskcdProduto, CStr(locPapel), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
-                                            locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskcdClasseReduzido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locPedidos.AddRange(Sessao.Linhas(locForm.trgPedido, 1, 4, 5, 6).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 3, CDate(c).ToString("dd/MM/yyyy"), c)))))
-                            Sessao.Clica(locForm.trgPedido, 1)
-                            locForm.picConsulta.SelectedIndex = 1
-                            System.Windows.Forms.Application.DoEvents()
-                            locItens.AddRange(Sessao.Linhas(locForm.trgItemPedido, 1, 2, 3, 4, 5, 6).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i > 3, CDec(c).ToString("0.##"), c)))))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaPedidoMaterial)(locMdi.mnuCPedidoMaterial, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskcdProduto, CStr(locPapel), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
+                                                    locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskcdClasseReduzido)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locPedidos.AddRange(Sessao.Linhas(locForm.trgPedido, 1, 4, 5, 6).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 3, CDate(c).ToString("dd/MM/yyyy"), c)))))
+                                    Sessao.Clica(locForm.trgPedido, 1)
+                                    locForm.picConsulta.SelectedIndex = 1
+                                    System.Windows.Forms.Application.DoEvents()
+                                    locItens.AddRange(Sessao.Linhas(locForm.trgItemPedido, 1, 2, 3, 4, 5, 6).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i > 3, CDec(c).ToString("0.##"), c)))))
+                                End Sub)
                         End Using
                     End Sub)
 

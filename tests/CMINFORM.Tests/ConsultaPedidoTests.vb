@@ -26,18 +26,17 @@ Public Class ConsultaPedidoTests
                             locEsperadas.Add("1/" & Today.Year & "|" & locPapel & "|PAPEL A4 DE TESTE|UT|10|10")
                             locEsperadas.Add("1/" & Today.Year & "|" & locCaneta & "|CANETA AZUL DE TESTE|UT|5|2")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaPedido)(locMdi.mnuCPedido)
-                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
-                                            locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
-                                            locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.txtnrPedido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locPedidos.AddRange(Sessao.Linhas(locForm.trgPedido, 1, 4, 5, 6, 7).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 4, CDate(c).ToString("dd/MM/yyyy"), c)))))
-                            locForm.picConsulta.SelectedIndex = 1
-                            System.Windows.Forms.Application.DoEvents()
-                            locItens.AddRange(Sessao.Linhas(locForm.trgItemPedido, 1, 3, 4, 5, 6, 7).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i > 3, CDec(c).ToString("0.##"), c)))).OrderBy(Function(l) l))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaPedido)(locMdi.mnuCPedido, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                    locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
+                                                    locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.txtnrPedido)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locPedidos.AddRange(Sessao.Linhas(locForm.trgPedido, 1, 4, 5, 6, 7).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 4, CDate(c).ToString("dd/MM/yyyy"), c)))))
+                                    locForm.picConsulta.SelectedIndex = 1
+                                    System.Windows.Forms.Application.DoEvents()
+                                    locItens.AddRange(Sessao.Linhas(locForm.trgItemPedido, 1, 3, 4, 5, 6, 7).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i > 3, CDec(c).ToString("0.##"), c)))).OrderBy(Function(l) l))
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -24,19 +24,18 @@ Public Class ConsultaProdutoSemMovimentoTests
                             locParado = "1|" & locCaneta & "|CANETA PARADA DE TESTE"
                             locMovimentado = "1|" & locPapel & "|PAPEL A4 DE TESTE"
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaProdutoSemMovimento)(locMdi.mnuCProdutoSemMovimento)
-                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
-                                            locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
-                                            locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.chkTipoProduto0)
-                            ' Without a type of product nothing is queried.
-                            locForm.chkTipoProduto0.Value = 0
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locForm.chkTipoProduto0.Value = 1
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgMaterial, 1, 2, 3))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaProdutoSemMovimento)(locMdi.mnuCProdutoSemMovimento, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                    locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
+                                                    locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.chkTipoProduto0)
+                                    ' Without a type of product nothing is queried.
+                                    locForm.chkTipoProduto0.Value = 0
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locForm.chkTipoProduto0.Value = 1
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgMaterial, 1, 2, 3))
+                                End Sub)
                         End Using
                     End Sub)
 

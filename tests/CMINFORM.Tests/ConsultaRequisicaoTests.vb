@@ -28,19 +28,18 @@ Public Class ConsultaRequisicaoTests
                             locEsperadasItens.Add(locPapel & "|PAPEL A4 DE TESTE|UT|4,0000|4,0000|4,0000|10,00|2,5000")
                             locEsperadasItens.Add(locCaneta & "|CANETA AZUL DE TESTE|UT|2,0000|2,0000|2,0000|3,00|1,5000")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaRequisicao)(locMdi.mnuConsultaRequisicao)
-                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
-                                            locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
-                                            locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.txtnrRequisicao)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locRequisicoes.AddRange(Sessao.Linhas(locForm.trgRequisicao, 1, 4, 5, 6, 7, 9, 10).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 6, CDate(c).ToString("dd/MM/yyyy"), c)))))
-                            Sessao.Clica(locForm.trgRequisicao, 1)
-                            locForm.picConsulta.SelectedIndex = 1
-                            System.Windows.Forms.Application.DoEvents()
-                            locItens.AddRange(Sessao.Linhas(locForm.trgItemRequisicao, 4, 5, 6, 7, 8, 9, 12, 14))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaRequisicao)(locMdi.mnuConsultaRequisicao, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                    locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
+                                                    locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.txtnrRequisicao)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locRequisicoes.AddRange(Sessao.Linhas(locForm.trgRequisicao, 1, 4, 5, 6, 7, 9, 10).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 6, CDate(c).ToString("dd/MM/yyyy"), c)))))
+                                    Sessao.Clica(locForm.trgRequisicao, 1)
+                                    locForm.picConsulta.SelectedIndex = 1
+                                    System.Windows.Forms.Application.DoEvents()
+                                    locItens.AddRange(Sessao.Linhas(locForm.trgItemRequisicao, 4, 5, 6, 7, 8, 9, 12, 14))
+                                End Sub)
                         End Using
                     End Sub)
 

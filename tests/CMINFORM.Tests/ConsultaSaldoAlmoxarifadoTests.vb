@@ -22,14 +22,13 @@ Public Class ConsultaSaldoAlmoxarifadoTests
                             locEsperadas.Add(locPapel & "|PAPEL A4 DE TESTE|10,00|25,00|2,5000")
                             locEsperadas.Add(locCaneta & "|CANETA AZUL DE TESTE|4,00|5,00|1,2500")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaSaldoAlmoxarifado1)(locMdi.mnuConsultaSaldoAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.cboAlmoxarifado)
-                            locForm.cboAlmoxarifado.ListIndex = Enumerable.Range(0, locForm.cboAlmoxarifado.ListCount).First(Function(i) locForm.cboAlmoxarifado.ItemData(i) = locAlmox)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoMaterial, 2, 3, 5, 6, 7))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaSaldoAlmoxarifado1)(locMdi.mnuConsultaSaldoAlmoxarifado, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.cboAlmoxarifado)
+                                    locForm.cboAlmoxarifado.ListIndex = Enumerable.Range(0, locForm.cboAlmoxarifado.ListCount).First(Function(i) locForm.cboAlmoxarifado.ItemData(i) = locAlmox)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoMaterial, 2, 3, 5, 6, 7))
+                                End Sub)
                         End Using
                     End Sub)
 

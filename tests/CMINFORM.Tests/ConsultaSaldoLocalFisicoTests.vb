@@ -25,16 +25,15 @@ Public Class ConsultaSaldoLocalFisicoTests
                             ' The grid shows one line more than the places: slot 0 of its list, left blank.
                             locEsperadas.Add("||")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of Form)(locMdi.mnuConsultaSLocalFisico)
-                            Sessao.Preenche(locForm, Sessao.Controle(Of SUMask)(locForm, "mskUnidadeGestora"), CStr(locDados.UnidadeGestora),
-                                            Sessao.Controle(Of SUMask)(locForm, "mskcdAlmoxarifado"), CStr(locAlmox),
-                                            Sessao.Controle(Of SUMask)(locForm, "mskcdMaterial"), CStr(locPapel),
-                                            Sessao.Controle(Of SUMask)(locForm, "txtcdLocalFisico"))
-                            Sessao.Aperta(Sessao.Controle(Of SUButtonBar)(locForm, "sbbButtonBar"), "Consulta")
-                            locLinhas.AddRange(Sessao.Linhas(Sessao.Controle(Of SUGrid)(locForm, "trgSaldoLocalFisico"), 2, 3, 4))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of Form)(locMdi.mnuConsultaSLocalFisico, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, Sessao.Controle(Of SUMask)(locForm, "mskUnidadeGestora"), CStr(locDados.UnidadeGestora),
+                                                    Sessao.Controle(Of SUMask)(locForm, "mskcdAlmoxarifado"), CStr(locAlmox),
+                                                    Sessao.Controle(Of SUMask)(locForm, "mskcdMaterial"), CStr(locPapel),
+                                                    Sessao.Controle(Of SUMask)(locForm, "txtcdLocalFisico"))
+                                    Sessao.Aperta(Sessao.Controle(Of SUButtonBar)(locForm, "sbbButtonBar"), "Consulta")
+                                    locLinhas.AddRange(Sessao.Linhas(Sessao.Controle(Of SUGrid)(locForm, "trgSaldoLocalFisico"), 2, 3, 4))
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -26,12 +26,11 @@ Public Class ConsultaSaldoMaterialTests
                             locEsperadas.Add(locPapel & "|PAPEL A4 DE TESTE|UT|17,00|39,00")
                             locEsperadas.Add(locCaneta & "|CANETA AZUL DE TESTE|UT|4,00|5,00")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaSaldoMaterial)(locMdi.mnuConsultaSaldoMaterial)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoMaterial, 2, 3, 4, 5, 6))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaSaldoMaterial)(locMdi.mnuConsultaSaldoMaterial, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoMaterial, 2, 3, 4, 5, 6))
+                                End Sub)
                         End Using
                     End Sub)
 
@@ -57,16 +56,15 @@ Public Class ConsultaSaldoMaterialTests
                             locDados.Movimento(locSaude, locPapel, 7, locData, 3, 3, "sldQuantidade", 3D, "sldValor", 9D, "vlCustoMedio", 3D)
                             locDados.Movimento(locCentral, locPapel, 1, Today, 8, 2, "sldQuantidade", 0D, "sldValor", 0D, "vlCustoMedio", 2D)
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaSaldoMaterial)(locMdi.mnuConsultaSaldoMaterial)
-                            ' Without a material a past date is refused.
-                            Sessao.Digita(locForm, locForm.mskDtConsulta, locData.ToString("ddMMyyyy"), locForm.mskcdMaterial)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.txtcdClassificacao)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoMaterial, 2, 3, 5, 6))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaSaldoMaterial)(locMdi.mnuConsultaSaldoMaterial, locMensagens,
+                                Sub(locForm)
+                                    ' Without a material a past date is refused.
+                                    Sessao.Digita(locForm, locForm.mskDtConsulta, locData.ToString("ddMMyyyy"), locForm.mskcdMaterial)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.txtcdClassificacao)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoMaterial, 2, 3, 5, 6))
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -19,13 +19,12 @@ Public Class ConsultaSaldoVirtualTests
                             locDados.Saldo(locSaude, locPapel, 7, 14)
                             locDados.Saldo(locCentral, locCaneta, 4, 5)
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaSaldoVirtual)(locMdi.mnuConsultaSaldoVirtual)
-                            Sessao.Digita(locForm, locForm.txtcdClassificacao, Cadastros.Codigo(locDados.Classe), locForm.mskcdProduto)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoProduto, 3, 4, 5, 6))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaSaldoVirtual)(locMdi.mnuConsultaSaldoVirtual, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.txtcdClassificacao, Cadastros.Codigo(locDados.Classe), locForm.mskcdProduto)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoProduto, 3, 4, 5, 6))
+                                End Sub)
                         End Using
                     End Sub)
 

@@ -22,15 +22,14 @@ Public Class ConsultaSugestaoCompraTests
                             locDados.NiveisEstoque(locAlmox, locCaneta, 5, 10, 30)
                             locEsperadas.Add(locDados.UnidadeGestora.ToString("0000") & "|ALMOXARIFADO CENTRAL DE TESTE|" & locPapel & "|PAPEL A4 DE TESTE|UT|3|5|3")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaSugestaoCompra)(locMdi.mnuCSugestao)
-                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
-                                            locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.chkBloqueado)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            ' Quantities come in the scale of their columns: read as numbers.
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgSugestaoCompra, 1, 3, 4, 5, 6, 7, 8, 9).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i < 5, c, CDec(c).ToString("0.##"))))))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaSugestaoCompra)(locMdi.mnuCSugestao, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                    locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.chkBloqueado)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    ' Quantities come in the scale of their columns: read as numbers.
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgSugestaoCompra, 1, 3, 4, 5, 6, 7, 8, 9).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i < 5, c, CDec(c).ToString("0.##"))))))
+                                End Sub)
                         End Using
                     End Sub)
 

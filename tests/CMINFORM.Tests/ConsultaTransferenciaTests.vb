@@ -23,18 +23,17 @@ Public Class ConsultaTransferenciaTests
                             locEsperadas.Add("T1/" & Today.Year & "|ALMOXARIFADO CENTRAL DE TESTE|ALMOXARIFADO DA SAUDE DE TESTE|" & locDia.ToString("dd/MM/yyyy"))
                             locEsperadas.Add(locPapel & "|PAPEL A4 DE TESTE|UT|4|10|2,5")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaTransferencia)(locMdi.mnuCTransferencia)
-                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
-                                            locForm.mskcdAlmoxarifadoOrigem, CStr(locCentral), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
-                                            locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskcdAlmoxarifadoDestino)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locTransferencias.AddRange(Sessao.Linhas(locForm.trgTransferencia, 1, 3, 5, 6).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 3, CDate(c).ToString("dd/MM/yyyy"), c)))))
-                            locForm.picConsulta.SelectedIndex = 1
-                            System.Windows.Forms.Application.DoEvents()
-                            locItens.AddRange(Sessao.Linhas(locForm.trgItemTransferencia, 1, 2, 3, 4, 5, 6).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i > 2, CDec(c).ToString("0.##"), c)))))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaTransferencia)(locMdi.mnuCTransferencia, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                    locForm.mskcdAlmoxarifadoOrigem, CStr(locCentral), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
+                                                    locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskcdAlmoxarifadoDestino)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locTransferencias.AddRange(Sessao.Linhas(locForm.trgTransferencia, 1, 3, 5, 6).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 3, CDate(c).ToString("dd/MM/yyyy"), c)))))
+                                    locForm.picConsulta.SelectedIndex = 1
+                                    System.Windows.Forms.Application.DoEvents()
+                                    locItens.AddRange(Sessao.Linhas(locForm.trgItemTransferencia, 1, 2, 3, 4, 5, 6).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i > 2, CDec(c).ToString("0.##"), c)))))
+                                End Sub)
                         End Using
                     End Sub)
 

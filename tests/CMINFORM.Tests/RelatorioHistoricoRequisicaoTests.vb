@@ -59,7 +59,7 @@ Public Class RelatorioHistoricoRequisicaoTests
     ''' </summary>
     <Fact>
     Public Sub RecusaPeriodoInvertidoSemHistoricoESemORelatorio()
-        Dim locMensagens As New List(Of String)
+        Dim locMensagens As String() = Nothing
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
                         Using locDados As New Cadastros()
@@ -68,19 +68,18 @@ Public Class RelatorioHistoricoRequisicaoTests
                             Dim locRelatorio26 As Object = Cadastros.Valor("SELECT dsNomeArquivo FROM ParametrosRelatorio WHERE cdRelatorio = 26")
                             Cadastros.Executa("DELETE FROM ParametrosRelatorio WHERE cdRelatorio = 26")
                             Try
-                                Dim locInicio = Sessao.Mensagens.Count
-                                Dim locForm = Sessao.Abre(Of frmRelHistoricoRequisicao)(locMdi.mnuHistoricoRequisicao)
-                                Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.txtnrRequisicao)
-                                Sessao.Preenche(locForm, locForm.mskdtInicial, Today.AddDays(-3).ToString("ddMMyyyy"),
-                                                locForm.mskdtFinal, Today.AddDays(-4).ToString("ddMMyyyy"), locForm.chkTipoProduto0)
-                                Sessao.Digita(locForm, locForm.mskdtFinal, Today.AddDays(-2).ToString("ddMMyyyy"), locForm.chkTipoProduto0)
-                                Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                                Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.txtnrRequisicao)
-                                Sessao.Preenche(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"),
-                                                locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkTipoProduto0)
-                                Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                                locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
-                                locForm.Close()
+                                Sessao.NaTela(Of frmRelHistoricoRequisicao)(locMdi.mnuHistoricoRequisicao, locMensagens,
+                                    Sub(locForm)
+                                        Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.txtnrRequisicao)
+                                        Sessao.Preenche(locForm, locForm.mskdtInicial, Today.AddDays(-3).ToString("ddMMyyyy"),
+                                                        locForm.mskdtFinal, Today.AddDays(-4).ToString("ddMMyyyy"), locForm.chkTipoProduto0)
+                                        Sessao.Digita(locForm, locForm.mskdtFinal, Today.AddDays(-2).ToString("ddMMyyyy"), locForm.chkTipoProduto0)
+                                        Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                        Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.txtnrRequisicao)
+                                        Sessao.Preenche(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"),
+                                                        locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkTipoProduto0)
+                                        Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                    End Sub)
                             Finally
                                 If locRelatorio26 IsNot Nothing Then Cadastros.Executa("INSERT INTO ParametrosRelatorio (cdRelatorio, nmRelatorio, dsCabecalho1, dsNomeArquivo) VALUES (26, 'HISTORICO', 'HISTORICO', @p0)", locRelatorio26)
                             End Try

@@ -95,25 +95,24 @@ Public Class RelatorioTCERJ2017Tests
                         Using locDados As New Cadastros()
                             ComRodapes(Sub()
                                            locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
-                                           Dim locInicio = Sessao.Mensagens.Count
-                                           Dim locForm = Abre(locMdi)
-                                           Sessao.Digita(locForm, locForm.mskModelo21Exercicio, CStr(Today.Year + 1), locForm.mskModelo21UnidadeGestora)
-                                           Sessao.Preenche(locForm, locForm.mskModelo21Exercicio, CStr(Today.Year),
-                                                           locForm.mskModelo21UnidadeGestora, CStr(locDados.UnidadeGestora),
-                                                           locForm.mskModelo21AutenticacaoNome, "CICRANO DE TAL",
-                                                           locForm.mskModelo21AutenticacaoMatricula)
-                                           Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                                           Sessao.Relatorio()
+                                           Sessao.NaTela(Function() Abre(locMdi), locMensagens,
+                                               Sub(locForm)
+                                                   Sessao.Digita(locForm, locForm.mskModelo21Exercicio, CStr(Today.Year + 1), locForm.mskModelo21UnidadeGestora)
+                                                   Sessao.Preenche(locForm, locForm.mskModelo21Exercicio, CStr(Today.Year),
+                                                                   locForm.mskModelo21UnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                                   locForm.mskModelo21AutenticacaoNome, "CICRANO DE TAL",
+                                                                   locForm.mskModelo21AutenticacaoMatricula)
+                                                   Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                                   Sessao.Relatorio()
 
-                                           locForm.optModelo27.Checked = True
-                                           Application.DoEvents()
-                                           Sessao.Digita(locForm, locForm.mskModelo30FiltroDataInicial, "0101" & Today.Year, locForm.mskModelo30FiltroDataFinal)
-                                           locMensagens = Sessao.MensagensDesde(locInicio)
-                                           locForm.Close()
+                                                   locForm.optModelo27.Checked = True
+                                                   Application.DoEvents()
+                                                   Sessao.Digita(locForm, locForm.mskModelo30FiltroDataInicial, "0101" & Today.Year, locForm.mskModelo30FiltroDataFinal)
+                                               End Sub)
 
-                                           locForm = Abre(locMdi)
-                                           locNome = locForm.mskModelo21AutenticacaoNome.Text
-                                           locForm.Close()
+                                           Dim locTela = Abre(locMdi)
+                                           locNome = locTela.mskModelo21AutenticacaoNome.Text
+                                           locTela.Close()
                                        End Sub)
                         End Using
                     End Sub)
