@@ -121,6 +121,21 @@ Public Class Cadastros
                 parAlmoxarifado, parMaterial, parQuantidade, parValor, If(parQuantidade = 0, 0D, Math.Round(parValor / parQuantidade, 8)), Today)
     End Sub
 
+    ''' <summary>
+    ''' The stock the balance consultas and reports read: two warehouses (ALMOXARIFADO CENTRAL DE
+    ''' TESTE and ALMOXARIFADO DA SAUDE DE TESTE), two materials (PAPEL A4 DE TESTE and CANETA AZUL DE
+    ''' TESTE), the paper's balance in both and the pen's in the central one (each quantity and value).
+    ''' </summary>
+    Public Sub Saldos(ByRef parCentral As Integer, ByRef parSaude As Integer, ByRef parPapel As Integer, ByRef parCaneta As Integer, parPapelCentral As Decimal(), parPapelSaude As Decimal(), parCanetaCentral As Decimal())
+        parCentral = Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
+        parSaude = Almoxarifado("ALMOXARIFADO DA SAUDE DE TESTE")
+        parPapel = Material("PAPEL A4 DE TESTE")
+        parCaneta = Material("CANETA AZUL DE TESTE")
+        Saldo(parCentral, parPapel, parPapelCentral(0), parPapelCentral(1))
+        Saldo(parSaude, parPapel, parPapelSaude(0), parPapelSaude(1))
+        Saldo(parCentral, parCaneta, parCanetaCentral(0), parCanetaCentral(1))
+    End Sub
+
     ''' <summary>The closing balance of a material in a warehouse for the month of parMes (SaldoMensal, mesAnoSaldo mmyyyy as the month turn writes it).</summary>
     Public Sub SaldoMensal(parAlmoxarifado As Integer, parMaterial As Integer, parMes As Date, parQuantidade As Decimal, parValor As Decimal)
         Executa("INSERT INTO SaldoMensal (cdAlmoxarifado, cdMaterial, mesAnoSaldo, sldQuantidade, sldValor, vlCustoMedio) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)",

@@ -30,10 +30,10 @@ Public Class ConsultaDevolucaoTests
                                                     locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.sbbButtonBar)
                                     locForm.optDevolucao0.Checked = True
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                                    locDevolucoes.AddRange(Sessao.Linhas(locForm.trgDevolucao, 1, 3, 4, 5, 6, 9, 12).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 6, CDate(c).ToString("dd/MM/yyyy"), c)))))
+                                    locDevolucoes.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgDevolucao, 1, 3, 4, 5, 6, 9, 12), 6))
                                     locForm.tabDevolucoes.SelectedIndex = 1
                                     System.Windows.Forms.Application.DoEvents()
-                                    locItens.AddRange(Sessao.Linhas(locForm.trgItemDevolucao, 1, 2, 3, 5, 6).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i > 2, CDec(c).ToString("0.##"), c)))))
+                                    locItens.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgItemDevolucao, 1, 2, 3, 5, 6), -1, 3))
                                 End Sub)
                         End Using
                     End Sub)

@@ -31,7 +31,7 @@ Public Class ConsultaHistoricoPrecoTests
                                             locForm.sbbButtonBar)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             ' Quantities and prices as numbers (their masks are the program's), dates as dates.
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgMovimento, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 2, CDate(c).ToString("dd/MM/yyyy"), If(i > 6, CDec(c).ToString("0.##"), c))))))
+                            locLinhas.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgMovimento, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11), 2, 7))
                             locMensagens = Sessao.MensagensDesde(locAntes)
                             locForm.Close()
                         End Using

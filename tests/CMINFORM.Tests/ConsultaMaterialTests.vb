@@ -31,7 +31,7 @@ Public Class ConsultaMaterialTests
                                                             locForm.lblperIPI.Caption, locForm.lblcdLocalFisico.Caption, locForm.lbldsLocalFisico.Caption,
                                                             If(locForm.chkinIncideIPI.Checked, "IPI", ""), If(locForm.chkinControleLocalFisico.Checked, "LOCAL", ""), If(locForm.chkinEstocavel.Checked, "ESTOCAVEL", "")))
                                     ' The levels come as the database gives them (the scale of its column): read as numbers.
-                                    locTela.AddRange(Sessao.Linhas(locForm.trgAlmoxarifado, 1, 2, 3, 4, 5).OrderBy(Function(l) Val(l)).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 0, c, CDec(c).ToString("0.##"))))))
+                                    locTela.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgAlmoxarifado, 1, 2, 3, 4, 5).OrderBy(Function(l) Val(l)), -1, 1))
                                     locForm.trgParametrosConsumoMensal.Refresh(0)
                                     locTela.AddRange(Sessao.Linhas(locForm.trgParametrosConsumoMensal, 1, 2, 3, 4))
                                 End Sub)

@@ -31,7 +31,7 @@ Public Class ConsultaMovimentoMaterialTests
                                                     locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.cboAlmoxarifado)
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                                     ' Dates as dates, quantities and values as numbers.
-                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgMovimento, 1, 2, 4, 5, 6, 7, 8, 9, 10, 11).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 0, CDate(c).ToString("dd/MM/yyyy"), If(i >= 5 AndAlso i <> 6, CDec(c).ToString("0.##"), c))))))
+                                    locLinhas.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgMovimento, 1, 2, 4, 5, 6, 7, 8, 9, 10, 11), 0, 5, 6))
                                 End Sub)
                         End Using
                     End Sub)

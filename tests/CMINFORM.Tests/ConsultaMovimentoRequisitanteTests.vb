@@ -28,7 +28,7 @@ Public Class ConsultaMovimentoRequisitanteTests
                                     Sessao.Preenche(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
                                                     locForm.cboAlmoxarifado)
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgMovimento, 1, 3, 4, 9, 11, 12, 19, 20, 21, 23).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 0, CDate(c).ToString("dd/MM/yyyy"), If(i >= 6 AndAlso i <> 7, CDec(c).ToString("0.##"), c))))))
+                                    locLinhas.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgMovimento, 1, 3, 4, 9, 11, 12, 19, 20, 21, 23), 0, 6, 7))
                                 End Sub)
                         End Using
                     End Sub)

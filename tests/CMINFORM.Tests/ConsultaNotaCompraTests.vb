@@ -29,11 +29,11 @@ Public Class ConsultaNotaCompraTests
                                                     locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
                                                     locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskcdFornecedor)
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                                    locNotas.AddRange(Sessao.Linhas(locForm.trgNotaCompra, 3, 4, 6, 7, 8, 10, 11).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 6, CDate(c).ToString("dd/MM/yyyy"), c)))))
+                                    locNotas.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgNotaCompra, 3, 4, 6, 7, 8, 10, 11), 6))
                                     locForm.trgNotaCompra.RowIndex = 1
                                     locForm.tabNotaCompra.SelectedIndex = 3
                                     System.Windows.Forms.Application.DoEvents()
-                                    locItens.AddRange(Sessao.Linhas(locForm.trgItemNota, 1, 2, 3, 4, 5, 6).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i > 2, CDec(c).ToString("0.##"), c)))))
+                                    locItens.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgItemNota, 1, 2, 3, 4, 5, 6), -1, 3))
                                 End Sub)
                         End Using
                     End Sub)

@@ -29,11 +29,11 @@ Public Class ConsultaPedidoMaterialTests
                                     Sessao.Preenche(locForm, locForm.mskcdProduto, CStr(locPapel), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
                                                     locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskcdClasseReduzido)
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                                    locPedidos.AddRange(Sessao.Linhas(locForm.trgPedido, 1, 4, 5, 6).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 3, CDate(c).ToString("dd/MM/yyyy"), c)))))
+                                    locPedidos.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgPedido, 1, 4, 5, 6), 3))
                                     Sessao.Clica(locForm.trgPedido, 1)
                                     locForm.picConsulta.SelectedIndex = 1
                                     System.Windows.Forms.Application.DoEvents()
-                                    locItens.AddRange(Sessao.Linhas(locForm.trgItemPedido, 1, 2, 3, 4, 5, 6).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i > 3, CDec(c).ToString("0.##"), c)))))
+                                    locItens.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgItemPedido, 1, 2, 3, 4, 5, 6), -1, 4))
                                 End Sub)
                         End Using
                     End Sub)

@@ -32,10 +32,10 @@ Public Class ConsultaPedidoTests
                                                     locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
                                                     locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.txtnrPedido)
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                                    locPedidos.AddRange(Sessao.Linhas(locForm.trgPedido, 1, 4, 5, 6, 7).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 4, CDate(c).ToString("dd/MM/yyyy"), c)))))
+                                    locPedidos.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgPedido, 1, 4, 5, 6, 7), 4))
                                     locForm.picConsulta.SelectedIndex = 1
                                     System.Windows.Forms.Application.DoEvents()
-                                    locItens.AddRange(Sessao.Linhas(locForm.trgItemPedido, 1, 3, 4, 5, 6, 7).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i > 3, CDec(c).ToString("0.##"), c)))).OrderBy(Function(l) l))
+                                    locItens.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgItemPedido, 1, 3, 4, 5, 6, 7), -1, 4).OrderBy(Function(l) l))
                                 End Sub)
                         End Using
                     End Sub)

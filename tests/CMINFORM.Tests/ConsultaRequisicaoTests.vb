@@ -34,7 +34,7 @@ Public Class ConsultaRequisicaoTests
                                                     locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
                                                     locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.txtnrRequisicao)
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                                    locRequisicoes.AddRange(Sessao.Linhas(locForm.trgRequisicao, 1, 4, 5, 6, 7, 9, 10).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 6, CDate(c).ToString("dd/MM/yyyy"), c)))))
+                                    locRequisicoes.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgRequisicao, 1, 4, 5, 6, 7, 9, 10), 6))
                                     Sessao.Clica(locForm.trgRequisicao, 1)
                                     locForm.picConsulta.SelectedIndex = 1
                                     System.Windows.Forms.Application.DoEvents()

@@ -12,13 +12,8 @@ Public Class ConsultaSaldoAlmoxarifadoTests
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
                         Using locDados As New Cadastros()
-                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
-                            Dim locOutro = locDados.Almoxarifado("ALMOXARIFADO DA SAUDE DE TESTE")
-                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
-                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
-                            locDados.Saldo(locAlmox, locPapel, 10, 25)
-                            locDados.Saldo(locAlmox, locCaneta, 4, 5)
-                            locDados.Saldo(locOutro, locPapel, 7, 14)
+                            Dim locAlmox, locOutro, locPapel, locCaneta As Integer
+                            locDados.Saldos(locAlmox, locOutro, locPapel, locCaneta, {10, 25}, {7, 14}, {4, 5})
                             locEsperadas.Add(locPapel & "|PAPEL A4 DE TESTE|10,00|25,00|2,5000")
                             locEsperadas.Add(locCaneta & "|CANETA AZUL DE TESTE|4,00|5,00|1,2500")
 

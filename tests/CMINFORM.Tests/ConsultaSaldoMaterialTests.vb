@@ -16,13 +16,8 @@ Public Class ConsultaSaldoMaterialTests
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
                         Using locDados As New Cadastros()
-                            Dim locCentral = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
-                            Dim locSaude = locDados.Almoxarifado("ALMOXARIFADO DA SAUDE DE TESTE")
-                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
-                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
-                            locDados.Saldo(locCentral, locPapel, 10, 25)
-                            locDados.Saldo(locSaude, locPapel, 7, 14)
-                            locDados.Saldo(locCentral, locCaneta, 4, 5)
+                            Dim locCentral, locSaude, locPapel, locCaneta As Integer
+                            locDados.Saldos(locCentral, locSaude, locPapel, locCaneta, {10, 25}, {7, 14}, {4, 5})
                             locEsperadas.Add(locPapel & "|PAPEL A4 DE TESTE|UT|17,00|39,00")
                             locEsperadas.Add(locCaneta & "|CANETA AZUL DE TESTE|UT|4,00|5,00")
 

@@ -28,7 +28,7 @@ Public Class ConsultaSugestaoCompraTests
                                                     locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.chkBloqueado)
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                                     ' Quantities come in the scale of their columns: read as numbers.
-                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgSugestaoCompra, 1, 3, 4, 5, 6, 7, 8, 9).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i < 5, c, CDec(c).ToString("0.##"))))))
+                                    locLinhas.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgSugestaoCompra, 1, 3, 4, 5, 6, 7, 8, 9), -1, 5))
                                 End Sub)
                         End Using
                     End Sub)

@@ -29,10 +29,10 @@ Public Class ConsultaTransferenciaTests
                                                     locForm.mskcdAlmoxarifadoOrigem, CStr(locCentral), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
                                                     locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskcdAlmoxarifadoDestino)
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                                    locTransferencias.AddRange(Sessao.Linhas(locForm.trgTransferencia, 1, 3, 5, 6).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 3, CDate(c).ToString("dd/MM/yyyy"), c)))))
+                                    locTransferencias.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgTransferencia, 1, 3, 5, 6), 3))
                                     locForm.picConsulta.SelectedIndex = 1
                                     System.Windows.Forms.Application.DoEvents()
-                                    locItens.AddRange(Sessao.Linhas(locForm.trgItemTransferencia, 1, 2, 3, 4, 5, 6).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i > 2, CDec(c).ToString("0.##"), c)))))
+                                    locItens.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgItemTransferencia, 1, 2, 3, 4, 5, 6), -1, 3))
                                 End Sub)
                         End Using
                     End Sub)

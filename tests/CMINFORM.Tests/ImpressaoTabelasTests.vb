@@ -15,10 +15,8 @@ Public Class ImpressaoTabelasTests
                         Dim locMdi = Sessao.Inicia()
                         Using locDados As New Cadastros()
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
-                            Dim locCategoria = locDados.Novo("Categoria", "cdCategoria")
-                            Cadastros.Executa("INSERT INTO Categoria (cdCategoria, dsCategoria) VALUES (@p0, 'CATEGORIA DE TESTE')", locCategoria)
-                            Dim locMotivo = locDados.Novo("Motivo", "cdMotivo")
-                            Cadastros.Executa("INSERT INTO Motivo (cdMotivo, dsMotivo) VALUES (@p0, 'MOTIVO DE TESTE')", locMotivo)
+                            Dim locCategoria = locDados.Tabela("Categoria", "cdCategoria", "dsCategoria", "CATEGORIA DE TESTE")
+                            Dim locMotivo = locDados.Tabela("Motivo", "cdMotivo", "dsMotivo", "MOTIVO DE TESTE")
                             Dim locProjeto = locDados.Projeto("PROJETO DE TESTE")
                             Dim locRequisitante = locDados.Requisitante("ORGAO DE TESTE")
                             Dim locClasse = locDados.Classe

@@ -19,7 +19,7 @@ Public Class RelatorioConsumoMedioTests
                             Dim locFinal = Today.ToString("dd/MM/yyyy")
                             locDados.Saldo(locAlmoxarifado, locPapel, 7, 17.5D)
                             locDados.Requisicao(locAlmoxarifado, locDados.Requisitante("ORGAO DE TESTE"), "601", Today, locPapel, 3, 2.5D)
-                            Cadastros.Executa("INSERT INTO ParametroEstoque (cdAlmoxarifado, cdMaterial, qtdeEstoqueMinimo, qtdeEstoqueMaximo, qtdeEstoqueMedio, perReposicao) VALUES (@p0, @p1, 10, 50, 30, 20)", locAlmoxarifado, locPapel)
+                            locDados.NiveisEstoque(locAlmoxarifado, locPapel, 10, 30, 50, 20)
                             ' 3 delivered in the one month of the period: average 3; 7 in stock.
                             locEsperado = {"Almoxarifado: " & locAlmoxarifado.ToString("00000") & " - ALMOXARIFADO DE TESTE Período de " & locInicial & " até " & locFinal,
                                            locPapel.ToString("00000") & " PAPEL A4 DE TESTE UT 0,0000",

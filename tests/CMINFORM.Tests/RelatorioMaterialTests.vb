@@ -19,7 +19,7 @@ Public Class RelatorioMaterialTests
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
-                            Cadastros.Executa("INSERT INTO ParametroEstoque (cdAlmoxarifado, cdMaterial, qtdeEstoqueMinimo, qtdeEstoqueMaximo, qtdeEstoqueMedio, perReposicao) VALUES (@p0, @p1, 10, 50, 30, 20)", locAlmoxarifado, locPapel)
+                            locDados.NiveisEstoque(locAlmoxarifado, locPapel, 10, 30, 50, 20)
 
                             locEsperado = {locDados.UnidadeGestora.ToString("0000") & " " & locAlmoxarifado & " " & locPapel & " PAPEL A4 DE TESTE UT S 50,00 30,00 10,00 20,00 N N",
                                            locCaneta & " CANETA AZUL DE TESTE UT S N N",

@@ -12,13 +12,8 @@ Public Class RelatorioSaldoAlmoxarifadoTests
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
                         Using locDados As New Cadastros()
-                            Dim locCentral = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
-                            Dim locSaude = locDados.Almoxarifado("ALMOXARIFADO DA SAUDE DE TESTE")
-                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
-                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
-                            locDados.Saldo(locCentral, locPapel, 7, 17.5D)
-                            locDados.Saldo(locCentral, locCaneta, 4, 6D)
-                            locDados.Saldo(locSaude, locPapel, 2, 5D)
+                            Dim locCentral, locSaude, locPapel, locCaneta As Integer
+                            locDados.Saldos(locCentral, locSaude, locPapel, locCaneta, {7, 17.5D}, {2, 5D}, {4, 6D})
                             locEsperado = {"ALMOXARIFADO: " & locCentral & " - ALMOXARIFADO CENTRAL DE TESTE",
                                            locPapel.ToString("000000") & " PAPEL A4 DE TESTE UT 7,0000 17,50 2,5000",
                                            locCaneta.ToString("000000") & " CANETA AZUL DE TESTE UT 4,0000 6,00 1,5000",

@@ -12,13 +12,8 @@ Public Class RelatorioSaldoVirtualTests
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
                         Using locDados As New Cadastros()
-                            Dim locCentral = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
-                            Dim locSaude = locDados.Almoxarifado("ALMOXARIFADO DA SAUDE DE TESTE")
-                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
-                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
-                            locDados.Saldo(locCentral, locPapel, 7, 17.5D)
-                            locDados.Saldo(locCentral, locCaneta, 4, 6D)
-                            locDados.Saldo(locSaude, locPapel, 2, 5D)
+                            Dim locCentral, locSaude, locPapel, locCaneta As Integer
+                            locDados.Saldos(locCentral, locSaude, locPapel, locCaneta, {7, 17.5D}, {2, 5D}, {4, 6D})
                             locEsperado = {"Material de Consumo " & locPapel.ToString("000000") & " PAPEL A4 DE TESTE UT 9,0000 0,0000",
                                            "Material de Consumo " & locCaneta.ToString("000000") & " CANETA AZUL DE TESTE UT 4,0000 0,0000"}
 

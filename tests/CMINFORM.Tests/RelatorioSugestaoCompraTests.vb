@@ -17,8 +17,8 @@ Public Class RelatorioSugestaoCompraTests
                             Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
                             locDados.Saldo(locAlmoxarifado, locPapel, 7, 17.5D)
                             locDados.Saldo(locAlmoxarifado, locCaneta, 40, 60D)
-                            Cadastros.Executa("INSERT INTO ParametroEstoque (cdAlmoxarifado, cdMaterial, qtdeEstoqueMinimo, qtdeEstoqueMaximo, qtdeEstoqueMedio, perReposicao) VALUES (@p0, @p1, 10, 50, 30, 20)", locAlmoxarifado, locPapel)
-                            Cadastros.Executa("INSERT INTO ParametroEstoque (cdAlmoxarifado, cdMaterial, qtdeEstoqueMinimo, qtdeEstoqueMaximo, qtdeEstoqueMedio, perReposicao) VALUES (@p0, @p1, 10, 50, 30, 20)", locAlmoxarifado, locCaneta)
+                            locDados.NiveisEstoque(locAlmoxarifado, locPapel, 10, 30, 50, 20)
+                            locDados.NiveisEstoque(locAlmoxarifado, locCaneta, 10, 30, 50, 20)
                             ' The paper: 10 + 20 % - 7 = 5 to buy; the pen's 40 are above its minimum.
                             locEsperado = {"ALMOXARIFADO: " & locAlmoxarifado.ToString("0000") & " - ALMOXARIFADO DE TESTE",
                                            locPapel.ToString("000000") & " PAPEL A4 DE TESTE UT 7,0000 10,0000 5,0000",

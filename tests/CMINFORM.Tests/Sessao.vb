@@ -197,6 +197,56 @@ Friend Module Sessao
         Return locMensagens
     End Function
 
+    ''' <summary>
+    ''' Consultas > Bens and Obras: a blocked product of the screen's type (parTipo 2 bens, 3 obras)
+    ''' abbreviated parNome (its description parNome & " COMPLETA"), typed into the screen of the menu
+    ''' entry parMenu (of type T) and consulted, shows its description, abbreviation, class, unit and
+    ''' block, and no message.
+    ''' </summary>
+    Public Sub ConsultaProduto(Of T As Form)(parMenu As Func(Of mdiPrincipal, ToolStripItem), parTipo As Integer, parNome As String)
+        Dim locTela As New List(Of String)
+        Dim locEsperada As String = ""
+        Dim locMensagens() As String = Nothing
+        Tela(Sub()
+                 Dim locMdi = Inicia()
+                 Using locDados As New Cadastros()
+                     Dim locProduto = locDados.Material(parNome, parTipo)
+                     Cadastros.Executa("UPDATE Produto SET dsMaterial = @p1, inBloqueio = -1 WHERE cdMaterial = @p0", locProduto, parNome & " COMPLETA")
+                     locEsperada = parNome & " COMPLETA|" & parNome & "|CLASSE DE TESTE " & locDados.ClasseDoTipo(parTipo) & "|UNIDADE DE TESTE|True"
+                     NaTela(Of T)(parMenu(locMdi), locMensagens,
+                         Sub(locForm)
+                             Dim locBloqueio = Controle(Of SUControls.SUCheckBox)(locForm, "chkBloqueio")
+                             Digita(locForm, Controle(Of Control)(locForm, "mskcdProduto"), CStr(locProduto), locBloqueio)
+                             Aperta(Controle(Of SUControls.SUButtonBar)(locForm, "sbbButtonBar"), "Consulta")
+                             locTela.Add(String.Join("|", {"lbldsProduto", "lbldaProduto", "lbldsClassificacao", "lbldsUnidadeMedida"}.Select(Function(n) Controle(Of SUControls.SULabel)(locForm, n).Caption).Concat({CStr(locBloqueio.Checked)})))
+                         End Sub)
+                 End Using
+             End Sub)
+        Assert.Empty(locMensagens)
+        Assert.Equal({locEsperada}, locTela)
+    End Sub
+
+    ''' <summary>
+    ''' Relatórios > Bens Patrimoniais and Obras e Serviços: two products of the screen's type (parTipo
+    ''' 2 bens, 3 obras) named parNomes, printed from the screen of the menu entry parMenu (of type T)
+    ''' for their classification: each listed (code, description, abbreviation, unit) and the count, no message.
+    ''' </summary>
+    Public Sub ImprimeProdutosDaClasse(Of T As Form)(parMenu As Func(Of mdiPrincipal, ToolStripItem), parTipo As Integer, ParamArray parNomes() As String)
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Tela(Sub()
+                 Dim locMdi = Inicia()
+                 Using locDados As New Cadastros()
+                     locEsperado = parNomes.Select(Function(n) locDados.Material(n, parTipo) & " " & n & " " & n & " UT").Concat({"Quantidade Listada: " & parNomes.Length}).ToArray()
+                     locLinhas = Imprime(Of T)(parMenu(locMdi), locMensagens,
+                         Sub(locForm) Digita(locForm, Controle(Of Control)(locForm, "mskcdClasseReduzido"), CStr(locDados.ClasseDoTipo(parTipo)), Controle(Of Control)(locForm, "mskcdProduto")))
+                 End Using
+             End Sub)
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+    End Sub
+
     ''' <summary>What RecusasDoPeriodo types first on the expiry reports: Imprime with nothing typed, then the set's management unit and the warehouse, left for the initial date.</summary>
     Public Sub UnidadeGestoraEAlmoxarifado(parForm As Form, parDados As Cadastros, parAlmoxarifado As Integer)
         Aperta(Controle(Of SUControls.SUButtonBar)(parForm, "sbbButtonBar"), "Imprime")
@@ -226,6 +276,14 @@ Friend Module Sessao
             locLinhas.Add(String.Join("|", parColunas.Select(Function(c) parGrade.ColumnText(c).Trim())))
         Next
         Return locLinhas
+    End Function
+
+    ''' <summary>
+    ''' The grid's lines (as Linhas gives them) with the column parData (from 0; -1: none) shown as a
+    ''' date dd/MM/yyyy and the columns from parNumeros on (but parExceto) as numbers without trailing zeros.
+    ''' </summary>
+    Public Function Formata(parLinhas As IEnumerable(Of String), parData As Integer, Optional parNumeros As Integer = Integer.MaxValue, Optional parExceto As Integer = -1) As IEnumerable(Of String)
+        Return parLinhas.Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = parData, CDate(c).ToString("dd/MM/yyyy"), If(i >= parNumeros AndAlso i <> parExceto, CDec(c).ToString("0.##"), c)))))
     End Function
 
     ''' <summary>

@@ -15,8 +15,7 @@ Public Class VisualizacaoRelatoriosTests
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
                         Using locDados As New Cadastros()
-                            Dim locCategoria = locDados.Novo("Categoria", "cdCategoria")
-                            Cadastros.Executa("INSERT INTO Categoria (cdCategoria, dsCategoria) VALUES (@p0, 'CATEGORIA DE TESTE')", locCategoria)
+                            Dim locCategoria = locDados.Tabela("Categoria", "cdCategoria", "dsCategoria", "CATEGORIA DE TESTE")
                             locLinha = locCategoria & " CATEGORIA DE TESTE"
                             Dim locForm = Sessao.Abre(Of frmImprimeTabelas)(locMdi.mnuRCategoria)
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
