@@ -8,17 +8,14 @@ Public Class ConsultaBensRegrasTests
     Public Sub UmMaterialDeConsumoERecusadoComAMensagemDaTela()
         Dim locDescricao As String = Nothing
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE", 1)
                             Sessao.NaTela(Of frmConsultaBens)(locMdi.mnuCBens, locMensagens,
                                 Sub(locForm)
                                     Sessao.Digita(locForm, locForm.mskcdProduto, CStr(locPapel), locForm.chkBloqueio)
                                     locDescricao = locForm.lbldsProduto.Caption
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Produto não cadastrado ou não é Bem Patrimonial."}, locMensagens)
         Assert.Equal("", locDescricao)

@@ -12,9 +12,7 @@ Public Class ConsultaConsumoMedioTests
         Dim locLinhas As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locRequisitante = locDados.Requisitante("SECRETARIA DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -34,8 +32,7 @@ Public Class ConsultaConsumoMedioTests
                             locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoProduto, 2, 4, 7, 8, 9, 10, 11, 12))
                             locMensagens = Sessao.MensagensDesde(locMensagensAntes)
                             locForm.Close()
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locLinhas)
@@ -44,9 +41,7 @@ Public Class ConsultaConsumoMedioTests
     <Fact>
     Public Sub ExigeAUnidadeGestoraERecusaAlmoxarifadoSemPermissao()
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locAlheio = locDados.Almoxarifado("ALMOXARIFADO DE OUTRO USUARIO")
                             Cadastros.Executa("DELETE FROM PermissaoAlmoxarifado WHERE cdAlmoxarifado = @p0", locAlheio)
@@ -57,8 +52,7 @@ Public Class ConsultaConsumoMedioTests
                                     Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
                                                     locForm.mskcdAlmoxarifado, CStr(locAlheio), locForm.mskcdProduto)
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Este campo tem conteúdo obrigatório.", "M0002 - Acesso não permitido a este almoxarifado!"}, locMensagens)
     End Sub

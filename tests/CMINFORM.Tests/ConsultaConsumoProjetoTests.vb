@@ -10,9 +10,7 @@ Public Class ConsultaConsumoProjetoTests
         Dim locClasses As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locRequisitante = locDados.Requisitante("SECRETARIA DE TESTE")
                             Dim locProjeto = locDados.Projeto("PROJETO DE TESTE")
@@ -41,8 +39,7 @@ Public Class ConsultaConsumoProjetoTests
                                     System.Windows.Forms.Application.DoEvents()
                                     locClasses.AddRange(Sessao.Linhas(locForm.trgProjetoClasse, 2, 3, 4, 5, 6, 7, 8, 9))
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locMateriais.Concat(locClasses))

@@ -10,9 +10,7 @@ Public Class ConsultaConsumoRequisitanteTests
         Dim locClasses As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locRequisitante = locDados.Requisitante("SECRETARIA DE TESTE")
                             Dim locOutro = locDados.Requisitante("OUTRA SECRETARIA DE TESTE")
@@ -46,8 +44,7 @@ Public Class ConsultaConsumoRequisitanteTests
                                     System.Windows.Forms.Application.DoEvents()
                                     locClasses.AddRange(Sessao.Linhas(locForm.trgConsumoClasse, 2, 3, 4, 5, 6, 7, 8, 9))
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locMateriais.Concat(locClasses))

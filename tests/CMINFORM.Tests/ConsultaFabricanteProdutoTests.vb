@@ -9,9 +9,7 @@ Public Class ConsultaFabricanteProdutoTests
         Dim locLinhas As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
                             Dim locOutro = locDados.Material("LAPIS DE TESTE")
@@ -28,8 +26,7 @@ Public Class ConsultaFabricanteProdutoTests
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                                     locLinhas.AddRange(Sessao.Linhas(locForm.trgFabricanteProduto, 1, 2, 3, 4))
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"É necessário informar ao menos um filtro para efetuar a consulta."}, locMensagens)
         Assert.Equal(locEsperadas, locLinhas)

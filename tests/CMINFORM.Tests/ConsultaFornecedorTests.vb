@@ -9,9 +9,7 @@ Public Class ConsultaFornecedorTests
         Dim locTela As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locFornecedor = locDados.Fornecedor("PAPELARIA DE TESTE LTDA")
                             Cadastros.Executa("UPDATE Fornecedor SET nmFantasia = 'PAPELARIA DE TESTE', NrCGCCPF = '12345678000190', inPessoaFisicaJuridica = 2, nrInscricaoEstadual = '11222333', nrInscricaoMunicipal = '4455' WHERE cdFornecedor = @p0", locFornecedor)
                             Dim locPais = locDados.Endereco()
@@ -41,8 +39,7 @@ Public Class ConsultaFornecedorTests
                                     locTela.AddRange(Sessao.Linhas(locForm.trgCategoria, 1, 2))
                                     locTela.AddRange(Sessao.Linhas(locForm.trgMaterial, 1, 2))
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locTela)

@@ -9,9 +9,7 @@ Public Class ConsultaHistoricoPrecoTests
         Dim locLinhas As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locPapelaria = locDados.Fornecedor("PAPELARIA DE TESTE")
@@ -34,8 +32,7 @@ Public Class ConsultaHistoricoPrecoTests
                             locLinhas.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgMovimento, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11), 2, 7))
                             locMensagens = Sessao.MensagensDesde(locAntes)
                             locForm.Close()
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locLinhas)

@@ -9,9 +9,7 @@ Public Class ConsultaMaterialAlmoxarifadoTests
         Dim locLinhas As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locCentral = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locSaude = locDados.Almoxarifado("ALMOXARIFADO DA SAUDE DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -28,8 +26,7 @@ Public Class ConsultaMaterialAlmoxarifadoTests
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                                     locLinhas.AddRange(Sessao.Linhas(locForm.trgMaterialAlmoxarifado, 2, 3, 4, 5, 6, 7, 8))
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locLinhas)
@@ -38,9 +35,7 @@ Public Class ConsultaMaterialAlmoxarifadoTests
     <Fact>
     Public Sub RecusaMaterialQueNaoEDeConsumoEAvisaQuandoNaoHaSaldo()
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locMesa = locDados.Material("MESA DE TESTE", 2)
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -51,8 +46,7 @@ Public Class ConsultaMaterialAlmoxarifadoTests
                                     Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgMaterialAlmoxarifado)
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Produto não é material de consumo.", "Não há saldo para os produtos selecionados!"}, locMensagens)
     End Sub

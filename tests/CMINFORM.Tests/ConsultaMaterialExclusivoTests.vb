@@ -9,9 +9,7 @@ Public Class ConsultaMaterialExclusivoTests
         Dim locLinhas As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locSecretaria = locDados.Requisitante("SECRETARIA DE TESTE", True)
                             Dim locSetor = locDados.Requisitante("SETOR DE TESTE")
                             Dim locOutro = locDados.Requisitante("OUTRO SETOR DE TESTE")
@@ -28,8 +26,7 @@ Public Class ConsultaMaterialExclusivoTests
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                                     locLinhas.AddRange(Sessao.Linhas(locForm.trgMaterialExclusivo, 2, 3))
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locLinhas)

@@ -10,9 +10,7 @@ Public Class ConsultaMaterialFornecedorRegrasTests
     <Fact>
     Public Sub AUltimaCompraMostraOValorTotalEOCustoUnitario()
         Dim locLinhas As New List(Of String)
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locPapelaria = locDados.Fornecedor("PAPELARIA DE TESTE")
@@ -24,8 +22,7 @@ Public Class ConsultaMaterialFornecedorRegrasTests
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locLinhas.AddRange(Sessao.Linhas(locForm.trgMaterialFornecedor, 7, 8, 9))
                             locForm.Close()
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"10,0000|25,00|2,5000"}, locLinhas.ToArray())
     End Sub

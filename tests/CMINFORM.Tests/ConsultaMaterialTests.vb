@@ -9,9 +9,7 @@ Public Class ConsultaMaterialTests
         Dim locTela As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locLocal = locDados.LocalFisico("PRATELEIRA DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -35,8 +33,7 @@ Public Class ConsultaMaterialTests
                                     locForm.trgParametrosConsumoMensal.Refresh(0)
                                     locTela.AddRange(Sessao.Linhas(locForm.trgParametrosConsumoMensal, 1, 2, 3, 4))
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locTela)
@@ -46,9 +43,7 @@ Public Class ConsultaMaterialTests
     Public Sub SemNiveisDeEstoqueMostraOCadastroERecusaOutroTipo()
         Dim locTela As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locMesa = locDados.Material("MESA DE TESTE", 2)
 
@@ -58,8 +53,7 @@ Public Class ConsultaMaterialTests
                                     Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgAlmoxarifado)
                                     locTela.Add(locForm.lbldaMaterial.Caption & "|" & locForm.trgAlmoxarifado.Rows)
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Produto não cadastrado ou não é material de consumo!"}, locMensagens)
         Assert.Equal({"PAPEL A4 DE TESTE|0"}, locTela)

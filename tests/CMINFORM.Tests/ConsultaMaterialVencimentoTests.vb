@@ -11,9 +11,7 @@ Public Class ConsultaMaterialVencimentoTests
         Dim locMensagens() As String = Nothing
         Dim locProximo As Date = Today.AddDays(10)
         Dim locPassado As Date = Today.AddDays(-5)
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locVacina = locDados.Material("VACINA DE TESTE")
                             locDados.Lote(locAlmox, locVacina, "L1", locProximo, 6)
@@ -35,8 +33,7 @@ Public Class ConsultaMaterialVencimentoTests
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                                     locVencidos.AddRange(Sessao.Linhas(locForm.trgMaterialVencimento, 1, 2, 3, 4, 5, 6))
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal({"ALMOXARIFADO CENTRAL DE TESTE|VACINA DE TESTE|UT|L1|" & locProximo.ToString("dd/MM/yyyy") & "|6,0000"}, locPeriodo)

@@ -9,9 +9,7 @@ Public Class ConsultaMovimentoMaterialTests
         Dim locLinhas As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locRequisitante = locDados.Requisitante("SECRETARIA DE TESTE")
                             Dim locFornecedor = locDados.Fornecedor("PAPELARIA DE TESTE")
@@ -33,8 +31,7 @@ Public Class ConsultaMovimentoMaterialTests
                                     ' Dates as dates, quantities and values as numbers.
                                     locLinhas.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgMovimento, 1, 2, 4, 5, 6, 7, 8, 9, 10, 11), 0, 5, 6))
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locLinhas)

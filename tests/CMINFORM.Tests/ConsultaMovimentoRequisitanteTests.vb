@@ -9,9 +9,7 @@ Public Class ConsultaMovimentoRequisitanteTests
         Dim locLinhas As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locRequisitante = locDados.Requisitante("SECRETARIA DE TESTE")
                             Dim locOutro = locDados.Requisitante("OUTRA SECRETARIA DE TESTE")
@@ -30,8 +28,7 @@ Public Class ConsultaMovimentoRequisitanteTests
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                                     locLinhas.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgMovimento, 1, 3, 4, 9, 11, 12, 19, 20, 21, 23), 0, 6, 7))
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locLinhas)
@@ -41,17 +38,14 @@ Public Class ConsultaMovimentoRequisitanteTests
     Public Sub RecusaRequisitanteSemPermissaoDoUsuario()
         Dim locMensagens() As String = Nothing
         Dim locHabilitado As Boolean
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locRequisitante = locDados.Requisitante("SECRETARIA DE TESTE")
                             Sessao.NaTela(Of frmConsultaMovimentoRequisitante)(locMdi.mnuConsultaMovimentoRequisitante, locMensagens,
                                 Sub(locForm)
                                     Sessao.Digita(locForm, locForm.mskcdLocalReduzido, CStr(locRequisitante), locForm.mskcdMaterial)
                                     locHabilitado = locForm.mskcdLocalReduzido.Enabled
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Usuário TESTE sem permissão para uso deste Órgão Requisitante!"}, locMensagens)
         Assert.True(locHabilitado)

@@ -11,9 +11,7 @@ Public Class ConsultaNotaCompraTests
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
         Dim locPapel As Integer
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locFornecedor = locDados.Fornecedor("PAPELARIA DE TESTE")
@@ -35,8 +33,7 @@ Public Class ConsultaNotaCompraTests
                                     System.Windows.Forms.Application.DoEvents()
                                     locItens.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgItemNota, 1, 2, 3, 4, 5, 6), -1, 3))
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locNotas)

@@ -10,9 +10,7 @@ Public Class ConsultaPedidoMaterialTests
         Dim locItens As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locRequisitante = locDados.Requisitante("SECRETARIA DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -35,8 +33,7 @@ Public Class ConsultaPedidoMaterialTests
                                     System.Windows.Forms.Application.DoEvents()
                                     locItens.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgItemPedido, 1, 2, 3, 4, 5, 6), -1, 4))
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locPedidos.Concat(locItens))

@@ -10,9 +10,7 @@ Public Class ConsultaProdutoSemMovimentoTests
         Dim locParado As String = ""
         Dim locMovimentado As String = ""
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locRequisitante = locDados.Requisitante("SECRETARIA DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -36,8 +34,7 @@ Public Class ConsultaProdutoSemMovimentoTests
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                                     locLinhas.AddRange(Sessao.Linhas(locForm.trgMaterial, 1, 2, 3))
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Tipo de Produto não informado."}, locMensagens)
         Assert.Contains(locParado, locLinhas)

@@ -11,9 +11,7 @@ Public Class ConsultaRequisicaoTests
         Dim locEsperadas As New List(Of String)
         Dim locEsperadasItens As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locRequisitante = locDados.Requisitante("SECRETARIA DE TESTE")
                             Dim locProjeto = locDados.Projeto("PROJETO DE TESTE")
@@ -40,8 +38,7 @@ Public Class ConsultaRequisicaoTests
                                     System.Windows.Forms.Application.DoEvents()
                                     locItens.AddRange(Sessao.Linhas(locForm.trgItemRequisicao, 4, 5, 6, 7, 8, 9, 12, 14))
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locRequisicoes)

@@ -9,9 +9,7 @@ Public Class ConsultaSaldoAlmoxarifadoTests
         Dim locLinhas As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox, locOutro, locPapel, locCaneta As Integer
                             locDados.Saldos(locAlmox, locOutro, locPapel, locCaneta, {10, 25}, {7, 14}, {4, 5})
                             locEsperadas.Add(locPapel & "|PAPEL A4 DE TESTE|10,00|25,00|2,5000")
@@ -24,8 +22,7 @@ Public Class ConsultaSaldoAlmoxarifadoTests
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                                     locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoMaterial, 2, 3, 5, 6, 7))
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locLinhas)

@@ -10,9 +10,7 @@ Public Class ConsultaSaldoLocalFisicoTests
         Dim locLinhas As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locPrateleira = locDados.LocalFisico("PRATELEIRA DE TESTE")
                             Dim locArmario = locDados.LocalFisico("ARMARIO DE TESTE")
@@ -34,8 +32,7 @@ Public Class ConsultaSaldoLocalFisicoTests
                                     Sessao.Aperta(Sessao.Controle(Of SUButtonBar)(locForm, "sbbButtonBar"), "Consulta")
                                     locLinhas.AddRange(Sessao.Linhas(Sessao.Controle(Of SUGrid)(locForm, "trgSaldoLocalFisico"), 2, 3, 4))
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locLinhas)

@@ -13,9 +13,7 @@ Public Class ConsultaSaldoMaterialTests
         Dim locLinhas As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locCentral, locSaude, locPapel, locCaneta As Integer
                             locDados.Saldos(locCentral, locSaude, locPapel, locCaneta, {10, 25}, {7, 14}, {4, 5})
                             locEsperadas.Add(locPapel & "|PAPEL A4 DE TESTE|UT|17,00|39,00")
@@ -26,8 +24,7 @@ Public Class ConsultaSaldoMaterialTests
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                                     locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoMaterial, 2, 3, 4, 5, 6))
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locLinhas)
@@ -38,9 +35,7 @@ Public Class ConsultaSaldoMaterialTests
         Dim locLinhas As New List(Of String)
         Dim locMensagens() As String = Nothing
         Dim locPapel As Integer
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locCentral = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locSaude = locDados.Almoxarifado("ALMOXARIFADO DA SAUDE DE TESTE")
                             locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -60,8 +55,7 @@ Public Class ConsultaSaldoMaterialTests
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                                     locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoMaterial, 2, 3, 5, 6))
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Não é possível buscar vários materiais com esta data!"}, locMensagens)
         Assert.Equal({locPapel & "|PAPEL A4 DE TESTE|11,0000|25,00", "|||", "|Valor Total||25,00"}, locLinhas)

@@ -8,9 +8,7 @@ Public Class ConsultaSaldoVirtualTests
     Public Sub SomaOsSaldosDosAlmoxarifadosPorMaterial()
         Dim locLinhas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locCentral, locSaude, locPapel, locCaneta As Integer
                             locDados.Saldos(locCentral, locSaude, locPapel, locCaneta, {10, 25}, {7, 14}, {4, 5})
 
@@ -20,8 +18,7 @@ Public Class ConsultaSaldoVirtualTests
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                                     locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoProduto, 3, 4, 5, 6))
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal({"Material|CANETA AZUL DE TESTE|UT|4,0000", "Material|PAPEL A4 DE TESTE|UT|17,0000"}, locLinhas)

@@ -9,9 +9,7 @@ Public Class ConsultaSugestaoCompraTests
         Dim locLinhas As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
@@ -30,8 +28,7 @@ Public Class ConsultaSugestaoCompraTests
                                     ' Quantities come in the scale of their columns: read as numbers.
                                     locLinhas.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgSugestaoCompra, 1, 3, 4, 5, 6, 7, 8, 9), -1, 5))
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locLinhas)

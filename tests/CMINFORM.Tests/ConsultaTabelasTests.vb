@@ -50,9 +50,7 @@ Public Class ConsultaTabelasTests
     Public Sub CadaEntradaListaSuaTabela()
         Dim locFaltando As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locTipo As Integer
                             Dim locPais = locDados.Endereco(locTipo)
                             Dim locCategoria = locDados.Tabela("Categoria", "cdCategoria", "dsCategoria", "CATEGORIA DE TESTE")
@@ -93,8 +91,7 @@ Public Class ConsultaTabelasTests
                                 locForm.Close()
                             Next
                             locMensagens = Sessao.MensagensDesde(locInicio)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Empty(locFaltando)

@@ -10,9 +10,7 @@ Public Class ConsultaTransferenciaTests
         Dim locItens As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locCentral = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locSaude = locDados.Almoxarifado("ALMOXARIFADO DA SAUDE DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -34,8 +32,7 @@ Public Class ConsultaTransferenciaTests
                                     System.Windows.Forms.Application.DoEvents()
                                     locItens.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgItemTransferencia, 1, 2, 3, 4, 5, 6), -1, 3))
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locTransferencias.Concat(locItens))

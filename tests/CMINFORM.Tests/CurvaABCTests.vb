@@ -9,9 +9,7 @@ Public Class CurvaABCTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locRequisitante = locDados.Requisitante("SECRETARIA DE TESTE")
                             Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
@@ -27,8 +25,7 @@ Public Class CurvaABCTests
                                     locForm.optMaterial.Checked = True
                                     Sessao.Digita(locForm, locForm.mskcdClasseReduzido, CStr(locDados.Classe), locForm.mskdtInicial)
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locLinhas.Where(Function(l) l Like "######*").ToList())

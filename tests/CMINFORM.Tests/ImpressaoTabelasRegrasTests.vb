@@ -8,15 +8,12 @@ Public Class ImpressaoTabelasRegrasTests
     Public Sub TabelaVaziaERecusadaComSuaMensagem()
         Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             locRelatorio = Sessao.Imprime(Of frmImprimeTabelas)(locMdi.mnuRelatorioAgencia, locMensagens,
                                 Sub(locForm)
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Não há Agências cadastradas."}, locMensagens.ToArray())
         Assert.Empty(locRelatorio)

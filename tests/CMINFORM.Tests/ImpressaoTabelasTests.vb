@@ -11,9 +11,7 @@ Public Class ImpressaoTabelasTests
     Public Sub CadaEntradaImprimeSuaTabela()
         Dim locRelatorios As New Dictionary(Of String, List(Of String))
         Dim locEsperado As New Dictionary(Of String, String())
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locCategoria = locDados.Tabela("Categoria", "cdCategoria", "dsCategoria", "CATEGORIA DE TESTE")
                             Dim locMotivo = locDados.Tabela("Motivo", "cdMotivo", "dsMotivo", "MOTIVO DE TESTE")
@@ -58,8 +56,7 @@ Public Class ImpressaoTabelasTests
                                 locForm.Close()
                                 locEsperado(locEntrada.Item2) = {locEntrada.Item3, "Quantidade listada: " & CStr(Cadastros.Valor("SELECT COUNT(*) FROM " & locEntrada.Item2))}
                             Next
-                        End Using
-                    End Sub)
+                        End Sub)
 
         For Each locEntrada In locEsperado
             For Each locLinha In locEntrada.Value

@@ -19,9 +19,7 @@ Public Class RelatorioBalanceteTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locMaterial As Integer
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             locDados.Parametro("inAtualizouMovimento8Decimais", "-1")
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             locMaterial = locDados.Material("PAPEL A4 DE TESTE")
@@ -32,8 +30,7 @@ Public Class RelatorioBalanceteTests
                             locDados.SaldoMensal(locAlmox, locMaterial, Today, 7, 17.5D)
 
                             locLinhas = Sessao.Imprime(Of frmBalancete)(parMenu(locMdi), locMensagens, Sub(locForm) parPreenche(locForm, locAlmox))
-                        End Using
-                    End Sub)
+                        End Sub)
         parMensagens = locMensagens
         parMaterial = locMaterial
         Return locLinhas
@@ -104,9 +101,7 @@ Public Class RelatorioBalanceteTests
         Dim locVazio As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
         Dim locAlmox As Integer
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             locDados.Parametro("inAtualizouMovimento8Decimais", "-1")
                             locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
 
@@ -130,8 +125,7 @@ Public Class RelatorioBalanceteTests
                             locVazio = Sessao.MensagensDesde(locInicio)
                             locRelatorio = Sessao.Relatorio()
                             locForm.Close()
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Data de Emissão não pode ser maior que a data de movimento !"}, locPeriodo)
         Assert.Equal({"Mês de impressão do relatório não pode ser maior que o mês de movimento. " & vbCr & "Almoxarifado: " & locAlmox & " - ALMOXARIFADO DE TESTE."}, locMes)

@@ -13,9 +13,7 @@ Public Class RelatorioConsumoCentroCustoTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locPapel, locCaneta As Integer
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             locCaneta = locDados.Material("CANETA AZUL DE TESTE")
@@ -32,8 +30,7 @@ Public Class RelatorioConsumoCentroCustoTests
                                                     locForm.mskCdCentroCusto)
                                     locForm.optAnalitico.Value = True
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Dim locEsperado = {"9901 CENTRO DE CUSTO DE TESTE RESPONSAVEL DE TESTE " & locCaneta & " CANETA AZUL DE TESTE 4,00 6,00",
@@ -50,9 +47,7 @@ Public Class RelatorioConsumoCentroCustoTests
     Public Sub RecusaPeriodoInvertidoBemECentroInexistenteEResumePorCentro()
         Dim locLinhas As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locBem = locDados.Material("MESA DE TESTE", 2)
@@ -69,8 +64,7 @@ Public Class RelatorioConsumoCentroCustoTests
                                     Sessao.Digita(locForm, locForm.mskCdCentroCusto, "9901", locForm.mskUnidadeGestora)
                                     locForm.optSintetico.Value = True
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Produto não é do tipo 'Material de Consumo'.", "O período final deve ser maior que o inicial.", "Centro de Custo não cadastrado."}, locMensagens)
         Assert.Contains("9901 CENTRO DE CUSTO DE TESTE RESPONSAVEL DE TESTE 3,00 7,50", locLinhas)

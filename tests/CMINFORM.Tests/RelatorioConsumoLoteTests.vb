@@ -13,9 +13,7 @@ Public Class RelatorioConsumoLoteTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locEsperado As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locOrgao = locDados.Requisitante("ORGAO DE TESTE")
@@ -40,11 +38,9 @@ Public Class RelatorioConsumoLoteTests
                                     Sessao.Preenche(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"), locForm.mskdtFinal, Today.ToString("ddMMyyyy"),
                                                     locForm.chkinVencido)
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
-        Assert.Empty(locMensagens)
-        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
         Assert.Contains(locLinhas, Function(l) l.StartsWith("LOTE: L-01 Validade: " & Today.AddYears(1).ToString("dd/MM/yyyy")) AndAlso l.Contains("Fabricação: " & Today.AddMonths(-6).ToString("dd/MM/yyyy")))
     End Sub
 
@@ -57,9 +53,7 @@ Public Class RelatorioConsumoLoteTests
     Public Sub RecusaLoteSemMaterialMaterialSemLotePeriodoInvertidoESemRegistros()
         Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locBem = locDados.Material("MESA DE TESTE", 2)
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -74,8 +68,7 @@ Public Class RelatorioConsumoLoteTests
                                     Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                                     Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkinVencido)
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"É preciso informar o material.", "Material de consumo não cadastrado.", "Material de possui controle de Vencimento.", "A data inicial não pode ser maior que a data final.", "Não há registros para esta seleção."}, locMensagens)
         Assert.Empty(locRelatorio)

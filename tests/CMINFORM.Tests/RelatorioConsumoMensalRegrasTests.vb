@@ -8,9 +8,7 @@ Public Class RelatorioConsumoMensalRegrasTests
     Public Sub PeriodoAoContrarioEExtensoDemais()
         Dim locMensagens As New List(Of String)
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmRelatorioConsumoComparativoMensal)(locMdi.mnuRConsumoMensal)
@@ -29,8 +27,7 @@ Public Class RelatorioConsumoMensalRegrasTests
                             locRelatorio = Sessao.Relatorio()
                             locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
                             locForm.Close()
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Período Inicial maior que o Período Final.",
                       "Data Final menor que a inicial !",

@@ -16,9 +16,7 @@ Public Class RelatorioConsumoMensalTests
         Dim locEsperadoRequisitante As String() = Nothing
         Dim locEsperadoAlmoxarifado As String() = Nothing
         Dim locMensagens As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             locDados.Parametro("dsMascaraLocalizacao", "99999")
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -50,11 +48,9 @@ Public Class RelatorioConsumoMensalTests
                             locAlmoxarifado = Sessao.Relatorio()
                             locMensagens = Sessao.MensagensDesde(locInicio)
                             locForm2.Close()
-                        End Using
-                    End Sub)
+                        End Sub)
 
-        Assert.Empty(locMensagens)
-        Assert.Equal(locEsperadoRequisitante, locRequisitante.Where(Function(l) locEsperadoRequisitante.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperadoRequisitante, locRequisitante, locMensagens)
         Assert.Equal(locEsperadoAlmoxarifado, locAlmoxarifado.Where(Function(l) locEsperadoAlmoxarifado.Contains(l)).ToArray())
     End Sub
 

@@ -8,9 +8,7 @@ Public Class RelatorioConsumoProjetoRegrasTests
     Public Sub ProjetoDesconhecidoESemConsumo()
         Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             locRelatorio = Sessao.Imprime(Of frmRelatorioConsumoProjeto)(locMdi.mnuConsumoPrR, locMensagens,
                                 Sub(locForm)
@@ -18,8 +16,7 @@ Public Class RelatorioConsumoProjetoRegrasTests
                                     Sessao.Digita(locForm, locForm.mskcdProjeto, "", locForm.mskcdMaterial)
                                     Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido)
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Projeto não cadastrado.",
                       "Não existe Consumo para a seleção!"}, locMensagens.ToArray())

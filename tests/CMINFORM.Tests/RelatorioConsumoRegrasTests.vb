@@ -8,9 +8,7 @@ Public Class RelatorioConsumoRegrasTests
     Public Sub DoisTiposPorClassificacaoAlmoxarifadoDesconhecidoESemConsumo()
         Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             locRelatorio = Sessao.Imprime(Of frmRelatorioConsumo)(locMdi.mnuRConsumo, locMensagens,
                                 Sub(locForm)
@@ -22,8 +20,7 @@ Public Class RelatorioConsumoRegrasTests
                                     Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, "99999", locForm.mskcdClasseReduzido)
                                     Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido)
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Para a impressão por Classificação ou Produto por Classificação é necessário optar somente por um Tipo de Produto !",
                       "Almoxarifado não cadastrado !",

@@ -8,9 +8,7 @@ Public Class RelatorioDemandaReprimidaRegrasTests
     Public Sub DoisTiposPorClassificacaoESemConsumo()
         Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             locRelatorio = Sessao.Imprime(Of frmRelatorioDemandaReprimida)(locMdi.mnuRDemandaReprimida, locMensagens,
                                 Sub(locForm)
@@ -21,8 +19,7 @@ Public Class RelatorioDemandaReprimidaRegrasTests
                                     locForm.optTipoRelatorio0.Value = True
                                     Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locDados.Material("PAPEL A4 DE TESTE")), locForm.mskcdLocalReduzido)
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Para a impressão por Classificação ou Produto por Classificação é necessário optar somente por um Tipo de Produto !",
                       "Não existe Consumo para a seleção!"}, locMensagens.ToArray())

@@ -12,9 +12,7 @@ Public Class RelatorioDemandaReprimidaTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locEsperado As String() = Nothing
         Dim locMensagens As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             locDados.Parametro("dsMascaraLocalizacao", "99999")
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -29,11 +27,9 @@ Public Class RelatorioDemandaReprimidaTests
 
                             locLinhas = Sessao.Imprime(Of frmRelatorioDemandaReprimida)(locMdi.mnuRDemandaReprimida, locMensagens,
                                 Sub(locForm) Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskcdLocalReduzido))
-                        End Using
-                    End Sub)
+                        End Sub)
 
-        Assert.Empty(locMensagens)
-        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
 End Class

@@ -17,9 +17,7 @@ Public Class RelatorioEtiquetaTests
         Dim locNota As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locPapel As Integer
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locFornecedor = locDados.Fornecedor("FORNECEDOR DE TESTE")
@@ -45,8 +43,7 @@ Public Class RelatorioEtiquetaTests
                             locNota = Sessao.Relatorio()
                             locMensagens = Sessao.MensagensDesde(locInicio)
                             locForm.Close()
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal({locPapel & "|PAPEL A4 DE TESTE|3"}, locGradeCadastro)
@@ -65,9 +62,7 @@ Public Class RelatorioEtiquetaTests
     Public Sub AvisaEtiquetaDeOutraOrigemERecusaNotaEAlmoxarifadoSemMateriais()
         Dim locTitulo As String = Nothing
         Dim locMensagens As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locFornecedor = locDados.Fornecedor("FORNECEDOR DE TESTE")
 
@@ -86,8 +81,7 @@ Public Class RelatorioEtiquetaTests
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locMensagens = Sessao.MensagensDesde(locInicio)
                             locForm.Close()
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal("Etiquetas para Materiais a partir de Notas Fiscais", locTitulo)
         Assert.Equal({"Atenção! A etiqueta Padrão, definida nos Parâmetros Gerais, tem como origem os dados a partir de Notas Fiscais.",

@@ -24,9 +24,7 @@ Public Class RelatorioFichaMovimentacaoTCMCETests
         Dim locLinhas As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locEsperado As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locMesPassado = New Date(Today.Year, Today.Month, 1).AddMonths(-1)
@@ -45,8 +43,7 @@ Public Class RelatorioFichaMovimentacaoTCMCETests
                                                     locForm.mskDtFinal, Today.ToString("ddMMyyyy"), locForm.mskCdAlmoxarifado, CStr(locAlmox),
                                                     locForm.mskClassificacao)
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l) OrElse l.Contains("Nota Fiscal")).ToArray())
@@ -60,9 +57,7 @@ Public Class RelatorioFichaMovimentacaoTCMCETests
     Public Sub RecusaDatasForaDeOrdemESemMovimento()
         Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
 
                             locRelatorio = Sessao.Imprime(Function() Abre(locMdi), locMensagens,
@@ -75,8 +70,7 @@ Public Class RelatorioFichaMovimentacaoTCMCETests
                                     Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                                     Sessao.Digita(locForm, locForm.mskDtInicial, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.mskDtFinal)
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"A data final não pode ser maior que a data corrente.",
                       "Não é permitida a emissão do relatório somente com a data final preenchida.",

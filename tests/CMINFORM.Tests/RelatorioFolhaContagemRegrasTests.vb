@@ -8,14 +8,11 @@ Public Class RelatorioFolhaContagemRegrasTests
     Public Sub SemSaldoNoLocal()
         Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             locRelatorio = Sessao.Imprime(Of frmFolhaContagem)(locMdi.mnuRFolha, locMensagens,
                                 Sub(locForm) Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdLocalFisico))
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Não existem dados a imprimir."}, locMensagens.ToArray())
         Assert.Empty(locRelatorio)

@@ -8,9 +8,7 @@ Public Class RelatorioFornecedorRegrasTests
     Public Sub IntervaloAoContrarioESemFornecedores()
         Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             locRelatorio = Sessao.Imprime(Of frmRelatorioFornecedor)(locMdi.mnuRFornecedor, locMensagens,
                                 Sub(locForm)
@@ -18,8 +16,7 @@ Public Class RelatorioFornecedorRegrasTests
                                     Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                                     Sessao.Digita(locForm, locForm.mskcdFornecedorFinal, "99999", locForm.optFornecedorNumerico)
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"O fornecedor final deve ser maior que o incial!",
                       "O fornecedor final deve ser maior que o incial!",

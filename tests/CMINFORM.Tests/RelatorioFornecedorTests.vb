@@ -9,9 +9,7 @@ Public Class RelatorioFornecedorTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locEsperado As String() = Nothing
         Dim locMensagens As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locPrimeiro = locDados.Fornecedor("PAPELARIA DE TESTE")
                             Dim locSegundo = locDados.Fornecedor("DISTRIBUIDORA DE TESTE")
                             locEsperado = {locPrimeiro & " PAPELARIA DE TESTE PAPELARIA DE TESTE",
@@ -23,11 +21,9 @@ Public Class RelatorioFornecedorTests
                                     Sessao.Preenche(locForm, locForm.mskcdFornecedorInicial, CStr(locPrimeiro), locForm.mskcdFornecedorFinal, CStr(locSegundo),
                                                     locForm.optFornecedorNumerico)
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
-        Assert.Empty(locMensagens)
-        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
 End Class

@@ -25,9 +25,7 @@ Public Class RelatorioHistoricoRequisicaoTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locPapel As Integer
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             ComRelatorio26(Sub()
                                                Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                                                locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -45,8 +43,7 @@ Public Class RelatorioHistoricoRequisicaoTests
                                                                        locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkTipoProduto0)
                                                    End Sub)
                                            End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Dim locEsperado = {"Requisição Nº: 701 - Material de Consumo", "801 " & locPapel & " - PAPEL A4 DE TESTE", "501", "901"}
@@ -60,9 +57,7 @@ Public Class RelatorioHistoricoRequisicaoTests
     <Fact>
     Public Sub RecusaPeriodoInvertidoSemHistoricoESemORelatorio()
         Dim locMensagens As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Cadastros.Executa("INSERT INTO Requisicao (cdAlmoxarifado, nrRequisicao, cdLocalReduzido, dtRequisicao, dtMovimento, inAplicacao) VALUES (@p0, '701', @p1, @p2, @p2, 'E')", locAlmox, locDados.Requisitante("ORGAO DE TESTE"), Today)
                             Dim locRelatorio26 As Object = Cadastros.Valor("SELECT dsNomeArquivo FROM ParametrosRelatorio WHERE cdRelatorio = 26")
@@ -83,8 +78,7 @@ Public Class RelatorioHistoricoRequisicaoTests
                             Finally
                                 If locRelatorio26 IsNot Nothing Then Cadastros.Executa("INSERT INTO ParametrosRelatorio (cdRelatorio, nmRelatorio, dsCabecalho1, dsNomeArquivo) VALUES (26, 'HISTORICO', 'HISTORICO', @p0)", locRelatorio26)
                             End Try
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"O período final deve ser maior que o inicial!", "Não existe histórico de requisição!", "Relatório não cadastrado !"}, locMensagens)
     End Sub

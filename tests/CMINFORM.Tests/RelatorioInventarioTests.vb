@@ -19,9 +19,7 @@ Public Class RelatorioInventarioTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locMaterial As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             locDados.Saldo(locAlmox, locPapel, 7, 17.5D)
@@ -33,8 +31,7 @@ Public Class RelatorioInventarioTests
                                     Sessao.Digita(locForm, locForm.mskDataReferencia, parReferencia, locForm.mskUnidadeGestora)
                                     Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdClasseReduzido)
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
         parMensagens = locMensagens
         parMaterial = locMaterial
         Return locLinhas
@@ -79,9 +76,7 @@ Public Class RelatorioInventarioTests
     Public Sub RecusaMesEAnoInvalidosBemENadaAImprimir()
         Dim locMensagens As New List(Of String)
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locBem = locDados.Material("MESA DE TESTE", 2)
 
@@ -99,8 +94,7 @@ Public Class RelatorioInventarioTests
                             Sessao.Digita(locForm, locForm.mskDataReferencia, "1700", locForm.mskUnidadeGestora)
                             locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
                             locForm.Close()
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Data inválida.", "Produto não é material de consumo.", "Não existem dados a imprimir !", "O ano não pode ser menor que 1753."}, locMensagens)
         Assert.Empty(locRelatorio)

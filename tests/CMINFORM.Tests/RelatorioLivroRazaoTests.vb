@@ -13,9 +13,7 @@ Public Class RelatorioLivroRazaoTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locEsperado As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locMesPassado = New Date(Today.Year, Today.Month, 1).AddMonths(-1)
@@ -33,11 +31,9 @@ Public Class RelatorioLivroRazaoTests
                                                     locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.mskUnidadeGestora)
                                     Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskClassificacao)
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
-        Assert.Empty(locMensagens)
-        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
     ''' <summary>
@@ -48,9 +44,7 @@ Public Class RelatorioLivroRazaoTests
     Public Sub RecusaPeriodoInvertidoBemESemMovimento()
         Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locBem = locDados.Material("MESA DE TESTE", 2)
 
@@ -62,8 +56,7 @@ Public Class RelatorioLivroRazaoTests
                                     Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locBem), locForm.mskCdAlmoxarifado)
                                     Sessao.Preenche(locForm, locForm.mskcdMaterial, "", locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskClassificacao)
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Data final não pode ser menor que a data inicial!", "Produto não é material de consumo.", "Não existe movimento para esse filtro!"}, locMensagens)
         Assert.Empty(locRelatorio)

@@ -8,9 +8,7 @@ Public Class RelatorioMaterialFornecedorRegrasTests
     Public Sub IntervaloEPeriodoAoContrarioESemCompras()
         Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locAnterior = New Date(Today.Year, Today.Month, 1).AddMonths(-1).ToString("dd/MM/yyyy")
                             Dim locFinal = Today.ToString("dd/MM/yyyy")
@@ -24,8 +22,7 @@ Public Class RelatorioMaterialFornecedorRegrasTests
                                                     locForm.mskDtFinal, locAnterior, locForm.sbbButtonBar)
                                     Sessao.Preenche(locForm, locForm.mskdtInicial, locAnterior, locForm.mskDtFinal, locFinal, locForm.sbbButtonBar)
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"O fornecedor final deve ser maior que o fornecedor inicial!",
                       "O fornecedor final deve ser maior que o fornecedor inicial!",

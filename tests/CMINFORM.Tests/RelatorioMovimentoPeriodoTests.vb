@@ -13,9 +13,7 @@ Public Class RelatorioMovimentoPeriodoTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locEsperado As String() = Nothing
         Dim locMensagens As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locCentral = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locSaude = locDados.Almoxarifado("ALMOXARIFADO DA SAUDE DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -42,8 +40,7 @@ Public Class RelatorioMovimentoPeriodoTests
 
                             locLinhas = Sessao.Imprime(Of frmMovimentoPeriodo)(locMdi.mnuRPeriodo, locMensagens,
                                 Sub(locForm) Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locCentral), locForm.mskcdClasseReduzido))
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         For Each locLinha In locEsperado

@@ -8,9 +8,7 @@ Public Class RelatorioPedidoMaterialRegrasTests
     Public Sub MaterialSemPedidos()
         Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locAnterior = New Date(Today.Year, Today.Month, 1).AddMonths(-1).ToString("dd/MM/yyyy")
                             Dim locFinal = Today.ToString("dd/MM/yyyy")
@@ -19,8 +17,7 @@ Public Class RelatorioPedidoMaterialRegrasTests
                                     Sessao.Preenche(locForm, locForm.mskcdProduto, CStr(locDados.Material("PAPEL A4 DE TESTE")),
                                                     locForm.mskdtInicial, locAnterior, locForm.mskdtFinal, locFinal, locForm.sbbButtonBar)
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Não existem Pedidos para a seleção!"}, locMensagens.ToArray())
         Assert.Empty(locRelatorio)

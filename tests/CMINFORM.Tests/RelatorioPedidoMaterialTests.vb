@@ -9,9 +9,7 @@ Public Class RelatorioPedidoMaterialTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locEsperado As String() = Nothing
         Dim locMensagens As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Cadastros.Executa("INSERT INTO Pedido (cdAlmoxarifado, nrPedido, dtPedido, dtEmissao, dtMovimento, inAplicacao, nrProcesso, dtAnoProcesso) VALUES (@p0, @p1, @p2, @p2, @p2, @p3, 7, @p4)", locAlmoxarifado, "76", Today, "C", Today.Year)
@@ -26,11 +24,9 @@ Public Class RelatorioPedidoMaterialTests
                                            "Quantidade de Pedidos Listados: 2"}
                             locLinhas = Sessao.Imprime(Of frmRelatorioPedidoMaterial)(locMdi.mnuRPedidoMaterial, locMensagens,
                                 Sub(locForm) Sessao.Digita(locForm, locForm.mskcdProduto, CStr(locPapel), locForm.mskcdClasseReduzido))
-                        End Using
-                    End Sub)
+                        End Sub)
 
-        Assert.Empty(locMensagens)
-        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
 End Class

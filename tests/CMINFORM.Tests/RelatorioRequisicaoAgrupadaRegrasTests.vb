@@ -8,9 +8,7 @@ Public Class RelatorioRequisicaoAgrupadaRegrasTests
     Public Sub SemAlmoxarifadoSemRequisicoesENenhumaEscolhida()
         Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             locRelatorio = Sessao.Imprime(Of frmRelRequisicaoAgrupada)(locMdi.mnuRelRequisiAgrupada, locMensagens,
                                 Sub(locForm)
@@ -26,8 +24,7 @@ Public Class RelatorioRequisicaoAgrupadaRegrasTests
                                                     locForm.mskdtInicial, locData, locForm.mskdtFinal, locData, locForm.cmdRequisicoes)
                                     locForm.cmdRequisicoes.PerformClick()
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"O campo ""Almoxarifado:"" deve ser preenchido.",
                       "Não existem Requisições para a seleção!",

@@ -14,9 +14,7 @@ Public Class RelatorioRequisicaoAgrupadaTests
         Dim locLista As New List(Of String)
         Dim locEsperado As String() = Nothing
         Dim locMensagens As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locOrgao = locDados.Requisitante("ORGAO DE TESTE")
@@ -47,8 +45,7 @@ Public Class RelatorioRequisicaoAgrupadaTests
                                         locForm.lstRequisicoes.SetSelected(1, True)
                                     End If
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal({"601 | ORGAO DE TESTE", "602 | OUTRO ORGAO DE TESTE", "603 | ORGAO DE TESTE"}, locLista.Select(Function(l) l.Substring(l.IndexOf("| ") + 2)).ToArray())

@@ -13,9 +13,7 @@ Public Class RelatorioRequisicaoTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locEsperado As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
@@ -35,8 +33,7 @@ Public Class RelatorioRequisicaoTests
                                     Sessao.Preenche(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"), locForm.mskdtFinal, Today.ToString("ddMMyyyy"),
                                                     locForm.chkAtendida)
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperado, locLinhas.Select(Function(l) locEsperado.FirstOrDefault(Function(e) l.EndsWith(e))).Where(Function(e) e IsNot Nothing).ToArray())
@@ -50,9 +47,7 @@ Public Class RelatorioRequisicaoTests
     Public Sub RecusaPeriodoInvertidoSemSituacaoESemRequisicoes()
         Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
 
                             locRelatorio = Sessao.Imprime(Of frmRelRequisicao)(locMdi.mnuRelRequisicao, locMensagens,
@@ -66,8 +61,7 @@ Public Class RelatorioRequisicaoTests
                                     Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                                     locForm.chkAtendida.Value = 1
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"O período final deve ser maior que o inicial!", "Deve ser escolhido no mínimo uma Situação da Requisição para ser impresso!", "Não existem Requisições para a seleção!"}, locMensagens)
         Assert.Empty(locRelatorio)

@@ -8,9 +8,7 @@ Public Class RelatorioSaldoAlmoxarifadoRegrasTests
     Public Sub SemUnidadeGestoraESemSaldo()
         Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             locRelatorio = Sessao.Imprime(Of frmRelatorioSaldoAlmoxarifado)(locMdi.mnuRSAlmoxarifado, locMensagens,
                                 Sub(locForm)
@@ -19,8 +17,7 @@ Public Class RelatorioSaldoAlmoxarifadoRegrasTests
                                     Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
                                                     locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido)
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Este campo tem conteúdo obrigatório.",
                       "Não existe saldo para a seleção."}, locMensagens.ToArray())

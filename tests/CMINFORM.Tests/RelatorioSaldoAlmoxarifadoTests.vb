@@ -9,9 +9,7 @@ Public Class RelatorioSaldoAlmoxarifadoTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locEsperado As String() = Nothing
         Dim locMensagens As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locCentral, locSaude, locPapel, locCaneta As Integer
                             locDados.Saldos(locCentral, locSaude, locPapel, locCaneta, {7, 17.5D}, {2, 5D}, {4, 6D})
                             locEsperado = {"ALMOXARIFADO: " & locCentral & " - ALMOXARIFADO CENTRAL DE TESTE",
@@ -24,11 +22,9 @@ Public Class RelatorioSaldoAlmoxarifadoTests
 
                             locLinhas = Sessao.Imprime(Of frmRelatorioSaldoAlmoxarifado)(locMdi.mnuRSAlmoxarifado, locMensagens,
                                 Sub(locForm) Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado))
-                        End Using
-                    End Sub)
+                        End Sub)
 
-        Assert.Empty(locMensagens)
-        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
 End Class

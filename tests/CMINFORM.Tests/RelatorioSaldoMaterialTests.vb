@@ -12,9 +12,7 @@ Public Class RelatorioSaldoMaterialTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locEsperado As String() = Nothing
         Dim locMensagens As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locCentral, locSaude, locPapel, locCaneta As Integer
                             locDados.Saldos(locCentral, locSaude, locPapel, locCaneta, {7, 17.5D}, {2, 5D}, {4, 6D})
 
@@ -24,11 +22,9 @@ Public Class RelatorioSaldoMaterialTests
                                            "Valor Total: R$ 28,50"}
                             locLinhas = Sessao.Imprime(Of frmRelatorioSaldoMaterial)(locMdi.mnuRSMaterial, locMensagens,
                                 Sub(locForm) Sessao.Digita(locForm, locForm.mskcdClasseReduzido, CStr(locDados.Classe), locForm.mskcdMaterial))
-                        End Using
-                    End Sub)
+                        End Sub)
 
-        Assert.Empty(locMensagens)
-        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
 End Class

@@ -9,9 +9,7 @@ Public Class RelatorioSaldoVirtualTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locEsperado As String() = Nothing
         Dim locMensagens As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locCentral, locSaude, locPapel, locCaneta As Integer
                             locDados.Saldos(locCentral, locSaude, locPapel, locCaneta, {7, 17.5D}, {2, 5D}, {4, 6D})
                             locEsperado = {"Material de Consumo " & locPapel.ToString("000000") & " PAPEL A4 DE TESTE UT 9,0000 0,0000",
@@ -19,11 +17,9 @@ Public Class RelatorioSaldoVirtualTests
 
                             locLinhas = Sessao.Imprime(Of frmRelatorioSaldoVirtual)(locMdi.mnuRSVirtual, locMensagens,
                                 Sub(locForm) Sessao.Digita(locForm, locForm.txtcdClassificacao, Cadastros.Codigo(locDados.Classe), locForm.mskcdProduto))
-                        End Using
-                    End Sub)
+                        End Sub)
 
-        Assert.Empty(locMensagens)
-        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
 End Class

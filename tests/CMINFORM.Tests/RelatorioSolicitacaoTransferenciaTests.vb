@@ -17,9 +17,7 @@ Public Class RelatorioSolicitacaoTransferenciaTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locSolicitante, locSolicitado, locPapel As Integer
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             locSolicitante = locDados.Almoxarifado("ALMOXARIFADO SOLICITANTE")
                             locSolicitado = locDados.Almoxarifado("ALMOXARIFADO SOLICITADO")
                             locDados.Lembra("cdAlmoxarifadoSolicitante", locSolicitante)
@@ -37,8 +35,7 @@ Public Class RelatorioSolicitacaoTransferenciaTests
                                                     locForm.mskCdMaterial)
                                     parPreenche(locForm, locSolicitado)
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
         parMensagens = locMensagens
         parSolicitante = locSolicitante
         parSolicitado = locSolicitado

@@ -40,9 +40,7 @@ Public Class RelatorioTCERJ2017Tests
         Dim locRelatorio As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locUnidade As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             ComRodapes(Sub()
                                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -71,8 +69,7 @@ Public Class RelatorioTCERJ2017Tests
                                                                    locForm.mskModelo30ResponsavelAlmoxarifadoNome)
                                                End Sub)
                                        End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Após preencher os dados necessários no documento gerado em Word ou Libre Office, antes de enviá-lo para a prestação de contas é necessário que este documento seja salvo no formato PDF conforme exigência do TCE/RJ."}, locMensagens)
         Dim locEsperado = {"nmorgaoentidade: " & locUnidade, "dtanoexercicio: " & Today.Year, "nome_elaborado: FULANO DE TAL", "nmmodelo: Modelo 17"}
@@ -90,9 +87,7 @@ Public Class RelatorioTCERJ2017Tests
     Public Sub RecusaExercicioFuturoEPeriodoInvertidoEGuardaORodape()
         Dim locMensagens As String() = Nothing
         Dim locNome As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             ComRodapes(Sub()
                                            locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                                            Sessao.NaTela(Function() Abre(locMdi), locMensagens,
@@ -114,8 +109,7 @@ Public Class RelatorioTCERJ2017Tests
                                            locNome = locTela.mskModelo21AutenticacaoNome.Text
                                            locTela.Close()
                                        End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Ano do Exercício inválido.",
                       "Após preencher os dados necessários no documento gerado em Word ou Libre Office, antes de enviá-lo para a prestação de contas é necessário que este documento seja salvo no formato PDF conforme exigência do TCE/RJ.",

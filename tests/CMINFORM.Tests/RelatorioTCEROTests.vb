@@ -35,9 +35,7 @@ Public Class RelatorioTCEROTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locPapel As Integer
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Parametros(locDados, "MUNICIPIO DE TESTE")
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -51,8 +49,7 @@ Public Class RelatorioTCEROTests
                                                     locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskDtFinal, Today.ToString("ddMMyyyy"),
                                                     locForm.mskTitularUn, "FULANO DE TAL", locForm.mskCargoTitular)
                                 End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Dim locEsperado = {"Titular: FULANO DE TAL", "Municipio: MUNICIPIO DE TESTE",
@@ -70,9 +67,7 @@ Public Class RelatorioTCEROTests
     Public Sub RecusaSemDataESemMunicipioEGuardaAAssinatura()
         Dim locMensagens As String() = Nothing
         Dim locTitular As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Parametros(locDados, "MUNICIPIO DE TESTE")
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
 
@@ -94,8 +89,7 @@ Public Class RelatorioTCEROTests
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                             locMensagens = Sessao.MensagensDesde(locInicio)
                             locForm.Close()
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal("BELTRANO DE TAL", locTitular)
         Assert.Equal({"O campo ""Data:"" deve ser preenchido.", "Nome do Município não informado nos Parâmetros Gerais do GOVBR CM."}, locMensagens)

@@ -12,9 +12,7 @@ Public Class RelatorioVariavelRegrasTests
     Public Sub RecusasDaReimpressao()
         Dim locMensagens As New List(Of String)
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locHoje = Today.ToString("dd/MM/yyyy")
                             Dim locOntem = Today.AddDays(-1).ToString("dd/MM/yyyy")
@@ -39,8 +37,7 @@ Public Class RelatorioVariavelRegrasTests
                             locRelatorio = Sessao.Relatorio()
                             locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
                             locForm.Close()
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"O campo ""Código do Almoxarifado:"" deve ser preenchido.",
                       "Data final não pode ser menor que a data inicial.",

@@ -13,9 +13,7 @@ Public Class RelatorioVariavelTests
     Public Sub CadaEntradaReimprimeSeusDocumentosDoPeriodo()
         Dim locDocumentos As New Dictionary(Of String, List(Of String))
         Dim locMensagens As New Dictionary(Of String, String())
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locOutro = locDados.Almoxarifado("OUTRO ALMOXARIFADO DE TESTE")
                             Dim locMaterial = locDados.Material("PAPEL A4 DE TESTE")
@@ -55,8 +53,7 @@ Public Class RelatorioVariavelTests
                                 locMensagens(locEntrada.Item4) = Sessao.MensagensDesde(locInicio)
                                 locForm.Close()
                             Next
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Dim locEsperado As New Dictionary(Of String, String()) From {
             {"R", {"nrrequisicao: 71", "dsmaterial: PAPEL A4 DE TESTE", "qtdesaida: 3,"}},

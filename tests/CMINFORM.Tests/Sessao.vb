@@ -53,6 +53,16 @@ Friend Module Sessao
         If locErro IsNot Nothing Then Throw New Exception(locErro.Message, locErro)
     End Sub
 
+    ''' <summary>Runs parAcao on the screens' thread with CMINFORM's main window (Inicia) and a new set of rows (Cadastros), removed after.</summary>
+    Public Sub ComDados(parAcao As Action(Of mdiPrincipal, Cadastros))
+        Tela(Sub()
+                 Dim locMdi = Inicia()
+                 Using locDados As New Cadastros()
+                     parAcao(locMdi, locDados)
+                 End Using
+             End Sub)
+    End Sub
+
     ''' <summary>CMINFORM's main window, opened once (on the screens' thread).</summary>
     Public Function Inicia() As mdiPrincipal
         If glfMdi IsNot Nothing Then Return glfMdi
@@ -277,6 +287,12 @@ Friend Module Sessao
         Next
         Return locLinhas
     End Function
+
+    ''' <summary>Checks a report printed without a message: its lines hold parEsperado's, in that order.</summary>
+    Public Sub ConfereImpressao(parEsperado As String(), parLinhas As List(Of String), parMensagens As String())
+        Assert.Empty(parMensagens)
+        Assert.Equal(parEsperado, parLinhas.Where(Function(l) parEsperado.Contains(l)).ToArray())
+    End Sub
 
     ''' <summary>
     ''' The grid's lines (as Linhas gives them) with the column parData (from 0; -1: none) shown as a

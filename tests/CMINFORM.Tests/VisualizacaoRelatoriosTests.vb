@@ -12,9 +12,7 @@ Public Class VisualizacaoRelatoriosTests
         Dim locImpresso As List(Of String) = Nothing
         Dim locVisto As List(Of String) = Nothing
         Dim locLinha As String = ""
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locCategoria = locDados.Tabela("Categoria", "cdCategoria", "dsCategoria", "CATEGORIA DE TESTE")
                             locLinha = locCategoria & " CATEGORIA DE TESTE"
                             Dim locForm = Sessao.Abre(Of frmImprimeTabelas)(locMdi.mnuRCategoria)
@@ -24,8 +22,7 @@ Public Class VisualizacaoRelatoriosTests
 
                             locMdi.mnuVisualizacaoRelatorios.PerformClick()
                             locVisto = Sessao.Relatorio()
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Contains(locLinha, locImpresso)
         Assert.Equal(locImpresso, locVisto)
