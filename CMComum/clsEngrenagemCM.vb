@@ -16,8 +16,6 @@ Namespace Global.CM.Comum
         Public Enum EnumEngCodigosMensagem
             SemErro = 0
             ErroConexao = 1
-            ErroValidacao = 2
-            ErroGravacao = 3
         End Enum
 
         ''' <summary>Um lançamento contábil a fazer na contabilidade.</summary>

@@ -48,12 +48,6 @@ Namespace Global.CM.Comum
             If mValores.TryGetValue(Chave(parChave, parSecao), vlValor) AndAlso Trim(vlValor) <> "" Then parGlobal = CInt(Val(vlValor))
         End Sub
 
-        ''' <summary>O valor de uma preferência ("" quando não configurada).</summary>
-        Public Function Valor(ByVal parChave As String, ByVal parSecao As String) As String
-            Dim vlValor As String = Nothing
-            Return If(mValores.TryGetValue(Chave(parChave, parSecao), vlValor), vlValor, "")
-        End Function
-
         ''' <summary>Muda uma preferência (gravada por Grava).</summary>
         Public Function Configura(ByVal parChave As String, ByVal parSecao As String, ByVal parValor As Object) As Boolean
             If String.IsNullOrWhiteSpace(parChave) Then Return False

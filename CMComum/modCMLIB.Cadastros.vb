@@ -12,7 +12,6 @@ Namespace Global.CM.Comum
     Public Enum tpMaterial
         MaterialdeConsumo = 1
         Bempatrimonial = 2
-        ObraServico = 3
     End Enum
 
     Partial Public Module modCMLIB

@@ -147,17 +147,6 @@ Namespace Global.CM.Comum
         End Function
 
         ''' <summary>
-        ''' A nota já passou pela conferência: nenhum item dela ainda precisa ser conferido
-        ''' (ItemNota.InNecessitaConferencia).
-        ''' </summary>
-        Public Function funNotaConferida(ByVal parcdFornecedor As Object, ByVal parnrNota As Object, ByVal parnrSerie As Object, ByVal parcdAlmoxarifado As Object) As Boolean
-            Dim vlPendentes As Object = funValor("SELECT COUNT(*) FROM ItemNota WHERE cdFornecedor = @p0 AND nrNota = @p1 AND COALESCE(nrSerie, '') = @p2 AND cdAlmoxarifado = @p3" &
-                                                 " AND COALESCE(InNecessitaConferencia, 0) <> 0",
-                                                 funNumero(parcdFornecedor), funTexto(parnrNota), funTexto(parnrSerie), funNumero(parcdAlmoxarifado))
-            Return vlPendentes Is Nothing OrElse CLng(vlPendentes) = 0
-        End Function
-
-        ''' <summary>
         ''' A requisição se destina ao sistema informado ("CM" o controle de materiais, "AF" a frota):
         ''' as requisições sem destino gravado são do CM.
         ''' </summary>

@@ -49,7 +49,6 @@ Namespace Global.CM.Comum
 
     ''' <summary>Finalidade da NF-e.</summary>
     Public Enum enumTipoNFe
-        Normal = 1
         Complementar = 2
         Ajuste = 3
         Cancelamento = 4

@@ -5,100 +5,71 @@ Namespace Global.CM.Comum
     ''' <summary>Situação de associação ao sistema de compras (glbinIntegradoLC).</summary>
     Public Enum enumAssociado
         NaoAssociado = 0
-        Associado = -1
     End Enum
 
     ''' <summary>Chave das consultas de NF-e (fugRetornaSQLConsultaNFE).</summary>
     Public Enum enumChaveConsultaNFE
         nfeCompraChaveNFE = 1
-        nfeCompraNumeroNFE = 2
     End Enum
 
     ''' <summary>Situação da NFS-e.</summary>
     Public Enum enumStatusNFSe
         Normal = 1
-        Cancelada = 2
     End Enum
 
     ''' <summary>Situação da NF-e/NFS-e na tabela NFE_NFSE_SITUACAO (gravada pelas notas de compra).</summary>
     Public Enum enuNFeNFSeSituacao
-        Importada = enumSituacaoArquivoNF.NFImportada
-        Criticada = enumSituacaoArquivoNF.ComCriticas
         Integrada = enumSituacaoArquivoNF.Integrado
-        Descartada = enumSituacaoArquivoNF.Descartada
     End Enum
 
     ''' <summary>Situação de processamento de uma crítica da NF-e (NFE_NFSE_CRITICA_PROCESSAMENTO).</summary>
     Public Enum enumCriticaProcessamentoNFe
-        afdmSemErro = 0
         afdmComErro = 1
-        afdmRevisado = 2
     End Enum
 
     ''' <summary>Código da crítica revisada pelo usuário (não impede mais a nota).</summary>
     Public Enum enumCriticaArquivoNF
-        CodigoPendente = 1
         CodigoRevisado = 2
     End Enum
 
     ''' <summary>Resultado da validação da NF-e na SEFAZ (código de retorno do serviço).</summary>
     Public Enum enumValidacaoSefaz
-        cdNaoValidada = 0
         cdNFeValida101 = 100
-        cdNFeCancelada = 101
-        cdNFeDenegada = 110
-        cdNFeNaoEncontrada = 217
     End Enum
 
     ''' <summary>Abas da nota de compra (clrNota).</summary>
     Public Enum enumInformacaoNota
-        Nota = 0
-        Itens = 1
-        Pedidos = 2
-        AplicacaoImediata = 3
         NFE = 4
     End Enum
 
     ''' <summary>Relatório da nota de compra: o tipo de material (1 consumo, 2 bens — o mapa, 3 obras).</summary>
     Public Enum enumRelatorioNotaCompra
-        Consumo = 1
         Mapa = 2
-        Obras = 3
     End Enum
 
     ''' <summary>Notas impressas no relatório da nota de compra (1 a nota informada).</summary>
     Public Enum enumInsumoImpressaoNotaCompra
         Bens = 1
-        Todas = 2
-        Canceladas = 3
     End Enum
 
     ''' <summary>Item do instrumento contratual do sistema de compras.</summary>
     Public Enum enumItemAutorizacaoLc
-        Pedido = 1
-        AutorizacaoCompra = 2
-        AutorizacaoFornecimento = 3
         Empenho = 4
     End Enum
 
     ''' <summary>Tipo da autorização procurada na consulta de autorizações.</summary>
     Public Enum enumTipoModAutorizacao
-        AutorizacaoCompra = 1
-        AutorizacaoFornecimento = 2
         EmpenhoProdutoServico = 3
     End Enum
 
     ''' <summary>Data pedida do instrumento contratual.</summary>
     Public Enum enumTipoDadosInstrumentoContratual
-        InicioVigencia = 1
         FimVigencia = 2
-        Emissao = 3
     End Enum
 
     ''' <summary>Tela de origem dos anexos da nota.</summary>
     Public Enum enumModalidadeOrigemAnexo
         ManutencaoNotaEntrada = 1
-        ConsultaNotaEntrada = 2
     End Enum
 
     ''' <summary>Endereço das consultas de NF-e: do fornecedor ou do almoxarifado.</summary>
@@ -119,7 +90,6 @@ Namespace Global.CM.Comum
     ''' </summary>
     Public Enum enuGrupoContasTipo
         Despesa = 1
-        Estoque = 2
     End Enum
 
     ''' <summary>Lançamentos contábeis das telas de movimento (clsEngrenagemCM.InsereLancamento).</summary>
@@ -142,7 +112,6 @@ Namespace Global.CM.Comum
 
     ''' <summary>Exercício do lançamento: o do movimento ou o anterior (restos).</summary>
     Public Enum enumCtExtAno_DLL
-        tbCtExtA_MovimentoAnoCorrente = 0
         tbCtExtA_MovimentoAnoAnterior = 1
     End Enum
 
@@ -154,10 +123,7 @@ Namespace Global.CM.Comum
 
     ''' <summary>Tipo do instrumento contratual das notas (o mesmo código de enuTpInstrumentoContratual).</summary>
     Public Enum tagTipoInstrumento
-        tagTpPedido = enuTpInstrumentoContratual.Pedido
         tagTpAutorizacao = enuTpInstrumentoContratual.AutorizacaoCompra
-        tagTpAutorizacaoFornecimento = enuTpInstrumentoContratual.AutorizacaoFornecimento
-        tagTpEmpenho = enuTpInstrumentoContratual.Empenho
     End Enum
 
     ''' <summary>O nome do sistema de contabilidade nas mensagens.</summary>
@@ -169,7 +135,6 @@ Namespace Global.CM.Comum
     Public Module modCMImplementacao
         Public Enum COMTRUEFALSE
             FALSO = 0
-            VERDADEIRO = 1
         End Enum
     End Module
 

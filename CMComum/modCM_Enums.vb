@@ -10,7 +10,6 @@ Namespace Global.CM.Comum
     Public Enum TipoImpressaoMovimento
         Nenhum = 0
         Relatório = 1
-        Relat = 1
         Variavel = 1
         enuRelatorio = 1
         Formulario = 1
@@ -25,7 +24,6 @@ Namespace Global.CM.Comum
         Imprime = 1
         PerguntaRespostaNao = 1
         Formulário = 2
-        Formul = 2
         Fixo = 2
         enuFormulario = 2
         FormatadoCM = 2

@@ -144,7 +144,6 @@ Namespace Global.CM.Comum
         Public nrRecibo As String
         Public dtRecibo As String
         Public nrPedido As String
-        Public qtdeDigitada As String
         Public inRequisicaoInformada As Boolean
     End Structure
 

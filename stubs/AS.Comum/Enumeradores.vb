@@ -6,33 +6,9 @@ Namespace Global.AS.Comum
 
     ''' <summary>Federal states; the value is the IBGE state code kept in the parameter cdUF.</summary>
     Public Enum enuUF
-        RO = 11
-        AC = 12
-        AM = 13
-        RR = 14
-        PA = 15
-        AP = 16
-        [TO] = 17
-        MA = 21
-        PI = 22
-        CE = 23
-        RN = 24
-        PB = 25
-        PE = 26
-        AL = 27
-        SE = 28
         BA = 29
         MG = 31
-        ES = 32
         RJ = 33
-        SP = 35
-        PR = 41
-        SC = 42
-        RS = 43
-        MS = 50
-        MT = 51
-        GO = 52
-        DF = 53
     End Enum
 
     ''' <summary>The maker's systems that share these tables; this product is Almoxarifado.</summary>
@@ -177,13 +153,10 @@ Namespace Global.AS.Comum
     ''' <summary>Material types (Produto.tpMaterial).</summary>
     Public Enum TipoMaterial
         Consumo = 1
-        Bens = 2
-        Obras = 3
     End Enum
 
     ''' <summary>Yes/no values of a parameter as the parameter screens save them (-1/0).</summary>
     Public Enum enTipoParametro2
-        Nao = 0
         Sim = -1
     End Enum
 

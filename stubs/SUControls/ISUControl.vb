@@ -7,6 +7,5 @@ Namespace Global.SUControls
         Property Visible() As Boolean
         Property Tag() As Object
         Property Name() As String
-        Function Focus() As Boolean
     End Interface
 End Namespace

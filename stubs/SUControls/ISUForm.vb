@@ -5,7 +5,6 @@ Namespace Global.SUControls
         Property HelpContextID() As Integer
         ReadOnly Property ActiveControl6() As Control
         Sub Close()
-        Sub Hide()
         Sub Refresh()
     End Interface
 End Namespace

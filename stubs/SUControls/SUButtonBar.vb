@@ -178,10 +178,6 @@ Namespace Global.SUControls
             f.Location = New Point(area.Left + Math.Max(0, (area.Width - f.Width) \ 2), area.Top + Math.Max(0, (area.Height - f.Height) \ 2))
         End Sub
         Public Property ClosingMessage() As Boolean = True
-        Public Property BorderColor() As Color
-        Public Shadows Property BorderStyle() As Integer
-        Public Property OnClickAguardaFoco() As Boolean
-        Public Property AtivoBarraInferior() As Boolean
 
         Public ReadOnly Property hWnd() As Integer
             Get
@@ -302,10 +298,6 @@ Namespace Global.SUControls
                 Name = value
             End Set
         End Property
-
-        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
-            Return Focus()
-        End Function
 #End Region
     End Class
 End Namespace

@@ -4,7 +4,6 @@
 Namespace Global.SUControls
     Public Interface ISUComboBox
         Inherits ISUControl
-        Event Click As EventHandler
         Sub AddItem(ByVal Item As String, Optional ByVal Index As Integer = -1)
         Sub RemoveItem(ByVal Index As Integer)
         Sub Clear()
@@ -30,7 +29,7 @@ Namespace Global.SUControls
 
         Private mNewIndex As Integer = -1
 
-        Public Shadows Event Click As EventHandler Implements ISUComboBox.Click
+        Public Shadows Event Click As EventHandler
 
         Public Property HelpContextID() As Integer
 
@@ -184,10 +183,6 @@ Namespace Global.SUControls
                 Name = value
             End Set
         End Property
-
-        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
-            Return Focus()
-        End Function
 #End Region
     End Class
 End Namespace

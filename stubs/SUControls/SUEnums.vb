@@ -574,7 +574,6 @@ Namespace Global.SUControls
 
     ' The value-list item a column starts with, counted from 1.
     Public Enum SUGridVListDefault
-        First = 1
         Second = 2
     End Enum
 

@@ -4,7 +4,6 @@
 ' are rebuilt.
 Namespace Global.SUControls
     Public Enum enuBarType
-        sbtNormal = 0
         sbtInvisible = 1
     End Enum
 

@@ -191,10 +191,6 @@ Namespace Global.SUControls
             Close()
         End Sub
 
-        Private Sub ISUForm_Hide() Implements ISUForm.Hide
-            Hide()
-        End Sub
-
         Private Sub ISUForm_Refresh() Implements ISUForm.Refresh
             Refresh()
         End Sub
@@ -354,17 +350,6 @@ Namespace Global.SUControls
             End RaiseEvent
         End Event
 
-        Public Shadows Custom Event Resize As EventHandler
-            AddHandler(ByVal value As EventHandler)
-                mWired.Add(value) : AddHandler MyBase.Resize, value
-            End AddHandler
-            RemoveHandler(ByVal value As EventHandler)
-                mWired.Remove(value) : RemoveHandler MyBase.Resize, value
-            End RemoveHandler
-            RaiseEvent(ByVal sender As Object, ByVal e As EventArgs)
-            End RaiseEvent
-        End Event
-
         Public Shadows Custom Event Leave As EventHandler
             AddHandler(ByVal value As EventHandler)
                 mWired.Add(value) : AddHandler MyBase.Leave, value
@@ -373,17 +358,6 @@ Namespace Global.SUControls
                 mWired.Remove(value) : RemoveHandler MyBase.Leave, value
             End RemoveHandler
             RaiseEvent(ByVal sender As Object, ByVal e As EventArgs)
-            End RaiseEvent
-        End Event
-
-        Public Shadows Custom Event Closing As System.ComponentModel.CancelEventHandler
-            AddHandler(ByVal value As System.ComponentModel.CancelEventHandler)
-                mWired.Add(value) : AddHandler MyBase.Closing, value
-            End AddHandler
-            RemoveHandler(ByVal value As System.ComponentModel.CancelEventHandler)
-                mWired.Remove(value) : RemoveHandler MyBase.Closing, value
-            End RemoveHandler
-            RaiseEvent(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
             End RaiseEvent
         End Event
 #End Region
@@ -562,10 +536,6 @@ Namespace Global.SUControls
                 Name = value
             End Set
         End Property
-
-        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
-            Return Focus()
-        End Function
 #End Region
     End Class
 End Namespace

@@ -9,8 +9,6 @@ Namespace Global.SUControls
         Inherits ISUControl
         Event Fetch(ByRef Row As Integer, ByRef Col As Short, ByRef Value As String)
         Event CellValidate(ByRef Row As Integer, ByRef Col As Short, ByRef Value As String, ByRef Cancel As Boolean)
-        Event RowInsert(ByVal Row As Integer)
-        Event RowDelete(ByVal Row As Integer)
         Event RowChange As EventHandler
         Event RowInfo(ByVal Row As Integer)
         Event ClickOnPoint(ByVal Row As Integer, ByVal Col As Short, ByVal Button As Short, ByRef Cancel As Boolean)
@@ -67,8 +65,8 @@ Namespace Global.SUControls
         Public Event CellWillChange(ByRef Row As Integer, ByRef Col As Short, ByRef GoNext As Boolean, ByRef Cancel As Boolean)
         Public Event CellChange As EventHandler
         Public Event CellDrag(ByVal Row As Integer, ByVal Col As Short)
-        Public Event RowInsert(ByVal Row As Integer) Implements ISUGrid.RowInsert
-        Public Event RowDelete(ByVal Row As Integer) Implements ISUGrid.RowDelete
+        Public Event RowInsert(ByVal Row As Integer)
+        Public Event RowDelete(ByVal Row As Integer)
         Public Event RowChange As EventHandler Implements ISUGrid.RowChange
         Public Event RowInfo(ByVal Row As Integer) Implements ISUGrid.RowInfo
         Public Event ColumnChange As EventHandler
@@ -823,10 +821,6 @@ Namespace Global.SUControls
                 Name = value
             End Set
         End Property
-
-        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
-            Return Focus()
-        End Function
 #End Region
     End Class
 End Namespace

@@ -33,7 +33,6 @@ Namespace Global.SUControls
         Public Property Scrollbar() As SUGridScrollBar
         Public Property ThousandDelimiter() As Boolean
         Public Property ToolTipType() As SUGridToolTipType
-        Public Property TryParseInteger() As Boolean
         Public Property VListCycle() As Boolean
         Public Property VListDefault() As Integer
         Public Property VListStyle() As SUGridVListStyle

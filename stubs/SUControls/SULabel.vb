@@ -122,10 +122,6 @@ Namespace Global.SUControls
                 Name = value
             End Set
         End Property
-
-        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
-            Return Focus()
-        End Function
 #End Region
 
         Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit

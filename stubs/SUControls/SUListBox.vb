@@ -8,7 +8,6 @@ Namespace Global.SUControls
         ReadOnly Property List(ByVal Index As Integer) As String
         ReadOnly Property ListCount() As Integer
         Property Selected(ByVal Index As Integer) As Boolean
-        Property FontSize() As Single
     End Interface
 
     Public Class SUListBox
@@ -44,7 +43,7 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Public Property FontSize() As Single Implements ISUListBox.FontSize
+        Public Property FontSize() As Single
             Get
                 Return Font.SizeInPoints
             End Get
@@ -107,10 +106,6 @@ Namespace Global.SUControls
                 Name = value
             End Set
         End Property
-
-        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
-            Return Focus()
-        End Function
 #End Region
     End Class
 End Namespace

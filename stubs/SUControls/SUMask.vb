@@ -114,24 +114,6 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Public Property ButtonEnabled() As Boolean
-            Get
-                Return btn.Enabled
-            End Get
-            Set(ByVal value As Boolean)
-                btn.Enabled = value
-            End Set
-        End Property
-
-        Public Property ButtonVisible() As Boolean
-            Get
-                Return mHelpButton
-            End Get
-            Set(ByVal value As Boolean)
-                HelpButton = value
-            End Set
-        End Property
-
         Public Property Mask() As String Implements ISUMask.Mask
             Get
                 Return mMask
@@ -224,24 +206,6 @@ Namespace Global.SUControls
             End Get
             Set(ByVal value As Boolean)
                 Locked = value
-            End Set
-        End Property
-
-        Public Property SelectionStart() As Integer
-            Get
-                Return txt.SelectionStart
-            End Get
-            Set(ByVal value As Integer)
-                txt.SelectionStart = value
-            End Set
-        End Property
-
-        Public Property SelectionLength() As Integer
-            Get
-                Return txt.SelectionLength
-            End Get
-            Set(ByVal value As Integer)
-                txt.SelectionLength = value
             End Set
         End Property
 
@@ -491,10 +455,6 @@ Namespace Global.SUControls
                 Name = value
             End Set
         End Property
-
-        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
-            Return Focus()
-        End Function
 #End Region
     End Class
 End Namespace

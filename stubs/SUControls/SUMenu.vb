@@ -6,7 +6,6 @@ Namespace Global.SUControls
         Property HelpContextID() As Integer
         Property Text() As String
         Property Enabled() As Boolean
-        Property Visible() As Boolean
         Property Tag() As Object
         Property Name() As String
     End Interface
@@ -43,7 +42,7 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        Public Shadows Property Visible() As Boolean Implements ISUMenu.Visible
+        Public Shadows Property Visible() As Boolean
             Get
                 Return MyBase.Available
             End Get

@@ -4,7 +4,6 @@ Namespace Global.SUControls
     Public Interface ISUOptionButton
         Inherits ISUControl
         Event Click As EventHandler
-        Event Leave As EventHandler
         Property Value() As Boolean
         Property Checked() As Boolean
     End Interface
@@ -14,17 +13,6 @@ Namespace Global.SUControls
         Implements ISUOptionButton
 
         Public Shadows Event Click As EventHandler Implements ISUOptionButton.Click
-
-        Public Shadows Custom Event Leave As EventHandler Implements ISUOptionButton.Leave
-            AddHandler(ByVal value As EventHandler)
-                AddHandler MyBase.Leave, value
-            End AddHandler
-            RemoveHandler(ByVal value As EventHandler)
-                RemoveHandler MyBase.Leave, value
-            End RemoveHandler
-            RaiseEvent(ByVal sender As Object, ByVal e As EventArgs)
-            End RaiseEvent
-        End Event
 
         Public Property HelpContextID() As Integer
 
@@ -114,10 +102,6 @@ Namespace Global.SUControls
                 Name = value
             End Set
         End Property
-
-        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
-            Return Focus()
-        End Function
 #End Region
     End Class
 End Namespace

@@ -5,7 +5,6 @@
 Namespace Global.SUControls
     Public Interface ISUSSTab
         Inherits ISUControl
-        Event Click(ByRef PreviousTab As Short)
         Property Tab() As Short
         Property TabVisible(ByVal Index As Integer) As Boolean
         Property TabEnabled(ByVal Index As Integer) As Boolean
@@ -21,7 +20,7 @@ Namespace Global.SUControls
         Private mPrevious As Integer
         Private mSettingVisible As Boolean
 
-        Public Shadows Event Click(ByRef PreviousTab As Short) Implements ISUSSTab.Click
+        Public Shadows Event Click(ByRef PreviousTab As Short)
 
         Public Property TabMaxWidth() As Single
         Public Property TabCaptionAlignment() As StringAlignment
@@ -162,10 +161,6 @@ Namespace Global.SUControls
                 Name = value
             End Set
         End Property
-
-        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
-            Return Focus()
-        End Function
 #End Region
     End Class
 

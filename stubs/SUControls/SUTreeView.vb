@@ -5,10 +5,6 @@
 Namespace Global.SUControls
     Public Interface ISUTreeView
         Inherits ISUControl
-        Event NodeClick(ByVal Node As VBLibrary.VB6Node)
-        Event Click As EventHandler
-        Event KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
-        Event MouseDown(ByRef Button As Short, ByRef Shift As Short, ByRef x As Single, ByRef y As Single)
         ReadOnly Property Nodes() As SUTreeNodes
     End Interface
 
@@ -101,10 +97,10 @@ Namespace Global.SUControls
 
         Private ReadOnly mNodes As SUTreeNodes
 
-        Public Event NodeClick(ByVal Node As VBLibrary.VB6Node) Implements ISUTreeView.NodeClick
-        Public Shadows Event Click As EventHandler Implements ISUTreeView.Click
-        Public Shadows Event KeyDown(ByRef KeyCode As Short, ByRef Shift As Short) Implements ISUTreeView.KeyDown
-        Public Shadows Event MouseDown(ByRef Button As Short, ByRef Shift As Short, ByRef x As Single, ByRef y As Single) Implements ISUTreeView.MouseDown
+        Public Event NodeClick(ByVal Node As VBLibrary.VB6Node)
+        Public Shadows Event Click As EventHandler
+        Public Shadows Event KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
+        Public Shadows Event MouseDown(ByRef Button As Short, ByRef Shift As Short, ByRef x As Single, ByRef y As Single)
 
         Public Sub New()
             mNodes = New SUTreeNodes(Me)
@@ -220,10 +216,6 @@ Namespace Global.SUControls
                 Name = value
             End Set
         End Property
-
-        Private Function ISUControl_Focus() As Boolean Implements ISUControl.Focus
-            Return Focus()
-        End Function
 #End Region
     End Class
 End Namespace

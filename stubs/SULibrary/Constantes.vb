@@ -101,9 +101,6 @@ Namespace Global.SULibrary
     End Enum
 
     Public Enum enuSMsgBoxTipo
-        icoCritico = MsgBoxStyle.Critical
-        icoPergunta = MsgBoxStyle.Question Or MsgBoxStyle.YesNo
-        icoAlerta = MsgBoxStyle.Exclamation
         icoInformacao = MsgBoxStyle.Information
     End Enum
 
@@ -182,10 +179,6 @@ Namespace Global.SULibrary
         Public Const TABELA_DINAMICA As Integer = 2
         Public Const TIPO_RECORDSET_EXECUTA As Integer = 64
         Public Const NORMAL As Integer = 0
-        Public Const dbUseClientBatchCursor As Integer = 0
-        Public Const dbReadOnly As Integer = 4
-        Public Const dbOptimistic As Integer = 0
-        Public Const adExecuteNoRecords As Integer = 64
         Public Const SnpForwardOnly As Integer = 8
         Public Const TYPE_SNAPSHOT As Integer = 4
         Public Const glbTipoCURSOR_P_FWD_ONLY As Integer = 8
@@ -231,7 +224,6 @@ Namespace Global.SULibrary
         Public Const icoCritico As Integer = MsgBoxStyle.Critical
         Public Const icoPergunta As Integer = MsgBoxStyle.Question Or MsgBoxStyle.YesNo
         Public Const icoAlerta As Integer = MsgBoxStyle.Exclamation
-        Public Const icoInformacao As Integer = MsgBoxStyle.Information
         Public Const vbSMsgBoxCritical As Integer = MsgBoxStyle.Critical
         Public Const vbSMsgBoxExclamation As Integer = MsgBoxStyle.Exclamation
         Public Const eMsgCritical As Integer = MsgBoxStyle.Critical

@@ -15,7 +15,6 @@ Namespace Global.SULibrary
 
     ''' <summary>How a window of the system is opened.</summary>
     Public Enum enuJanelaSistema
-        JanelaNaoModal = 0
         JanelaModal = 1
     End Enum
 

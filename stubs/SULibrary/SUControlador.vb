@@ -19,9 +19,6 @@ Namespace Global.SULibrary
             End Get
         End Property
 
-        ''' <summary>Window handle of the window that opened the form.</summary>
-        Public Property HwndPai As Integer
-
     End Class
 
 End Namespace

@@ -90,12 +90,6 @@ Namespace Global.VBLibrary
 
         ' ---- used by SULibrary.modSUSQL ----
 
-        Friend ReadOnly Property EmTransacao As Boolean
-            Get
-                Return glfTransacao IsNot Nothing
-            End Get
-        End Property
-
         Friend Sub IniciaTransacao()
             If glfTransacao Is Nothing Then glfTransacao = Conexao.BeginTransaction()
         End Sub

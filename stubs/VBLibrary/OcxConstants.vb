@@ -23,7 +23,6 @@ End Namespace
 Namespace Global.VBLibrary.MSComctlLib
 
     Public Enum LabelEditConstants
-        tvwAutomatic = 0
         tvwManual = 1
     End Enum
 

@@ -35,7 +35,6 @@ Namespace Global.VBLibrary
         vbFlat = 0
         VB6Flat = 0
         vbAppearFlat = 0
-        vb3D = 1
     End Enum
 
     ''' <summary>Check box values under the name the converter gave them in some files.</summary>

@@ -21,24 +21,20 @@ Namespace Global.VBLibrary.VBRUN
     End Enum
 
     Public Enum FormBorderStyleConstants
-        vbBSNone = 0
         vbFixedSingle = 1
         FixedSingle = 1
         VB6_FixedSingle = 1
         Fixed3DSingle = 1
-        vbSizable = 2
         vbFixedDialog = 3
         vbSizableToolWindow = 5
     End Enum
 
     Public Enum BorderStyleConstants
         vbBSNone = 0
-        vbFixedSingle = 1
     End Enum
 
     Public Enum BackStyleConstants
         vbTransparent = 0
-        vbOpaque = 1
     End Enum
 
     Public Enum FillStyleConstants
@@ -46,7 +42,6 @@ Namespace Global.VBLibrary.VBRUN
         Solid = 0
         vbSolid = 0
         VB6_Solid = 0
-        vbFSTransparent = 1
     End Enum
 
     Public Enum KeyCodeConstants
@@ -58,17 +53,13 @@ Namespace Global.VBLibrary.VBRUN
     Public Enum CheckBoxConstants
         vbUnchecked = 0
         vbChecked = 1
-        vbGrayed = 2
     End Enum
 
     Public Enum ButtonConstants
-        vbButtonStandard = 0
         vbButtonGraphical = 1
     End Enum
 
     Public Enum ComboBoxConstants
-        vbComboDropdown = 0
-        vbComboSimple = 1
         vbComboDropdownList = 2
         ddlDropDownList = 2
     End Enum
@@ -76,56 +67,40 @@ Namespace Global.VBLibrary.VBRUN
     Public Enum StartUpPositionConstants
         vbStartUpManual = 0
         Manual = 0
-        vbStartUpOwner = 1
-        vbStartUpScreen = 2
-        vbStartUpWindowsDefault = 3
     End Enum
 
     Public Enum ScrollBarConstants
-        vbSBNone = 0
-        vbHorizontal = 1
-        vbVertical = 2
         vbBoth = 3
     End Enum
 
     Public Enum ScaleModeConstants
         vbUser = 0
-        vbTwips = 1
-        vbPixels = 3
     End Enum
 
     Public Enum DragConstants
-        vbCancel = 0
         vbBeginDrag = 1
-        vbEndDrag = 2
     End Enum
 
     ''' <summary>Flags of VB6PictureBox.Line: a plain line, or a box filled with the colour (VB6 "BF").</summary>
     <Flags>
     Public Enum GraphicsOptions
-        Line = 0
         BoxFilled = 8
     End Enum
 
     ''' <summary>Message box styles; both VB6 (vbCritical) and .NET (Critical) names, as files that
     ''' import VBRUN use MsgBoxStyle.Critical too.</summary>
     Public Enum MsgBoxStyle
-        vbOKOnly = 0
         OkOnly = 0
-        vbYesNo = 4
         YesNo = 4
         vbCritical = 16
         Critical = 16
-        vbQuestion = 32
         Question = 32
         vbExclamation = 48
         Exclamation = 48
     End Enum
 
     Public Enum FileAttribute
-        vbNormal = 0
         Normal = 0
-        vbDirectory = 16
     End Enum
 
     ''' <summary>Globals reached as VBRUN.vbCritical / VBRUN.vbExclamation, or bare with Imports VBLibrary.VBRUN.</summary>

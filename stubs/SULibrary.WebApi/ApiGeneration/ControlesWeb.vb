@@ -21,10 +21,6 @@ Namespace Global.SULibrary.WebApi.ApiGeneration
         Public Property Tag As Object Implements ISUControl.Tag
         Public Property Name As String = "" Implements ISUControl.Name
 
-        Public Function Focus() As Boolean Implements ISUControl.Focus
-            Return True
-        End Function
-
         ''' <summary>Takes the call's value: an object sets the properties it names, anything else is the control's value.</summary>
         Public Sub DefineValor(parValor As JToken)
             Dim locObjeto As JObject = TryCast(parValor, JObject)
@@ -90,7 +86,6 @@ Namespace Global.SULibrary.WebApi.ApiGeneration
         Implements ISUOptionButton
 
         Public Event Click As EventHandler Implements ISUOptionButton.Click
-        Public Event Leave As EventHandler Implements ISUOptionButton.Leave
 
         Private glfValor As Boolean
 
@@ -197,8 +192,6 @@ Namespace Global.SULibrary.WebApi.ApiGeneration
 
         Public Event Fetch(ByRef Row As Integer, ByRef Col As Short, ByRef Value As String) Implements ISUGrid.Fetch
         Public Event CellValidate(ByRef Row As Integer, ByRef Col As Short, ByRef Value As String, ByRef Cancel As Boolean) Implements ISUGrid.CellValidate
-        Public Event RowInsert(Row As Integer) Implements ISUGrid.RowInsert
-        Public Event RowDelete(Row As Integer) Implements ISUGrid.RowDelete
         Public Event RowChange As EventHandler Implements ISUGrid.RowChange
         Public Event RowInfo(Row As Integer) Implements ISUGrid.RowInfo
         Public Event ClickOnPoint(Row As Integer, Col As Short, Button As Short, ByRef Cancel As Boolean) Implements ISUGrid.ClickOnPoint
