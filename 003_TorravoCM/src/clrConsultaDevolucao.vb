@@ -666,9 +666,9 @@ TrataErro:
                 ' other operations use vlCustoItem. For example, 2.5 × 4.0000 gives 10.
                 Case 7
                     If trgItemDevolucao.Recordset("cdOperacao").Value = 3 Then
-                        Value = CStr(Val(trgItemDevolucao.ColumnText(6)) * Val(trgItemDevolucao.ColumnText(8)))
+                        Value = CStr(CDbl(trgItemDevolucao.ColumnText(6)) * CDbl(trgItemDevolucao.ColumnText(8)))
                     Else
-                        locDlxuTotal = Val(trgItemDevolucao.ColumnText(6)) * Val(trgItemDevolucao.Recordset("vlCustoItem").Value)
+                        locDlxuTotal = CDbl(trgItemDevolucao.ColumnText(6)) * Val(trgItemDevolucao.Recordset("vlCustoItem").Value)
                         Value = CStr(locDlxuTotal)
                     End If
                 Case 8
