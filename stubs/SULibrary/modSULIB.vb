@@ -405,6 +405,7 @@ Namespace Global.SULibrary
 
         ''' <summary>Closes the form (the active one without a form).</summary>
         Public Sub supFechaForm(Optional parForm As Object = Nothing)
+            If parForm Is Nothing AndAlso glbTelaWeb IsNot Nothing Then Exit Sub ' a screen without a window: none to close
             Dim locForm As Form = If(TryCast(parForm, Form), Form.ActiveForm)
             If locForm IsNot Nothing Then locForm.Close()
         End Sub
