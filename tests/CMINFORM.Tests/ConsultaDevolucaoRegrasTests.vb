@@ -13,9 +13,7 @@ Public Class ConsultaDevolucaoRegrasTests
         Dim locLinhas As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locRequisitante = locDados.Requisitante("SECRETARIA DE TESTE")
                             Dim locFornecedor = locDados.Fornecedor("PAPELARIA DE TESTE")
@@ -33,21 +31,19 @@ Public Class ConsultaDevolucaoRegrasTests
                             Dim locInicio = Sessao.Mensagens.Count
                             For Each locAoFornecedor In {False, True}
                                 Dim locForm = Sessao.Abre(Of frmConsultaDevolucao)(locMdi.mnuCDevolucao)
-                                Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                                Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio)
-                                Sessao.Digita(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim)
-                                Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.sbbButtonBar)
+                                Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
+                                                locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.sbbButtonBar)
                                 If locAoFornecedor Then locForm.optDevolucao0.Checked = True Else locForm.optDevolucao1.Checked = True
                                 Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                                 locLinhas.AddRange(Sessao.Linhas(locForm.trgDevolucao, 4, If(locAoFornecedor, 5, 7), If(locAoFornecedor, 9, 11)))
                                 locForm.tabDevolucoes.SelectedIndex = 1
                                 System.Windows.Forms.Application.DoEvents()
-                                locLinhas.AddRange(Sessao.Linhas(locForm.trgItemDevolucao, 1, 2, If(locAoFornecedor, 5, 4), 6, 7).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i > 1, CDec(c).ToString("0.##"), c)))))
+                                locLinhas.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgItemDevolucao, 1, 2, If(locAoFornecedor, 5, 4), 6, 7), -1, 2))
                                 locForm.Close()
                             Next
                             locMensagens = Sessao.MensagensDesde(locInicio)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locLinhas)

@@ -1,4 +1,3 @@
-Imports System.Windows.Forms
 Imports SULibrary.modSUSQL
 Imports Torravo.CM
 Imports Xunit
@@ -14,14 +13,11 @@ Public Class ConsultaTabelasRegrasTests
     Public Sub AlmoxarifadoFiltraPelaUnidadeGestoraEAvisaQuandoNaoHaPermitidos()
         Dim locPorUnidade As New List(Of String)
         Dim locSemPermissao As New List(Of String)
-        Dim locMensagens As New List(Of String)
+        Dim locMensagens As String() = Nothing
         Dim locAlmox As Integer
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
-                        Dim locRs As VBLibrary.DAORecordset = Nothing
-                        Assert.True(supCreateRecordsetParametros("SELECT COALESCE(MAX(cdAlmoxarifado), 0) + 1 FROM Almoxarifado", locRs))
-                        locAlmox = CInt(locRs(0).Value)
-                        locRs.Close()
+                        locAlmox = CInt(Cadastros.Valor("SELECT COALESCE(MAX(cdAlmoxarifado), 0) + 1 FROM Almoxarifado"))
                         Const locUnidade As Integer = 9301
                         Try
                             ' Two warehouses of the test user; only the first belongs to the unit.
@@ -32,33 +28,23 @@ Public Class ConsultaTabelasRegrasTests
                             Next
                             supExecutaParametros("INSERT INTO UnidadeGestoraXAlmoxarifado (cdUnidadeGestora, cdAlmoxarifado) VALUES (@p0, @p1)", locUnidade, locAlmox)
 
-                            Dim locInicio As Integer = Sessao.Mensagens.Count
-                            locMdi.mnuCAlmoxarifado.PerformClick()
-                            Application.DoEvents()
-                            Dim locForm As frmConsultaTabelas = Application.OpenForms.OfType(Of frmConsultaTabelas)().Last()
-                            locForm.Refresh()
-                            Application.DoEvents()
+                            Sessao.NaTela(Of frmConsultaTabelas)(locMdi.mnuCAlmoxarifado, locMensagens,
+                                Sub(locForm)
+                                    locForm.mskUnidadeGestora.Text = CStr(locUnidade)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locPorUnidade.AddRange(Sessao.Linhas(locForm.trgConsulta, 1, 2))
 
-                            locForm.mskUnidadeGestora.Text = CStr(locUnidade)
-                            locForm.sbbButtonBar.Buttons("Consulta").PerformClick()
-                            Application.DoEvents()
-                            locPorUnidade.AddRange(Linhas(locForm))
+                                    ' Without any permitted warehouse, the whole list is empty and the screen says so.
+                                    supExecutaParametros("DELETE FROM PermissaoAlmoxarifado WHERE cdUsuario = @p0", Sessao.UsuarioTeste)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Limpa")
+                                    locForm.mskUnidadeGestora.Text = "9999"
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locSemPermissao.AddRange(Sessao.Linhas(locForm.trgConsulta, 1, 2))
 
-                            ' Without any permitted warehouse, the whole list is empty and the screen says so.
-                            supExecutaParametros("DELETE FROM PermissaoAlmoxarifado WHERE cdUsuario = @p0", Sessao.UsuarioTeste)
-                            locForm.sbbButtonBar.Buttons("Limpa").PerformClick()
-                            Application.DoEvents()
-                            locForm.mskUnidadeGestora.Text = "9999"
-                            locForm.sbbButtonBar.Buttons("Consulta").PerformClick()
-                            Application.DoEvents()
-                            locSemPermissao.AddRange(Linhas(locForm))
-
-                            ' The unit left empty, nothing is queried.
-                            locForm.mskUnidadeGestora.Text = ""
-                            locForm.sbbButtonBar.Buttons("Consulta").PerformClick()
-                            Application.DoEvents()
-                            locMensagens.AddRange(Sessao.Mensagens.Skip(locInicio))
-                            locForm.Close()
+                                    ' The unit left empty, nothing is queried.
+                                    locForm.mskUnidadeGestora.Text = ""
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                End Sub)
                         Finally
                             supExecutaParametros("DELETE FROM PermissaoAlmoxarifado WHERE cdUsuario = @p0", Sessao.UsuarioTeste)
                             supExecutaParametros("DELETE FROM UnidadeGestoraXAlmoxarifado WHERE cdAlmoxarifado IN (@p0, @p1)", locAlmox, locAlmox + 1)
@@ -66,19 +52,9 @@ Public Class ConsultaTabelasRegrasTests
                         End Try
                     End Sub)
 
-        Assert.Equal({locAlmox & " ALMOXARIFADO DE TESTE " & locAlmox}, locPorUnidade.ToArray())
+        Assert.Equal({locAlmox & "|ALMOXARIFADO DE TESTE " & locAlmox}, locPorUnidade.ToArray())
         Assert.Empty(locSemPermissao)
         Assert.Equal({"A tabela Almoxarifado não possui registros a serem consultados!", "Este campo tem conteúdo obrigatório"}, locMensagens.ToArray())
     End Sub
-
-    ''' <summary>The rows the grid shows (code and description).</summary>
-    Private Shared Function Linhas(parForm As frmConsultaTabelas) As List(Of String)
-        Dim locLinhas As New List(Of String)
-        For locLinha As Integer = 1 To parForm.trgConsulta.Rows
-            parForm.trgConsulta.RowIndex = locLinha
-            locLinhas.Add(parForm.trgConsulta.ColumnText(1) & " " & parForm.trgConsulta.ColumnText(2))
-        Next
-        Return locLinhas
-    End Function
 
 End Class

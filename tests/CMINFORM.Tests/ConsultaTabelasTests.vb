@@ -1,4 +1,3 @@
-Imports System.Windows.Forms
 Imports SULibrary.modSUSQL
 Imports Torravo.CM
 Imports Xunit
@@ -8,10 +7,10 @@ Public Class ConsultaTabelasTests
 
     <Fact>
     Public Sub AlmoxarifadoListaOsAlmoxarifadosDoUsuario()
-        Dim locLinhas As New List(Of String)
-        Dim locMensagens As Integer
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locMensagens As String() = Nothing
         Sessao.Tela(Sub()
-                        Sessao.Inicia()
+                        Dim locMdi = Sessao.Inicia()
                         ' Two warehouses of the test user, and one of another user that must not show.
                         RemoveAlmoxarifados()
                         supExecutaParametros("INSERT INTO Almoxarifado (cdAlmoxarifado, dsAlmoxarifado) VALUES (@p0, @p1)", 9311, "ALMOXARIFADO CENTRAL DE TESTE")
@@ -21,28 +20,18 @@ Public Class ConsultaTabelasTests
                         supExecutaParametros("INSERT INTO PermissaoAlmoxarifado (cdUsuario, cdAlmoxarifado) VALUES (@p0, @p1)", Sessao.UsuarioTeste, 9312)
                         supExecutaParametros("INSERT INTO PermissaoAlmoxarifado (cdUsuario, cdAlmoxarifado) VALUES (@p0, @p1)", Sessao.UsuarioTeste + 1, 9313)
 
-                        locMensagens = Sessao.Mensagens.Count
-                        Sessao.Inicia().mnuCAlmoxarifado.PerformClick()
-                        Application.DoEvents()
-                        Dim locForm As frmConsultaTabelas = Application.OpenForms.OfType(Of frmConsultaTabelas)().Last()
-                        locForm.Refresh()
-                        Application.DoEvents()
-
-                        ' A management unit from 9990 up takes every warehouse the user may see.
-                        locForm.mskUnidadeGestora.Text = "9999"
-                        locForm.sbbButtonBar.Buttons("Consulta").PerformClick()
-                        Application.DoEvents()
-
-                        For locLinha As Integer = 1 To locForm.trgConsulta.Rows
-                            locForm.trgConsulta.RowIndex = locLinha
-                            locLinhas.Add(locForm.trgConsulta.ColumnText(1) & " " & locForm.trgConsulta.ColumnText(2))
-                        Next
-                        locForm.Close()
+                        Sessao.NaTela(Of frmConsultaTabelas)(locMdi.mnuCAlmoxarifado, locMensagens,
+                            Sub(locForm)
+                                ' A management unit from 9990 up takes every warehouse the user may see.
+                                locForm.mskUnidadeGestora.Text = "9999"
+                                Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                locLinhas = Sessao.Linhas(locForm.trgConsulta, 1, 2)
+                            End Sub)
                         RemoveAlmoxarifados()
                     End Sub)
 
-        Assert.Empty(Sessao.Mensagens.Skip(locMensagens))
-        Assert.Equal({"9311 ALMOXARIFADO CENTRAL DE TESTE", "9312 ALMOXARIFADO DA SAUDE DE TESTE"}, locLinhas.ToArray())
+        Assert.Empty(locMensagens)
+        Assert.Equal({"9311|ALMOXARIFADO CENTRAL DE TESTE", "9312|ALMOXARIFADO DA SAUDE DE TESTE"}, locLinhas.ToArray())
     End Sub
 
     ''' <summary>Every other entry of Consultas > Tabelas lists its own table: the test's row shows with its columns.</summary>
