@@ -11,14 +11,6 @@ Imports Xunit
 ''' </summary>
 Public Class RelatorioFichaMovimentacaoTCMCETests
 
-    ''' <summary>Runs the entry's handler as mdiPrincipal's Click does and returns the screen it opened.</summary>
-    Private Shared Function Abre(parMdi As mdiPrincipal) As FrmFichaMovimentoTCMCE
-        parMdi.Controlador.mnuMenu = parMdi.mnuFichaMovimentacaoTCMCE
-        parMdi.Controlador.mnuFichaMovimentacaoTCMCE_Click()
-        Application.DoEvents()
-        Return Application.OpenForms.OfType(Of FrmFichaMovimentoTCMCE)().Last()
-    End Function
-
     <Fact>
     Public Sub ImprimeSaldoInicialMovimentosESaldoFinal()
         Dim locLinhas As List(Of String) = Nothing
@@ -37,7 +29,7 @@ Public Class RelatorioFichaMovimentacaoTCMCETests
                                            Today.ToString("dd/MM/yyyy") & " S 3,00 7,50 Requisição 601 ORGAO DE TESTE",
                                            "Saldo Final Quantidade: 7,00 Valor: 17,50"}
 
-                            locLinhas = Sessao.Imprime(Function() Abre(locMdi), locMensagens,
+                            locLinhas = Sessao.Imprime(Function() Sessao.AbrePeloControlador(Of FrmFichaMovimentoTCMCE)(locMdi, locMdi.mnuFichaMovimentacaoTCMCE), locMensagens,
                                 Sub(locForm)
                                     Sessao.Preenche(locForm, locForm.mskDtInicial, locMesPassado.AddDays(1).ToString("ddMMyyyy"),
                                                     locForm.mskDtFinal, Today.ToString("ddMMyyyy"), locForm.mskCdAlmoxarifado, CStr(locAlmox),
@@ -60,7 +52,7 @@ Public Class RelatorioFichaMovimentacaoTCMCETests
         Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
 
-                            locRelatorio = Sessao.Imprime(Function() Abre(locMdi), locMensagens,
+                            locRelatorio = Sessao.Imprime(Function() Sessao.AbrePeloControlador(Of FrmFichaMovimentoTCMCE)(locMdi, locMdi.mnuFichaMovimentacaoTCMCE), locMensagens,
                                 Sub(locForm)
                                     Sessao.Digita(locForm, locForm.mskDtFinal, Today.AddDays(1).ToString("ddMMyyyy"), locForm.mskCdAlmoxarifado)
                                     Sessao.Preenche(locForm, locForm.mskDtFinal, Today.AddDays(-1).ToString("ddMMyyyy"),

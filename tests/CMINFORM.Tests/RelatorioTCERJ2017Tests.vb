@@ -11,16 +11,6 @@ Imports Xunit
 ''' </summary>
 Public Class RelatorioTCERJ2017Tests
 
-    ''' <summary>Runs the entry's handler as mdiPrincipal's Click does and returns the screen it opened, shown.</summary>
-    Private Shared Function Abre(parMdi As mdiPrincipal) As frmRelatorioTCERJ2017
-        parMdi.Controlador.mnuMenu = parMdi.mnuTCERJ_2017
-        parMdi.Controlador.mnuTCERJ_2017_Click()
-        Dim locForm = Application.OpenForms.OfType(Of frmRelatorioTCERJ2017)().Last()
-        locForm.Refresh()
-        Application.DoEvents()
-        Return locForm
-    End Function
-
     ''' <summary>Runs parAcao; the footers it saves (one row a model) are removed unless they were there before.</summary>
     Private Shared Sub ComRodapes(parAcao As Action)
         Dim locTabelas = {"RODAPE_RELATORIO_MODELO21_TCE_RJ", "RODAPE_RELATORIO_MODELO24_TCE_RJ", "RODAPE_RELATORIO_MODELO30_TCE_RJ"}
@@ -51,7 +41,7 @@ Public Class RelatorioTCERJ2017Tests
                                            Cadastros.Executa("UPDATE Movimento SET sldQuantidade = 14, vlCustoMedio = 2.5 WHERE nrLancamento = @p0", locDados.Nota(locAlmox, locDados.Fornecedor("OUTRO FORNECEDOR"), "501", locMesPassado, locPapel, 10, 2.5D))
                                            Cadastros.Executa("UPDATE Movimento SET sldQuantidade = 11, vlCustoMedio = 2.5 WHERE nrLancamento = @p0", locDados.Requisicao(locAlmox, locDados.Requisitante("ORGAO DE TESTE"), "601", Today, locPapel, 3, 2.5D))
 
-                                           locRelatorio = Sessao.Imprime(Function() Abre(locMdi), locMensagens,
+                                           locRelatorio = Sessao.Imprime(Function() Sessao.AbrePeloControlador(Of frmRelatorioTCERJ2017)(locMdi, locMdi.mnuTCERJ_2017), locMensagens,
                                                Sub(locForm)
                                                    Sessao.Preenche(locForm, locForm.mskModelo21Exercicio, CStr(Today.Year),
                                                                    locForm.mskModelo21UnidadeGestora, CStr(locDados.UnidadeGestora),
@@ -90,7 +80,7 @@ Public Class RelatorioTCERJ2017Tests
         Sessao.ComDados(Sub(locMdi, locDados)
                             ComRodapes(Sub()
                                            locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
-                                           Sessao.NaTela(Function() Abre(locMdi), locMensagens,
+                                           Sessao.NaTela(Function() Sessao.AbrePeloControlador(Of frmRelatorioTCERJ2017)(locMdi, locMdi.mnuTCERJ_2017), locMensagens,
                                                Sub(locForm)
                                                    Sessao.Digita(locForm, locForm.mskModelo21Exercicio, CStr(Today.Year + 1), locForm.mskModelo21UnidadeGestora)
                                                    Sessao.Preenche(locForm, locForm.mskModelo21Exercicio, CStr(Today.Year),
@@ -105,7 +95,7 @@ Public Class RelatorioTCERJ2017Tests
                                                    Sessao.Digita(locForm, locForm.mskModelo30FiltroDataInicial, "0101" & Today.Year, locForm.mskModelo30FiltroDataFinal)
                                                End Sub)
 
-                                           Dim locTela = Abre(locMdi)
+                                           Dim locTela = Sessao.AbrePeloControlador(Of frmRelatorioTCERJ2017)(locMdi, locMdi.mnuTCERJ_2017)
                                            locNome = locTela.mskModelo21AutenticacaoNome.Text
                                            locTela.Close()
                                        End Sub)

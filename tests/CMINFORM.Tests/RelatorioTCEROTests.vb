@@ -11,16 +11,6 @@ Imports Xunit
 ''' </summary>
 Public Class RelatorioTCEROTests
 
-    ''' <summary>Runs the entry's handler as mdiPrincipal's Click does and returns the screen it opened, shown.</summary>
-    Private Shared Function Abre(parMdi As mdiPrincipal) As frmRelatorioTCEROCM
-        parMdi.Controlador.mnuMenu = parMdi.mnuTCERO
-        parMdi.Controlador.mnuTCERO_Click()
-        Dim locForm = Application.OpenForms.OfType(Of frmRelatorioTCEROCM)().Last()
-        locForm.Refresh()
-        Application.DoEvents()
-        Return locForm
-    End Function
-
     ''' <summary>The entity's parameters the report needs, and the signatures' parameters emptied (Dispose gives them back).</summary>
     Private Shared Sub Parametros(parDados As Cadastros, parMunicipio As String)
         parDados.Parametro("Municipio", parMunicipio)
@@ -43,7 +33,7 @@ Public Class RelatorioTCEROTests
                             locDados.Nota(locAlmox, locDados.Fornecedor("FORNECEDOR DE TESTE"), "501", locMesPassado, locPapel, 10, 2.5D)
                             locDados.Requisicao(locAlmox, locDados.Requisitante("ORGAO DE TESTE"), "601", Today, locPapel, 3, 2.5D)
 
-                            locLinhas = Sessao.Imprime(Function() Abre(locMdi), locMensagens,
+                            locLinhas = Sessao.Imprime(Function() Sessao.AbrePeloControlador(Of frmRelatorioTCEROCM)(locMdi, locMdi.mnuTCERO), locMensagens,
                                 Sub(locForm)
                                     Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
                                                     locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskDtFinal, Today.ToString("ddMMyyyy"),
@@ -72,7 +62,7 @@ Public Class RelatorioTCEROTests
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
 
                             Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Abre(locMdi)
+                            Dim locForm = Sessao.AbrePeloControlador(Of frmRelatorioTCEROCM)(locMdi, locMdi.mnuTCERO)
                             Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
                                             locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskDtFinal)
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
@@ -81,7 +71,7 @@ Public Class RelatorioTCEROTests
                             Sessao.Relatorio()
                             locForm.Close()
 
-                            locForm = Abre(locMdi)
+                            locForm = Sessao.AbrePeloControlador(Of frmRelatorioTCEROCM)(locMdi, locMdi.mnuTCERO)
                             locTitular = locForm.mskTitularUn.Text
                             locDados.Parametro("Municipio", "")
                             Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
