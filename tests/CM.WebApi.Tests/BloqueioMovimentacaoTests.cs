@@ -64,7 +64,7 @@ namespace CM.WebApi.Tests
                 host.Evento(Tela + "optBloqueio_Click", new { optBloqueio = true, optDesbloqueio = false });
                 var tela = host.Evento(Tela + "sbbButtonBar_Grava", new { txtdsMotivo = "", mskdtBloqueio = "03/2024" });
 
-                Assert.Equal(new[] { "O campo \"txtdsMotivo\" deve ser preenchido." }, tela["Mensagens"].Select(m => (string)m));
+                Assert.Equal(new[] { "O campo \"txtdsMotivo\" deve ser preenchido." }, WebApiHost.Mensagens(tela));
                 Assert.Null(DtBloqueio());
                 Assert.Empty(Log());
             }

@@ -41,7 +41,7 @@ namespace CM.WebApi.Tests
                 Assert.Equal(new[] { "COMISSAO DE TESTE", "31/12/2024" }, new[] { (string)tela["Controles"]["mskNomeComissao"]["Text"], (string)tela["Controles"]["mskdtFinal"]["Text"] });
                 Assert.Equal(new[] { Codigo + "|INTEGRANTE DE TESTE|" + Codigo + "|CARGO DE TESTE" }, Celulas(tela["Controles"]["tgrIntegranteComissao"]));
                 tela = host.Evento(comissao + "sbbButtonBar_Grava", new { mskNomeComissao = "COMISSAO ALTERADA", mskdtFinal = "30/06/2024" });
-                Assert.Equal(new[] { "Comissão de inventário gravada com sucesso." }, tela["Mensagens"].Select(m => (string)m));
+                Assert.Equal(new[] { "Comissão de inventário gravada com sucesso." }, WebApiHost.Mensagens(tela));
                 var gravada = WebApiHost.Le("SELECT NOME_COMISSAO, DATA_FINAL_VIGENCIA, CODIGO_INTEGRANTE FROM COMISSAO_INVENTARIO C JOIN COMISSAO_INVENTARIO_INTEGRANTE I ON I.ID_COMISSAO_INVENTARIO = C.ID WHERE NUMERO_PORTARIA = @p0", Portaria).Single();
                 Assert.Equal(new object[] { "COMISSAO ALTERADA", new DateTime(2024, 6, 30), Codigo }, new[] { gravada["NOME_COMISSAO"], gravada["DATA_FINAL_VIGENCIA"], gravada["CODIGO_INTEGRANTE"] });
 
@@ -56,11 +56,11 @@ namespace CM.WebApi.Tests
                 const string estorno = "api/clrDadosEstorno/";
                 host.Evento(estorno + "Form_Load", new { });
                 tela = host.Evento(estorno + "mskdtEstorno_Leave", new { mskdtEstorno = DateTime.Today.AddDays(1).ToString("dd/MM/yyyy") });
-                Assert.Equal(new[] { "Data de Estorno superior a data atual." }, tela["Mensagens"].Select(m => (string)m));
+                Assert.Equal(new[] { "Data de Estorno superior a data atual." }, WebApiHost.Mensagens(tela));
                 tela = host.Evento(estorno + "mskdtEstorno_Leave", new { mskdtEstorno = DateTime.Today.ToString("dd/MM/yyyy") });
                 Assert.True((bool)tela["Controles"]["sbbButtonBar"]["Buttons"]["Estorna"]["Enabled"]);
                 tela = host.Evento(estorno + "sbbButtonBar_OutrosEventos", new { parEvento = "Estorna", mskJustificativa = "" });
-                Assert.Equal(new[] { "O campo \"mskJustificativa\" deve ser preenchido." }, tela["Mensagens"].Select(m => (string)m));
+                Assert.Equal(new[] { "O campo \"mskJustificativa\" deve ser preenchido." }, WebApiHost.Mensagens(tela));
                 tela = host.Evento(estorno + "sbbButtonBar_OutrosEventos", new { parEvento = "Estorna", mskJustificativa = "Lançado em dobro" });
                 Assert.Empty(tela["Mensagens"]);
             }

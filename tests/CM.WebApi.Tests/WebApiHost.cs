@@ -96,6 +96,9 @@ namespace CM.WebApi.Tests
         /// <summary>An event of a screen controller (api/clrX/evento) with the screen's values by name as its JSON body; the answer (Controles, Mensagens).</summary>
         public JObject Evento(string caminho, object valores) => (JObject)Envia(HttpMethod.Post, caminho, JObject.FromObject(valores).ToString());
 
+        /// <summary>The texts of the messages an event's answer gives.</summary>
+        public static string[] Mensagens(JToken tela) => tela["Mensagens"].Select(m => (string)m).ToArray();
+
         private JToken Envia(HttpMethod metodo, string caminho, string json)
         {
             if (token == null)
