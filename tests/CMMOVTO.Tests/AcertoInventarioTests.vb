@@ -9,20 +9,14 @@ Public Class AcertoInventarioTests
 
     ''' <summary>Types the adjustment's header (storeroom, date, number, reason) and the material; gives the balance the screen shows.</summary>
     Private Shared Function Acerto(parTela As Torravo.CM.frmAcertoVenc, parAlmox As Integer, parNrAcerto As String, parMotivo As Integer, parMaterial As Integer) As String
-        Cadastros.Digita(parTela, parTela.mskcdAlmoxarifado, CStr(parAlmox), parTela.mskdtMovimento)
-        Cadastros.Digita(parTela, parTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), parTela.msknrAcerto)
-        Cadastros.Digita(parTela, parTela.msknrAcerto, parNrAcerto, parTela.mskcdMotivo)
-        Cadastros.Digita(parTela, parTela.mskcdMotivo, CStr(parMotivo), parTela.mskcdMaterial)
-        Cadastros.Digita(parTela, parTela.mskcdMaterial, CStr(parMaterial), parTela.mskAlterarSaldo)
+        Cadastros.Preenche(parTela, parTela.mskcdAlmoxarifado, CStr(parAlmox), parTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
+                           parTela.msknrAcerto, parNrAcerto, parTela.mskcdMotivo, CStr(parMotivo), parTela.mskcdMaterial, CStr(parMaterial),
+                           parTela.mskAlterarSaldo)
         Return parTela.msksldQuantidade.Text
     End Function
 
     Private Shared Function Abre() As Torravo.CM.frmAcertoVenc
-        Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuAcerto.PerformClick()
-        Programa.ProcessaEventos()
-        Dim locTela = Torravo.CM.My.MyProject.Forms.frmAcertoVenc
-        locTela.Refresh()
-        Programa.ProcessaEventos()
+        Dim locTela = DirectCast(Telas.Abre("mnuAcerto"), Torravo.CM.frmAcertoVenc)
         Return locTela
     End Function
 
@@ -32,11 +26,8 @@ Public Class AcertoInventarioTests
         Programa.Executa(Sub()
                              Using locCadastros As New Cadastros(), locMensagens As New Mensagens()
                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locUnidade As Integer = locCadastros.Unidade()
-                                 Dim locMaterial1 As Integer = locCadastros.Material(locUnidade)
-                                 Dim locMaterial2 As Integer = locCadastros.Material(locUnidade)
-                                 locCadastros.Saldo(locAlmox, locMaterial1, 10, 2.5D)
-                                 locCadastros.Saldo(locAlmox, locMaterial2, 4, 1.25D)
+                                 Dim locMateriais = locCadastros.Materiais(locAlmox, {10, 2.5D}, {4, 1.25D})
+                                 Dim locMaterial1 As Integer = locMateriais(0), locMaterial2 As Integer = locMateriais(1)
                                  Dim locMotivo As Integer = locCadastros.Motivo()
                                  Dim locTela = Abre()
                                  ' 13 counted where 10 were, 3 where 4 were.
@@ -52,7 +43,7 @@ Public Class AcertoInventarioTests
                                  Assert.Equal({locMaterial1 & "|8|1/" & Today.Year & "|3|0|2.5", locMaterial2 & "|9|2/" & Today.Year & "|0|1|1.25"},
                                               Cadastros.Linhas("SELECT cdMaterial, cdOperacao, nrDocumento, qtdeEntrada, qtdeSaida, vlCustoItem FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao <> 0 ORDER BY nrLancamento", locAlmox))
                                  Assert.Equal({locMaterial1 & "|13|32.5|2.5", locMaterial2 & "|3|3.75|1.25"},
-                                              Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor, vlCustoMedio FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
+                                              Cadastros.Saldos(locAlmox))
                              End Using
                          End Sub)
     End Sub
@@ -70,8 +61,7 @@ Public Class AcertoInventarioTests
                                  Acerto(locTela, locAlmox, "", locMotivo + 1, locMaterial + 1)
                                  Assert.Equal("Motivo não cadastrado.", locMensagens.Textos.First())
                                  locMensagens.Textos.Clear()
-                                 Cadastros.Digita(locTela, locTela.mskcdMotivo, CStr(locMotivo), locTela.mskcdMaterial)
-                                 Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial + 1), locTela.mskAlterarSaldo)
+                                 Cadastros.Preenche(locTela, locTela.mskcdMotivo, CStr(locMotivo), locTela.mskcdMaterial, CStr(locMaterial + 1), locTela.mskAlterarSaldo)
                                  Assert.Equal("Material não cadastro.", locMensagens.Textos.First())
                                  locMensagens.Textos.Clear()
                                  locTela.Close()
@@ -80,7 +70,7 @@ Public Class AcertoInventarioTests
                                  Acerto(locTela, locAlmox, "", locMotivo, locMaterial)
                                  Cadastros.Digita(locTela, locTela.mskAlterarSaldo, "7", locTela.trgMaterial)
                                  Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
-                                 Assert.Equal({locMaterial & "|7|17.5|2.5"}, Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor, vlCustoMedio FROM Saldo WHERE cdAlmoxarifado = @p0", locAlmox))
+                                 Assert.Equal({locMaterial & "|7|17.5|2.5"}, Cadastros.Saldos(locAlmox))
                                  locMensagens.Textos.Clear()
                                  Acerto(locTela, locAlmox, "1/" & Today.Year, locMotivo, locMaterial)
                                  ' Typed again with its number, the adjustment may be reversed.
@@ -91,7 +81,7 @@ Public Class AcertoInventarioTests
                                  Assert.StartsWith("O estorno deste Acerto de Saldo irá alterar o saldo do material.", locMensagens.Textos.Single())
                                  Assert.EndsWith("Confirma a Estorno?", locMensagens.Textos.Single())
                                  locTela.Close()
-                                 Assert.Equal({locMaterial & "|10|25|2.5"}, Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor, vlCustoMedio FROM Saldo WHERE cdAlmoxarifado = @p0", locAlmox))
+                                 Assert.Equal({locMaterial & "|10|25|2.5"}, Cadastros.Saldos(locAlmox))
                                  Assert.Equal({"9|3|2.5"}, Cadastros.Linhas("SELECT cdOperacao, qtdeSaida, vlCustoItem FROM MovimentoEstorno WHERE cdAlmoxarifado = @p0", locAlmox))
                              End Using
                          End Sub)

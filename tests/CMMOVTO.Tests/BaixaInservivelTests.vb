@@ -9,23 +9,15 @@ Public Class BaixaInservivelTests
 
     ''' <summary>Opens the screen and types the write-off's header: storeroom, a new number, reason, date.</summary>
     Private Shared Function AbreBaixa(parAlmox As Integer, parMotivo As Integer) As Torravo.CM.frmBaixaInservivel
-        Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuBaixaInservivel.PerformClick()
-        Programa.ProcessaEventos()
-        Dim locTela = Torravo.CM.My.MyProject.Forms.frmBaixaInservivel
-        locTela.Refresh()
-        Programa.ProcessaEventos()
-        Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.msknrBaixa)
-        Cadastros.Digita(locTela, locTela.msknrBaixa, "", locTela.mskcdMotivo)
-        Cadastros.Digita(locTela, locTela.mskcdMotivo, CStr(parMotivo), locTela.mskdtMovimento)
-        Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.mskcdMaterial)
+        Dim locTela = DirectCast(Telas.Abre("mnuBaixaInservivel"), Torravo.CM.frmBaixaInservivel)
+        Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.msknrBaixa, "", locTela.mskcdMotivo, CStr(parMotivo),
+                           locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.mskcdMaterial)
         Return locTela
     End Function
 
     ''' <summary>Types a material, the quantity written off and the justification; leaving it adds the item to the grid.</summary>
     Private Shared Sub Item(parTela As Torravo.CM.frmBaixaInservivel, parMaterial As Integer, parQtde As String)
-        Cadastros.Digita(parTela, parTela.mskcdMaterial, CStr(parMaterial), parTela.mskqtdBaixar)
-        Cadastros.Digita(parTela, parTela.mskqtdBaixar, parQtde, parTela.mskdsJustificativa)
-        Cadastros.Digita(parTela, parTela.mskdsJustificativa, "Quebrado", parTela.trgItens)
+        Cadastros.Preenche(parTela, parTela.mskcdMaterial, CStr(parMaterial), parTela.mskqtdBaixar, parQtde, parTela.mskdsJustificativa, "Quebrado", parTela.trgItens)
     End Sub
 
     <Fact>
@@ -34,11 +26,8 @@ Public Class BaixaInservivelTests
         Programa.Executa(Sub()
                              Using locCadastros As New Cadastros(), locMensagens As New Mensagens()
                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locUnidade As Integer = locCadastros.Unidade()
-                                 Dim locMaterial1 As Integer = locCadastros.Material(locUnidade)
-                                 Dim locMaterial2 As Integer = locCadastros.Material(locUnidade)
-                                 locCadastros.Saldo(locAlmox, locMaterial1, 10, 2.5D)
-                                 locCadastros.Saldo(locAlmox, locMaterial2, 4, 1.25D)
+                                 Dim locMateriais = locCadastros.Materiais(locAlmox, {10, 2.5D}, {4, 1.25D})
+                                 Dim locMaterial1 As Integer = locMateriais(0), locMaterial2 As Integer = locMateriais(1)
                                  Dim locTela = AbreBaixa(locAlmox, locCadastros.Motivo())
                                  Item(locTela, locMaterial1, "3")
                                  Item(locTela, locMaterial2, "1")
@@ -51,7 +40,7 @@ Public Class BaixaInservivelTests
                                  Assert.Equal({locMaterial1 & "|1/" & Today.Year & "|3|2.5", locMaterial2 & "|1/" & Today.Year & "|1|1.25"},
                                               Cadastros.Linhas("SELECT cdMaterial, nrBaixaInservivel, qtdeSaida, vlCustoItem FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 15 ORDER BY cdMaterial", locAlmox))
                                  Assert.Equal({locMaterial1 & "|7|17.5|2.5", locMaterial2 & "|3|3.75|1.25"},
-                                              Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor, vlCustoMedio FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
+                                              Cadastros.Saldos(locAlmox))
                              End Using
                          End Sub)
     End Sub
@@ -68,11 +57,10 @@ Public Class BaixaInservivelTests
                                  Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial + 1), locTela.mskqtdBaixar)
                                  Assert.Equal("Material não cadastrado.", locMensagens.Textos.First())
                                  locMensagens.Textos.Clear()
-                                 Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.mskqtdBaixar)
-                                 Cadastros.Digita(locTela, locTela.mskqtdBaixar, "5", locTela.mskdsJustificativa)
+                                 Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.mskqtdBaixar, "5", locTela.mskdsJustificativa)
                                  Assert.Equal("Não há saldo suficiente para efetuar a operação.", locMensagens.Textos.First())
                                  locTela.Close()
-                                 Assert.Equal(0, CInt(Cadastros.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 15", locAlmox)))
+                                 Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 15", locAlmox)))
                              End Using
                          End Sub)
     End Sub

@@ -5,8 +5,8 @@
 ' projects and reasons; general parameters. Each code is the next free one. Dispose removes them
 ' (and gives the parameters back their values), and with a storeroom, material or supplier every row
 ' of any table that names it (movements, balances, notas, requisições ...).
-' Also the small helpers the tests share: reading a value, typing into a field, clicking a button,
-' answering the reversal's dialog (DadosEstorno).
+' Also the small helpers the tests share (beside GARTATOR.Tests' Telas, which this project compiles
+' too): reading rows, typing into fields, clicking a button, answering the reversal's dialog (DadosEstorno).
 Imports System.Windows.Forms
 Imports Xunit
 
@@ -17,15 +17,6 @@ Friend Class Cadastros
     Private ReadOnly glfEscritos As New List(Of KeyValuePair(Of String, Integer))
     ''' <summary>The general parameters changed, with the values they had.</summary>
     Private ReadOnly glfParametros As New Dictionary(Of String, String)
-
-    ''' <summary>The first value of the first row (Nothing when there is none).</summary>
-    Friend Shared Function Valor(parSQL As String, ParamArray parValores() As Object) As Object
-        Dim locRs As VBLibrary.DAORecordset = Nothing
-        Assert.True(SULibrary.modSUSQL.supCreateRecordsetParametros(parSQL, locRs, parValores))
-        Dim locValor As Object = If(locRs.EOF, Nothing, locRs(0).Value)
-        locRs.Close()
-        Return If(IsDBNull(locValor), Nothing, locValor)
-    End Function
 
     ''' <summary>The rows, each as its columns' values joined by "|" (numbers with a point, as in 2.5).</summary>
     Friend Shared Function Linhas(parSQL As String, ParamArray parValores() As Object) As List(Of String)
@@ -46,8 +37,9 @@ Friend Class Cadastros
         Return locLinhas
     End Function
 
-    Friend Shared Function Proximo(parTabela As String, parCampo As String) As Integer
-        Return CInt(Valor("SELECT COALESCE(MAX(" & parCampo & "), 0) + 1 FROM " & parTabela))
+    ''' <summary>Each material's balance in the storeroom (Saldo): material|quantity|value|average cost, by material.</summary>
+    Friend Shared Function Saldos(parAlmox As Integer) As List(Of String)
+        Return Linhas("SELECT cdMaterial, sldQuantidade, sldValor, vlCustoMedio FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", parAlmox)
     End Function
 
     ''' <summary>Types text into a field and leaves it for the next one, as the user does with Tab (Leave/Validate run).</summary>
@@ -58,6 +50,13 @@ Friend Class Cadastros
         Programa.ProcessaEventos()
     End Sub
 
+    ''' <summary>Types each field given with its text (control, text, control, text ...) and leaves it for the next one; the last control given is the one left to.</summary>
+    Friend Shared Sub Preenche(parTela As Form, ParamArray parCampos() As Object)
+        For i As Integer = 0 To parCampos.Length - 3 Step 2
+            Digita(parTela, DirectCast(parCampos(i), Control), CStr(parCampos(i + 1)), DirectCast(parCampos(i + 2), Control))
+        Next
+    End Sub
+
     ''' <summary>Clicks a button of the screen's bar; as with the mouse, the bar takes the focus first.</summary>
     Friend Shared Sub Clica(parTela As Form, parBarra As SUControls.SUButtonBar, parBotao As String)
         parTela.ActiveControl = parBarra
@@ -66,31 +65,8 @@ Friend Class Cadastros
         Programa.ProcessaEventos()
     End Sub
 
-    ''' <summary>Presses a key on a control, as the keyboard raises its KeyDown (Insert on a grid adds a line).</summary>
-    Friend Shared Sub Tecla(parControle As Control, parTecla As Keys)
-        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(parControle, {New KeyEventArgs(parTecla)})
-        Programa.ProcessaEventos()
-    End Sub
-
-    ''' <summary>The table inside a screen's grid, focused as when the user enters it.</summary>
-    Friend Shared Function Grade(parTela As Form, parGrade As SUControls.SUGrid) As DataGridView
-        parTela.ActiveControl = parGrade
-        Programa.ProcessaEventos()
-        Return parGrade.Controls.OfType(Of DataGridView)().Single()
-    End Function
-
-    ''' <summary>Types into a cell of the grid (line and column from 1) and leaves it, so the grid's CellValidate runs.</summary>
-    Friend Shared Sub DigitaCelula(parGrade As DataGridView, parLinha As Integer, parColuna As Integer, parTexto As String)
-        parGrade.CurrentCell = parGrade.Rows(parLinha - 1).Cells(parColuna - 1)
-        Assert.True(parGrade.BeginEdit(True), "The cell " & parLinha & "," & parColuna & " is not editable.")
-        parGrade.EditingControl.Text = parTexto
-        parGrade.NotifyCurrentCellDirty(True)
-        parGrade.EndEdit()
-        Programa.ProcessaEventos()
-    End Sub
-
     Private Function Insere(parTabela As String, parCampo As String, parColunas As String, parValores As String, ParamArray parOutros() As Object) As Integer
-        Dim locCodigo As Integer = Proximo(parTabela, parCampo)
+        Dim locCodigo As Integer = Telas.Proximo(parTabela, parCampo)
         Dim locParametros As New List(Of Object) From {locCodigo}
         locParametros.AddRange(parOutros)
         SULibrary.modSUSQL.supExecutaParametros("INSERT INTO " & parTabela & " (" & parCampo & ", " & parColunas & ") VALUES (@p0, " & parValores & ")", locParametros.ToArray())
@@ -117,7 +93,7 @@ Friend Class Cadastros
     ''' <summary>The physical place (an analytic LocalFisico) of this fixture's materials, written on first use.</summary>
     Friend ReadOnly Property LocalFisico As Integer
         Get
-            If glfLocalFisico = 0 Then glfLocalFisico = Insere("LocalFisico", "cdLocalFisicoReduzido", "cdLocalFisico, dsLocalFisico, inNatureza", "@p1, 'Local de teste', 'A'", "LT" & Proximo("LocalFisico", "cdLocalFisicoReduzido"))
+            If glfLocalFisico = 0 Then glfLocalFisico = Insere("LocalFisico", "cdLocalFisicoReduzido", "cdLocalFisico, dsLocalFisico, inNatureza", "@p1, 'Local de teste', 'A'", "LT" & Telas.Proximo("LocalFisico", "cdLocalFisicoReduzido"))
             Return glfLocalFisico
         End Get
     End Property
@@ -125,13 +101,13 @@ Friend Class Cadastros
 
     ''' <summary>Another analytic physical place.</summary>
     Friend Function OutroLocalFisico() As Integer
-        Return Insere("LocalFisico", "cdLocalFisicoReduzido", "cdLocalFisico, dsLocalFisico, inNatureza", "@p1, 'Outro local de teste', 'A'", "LT" & Proximo("LocalFisico", "cdLocalFisicoReduzido"))
+        Return Insere("LocalFisico", "cdLocalFisicoReduzido", "cdLocalFisico, dsLocalFisico, inNatureza", "@p1, 'Outro local de teste', 'A'", "LT" & Telas.Proximo("LocalFisico", "cdLocalFisicoReduzido"))
     End Function
 
     ''' <summary>A stockable material of the type given (1 consumo, 2 bens, 3 obras) kept at LocalFisico, without lots or place control.</summary>
     Friend Function Material(parUnidade As Integer, Optional parTipo As Integer = 1) As Integer
         Dim locLocal As Integer = LocalFisico
-        Dim locCodigo As Integer = Proximo("Produto", "cdMaterial")
+        Dim locCodigo As Integer = Telas.Proximo("Produto", "cdMaterial")
         Return Insere("Produto", "cdMaterial", "daMaterial, dsMaterial, tpMaterial, cdUnidadeMedida, inControleLocalFisico, inControleVencimento, cdLocalFisico, inBloqueio, inEstocavel",
                       "@p1, @p1, @p2, @p3, 0, 0, @p4, 0, -1", "Material de teste " & locCodigo, parTipo, parUnidade, locLocal)
     End Function
@@ -144,8 +120,8 @@ Friend Class Cadastros
     Friend Sub Saldo(parAlmox As Integer, parMaterial As Integer, parQtde As Decimal, parCusto As Decimal, Optional parData As Date = Nothing)
         Dim locData As Date = If(parData = Nothing, Today, parData)
         Dim locMensagem As String = ""
-        Dim locLancamento As Integer = Proximo("Movimento", "nrLancamento")
-        Dim locLocal As Integer = CInt(Valor("SELECT cdLocalFisico FROM Produto WHERE cdMaterial = @p0", parMaterial))
+        Dim locLancamento As Integer = Telas.Proximo("Movimento", "nrLancamento")
+        Dim locLocal As Integer = CInt(Telas.Valor("SELECT cdLocalFisico FROM Produto WHERE cdMaterial = @p0", parMaterial))
         SULibrary.modSUSQL.supExecutaParametros("INSERT INTO MovimentoLocalFisico (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, dtMovimento, nrLancamento, vlCusto, qtdeEntrada, qtdeSaida, sldQuantidade)" &
                                                 " VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, 0, @p6)", parAlmox, parMaterial, locLocal, locData, locLancamento, parCusto, parQtde)
         SULibrary.modSUSQL.supExecutaParametros("INSERT INTO SaldoLocalFisico (cdAlmoxarifado, cdLocalFisicoReduzido, cdMaterial, sldQuantidade, sldValor) VALUES (@p0, @p1, @p2, @p3, @p4)",
@@ -157,6 +133,19 @@ Friend Class Cadastros
         SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET sldQuantidade = S.q, sldValor = S.v, vlCustoMedio = CASE WHEN S.q = 0 THEN 0 ELSE ROUND(S.v / S.q, 4) END" &
                                                 " FROM (SELECT SUM(sldQuantidade) AS q, SUM(sldValor) AS v FROM Saldo WHERE cdMaterial = @p0) S WHERE cdMaterial = @p0", parMaterial)
     End Sub
+
+    ''' <summary>
+    ''' Materials of a new unit of measure, one for each pair of parSaldos: the quantity and cost of
+    ''' its balance in the storeroom, given as Saldo gives it (an empty pair: no balance).
+    ''' </summary>
+    Friend Function Materiais(parAlmox As Integer, ParamArray parSaldos As Decimal()()) As Integer()
+        Dim locUnidade As Integer = Unidade()
+        Dim locMateriais = parSaldos.Select(Function(s) Material(locUnidade)).ToArray()
+        For i As Integer = 0 To parSaldos.Length - 1
+            If parSaldos(i).Length > 0 Then Saldo(parAlmox, locMateriais(i), parSaldos(i)(0), parSaldos(i)(1))
+        Next
+        Return locMateriais
+    End Function
 
     ''' <summary>
     ''' Puts the material under lot control and gives it a lot in the storeroom with its balance, as
@@ -178,7 +167,7 @@ Friend Class Cadastros
 
     ''' <summary>An órgão requisitante (Localizacao) of the current year, open to the session's user (UsuarioOrgao).</summary>
     Friend Function Orgao() As Integer
-        Dim locCodigo As Integer = Proximo("Localizacao", "cdLocalReduzido")
+        Dim locCodigo As Integer = Telas.Proximo("Localizacao", "cdLocalReduzido")
         SULibrary.modSUSQL.supExecutaParametros("INSERT INTO UsuarioOrgao (cdUsuario, cdOrgao, dtAno) VALUES (@p0, @p1, @p2)", SULibrary.modSULIB.glbCdUsuario, "T" & locCodigo, Today.Year)
         Return Insere("Localizacao", "cdLocalReduzido", "dtAno, cdLocalizacao, dsLocalizacao, inNatureza", "@p1, @p2, 'Órgão de teste', 'A'", Today.Year, "T" & locCodigo)
     End Function

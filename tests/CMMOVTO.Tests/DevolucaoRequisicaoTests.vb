@@ -11,20 +11,12 @@ Public Class DevolucaoRequisicaoTests
     ''' <summary>Types the return of the quantities given for the requisition (or receipt) number; returns the screen's messages.</summary>
     Friend Shared Function Devolve(parAlmox As Integer, parMotivo As Integer, parNumero As String, parMateriais As Integer(), parQuantidades As Integer()) As List(Of String)
         Using locMensagens As New Mensagens(DialogResult.No)
-            Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuDevRequisicao.PerformClick()
-            Programa.ProcessaEventos()
-            Dim locTela = Torravo.CM.My.MyProject.Forms.FrmDevolucaoRequisicao
-            locTela.Refresh()
-            Programa.ProcessaEventos()
-            Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskdtMovimento)
-            Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrDevolucao)
-            Cadastros.Digita(locTela, locTela.txtnrDevolucao, "", locTela.mskdtEmissao)
-            Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdMotivo)
-            Cadastros.Digita(locTela, locTela.mskcdMotivo, CStr(parMotivo), locTela.txtNumero)
-            Cadastros.Digita(locTela, locTela.txtNumero, parNumero, locTela.mskcdMaterial)
+            Dim locTela = DirectCast(Telas.Abre("mnuDevRequisicao"), Torravo.CM.FrmDevolucaoRequisicao)
+            Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
+                               locTela.txtnrDevolucao, "", locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdMotivo, CStr(parMotivo),
+                               locTela.txtNumero, parNumero, locTela.mskcdMaterial)
             For i As Integer = 0 To parMateriais.Length - 1
-                Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(parMateriais(i)), locTela.txtqtdeDevolvida)
-                Cadastros.Digita(locTela, locTela.txtqtdeDevolvida, CStr(parQuantidades(i)), locTela.mskcdMaterial)
+                Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(parMateriais(i)), locTela.txtqtdeDevolvida, CStr(parQuantidades(i)), locTela.mskcdMaterial)
             Next
             Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
             locTela.Close()
@@ -34,25 +26,18 @@ Public Class DevolucaoRequisicaoTests
 
     <Fact>
     Public Sub ReturnsPartOfADeliveredRequisition()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locUnidade As Integer = locCadastros.Unidade()
-                                 Dim locMateriais = {locCadastros.Material(locUnidade), locCadastros.Material(locUnidade)}
-                                 For Each locMaterial In locMateriais
-                                     locCadastros.Saldo(locAlmox, locMaterial, 10D, 2.5D)
-                                 Next
-                                 Dim locRequisicao As String = RequisicaoTests.DigitaRequisicao(False, locAlmox, locCadastros.Orgao(), locCadastros.Projeto(), locMateriais, {3, 4})
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locMateriais = locCadastros.Materiais(locAlmox, {10D, 2.5D}, {10D, 2.5D})
+                                  Dim locRequisicao As String = RequisicaoTests.DigitaRequisicao(False, locAlmox, locCadastros.Orgao(), locCadastros.Projeto(), locMateriais, {3, 4})
 
-                                 Dim locTexto As String = Devolve(locAlmox, locCadastros.Motivo(), locRequisicao, locMateriais, {1, 2}).Single()
-                                 Assert.Matches("^Devolução número \S+ gravada\.$", locTexto)
-                                 Assert.Equal({locMateriais(0) & "|" & locRequisicao & "|1|8", locMateriais(1) & "|" & locRequisicao & "|2|8"},
-                                              Cadastros.Linhas("SELECT cdMaterial, nrRequisicao, qtdeEntrada, sldQuantidade FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 3 ORDER BY cdMaterial", locAlmox))
-                                 Assert.Equal({locMateriais(0) & "|8|20", locMateriais(1) & "|8|20"},
-                                              Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
-                             End Using
-                         End Sub)
+                                  Dim locTexto As String = Devolve(locAlmox, locCadastros.Motivo(), locRequisicao, locMateriais, {1, 2}).Single()
+                                  Assert.Matches("^Devolução número \S+ gravada\.$", locTexto)
+                                  Assert.Equal({locMateriais(0) & "|" & locRequisicao & "|1|8", locMateriais(1) & "|" & locRequisicao & "|2|8"},
+                                               Cadastros.Linhas("SELECT cdMaterial, nrRequisicao, qtdeEntrada, sldQuantidade FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 3 ORDER BY cdMaterial", locAlmox))
+                                  Assert.Equal({locMateriais(0) & "|8|20", locMateriais(1) & "|8|20"},
+                                               Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
+                              End Sub)
     End Sub
 
 End Class

@@ -9,26 +9,18 @@ Public Class DoacaoTests
 
     ''' <summary>Opens the screen and types the donation's header: storeroom, date, donor, nota, series, CFOP, issue date.</summary>
     Private Shared Function AbreDoacao(parAlmox As Integer, parFornecedor As Integer, parCFOP As Integer) As Torravo.CM.frmDoacao
-        Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuDoacao.PerformClick()
-        Programa.ProcessaEventos()
-        Dim locTela = Torravo.CM.My.MyProject.Forms.frmDoacao
-        locTela.Refresh()
-        Programa.ProcessaEventos()
+        Dim locTela = DirectCast(Telas.Abre("mnuDoacao"), Torravo.CM.frmDoacao)
         Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskNrOrdem)
-        Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.mskcdFornecedor)
-        Cadastros.Digita(locTela, locTela.mskcdFornecedor, CStr(parFornecedor), locTela.msknrNota)
-        Cadastros.Digita(locTela, locTela.msknrNota, "55", locTela.txtnrSerie)
-        Cadastros.Digita(locTela, locTela.txtnrSerie, "1", locTela.mskcdCFOP)
-        Cadastros.Digita(locTela, locTela.mskcdCFOP, CStr(parCFOP), locTela.mskdtEmissao)
-        Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdMaterial)
+        Cadastros.Preenche(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.mskcdFornecedor, CStr(parFornecedor),
+                           locTela.msknrNota, "55", locTela.txtnrSerie, "1", locTela.mskcdCFOP, CStr(parCFOP),
+                           locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdMaterial)
         Return locTela
     End Function
 
     ''' <summary>Types an item (material, quantity, unit value); leaving the value adds it to the grid.</summary>
     Private Shared Sub Item(parTela As Torravo.CM.frmDoacao, parMaterial As Integer, parQtde As String, parValor As String)
-        Cadastros.Digita(parTela, parTela.mskcdMaterial, CStr(parMaterial), parTela.txtqtdeMaterial)
-        Cadastros.Digita(parTela, parTela.txtqtdeMaterial, parQtde, parTela.txtvlCustoUnitario)
-        Cadastros.Digita(parTela, parTela.txtvlCustoUnitario, parValor, parTela.txtvlCustoMedio)
+        Cadastros.Preenche(parTela, parTela.mskcdMaterial, CStr(parMaterial), parTela.txtqtdeMaterial, parQtde, parTela.txtvlCustoUnitario, parValor,
+                           parTela.txtvlCustoMedio)
     End Sub
 
     <Fact>
@@ -37,10 +29,8 @@ Public Class DoacaoTests
         Programa.Executa(Sub()
                              Using locCadastros As New Cadastros(), locMensagens As New Mensagens()
                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locUnidade As Integer = locCadastros.Unidade()
-                                 Dim locMaterial1 As Integer = locCadastros.Material(locUnidade)
-                                 Dim locMaterial2 As Integer = locCadastros.Material(locUnidade)
-                                 locCadastros.Saldo(locAlmox, locMaterial1, 10, 2.5D)
+                                 Dim locMateriais = locCadastros.Materiais(locAlmox, {10, 2.5D}, {})
+                                 Dim locMaterial1 As Integer = locMateriais(0), locMaterial2 As Integer = locMateriais(1)
                                  locCadastros.Parametro("inNrOrdemNotaRecebimento", -1)
                                  Dim locTela = AbreDoacao(locAlmox, locCadastros.Fornecedor(), locCadastros.CFOP())
                                  Item(locTela, locMaterial1, "4", "3,00")
@@ -55,7 +45,7 @@ Public Class DoacaoTests
                                  Assert.Equal({locMaterial1 & "|4|3", locMaterial2 & "|2|5"},
                                               Cadastros.Linhas("SELECT cdMaterial, qtdeEntrada, vlCustoItem FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 7 ORDER BY cdMaterial", locAlmox))
                                  Assert.Equal({locMaterial1 & "|14|37|2.6429", locMaterial2 & "|2|10|5"},
-                                              Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor, vlCustoMedio FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
+                                              Cadastros.Saldos(locAlmox))
                              End Using
                          End Sub)
     End Sub
@@ -70,19 +60,18 @@ Public Class DoacaoTests
                                  Dim locTela = AbreDoacao(locAlmox, locCadastros.Fornecedor(), 0)
                                  Assert.Equal("Operação não cadastrada.", locMensagens.Textos.First())
                                  locMensagens.Textos.Clear()
-                                 Cadastros.Digita(locTela, locTela.mskcdCFOP, CStr(locCadastros.CFOP()), locTela.mskdtEmissao)
-                                 Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdMaterial)
-                                 Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial + 1), locTela.txtqtdeMaterial)
+                                 Cadastros.Preenche(locTela, locTela.mskcdCFOP, CStr(locCadastros.CFOP()),
+                                                    locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdMaterial, CStr(locMaterial + 1),
+                                                    locTela.txtqtdeMaterial)
                                  Assert.Equal("Material não cadastrado ou não é Material de Consumo.", locMensagens.Textos.First())
                                  locMensagens.Textos.Clear()
-                                 Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.txtqtdeMaterial)
-                                 Cadastros.Digita(locTela, locTela.txtqtdeMaterial, "0", locTela.txtvlCustoUnitario)
+                                 Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.txtqtdeMaterial, "0", locTela.txtvlCustoUnitario)
                                  Assert.Equal("O campo ""Quantidade:"" deve ser preenchido com um valor numérico diferente de zero.", locMensagens.Textos.First())
                                  locMensagens.Textos.Clear()
                                  Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
                                  Assert.Equal("Informe pelo menos um material.", locMensagens.Textos.Last())
                                  locTela.Close()
-                                 Assert.Equal(0, CInt(Cadastros.Valor("SELECT COUNT(*) FROM NotaFiscal WHERE cdAlmoxarifado = @p0", locAlmox)))
+                                 Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM NotaFiscal WHERE cdAlmoxarifado = @p0", locAlmox)))
                              End Using
                          End Sub)
     End Sub

@@ -13,26 +13,13 @@ Public Class EntregaMaterialTests
     ''' <summary>Types the delivery of the quantities given for the requisition's materials and records it; returns the screen's messages.</summary>
     Friend Shared Function Entrega(parAF As Boolean, parAlmox As Integer, parRequisicao As String, parMateriais As Integer(), parQuantidades As Integer()) As List(Of String)
         Using locMensagens As New Mensagens(DialogResult.No)
-            Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
-            Dim locTela As Object
-            If parAF Then
-                locMdi.mnuEntregaAFcetil.PerformClick()
-                locTela = Torravo.CM.My.MyProject.Forms.frmEntregaMaterialAF
-            Else
-                locMdi.mnuEntrega.PerformClick()
-                locTela = Torravo.CM.My.MyProject.Forms.frmEntregaMaterial
-            End If
-            Programa.ProcessaEventos()
-            locTela.Refresh()
-            Programa.ProcessaEventos()
-            Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskdtMovimento)
-            Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrRequisicao)
-            Cadastros.Digita(locTela, locTela.txtnrRequisicao, parRequisicao, locTela.txtnrRecibo)
-            Cadastros.Digita(locTela, locTela.txtnrRecibo, "", locTela.mskdtEmissao)
-            Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdMaterial)
+            Dim locTela As Object = Telas.Abre(If(parAF, "mnuEntregaAFcetil", "mnuEntrega"))
+            Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
+                               locTela.txtnrRequisicao, parRequisicao, locTela.txtnrRecibo, "", locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"),
+                               locTela.mskcdMaterial)
             For i As Integer = 0 To parMateriais.Length - 1
-                Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(parMateriais(i)), locTela.txtqtdeFornecida)
-                Cadastros.Digita(locTela, locTela.txtqtdeFornecida, CStr(parQuantidades(i)), If(parAF, locTela.trgMaterial, locTela.chkZerarSaldoRemanescente))
+                Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(parMateriais(i)), locTela.txtqtdeFornecida, CStr(parQuantidades(i)),
+                                   If(parAF, locTela.trgMaterial, locTela.chkZerarSaldoRemanescente))
             Next
             Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
             locTela.Close()
@@ -42,30 +29,23 @@ Public Class EntregaMaterialTests
 
     <Fact>
     Public Sub DeliversPartOfARequisitionTypedInTheRequisitionScreen()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locUnidade As Integer = locCadastros.Unidade()
-                                 Dim locMateriais = {locCadastros.Material(locUnidade), locCadastros.Material(locUnidade)}
-                                 For Each locMaterial In locMateriais
-                                     locCadastros.Saldo(locAlmox, locMaterial, 10D, 2.5D)
-                                 Next
-                                 locCadastros.Parametro("inRequisicaoPendente", -1)
-                                 Dim locRequisicao As String = RequisicaoTests.DigitaRequisicao(False, locAlmox, locCadastros.Orgao(), locCadastros.Projeto(), locMateriais, {3, 4})
-                                 ' A pending requisition leaves the balances as they were.
-                                 Assert.Equal({"10", "10"}, Cadastros.Linhas("SELECT sldQuantidade FROM Saldo WHERE cdAlmoxarifado = @p0", locAlmox))
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locMateriais = locCadastros.Materiais(locAlmox, {10D, 2.5D}, {10D, 2.5D})
+                                  locCadastros.Parametro("inRequisicaoPendente", -1)
+                                  Dim locRequisicao As String = RequisicaoTests.DigitaRequisicao(False, locAlmox, locCadastros.Orgao(), locCadastros.Projeto(), locMateriais, {3, 4})
+                                  ' A pending requisition leaves the balances as they were.
+                                  Assert.Equal({"10", "10"}, Cadastros.Linhas("SELECT sldQuantidade FROM Saldo WHERE cdAlmoxarifado = @p0", locAlmox))
 
-                                 Dim locTexto As String = Entrega(False, locAlmox, locRequisicao, locMateriais, {2, 4}).Single()
-                                 Assert.StartsWith("Recibo de Entrega gravado sob número ", locTexto)
-                                 Dim locRecibo As String = locTexto.Substring("Recibo de Entrega gravado sob número ".Length).TrimEnd("."c)
-                                 Assert.Equal(locRequisicao, Cadastros.Valor("SELECT nrRequisicao FROM Recibo WHERE cdAlmoxarifado = @p0 AND nrRecibo = @p1", locAlmox, locRecibo))
-                                 Assert.Equal({locMateriais(0) & "|2|8", locMateriais(1) & "|4|6"},
-                                              Cadastros.Linhas("SELECT cdMaterial, qtdeFornecida, sldQuantidade FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1 AND nrRecibo = @p1 ORDER BY cdMaterial", locAlmox, locRecibo))
-                                 Assert.Equal({locMateriais(0) & "|8|20", locMateriais(1) & "|6|15"},
-                                              Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
-                             End Using
-                         End Sub)
+                                  Dim locTexto As String = Entrega(False, locAlmox, locRequisicao, locMateriais, {2, 4}).Single()
+                                  Assert.StartsWith("Recibo de Entrega gravado sob número ", locTexto)
+                                  Dim locRecibo As String = locTexto.Substring("Recibo de Entrega gravado sob número ".Length).TrimEnd("."c)
+                                  Assert.Equal(locRequisicao, Telas.Valor("SELECT nrRequisicao FROM Recibo WHERE cdAlmoxarifado = @p0 AND nrRecibo = @p1", locAlmox, locRecibo))
+                                  Assert.Equal({locMateriais(0) & "|2|8", locMateriais(1) & "|4|6"},
+                                               Cadastros.Linhas("SELECT cdMaterial, qtdeFornecida, sldQuantidade FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1 AND nrRecibo = @p1 ORDER BY cdMaterial", locAlmox, locRecibo))
+                                  Assert.Equal({locMateriais(0) & "|8|20", locMateriais(1) & "|6|15"},
+                                               Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
+                              End Sub)
     End Sub
 
     ''' <summary>The AF screens: the requisition typed in Digitação da Requisição (AF) is the AF system's and its delivery screen takes it.</summary>
@@ -87,7 +67,7 @@ Public Class EntregaMaterialTests
                                      Dim locRequisicao As String = RequisicaoTests.DigitaRequisicao(True, locAlmox, locCadastros.Orgao(), locCadastros.Projeto(), locMateriais, {3, 4})
 
                                      Dim locMensagens = Entrega(True, locAlmox, locRequisicao, locMateriais, {2, 4})
-                                     Dim locRecibo As String = CStr(Cadastros.Valor("SELECT nrRecibo FROM Recibo WHERE cdAlmoxarifado = @p0 AND nrRequisicao = @p1", locAlmox, locRequisicao))
+                                     Dim locRecibo As String = CStr(Telas.Valor("SELECT nrRecibo FROM Recibo WHERE cdAlmoxarifado = @p0 AND nrRequisicao = @p1", locAlmox, locRequisicao))
                                      Assert.Contains("Recibo número " & locRecibo & " gravado.", locMensagens)
                                      Assert.Equal({locMateriais(0) & "|2|8", locMateriais(1) & "|4|6"},
                                                   Cadastros.Linhas("SELECT cdMaterial, qtdeFornecida, sldQuantidade FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1 AND nrRecibo = @p1 ORDER BY cdMaterial", locAlmox, locRecibo))

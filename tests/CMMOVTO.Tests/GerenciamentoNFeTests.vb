@@ -12,16 +12,12 @@ Public Class GerenciamentoNFeTests
         SULibrary.modSUSQL.supExecutaParametros("INSERT INTO NFE (NR_NFE, NR_NOTA_FISCAL, NR_SERIE_NOTA_FISCAL, NR_CPF_CNPJ_EMIT, NM_RAZAO_SOCIAL_EMIT, DT_EMISSAO, VL_TOTAL_PRODUTOS," &
                                                 " FK_NFE_TIPO, FK_NFE_NFSE_SITUACAO, CD_FORNECEDOR, DT_RECEBIMENTO, DT_IMPORTACAO) VALUES (@p0, @p1, '1', '11222333000181', 'Fornecedor de teste', @p2, 10, 1, 10, @p3, @p2, @p2)",
                                                 "3526" & parNumero.PadLeft(40, "0"c), parNumero, Today, parFornecedor)
-        Return CInt(Cadastros.Valor("SELECT MAX(PKID) FROM NFE WHERE CD_FORNECEDOR = @p0", parFornecedor))
+        Return CInt(Telas.Valor("SELECT MAX(PKID) FROM NFE WHERE CD_FORNECEDOR = @p0", parFornecedor))
     End Function
 
     ''' <summary>Opens the screen and lists the NF-e with critiques of every type.</summary>
     Private Shared Function Consulta() As Torravo.CM.frmGerenciaNFE
-        Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuGerNF.PerformClick()
-        Programa.ProcessaEventos()
-        Dim locTela = Torravo.CM.My.MyProject.Forms.frmGerenciaNFE
-        locTela.Refresh()
-        Programa.ProcessaEventos()
+        Dim locTela = DirectCast(Telas.Abre("mnuGerNF"), Torravo.CM.frmGerenciaNFE)
         Assert.Equal("Com críticas", locTela.cboSituacao.Text)
         locTela.cboTpNFE_NFSE.SelectedIndex = locTela.cboTpNFE_NFSE.FindStringExact("Todos")
         Programa.ProcessaEventos()

@@ -11,9 +11,8 @@ Public Class ImplantacaoSaldoRegrasTests
 
     ''' <summary>Types the storeroom, the date and the material (their Leave validates them).</summary>
     Private Shared Sub DigitaMaterial(parTela As Torravo.CM.frmSaldo, parAlmox As Integer, parMaterial As Integer)
-        Cadastros.Digita(parTela, parTela.mskcdAlmoxarifado, CStr(parAlmox), parTela.mskdtMovimento)
-        Cadastros.Digita(parTela, parTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), parTela.mskcdMaterial)
-        Cadastros.Digita(parTela, parTela.mskcdMaterial, CStr(parMaterial), parTela.txtqtdeMaterial)
+        Cadastros.Preenche(parTela, parTela.mskcdAlmoxarifado, CStr(parAlmox), parTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
+                           parTela.mskcdMaterial, CStr(parMaterial), parTela.txtqtdeMaterial)
     End Sub
 
     <Fact>
@@ -30,11 +29,7 @@ Public Class ImplantacaoSaldoRegrasTests
                              Dim locPermanente As Integer = locCadastros.Material(locUnidade, 2)
                              Try
                                  Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
-                                 locMdi.mnuImplantaSaldo.PerformClick()
-                                 Programa.ProcessaEventos()
-                                 Dim locTela = Torravo.CM.My.MyProject.Forms.frmSaldo
-                                 locTela.Refresh()
-                                 Programa.ProcessaEventos()
+                                 Dim locTela = DirectCast(Telas.Abre("mnuImplantaSaldo"), Torravo.CM.frmSaldo)
 
                                  Using locMensagens As New Mensagens()
                                      ' Only a consumption material takes an opening balance.
@@ -44,9 +39,8 @@ Public Class ImplantacaoSaldoRegrasTests
 
                                      ' A cost with a zero quantity is refused, on leaving the field and on Grava.
                                      locMensagens.Textos.Clear()
-                                     Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locConsumo), locTela.txtqtdeMaterial)
-                                     Cadastros.Digita(locTela, locTela.txtqtdeMaterial, "0", locTela.txtvlCustoMedio)
-                                     Cadastros.Digita(locTela, locTela.txtvlCustoMedio, "2,50", locTela.sbbButtonBar)
+                                     Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(locConsumo), locTela.txtqtdeMaterial, "0",
+                                                        locTela.txtvlCustoMedio, "2,50", locTela.sbbButtonBar)
                                      Assert.Equal({"Quantidade não pode ser zerada."}, locMensagens.Textos)
                                      locMensagens.Textos.Clear()
                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
@@ -54,20 +48,18 @@ Public Class ImplantacaoSaldoRegrasTests
 
                                      ' A quantity with a zero cost is refused as well.
                                      locMensagens.Textos.Clear()
-                                     Cadastros.Digita(locTela, locTela.txtqtdeMaterial, "10", locTela.txtvlCustoMedio)
-                                     Cadastros.Digita(locTela, locTela.txtvlCustoMedio, "0", locTela.sbbButtonBar)
+                                     Cadastros.Preenche(locTela, locTela.txtqtdeMaterial, "10", locTela.txtvlCustoMedio, "0", locTela.sbbButtonBar)
                                      Assert.Equal({"Valor do custo unitário não pode ser zerado."}, locMensagens.Textos)
                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
                                      Assert.All(locMensagens.Textos, Sub(t) Assert.Equal("Valor do custo unitário não pode ser zerado.", t))
-                                     Assert.Equal(0, CInt(Cadastros.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0", locAlmox)))
+                                     Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0", locAlmox)))
 
                                      ' With both, the balance is implanted.
                                      locMensagens.Textos.Clear()
-                                     Cadastros.Digita(locTela, locTela.txtvlCustoMedio, "2,50", locTela.mskcdMotivo)
-                                     Cadastros.Digita(locTela, locTela.mskcdMotivo, CStr(locMotivo), locTela.mskcdAlmoxarifado)
+                                     Cadastros.Preenche(locTela, locTela.txtvlCustoMedio, "2,50", locTela.mskcdMotivo, CStr(locMotivo), locTela.mskcdAlmoxarifado)
                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
                                      Assert.Empty(locMensagens.Textos)
-                                     Assert.Equal(1, CInt(Cadastros.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 0", locAlmox)))
+                                     Assert.Equal(1, CInt(Telas.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 0", locAlmox)))
                                  End Using
 
                                  ' Typed again, the material is offered only its reversal; declined, the screen is cleared.
@@ -77,12 +69,12 @@ Public Class ImplantacaoSaldoRegrasTests
                                      Assert.StartsWith("Já foi feita a implantação de saldo para este material.", locMensagens.Textos(0))
                                      Assert.EndsWith("Deseja Estornar?", locMensagens.Textos(0))
                                      Assert.Equal("", locTela.mskcdMaterial.Text)
-                                     Assert.Equal(1, CInt(Cadastros.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0", locAlmox)))
+                                     Assert.Equal(1, CInt(Telas.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0", locAlmox)))
                                  End Using
 
                                  ' Accepted, the reversal is refused while the material has another movement.
                                  SULibrary.modSUSQL.supExecutaParametros("INSERT INTO Movimento (nrLancamento, cdAlmoxarifado, cdMaterial, cdOperacao, dtMovimento) VALUES (@p0, @p1, @p2, 1, @p3)",
-                                                                         Cadastros.Proximo("Movimento", "nrLancamento"), locAlmox, locConsumo, Today)
+                                                                         Telas.Proximo("Movimento", "nrLancamento"), locAlmox, locConsumo, Today)
                                  Using locMensagens As New Mensagens(DialogResult.Yes)
                                      DigitaMaterial(locTela, locAlmox, locConsumo)
                                      Assert.True(locTela.sbbButtonBar.Buttons("Estorna").Enabled)
@@ -90,7 +82,7 @@ Public Class ImplantacaoSaldoRegrasTests
                                      locMensagens.Textos.Clear()
                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Estorna")
                                      Assert.Equal({"Existe movimento para este material. Não é permitido estornar o movimento de saldo."}, locMensagens.Textos)
-                                     Assert.Equal(1, CInt(Cadastros.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 0", locAlmox)))
+                                     Assert.Equal(1, CInt(Telas.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 0", locAlmox)))
 
                                      ' Without it, the reversal (with its date and justification) undoes the implantation.
                                      SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1", locAlmox)
@@ -99,9 +91,9 @@ Public Class ImplantacaoSaldoRegrasTests
                                          Cadastros.Clica(locTela, locTela.sbbButtonBar, "Estorna")
                                      End Using
                                      Assert.Empty(locMensagens.Textos)
-                                     Assert.Equal(0, CInt(Cadastros.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0", locAlmox)))
-                                     Assert.Equal(0, CInt(Cadastros.Valor("SELECT COUNT(*) FROM Saldo WHERE cdAlmoxarifado = @p0", locAlmox)))
-                                     Assert.Equal(0D, CDec(Cadastros.Valor("SELECT sldQuantidade FROM Produto WHERE cdMaterial = @p0", locConsumo)))
+                                     Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0", locAlmox)))
+                                     Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM Saldo WHERE cdAlmoxarifado = @p0", locAlmox)))
+                                     Assert.Equal(0D, CDec(Telas.Valor("SELECT sldQuantidade FROM Produto WHERE cdMaterial = @p0", locConsumo)))
                                      Dim locRs As VBLibrary.DAORecordset = Nothing
                                      Assert.True(SULibrary.modSUSQL.supCreateRecordsetParametros("SELECT cdOperacao, cdMaterial, sldQuantidade, sldValor, vlCustoMedio, dsJustificativaEstorno, dtEstorno FROM MovimentoEstorno WHERE cdAlmoxarifado = @p0", locRs, locAlmox))
                                      Assert.False(locRs.EOF)

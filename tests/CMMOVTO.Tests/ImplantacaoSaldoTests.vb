@@ -25,19 +25,14 @@ Public Class ImplantacaoSaldoTests
                                  Dim locDigitados = {New Object() {locMaterial1, "10", "2,50"}, New Object() {locMaterial2, "4", "1,25"}}
                                  Using locMensagens As New Mensagens()
                                      Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
-                                     locMdi.mnuImplantaSaldo.PerformClick()
-                                     Programa.ProcessaEventos()
-                                     Dim locTela = Torravo.CM.My.MyProject.Forms.frmSaldo
-                                     locTela.Refresh()
-                                     Programa.ProcessaEventos()
+                                     Dim locTela = DirectCast(Telas.Abre("mnuImplantaSaldo"), Torravo.CM.frmSaldo)
                                      Assert.True(locTela.Visible)
                                      For Each locItem In locDigitados
-                                         Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox), locTela.mskdtMovimento)
-                                         Cadastros.Digita(locTela, locTela.mskdtMovimento, locHoje.ToString("dd/MM/yyyy"), locTela.mskcdMaterial)
-                                         Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locItem(0)), locTela.txtqtdeMaterial)
-                                         Cadastros.Digita(locTela, locTela.txtqtdeMaterial, CStr(locItem(1)), locTela.txtvlCustoMedio)
-                                         Cadastros.Digita(locTela, locTela.txtvlCustoMedio, CStr(locItem(2)), locTela.mskcdMotivo)
-                                         Cadastros.Digita(locTela, locTela.mskcdMotivo, CStr(locMotivo), locTela.mskcdAlmoxarifado)
+                                         Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox),
+                                                            locTela.mskdtMovimento, locHoje.ToString("dd/MM/yyyy"),
+                                                            locTela.mskcdMaterial, CStr(locItem(0)), locTela.txtqtdeMaterial, CStr(locItem(1)),
+                                                            locTela.txtvlCustoMedio, CStr(locItem(2)), locTela.mskcdMotivo, CStr(locMotivo),
+                                                            locTela.mskcdAlmoxarifado)
                                          locTela.sbbButtonBar.Buttons("Grava").PerformClick()
                                          Programa.ProcessaEventos()
                                      Next
@@ -56,7 +51,7 @@ Public Class ImplantacaoSaldoTests
                                  locRs.Close()
                                  Assert.Equal({locMaterial1 & "|10.00|25.00|2.5000", locMaterial2 & "|4.00|5.00|1.2500"}, locSaldos)
                                  ' Each implantation is one movement of operation 0.
-                                 Assert.Equal(2, CInt(Cadastros.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 0", locAlmox)))
+                                 Assert.Equal(2, CInt(Telas.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 0", locAlmox)))
                              Finally
                                  locCadastros.Dispose()
                              End Try

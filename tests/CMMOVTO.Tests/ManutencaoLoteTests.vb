@@ -9,20 +9,14 @@ Imports Xunit
 Public Class ManutencaoLoteTests
 
     Private Shared Function Abre() As Torravo.CM.frmAcertoDataValidade
-        Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuAcertoData.PerformClick()
-        Programa.ProcessaEventos()
-        Dim locTela = Torravo.CM.My.MyProject.Forms.frmAcertoDataValidade
-        locTela.Refresh()
-        Programa.ProcessaEventos()
+        Dim locTela = DirectCast(Telas.Abre("mnuAcertoData"), Torravo.CM.frmAcertoDataValidade)
         Return locTela
     End Function
 
     ''' <summary>Types the material and its lot, the new name and the new validity, and clicks Grava.</summary>
     Private Shared Sub Altera(parTela As Torravo.CM.frmAcertoDataValidade, parMaterial As Integer, parLote As String, parNovoLote As String, parValidade As Date)
-        Cadastros.Digita(parTela, parTela.mskcdMaterial, CStr(parMaterial), parTela.mskLote)
-        Cadastros.Digita(parTela, parTela.mskLote, parLote, parTela.mskNovoLote)
-        Cadastros.Digita(parTela, parTela.mskNovoLote, parNovoLote, parTela.mskdtValidade)
-        Cadastros.Digita(parTela, parTela.mskdtValidade, parValidade.ToString("dd/MM/yyyy"), parTela.sbbButtonBar)
+        Cadastros.Preenche(parTela, parTela.mskcdMaterial, CStr(parMaterial), parTela.mskLote, parLote, parTela.mskNovoLote, parNovoLote,
+                           parTela.mskdtValidade, parValidade.ToString("dd/MM/yyyy"), parTela.sbbButtonBar)
         Cadastros.Clica(parTela, parTela.sbbButtonBar, "Grava")
     End Sub
 
@@ -37,11 +31,8 @@ Public Class ManutencaoLoteTests
         Programa.Executa(Sub()
                              Using locCadastros As New Cadastros(), locMensagens As New Mensagens(DialogResult.Yes)
                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locUnidade As Integer = locCadastros.Unidade()
-                                 Dim locMaterial1 As Integer = locCadastros.Material(locUnidade)
-                                 Dim locMaterial2 As Integer = locCadastros.Material(locUnidade)
-                                 locCadastros.Saldo(locAlmox, locMaterial1, 10, 2.5D)
-                                 locCadastros.Saldo(locAlmox, locMaterial2, 4, 1.25D)
+                                 Dim locMateriais = locCadastros.Materiais(locAlmox, {10, 2.5D}, {4, 1.25D})
+                                 Dim locMaterial1 As Integer = locMateriais(0), locMaterial2 As Integer = locMateriais(1)
                                  locCadastros.Lote(locAlmox, locMaterial1, "L1", Today.AddYears(1), 10)
                                  locCadastros.Lote(locAlmox, locMaterial2, "L2", Today.AddYears(1), 4)
                                  Dim locTela = Abre()
@@ -60,36 +51,31 @@ Public Class ManutencaoLoteTests
 
     <Fact>
     Public Sub RefusesAnUnknownLotOrAMaterialWithoutLotsAndChangesNothingWhenNotConfirmed()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locUnidade As Integer = locCadastros.Unidade()
-                                 Dim locMaterial As Integer = locCadastros.Material(locUnidade)
-                                 Dim locSemLote As Integer = locCadastros.Material(locUnidade)
-                                 locCadastros.Saldo(locAlmox, locMaterial, 10, 2.5D)
-                                 locCadastros.Lote(locAlmox, locMaterial, "L1", Today.AddYears(1), 10)
-                                 Dim locAntes = Lotes(locAlmox)
-                                 Dim locTela = Abre()
-                                 Using locMensagens As New Mensagens(DialogResult.No)
-                                     Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locSemLote), locTela.mskLote)
-                                     Assert.Equal("Este material não controla vencimento.", locMensagens.Textos.First())
-                                     locMensagens.Textos.Clear()
-                                     Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.mskLote)
-                                     Cadastros.Digita(locTela, locTela.mskLote, "X9", locTela.mskNovoLote)
-                                     Assert.Equal("Lote não cadastrado para este material.", locMensagens.Textos.First())
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locUnidade As Integer = locCadastros.Unidade()
+                                  Dim locMaterial As Integer = locCadastros.Material(locUnidade)
+                                  Dim locSemLote As Integer = locCadastros.Material(locUnidade)
+                                  locCadastros.Saldo(locAlmox, locMaterial, 10, 2.5D)
+                                  locCadastros.Lote(locAlmox, locMaterial, "L1", Today.AddYears(1), 10)
+                                  Dim locAntes = Lotes(locAlmox)
+                                  Dim locTela = Abre()
+                                  Using locMensagens As New Mensagens(DialogResult.No)
+                                      Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locSemLote), locTela.mskLote)
+                                      Assert.Equal("Este material não controla vencimento.", locMensagens.Textos.First())
+                                      locMensagens.Textos.Clear()
+                                      Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.mskLote, "X9", locTela.mskNovoLote)
+                                      Assert.Equal("Lote não cadastrado para este material.", locMensagens.Textos.First())
 
-                                     ' The question answered No leaves the lot as it was.
-                                     locMensagens.Textos.Clear()
-                                     Cadastros.Digita(locTela, locTela.mskLote, "L1", locTela.mskNovoLote)
-                                     Cadastros.Digita(locTela, locTela.mskNovoLote, "N1", locTela.mskdtValidade)
-                                     Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
-                                     Assert.StartsWith("Deseja alterar:", locMensagens.Textos.Single())
-                                     locTela.Close()
-                                 End Using
-                                 Assert.Equal(locAntes, Lotes(locAlmox))
-                             End Using
-                         End Sub)
+                                      ' The question answered No leaves the lot as it was.
+                                      locMensagens.Textos.Clear()
+                                      Cadastros.Preenche(locTela, locTela.mskLote, "L1", locTela.mskNovoLote, "N1", locTela.mskdtValidade)
+                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Assert.StartsWith("Deseja alterar:", locMensagens.Textos.Single())
+                                      locTela.Close()
+                                  End Using
+                                  Assert.Equal(locAntes, Lotes(locAlmox))
+                              End Sub)
     End Sub
 
 End Class

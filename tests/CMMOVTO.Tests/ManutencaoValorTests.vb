@@ -9,13 +9,8 @@ Public Class ManutencaoValorTests
 
     ''' <summary>Opens the screen, types the code range (parAte empty for one code) and loads the materials.</summary>
     Private Shared Function Carrega(parDe As Integer, parAte As String) As Torravo.CM.frmManuValorCompra
-        Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuManutValor.PerformClick()
-        Programa.ProcessaEventos()
-        Dim locTela = Torravo.CM.My.MyProject.Forms.frmManuValorCompra
-        locTela.Refresh()
-        Programa.ProcessaEventos()
-        Cadastros.Digita(locTela, locTela.mskCodigo, CStr(parDe), locTela.mskAte)
-        Cadastros.Digita(locTela, locTela.mskAte, parAte, locTela.mskClassificacao)
+        Dim locTela = DirectCast(Telas.Abre("mnuManutValor"), Torravo.CM.frmManuValorCompra)
+        Cadastros.Preenche(locTela, locTela.mskCodigo, CStr(parDe), locTela.mskAte, parAte, locTela.mskClassificacao)
         locTela.cmdImporta.PerformClick()
         Programa.ProcessaEventos()
         Return locTela
@@ -71,7 +66,7 @@ Public Class ManutencaoValorTests
                                  Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
                                  Assert.Equal({"Nenhum registro foi alterado."}, locMensagens.Textos)
                                  locTela.Close()
-                                 Assert.Null(Cadastros.Valor("SELECT vlUltimaCompra FROM Produto WHERE cdMaterial = @p0", locMaterial))
+                                 Assert.Null(Telas.Valor("SELECT vlUltimaCompra FROM Produto WHERE cdMaterial = @p0", locMaterial))
                              End Using
                          End Sub)
     End Sub

@@ -9,25 +9,18 @@ Public Class NotaCompraTests
 
     ''' <summary>Opens the screen and types the invoice's header: storeroom, movement date, supplier, number, series, issue date.</summary>
     Friend Shared Function AbreNota(parAlmox As Integer, parFornecedor As Integer, parNrNota As String) As Torravo.CM.frmNota
-        Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuDigNota.PerformClick()
-        Programa.ProcessaEventos()
-        Dim locTela = Torravo.CM.My.MyProject.Forms.frmNota
-        locTela.Refresh()
-        Programa.ProcessaEventos()
+        Dim locTela = DirectCast(Telas.Abre("mnuDigNota"), Torravo.CM.frmNota)
         Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskNrOrdem)
         Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.mskNrNFe)
-        Cadastros.Digita(locTela, locTela.mskcdFornecedor, CStr(parFornecedor), locTela.msknrNota)
-        Cadastros.Digita(locTela, locTela.msknrNota, parNrNota, locTela.txtnrSerie)
-        Cadastros.Digita(locTela, locTela.txtnrSerie, "1", locTela.mskdtEmissao)
-        Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.chkConferenciaNota)
+        Cadastros.Preenche(locTela, locTela.mskcdFornecedor, CStr(parFornecedor), locTela.msknrNota, parNrNota, locTela.txtnrSerie, "1",
+                           locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.chkConferenciaNota)
         Return locTela
     End Function
 
     ''' <summary>Types an item (material, quantity, unit price) and leaves its last field, which adds it to the grid.</summary>
     Friend Shared Sub Item(parTela As Torravo.CM.frmNota, parMaterial As Integer, parQtde As String, parPreco As String)
         Cadastros.Digita(parTela, parTela.mskcdMaterial, CStr(parMaterial), parTela.mskcdFabricante)
-        Cadastros.Digita(parTela, parTela.txtqtdeMaterial, parQtde, parTela.txtvlPrecoUnitario)
-        Cadastros.Digita(parTela, parTela.txtvlPrecoUnitario, parPreco, parTela.txtPerIPI)
+        Cadastros.Preenche(parTela, parTela.txtqtdeMaterial, parQtde, parTela.txtvlPrecoUnitario, parPreco, parTela.txtPerIPI)
         parTela.ActiveControl = parTela.chkinDesconto
         Programa.ProcessaEventos()
         parTela.ActiveControl = parTela.chkFoco
@@ -52,70 +45,60 @@ Public Class NotaCompraTests
 
     <Fact>
     Public Sub RecordsTheEntryOfTwoMaterialsAndTheirAverageCost()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locUnidade As Integer = locCadastros.Unidade()
-                                 Dim locMaterial1 As Integer = locCadastros.Material(locUnidade)
-                                 Dim locMaterial2 As Integer = locCadastros.Material(locUnidade)
-                                 locCadastros.Saldo(locAlmox, locMaterial1, 10, 2.5D)
-                                 Dim locFornecedor As Integer = locCadastros.Fornecedor()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locMateriais = locCadastros.Materiais(locAlmox, {10, 2.5D}, {})
+                                  Dim locMaterial1 As Integer = locMateriais(0), locMaterial2 As Integer = locMateriais(1)
+                                  Dim locFornecedor As Integer = locCadastros.Fornecedor()
 
-                                 Assert.Equal({"Nota fiscal gravada sob número de ordem 1."}, GravaNota(locCadastros, locAlmox, locFornecedor, "123", locMaterial1, locMaterial2))
+                                  Assert.Equal({"Nota fiscal gravada sob número de ordem 1."}, GravaNota(locCadastros, locAlmox, locFornecedor, "123", locMaterial1, locMaterial2))
 
-                                 Assert.Equal({"1|22"}, Cadastros.Linhas("SELECT nrOrdemNota, vlTotalNota FROM NotaFiscal WHERE cdAlmoxarifado = @p0 AND nrNota = '123'", locAlmox))
-                                 Assert.Equal({locMaterial1 & "|4|3", locMaterial2 & "|2|5"},
-                                              Cadastros.Linhas("SELECT cdMaterial, qtdeEntrada, vlCustoItem FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 7 ORDER BY cdMaterial", locAlmox))
-                                 ' The first material's average cost takes in the purchase: (25 + 12) / 14.
-                                 Assert.Equal({locMaterial1 & "|14|37|2.6429", locMaterial2 & "|2|10|5"},
-                                              Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor, vlCustoMedio FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
-                             End Using
-                         End Sub)
+                                  Assert.Equal({"1|22"}, Cadastros.Linhas("SELECT nrOrdemNota, vlTotalNota FROM NotaFiscal WHERE cdAlmoxarifado = @p0 AND nrNota = '123'", locAlmox))
+                                  Assert.Equal({locMaterial1 & "|4|3", locMaterial2 & "|2|5"},
+                                               Cadastros.Linhas("SELECT cdMaterial, qtdeEntrada, vlCustoItem FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 7 ORDER BY cdMaterial", locAlmox))
+                                  ' The first material's average cost takes in the purchase: (25 + 12) / 14.
+                                  Assert.Equal({locMaterial1 & "|14|37|2.6429", locMaterial2 & "|2|10|5"},
+                                               Cadastros.Saldos(locAlmox))
+                              End Sub)
     End Sub
 
     <Fact>
     Public Sub RefusesAnUnknownSupplierOrMaterialAndAZeroQuantityAndReversesANota()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locUnidade As Integer = locCadastros.Unidade()
-                                 Dim locMaterial1 As Integer = locCadastros.Material(locUnidade)
-                                 Dim locMaterial2 As Integer = locCadastros.Material(locUnidade)
-                                 locCadastros.Saldo(locAlmox, locMaterial1, 10, 2.5D)
-                                 Dim locFornecedor As Integer = locCadastros.Fornecedor()
-                                 GravaNota(locCadastros, locAlmox, locFornecedor, "123", locMaterial1, locMaterial2)
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locMateriais = locCadastros.Materiais(locAlmox, {10, 2.5D}, {})
+                                  Dim locMaterial1 As Integer = locMateriais(0), locMaterial2 As Integer = locMateriais(1)
+                                  Dim locFornecedor As Integer = locCadastros.Fornecedor()
+                                  GravaNota(locCadastros, locAlmox, locFornecedor, "123", locMaterial1, locMaterial2)
 
-                                 Using locMensagens As New Mensagens()
-                                     AbreNota(locAlmox, locFornecedor + 1, "124").Close()
-                                     Assert.Equal("Fornecedor não cadastrado.", locMensagens.Textos.First())
+                                  Using locMensagens As New Mensagens()
+                                      AbreNota(locAlmox, locFornecedor + 1, "124").Close()
+                                      Assert.Equal("Fornecedor não cadastrado.", locMensagens.Textos.First())
 
-                                     locMensagens.Textos.Clear()
-                                     Dim locTela = AbreNota(locAlmox, locFornecedor, "124")
-                                     Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial2 + 1), locTela.mskcdFabricante)
-                                     Assert.Equal("Material não cadastrado ou não é Material de Consumo.", locMensagens.Textos.First())
-                                     locMensagens.Textos.Clear()
-                                     Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial1), locTela.mskcdFabricante)
-                                     Cadastros.Digita(locTela, locTela.txtqtdeMaterial, "0", locTela.txtvlPrecoUnitario)
-                                     Assert.Equal("O campo ""Quantidade:"" deve ser preenchido com um valor numérico diferente de zero.", locMensagens.Textos.First())
-                                     locTela.Close()
+                                      locMensagens.Textos.Clear()
+                                      Dim locTela = AbreNota(locAlmox, locFornecedor, "124")
+                                      Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial2 + 1), locTela.mskcdFabricante)
+                                      Assert.Equal("Material não cadastrado ou não é Material de Consumo.", locMensagens.Textos.First())
+                                      locMensagens.Textos.Clear()
+                                      Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial1), locTela.mskcdFabricante)
+                                      Cadastros.Digita(locTela, locTela.txtqtdeMaterial, "0", locTela.txtvlPrecoUnitario)
+                                      Assert.Equal("O campo ""Quantidade:"" deve ser preenchido com um valor numérico diferente de zero.", locMensagens.Textos.First())
+                                      locTela.Close()
 
-                                     ' The nota typed again is shown; its reversal takes out what it brought in.
-                                     locMensagens.Textos.Clear()
-                                     locTela = AbreNota(locAlmox, locFornecedor, "123")
-                                     Assert.Equal({"Nota já digitada para este fornecedor. Deseja Visualizar?"}, locMensagens.Textos)
-                                     Using New DadosEstorno("Estorno de teste")
-                                         Cadastros.Clica(locTela, locTela.sbbButtonBar, "Estorna")
-                                     End Using
-                                     locTela.Close()
-                                 End Using
-                                 Assert.Equal(0, CInt(Cadastros.Valor("SELECT COUNT(*) FROM NotaFiscal WHERE cdAlmoxarifado = @p0", locAlmox)))
-                                 Assert.Equal({locMaterial1 & "|7|4", locMaterial2 & "|7|2"}, Cadastros.Linhas("SELECT cdMaterial, cdOperacao, qtdeEntrada FROM MovimentoEstorno WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
-                                 Assert.Equal({locMaterial1 & "|10|25|2.5", locMaterial2 & "|0|0|0"},
-                                              Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor, vlCustoMedio FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
-                             End Using
-                         End Sub)
+                                      ' The nota typed again is shown; its reversal takes out what it brought in.
+                                      locMensagens.Textos.Clear()
+                                      locTela = AbreNota(locAlmox, locFornecedor, "123")
+                                      Assert.Equal({"Nota já digitada para este fornecedor. Deseja Visualizar?"}, locMensagens.Textos)
+                                      Using New DadosEstorno("Estorno de teste")
+                                          Cadastros.Clica(locTela, locTela.sbbButtonBar, "Estorna")
+                                      End Using
+                                      locTela.Close()
+                                  End Using
+                                  Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM NotaFiscal WHERE cdAlmoxarifado = @p0", locAlmox)))
+                                  Assert.Equal({locMaterial1 & "|7|4", locMaterial2 & "|7|2"}, Cadastros.Linhas("SELECT cdMaterial, cdOperacao, qtdeEntrada FROM MovimentoEstorno WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
+                                  Assert.Equal({locMaterial1 & "|10|25|2.5", locMaterial2 & "|0|0|0"},
+                                               Cadastros.Saldos(locAlmox))
+                              End Sub)
     End Sub
 
 End Class

@@ -28,9 +28,9 @@ Public Class ParametrosUsuarioTests
                                          Programa.ProcessaEventos()
                                          Dim locTela = Torravo.CM.My.MyProject.Forms.FrmParametrosUsuario
                                          Assert.True(locTela.Visible)
-                                         Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox), locTela.mskcdLocalReduzido)
-                                         Cadastros.Digita(locTela, locTela.mskcdLocalReduzido, CStr(locOrgao), locTela.mskcdProjeto)
-                                         Cadastros.Digita(locTela, locTela.mskcdProjeto, CStr(locProjeto), locTela.mskcdAlmoxarifado)
+                                         Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox),
+                                                            locTela.mskcdLocalReduzido, CStr(locOrgao), locTela.mskcdProjeto, CStr(locProjeto),
+                                                            locTela.mskcdAlmoxarifado)
                                          Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
                                          Assert.Empty(locMensagens.Textos)
                                          Assert.False(locTela.Visible)

@@ -9,13 +9,8 @@ Public Class PedidoRegrasTests
 
     ''' <summary>Opens the screen and types the storeroom and today's date.</summary>
     Private Shared Function AbrePedido(parAlmox As Integer) As Torravo.CM.frmPedido
-        Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuPedMaterial.PerformClick()
-        Programa.ProcessaEventos()
-        Dim locTela = Torravo.CM.My.MyProject.Forms.frmPedido
-        locTela.Refresh()
-        Programa.ProcessaEventos()
-        Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskdtEmissao)
-        Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.txtnrPedido)
+        Dim locTela = DirectCast(Telas.Abre("mnuPedMaterial"), Torravo.CM.frmPedido)
+        Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.txtnrPedido)
         Return locTela
     End Function
 
@@ -25,35 +20,31 @@ Public Class PedidoRegrasTests
     ''' </summary>
     <Fact>
     Public Sub RefusesAnotherYearsNumberAnUnknownMaterialAndAZeroQuantity()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locUnidade As Integer = locCadastros.Unidade()
-                                 Dim locMaterial As Integer = locCadastros.Material(locUnidade)
-                                 Dim locOrgao As Integer = locCadastros.Orgao()
-                                 Using locMensagens As New Mensagens(DialogResult.No)
-                                     Dim locTela = AbrePedido(locAlmox)
-                                     Dim locRecusa = Function(parCampo As Control, parTexto As String, parProximo As Control) As String
-                                                         locMensagens.Textos.Clear()
-                                                         Cadastros.Digita(locTela, parCampo, parTexto, parProximo)
-                                                         Return locMensagens.Textos.Single()
-                                                     End Function
-                                     Assert.Equal("Ano do campo Número do Pedido deve ser igual ao ano da Data da Emissão.", locRecusa(locTela.txtnrPedido, "5/" & (Today.Year - 1), locTela.txtnrRequisicao))
-                                     Cadastros.Digita(locTela, locTela.txtnrPedido, "", locTela.mskcdLocalReduzido)
-                                     Cadastros.Digita(locTela, locTela.mskcdLocalReduzido, CStr(locOrgao), locTela.mskcdMaterial)
-                                     Assert.Equal("Material não cadastrado.", locRecusa(locTela.mskcdMaterial, "1234567", locTela.txtqtdePedida))
-                                     Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.txtqtdePedida)
-                                     Assert.Equal("O campo ""Quantidade Pedida:"" deve ser preenchido com um valor numérico diferente de zero.", locRecusa(locTela.txtqtdePedida, "0", locTela.mskcdLocalReduzido))
-                                     Assert.Equal(0, locTela.trgMaterial.Rows)
-                                     locMensagens.Textos.Clear()
-                                     Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
-                                     Assert.Contains("Produto não digitado.", locMensagens.Textos)
-                                     locTela.Close()
-                                 End Using
-                                 Assert.Equal(0, CInt(Cadastros.Valor("SELECT COUNT(*) FROM Pedido WHERE cdAlmoxarifado = @p0", locAlmox)))
-                             End Using
-                         End Sub)
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locUnidade As Integer = locCadastros.Unidade()
+                                  Dim locMaterial As Integer = locCadastros.Material(locUnidade)
+                                  Dim locOrgao As Integer = locCadastros.Orgao()
+                                  Using locMensagens As New Mensagens(DialogResult.No)
+                                      Dim locTela = AbrePedido(locAlmox)
+                                      Dim locRecusa = Function(parCampo As Control, parTexto As String, parProximo As Control) As String
+                                                          locMensagens.Textos.Clear()
+                                                          Cadastros.Digita(locTela, parCampo, parTexto, parProximo)
+                                                          Return locMensagens.Textos.Single()
+                                                      End Function
+                                      Assert.Equal("Ano do campo Número do Pedido deve ser igual ao ano da Data da Emissão.", locRecusa(locTela.txtnrPedido, "5/" & (Today.Year - 1), locTela.txtnrRequisicao))
+                                      Cadastros.Preenche(locTela, locTela.txtnrPedido, "", locTela.mskcdLocalReduzido, CStr(locOrgao), locTela.mskcdMaterial)
+                                      Assert.Equal("Material não cadastrado.", locRecusa(locTela.mskcdMaterial, "1234567", locTela.txtqtdePedida))
+                                      Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.txtqtdePedida)
+                                      Assert.Equal("O campo ""Quantidade Pedida:"" deve ser preenchido com um valor numérico diferente de zero.", locRecusa(locTela.txtqtdePedida, "0", locTela.mskcdLocalReduzido))
+                                      Assert.Equal(0, locTela.trgMaterial.Rows)
+                                      locMensagens.Textos.Clear()
+                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Assert.Contains("Produto não digitado.", locMensagens.Textos)
+                                      locTela.Close()
+                                  End Using
+                                  Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM Pedido WHERE cdAlmoxarifado = @p0", locAlmox)))
+                              End Sub)
     End Sub
 
     ''' <summary>
@@ -63,47 +54,41 @@ Public Class PedidoRegrasTests
     ''' </summary>
     <Fact>
     Public Sub AltersARecordedOrder()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locUnidade As Integer = locCadastros.Unidade()
-                                 Dim locMateriais = {locCadastros.Material(locUnidade), locCadastros.Material(locUnidade)}
-                                 Dim locOrgao As Integer = locCadastros.Orgao()
-                                 Dim locNumero As String
-                                 Using locMensagens As New Mensagens(DialogResult.No)
-                                     Dim locTela = AbrePedido(locAlmox)
-                                     Cadastros.Digita(locTela, locTela.txtnrPedido, "", locTela.mskcdLocalReduzido)
-                                     For i As Integer = 0 To 1
-                                         Cadastros.Digita(locTela, locTela.mskcdLocalReduzido, CStr(locOrgao), locTela.mskcdMaterial)
-                                         Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMateriais(i)), locTela.txtqtdePedida)
-                                         Cadastros.Digita(locTela, locTela.txtqtdePedida, CStr(3 + i), locTela.mskcdLocalReduzido)
-                                     Next
-                                     Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
-                                     locNumero = locMensagens.Textos.Single().Replace("Pedido gravado sob número ", "").TrimEnd("."c)
-                                     locTela.Close()
-                                 End Using
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locUnidade As Integer = locCadastros.Unidade()
+                                  Dim locMateriais = {locCadastros.Material(locUnidade), locCadastros.Material(locUnidade)}
+                                  Dim locOrgao As Integer = locCadastros.Orgao()
+                                  Dim locNumero As String
+                                  Using locMensagens As New Mensagens(DialogResult.No)
+                                      Dim locTela = AbrePedido(locAlmox)
+                                      Cadastros.Digita(locTela, locTela.txtnrPedido, "", locTela.mskcdLocalReduzido)
+                                      For i As Integer = 0 To 1
+                                          Cadastros.Preenche(locTela, locTela.mskcdLocalReduzido, CStr(locOrgao),
+                                                             locTela.mskcdMaterial, CStr(locMateriais(i)), locTela.txtqtdePedida, CStr(3 + i),
+                                                             locTela.mskcdLocalReduzido)
+                                      Next
+                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      locNumero = locMensagens.Textos.Single().Replace("Pedido gravado sob número ", "").TrimEnd("."c)
+                                      locTela.Close()
+                                  End Using
 
-                                 Using locMensagens As New Mensagens(DialogResult.Yes)
-                                     Dim locTela = AbrePedido(locAlmox)
-                                     Cadastros.Digita(locTela, locTela.txtnrPedido, locNumero.Split("/"c)(0), locTela.txtnrRequisicao)
-                                     Assert.Equal({"Pedido já cadastrado! Deseja Alterar? "}, locMensagens.Textos)
-                                     Assert.Equal(2, locTela.trgMaterial.Rows)
-                                     Cadastros.Digita(locTela, locTela.txtnrRequisicao, "", locTela.txtDsPrazo)
-                                     Cadastros.Digita(locTela, locTela.txtDsPrazo, "10 dias", locTela.txtDsGarantia)
-                                     Cadastros.Digita(locTela, locTela.txtDsGarantia, "", locTela.mskcdLocalReduzido)
-                                     Cadastros.Digita(locTela, locTela.mskcdLocalReduzido, CStr(locOrgao), locTela.mskcdMaterial)
-                                     Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMateriais(0)), locTela.txtqtdePedida)
-                                     Cadastros.Digita(locTela, locTela.txtqtdePedida, "7", locTela.mskcdLocalReduzido)
-                                     Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
-                                     locTela.Close()
-                                 End Using
+                                  Using locMensagens As New Mensagens(DialogResult.Yes)
+                                      Dim locTela = AbrePedido(locAlmox)
+                                      Cadastros.Digita(locTela, locTela.txtnrPedido, locNumero.Split("/"c)(0), locTela.txtnrRequisicao)
+                                      Assert.Equal({"Pedido já cadastrado! Deseja Alterar? "}, locMensagens.Textos)
+                                      Assert.Equal(2, locTela.trgMaterial.Rows)
+                                      Cadastros.Preenche(locTela, locTela.txtnrRequisicao, "", locTela.txtDsPrazo, "10 dias", locTela.txtDsGarantia, "",
+                                                         locTela.mskcdLocalReduzido, CStr(locOrgao), locTela.mskcdMaterial, CStr(locMateriais(0)),
+                                                         locTela.txtqtdePedida, "7", locTela.mskcdLocalReduzido)
+                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      locTela.Close()
+                                  End Using
 
-                                 Assert.Equal("10 dias|C", Cadastros.Linhas("SELECT dsPrazo, inAplicacao FROM Pedido WHERE cdAlmoxarifado = @p0 AND nrPedido = @p1", locAlmox, locNumero).Single())
-                                 Assert.Equal({locMateriais(0) & "|7|" & locOrgao, locMateriais(1) & "|4|" & locOrgao},
-                                              Cadastros.Linhas("SELECT cdMaterial, qtdePedida, cdLocalReduzido FROM ItemPedido WHERE cdAlmoxarifado = @p0 AND nrPedido = @p1 ORDER BY cdMaterial", locAlmox, locNumero))
-                             End Using
-                         End Sub)
+                                  Assert.Equal("10 dias|C", Cadastros.Linhas("SELECT dsPrazo, inAplicacao FROM Pedido WHERE cdAlmoxarifado = @p0 AND nrPedido = @p1", locAlmox, locNumero).Single())
+                                  Assert.Equal({locMateriais(0) & "|7|" & locOrgao, locMateriais(1) & "|4|" & locOrgao},
+                                               Cadastros.Linhas("SELECT cdMaterial, qtdePedida, cdLocalReduzido FROM ItemPedido WHERE cdAlmoxarifado = @p0 AND nrPedido = @p1 ORDER BY cdMaterial", locAlmox, locNumero))
+                              End Sub)
     End Sub
 
 End Class

@@ -17,36 +17,29 @@ Public Class PedidoTests
 
     <Fact>
     Public Sub RecordsAnOrderOfConsumptionMaterials()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locUnidade As Integer = locCadastros.Unidade()
-                                 Dim locMateriais = {locCadastros.Material(locUnidade), locCadastros.Material(locUnidade)}
-                                 Dim locOrgao As Integer = locCadastros.Orgao()
-                                 Using locMensagens As New Mensagens(DialogResult.No)
-                                     Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuPedMaterial.PerformClick()
-                                     Programa.ProcessaEventos()
-                                     Dim locTela = Torravo.CM.My.MyProject.Forms.frmPedido
-                                     locTela.Refresh()
-                                     Programa.ProcessaEventos()
-                                     Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox), locTela.mskdtEmissao)
-                                     Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdLocalReduzido)
-                                     For i As Integer = 0 To 1
-                                         Cadastros.Digita(locTela, locTela.mskcdLocalReduzido, CStr(locOrgao), locTela.mskcdMaterial)
-                                         Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMateriais(i)), locTela.txtqtdePedida)
-                                         Cadastros.Digita(locTela, locTela.txtqtdePedida, CStr(3 + i), locTela.mskcdLocalReduzido)
-                                     Next
-                                     Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
-                                     Dim locNumero As String = Numero(locMensagens)
-                                     locTela.Close()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locUnidade As Integer = locCadastros.Unidade()
+                                  Dim locMateriais = {locCadastros.Material(locUnidade), locCadastros.Material(locUnidade)}
+                                  Dim locOrgao As Integer = locCadastros.Orgao()
+                                  Using locMensagens As New Mensagens(DialogResult.No)
+                                      Dim locTela = DirectCast(Telas.Abre("mnuPedMaterial"), Torravo.CM.frmPedido)
+                                      Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox),
+                                                         locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdLocalReduzido)
+                                      For i As Integer = 0 To 1
+                                          Cadastros.Preenche(locTela, locTela.mskcdLocalReduzido, CStr(locOrgao),
+                                                             locTela.mskcdMaterial, CStr(locMateriais(i)), locTela.txtqtdePedida, CStr(3 + i),
+                                                             locTela.mskcdLocalReduzido)
+                                      Next
+                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Dim locNumero As String = Numero(locMensagens)
+                                      locTela.Close()
 
-                                     Assert.Equal("C|" & Today.ToString("dd/MM/yyyy"), Cadastros.Linhas("SELECT inAplicacao, dtPedido FROM Pedido WHERE cdAlmoxarifado = @p0 AND nrPedido = @p1", locAlmox, locNumero).Single())
-                                     Assert.Equal({locMateriais(0) & "|3|" & locOrgao, locMateriais(1) & "|4|" & locOrgao},
-                                                  Cadastros.Linhas("SELECT cdMaterial, qtdePedida, cdLocalReduzido FROM ItemPedido WHERE cdAlmoxarifado = @p0 AND nrPedido = @p1 ORDER BY cdMaterial", locAlmox, locNumero))
-                                 End Using
-                             End Using
-                         End Sub)
+                                      Assert.Equal("C|" & Today.ToString("dd/MM/yyyy"), Cadastros.Linhas("SELECT inAplicacao, dtPedido FROM Pedido WHERE cdAlmoxarifado = @p0 AND nrPedido = @p1", locAlmox, locNumero).Single())
+                                      Assert.Equal({locMateriais(0) & "|3|" & locOrgao, locMateriais(1) & "|4|" & locOrgao},
+                                                   Cadastros.Linhas("SELECT cdMaterial, qtdePedida, cdLocalReduzido FROM ItemPedido WHERE cdAlmoxarifado = @p0 AND nrPedido = @p1 ORDER BY cdMaterial", locAlmox, locNumero))
+                                  End Using
+                              End Sub)
     End Sub
 
     ''' <summary>Orders of goods (Bens Patrimoniais) and of works and services (Obras e Serviços), in a management unit.</summary>
@@ -54,51 +47,36 @@ Public Class PedidoTests
     <InlineData(2, "B")>
     <InlineData(3, "O")>
     Public Sub RecordsAnOrderOfGoodsOrWorks(parTipo As Integer, parAplicacao As String)
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locUG As Integer = CInt(Cadastros.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmox))
-                                 Dim locUnidade As Integer = locCadastros.Unidade()
-                                 Dim locMateriais = {locCadastros.Material(locUnidade, parTipo), locCadastros.Material(locUnidade, parTipo)}
-                                 Dim locOrgao As Integer = locCadastros.Orgao()
-                                 Dim locNumero As String = Nothing
-                                 Try
-                                     Using locMensagens As New Mensagens(DialogResult.No)
-                                         Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
-                                         Dim locTela As Object
-                                         If parTipo = 2 Then
-                                             locMdi.mnuPedBens.PerformClick()
-                                             locTela = Torravo.CM.My.MyProject.Forms.frmPedidoBens
-                                         Else
-                                             locMdi.mnuPedObras.PerformClick()
-                                             locTela = Torravo.CM.My.MyProject.Forms.frmPedidoObras
-                                         End If
-                                         Programa.ProcessaEventos()
-                                         locTela.Refresh()
-                                         Programa.ProcessaEventos()
-                                         Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.txtnrPedido)
-                                         Cadastros.Digita(locTela, locTela.txtnrPedido, "", locTela.mskcdUnidadeGestora)
-                                         Cadastros.Digita(locTela, locTela.mskcdUnidadeGestora, CStr(locUG), locTela.mskcdLocalReduzido)
-                                         For i As Integer = 0 To 1
-                                             Cadastros.Digita(locTela, locTela.mskcdLocalReduzido, CStr(locOrgao), locTela.mskcdMaterial)
-                                             Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMateriais(i)), locTela.txtqtdePedida)
-                                             Cadastros.Digita(locTela, locTela.txtqtdePedida, CStr(3 + i), locTela.mskcdLocalReduzido)
-                                         Next
-                                         Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
-                                         locNumero = Numero(locMensagens)
-                                         locTela.Close()
-                                     End Using
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locUG As Integer = CInt(Telas.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmox))
+                                  Dim locUnidade As Integer = locCadastros.Unidade()
+                                  Dim locMateriais = {locCadastros.Material(locUnidade, parTipo), locCadastros.Material(locUnidade, parTipo)}
+                                  Dim locOrgao As Integer = locCadastros.Orgao()
+                                  Dim locNumero As String = Nothing
+                                  Try
+                                      Using locMensagens As New Mensagens(DialogResult.No)
+                                          Dim locTela As Object = Telas.Abre(If(parTipo = 2, "mnuPedBens", "mnuPedObras"))
+                                          Cadastros.Preenche(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.txtnrPedido, "",
+                                                             locTela.mskcdUnidadeGestora, CStr(locUG), locTela.mskcdLocalReduzido)
+                                          For i As Integer = 0 To 1
+                                              Cadastros.Preenche(locTela, locTela.mskcdLocalReduzido, CStr(locOrgao),
+                                                                 locTela.mskcdMaterial, CStr(locMateriais(i)), locTela.txtqtdePedida, CStr(3 + i),
+                                                                 locTela.mskcdLocalReduzido)
+                                          Next
+                                          Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                          locNumero = Numero(locMensagens)
+                                          locTela.Close()
+                                      End Using
 
-                                     Assert.Equal(parAplicacao & "|" & Today.ToString("dd/MM/yyyy"), Cadastros.Linhas("SELECT inAplicacao, dtPedido FROM Pedido WHERE nrPedido = @p0 AND inAplicacao = @p1", locNumero, parAplicacao).Single())
-                                     Assert.Equal({locMateriais(0) & "|3|" & locOrgao, locMateriais(1) & "|4|" & locOrgao},
-                                                  Cadastros.Linhas("SELECT cdMaterial, qtdePedida, cdLocalReduzido FROM ItemPedido WHERE nrPedido = @p0 ORDER BY cdMaterial", locNumero))
-                                 Finally
-                                     ' These orders are not a storeroom's: they go by their number.
-                                     If locNumero IsNot Nothing Then SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Pedido WHERE nrPedido = @p0 AND inAplicacao = @p1", locNumero, parAplicacao)
-                                 End Try
-                             End Using
-                         End Sub)
+                                      Assert.Equal(parAplicacao & "|" & Today.ToString("dd/MM/yyyy"), Cadastros.Linhas("SELECT inAplicacao, dtPedido FROM Pedido WHERE nrPedido = @p0 AND inAplicacao = @p1", locNumero, parAplicacao).Single())
+                                      Assert.Equal({locMateriais(0) & "|3|" & locOrgao, locMateriais(1) & "|4|" & locOrgao},
+                                                   Cadastros.Linhas("SELECT cdMaterial, qtdePedida, cdLocalReduzido FROM ItemPedido WHERE nrPedido = @p0 ORDER BY cdMaterial", locNumero))
+                                  Finally
+                                      ' These orders are not a storeroom's: they go by their number.
+                                      If locNumero IsNot Nothing Then SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Pedido WHERE nrPedido = @p0 AND inAplicacao = @p1", locNumero, parAplicacao)
+                                  End Try
+                              End Sub)
     End Sub
 
 End Class

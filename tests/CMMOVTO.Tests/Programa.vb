@@ -49,6 +49,16 @@ Friend Module Programa
         Next
     End Sub
 
+    ''' <summary>Starts the session (IniciaSessao) and runs parAcao on the program's UI thread with a new Cadastros, whose rows are removed after.</summary>
+    Friend Sub ComCadastros(parAcao As Action(Of Cadastros))
+        IniciaSessao()
+        Executa(Sub()
+                    Using locCadastros As New Cadastros()
+                        parAcao(locCadastros)
+                    End Using
+                End Sub)
+    End Sub
+
     ''' <summary>What modCMMOVTO.Main does before the licence check and after it, once.</summary>
     Friend Sub IniciaSessao()
         Executa(Sub()

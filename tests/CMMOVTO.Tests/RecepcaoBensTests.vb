@@ -9,16 +9,9 @@ Public Class RecepcaoBensTests
 
     ''' <summary>Opens the screen and types the header: date, management unit, supplier, number, series, issue date.</summary>
     Private Shared Function Abre(parUG As Integer, parFornecedor As Integer) As Torravo.CM.frmNotaBens
-        Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuRecepcaoBens.PerformClick()
-        Programa.ProcessaEventos()
-        Dim locTela = Torravo.CM.My.MyProject.Forms.frmNotaBens
-        locTela.Refresh()
-        Programa.ProcessaEventos()
-        Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.mskcdUnidadeGestora)
-        Cadastros.Digita(locTela, locTela.mskcdUnidadeGestora, CStr(parUG), locTela.mskNrNFe)
-        Cadastros.Digita(locTela, locTela.mskcdFornecedor, CStr(parFornecedor), locTela.msknrNota)
-        Cadastros.Digita(locTela, locTela.msknrNota, "88", locTela.txtnrSerie)
-        Cadastros.Digita(locTela, locTela.txtnrSerie, "1", locTela.mskcdCFOP)
+        Dim locTela = DirectCast(Telas.Abre("mnuRecepcaoBens"), Torravo.CM.frmNotaBens)
+        Cadastros.Preenche(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.mskcdUnidadeGestora, CStr(parUG), locTela.mskNrNFe)
+        Cadastros.Preenche(locTela, locTela.mskcdFornecedor, CStr(parFornecedor), locTela.msknrNota, "88", locTela.txtnrSerie, "1", locTela.mskcdCFOP)
         Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.tabAbas)
         Return locTela
     End Function
@@ -26,8 +19,7 @@ Public Class RecepcaoBensTests
     ''' <summary>Types an item (material, quantity, unit price) and leaves its last field, which adds it to the grid.</summary>
     Private Shared Sub Item(parTela As Torravo.CM.frmNotaBens, parMaterial As Integer, parQtde As String, parPreco As String)
         Cadastros.Digita(parTela, parTela.mskcdMaterial, CStr(parMaterial), parTela.txtsgUnidade)
-        Cadastros.Digita(parTela, parTela.txtqtdeMaterial, parQtde, parTela.txtvlPrecoUnitario)
-        Cadastros.Digita(parTela, parTela.txtvlPrecoUnitario, parPreco, parTela.txtPerIPI)
+        Cadastros.Preenche(parTela, parTela.txtqtdeMaterial, parQtde, parTela.txtvlPrecoUnitario, parPreco, parTela.txtPerIPI)
         parTela.ActiveControl = parTela.chkinDesconto
         Programa.ProcessaEventos()
         parTela.ActiveControl = parTela.trgMaterial
@@ -40,7 +32,7 @@ Public Class RecepcaoBensTests
         Programa.Executa(Sub()
                              Using locCadastros As New Cadastros(), locMensagens As New Mensagens()
                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locUG As Integer = CInt(Cadastros.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmox))
+                                 Dim locUG As Integer = CInt(Telas.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmox))
                                  Dim locUnidade As Integer = locCadastros.Unidade()
                                  Dim locMaterial1 As Integer = locCadastros.Material(locUnidade, 2)
                                  Dim locMaterial2 As Integer = locCadastros.Material(locUnidade, 2)
@@ -70,7 +62,7 @@ Public Class RecepcaoBensTests
         Programa.Executa(Sub()
                              Using locCadastros As New Cadastros(), locMensagens As New Mensagens()
                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locUG As Integer = CInt(Cadastros.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmox))
+                                 Dim locUG As Integer = CInt(Telas.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmox))
                                  Dim locUnidade As Integer = locCadastros.Unidade()
                                  Dim locBem As Integer = locCadastros.Material(locUnidade, 2)
                                  Dim locConsumo As Integer = locCadastros.Material(locUnidade)
@@ -86,7 +78,7 @@ Public Class RecepcaoBensTests
                                  Cadastros.Digita(locTela, locTela.txtqtdeMaterial, "0", locTela.txtvlPrecoUnitario)
                                  Assert.Equal("O campo ""Quantidade:"" deve ser preenchido com um valor numérico diferente de zero.", locMensagens.Textos.First())
                                  locTela.Close()
-                                 Assert.Equal(0, CInt(Cadastros.Valor("SELECT COUNT(*) FROM NotaFiscal WHERE cdFornecedor = @p0", locFornecedor)))
+                                 Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM NotaFiscal WHERE cdFornecedor = @p0", locFornecedor)))
                              End Using
                          End Sub)
     End Sub

@@ -9,15 +9,9 @@ Public Class RecepcaoObrasTests
 
     ''' <summary>Opens the screen and types the header: supplier, date, number, series, issue date.</summary>
     Private Shared Function Abre(parFornecedor As Integer) As Torravo.CM.frmNotaObras
-        Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuRecepcaoObras.PerformClick()
-        Programa.ProcessaEventos()
-        Dim locTela = Torravo.CM.My.MyProject.Forms.frmNotaObras
-        locTela.Refresh()
-        Programa.ProcessaEventos()
-        Cadastros.Digita(locTela, locTela.mskcdFornecedor, CStr(parFornecedor), locTela.mskdtMovimento)
-        Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.mskNrNFSe)
-        Cadastros.Digita(locTela, locTela.msknrNota, "99", locTela.txtnrSerie)
-        Cadastros.Digita(locTela, locTela.txtnrSerie, "1", locTela.mskcdCFOP)
+        Dim locTela = DirectCast(Telas.Abre("mnuRecepcaoObras"), Torravo.CM.frmNotaObras)
+        Cadastros.Preenche(locTela, locTela.mskcdFornecedor, CStr(parFornecedor), locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.mskNrNFSe)
+        Cadastros.Preenche(locTela, locTela.msknrNota, "99", locTela.txtnrSerie, "1", locTela.mskcdCFOP)
         Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.tabAbas)
         Return locTela
     End Function
@@ -25,8 +19,7 @@ Public Class RecepcaoObrasTests
     ''' <summary>Types an item (material, quantity, unit price) and leaves its last field, which adds it to the grid.</summary>
     Private Shared Sub Item(parTela As Torravo.CM.frmNotaObras, parMaterial As Integer, parQtde As String, parPreco As String)
         Cadastros.Digita(parTela, parTela.mskcdMaterial, CStr(parMaterial), parTela.txtsgUnidade)
-        Cadastros.Digita(parTela, parTela.txtqtdeMaterial, parQtde, parTela.txtvlPrecoUnitario)
-        Cadastros.Digita(parTela, parTela.txtvlPrecoUnitario, parPreco, parTela.txtPerIPI)
+        Cadastros.Preenche(parTela, parTela.txtqtdeMaterial, parQtde, parTela.txtvlPrecoUnitario, parPreco, parTela.txtPerIPI)
         parTela.ActiveControl = parTela.chkinDesconto
         Programa.ProcessaEventos()
         parTela.ActiveControl = parTela.trgMaterial
@@ -81,7 +74,7 @@ Public Class RecepcaoObrasTests
                                  Cadastros.Digita(locTela, locTela.txtqtdeMaterial, "0", locTela.txtvlPrecoUnitario)
                                  Assert.Equal("O campo ""Quantidade:"" deve ser preenchido com um valor numérico diferente de zero.", locMensagens.Textos.First())
                                  locTela.Close()
-                                 Assert.Equal(0, CInt(Cadastros.Valor("SELECT COUNT(*) FROM NotaFiscal WHERE cdFornecedor = @p0", locFornecedor)))
+                                 Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM NotaFiscal WHERE cdFornecedor = @p0", locFornecedor)))
                              End Using
                          End Sub)
     End Sub

@@ -10,23 +10,18 @@ Public Class RequisicaoRegrasTests
 
     ''' <summary>Opens the screen and types the header: storeroom, today's dates, órgão and project.</summary>
     Private Shared Function AbreRequisicao(parAlmox As Integer, parOrgao As Integer, parProjeto As Integer, Optional parEntregaImediata As Boolean = False) As Torravo.CM.frmRequisicao
-        Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuDReqMaterial.PerformClick()
-        Programa.ProcessaEventos()
-        Dim locTela = Torravo.CM.My.MyProject.Forms.frmRequisicao
-        locTela.Refresh()
-        Programa.ProcessaEventos()
+        Dim locTela = DirectCast(Telas.Abre("mnuDReqMaterial"), Torravo.CM.frmRequisicao)
         If parEntregaImediata Then
             ' The box comes before the storeroom in the screen's order.
             locTela.ActiveControl = locTela.chkEntregaImediata
             locTela.chkEntregaImediata.Checked = True
             Programa.ProcessaEventos()
         End If
-        Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskdtMovimento)
-        Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), If(parEntregaImediata, CType(locTela.mskdtEmissao, Control), locTela.txtnrRequisicao))
+        Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
+                           If(parEntregaImediata, CType(locTela.mskdtEmissao, Control), locTela.txtnrRequisicao))
         If Not parEntregaImediata Then Cadastros.Digita(locTela, locTela.txtnrRequisicao, "", locTela.mskdtEmissao)
-        Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdLocalReduzido)
-        Cadastros.Digita(locTela, locTela.mskcdLocalReduzido, CStr(parOrgao), locTela.mskcdProjeto)
-        Cadastros.Digita(locTela, locTela.mskcdProjeto, CStr(parProjeto), locTela.mskcdMaterial)
+        Cadastros.Preenche(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdLocalReduzido, CStr(parOrgao),
+                           locTela.mskcdProjeto, CStr(parProjeto), locTela.mskcdMaterial)
         Return locTela
     End Function
 
@@ -37,76 +32,66 @@ Public Class RequisicaoRegrasTests
     ''' </summary>
     <Fact>
     Public Sub DeliversAPendingRequisitionAtOnce()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locUnidade As Integer = locCadastros.Unidade()
-                                 Dim locMateriais = {locCadastros.Material(locUnidade), locCadastros.Material(locUnidade)}
-                                 For Each locMaterial In locMateriais
-                                     locCadastros.Saldo(locAlmox, locMaterial, 10D, 2.5D)
-                                 Next
-                                 Dim locOrgao As Integer = locCadastros.Orgao()
-                                 Dim locProjeto As Integer = locCadastros.Projeto()
-                                 locCadastros.Parametro("inRequisicaoPendente", -1)
-                                 locCadastros.Parametro("inEntregaImediata", -1)
-                                 Dim locRequisicao As String
-                                 Using locMensagens As New Mensagens(DialogResult.No)
-                                     Dim locTela = AbreRequisicao(locAlmox, locOrgao, locProjeto, True)
-                                     For i As Integer = 0 To 1
-                                         Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMateriais(i)), locTela.txtqtdePedida)
-                                         Cadastros.Digita(locTela, locTela.txtqtdePedida, CStr(3 + i), locTela.mskcdMaterial)
-                                     Next
-                                     Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
-                                     locTela.Close()
-                                     Dim locTexto As String = locMensagens.Textos.Single()
-                                     Assert.Matches("^Requisição cadastrada sob número \S+\. Recibo de entrega gravado sob número \S+\.$", locTexto)
-                                     locRequisicao = locTexto.Split(" "c)(4).TrimEnd("."c)
-                                 End Using
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locMateriais = locCadastros.Materiais(locAlmox, {10D, 2.5D}, {10D, 2.5D})
+                                  Dim locOrgao As Integer = locCadastros.Orgao()
+                                  Dim locProjeto As Integer = locCadastros.Projeto()
+                                  locCadastros.Parametro("inRequisicaoPendente", -1)
+                                  locCadastros.Parametro("inEntregaImediata", -1)
+                                  Dim locRequisicao As String
+                                  Using locMensagens As New Mensagens(DialogResult.No)
+                                      Dim locTela = AbreRequisicao(locAlmox, locOrgao, locProjeto, True)
+                                      For i As Integer = 0 To 1
+                                          Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(locMateriais(i)), locTela.txtqtdePedida, CStr(3 + i),
+                                                             locTela.mskcdMaterial)
+                                      Next
+                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      locTela.Close()
+                                      Dim locTexto As String = locMensagens.Textos.Single()
+                                      Assert.Matches("^Requisição cadastrada sob número \S+\. Recibo de entrega gravado sob número \S+\.$", locTexto)
+                                      locRequisicao = locTexto.Split(" "c)(4).TrimEnd("."c)
+                                  End Using
 
-                                 Dim locRecibo As String = CStr(Cadastros.Valor("SELECT nrRecibo FROM Recibo WHERE cdAlmoxarifado = @p0 AND nrRequisicao = @p1", locAlmox, locRequisicao))
-                                 Assert.Equal({locMateriais(0) & "||3|0|0|10", locMateriais(0) & "|" & locRecibo & "|0|3|3|7",
-                                               locMateriais(1) & "||4|0|0|10", locMateriais(1) & "|" & locRecibo & "|0|4|4|6"},
-                                              Cadastros.Linhas("SELECT cdMaterial, CASE WHEN qtdeFornecida = 0 THEN '' ELSE nrRecibo END, qtdeRequisitada, qtdeFornecida, qtdeSaida, sldQuantidade FROM Movimento" &
-                                                               " WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1 AND nrDocumento = @p1 ORDER BY cdMaterial, nrLancamento", locAlmox, locRequisicao))
-                                 Assert.Equal({locMateriais(0) & "|7|17.5", locMateriais(1) & "|6|15"},
-                                              Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
-                             End Using
-                         End Sub)
+                                  Dim locRecibo As String = CStr(Telas.Valor("SELECT nrRecibo FROM Recibo WHERE cdAlmoxarifado = @p0 AND nrRequisicao = @p1", locAlmox, locRequisicao))
+                                  Assert.Equal({locMateriais(0) & "||3|0|0|10", locMateriais(0) & "|" & locRecibo & "|0|3|3|7",
+                                                locMateriais(1) & "||4|0|0|10", locMateriais(1) & "|" & locRecibo & "|0|4|4|6"},
+                                               Cadastros.Linhas("SELECT cdMaterial, CASE WHEN qtdeFornecida = 0 THEN '' ELSE nrRecibo END, qtdeRequisitada, qtdeFornecida, qtdeSaida, sldQuantidade FROM Movimento" &
+                                                                " WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1 AND nrDocumento = @p1 ORDER BY cdMaterial, nrLancamento", locAlmox, locRequisicao))
+                                  Assert.Equal({locMateriais(0) & "|7|17.5", locMateriais(1) & "|6|15"},
+                                               Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
+                              End Sub)
     End Sub
 
     <Fact>
     Public Sub RefusesAnUnknownOrExclusiveMaterialAZeroQuantityAndMoreThanTheBalance()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locUnidade As Integer = locCadastros.Unidade()
-                                 Dim locMaterial As Integer = locCadastros.Material(locUnidade)
-                                 Dim locExclusivo As Integer = locCadastros.Material(locUnidade)
-                                 locCadastros.Saldo(locAlmox, locMaterial, 10D, 2.5D)
-                                 locCadastros.Saldo(locAlmox, locExclusivo, 10D, 2.5D)
-                                 Dim locOrgao As Integer = locCadastros.Orgao()
-                                 ' The second material is exclusive to another órgão (ProdutoOrgao).
-                                 SULibrary.modSUSQL.supExecutaParametros("INSERT INTO ProdutoOrgao (cdMaterial, cdLocalReduzido) VALUES (@p0, @p1)", locExclusivo, locCadastros.Orgao())
-                                 Using locMensagens As New Mensagens(DialogResult.No)
-                                     Dim locTela = AbreRequisicao(locAlmox, locOrgao, locCadastros.Projeto())
-                                     Dim locRecusa = Function(parCampo As Control, parTexto As String) As String
-                                                         locMensagens.Textos.Clear()
-                                                         Cadastros.Digita(locTela, parCampo, parTexto, If(parCampo Is locTela.mskcdMaterial, CType(locTela.txtqtdePedida, Control), locTela.mskcdMaterial))
-                                                         Return locMensagens.Textos.Single()
-                                                     End Function
-                                     Assert.Equal("Material não cadastrado.", locRecusa(locTela.mskcdMaterial, CStr(locExclusivo + 1)))
-                                     Assert.Equal("Material é exclusivo e não pode ser requisitado por este órgão.", locRecusa(locTela.mskcdMaterial, CStr(locExclusivo)))
-                                     Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.txtqtdePedida)
-                                     Assert.Equal("O campo ""Quantidade Pedida:"" deve ser preenchido com um valor numérico diferente de zero.", locRecusa(locTela.txtqtdePedida, "0"))
-                                     Assert.Equal("Não há saldo suficiente para a entrega.", locRecusa(locTela.txtqtdePedida, "11"))
-                                     Assert.Equal(0, locTela.trgMaterial.Rows)
-                                     locTela.Close()
-                                 End Using
-                                 Assert.Equal(0, CInt(Cadastros.Valor("SELECT COUNT(*) FROM Requisicao WHERE cdAlmoxarifado = @p0", locAlmox)))
-                             End Using
-                         End Sub)
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locUnidade As Integer = locCadastros.Unidade()
+                                  Dim locMaterial As Integer = locCadastros.Material(locUnidade)
+                                  Dim locExclusivo As Integer = locCadastros.Material(locUnidade)
+                                  locCadastros.Saldo(locAlmox, locMaterial, 10D, 2.5D)
+                                  locCadastros.Saldo(locAlmox, locExclusivo, 10D, 2.5D)
+                                  Dim locOrgao As Integer = locCadastros.Orgao()
+                                  ' The second material is exclusive to another órgão (ProdutoOrgao).
+                                  SULibrary.modSUSQL.supExecutaParametros("INSERT INTO ProdutoOrgao (cdMaterial, cdLocalReduzido) VALUES (@p0, @p1)", locExclusivo, locCadastros.Orgao())
+                                  Using locMensagens As New Mensagens(DialogResult.No)
+                                      Dim locTela = AbreRequisicao(locAlmox, locOrgao, locCadastros.Projeto())
+                                      Dim locRecusa = Function(parCampo As Control, parTexto As String) As String
+                                                          locMensagens.Textos.Clear()
+                                                          Cadastros.Digita(locTela, parCampo, parTexto, If(parCampo Is locTela.mskcdMaterial, CType(locTela.txtqtdePedida, Control), locTela.mskcdMaterial))
+                                                          Return locMensagens.Textos.Single()
+                                                      End Function
+                                      Assert.Equal("Material não cadastrado.", locRecusa(locTela.mskcdMaterial, CStr(locExclusivo + 1)))
+                                      Assert.Equal("Material é exclusivo e não pode ser requisitado por este órgão.", locRecusa(locTela.mskcdMaterial, CStr(locExclusivo)))
+                                      Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.txtqtdePedida)
+                                      Assert.Equal("O campo ""Quantidade Pedida:"" deve ser preenchido com um valor numérico diferente de zero.", locRecusa(locTela.txtqtdePedida, "0"))
+                                      Assert.Equal("Não há saldo suficiente para a entrega.", locRecusa(locTela.txtqtdePedida, "11"))
+                                      Assert.Equal(0, locTela.trgMaterial.Rows)
+                                      locTela.Close()
+                                  End Using
+                                  Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM Requisicao WHERE cdAlmoxarifado = @p0", locAlmox)))
+                              End Sub)
     End Sub
 
     ''' <summary>
@@ -116,41 +101,37 @@ Public Class RequisicaoRegrasTests
     ''' </summary>
     <Fact>
     Public Sub AQuotaTakesARequisitionRefusesMoreThanIsLeftAndGetsBackWhatIsNoLongerPending()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locMaterial As Integer = locCadastros.Material(locCadastros.Unidade())
-                                 locCadastros.Saldo(locAlmox, locMaterial, 10D, 2.5D)
-                                 Dim locOrgao As Integer = locCadastros.Orgao()
-                                 Dim locProjeto As Integer = locCadastros.Projeto()
-                                 SULibrary.modSUSQL.supExecutaParametros("INSERT INTO CotasConsumo (cdLocalReduzido, nrMes, nrAno, cdMaterial, qtCota, qtConsumido) VALUES (@p0, @p1, @p2, @p3, 5, 0)",
-                                                                         locOrgao, Today.Month, Today.Year, locMaterial)
-                                 locCadastros.Parametro("inRequisicaoPendente", -1)
-                                 RequisicaoTests.DigitaRequisicao(False, locAlmox, locOrgao, locProjeto, {locMaterial}, {3})
-                                 Dim locConsumido = Function() CDec(Cadastros.Valor("SELECT qtConsumido FROM CotasConsumo WHERE cdMaterial = @p0", locMaterial))
-                                 Assert.Equal(3D, locConsumido())
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locMaterial As Integer = locCadastros.Material(locCadastros.Unidade())
+                                  locCadastros.Saldo(locAlmox, locMaterial, 10D, 2.5D)
+                                  Dim locOrgao As Integer = locCadastros.Orgao()
+                                  Dim locProjeto As Integer = locCadastros.Projeto()
+                                  SULibrary.modSUSQL.supExecutaParametros("INSERT INTO CotasConsumo (cdLocalReduzido, nrMes, nrAno, cdMaterial, qtCota, qtConsumido) VALUES (@p0, @p1, @p2, @p3, 5, 0)",
+                                                                          locOrgao, Today.Month, Today.Year, locMaterial)
+                                  locCadastros.Parametro("inRequisicaoPendente", -1)
+                                  RequisicaoTests.DigitaRequisicao(False, locAlmox, locOrgao, locProjeto, {locMaterial}, {3})
+                                  Dim locConsumido = Function() CDec(Telas.Valor("SELECT qtConsumido FROM CotasConsumo WHERE cdMaterial = @p0", locMaterial))
+                                  Assert.Equal(3D, locConsumido())
 
-                                 Using locMensagens As New Mensagens(DialogResult.No)
-                                     Dim locTela = AbreRequisicao(locAlmox, locOrgao, locProjeto)
-                                     Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.txtqtdePedida)
-                                     Cadastros.Digita(locTela, locTela.txtqtdePedida, "3", locTela.mskcdMaterial)
-                                     Assert.Equal("Cota de consumo do material " & locMaterial & " - Material de teste " & locMaterial & " para o órgão " & locOrgao & " - Órgão de teste excedida no mês " & Today.ToString("MM") & "." & vbCrLf &
-                                                  "Cota: 5   Consumido: 3   Saldo: 2   Pedido: 3", locMensagens.Textos.Single())
-                                     locTela.Close()
-                                 End Using
+                                  Using locMensagens As New Mensagens(DialogResult.No)
+                                      Dim locTela = AbreRequisicao(locAlmox, locOrgao, locProjeto)
+                                      Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.txtqtdePedida, "3", locTela.mskcdMaterial)
+                                      Assert.Equal("Cota de consumo do material " & locMaterial & " - Material de teste " & locMaterial & " para o órgão " & locOrgao & " - Órgão de teste excedida no mês " & Today.ToString("MM") & "." & vbCrLf &
+                                                   "Cota: 5   Consumido: 3   Saldo: 2   Pedido: 3", locMensagens.Textos.Single())
+                                      locTela.Close()
+                                  End Using
 
-                                 Using locMensagens As New Mensagens()
-                                     Dim locTela = AlteracaoRequisicaoPendenteTests.AbreItens(locAlmox)
-                                     Cadastros.DigitaCelula(Cadastros.Grade(locTela, locTela.trgItensRequisicao), 1, 6, "1")
-                                     locTela.cmdGrava.PerformClick()
-                                     Programa.ProcessaEventos()
-                                     locTela.Close()
-                                     Assert.Empty(locMensagens.Textos)
-                                 End Using
-                                 Assert.Equal(1D, locConsumido())
-                             End Using
-                         End Sub)
+                                  Using locMensagens As New Mensagens()
+                                      Dim locTela = AlteracaoRequisicaoPendenteTests.AbreItens(locAlmox)
+                                      Telas.DigitaCelula(Telas.Grade(locTela, "trgItensRequisicao"), 1, 6, "1")
+                                      locTela.cmdGrava.PerformClick()
+                                      Programa.ProcessaEventos()
+                                      locTela.Close()
+                                      Assert.Empty(locMensagens.Textos)
+                                  End Using
+                                  Assert.Equal(1D, locConsumido())
+                              End Sub)
     End Sub
 
 End Class

@@ -16,27 +16,12 @@ Public Class RequisicaoTests
     ''' </summary>
     Friend Shared Function DigitaRequisicao(parAF As Boolean, parAlmox As Integer, parOrgao As Integer, parProjeto As Integer, parMateriais As Integer(), parQuantidades As Integer()) As String
         Using locMensagens As New Mensagens(DialogResult.No)
-            Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
-            Dim locTela As Object
-            If parAF Then
-                locMdi.mnuDReqAFcetil.PerformClick()
-                locTela = Torravo.CM.My.MyProject.Forms.frmRequisicaoAF
-            Else
-                locMdi.mnuDReqMaterial.PerformClick()
-                locTela = Torravo.CM.My.MyProject.Forms.frmRequisicao
-            End If
-            Programa.ProcessaEventos()
-            locTela.Refresh()
-            Programa.ProcessaEventos()
-            Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskdtMovimento)
-            Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrRequisicao)
-            Cadastros.Digita(locTela, locTela.txtnrRequisicao, "", locTela.mskdtEmissao)
-            Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdLocalReduzido)
-            Cadastros.Digita(locTela, locTela.mskcdLocalReduzido, CStr(parOrgao), locTela.mskcdProjeto)
-            Cadastros.Digita(locTela, locTela.mskcdProjeto, CStr(parProjeto), locTela.mskcdMaterial)
+            Dim locTela As Object = Telas.Abre(If(parAF, "mnuDReqAFcetil", "mnuDReqMaterial"))
+            Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
+                               locTela.txtnrRequisicao, "", locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"),
+                               locTela.mskcdLocalReduzido, CStr(parOrgao), locTela.mskcdProjeto, CStr(parProjeto), locTela.mskcdMaterial)
             For i As Integer = 0 To parMateriais.Length - 1
-                Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(parMateriais(i)), locTela.txtqtdePedida)
-                Cadastros.Digita(locTela, locTela.txtqtdePedida, CStr(parQuantidades(i)), locTela.mskcdMaterial)
+                Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(parMateriais(i)), locTela.txtqtdePedida, CStr(parQuantidades(i)), locTela.mskcdMaterial)
             Next
             Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
             locTela.Close()
@@ -67,28 +52,21 @@ Public Class RequisicaoTests
 
     <Fact>
     Public Sub RecordsARequisitionOfTwoMaterials()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locUnidade As Integer = locCadastros.Unidade()
-                                 Dim locMateriais = {locCadastros.Material(locUnidade), locCadastros.Material(locUnidade)}
-                                 Dim locOrgao As Integer = locCadastros.Orgao()
-                                 Dim locProjeto As Integer = locCadastros.Projeto()
-                                 For Each locMaterial In locMateriais
-                                     locCadastros.Saldo(locAlmox, locMaterial, 10D, 2.5D)
-                                 Next
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locMateriais = locCadastros.Materiais(locAlmox, {10D, 2.5D}, {10D, 2.5D})
+                                  Dim locOrgao As Integer = locCadastros.Orgao()
+                                  Dim locProjeto As Integer = locCadastros.Projeto()
 
-                                 Dim locNumero As String = DigitaRequisicao(False, locAlmox, locOrgao, locProjeto, locMateriais, {3, 4})
-                                 Assert.Equal("1/" & Today.Year, locNumero)
+                                  Dim locNumero As String = DigitaRequisicao(False, locAlmox, locOrgao, locProjeto, locMateriais, {3, 4})
+                                  Assert.Equal("1/" & Today.Year, locNumero)
 
-                                 Assert.Equal(locOrgao & "|" & locProjeto & "|E", Cadastros.Linhas("SELECT cdLocalReduzido, cdProjeto, inAplicacao FROM Requisicao WHERE cdAlmoxarifado = @p0 AND nrRequisicao = @p1", locAlmox, locNumero).Single())
-                                 Assert.Equal({locMateriais(0) & "|3|3|3|7", locMateriais(1) & "|4|4|4|6"},
-                                              Cadastros.Linhas("SELECT cdMaterial, qtdeRequisitada, qtdeFornecida, qtdeSaida, sldQuantidade FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1 AND nrDocumento = @p1 ORDER BY cdMaterial", locAlmox, locNumero))
-                                 Assert.Equal({locMateriais(0) & "|7|17.5", locMateriais(1) & "|6|15"},
-                                              Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
-                             End Using
-                         End Sub)
+                                  Assert.Equal(locOrgao & "|" & locProjeto & "|E", Cadastros.Linhas("SELECT cdLocalReduzido, cdProjeto, inAplicacao FROM Requisicao WHERE cdAlmoxarifado = @p0 AND nrRequisicao = @p1", locAlmox, locNumero).Single())
+                                  Assert.Equal({locMateriais(0) & "|3|3|3|7", locMateriais(1) & "|4|4|4|6"},
+                                               Cadastros.Linhas("SELECT cdMaterial, qtdeRequisitada, qtdeFornecida, qtdeSaida, sldQuantidade FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1 AND nrDocumento = @p1 ORDER BY cdMaterial", locAlmox, locNumero))
+                                  Assert.Equal({locMateriais(0) & "|7|17.5", locMateriais(1) & "|6|15"},
+                                               Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
+                              End Sub)
     End Sub
 
     ''' <summary>
@@ -99,52 +77,37 @@ Public Class RequisicaoTests
     <InlineData(2, "B", 10)>
     <InlineData(3, "O", 11)>
     Public Sub RecordsARequisitionOfGoodsOrWorks(parTipo As Integer, parAplicacao As String, parOperacao As Integer)
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros()
-                                 Dim locUnidade As Integer = locCadastros.Unidade()
-                                 Dim locMateriais = {locCadastros.Material(locUnidade, parTipo), locCadastros.Material(locUnidade, parTipo)}
-                                 Dim locOrgao As Integer = locCadastros.Orgao()
-                                 Dim locProjeto As Integer = locCadastros.Projeto()
-                                 Dim locNumero As String = Nothing
-                                 Try
-                                     Using locMensagens As New Mensagens(DialogResult.No)
-                                         Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
-                                         Dim locTela As Object
-                                         If parTipo = 2 Then
-                                             locMdi.mnuDReqBens.PerformClick()
-                                             locTela = Torravo.CM.My.MyProject.Forms.frmRequisicaoBens
-                                         Else
-                                             locMdi.mnuDReqObras.PerformClick()
-                                             locTela = Torravo.CM.My.MyProject.Forms.frmRequisicaoObras
-                                         End If
-                                         Programa.ProcessaEventos()
-                                         locTela.Refresh()
-                                         Programa.ProcessaEventos()
-                                         Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrRequisicao)
-                                         Cadastros.Digita(locTela, locTela.txtnrRequisicao, "", locTela.mskdtEmissao)
-                                         Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdLocalReduzido)
-                                         Cadastros.Digita(locTela, locTela.mskcdLocalReduzido, CStr(locOrgao), locTela.mskcdProjeto)
-                                         Cadastros.Digita(locTela, locTela.mskcdProjeto, CStr(locProjeto), locTela.mskcdProduto)
-                                         For i As Integer = 0 To 1
-                                             Cadastros.Digita(locTela, locTela.mskcdProduto, CStr(locMateriais(i)), locTela.txtqtdePedida)
-                                             Cadastros.Digita(locTela, locTela.txtqtdePedida, CStr(3 + i), locTela.mskcdProduto)
-                                         Next
-                                         Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
-                                         Dim locTexto As String = locMensagens.Textos.Single()
-                                         Assert.StartsWith("Requisição gravada sob número ", locTexto)
-                                         locNumero = locTexto.Substring("Requisição gravada sob número ".Length).TrimEnd("."c)
-                                         locTela.Close()
-                                     End Using
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locUnidade As Integer = locCadastros.Unidade()
+                                  Dim locMateriais = {locCadastros.Material(locUnidade, parTipo), locCadastros.Material(locUnidade, parTipo)}
+                                  Dim locOrgao As Integer = locCadastros.Orgao()
+                                  Dim locProjeto As Integer = locCadastros.Projeto()
+                                  Dim locNumero As String = Nothing
+                                  Try
+                                      Using locMensagens As New Mensagens(DialogResult.No)
+                                          Dim locTela As Object = Telas.Abre(If(parTipo = 2, "mnuDReqBens", "mnuDReqObras"))
+                                          Cadastros.Preenche(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrRequisicao, "",
+                                                             locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"),
+                                                             locTela.mskcdLocalReduzido, CStr(locOrgao), locTela.mskcdProjeto, CStr(locProjeto),
+                                                             locTela.mskcdProduto)
+                                          For i As Integer = 0 To 1
+                                              Cadastros.Preenche(locTela, locTela.mskcdProduto, CStr(locMateriais(i)),
+                                                                 locTela.txtqtdePedida, CStr(3 + i), locTela.mskcdProduto)
+                                          Next
+                                          Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                          Dim locTexto As String = locMensagens.Textos.Single()
+                                          Assert.StartsWith("Requisição gravada sob número ", locTexto)
+                                          locNumero = locTexto.Substring("Requisição gravada sob número ".Length).TrimEnd("."c)
+                                          locTela.Close()
+                                      End Using
 
-                                     Assert.Equal(locOrgao & "|" & locProjeto, Cadastros.Linhas("SELECT cdLocalReduzido, cdProjeto FROM Requisicao WHERE nrRequisicao = @p0 AND inAplicacao = @p1", locNumero, parAplicacao).Single())
-                                     Assert.Equal({locMateriais(0) & "|" & parOperacao & "|3|" & locOrgao, locMateriais(1) & "|" & parOperacao & "|4|" & locOrgao},
-                                                  Cadastros.Linhas("SELECT cdMaterial, cdOperacao, qtdeRequisitada, cdOrgaoReduzido FROM Movimento WHERE nrDocumento = @p0 AND cdMaterial IN (@p1, @p2) ORDER BY cdMaterial", locNumero, locMateriais(0), locMateriais(1)))
-                                 Finally
-                                     If locNumero IsNot Nothing Then SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Requisicao WHERE nrRequisicao = @p0 AND inAplicacao = @p1", locNumero, parAplicacao)
-                                 End Try
-                             End Using
-                         End Sub)
+                                      Assert.Equal(locOrgao & "|" & locProjeto, Cadastros.Linhas("SELECT cdLocalReduzido, cdProjeto FROM Requisicao WHERE nrRequisicao = @p0 AND inAplicacao = @p1", locNumero, parAplicacao).Single())
+                                      Assert.Equal({locMateriais(0) & "|" & parOperacao & "|3|" & locOrgao, locMateriais(1) & "|" & parOperacao & "|4|" & locOrgao},
+                                                   Cadastros.Linhas("SELECT cdMaterial, cdOperacao, qtdeRequisitada, cdOrgaoReduzido FROM Movimento WHERE nrDocumento = @p0 AND cdMaterial IN (@p1, @p2) ORDER BY cdMaterial", locNumero, locMateriais(0), locMateriais(1)))
+                                  Finally
+                                      If locNumero IsNot Nothing Then SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Requisicao WHERE nrRequisicao = @p0 AND inAplicacao = @p1", locNumero, parAplicacao)
+                                  End Try
+                              End Sub)
     End Sub
 
     ''' <summary>

@@ -11,106 +11,85 @@ Public Class SaidaRegrasTests
 
     <Fact>
     Public Sub RequisicaoRefusesAnUnknownCodeAZeroQuantityAndMoreThanTheBalance()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locMaterial As Integer = locCadastros.Material(locCadastros.Unidade())
-                                 locCadastros.Saldo(locAlmox, locMaterial, 10D, 2.5D)
-                                 Dim locDesconhecido As Integer = Cadastros.Proximo("Produto", "cdMaterial")
-                                 Using locMensagens As New Mensagens(DialogResult.No)
-                                     Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuDReqMaterial.PerformClick()
-                                     Programa.ProcessaEventos()
-                                     Dim locTela = Torravo.CM.My.MyProject.Forms.frmRequisicao
-                                     locTela.Refresh()
-                                     Programa.ProcessaEventos()
-                                     Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox), locTela.mskdtMovimento)
-                                     Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrRequisicao)
-                                     Cadastros.Digita(locTela, locTela.txtnrRequisicao, "", locTela.mskdtEmissao)
-                                     Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdLocalReduzido)
-                                     Cadastros.Digita(locTela, locTela.mskcdLocalReduzido, CStr(locCadastros.Orgao()), locTela.mskcdProjeto)
-                                     Cadastros.Digita(locTela, locTela.mskcdProjeto, CStr(locCadastros.Projeto()), locTela.mskcdMaterial)
-                                     Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locDesconhecido), locTela.txtqtdePedida)
-                                     Assert.Equal({"Material não cadastrado."}, locMensagens.Textos)
-                                     Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.txtqtdePedida)
-                                     Cadastros.Digita(locTela, locTela.txtqtdePedida, "11", locTela.mskcdMaterial)
-                                     Assert.Equal("Não há saldo suficiente para a entrega.", locMensagens.Textos.Last())
-                                     Cadastros.Digita(locTela, locTela.txtqtdePedida, "0", locTela.mskcdMaterial)
-                                     Assert.Equal("O campo ""Quantidade Pedida:"" deve ser preenchido com um valor numérico diferente de zero.", locMensagens.Textos.Last())
-                                     Assert.Equal(3, locMensagens.Textos.Count)
-                                     locTela.Close()
-                                 End Using
-                                 ' Nothing left the storeroom.
-                                 Assert.Equal("0", CStr(Cadastros.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao <> 0", locAlmox)))
-                                 Assert.Equal("10", Cadastros.Linhas("SELECT sldQuantidade FROM Saldo WHERE cdAlmoxarifado = @p0", locAlmox).Single())
-                             End Using
-                         End Sub)
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locMaterial As Integer = locCadastros.Material(locCadastros.Unidade())
+                                  locCadastros.Saldo(locAlmox, locMaterial, 10D, 2.5D)
+                                  Dim locDesconhecido As Integer = Telas.Proximo("Produto", "cdMaterial")
+                                  Using locMensagens As New Mensagens(DialogResult.No)
+                                      Dim locTela = DirectCast(Telas.Abre("mnuDReqMaterial"), Torravo.CM.frmRequisicao)
+                                      Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox),
+                                                         locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrRequisicao, "",
+                                                         locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"),
+                                                         locTela.mskcdLocalReduzido, CStr(locCadastros.Orgao()),
+                                                         locTela.mskcdProjeto, CStr(locCadastros.Projeto()),
+                                                         locTela.mskcdMaterial, CStr(locDesconhecido), locTela.txtqtdePedida)
+                                      Assert.Equal({"Material não cadastrado."}, locMensagens.Textos)
+                                      Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.txtqtdePedida, "11", locTela.mskcdMaterial)
+                                      Assert.Equal("Não há saldo suficiente para a entrega.", locMensagens.Textos.Last())
+                                      Cadastros.Digita(locTela, locTela.txtqtdePedida, "0", locTela.mskcdMaterial)
+                                      Assert.Equal("O campo ""Quantidade Pedida:"" deve ser preenchido com um valor numérico diferente de zero.", locMensagens.Textos.Last())
+                                      Assert.Equal(3, locMensagens.Textos.Count)
+                                      locTela.Close()
+                                  End Using
+                                  ' Nothing left the storeroom.
+                                  Assert.Equal("0", CStr(Telas.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao <> 0", locAlmox)))
+                                  Assert.Equal("10", Cadastros.Linhas("SELECT sldQuantidade FROM Saldo WHERE cdAlmoxarifado = @p0", locAlmox).Single())
+                              End Sub)
     End Sub
 
     <Fact>
     Public Sub EntregaRefusesAnUnknownRequisitionMoreThanTheBalanceAndMoreThanRequested()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locMaterial As Integer = locCadastros.Material(locCadastros.Unidade())
-                                 locCadastros.Saldo(locAlmox, locMaterial, 10D, 2.5D)
-                                 locCadastros.Parametro("inRequisicaoPendente", -1)
-                                 ' A pending requisition may ask for more than there is.
-                                 Dim locRequisicao As String = RequisicaoTests.DigitaRequisicao(False, locAlmox, locCadastros.Orgao(), locCadastros.Projeto(), {locMaterial}, {12})
-                                 Using locMensagens As New Mensagens(DialogResult.No)
-                                     Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuEntrega.PerformClick()
-                                     Programa.ProcessaEventos()
-                                     Dim locTela = Torravo.CM.My.MyProject.Forms.frmEntregaMaterial
-                                     locTela.Refresh()
-                                     Programa.ProcessaEventos()
-                                     Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox), locTela.mskdtMovimento)
-                                     Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrRequisicao)
-                                     Cadastros.Digita(locTela, locTela.txtnrRequisicao, "9999/" & Today.Year, locTela.txtnrRecibo)
-                                     Assert.Equal({"Requisição não cadastrada."}, locMensagens.Textos)
-                                     Cadastros.Digita(locTela, locTela.txtnrRequisicao, locRequisicao, locTela.txtnrRecibo)
-                                     Cadastros.Digita(locTela, locTela.txtnrRecibo, "", locTela.mskdtEmissao)
-                                     Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdMaterial)
-                                     Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.txtqtdeFornecida)
-                                     Cadastros.Digita(locTela, locTela.txtqtdeFornecida, "11", locTela.chkZerarSaldoRemanescente)
-                                     Assert.Equal("Não há saldo suficiente.", locMensagens.Textos.Last())
-                                     Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.txtqtdeFornecida)
-                                     Cadastros.Digita(locTela, locTela.txtqtdeFornecida, "13", locTela.chkZerarSaldoRemanescente)
-                                     Assert.Equal("Quantidade fornecida não pode ser maior que a quantidade requisitada.", locMensagens.Textos.Last())
-                                     Assert.Equal(3, locMensagens.Textos.Count)
-                                     locTela.Close()
-                                 End Using
-                                 Assert.Equal("0", CStr(Cadastros.Valor("SELECT COUNT(*) FROM Recibo WHERE cdAlmoxarifado = @p0", locAlmox)))
-                                 Assert.Equal("10", Cadastros.Linhas("SELECT sldQuantidade FROM Saldo WHERE cdAlmoxarifado = @p0", locAlmox).Single())
-                             End Using
-                         End Sub)
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locMaterial As Integer = locCadastros.Material(locCadastros.Unidade())
+                                  locCadastros.Saldo(locAlmox, locMaterial, 10D, 2.5D)
+                                  locCadastros.Parametro("inRequisicaoPendente", -1)
+                                  ' A pending requisition may ask for more than there is.
+                                  Dim locRequisicao As String = RequisicaoTests.DigitaRequisicao(False, locAlmox, locCadastros.Orgao(), locCadastros.Projeto(), {locMaterial}, {12})
+                                  Using locMensagens As New Mensagens(DialogResult.No)
+                                      Dim locTela = DirectCast(Telas.Abre("mnuEntrega"), Torravo.CM.frmEntregaMaterial)
+                                      Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox),
+                                                         locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
+                                                         locTela.txtnrRequisicao, "9999/" & Today.Year, locTela.txtnrRecibo)
+                                      Assert.Equal({"Requisição não cadastrada."}, locMensagens.Textos)
+                                      Cadastros.Preenche(locTela, locTela.txtnrRequisicao, locRequisicao, locTela.txtnrRecibo, "",
+                                                         locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdMaterial, CStr(locMaterial),
+                                                         locTela.txtqtdeFornecida, "11", locTela.chkZerarSaldoRemanescente)
+                                      Assert.Equal("Não há saldo suficiente.", locMensagens.Textos.Last())
+                                      Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.txtqtdeFornecida, "13",
+                                                         locTela.chkZerarSaldoRemanescente)
+                                      Assert.Equal("Quantidade fornecida não pode ser maior que a quantidade requisitada.", locMensagens.Textos.Last())
+                                      Assert.Equal(3, locMensagens.Textos.Count)
+                                      locTela.Close()
+                                  End Using
+                                  Assert.Equal("0", CStr(Telas.Valor("SELECT COUNT(*) FROM Recibo WHERE cdAlmoxarifado = @p0", locAlmox)))
+                                  Assert.Equal("10", Cadastros.Linhas("SELECT sldQuantidade FROM Saldo WHERE cdAlmoxarifado = @p0", locAlmox).Single())
+                              End Sub)
     End Sub
 
     <Fact>
     Public Sub ADeliveryAndItsReturnMoveTheBalanceAtTheAverageCost()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locUnidade As Integer = locCadastros.Unidade()
-                                 Dim locMateriais = {locCadastros.Material(locUnidade), locCadastros.Material(locUnidade)}
-                                 locCadastros.Saldo(locAlmox, locMateriais(0), 10D, 2.5D)
-                                 locCadastros.Saldo(locAlmox, locMateriais(1), 8D, 1.25D)
-                                 locCadastros.Parametro("inRequisicaoPendente", -1)
-                                 Dim locRequisicao As String = RequisicaoTests.DigitaRequisicao(False, locAlmox, locCadastros.Orgao(), locCadastros.Projeto(), locMateriais, {4, 6})
-                                 Dim locSaldos As Func(Of List(Of String)) = Function() Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor, vlCustoMedio FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox)
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locUnidade As Integer = locCadastros.Unidade()
+                                  Dim locMateriais = {locCadastros.Material(locUnidade), locCadastros.Material(locUnidade)}
+                                  locCadastros.Saldo(locAlmox, locMateriais(0), 10D, 2.5D)
+                                  locCadastros.Saldo(locAlmox, locMateriais(1), 8D, 1.25D)
+                                  locCadastros.Parametro("inRequisicaoPendente", -1)
+                                  Dim locRequisicao As String = RequisicaoTests.DigitaRequisicao(False, locAlmox, locCadastros.Orgao(), locCadastros.Projeto(), locMateriais, {4, 6})
+                                  Dim locSaldos As Func(Of List(Of String)) = Function() Cadastros.Saldos(locAlmox)
 
-                                 ' The exit: 4 x 2,50 and 6 x 1,25 leave.
-                                 EntregaMaterialTests.Entrega(False, locAlmox, locRequisicao, locMateriais, {4, 6})
-                                 Assert.Equal({locMateriais(0) & "|6|15|2.5", locMateriais(1) & "|2|2.5|1.25"}, locSaldos())
-                                 ' The return, by the receipt: 1 and 5 come back at the cost they left with.
-                                 Dim locRecibo As String = CStr(Cadastros.Valor("SELECT nrRecibo FROM Recibo WHERE cdAlmoxarifado = @p0", locAlmox))
-                                 Assert.Matches("^Devolução número \S+ gravada\.$", DevolucaoRequisicaoTests.Devolve(locAlmox, locCadastros.Motivo(), locRecibo, locMateriais, {1, 5}).Single())
-                                 Assert.Equal({locMateriais(0) & "|7|17.5|2.5", locMateriais(1) & "|7|8.75|1.25"}, locSaldos())
-                                 Assert.Equal({locMateriais(0) & "|1|" & locRecibo, locMateriais(1) & "|5|" & locRecibo},
-                                              Cadastros.Linhas("SELECT cdMaterial, qtdeEntrada, nrRecibo FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 3 ORDER BY cdMaterial", locAlmox))
-                             End Using
-                         End Sub)
+                                  ' The exit: 4 x 2,50 and 6 x 1,25 leave.
+                                  EntregaMaterialTests.Entrega(False, locAlmox, locRequisicao, locMateriais, {4, 6})
+                                  Assert.Equal({locMateriais(0) & "|6|15|2.5", locMateriais(1) & "|2|2.5|1.25"}, locSaldos())
+                                  ' The return, by the receipt: 1 and 5 come back at the cost they left with.
+                                  Dim locRecibo As String = CStr(Telas.Valor("SELECT nrRecibo FROM Recibo WHERE cdAlmoxarifado = @p0", locAlmox))
+                                  Assert.Matches("^Devolução número \S+ gravada\.$", DevolucaoRequisicaoTests.Devolve(locAlmox, locCadastros.Motivo(), locRecibo, locMateriais, {1, 5}).Single())
+                                  Assert.Equal({locMateriais(0) & "|7|17.5|2.5", locMateriais(1) & "|7|8.75|1.25"}, locSaldos())
+                                  Assert.Equal({locMateriais(0) & "|1|" & locRecibo, locMateriais(1) & "|5|" & locRecibo},
+                                               Cadastros.Linhas("SELECT cdMaterial, qtdeEntrada, nrRecibo FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 3 ORDER BY cdMaterial", locAlmox))
+                              End Sub)
     End Sub
 
 End Class

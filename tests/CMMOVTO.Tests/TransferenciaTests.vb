@@ -13,22 +13,16 @@ Public Class TransferenciaTests
     ''' <summary>Types a transfer of 3 of each material and records it; returns the screen's messages.</summary>
     Private Shared Function Transfere(parFutura As Boolean, parOrigem As Integer, parDestino As Integer, parMateriais As Integer()) As List(Of String)
         Using locMensagens As New Mensagens(DialogResult.No)
-            Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuTransfere.PerformClick()
-            Programa.ProcessaEventos()
-            Dim locTela = Torravo.CM.My.MyProject.Forms.frmTransferencia
-            locTela.Refresh()
-            Programa.ProcessaEventos()
+            Dim locTela = DirectCast(Telas.Abre("mnuTransfere"), Torravo.CM.frmTransferencia)
             If parFutura Then locTela.optFutura.Checked = True
-            Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(parOrigem), locTela.mskdtMovimento)
-            Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrDocumento)
-            Cadastros.Digita(locTela, locTela.txtnrDocumento, "", locTela.mskdtEmissao)
-            Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdAlmoxarifadoDestino)
-            Cadastros.Digita(locTela, locTela.mskcdAlmoxarifadoDestino, CStr(parDestino), locTela.trgMaterial)
-            Dim locGrade = Cadastros.Grade(locTela, locTela.trgMaterial)
+            Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(parOrigem), locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
+                               locTela.txtnrDocumento, "", locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"),
+                               locTela.mskcdAlmoxarifadoDestino, CStr(parDestino), locTela.trgMaterial)
+            Dim locGrade = Telas.Grade(locTela, "trgMaterial")
             For i As Integer = 1 To parMateriais.Length
-                Cadastros.Tecla(locGrade, Keys.Insert)
-                Cadastros.DigitaCelula(locGrade, i, 1, CStr(parMateriais(i - 1)))
-                Cadastros.DigitaCelula(locGrade, i, 6, "3")
+                Telas.Tecla(locGrade, Keys.Insert)
+                Telas.DigitaCelula(locGrade, i, 1, CStr(parMateriais(i - 1)))
+                Telas.DigitaCelula(locGrade, i, 6, "3")
             Next
             Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
             locTela.Close()
@@ -39,20 +33,13 @@ Public Class TransferenciaTests
     ''' <summary>Receives 2 of each material of the pending future transfer from the origin; returns the screen's messages.</summary>
     Private Shared Function Recebe(parOrigem As Integer, parDestino As Integer) As List(Of String)
         Using locMensagens As New Mensagens(DialogResult.No)
-            Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuRecebeTransferencia.PerformClick()
-            Programa.ProcessaEventos()
-            Dim locTela = Torravo.CM.My.MyProject.Forms.frmConfirmaTransferencia
-            locTela.Refresh()
-            Programa.ProcessaEventos()
-            Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(parDestino), locTela.txtnrAutorizacao)
-            Cadastros.Digita(locTela, locTela.txtnrAutorizacao, "", locTela.mskdtMovimento)
-            Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.mskdtEmissao)
-            Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdAlmoxarifadoOrigem)
-            Cadastros.Digita(locTela, locTela.mskcdAlmoxarifadoOrigem, CStr(parOrigem), locTela.msknrTransf)
-            Cadastros.Digita(locTela, locTela.msknrTransf, "", locTela.trgTransferencias)
-            Dim locGrade = Cadastros.Grade(locTela, locTela.trgMaterial)
+            Dim locTela = DirectCast(Telas.Abre("mnuRecebeTransferencia"), Torravo.CM.frmConfirmaTransferencia)
+            Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(parDestino), locTela.txtnrAutorizacao, "",
+                               locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"),
+                               locTela.mskcdAlmoxarifadoOrigem, CStr(parOrigem), locTela.msknrTransf, "", locTela.trgTransferencias)
+            Dim locGrade = Telas.Grade(locTela, "trgMaterial")
             For i As Integer = 1 To locGrade.RowCount
-                Cadastros.DigitaCelula(locGrade, i, 6, "2")
+                Telas.DigitaCelula(locGrade, i, 6, "2")
             Next
             Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
             locTela.Close()
@@ -65,31 +52,24 @@ Public Class TransferenciaTests
     ''' transfers' own rows (not a storeroom's table) are removed after the test.
     ''' </summary>
     Private Shared Sub Executa(parTeste As Action(Of Integer, Integer, Integer, Integer()))
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros()
-                                 Dim locOrigem As Integer = locCadastros.Almoxarifado()
-                                 Dim locDestino As Integer = locCadastros.Almoxarifado()
-                                 Dim locTransito As Integer = locCadastros.Almoxarifado()
-                                 SULibrary.modSUSQL.supExecutaParametros("UPDATE Almoxarifado SET inTransferencia = -1 WHERE cdAlmoxarifado = @p0", locTransito)
-                                 Dim locUnidade As Integer = locCadastros.Unidade()
-                                 Dim locMateriais = {locCadastros.Material(locUnidade), locCadastros.Material(locUnidade)}
-                                 For Each locMaterial In locMateriais
-                                     locCadastros.Saldo(locOrigem, locMaterial, 10D, 2.5D)
-                                 Next
-                                 Try
-                                     parTeste(locOrigem, locDestino, locTransito, locMateriais)
-                                 Finally
-                                     For Each locSQL In {"DELETE FROM CANCELAMENTO_TRANSF_MOVIMENTO WHERE ID_CANCELAMENTO_TRANSFERENCIA IN (SELECT C.ID FROM CANCELAMENTO_TRANSFERENCIA C JOIN TransferenciaFuturaEnvio T ON T.ID = C.ID_TRANSFERENCIAFUTURAENVIO WHERE T.cdAlmoxarifadoOrigem = @p0)",
-                                                         "DELETE FROM CANCELAMENTO_TRANSFERENCIA WHERE ID_TRANSFERENCIAFUTURAENVIO IN (SELECT ID FROM TransferenciaFuturaEnvio WHERE cdAlmoxarifadoOrigem = @p0)",
-                                                         "DELETE FROM TransferenciaFuturaEnvio WHERE cdAlmoxarifadoOrigem = @p0",
-                                                         "DELETE FROM TransferenciaFuturaRecebimento WHERE cdAlmoxarifadoOrigem = @p0",
-                                                         "DELETE FROM TRANSFERENCIA_ALMOXARIFADO WHERE CODIGO_ALMOXARIFADO_ORIGEM = @p0"}
-                                         SULibrary.modSUSQL.supExecutaParametros(locSQL, locOrigem)
-                                     Next
-                                 End Try
-                             End Using
-                         End Sub)
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locOrigem As Integer = locCadastros.Almoxarifado()
+                                  Dim locDestino As Integer = locCadastros.Almoxarifado()
+                                  Dim locTransito As Integer = locCadastros.Almoxarifado()
+                                  SULibrary.modSUSQL.supExecutaParametros("UPDATE Almoxarifado SET inTransferencia = -1 WHERE cdAlmoxarifado = @p0", locTransito)
+                                  Dim locMateriais = locCadastros.Materiais(locOrigem, {10D, 2.5D}, {10D, 2.5D})
+                                  Try
+                                      parTeste(locOrigem, locDestino, locTransito, locMateriais)
+                                  Finally
+                                      For Each locSQL In {"DELETE FROM CANCELAMENTO_TRANSF_MOVIMENTO WHERE ID_CANCELAMENTO_TRANSFERENCIA IN (SELECT C.ID FROM CANCELAMENTO_TRANSFERENCIA C JOIN TransferenciaFuturaEnvio T ON T.ID = C.ID_TRANSFERENCIAFUTURAENVIO WHERE T.cdAlmoxarifadoOrigem = @p0)",
+                                                          "DELETE FROM CANCELAMENTO_TRANSFERENCIA WHERE ID_TRANSFERENCIAFUTURAENVIO IN (SELECT ID FROM TransferenciaFuturaEnvio WHERE cdAlmoxarifadoOrigem = @p0)",
+                                                          "DELETE FROM TransferenciaFuturaEnvio WHERE cdAlmoxarifadoOrigem = @p0",
+                                                          "DELETE FROM TransferenciaFuturaRecebimento WHERE cdAlmoxarifadoOrigem = @p0",
+                                                          "DELETE FROM TRANSFERENCIA_ALMOXARIFADO WHERE CODIGO_ALMOXARIFADO_ORIGEM = @p0"}
+                                          SULibrary.modSUSQL.supExecutaParametros(locSQL, locOrigem)
+                                      Next
+                                  End Try
+                              End Sub)
     End Sub
 
     Private Shared Function Saldos(ParamArray parAlmoxarifados() As Integer) As List(Of String)
@@ -122,7 +102,7 @@ Public Class TransferenciaTests
                                   locTransito & "|" & locMateriais(0) & "|3", locTransito & "|" & locMateriais(1) & "|3"}, Saldos(locOrigem, locDestino, locTransito))
 
                     Assert.Equal("Recebimento da Trasferência de Número: " & locNumero & ".", Recebe(locOrigem, locDestino).First())
-                    Assert.Equal(locNumero, Cadastros.Valor("SELECT nrTransfRecebimento FROM TransferenciaFuturaRecebimento WHERE cdAlmoxarifadoOrigem = @p0 AND nrTransfEnvio = @p1", locOrigem, locNumero))
+                    Assert.Equal(locNumero, Telas.Valor("SELECT nrTransfRecebimento FROM TransferenciaFuturaRecebimento WHERE cdAlmoxarifadoOrigem = @p0 AND nrTransfEnvio = @p1", locOrigem, locNumero))
                     Assert.Equal({locOrigem & "|" & locMateriais(0) & "|7", locOrigem & "|" & locMateriais(1) & "|7",
                                   locDestino & "|" & locMateriais(0) & "|2", locDestino & "|" & locMateriais(1) & "|2",
                                   locTransito & "|" & locMateriais(0) & "|1", locTransito & "|" & locMateriais(1) & "|1"}, Saldos(locOrigem, locDestino, locTransito))
@@ -137,25 +117,20 @@ Public Class TransferenciaTests
                     Recebe(locOrigem, locDestino)
 
                     Using locMensagens As New Mensagens(DialogResult.No)
-                        Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuCancelRecebeTr.PerformClick()
-                        Programa.ProcessaEventos()
-                        Dim locTela = Torravo.CM.My.MyProject.Forms.frmCancelaRecebimentoTransferencia
-                        locTela.Refresh()
-                        Programa.ProcessaEventos()
-                        Cadastros.Digita(locTela, locTela.mskcdAlmoxOrigem, CStr(locOrigem), locTela.mskDocCancelamento)
-                        Cadastros.Digita(locTela, locTela.mskDocCancelamento, "", locTela.mskdtMovimento)
-                        Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.mskdtEmissao)
-                        Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdAlmoxDestino)
+                        Dim locTela = DirectCast(Telas.Abre("mnuCancelRecebeTr"), Torravo.CM.frmCancelaRecebimentoTransferencia)
+                        Cadastros.Preenche(locTela, locTela.mskcdAlmoxOrigem, CStr(locOrigem), locTela.mskDocCancelamento, "",
+                                           locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"),
+                                           locTela.mskcdAlmoxDestino)
                         Cadastros.Clica(locTela, locTela.sbbButtonBar, "Consulta")
                         ' The transfer listed is chosen (Space on its line) and the cancellation recorded.
-                        Cadastros.Tecla(Cadastros.Grade(locTela, locTela.trgTransferencias), Keys.Space)
+                        Telas.Tecla(Telas.Grade(locTela, "trgTransferencias"), Keys.Space)
                         Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
                         locTela.Close()
                         Assert.StartsWith("Cancelamento gravado com sucesso.", locMensagens.Textos.Single())
                     End Using
 
-                    Assert.Equal("0", CStr(Cadastros.Valor("SELECT idPendente FROM TransferenciaFuturaEnvio WHERE cdAlmoxarifadoOrigem = @p0", locOrigem)))
-                    Assert.Equal(1L, CLng(Cadastros.Valor("SELECT COUNT(*) FROM CANCELAMENTO_TRANSFERENCIA C JOIN TransferenciaFuturaEnvio T ON T.ID = C.ID_TRANSFERENCIAFUTURAENVIO WHERE T.cdAlmoxarifadoOrigem = @p0", locOrigem)))
+                    Assert.Equal("0", CStr(Telas.Valor("SELECT idPendente FROM TransferenciaFuturaEnvio WHERE cdAlmoxarifadoOrigem = @p0", locOrigem)))
+                    Assert.Equal(1L, CLng(Telas.Valor("SELECT COUNT(*) FROM CANCELAMENTO_TRANSFERENCIA C JOIN TransferenciaFuturaEnvio T ON T.ID = C.ID_TRANSFERENCIAFUTURAENVIO WHERE T.cdAlmoxarifadoOrigem = @p0", locOrigem)))
                     Assert.Equal({locOrigem & "|" & locMateriais(0) & "|8", locOrigem & "|" & locMateriais(1) & "|8",
                                   locDestino & "|" & locMateriais(0) & "|2", locDestino & "|" & locMateriais(1) & "|2"}, Saldos(locOrigem, locDestino, locTransito))
                 End Sub)
@@ -165,22 +140,16 @@ Public Class TransferenciaTests
     <Fact>
     Public Sub TransfersTheWholeBalanceOfAClass()
         Executa(Sub(locOrigem, locDestino, locTransito, locMateriais)
-                    Dim locClasse As Integer = Cadastros.Proximo("Classificacao", "cdClasseReduzido")
+                    Dim locClasse As Integer = Telas.Proximo("Classificacao", "cdClasseReduzido")
                     SULibrary.modSUSQL.supExecutaParametros("INSERT INTO Classificacao (cdClasseReduzido, cdClassificacao, dsClassificacao) VALUES (@p0, @p1, 'Classe de teste')", locClasse, "9" & locClasse)
                     Try
                         SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET cdClasseReduzido = @p0 WHERE cdMaterial IN (@p1, @p2)", locClasse, locMateriais(0), locMateriais(1))
                         Using locMensagens As New Mensagens(DialogResult.No)
-                            Torravo.CM.My.MyProject.Forms.mdiPrincipal.mnuTransfereGlobal.PerformClick()
-                            Programa.ProcessaEventos()
-                            Dim locTela = Torravo.CM.My.MyProject.Forms.frmTransferenciaGlobal
-                            locTela.Refresh()
-                            Programa.ProcessaEventos()
-                            Cadastros.Digita(locTela, locTela.mskcdAlmoxarifado, CStr(locOrigem), locTela.mskdtMovimento)
-                            Cadastros.Digita(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrDocumento)
-                            Cadastros.Digita(locTela, locTela.txtnrDocumento, "", locTela.mskdtEmissao)
-                            Cadastros.Digita(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdAlmoxarifadoDestino)
-                            Cadastros.Digita(locTela, locTela.mskcdAlmoxarifadoDestino, CStr(locDestino), locTela.mskcdClasseReduzido)
-                            Cadastros.Digita(locTela, locTela.mskcdClasseReduzido, CStr(locClasse), locTela.trgMaterial)
+                            Dim locTela = DirectCast(Telas.Abre("mnuTransfereGlobal"), Torravo.CM.frmTransferenciaGlobal)
+                            Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(locOrigem),
+                                               locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrDocumento, "",
+                                               locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdAlmoxarifadoDestino, CStr(locDestino),
+                                               locTela.mskcdClasseReduzido, CStr(locClasse), locTela.trgMaterial)
                             Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
                             locTela.Close()
                             Assert.Equal({"Transferência gravada sob número 1/" & Today.Year & "."}, locMensagens.Textos)
