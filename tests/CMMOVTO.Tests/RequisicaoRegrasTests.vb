@@ -8,23 +8,6 @@ Imports Xunit
 ''' </summary>
 Public Class RequisicaoRegrasTests
 
-    ''' <summary>Opens the screen and types the header: storeroom, today's dates, órgão and project.</summary>
-    Private Shared Function AbreRequisicao(parAlmox As Integer, parOrgao As Integer, parProjeto As Integer, Optional parEntregaImediata As Boolean = False) As Torravo.CM.frmRequisicao
-        Dim locTela = DirectCast(Telas.Abre("mnuDReqMaterial"), Torravo.CM.frmRequisicao)
-        If parEntregaImediata Then
-            ' The box comes before the storeroom in the screen's order.
-            locTela.ActiveControl = locTela.chkEntregaImediata
-            locTela.chkEntregaImediata.Checked = True
-            Programa.ProcessaEventos()
-        End If
-        Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
-                           If(parEntregaImediata, CType(locTela.mskdtEmissao, Control), locTela.txtnrRequisicao))
-        If Not parEntregaImediata Then Cadastros.Digita(locTela, locTela.txtnrRequisicao, "", locTela.mskdtEmissao)
-        Cadastros.Preenche(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdLocalReduzido, CStr(parOrgao),
-                           locTela.mskcdProjeto, CStr(parProjeto), locTela.mskcdMaterial)
-        Return locTela
-    End Function
-
     ''' <summary>
     ''' With pending requisitions, Entrega Imediata records the requisition and its delivery at
     ''' once: a receipt, the requisition's movements (requested, nothing delivered) and the
@@ -41,7 +24,7 @@ Public Class RequisicaoRegrasTests
                                   locCadastros.Parametro("inEntregaImediata", -1)
                                   Dim locRequisicao As String
                                   Using locMensagens As New Mensagens(DialogResult.No)
-                                      Dim locTela = AbreRequisicao(locAlmox, locOrgao, locProjeto, True)
+                                      Dim locTela As Torravo.CM.frmRequisicao = RequisicaoTests.AbreRequisicao(False, locAlmox, locOrgao, locProjeto, True)
                                       For i As Integer = 0 To 1
                                           Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(locMateriais(i)), locTela.txtqtdePedida, CStr(3 + i),
                                                              locTela.mskcdMaterial)
@@ -76,7 +59,7 @@ Public Class RequisicaoRegrasTests
                                   ' The second material is exclusive to another órgão (ProdutoOrgao).
                                   SULibrary.modSUSQL.supExecutaParametros("INSERT INTO ProdutoOrgao (cdMaterial, cdLocalReduzido) VALUES (@p0, @p1)", locExclusivo, locCadastros.Orgao())
                                   Using locMensagens As New Mensagens(DialogResult.No)
-                                      Dim locTela = AbreRequisicao(locAlmox, locOrgao, locCadastros.Projeto())
+                                      Dim locTela As Torravo.CM.frmRequisicao = RequisicaoTests.AbreRequisicao(False, locAlmox, locOrgao, locCadastros.Projeto())
                                       Dim locRecusa = Function(parCampo As Control, parTexto As String) As String
                                                           locMensagens.Textos.Clear()
                                                           Cadastros.Digita(locTela, parCampo, parTexto, If(parCampo Is locTela.mskcdMaterial, CType(locTela.txtqtdePedida, Control), locTela.mskcdMaterial))
@@ -115,7 +98,7 @@ Public Class RequisicaoRegrasTests
                                   Assert.Equal(3D, locConsumido())
 
                                   Using locMensagens As New Mensagens(DialogResult.No)
-                                      Dim locTela = AbreRequisicao(locAlmox, locOrgao, locProjeto)
+                                      Dim locTela As Torravo.CM.frmRequisicao = RequisicaoTests.AbreRequisicao(False, locAlmox, locOrgao, locProjeto)
                                       Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.txtqtdePedida, "3", locTela.mskcdMaterial)
                                       Assert.Equal("Cota de consumo do material " & locMaterial & " - Material de teste " & locMaterial & " para o órgão " & locOrgao & " - Órgão de teste excedida no mês " & Today.ToString("MM") & "." & vbCrLf &
                                                    "Cota: 5   Consumido: 3   Saldo: 2   Pedido: 3", locMensagens.Textos.Single())

@@ -10,16 +10,34 @@ Imports Xunit
 Public Class RequisicaoTests
 
     ''' <summary>
+    ''' Opens a requisition screen of consumption materials (Requisição de Materiais de Consumo, or
+    ''' Digitação da Requisição of the AF integration) and types the header: storeroom, today's dates,
+    ''' órgão and project (with parEntregaImediata the box ticked first, and no number typed).
+    ''' </summary>
+    Friend Shared Function AbreRequisicao(parAF As Boolean, parAlmox As Integer, parOrgao As Integer, parProjeto As Integer, Optional parEntregaImediata As Boolean = False) As Object
+        Dim locTela As Object = Telas.Abre(If(parAF, "mnuDReqAFcetil", "mnuDReqMaterial"))
+        If parEntregaImediata Then
+            ' The box comes before the storeroom in the screen's order.
+            locTela.ActiveControl = locTela.chkEntregaImediata
+            locTela.chkEntregaImediata.Checked = True
+            Programa.ProcessaEventos()
+        End If
+        Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
+                           If(parEntregaImediata, locTela.mskdtEmissao, locTela.txtnrRequisicao))
+        If Not parEntregaImediata Then Cadastros.Digita(locTela, locTela.txtnrRequisicao, "", locTela.mskdtEmissao)
+        Cadastros.Preenche(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdLocalReduzido, CStr(parOrgao),
+                           locTela.mskcdProjeto, CStr(parProjeto), locTela.mskcdMaterial)
+        Return locTela
+    End Function
+
+    ''' <summary>
     ''' Types a requisition of consumption materials into its screen (Requisição de Materiais de
     ''' Consumo, or Digitação da Requisição of the AF integration) and records it; returns the
     ''' number the screen's message gives.
     ''' </summary>
     Friend Shared Function DigitaRequisicao(parAF As Boolean, parAlmox As Integer, parOrgao As Integer, parProjeto As Integer, parMateriais As Integer(), parQuantidades As Integer()) As String
         Using locMensagens As New Mensagens(DialogResult.No)
-            Dim locTela As Object = Telas.Abre(If(parAF, "mnuDReqAFcetil", "mnuDReqMaterial"))
-            Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
-                               locTela.txtnrRequisicao, "", locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"),
-                               locTela.mskcdLocalReduzido, CStr(parOrgao), locTela.mskcdProjeto, CStr(parProjeto), locTela.mskcdMaterial)
+            Dim locTela = AbreRequisicao(parAF, parAlmox, parOrgao, parProjeto)
             For i As Integer = 0 To parMateriais.Length - 1
                 Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(parMateriais(i)), locTela.txtqtdePedida, CStr(parQuantidades(i)), locTela.mskcdMaterial)
             Next
