@@ -418,24 +418,10 @@ Namespace Global.SULibrary
                     Dim q As Integer = If(p < parTokens.Count, Proximo(parTokens, p + 1), parTokens.Count)
                     Dim a As Integer = If(q < parTokens.Count, Proximo(parTokens, q + 1), parTokens.Count)
                     If a < parTokens.Count AndAlso parTokens(p).Is("NOT") AndAlso parTokens(q).Is("EXISTS") AndAlso parTokens(a).Sym("(") Then
-                        Dim f As Integer = FechaParentese(parTokens, a)
-                        Dim c As Integer = Proximo(parTokens, f + 1)
-                        Dim d As Integer = If(c < parTokens.Count, Proximo(parTokens, c + 1), parTokens.Count)
-                        If d < parTokens.Count AndAlso parTokens(c).Is("CREATE") AndAlso parTokens(d).Is("TABLE") Then
-                            parTokens.Insert(d + 1, New Token(TipoToken.Simbolo, " IF NOT EXISTS"))
-                            parTokens.RemoveRange(i, c - i)
-                            Continue While
-                        End If
+                        If CondicaoDaTabela(parTokens, i, Proximo(parTokens, FechaParentese(parTokens, a) + 1), "CREATE", " IF NOT EXISTS") Then Continue While
                     ElseIf p < parTokens.Count AndAlso parTokens(p).Is("EXISTS") AndAlso q < parTokens.Count AndAlso parTokens(q).Sym("(") Then
                         ' IF EXISTS (... sysobjects ...) DROP TABLE x: DROP TABLE IF EXISTS x.
-                        Dim f As Integer = FechaParentese(parTokens, q)
-                        Dim c As Integer = Proximo(parTokens, f + 1)
-                        Dim d As Integer = If(c < parTokens.Count, Proximo(parTokens, c + 1), parTokens.Count)
-                        If d < parTokens.Count AndAlso parTokens(c).Is("DROP") AndAlso parTokens(d).Is("TABLE") Then
-                            parTokens.Insert(d + 1, New Token(TipoToken.Simbolo, " IF EXISTS"))
-                            parTokens.RemoveRange(i, c - i)
-                            Continue While
-                        End If
+                        If CondicaoDaTabela(parTokens, i, Proximo(parTokens, FechaParentese(parTokens, q) + 1), "DROP", " IF EXISTS") Then Continue While
                     ElseIf p < parTokens.Count AndAlso parTokens(p).Is("OBJECT_ID") AndAlso q < parTokens.Count AndAlso parTokens(q).Sym("(") Then
                         ' IF OBJECT_ID('tempdb..x') IS NOT NULL BEGIN DROP TABLE x END: DROP TABLE IF EXISTS x.
                         Dim c As Integer = FechaParentese(parTokens, q)
@@ -444,22 +430,32 @@ Namespace Global.SULibrary
                             If c >= parTokens.Count OrElse Not parTokens(c).Is(locPalavra) Then Exit For
                         Next
                         c = Proximo(parTokens, c + 1)
-                        Dim b As Integer = c
-                        If c < parTokens.Count AndAlso parTokens(c).Is("BEGIN") Then c = Proximo(parTokens, c + 1)
-                        Dim d As Integer = If(c < parTokens.Count, Proximo(parTokens, c + 1), parTokens.Count)
-                        Dim e As Integer = If(d < parTokens.Count, Proximo(parTokens, d + 1), parTokens.Count)
-                        Dim g As Integer = If(e < parTokens.Count, Proximo(parTokens, e + 1), parTokens.Count)
-                        If d < parTokens.Count AndAlso parTokens(c).Is("DROP") AndAlso parTokens(d).Is("TABLE") Then
-                            If b <> c AndAlso g < parTokens.Count AndAlso parTokens(g).Is("END") Then parTokens.RemoveAt(g)
-                            parTokens.Insert(d + 1, New Token(TipoToken.Simbolo, " IF EXISTS"))
-                            parTokens.RemoveRange(i, c - i)
-                            Continue While
-                        End If
+                        Dim locBegin As Boolean = c < parTokens.Count AndAlso parTokens(c).Is("BEGIN")
+                        If locBegin Then c = Proximo(parTokens, c + 1)
+                        If CondicaoDaTabela(parTokens, i, c, "DROP", " IF EXISTS", locBegin) Then Continue While
                     End If
                 End If
                 i += 1
             End While
         End Sub
+
+        ''' <summary>
+        ''' The IF at parIf whose condition is followed at parComando by CREATE/DROP (parVerbo) TABLE x:
+        ''' the condition becomes that statement's IF [NOT] EXISTS (parClausula), and the END closing a
+        ''' BEGIN (parBegin) after x goes. False when no such statement follows.
+        ''' </summary>
+        Private Function CondicaoDaTabela(parTokens As List(Of Token), parIf As Integer, parComando As Integer, parVerbo As String, parClausula As String, Optional parBegin As Boolean = False) As Boolean
+            Dim d As Integer = If(parComando < parTokens.Count, Proximo(parTokens, parComando + 1), parTokens.Count)
+            If d >= parTokens.Count OrElse Not parTokens(parComando).Is(parVerbo) OrElse Not parTokens(d).Is("TABLE") Then Return False
+            If parBegin Then
+                Dim e As Integer = Proximo(parTokens, d + 1)
+                Dim g As Integer = If(e < parTokens.Count, Proximo(parTokens, e + 1), parTokens.Count)
+                If g < parTokens.Count AndAlso parTokens(g).Is("END") Then parTokens.RemoveAt(g)
+            End If
+            parTokens.Insert(d + 1, New Token(TipoToken.Simbolo, parClausula))
+            parTokens.RemoveRange(parIf, parComando - parIf)
+            Return True
+        End Function
 
         ''' <summary>A number run into a word, which T-SQL reads apart ("9311UNION", "97210AND"): a blank between.</summary>
         Private Sub SeparaNumeros(parTokens As List(Of Token))
