@@ -87,10 +87,7 @@ Namespace Global.AS.Comum
 
         ''' <summary>Type of material parMaterial (1 consumption, 2 goods, 3 works); 0 when not found.</summary>
         Public Function funProcuraTpMaterial(ByVal parMaterial As Object) As Integer
-            Dim locChave As Object = modXLIB.ChaveNumerica(parMaterial)
-            If locChave Is Nothing Then Return 0
-            Dim locValor As Object = modXLIB.ValorConsulta("SELECT tpMaterial FROM Produto WHERE cdMaterial = @p0", locChave)
-            Return If(locValor Is Nothing, 0, CInt(locValor))
+            Return CInt(If(ValorDoMaterial("SELECT tpMaterial FROM Produto WHERE cdMaterial = @p0", parMaterial), 0))
         End Function
 
         ''' <summary>True when material parMaterial is kept by physical place (Produto.inControleLocalFisico).</summary>
@@ -104,18 +101,19 @@ Namespace Global.AS.Comum
         End Function
 
         Private Function Indicador(parSQL As String, parMaterial As Object) As Boolean
-            Dim locChave As Object = modXLIB.ChaveNumerica(parMaterial)
-            If locChave Is Nothing Then Return False
-            Dim locValor As Object = modXLIB.ValorConsulta(parSQL, locChave)
+            Dim locValor As Object = ValorDoMaterial(parSQL, parMaterial)
             Return locValor IsNot Nothing AndAlso Val(locValor) <> 0
+        End Function
+
+        ' The value parSQL gives for material parMaterial (@p0); Nothing when it is no code or not found.
+        Private Function ValorDoMaterial(parSQL As String, parMaterial As Object) As Object
+            Dim locChave As Object = modXLIB.ChaveNumerica(parMaterial)
+            Return If(locChave Is Nothing, Nothing, modXLIB.ValorConsulta(parSQL, locChave))
         End Function
 
         ''' <summary>The physical place (reduced code) where material parMaterial is kept (Produto.cdLocalFisico); 0 when none.</summary>
         Public Function funProcuracdLocalFisicoReduzido(ByVal parMaterial As Object) As Integer
-            Dim locChave As Object = modXLIB.ChaveNumerica(parMaterial)
-            If locChave Is Nothing Then Return 0
-            Dim locValor As Object = modXLIB.ValorConsulta("SELECT cdLocalFisico FROM Produto WHERE cdMaterial = @p0", locChave)
-            Return If(locValor Is Nothing, 0, CInt(Val(locValor)))
+            Return CInt(Val(If(ValorDoMaterial("SELECT cdLocalFisico FROM Produto WHERE cdMaterial = @p0", parMaterial), 0)))
         End Function
 
         ''' <summary>Description of consumption classification parCodigo (without mask).</summary>

@@ -183,6 +183,35 @@ Namespace Global.AS.Comum
             glbRetorno = parRetorno
         End Sub
 
+        ''' <summary>The materials of type parTipo (1 consumption, 2 goods, 3 works).</summary>
+        Private Sub DefineMateriais(parTitulo As String, parTipo As Integer)
+            Define(parTitulo, "SELECT cdMaterial, daMaterial FROM Produto WHERE tpMaterial = " & parTipo & " ORDER BY daMaterial",
+                   "cdMaterial @daMaterial", "[Código] [Descrição]", "[8] [50]", "cdMaterial")
+        End Sub
+
+        ''' <summary>The classifications of table parTabela, by their reduced codes when parReduzido.</summary>
+        Private Sub DefineClassificacoes(parTitulo As String, parTabela As String, parReduzido As Boolean)
+            If parReduzido Then
+                Define(parTitulo, "SELECT cdClasseReduzido, cdClassificacao, dsClassificacao FROM " & parTabela & " ORDER BY cdClassificacao",
+                       "cdClasseReduzido cdClassificacao @dsClassificacao", "[Reduzido] [Classificação] [Descrição]", "[8] [15] [40]", "cdClasseReduzido")
+            Else
+                Define(parTitulo, "SELECT cdClassificacao, dsClassificacao FROM " & parTabela & " ORDER BY cdClassificacao",
+                       "cdClassificacao @dsClassificacao", "[Classificação] [Descrição]", "[15] [45]", "cdClassificacao")
+            End If
+        End Sub
+
+        ''' <summary>The warehouses that parFiltro (a WHERE or nothing) keeps.</summary>
+        Private Sub DefineAlmoxarifados(parFiltro As String)
+            Define("Almoxarifados", "SELECT cdAlmoxarifado, dsAlmoxarifado FROM Almoxarifado" & parFiltro & " ORDER BY cdAlmoxarifado",
+                   "cdAlmoxarifado @dsAlmoxarifado", "[Código] [Almoxarifado]", "[6] [45]", "cdAlmoxarifado")
+        End Sub
+
+        ''' <summary>The management unit filter a caller gave as a number in glbCondicaoSQL ("" when none).</summary>
+        Private Function FiltroUnidadeGestora(parPrefixo As String) As String
+            If Not IsNumeric(Trim(glbCondicaoSQL)) Then Return ""
+            Return parPrefixo & " cdUnidadeGestora = " & CLng(Trim(glbCondicaoSQL))
+        End Function
+
         ''' <summary>The warehouses the user may use.</summary>
         Private Function AlmoxarifadosPermitidos() As String
             Return "SELECT cdAlmoxarifado FROM PermissaoAlmoxarifado WHERE cdUsuario = " & CLng(glbCdUsuario)
@@ -207,27 +236,21 @@ Namespace Global.AS.Comum
                     Define("Motivos", "SELECT cdMotivo, dsMotivo FROM Motivo ORDER BY dsMotivo",
                            "cdMotivo @dsMotivo", "[Código] [Motivo]", "[6] [45]", "cdMotivo")
                 Case 4, 68
-                    Define("Classificações - Material de Consumo", "SELECT cdClassificacao, dsClassificacao FROM Classificacao ORDER BY cdClassificacao",
-                           "cdClassificacao @dsClassificacao", "[Classificação] [Descrição]", "[15] [45]", "cdClassificacao")
+                    DefineClassificacoes("Classificações - Material de Consumo", "Classificacao", False)
                 Case 6
-                    Define("Classificações - Material de Consumo", "SELECT cdClasseReduzido, cdClassificacao, dsClassificacao FROM Classificacao ORDER BY cdClassificacao",
-                           "cdClasseReduzido cdClassificacao @dsClassificacao", "[Reduzido] [Classificação] [Descrição]", "[8] [15] [40]", "cdClasseReduzido")
-                Case 7, 77
+                    DefineClassificacoes("Classificações - Material de Consumo", "Classificacao", True)
+                Case 7, 53, 77
                     Define("Órgãos", "SELECT cdLocalReduzido, cdLocalizacao, dsLocalizacao FROM Localizacao" & FiltroAnoLocalizacao(" WHERE") & " ORDER BY cdLocalizacao",
                            "cdLocalReduzido cdLocalizacao @dsLocalizacao", "[Reduzido] [Órgão] [Descrição]", "[8] [15] [40]", "cdLocalReduzido")
                 Case 10
                     Define("Países", "SELECT cdPais, nmPais FROM Pais ORDER BY nmPais",
                            "cdPais @nmPais", "[Código] [País]", "[6] [40]", "cdPais nmPais")
                 Case 12
-                    Define("Materiais de Consumo", "SELECT cdMaterial, daMaterial FROM Produto WHERE tpMaterial = 1 ORDER BY daMaterial",
-                           "cdMaterial @daMaterial", "[Código] [Descrição]", "[8] [50]", "cdMaterial")
+                    DefineMateriais("Materiais de Consumo", 1)
                 Case 14
                     DefineSQLChamador("Municípios", "cdPais cdUF cdMunicipio")
                 Case 16
-                    Dim locSQL As String = "SELECT cdAlmoxarifado, dsAlmoxarifado FROM Almoxarifado WHERE cdAlmoxarifado IN (" & AlmoxarifadosPermitidos() & ")"
-                    If IsNumeric(Trim(glbCondicaoSQL)) Then locSQL &= " AND cdUnidadeGestora = " & CLng(Trim(glbCondicaoSQL))
-                    Define("Almoxarifados", locSQL & " ORDER BY cdAlmoxarifado",
-                           "cdAlmoxarifado @dsAlmoxarifado", "[Código] [Almoxarifado]", "[6] [45]", "cdAlmoxarifado")
+                    DefineAlmoxarifados(" WHERE cdAlmoxarifado IN (" & AlmoxarifadosPermitidos() & ")" & FiltroUnidadeGestora(" AND"))
                 Case 18
                     Define("Locais Físicos", "SELECT cdLocalFisicoReduzido, cdLocalFisico, dsLocalFisico FROM LocalFisico ORDER BY cdLocalFisico",
                            "cdLocalFisicoReduzido cdLocalFisico @dsLocalFisico", "[Reduzido] [Local Físico] [Descrição]", "[8] [15] [40]", "cdLocalFisicoReduzido")
@@ -255,23 +278,17 @@ Namespace Global.AS.Comum
                 Case 32
                     DefineSQLChamador("Notas Fiscais", "cdAlmoxarifado cdFornecedor nrNota nrSerie")
                 Case 37
-                    Define("Classificações - Bens", "SELECT cdClassificacao, dsClassificacao FROM Classificacao_Bens ORDER BY cdClassificacao",
-                           "cdClassificacao @dsClassificacao", "[Classificação] [Descrição]", "[15] [45]", "cdClassificacao")
+                    DefineClassificacoes("Classificações - Bens", "Classificacao_Bens", False)
                 Case 38
-                    Define("Classificações - Obras", "SELECT cdClassificacao, dsClassificacao FROM Classificacao_Obras ORDER BY cdClassificacao",
-                           "cdClassificacao @dsClassificacao", "[Classificação] [Descrição]", "[15] [45]", "cdClassificacao")
+                    DefineClassificacoes("Classificações - Obras", "Classificacao_Obras", False)
                 Case 39
-                    Define("Classificações - Bens", "SELECT cdClasseReduzido, cdClassificacao, dsClassificacao FROM Classificacao_Bens ORDER BY cdClassificacao",
-                           "cdClasseReduzido cdClassificacao @dsClassificacao", "[Reduzido] [Classificação] [Descrição]", "[8] [15] [40]", "cdClasseReduzido")
+                    DefineClassificacoes("Classificações - Bens", "Classificacao_Bens", True)
                 Case 40
-                    Define("Classificações - Obras", "SELECT cdClasseReduzido, cdClassificacao, dsClassificacao FROM Classificacao_Obras ORDER BY cdClassificacao",
-                           "cdClasseReduzido cdClassificacao @dsClassificacao", "[Reduzido] [Classificação] [Descrição]", "[8] [15] [40]", "cdClasseReduzido")
+                    DefineClassificacoes("Classificações - Obras", "Classificacao_Obras", True)
                 Case 41
-                    Define("Materiais - Bens", "SELECT cdMaterial, daMaterial FROM Produto WHERE tpMaterial = 2 ORDER BY daMaterial",
-                           "cdMaterial @daMaterial", "[Código] [Descrição]", "[8] [50]", "cdMaterial")
+                    DefineMateriais("Materiais - Bens", 2)
                 Case 42
-                    Define("Materiais - Obras", "SELECT cdMaterial, daMaterial FROM Produto WHERE tpMaterial = 3 ORDER BY daMaterial",
-                           "cdMaterial @daMaterial", "[Código] [Descrição]", "[8] [50]", "cdMaterial")
+                    DefineMateriais("Materiais - Obras", 3)
                 Case 45
                     Define("Locais Físicos", "SELECT cdLocalFisico, dsLocalFisico FROM LocalFisico ORDER BY cdLocalFisico",
                            "cdLocalFisico @dsLocalFisico", "[Local Físico] [Descrição]", "[15] [45]", "cdLocalFisico")
@@ -285,9 +302,6 @@ Namespace Global.AS.Comum
                 Case 52
                     Define("Órgãos", "SELECT cdLocalizacao, dsLocalizacao, dtAno FROM Localizacao" & FiltroAnoLocalizacao(" WHERE") & " ORDER BY cdLocalizacao",
                            "cdLocalizacao @dsLocalizacao dtAno", "[Órgão] [Descrição] [Ano]", "[15] [40] [6]", "cdLocalizacao")
-                Case 53
-                    Define("Órgãos", "SELECT cdLocalReduzido, cdLocalizacao, dsLocalizacao FROM Localizacao" & FiltroAnoLocalizacao(" WHERE") & " ORDER BY cdLocalizacao",
-                           "cdLocalReduzido cdLocalizacao @dsLocalizacao", "[Reduzido] [Órgão] [Descrição]", "[8] [15] [40]", "cdLocalReduzido")
                 Case 55, 56
                     DefineSQLChamador("Locais Físicos", "cdLocalFisicoReduzido")
                 Case 57
@@ -295,8 +309,7 @@ Namespace Global.AS.Comum
                 Case 61
                     DefineSQLChamador("Autorizações", "nrAutorizacao")
                 Case 62
-                    Define("Almoxarifados", "SELECT cdAlmoxarifado, dsAlmoxarifado FROM Almoxarifado WHERE cdAlmoxarifado IN (" & AlmoxarifadosPermitidos() & ") ORDER BY cdAlmoxarifado",
-                           "cdAlmoxarifado @dsAlmoxarifado", "[Código] [Almoxarifado]", "[6] [45]", "cdAlmoxarifado")
+                    DefineAlmoxarifados(" WHERE cdAlmoxarifado IN (" & AlmoxarifadosPermitidos() & ")")
                 Case 63
                     Define("Usuários", "SELECT cdUsuario, nmUsuario FROM Usuario ORDER BY nmUsuario",
                            "cdUsuario @nmUsuario", "[Código] [Usuário]", "[6] [40]", "cdUsuario")
@@ -318,10 +331,7 @@ Namespace Global.AS.Comum
                            " ORDER BY UG.cdUnidadeGestora",
                            "cdUnidadeGestora @dsUnidadeGestora", "[Código] [Unidade Gestora]", "[6] [45]", "cdUnidadeGestora")
                 Case 80
-                    Dim locSQL As String = "SELECT cdAlmoxarifado, dsAlmoxarifado FROM Almoxarifado"
-                    If IsNumeric(Trim(glbCondicaoSQL)) Then locSQL &= " WHERE cdUnidadeGestora = " & CLng(Trim(glbCondicaoSQL))
-                    Define("Almoxarifados", locSQL & " ORDER BY cdAlmoxarifado",
-                           "cdAlmoxarifado @dsAlmoxarifado", "[Código] [Almoxarifado]", "[6] [45]", "cdAlmoxarifado")
+                    DefineAlmoxarifados(FiltroUnidadeGestora(" WHERE"))
                 Case 81, 82, 83
                     DefineSQLChamador("Solicitações de Transferência", "nrDocumento cdAlmoxarifado")
                 Case 84
@@ -344,20 +354,16 @@ Namespace Global.AS.Comum
                     Define("Materiais", "SELECT cdMaterial, daMaterial, tpMaterial FROM Produto ORDER BY daMaterial",
                            "cdMaterial @daMaterial tpMaterial", "[Código] [Descrição] [Tipo]", "[8] [50] [4]", "cdMaterial")
                 Case 12, 58
-                    Define("Materiais de Consumo", "SELECT cdMaterial, daMaterial FROM Produto WHERE tpMaterial = 1 ORDER BY daMaterial",
-                           "cdMaterial @daMaterial", "[Código] [Descrição]", "[8] [50]", "cdMaterial")
+                    DefineMateriais("Materiais de Consumo", 1)
                 Case 59
-                    Define("Materiais - Bens", "SELECT cdMaterial, daMaterial FROM Produto WHERE tpMaterial = 2 ORDER BY daMaterial",
-                           "cdMaterial @daMaterial", "[Código] [Descrição]", "[8] [50]", "cdMaterial")
+                    DefineMateriais("Materiais - Bens", 2)
                 Case 60
-                    Define("Materiais - Obras", "SELECT cdMaterial, daMaterial FROM Produto WHERE tpMaterial = 3 ORDER BY daMaterial",
-                           "cdMaterial @daMaterial", "[Código] [Descrição]", "[8] [50]", "cdMaterial")
+                    DefineMateriais("Materiais - Obras", 3)
                 Case 49
                     Define("Materiais com Tanque de Combustível", "SELECT P.cdMaterial, P.daMaterial FROM Produto P WHERE P.cdMaterial IN (SELECT T.cdMaterial FROM TanqueCombustivel T) ORDER BY P.daMaterial",
                            "cdMaterial @daMaterial", "[Código] [Descrição]", "[8] [50]", "cdMaterial")
                 Case 67
-                    Define("Classificações - Material de Consumo", "SELECT cdClassificacao, dsClassificacao FROM Classificacao ORDER BY cdClassificacao",
-                           "cdClassificacao @dsClassificacao", "[Classificação] [Descrição]", "[15] [45]", "cdClassificacao")
+                    DefineClassificacoes("Classificações - Material de Consumo", "Classificacao", False)
                 Case 89, 90
                     Define("Materiais", "SELECT cdMaterial, daMaterial, tpMaterial FROM Produto WHERE tpMaterial IN (1, 2, 3) ORDER BY daMaterial",
                            "cdMaterial @daMaterial tpMaterial", "[Código] [Descrição] [Tipo]", "[8] [50] [4]", "cdMaterial")

@@ -258,11 +258,15 @@ Namespace Global.SULibrary
             End Set
         End Property
 
+        ' No value: Nothing, NULL or a blank text (AsInteger ... AsBoolean give their type's default).
+        Private Function Vazio() As Boolean
+            Dim locValor As Object = Value
+            Return locValor Is Nothing OrElse TypeOf locValor Is DBNull OrElse CStr(locValor).Trim() = ""
+        End Function
+
         Public Property AsInteger As Integer
             Get
-                Dim locValor As Object = Value
-                If locValor Is Nothing OrElse TypeOf locValor Is DBNull OrElse CStr(locValor).Trim() = "" Then Return 0
-                Return CInt(locValor)
+                Return If(Vazio(), 0, CInt(Value))
             End Get
             Set(value As Integer)
                 Me.Value = value
@@ -271,9 +275,7 @@ Namespace Global.SULibrary
 
         Public Property AsCurrency As Decimal
             Get
-                Dim locValor As Object = Value
-                If locValor Is Nothing OrElse TypeOf locValor Is DBNull OrElse CStr(locValor).Trim() = "" Then Return 0D
-                Return CDec(locValor)
+                Return If(Vazio(), 0D, CDec(Value))
             End Get
             Set(value As Decimal)
                 Me.Value = value
@@ -282,9 +284,7 @@ Namespace Global.SULibrary
 
         Public Property AsDate As Date
             Get
-                Dim locValor As Object = Value
-                If locValor Is Nothing OrElse TypeOf locValor Is DBNull OrElse CStr(locValor).Trim() = "" Then Return Nothing
-                Return CDate(locValor)
+                Return If(Vazio(), Nothing, CDate(Value))
             End Get
             Set(value As Date)
                 Me.Value = value
@@ -293,9 +293,7 @@ Namespace Global.SULibrary
 
         Public Property AsBoolean As Boolean
             Get
-                Dim locValor As Object = Value
-                If locValor Is Nothing OrElse TypeOf locValor Is DBNull OrElse CStr(locValor).Trim() = "" Then Return False
-                Return CBool(locValor)
+                Return If(Vazio(), False, CBool(Value))
             End Get
             Set(value As Boolean)
                 Me.Value = value
