@@ -28,18 +28,9 @@ Namespace Global.CM.Comum
             Dim vlNome As String = IO.Path.GetFileName(vlCaminho)
             Try
                 Dim vlPkid As Integer = ProximoPkid(parTabelaNFe)
-                Dim vlXml As New XmlDocument
-                Try
-                    vlXml.Load(vlCaminho)
-                Catch ex As Exception
-                    AdicionaCritica(parCriticas, enumCritica.ARQUIVO_NAO_ABRE, "Arquivo " & vlNome & " não pôde ser lido como XML: " & ex.Message)
-                    Return GravaCriticas(parTabelaCriticas, "FK_NFE", vlPkid, parCriticas)
-                End Try
-                Dim vlInf As XmlNode = No(vlXml, "infNFe")
-                If vlInf Is Nothing Then
-                    AdicionaCritica(parCriticas, enumCritica.XML_INCOMPLETO, "Arquivo " & vlNome & " não é uma NF-e (sem infNFe).")
-                    Return GravaCriticas(parTabelaCriticas, "FK_NFE", vlPkid, parCriticas)
-                End If
+                Dim vlXml As XmlDocument = Nothing
+                Dim vlInf As XmlNode = LeNota(vlCaminho, "infNFe", "NF-e", parCriticas, vlXml)
+                If vlInf Is Nothing Then Return GravaCriticas(parTabelaCriticas, "FK_NFE", vlPkid, parCriticas)
                 Dim vlChave As String = New String(Atributo(vlInf, "Id").Where(Function(c) Char.IsDigit(c)).ToArray())
                 Dim vlNumero As String = Texto(vlInf, "ide/nNF")
                 Dim vlSerie As String = Texto(vlInf, "ide/serie")
@@ -89,18 +80,9 @@ Namespace Global.CM.Comum
             Dim vlNome As String = IO.Path.GetFileName(vlCaminho)
             Try
                 Dim vlPkid As Integer = ProximoPkid(parTabelaNFSe)
-                Dim vlXml As New XmlDocument
-                Try
-                    vlXml.Load(vlCaminho)
-                Catch ex As Exception
-                    AdicionaCritica(parCriticas, enumCritica.ARQUIVO_NAO_ABRE, "Arquivo " & vlNome & " não pôde ser lido como XML: " & ex.Message)
-                    Return GravaCriticas(parTabelaCriticas, "FK_NFSE", vlPkid, parCriticas)
-                End Try
-                Dim vlInf As XmlNode = No(vlXml, "InfNfse")
-                If vlInf Is Nothing Then
-                    AdicionaCritica(parCriticas, enumCritica.XML_INCOMPLETO, "Arquivo " & vlNome & " não é uma NFS-e (sem InfNfse).")
-                    Return GravaCriticas(parTabelaCriticas, "FK_NFSE", vlPkid, parCriticas)
-                End If
+                Dim vlXml As XmlDocument = Nothing
+                Dim vlInf As XmlNode = LeNota(vlCaminho, "InfNfse", "NFS-e", parCriticas, vlXml)
+                If vlInf Is Nothing Then Return GravaCriticas(parTabelaCriticas, "FK_NFSE", vlPkid, parCriticas)
                 Dim vlNumero As String = Texto(vlInf, "Numero")
                 Dim vlCnpj As String = Texto(vlInf, ".//*[local-name()='PrestadorServico']//*[local-name()='Cnpj']") &
                                        If(Texto(vlInf, ".//*[local-name()='PrestadorServico']//*[local-name()='Cnpj']") = "", Texto(vlInf, ".//*[local-name()='PrestadorServico']//*[local-name()='Cpf']"), "")
@@ -408,13 +390,26 @@ Namespace Global.CM.Comum
         ''' <summary>O caminho completo do arquivo (VB6File da pasta, ou o texto do caminho).</summary>
         Private Function CaminhoArquivo(ByVal parArquivo As Object) As String
             If parArquivo Is Nothing Then Return ""
-            If TypeOf parArquivo Is String Then Return Global.Torravo.CM.modRotinas.funLocalizaArquivo(CStr(parArquivo))
-            Dim vlTipo As Type = parArquivo.GetType()
-            Dim vlPropriedade As Reflection.PropertyInfo = vlTipo.GetProperty("Path")
-            If vlPropriedade Is Nothing Then vlPropriedade = vlTipo.GetProperty("FullName")
-            If vlPropriedade IsNot Nothing Then Return CStr(vlPropriedade.GetValue(parArquivo, Nothing))
-            Dim vlCampo As Reflection.FieldInfo = vlTipo.GetField("mPath", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            Return If(vlCampo Is Nothing, CStr(parArquivo), CStr(vlCampo.GetValue(parArquivo)))
+            If TypeOf parArquivo Is VB6File Then Return DirectCast(parArquivo, VB6File).Path
+            Return Global.Torravo.CM.modRotinas.funLocalizaArquivo(CStr(parArquivo))
+        End Function
+
+        ''' <summary>
+        ''' O nó parNo (os dados da nota) do XML do arquivo, lido em parXml; Nothing, com a crítica em
+        ''' parCriticas, quando o arquivo não é XML ou não tem o nó.
+        ''' </summary>
+        Private Function LeNota(ByVal parCaminho As String, ByVal parNo As String, ByVal parTipoNota As String, ByRef parCriticas() As typCriticaNF, ByRef parXml As XmlDocument) As XmlNode
+            Dim vlNome As String = IO.Path.GetFileName(parCaminho)
+            parXml = New XmlDocument
+            Try
+                parXml.Load(parCaminho)
+            Catch ex As Exception
+                AdicionaCritica(parCriticas, enumCritica.ARQUIVO_NAO_ABRE, "Arquivo " & vlNome & " não pôde ser lido como XML: " & ex.Message)
+                Return Nothing
+            End Try
+            Dim vlInf As XmlNode = No(parXml, parNo)
+            If vlInf Is Nothing Then AdicionaCritica(parCriticas, enumCritica.XML_INCOMPLETO, "Arquivo " & vlNome & " não é uma " & parTipoNota & " (sem " & parNo & ").")
+            Return vlInf
         End Function
 
         Private Function No(ByVal parXml As XmlDocument, ByVal parNome As String) As XmlNode

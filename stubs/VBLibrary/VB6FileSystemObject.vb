@@ -76,6 +76,13 @@ Namespace Global.VBLibrary
                 Return System.IO.Path.GetFileName(mPath)
             End Get
         End Property
+
+        ''' <summary>The file's full path.</summary>
+        Public ReadOnly Property Path As String
+            Get
+                Return mPath
+            End Get
+        End Property
     End Class
 
     ''' <summary>A text file opened for writing.</summary>
