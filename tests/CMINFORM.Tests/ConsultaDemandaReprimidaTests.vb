@@ -9,9 +9,7 @@ Public Class ConsultaDemandaReprimidaTests
         Dim locMateriais As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locRequisitante = locDados.Requisitante("SECRETARIA DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -22,19 +20,16 @@ Public Class ConsultaDemandaReprimidaTests
                             Dim locSecretaria = Cadastros.Codigo(locRequisitante) & " - SECRETARIA DE TESTE|"
                             locEsperadas.Add(locSecretaria & locPapel & "|PAPEL A4 DE TESTE|UT|10,00|6,00|4,00|0,00|10,00")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaDemandaReprimida)(locMdi.mnuDemandaReprimida)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskcdLocalReduzido)
-                            Sessao.Digita(locForm, locForm.mskcdLocalReduzido, CStr(locRequisitante), locForm.mskcdMaterial)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locForm.picConsulta.SelectedIndex = 1
-                            System.Windows.Forms.Application.DoEvents()
-                            locMateriais.AddRange(Sessao.Linhas(locForm.trgConsumoMaterial, 2, 3, 4, 5, 6, 7, 8, 9, 10))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            Sessao.NaTela(Of frmConsultaDemandaReprimida)(locMdi.mnuDemandaReprimida, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
+                                                    locForm.mskcdLocalReduzido, CStr(locRequisitante), locForm.mskcdMaterial)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locForm.picConsulta.SelectedIndex = 1
+                                    System.Windows.Forms.Application.DoEvents()
+                                    locMateriais.AddRange(Sessao.Linhas(locForm.trgConsumoMaterial, 2, 3, 4, 5, 6, 7, 8, 9, 10))
+                                End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locMateriais)

@@ -9,9 +9,7 @@ Public Class ConsultaFabricanteProdutoTests
         Dim locLinhas As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
                             Dim locOutro = locDados.Material("LAPIS DE TESTE")
@@ -20,17 +18,15 @@ Public Class ConsultaFabricanteProdutoTests
                             locEsperadas.Add(locFabricante & "|FABRICA DE PAPEIS DE TESTE|" & locPapel & "|PAPEL A4 DE TESTE")
                             locEsperadas.Add(locFabricante & "|FABRICA DE PAPEIS DE TESTE|" & locCaneta & "|CANETA AZUL DE TESTE")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaFabricanteProduto)(locMdi.mnuConsultaFabricanteProduto)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            Sessao.Digita(locForm, locForm.mskcdFabricante, CStr(locFabricante), locForm.mskcdMaterial)
-                            locForm.optOrdem2.Checked = True
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgFabricanteProduto, 1, 2, 3, 4))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            Sessao.NaTela(Of frmConsultaFabricanteProduto)(locMdi.mnuConsultaFabricanteProduto, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    Sessao.Digita(locForm, locForm.mskcdFabricante, CStr(locFabricante), locForm.mskcdMaterial)
+                                    locForm.optOrdem2.Checked = True
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgFabricanteProduto, 1, 2, 3, 4))
+                                End Sub)
+                        End Sub)
 
         Assert.Equal({"É necessário informar ao menos um filtro para efetuar a consulta."}, locMensagens)
         Assert.Equal(locEsperadas, locLinhas)

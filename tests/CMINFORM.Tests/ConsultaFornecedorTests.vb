@@ -9,9 +9,7 @@ Public Class ConsultaFornecedorTests
         Dim locTela As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locFornecedor = locDados.Fornecedor("PAPELARIA DE TESTE LTDA")
                             Cadastros.Executa("UPDATE Fornecedor SET nmFantasia = 'PAPELARIA DE TESTE', NrCGCCPF = '12345678000190', inPessoaFisicaJuridica = 2, nrInscricaoEstadual = '11222333', nrInscricaoMunicipal = '4455' WHERE cdFornecedor = @p0", locFornecedor)
                             Dim locPais = locDados.Endereco()
@@ -30,20 +28,18 @@ Public Class ConsultaFornecedorTests
                             locEsperadas.Add(locCategoria & "|PAPELARIA")
                             locEsperadas.Add(locPapel & "|PAPEL A4 DE TESTE")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaFornecedor)(locMdi.mnuConsultaFornecedor)
-                            Sessao.Digita(locForm, locForm.mskcdFornecedor, CStr(locFornecedor), locForm.sbbButtonBar)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locTela.Add(String.Join("|", locForm.lblnmFornecedor.Caption, locForm.lblnmFantasia.Caption, locForm.lblDescDocumento.Caption, locForm.lblCGCCPF.Caption,
-                                                    locForm.lblnrInscricaoEstadual.Caption, locForm.lblnrInscricaoMunicipal.Caption, locForm.lblnrTelefone.Caption, locForm.lblnmContato.Caption))
-                            locTela.Add(String.Join("|", locForm.lbldsEndereco.Caption, locForm.lbldsComplemento.Caption, locForm.lbldsBairro.Caption, locForm.lbldsMunicipio.Caption,
-                                                    locForm.lblsgUF.Caption, locForm.lblnmPais.Caption, locForm.lblcdCEP.Caption))
-                            locTela.AddRange(Sessao.Linhas(locForm.trgCategoria, 1, 2))
-                            locTela.AddRange(Sessao.Linhas(locForm.trgMaterial, 1, 2))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            Sessao.NaTela(Of frmConsultaFornecedor)(locMdi.mnuConsultaFornecedor, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdFornecedor, CStr(locFornecedor), locForm.sbbButtonBar)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locTela.Add(String.Join("|", locForm.lblnmFornecedor.Caption, locForm.lblnmFantasia.Caption, locForm.lblDescDocumento.Caption, locForm.lblCGCCPF.Caption,
+                                                            locForm.lblnrInscricaoEstadual.Caption, locForm.lblnrInscricaoMunicipal.Caption, locForm.lblnrTelefone.Caption, locForm.lblnmContato.Caption))
+                                    locTela.Add(String.Join("|", locForm.lbldsEndereco.Caption, locForm.lbldsComplemento.Caption, locForm.lbldsBairro.Caption, locForm.lbldsMunicipio.Caption,
+                                                            locForm.lblsgUF.Caption, locForm.lblnmPais.Caption, locForm.lblcdCEP.Caption))
+                                    locTela.AddRange(Sessao.Linhas(locForm.trgCategoria, 1, 2))
+                                    locTela.AddRange(Sessao.Linhas(locForm.trgMaterial, 1, 2))
+                                End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locTela)

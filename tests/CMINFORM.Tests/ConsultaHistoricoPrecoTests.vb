@@ -9,9 +9,7 @@ Public Class ConsultaHistoricoPrecoTests
         Dim locLinhas As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locPapelaria = locDados.Fornecedor("PAPELARIA DE TESTE")
@@ -27,15 +25,14 @@ Public Class ConsultaHistoricoPrecoTests
                             Dim locAntes = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmConsultaHistoricoPreco)(locMdi.mnuConsultaHistoricoPreco)
                             Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskcdFornecedor)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, locInicio.ToString("ddMMyyyy"), locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.sbbButtonBar)
+                            Sessao.Preenche(locForm, locForm.mskdtInicio, locInicio.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
+                                            locForm.sbbButtonBar)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             ' Quantities and prices as numbers (their masks are the program's), dates as dates.
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgMovimento, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 2, CDate(c).ToString("dd/MM/yyyy"), If(i > 6, CDec(c).ToString("0.##"), c))))))
+                            locLinhas.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgMovimento, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11), 2, 7))
                             locMensagens = Sessao.MensagensDesde(locAntes)
                             locForm.Close()
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locLinhas)

@@ -9,9 +9,7 @@ Public Class ConsultaMaterialExclusivoTests
         Dim locLinhas As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locSecretaria = locDados.Requisitante("SECRETARIA DE TESTE", True)
                             Dim locSetor = locDados.Requisitante("SETOR DE TESTE")
                             Dim locOutro = locDados.Requisitante("OUTRO SETOR DE TESTE")
@@ -22,15 +20,13 @@ Public Class ConsultaMaterialExclusivoTests
                             locEsperadas.Add(Cadastros.Codigo(locSecretaria) & " - SECRETARIA DE TESTE|")
                             locEsperadas.Add(Cadastros.Codigo(locSetor) & " - SETOR DE TESTE|" & locPapel & " - PAPEL A4 DE TESTE")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaMaterialExclusivo1)(locMdi.mnuConsultaMaterialExclusivo)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgMaterialExclusivo)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgMaterialExclusivo, 2, 3))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            Sessao.NaTela(Of frmConsultaMaterialExclusivo1)(locMdi.mnuConsultaMaterialExclusivo, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgMaterialExclusivo)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgMaterialExclusivo, 2, 3))
+                                End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locLinhas)

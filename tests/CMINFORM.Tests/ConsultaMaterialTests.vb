@@ -9,9 +9,7 @@ Public Class ConsultaMaterialTests
         Dim locTela As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locLocal = locDados.LocalFisico("PRATELEIRA DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -24,20 +22,18 @@ Public Class ConsultaMaterialTests
                             locEsperadas.Add(locAlmox & " - ALMOXARIFADO CENTRAL DE TESTE|5|10|30|20")
                             locEsperadas.Add(locAlmox & "-ALMOXARIFADO CENTRAL DE TESTE|6|2|12")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaMaterial)(locMdi.mnuCMaterial)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgAlmoxarifado)
-                            locTela.Add(String.Join("|", locForm.lbldsMaterial.Caption, locForm.lbldaMaterial.Caption, locForm.lbldsClassificacao.Caption, locForm.lbldsUnidadeMedida.Caption,
-                                                    locForm.lblperIPI.Caption, locForm.lblcdLocalFisico.Caption, locForm.lbldsLocalFisico.Caption,
-                                                    If(locForm.chkinIncideIPI.Checked, "IPI", ""), If(locForm.chkinControleLocalFisico.Checked, "LOCAL", ""), If(locForm.chkinEstocavel.Checked, "ESTOCAVEL", "")))
-                            ' The levels come as the database gives them (the scale of its column): read as numbers.
-                            locTela.AddRange(Sessao.Linhas(locForm.trgAlmoxarifado, 1, 2, 3, 4, 5).OrderBy(Function(l) Val(l)).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = 0, c, CDec(c).ToString("0.##"))))))
-                            locForm.trgParametrosConsumoMensal.Refresh(0)
-                            locTela.AddRange(Sessao.Linhas(locForm.trgParametrosConsumoMensal, 1, 2, 3, 4))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            Sessao.NaTela(Of frmConsultaMaterial)(locMdi.mnuCMaterial, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgAlmoxarifado)
+                                    locTela.Add(String.Join("|", locForm.lbldsMaterial.Caption, locForm.lbldaMaterial.Caption, locForm.lbldsClassificacao.Caption, locForm.lbldsUnidadeMedida.Caption,
+                                                            locForm.lblperIPI.Caption, locForm.lblcdLocalFisico.Caption, locForm.lbldsLocalFisico.Caption,
+                                                            If(locForm.chkinIncideIPI.Checked, "IPI", ""), If(locForm.chkinControleLocalFisico.Checked, "LOCAL", ""), If(locForm.chkinEstocavel.Checked, "ESTOCAVEL", "")))
+                                    ' The levels come as the database gives them (the scale of its column): read as numbers.
+                                    locTela.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgAlmoxarifado, 1, 2, 3, 4, 5).OrderBy(Function(l) Val(l)), -1, 1))
+                                    locForm.trgParametrosConsumoMensal.Refresh(0)
+                                    locTela.AddRange(Sessao.Linhas(locForm.trgParametrosConsumoMensal, 1, 2, 3, 4))
+                                End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locTela)
@@ -47,21 +43,17 @@ Public Class ConsultaMaterialTests
     Public Sub SemNiveisDeEstoqueMostraOCadastroERecusaOutroTipo()
         Dim locTela As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locMesa = locDados.Material("MESA DE TESTE", 2)
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaMaterial)(locMdi.mnuCMaterial)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locMesa), locForm.trgAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgAlmoxarifado)
-                            locTela.Add(locForm.lbldaMaterial.Caption & "|" & locForm.trgAlmoxarifado.Rows)
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            Sessao.NaTela(Of frmConsultaMaterial)(locMdi.mnuCMaterial, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locMesa), locForm.trgAlmoxarifado)
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.trgAlmoxarifado)
+                                    locTela.Add(locForm.lbldaMaterial.Caption & "|" & locForm.trgAlmoxarifado.Rows)
+                                End Sub)
+                        End Sub)
 
         Assert.Equal({"Produto não cadastrado ou não é material de consumo!"}, locMensagens)
         Assert.Equal({"PAPEL A4 DE TESTE|0"}, locTela)

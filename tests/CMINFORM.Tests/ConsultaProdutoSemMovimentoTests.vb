@@ -10,9 +10,7 @@ Public Class ConsultaProdutoSemMovimentoTests
         Dim locParado As String = ""
         Dim locMovimentado As String = ""
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locRequisitante = locDados.Requisitante("SECRETARIA DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -24,22 +22,19 @@ Public Class ConsultaProdutoSemMovimentoTests
                             locParado = "1|" & locCaneta & "|CANETA PARADA DE TESTE"
                             locMovimentado = "1|" & locPapel & "|PAPEL A4 DE TESTE"
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaProdutoSemMovimento)(locMdi.mnuCProdutoSemMovimento)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.chkTipoProduto0)
-                            ' Without a type of product nothing is queried.
-                            locForm.chkTipoProduto0.Value = 0
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locForm.chkTipoProduto0.Value = 1
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgMaterial, 1, 2, 3))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            Sessao.NaTela(Of frmConsultaProdutoSemMovimento)(locMdi.mnuCProdutoSemMovimento, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                    locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskdtInicio, locDia.ToString("ddMMyyyy"),
+                                                    locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.chkTipoProduto0)
+                                    ' Without a type of product nothing is queried.
+                                    locForm.chkTipoProduto0.Value = 0
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locForm.chkTipoProduto0.Value = 1
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgMaterial, 1, 2, 3))
+                                End Sub)
+                        End Sub)
 
         Assert.Equal({"Tipo de Produto não informado."}, locMensagens)
         Assert.Contains(locParado, locLinhas)

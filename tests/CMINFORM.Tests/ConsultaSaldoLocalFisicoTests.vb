@@ -10,9 +10,7 @@ Public Class ConsultaSaldoLocalFisicoTests
         Dim locLinhas As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locPrateleira = locDados.LocalFisico("PRATELEIRA DE TESTE")
                             Dim locArmario = locDados.LocalFisico("ARMARIO DE TESTE")
@@ -25,17 +23,16 @@ Public Class ConsultaSaldoLocalFisicoTests
                             ' The grid shows one line more than the places: slot 0 of its list, left blank.
                             locEsperadas.Add("||")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of Form)(locMdi.mnuConsultaSLocalFisico)
-                            Sessao.Digita(locForm, Sessao.Controle(Of SUMask)(locForm, "mskUnidadeGestora"), CStr(locDados.UnidadeGestora), Sessao.Controle(Of SUMask)(locForm, "mskcdAlmoxarifado"))
-                            Sessao.Digita(locForm, Sessao.Controle(Of SUMask)(locForm, "mskcdAlmoxarifado"), CStr(locAlmox), Sessao.Controle(Of SUMask)(locForm, "mskcdMaterial"))
-                            Sessao.Digita(locForm, Sessao.Controle(Of SUMask)(locForm, "mskcdMaterial"), CStr(locPapel), Sessao.Controle(Of SUMask)(locForm, "txtcdLocalFisico"))
-                            Sessao.Aperta(Sessao.Controle(Of SUButtonBar)(locForm, "sbbButtonBar"), "Consulta")
-                            locLinhas.AddRange(Sessao.Linhas(Sessao.Controle(Of SUGrid)(locForm, "trgSaldoLocalFisico"), 2, 3, 4))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            Sessao.NaTela(Of Form)(locMdi.mnuConsultaSLocalFisico, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, Sessao.Controle(Of SUMask)(locForm, "mskUnidadeGestora"), CStr(locDados.UnidadeGestora),
+                                                    Sessao.Controle(Of SUMask)(locForm, "mskcdAlmoxarifado"), CStr(locAlmox),
+                                                    Sessao.Controle(Of SUMask)(locForm, "mskcdMaterial"), CStr(locPapel),
+                                                    Sessao.Controle(Of SUMask)(locForm, "txtcdLocalFisico"))
+                                    Sessao.Aperta(Sessao.Controle(Of SUButtonBar)(locForm, "sbbButtonBar"), "Consulta")
+                                    locLinhas.AddRange(Sessao.Linhas(Sessao.Controle(Of SUGrid)(locForm, "trgSaldoLocalFisico"), 2, 3, 4))
+                                End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locLinhas)

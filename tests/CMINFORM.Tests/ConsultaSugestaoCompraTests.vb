@@ -9,9 +9,7 @@ Public Class ConsultaSugestaoCompraTests
         Dim locLinhas As New List(Of String)
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
@@ -22,17 +20,15 @@ Public Class ConsultaSugestaoCompraTests
                             locDados.NiveisEstoque(locAlmox, locCaneta, 5, 10, 30)
                             locEsperadas.Add(locDados.UnidadeGestora.ToString("0000") & "|ALMOXARIFADO CENTRAL DE TESTE|" & locPapel & "|PAPEL A4 DE TESTE|UT|3|5|3")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaSugestaoCompra)(locMdi.mnuCSugestao)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.chkBloqueado)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            ' Quantities come in the scale of their columns: read as numbers.
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgSugestaoCompra, 1, 3, 4, 5, 6, 7, 8, 9).Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i < 5, c, CDec(c).ToString("0.##"))))))
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            Sessao.NaTela(Of frmConsultaSugestaoCompra)(locMdi.mnuCSugestao, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                    locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.chkBloqueado)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    ' Quantities come in the scale of their columns: read as numbers.
+                                    locLinhas.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgSugestaoCompra, 1, 3, 4, 5, 6, 7, 8, 9), -1, 5))
+                                End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperadas, locLinhas)

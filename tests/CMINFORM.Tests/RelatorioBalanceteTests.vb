@@ -19,9 +19,7 @@ Public Class RelatorioBalanceteTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locMaterial As Integer
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             locDados.Parametro("inAtualizouMovimento8Decimais", "-1")
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             locMaterial = locDados.Material("PAPEL A4 DE TESTE")
@@ -31,15 +29,8 @@ Public Class RelatorioBalanceteTests
                             locDados.SaldoMensal(locAlmox, locMaterial, locDezembro, 10, 25)
                             locDados.SaldoMensal(locAlmox, locMaterial, Today, 7, 17.5D)
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmBalancete)(parMenu(locMdi))
-                            parPreenche(locForm, locAlmox)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            locLinhas = Sessao.Imprime(Of frmBalancete)(parMenu(locMdi), locMensagens, Sub(locForm) parPreenche(locForm, locAlmox))
+                        End Sub)
         parMensagens = locMensagens
         parMaterial = locMaterial
         Return locLinhas
@@ -90,8 +81,7 @@ Public Class RelatorioBalanceteTests
         Dim locMaterial As Integer
         Dim locLinhas = Imprime(Function(m) m.mnuRBalancetePeriodo,
                                 Sub(f, a)
-                                    Sessao.Digita(f, f.locdtInicio, "0101" & Today.Year, f.locdtFim)
-                                    Sessao.Digita(f, f.locdtFim, Today.ToString("ddMMyyyy"), f.mskCdUnidadeGestora)
+                                    Sessao.Preenche(f, f.locdtInicio, "0101" & Today.Year, f.locdtFim, Today.ToString("ddMMyyyy"), f.mskCdUnidadeGestora)
                                     Sessao.Digita(f, f.mskcdAlmoxarifado, CStr(a), f.mskcdClasseReduzido)
                                 End Sub, locMensagens, locMaterial)
 
@@ -111,16 +101,13 @@ Public Class RelatorioBalanceteTests
         Dim locVazio As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
         Dim locAlmox As Integer
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             locDados.Parametro("inAtualizouMovimento8Decimais", "-1")
                             locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmBalancete)(locMdi.mnuRBalancetePeriodo)
-                            Sessao.Digita(locForm, locForm.locdtInicio, "1001" & Today.Year, locForm.locdtFim)
-                            Sessao.Digita(locForm, locForm.locdtFim, "0101" & Today.Year, locForm.mskCdUnidadeGestora)
+                            Sessao.Preenche(locForm, locForm.locdtInicio, "1001" & Today.Year, locForm.locdtFim, "0101" & Today.Year, locForm.mskCdUnidadeGestora)
                             locPeriodo = Sessao.MensagensDesde(locInicio)
                             locForm.Close()
 
@@ -138,8 +125,7 @@ Public Class RelatorioBalanceteTests
                             locVazio = Sessao.MensagensDesde(locInicio)
                             locRelatorio = Sessao.Relatorio()
                             locForm.Close()
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Data de Emissão não pode ser maior que a data de movimento !"}, locPeriodo)
         Assert.Equal({"Mês de impressão do relatório não pode ser maior que o mês de movimento. " & vbCr & "Almoxarifado: " & locAlmox & " - ALMOXARIFADO DE TESTE."}, locMes)

@@ -13,9 +13,7 @@ Public Class RelatorioConsumoCentroCustoTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locPapel, locCaneta As Integer
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             locCaneta = locDados.Material("CANETA AZUL DE TESTE")
@@ -25,18 +23,14 @@ Public Class RelatorioConsumoCentroCustoTests
                             locDados.Requisicao(locAlmox, locOrgao, "602", Today, locPapel, 2, 2.5D)
                             locDados.Requisicao(locAlmox, locOrgao, "603", Today, locCaneta, 4, 1.5D)
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelConsumoCentroCusto)(locMdi.mnuRelConsumoCentroC)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdProduto)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, Today.ToString("ddMMyyyy"), locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskCdCentroCusto)
-                            locForm.optAnalitico.Value = True
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            locLinhas = Sessao.Imprime(Of frmRelConsumoCentroCusto)(locMdi.mnuRelConsumoCentroC, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdProduto)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicio, Today.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
+                                                    locForm.mskCdCentroCusto)
+                                    locForm.optAnalitico.Value = True
+                                End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Dim locEsperado = {"9901 CENTRO DE CUSTO DE TESTE RESPONSAVEL DE TESTE " & locCaneta & " CANETA AZUL DE TESTE 4,00 6,00",
@@ -53,9 +47,7 @@ Public Class RelatorioConsumoCentroCustoTests
     Public Sub RecusaPeriodoInvertidoBemECentroInexistenteEResumePorCentro()
         Dim locLinhas As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locBem = locDados.Material("MESA DE TESTE", 2)
@@ -63,23 +55,16 @@ Public Class RelatorioConsumoCentroCustoTests
                             locDados.CentroCusto("9901", "CENTRO DE CUSTO DE TESTE", locOrgao)
                             locDados.Requisicao(locAlmox, locOrgao, "601", Today, locPapel, 3, 2.5D)
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelConsumoCentroCusto)(locMdi.mnuRelConsumoCentroC)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdProduto)
-                            Sessao.Digita(locForm, locForm.mskcdProduto, CStr(locBem), locForm.mskdtInicio)
-                            Sessao.Digita(locForm, locForm.mskcdProduto, "", locForm.mskdtInicio)
-                            Sessao.Digita(locForm, locForm.mskdtInicio, Today.ToString("ddMMyyyy"), locForm.mskdtFim)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.mskCdCentroCusto)
-                            Sessao.Digita(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskCdCentroCusto)
-                            Sessao.Digita(locForm, locForm.mskCdCentroCusto, "9999", locForm.mskUnidadeGestora)
-                            Sessao.Digita(locForm, locForm.mskCdCentroCusto, "9901", locForm.mskUnidadeGestora)
-                            locForm.optSintetico.Value = True
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            locLinhas = Sessao.Imprime(Of frmRelConsumoCentroCusto)(locMdi.mnuRelConsumoCentroC, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdProduto, CStr(locBem), locForm.mskdtInicio)
+                                    Sessao.Preenche(locForm, locForm.mskcdProduto, "", locForm.mskdtInicio, Today.ToString("ddMMyyyy"),
+                                                    locForm.mskdtFim, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.mskCdCentroCusto)
+                                    Sessao.Preenche(locForm, locForm.mskdtFim, Today.ToString("ddMMyyyy"), locForm.mskCdCentroCusto, "9999", locForm.mskUnidadeGestora)
+                                    Sessao.Digita(locForm, locForm.mskCdCentroCusto, "9901", locForm.mskUnidadeGestora)
+                                    locForm.optSintetico.Value = True
+                                End Sub)
+                        End Sub)
 
         Assert.Equal({"Produto não é do tipo 'Material de Consumo'.", "O período final deve ser maior que o inicial.", "Centro de Custo não cadastrado."}, locMensagens)
         Assert.Contains("9901 CENTRO DE CUSTO DE TESTE RESPONSAVEL DE TESTE 3,00 7,50", locLinhas)

@@ -13,9 +13,7 @@ Public Class RelatorioConsumoLoteTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locEsperado As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locOrgao = locDados.Requisitante("ORGAO DE TESTE")
@@ -34,20 +32,15 @@ Public Class RelatorioConsumoLoteTests
                                            "ORGAO DE TESTE 3,0000 1,0000 2,50 5,00",
                                            "TOTAL DO PRODUTO: 5,00"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelConsumoLote)(locMdi.mnuRelConsumoLote)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdMaterial)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"), locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkinVencido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            locLinhas = Sessao.Imprime(Of frmRelConsumoLote)(locMdi.mnuRelConsumoLote, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdMaterial)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"), locForm.mskdtFinal, Today.ToString("ddMMyyyy"),
+                                                    locForm.chkinVencido)
+                                End Sub)
+                        End Sub)
 
-        Assert.Empty(locMensagens)
-        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
         Assert.Contains(locLinhas, Function(l) l.StartsWith("LOTE: L-01 Validade: " & Today.AddYears(1).ToString("dd/MM/yyyy")) AndAlso l.Contains("Fabricação: " & Today.AddMonths(-6).ToString("dd/MM/yyyy")))
     End Sub
 
@@ -60,30 +53,22 @@ Public Class RelatorioConsumoLoteTests
     Public Sub RecusaLoteSemMaterialMaterialSemLotePeriodoInvertidoESemRegistros()
         Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locBem = locDados.Material("MESA DE TESTE", 2)
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelConsumoLote)(locMdi.mnuRelConsumoLote)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.msknrLote)
-                            Sessao.Digita(locForm, locForm.msknrLote, "L-01", locForm.mskdtInicial)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locBem), locForm.msknrLote)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.msknrLote)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, "", locForm.mskdtInicial)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"), locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.chkinVencido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkinVencido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locRelatorio = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            locRelatorio = Sessao.Imprime(Of frmRelConsumoLote)(locMdi.mnuRelConsumoLote, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.msknrLote, "L-01", locForm.mskdtInicial)
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locBem), locForm.msknrLote)
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.msknrLote)
+                                    Sessao.Preenche(locForm, locForm.mskcdMaterial, "", locForm.mskdtInicial, Today.ToString("ddMMyyyy"),
+                                                    locForm.mskdtFinal, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.chkinVencido)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                    Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkinVencido)
+                                End Sub)
+                        End Sub)
 
         Assert.Equal({"É preciso informar o material.", "Material de consumo não cadastrado.", "Material de possui controle de Vencimento.", "A data inicial não pode ser maior que a data final.", "Não há registros para esta seleção."}, locMensagens)
         Assert.Empty(locRelatorio)

@@ -16,9 +16,7 @@ Public Class RelatorioConsumoMensalTests
         Dim locEsperadoRequisitante As String() = Nothing
         Dim locEsperadoAlmoxarifado As String() = Nothing
         Dim locMensagens As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             locDados.Parametro("dsMascaraLocalizacao", "99999")
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -37,26 +35,22 @@ Public Class RelatorioConsumoMensalTests
 
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmRelatorioConsumoComparativoMensal)(locMdi.mnuRConsumoMensal)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, locInicial, locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, locFinal, locForm.mskcdMaterial)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskcdLocalReduzido)
+                            Sessao.Preenche(locForm, locForm.mskdtInicial, locInicial, locForm.mskdtFinal, locFinal,
+                                            locForm.mskcdMaterial, CStr(locPapel), locForm.mskcdLocalReduzido)
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                             locRequisitante = Sessao.Relatorio()
                             locForm.Close()
 
                             Dim locForm2 = Sessao.Abre(Of frmRelatorioConsumoComparativoMensal2)(locMdi.mnuRConsumoMensalAlmox)
-                            Sessao.Digita(locForm2, locForm2.mskdtInicial, locInicial, locForm2.mskdtFinal)
-                            Sessao.Digita(locForm2, locForm2.mskdtFinal, locFinal, locForm2.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm2, locForm2.mskcdAlmoxarifado, CStr(locAlmox), locForm2.mskcdMaterial)
+                            Sessao.Preenche(locForm2, locForm2.mskdtInicial, locInicial, locForm2.mskdtFinal, locFinal,
+                                            locForm2.mskcdAlmoxarifado, CStr(locAlmox), locForm2.mskcdMaterial)
                             Sessao.Aperta(locForm2.sbbButtonBar, "Imprime")
                             locAlmoxarifado = Sessao.Relatorio()
                             locMensagens = Sessao.MensagensDesde(locInicio)
                             locForm2.Close()
-                        End Using
-                    End Sub)
+                        End Sub)
 
-        Assert.Empty(locMensagens)
-        Assert.Equal(locEsperadoRequisitante, locRequisitante.Where(Function(l) locEsperadoRequisitante.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperadoRequisitante, locRequisitante, locMensagens)
         Assert.Equal(locEsperadoAlmoxarifado, locAlmoxarifado.Where(Function(l) locEsperadoAlmoxarifado.Contains(l)).ToArray())
     End Sub
 

@@ -12,9 +12,7 @@ Public Class RelatorioDemandaReprimidaTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locEsperado As String() = Nothing
         Dim locMensagens As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             locDados.Parametro("dsMascaraLocalizacao", "99999")
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -27,18 +25,11 @@ Public Class RelatorioDemandaReprimidaTests
                                            locPapel.ToString("000000") & " PAPEL A4 DE TESTE UT 5,00 3,00 2,00 0,00 5,00",
                                            "TOTAL GERAL 5,00"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioDemandaReprimida)(locMdi.mnuRDemandaReprimida)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskcdLocalReduzido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            locLinhas = Sessao.Imprime(Of frmRelatorioDemandaReprimida)(locMdi.mnuRDemandaReprimida, locMensagens,
+                                Sub(locForm) Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskcdLocalReduzido))
+                        End Sub)
 
-        Assert.Empty(locMensagens)
-        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
 End Class

@@ -17,9 +17,7 @@ Public Class RelatorioEtiquetaTests
         Dim locNota As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locPapel As Integer
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locFornecedor = locDados.Fornecedor("FORNECEDOR DE TESTE")
@@ -28,8 +26,7 @@ Public Class RelatorioEtiquetaTests
                             Dim locInicio = Sessao.Mensagens.Count
                             locDados.Etiqueta(False, "cdMaterial", "daMaterial", "dsAlmoxarifado")
                             Dim locForm = Sessao.Abre(Of frmRelatorioMaterialEtiqueta)(locMdi.mnuEtqCad)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado2, CStr(locAlmox), locForm.mskQtdEtiqueta)
-                            Sessao.Digita(locForm, locForm.mskQtdEtiqueta, "3", locForm.mskcdClasseReduzido)
+                            Sessao.Preenche(locForm, locForm.mskcdAlmoxarifado2, CStr(locAlmox), locForm.mskQtdEtiqueta, "3", locForm.mskcdClasseReduzido)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locGradeCadastro = Sessao.Linhas(locForm.trgMaterial, 1, 2, 3)
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
@@ -38,18 +35,15 @@ Public Class RelatorioEtiquetaTests
 
                             locDados.Etiqueta(True, "cdMaterial", "dsMaterial", "nmFornecedor", "nrNota")
                             locForm = Sessao.Abre(Of frmRelatorioMaterialEtiqueta)(locMdi.mnuEtqNF)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdFornecedor)
-                            Sessao.Digita(locForm, locForm.mskcdFornecedor, CStr(locFornecedor), locForm.mskNrNota)
-                            Sessao.Digita(locForm, locForm.mskNrNota, "501", locForm.mskNrSerie)
-                            Sessao.Digita(locForm, locForm.mskNrSerie, "1", locForm.mskUnidadeGestora)
+                            Sessao.Preenche(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdFornecedor, CStr(locFornecedor),
+                                            locForm.mskNrNota, "501", locForm.mskNrSerie, "1", locForm.mskUnidadeGestora)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locGradeNota = Sessao.Linhas(locForm.trgMaterial, 1, 2, 3)
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                             locNota = Sessao.Relatorio()
                             locMensagens = Sessao.MensagensDesde(locInicio)
                             locForm.Close()
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal({locPapel & "|PAPEL A4 DE TESTE|3"}, locGradeCadastro)
@@ -68,9 +62,7 @@ Public Class RelatorioEtiquetaTests
     Public Sub AvisaEtiquetaDeOutraOrigemERecusaNotaEAlmoxarifadoSemMateriais()
         Dim locTitulo As String = Nothing
         Dim locMensagens As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locFornecedor = locDados.Fornecedor("FORNECEDOR DE TESTE")
 
@@ -78,22 +70,18 @@ Public Class RelatorioEtiquetaTests
                             locDados.Etiqueta(True, "cdMaterial")
                             Dim locForm = Sessao.Abre(Of frmRelatorioMaterialEtiqueta)(locMdi.mnuEtqCad)
                             locTitulo = locForm.Text
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdFornecedor)
-                            Sessao.Digita(locForm, locForm.mskcdFornecedor, CStr(locFornecedor), locForm.mskNrNota)
-                            Sessao.Digita(locForm, locForm.mskNrNota, "999", locForm.mskNrSerie)
-                            Sessao.Digita(locForm, locForm.mskNrSerie, "1", locForm.mskUnidadeGestora)
+                            Sessao.Preenche(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdFornecedor, CStr(locFornecedor),
+                                            locForm.mskNrNota, "999", locForm.mskNrSerie, "1", locForm.mskUnidadeGestora)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locForm.Close()
 
                             locDados.Etiqueta(False, "cdMaterial")
                             locForm = Sessao.Abre(Of frmRelatorioMaterialEtiqueta)(locMdi.mnuEtqCad)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado2, CStr(locAlmox), locForm.mskQtdEtiqueta)
-                            Sessao.Digita(locForm, locForm.mskQtdEtiqueta, "1", locForm.mskcdClasseReduzido)
+                            Sessao.Preenche(locForm, locForm.mskcdAlmoxarifado2, CStr(locAlmox), locForm.mskQtdEtiqueta, "1", locForm.mskcdClasseReduzido)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                             locMensagens = Sessao.MensagensDesde(locInicio)
                             locForm.Close()
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal("Etiquetas para Materiais a partir de Notas Fiscais", locTitulo)
         Assert.Equal({"Atenção! A etiqueta Padrão, definida nos Parâmetros Gerais, tem como origem os dados a partir de Notas Fiscais.",

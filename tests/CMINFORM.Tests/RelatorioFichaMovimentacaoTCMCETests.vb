@@ -11,22 +11,12 @@ Imports Xunit
 ''' </summary>
 Public Class RelatorioFichaMovimentacaoTCMCETests
 
-    ''' <summary>Runs the entry's handler as mdiPrincipal's Click does and returns the screen it opened.</summary>
-    Private Shared Function Abre(parMdi As mdiPrincipal) As FrmFichaMovimentoTCMCE
-        parMdi.Controlador.mnuMenu = parMdi.mnuFichaMovimentacaoTCMCE
-        parMdi.Controlador.mnuFichaMovimentacaoTCMCE_Click()
-        Application.DoEvents()
-        Return Application.OpenForms.OfType(Of FrmFichaMovimentoTCMCE)().Last()
-    End Function
-
     <Fact>
     Public Sub ImprimeSaldoInicialMovimentosESaldoFinal()
         Dim locLinhas As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locEsperado As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locMesPassado = New Date(Today.Year, Today.Month, 1).AddMonths(-1)
@@ -39,17 +29,13 @@ Public Class RelatorioFichaMovimentacaoTCMCETests
                                            Today.ToString("dd/MM/yyyy") & " S 3,00 7,50 Requisição 601 ORGAO DE TESTE",
                                            "Saldo Final Quantidade: 7,00 Valor: 17,50"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Abre(locMdi)
-                            Sessao.Digita(locForm, locForm.mskDtInicial, locMesPassado.AddDays(1).ToString("ddMMyyyy"), locForm.mskDtFinal)
-                            Sessao.Digita(locForm, locForm.mskDtFinal, Today.ToString("ddMMyyyy"), locForm.mskCdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskClassificacao)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            locLinhas = Sessao.Imprime(Function() Sessao.AbrePeloControlador(Of FrmFichaMovimentoTCMCE)(locMdi, locMdi.mnuFichaMovimentacaoTCMCE), locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskDtInicial, locMesPassado.AddDays(1).ToString("ddMMyyyy"),
+                                                    locForm.mskDtFinal, Today.ToString("ddMMyyyy"), locForm.mskCdAlmoxarifado, CStr(locAlmox),
+                                                    locForm.mskClassificacao)
+                                End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l) OrElse l.Contains("Nota Fiscal")).ToArray())
@@ -63,26 +49,20 @@ Public Class RelatorioFichaMovimentacaoTCMCETests
     Public Sub RecusaDatasForaDeOrdemESemMovimento()
         Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Abre(locMdi)
-                            Sessao.Digita(locForm, locForm.mskDtFinal, Today.AddDays(1).ToString("ddMMyyyy"), locForm.mskCdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskDtFinal, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.mskCdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskClassificacao)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            Sessao.Digita(locForm, locForm.mskDtInicial, Today.ToString("ddMMyyyy"), locForm.mskDtFinal)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            Sessao.Digita(locForm, locForm.mskDtInicial, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.mskDtFinal)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locRelatorio = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            locRelatorio = Sessao.Imprime(Function() Sessao.AbrePeloControlador(Of FrmFichaMovimentoTCMCE)(locMdi, locMdi.mnuFichaMovimentacaoTCMCE), locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskDtFinal, Today.AddDays(1).ToString("ddMMyyyy"), locForm.mskCdAlmoxarifado)
+                                    Sessao.Preenche(locForm, locForm.mskDtFinal, Today.AddDays(-1).ToString("ddMMyyyy"),
+                                                    locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskClassificacao)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                    Sessao.Digita(locForm, locForm.mskDtInicial, Today.ToString("ddMMyyyy"), locForm.mskDtFinal)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                    Sessao.Digita(locForm, locForm.mskDtInicial, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.mskDtFinal)
+                                End Sub)
+                        End Sub)
 
         Assert.Equal({"A data final não pode ser maior que a data corrente.",
                       "Não é permitida a emissão do relatório somente com a data final preenchida.",

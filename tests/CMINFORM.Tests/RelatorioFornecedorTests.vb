@@ -9,28 +9,21 @@ Public Class RelatorioFornecedorTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locEsperado As String() = Nothing
         Dim locMensagens As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locPrimeiro = locDados.Fornecedor("PAPELARIA DE TESTE")
                             Dim locSegundo = locDados.Fornecedor("DISTRIBUIDORA DE TESTE")
                             locEsperado = {locPrimeiro & " PAPELARIA DE TESTE PAPELARIA DE TESTE",
                                            locSegundo & " DISTRIBUIDORA DE TESTE DISTRIBUIDORA DE TESTE",
                                            "Quantidade Listada: 2"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioFornecedor)(locMdi.mnuRFornecedor)
-                            Sessao.Digita(locForm, locForm.mskcdFornecedorInicial, CStr(locPrimeiro), locForm.mskcdFornecedorFinal)
-                            Sessao.Digita(locForm, locForm.mskcdFornecedorFinal, CStr(locSegundo), locForm.optFornecedorNumerico)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            locLinhas = Sessao.Imprime(Of frmRelatorioFornecedor)(locMdi.mnuRFornecedor, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskcdFornecedorInicial, CStr(locPrimeiro), locForm.mskcdFornecedorFinal, CStr(locSegundo),
+                                                    locForm.optFornecedorNumerico)
+                                End Sub)
+                        End Sub)
 
-        Assert.Empty(locMensagens)
-        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
 End Class

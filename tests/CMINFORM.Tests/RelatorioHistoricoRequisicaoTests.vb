@@ -25,9 +25,7 @@ Public Class RelatorioHistoricoRequisicaoTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locPapel As Integer
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             ComRelatorio26(Sub()
                                                Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                                                locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -38,18 +36,14 @@ Public Class RelatorioHistoricoRequisicaoTests
                                                Cadastros.Executa("INSERT INTO NotaFiscalPedido (cdAlmoxarifado, nrNota, nrSerie, cdFornecedor, nrPedido) VALUES (@p0, '501', '1', @p1, '801')", locAlmox, locDados.Fornecedor("FORNECEDOR DE TESTE"))
                                                Cadastros.Executa("INSERT INTO Recibo (cdAlmoxarifado, nrRecibo, nrRequisicao, cdLocalReduzido, dtRecibo) VALUES (@p0, '901', '701', @p1, @p2)", locAlmox, locOrgao, Today)
 
-                                               Dim locInicio = Sessao.Mensagens.Count
-                                               Dim locForm = Sessao.Abre(Of frmRelHistoricoRequisicao)(locMdi.mnuHistoricoRequisicao)
-                                               Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.txtnrRequisicao)
-                                               Sessao.Digita(locForm, locForm.mskdtInicial, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.mskdtFinal)
-                                               Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkTipoProduto0)
-                                               Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                                               locLinhas = Sessao.Relatorio()
-                                               locMensagens = Sessao.MensagensDesde(locInicio)
-                                               locForm.Close()
+                                               locLinhas = Sessao.Imprime(Of frmRelHistoricoRequisicao)(locMdi.mnuHistoricoRequisicao, locMensagens,
+                                                   Sub(locForm)
+                                                       Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.txtnrRequisicao)
+                                                       Sessao.Preenche(locForm, locForm.mskdtInicial, Today.AddDays(-1).ToString("ddMMyyyy"),
+                                                                       locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkTipoProduto0)
+                                                   End Sub)
                                            End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Dim locEsperado = {"Requisição Nº: 701 - Material de Consumo", "801 " & locPapel & " - PAPEL A4 DE TESTE", "501", "901"}
@@ -62,33 +56,29 @@ Public Class RelatorioHistoricoRequisicaoTests
     ''' </summary>
     <Fact>
     Public Sub RecusaPeriodoInvertidoSemHistoricoESemORelatorio()
-        Dim locMensagens As New List(Of String)
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Dim locMensagens As String() = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Cadastros.Executa("INSERT INTO Requisicao (cdAlmoxarifado, nrRequisicao, cdLocalReduzido, dtRequisicao, dtMovimento, inAplicacao) VALUES (@p0, '701', @p1, @p2, @p2, 'E')", locAlmox, locDados.Requisitante("ORGAO DE TESTE"), Today)
                             Dim locRelatorio26 As Object = Cadastros.Valor("SELECT dsNomeArquivo FROM ParametrosRelatorio WHERE cdRelatorio = 26")
                             Cadastros.Executa("DELETE FROM ParametrosRelatorio WHERE cdRelatorio = 26")
                             Try
-                                Dim locInicio = Sessao.Mensagens.Count
-                                Dim locForm = Sessao.Abre(Of frmRelHistoricoRequisicao)(locMdi.mnuHistoricoRequisicao)
-                                Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.txtnrRequisicao)
-                                Sessao.Digita(locForm, locForm.mskdtInicial, Today.AddDays(-3).ToString("ddMMyyyy"), locForm.mskdtFinal)
-                                Sessao.Digita(locForm, locForm.mskdtFinal, Today.AddDays(-4).ToString("ddMMyyyy"), locForm.chkTipoProduto0)
-                                Sessao.Digita(locForm, locForm.mskdtFinal, Today.AddDays(-2).ToString("ddMMyyyy"), locForm.chkTipoProduto0)
-                                Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                                Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.txtnrRequisicao)
-                                Sessao.Digita(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"), locForm.mskdtFinal)
-                                Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkTipoProduto0)
-                                Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                                locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
-                                locForm.Close()
+                                Sessao.NaTela(Of frmRelHistoricoRequisicao)(locMdi.mnuHistoricoRequisicao, locMensagens,
+                                    Sub(locForm)
+                                        Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.txtnrRequisicao)
+                                        Sessao.Preenche(locForm, locForm.mskdtInicial, Today.AddDays(-3).ToString("ddMMyyyy"),
+                                                        locForm.mskdtFinal, Today.AddDays(-4).ToString("ddMMyyyy"), locForm.chkTipoProduto0)
+                                        Sessao.Digita(locForm, locForm.mskdtFinal, Today.AddDays(-2).ToString("ddMMyyyy"), locForm.chkTipoProduto0)
+                                        Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                        Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.txtnrRequisicao)
+                                        Sessao.Preenche(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"),
+                                                        locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.chkTipoProduto0)
+                                        Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                    End Sub)
                             Finally
                                 If locRelatorio26 IsNot Nothing Then Cadastros.Executa("INSERT INTO ParametrosRelatorio (cdRelatorio, nmRelatorio, dsCabecalho1, dsNomeArquivo) VALUES (26, 'HISTORICO', 'HISTORICO', @p0)", locRelatorio26)
                             End Try
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"O período final deve ser maior que o inicial!", "Não existe histórico de requisição!", "Relatório não cadastrado !"}, locMensagens)
     End Sub

@@ -19,25 +19,19 @@ Public Class RelatorioInventarioTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locMaterial As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             locDados.Saldo(locAlmox, locPapel, 7, 17.5D)
                             locDados.SaldoMensal(locAlmox, locPapel, parMes, 10, 25)
                             locMaterial = locPapel & "PAPEL A4 DE TESTE CLASSE DE TESTE " & locDados.Classe
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmInventarioMensal)(parMenu(locMdi))
-                            Sessao.Digita(locForm, locForm.mskDataReferencia, parReferencia, locForm.mskUnidadeGestora)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdClasseReduzido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            locLinhas = Sessao.Imprime(Of frmInventarioMensal)(parMenu(locMdi), locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskDataReferencia, parReferencia, locForm.mskUnidadeGestora)
+                                    Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdClasseReduzido)
+                                End Sub)
+                        End Sub)
         parMensagens = locMensagens
         parMaterial = locMaterial
         Return locLinhas
@@ -82,9 +76,7 @@ Public Class RelatorioInventarioTests
     Public Sub RecusaMesEAnoInvalidosBemENadaAImprimir()
         Dim locMensagens As New List(Of String)
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locBem = locDados.Material("MESA DE TESTE", 2)
 
@@ -93,8 +85,7 @@ Public Class RelatorioInventarioTests
                             Sessao.Digita(locForm, locForm.mskDataReferencia, "13" & Today.Year, locForm.mskUnidadeGestora)
                             Sessao.Digita(locForm, locForm.mskDataReferencia, Today.ToString("MMyyyy"), locForm.mskUnidadeGestora)
                             Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locBem), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, "", locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdClasseReduzido)
+                            Sessao.Preenche(locForm, locForm.mskcdMaterial, "", locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdClasseReduzido)
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                             locRelatorio = Sessao.Relatorio()
                             locForm.Close()
@@ -103,8 +94,7 @@ Public Class RelatorioInventarioTests
                             Sessao.Digita(locForm, locForm.mskDataReferencia, "1700", locForm.mskUnidadeGestora)
                             locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
                             locForm.Close()
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Data inválida.", "Produto não é material de consumo.", "Não existem dados a imprimir !", "O ano não pode ser menor que 1753."}, locMensagens)
         Assert.Empty(locRelatorio)

@@ -13,9 +13,7 @@ Public Class RelatorioLivroRazaoTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locEsperado As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locMesPassado = New Date(Today.Year, Today.Month, 1).AddMonths(-1)
@@ -27,20 +25,15 @@ Public Class RelatorioLivroRazaoTests
                                            locMesPassado.ToString("dd/MM/yyyy") & " Nota Fiscal 501 10,0000 0,0000 0,0000 10,0000 _______________",
                                            Today.ToString("dd/MM/yyyy") & " Requisição 601 0,0000 3,0000 0,0000 7,0000 _______________"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmLivroRazao)(locMdi.mnuLivroRazao)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, locMesPassado.ToString("ddMMyyyy"), locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.mskUnidadeGestora)
-                            Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskClassificacao)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            locLinhas = Sessao.Imprime(Of frmLivroRazao)(locMdi.mnuLivroRazao, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicial, locMesPassado.ToString("ddMMyyyy"),
+                                                    locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.mskUnidadeGestora)
+                                    Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskClassificacao)
+                                End Sub)
+                        End Sub)
 
-        Assert.Empty(locMensagens)
-        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
     ''' <summary>
@@ -51,26 +44,19 @@ Public Class RelatorioLivroRazaoTests
     Public Sub RecusaPeriodoInvertidoBemESemMovimento()
         Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locBem = locDados.Material("MESA DE TESTE", 2)
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmLivroRazao)(locMdi.mnuLivroRazao)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"), locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.mskUnidadeGestora)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.mskUnidadeGestora)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locBem), locForm.mskCdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, "", locForm.mskCdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskClassificacao)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locRelatorio = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            locRelatorio = Sessao.Imprime(Of frmLivroRazao)(locMdi.mnuLivroRazao, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"),
+                                                    locForm.mskdtFinal, Today.AddDays(-1).ToString("ddMMyyyy"), locForm.mskUnidadeGestora)
+                                    Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.mskUnidadeGestora)
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locBem), locForm.mskCdAlmoxarifado)
+                                    Sessao.Preenche(locForm, locForm.mskcdMaterial, "", locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskClassificacao)
+                                End Sub)
+                        End Sub)
 
         Assert.Equal({"Data final não pode ser menor que a data inicial!", "Produto não é material de consumo.", "Não existe movimento para esse filtro!"}, locMensagens)
         Assert.Empty(locRelatorio)

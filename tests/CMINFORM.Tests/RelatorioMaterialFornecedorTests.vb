@@ -12,9 +12,7 @@ Public Class RelatorioMaterialFornecedorTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locEsperado As String() = Nothing
         Dim locMensagens As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
@@ -38,19 +36,14 @@ Public Class RelatorioMaterialFornecedorTests
                                            "Total Geral: 37,00",
                                            "Total de Fornecedores Listados: 2"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioMaterialFornecedor)(locMdi.mnuRMaterialF)
-                            Sessao.Digita(locForm, locForm.mskcdFornecedorInicial, CStr(locPapelaria), locForm.mskcdFornecedorFinal)
-                            Sessao.Digita(locForm, locForm.mskcdFornecedorFinal, CStr(locDistribuidora), locForm.mskcdProduto)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            locLinhas = Sessao.Imprime(Of frmRelatorioMaterialFornecedor)(locMdi.mnuRMaterialF, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskcdFornecedorInicial, CStr(locPapelaria),
+                                                    locForm.mskcdFornecedorFinal, CStr(locDistribuidora), locForm.mskcdProduto)
+                                End Sub)
+                        End Sub)
 
-        Assert.Empty(locMensagens)
-        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
 End Class

@@ -13,9 +13,7 @@ Public Class RelatorioMovimentoPeriodoTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locEsperado As String() = Nothing
         Dim locMensagens As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locCentral = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locSaude = locDados.Almoxarifado("ALMOXARIFADO DA SAUDE DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -40,15 +38,9 @@ Public Class RelatorioMovimentoPeriodoTests
                                            "ENTRADAS (A + D + G + H + I) ....... 31,00",
                                            "SAIDAS (B + C + E + F + J + K) ... 12,50"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmMovimentoPeriodo)(locMdi.mnuRPeriodo)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locCentral), locForm.mskcdClasseReduzido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            locLinhas = Sessao.Imprime(Of frmMovimentoPeriodo)(locMdi.mnuRPeriodo, locMensagens,
+                                Sub(locForm) Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locCentral), locForm.mskcdClasseReduzido))
+                        End Sub)
 
         Assert.Empty(locMensagens)
         For Each locLinha In locEsperado

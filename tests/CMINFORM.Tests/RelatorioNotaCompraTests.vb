@@ -9,9 +9,7 @@ Public Class RelatorioNotaCompraTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locEsperado As String() = Nothing
         Dim locMensagens As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
@@ -25,18 +23,11 @@ Public Class RelatorioNotaCompraTests
                                            locCaneta & " CANETA AZUL DE TESTE UT 4,0000 1,5000 6,00",
                                            "TOTAL GERAL 31,00"}
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioNotaCompra)(locMdi.mnuRNota)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdCategoria)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            locLinhas = Sessao.Imprime(Of frmRelatorioNotaCompra)(locMdi.mnuRNota, locMensagens,
+                                Sub(locForm) Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdCategoria))
+                        End Sub)
 
-        Assert.Empty(locMensagens)
-        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
 End Class

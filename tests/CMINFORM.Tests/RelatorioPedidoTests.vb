@@ -9,9 +9,7 @@ Public Class RelatorioPedidoTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locEsperado As String() = Nothing
         Dim locMensagens As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
@@ -22,18 +20,11 @@ Public Class RelatorioPedidoTests
                                            locPapel & " - PAPEL A4 DE TESTE UT 8,0000 3,0000 5,0000",
                                            locCaneta & " - CANETA AZUL DE TESTE UT 5,0000 5,0000 0,0000",
                                            "Quantidade de Pedidos Listados: 1"}
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioPedido)(locMdi.mnuRPedido)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskdtInicial)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            locLinhas = Sessao.Imprime(Of frmRelatorioPedido)(locMdi.mnuRPedido, locMensagens,
+                                Sub(locForm) Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskdtInicial))
+                        End Sub)
 
-        Assert.Empty(locMensagens)
-        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
 End Class

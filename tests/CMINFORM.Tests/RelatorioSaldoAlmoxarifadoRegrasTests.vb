@@ -6,24 +6,18 @@ Public Class RelatorioSaldoAlmoxarifadoRegrasTests
 
     <Fact>
     Public Sub SemUnidadeGestoraESemSaldo()
-        Dim locMensagens As New List(Of String)
+        Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelatorioSaldoAlmoxarifado)(locMdi.mnuRSAlmoxarifado)
-                            ' Leaving the management unit empty.
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, "", locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locRelatorio = Sessao.Relatorio()
-                            locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            locRelatorio = Sessao.Imprime(Of frmRelatorioSaldoAlmoxarifado)(locMdi.mnuRSAlmoxarifado, locMensagens,
+                                Sub(locForm)
+                                    ' Leaving the management unit empty.
+                                    Sessao.Digita(locForm, locForm.mskUnidadeGestora, "", locForm.mskcdAlmoxarifado)
+                                    Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                    locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido)
+                                End Sub)
+                        End Sub)
 
         Assert.Equal({"Este campo tem conteúdo obrigatório.",
                       "Não existe saldo para a seleção."}, locMensagens.ToArray())

@@ -17,9 +17,7 @@ Public Class RelatorioSolicitacaoTransferenciaTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locSolicitante, locSolicitado, locPapel As Integer
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             locSolicitante = locDados.Almoxarifado("ALMOXARIFADO SOLICITANTE")
                             locSolicitado = locDados.Almoxarifado("ALMOXARIFADO SOLICITADO")
                             locDados.Lembra("cdAlmoxarifadoSolicitante", locSolicitante)
@@ -30,18 +28,14 @@ Public Class RelatorioSolicitacaoTransferenciaTests
                             locDados.Movimento(locSolicitado, locPapel, 5, Today, 5, 2.5D, "cdAlmoxarifadoOrigem", locSolicitado, "cdAlmoxarifadoDestino", locSolicitante, "nrDocumento", "801", "qtdeTransferida", 5D)
                             Cadastros.Executa("INSERT INTO SolicitacaoTransferencia (cdAlmoxarifadoSolicitante, nrSolicitacao, cdAlmoxarifadoSolicitado, nrTransfEnvio) VALUES (@p0, '702', @p1, '801')", locSolicitante, locSolicitado)
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelSolicitaTransf)(locMdi.mnuSolicitacaoTransf)
-                            Sessao.Digita(locForm, locForm.mskSolicitante, CStr(locSolicitante), locForm.mskSolicitado)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"), locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.mskCdMaterial)
-                            parPreenche(locForm, locSolicitado)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            locLinhas = Sessao.Imprime(Of frmRelSolicitaTransf)(locMdi.mnuSolicitacaoTransf, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskSolicitante, CStr(locSolicitante), locForm.mskSolicitado)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"), locForm.mskdtFinal, Today.ToString("ddMMyyyy"),
+                                                    locForm.mskCdMaterial)
+                                    parPreenche(locForm, locSolicitado)
+                                End Sub)
+                        End Sub)
         parMensagens = locMensagens
         parSolicitante = locSolicitante
         parSolicitado = locSolicitado

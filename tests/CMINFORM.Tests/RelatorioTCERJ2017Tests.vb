@@ -11,16 +11,6 @@ Imports Xunit
 ''' </summary>
 Public Class RelatorioTCERJ2017Tests
 
-    ''' <summary>Runs the entry's handler as mdiPrincipal's Click does and returns the screen it opened, shown.</summary>
-    Private Shared Function Abre(parMdi As mdiPrincipal) As frmRelatorioTCERJ2017
-        parMdi.Controlador.mnuMenu = parMdi.mnuTCERJ_2017
-        parMdi.Controlador.mnuTCERJ_2017_Click()
-        Dim locForm = Application.OpenForms.OfType(Of frmRelatorioTCERJ2017)().Last()
-        locForm.Refresh()
-        Application.DoEvents()
-        Return locForm
-    End Function
-
     ''' <summary>Runs parAcao; the footers it saves (one row a model) are removed unless they were there before.</summary>
     Private Shared Sub ComRodapes(parAcao As Action)
         Dim locTabelas = {"RODAPE_RELATORIO_MODELO21_TCE_RJ", "RODAPE_RELATORIO_MODELO24_TCE_RJ", "RODAPE_RELATORIO_MODELO30_TCE_RJ"}
@@ -40,9 +30,7 @@ Public Class RelatorioTCERJ2017Tests
         Dim locRelatorio As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locUnidade As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             ComRodapes(Sub()
                                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -53,27 +41,25 @@ Public Class RelatorioTCERJ2017Tests
                                            Cadastros.Executa("UPDATE Movimento SET sldQuantidade = 14, vlCustoMedio = 2.5 WHERE nrLancamento = @p0", locDados.Nota(locAlmox, locDados.Fornecedor("OUTRO FORNECEDOR"), "501", locMesPassado, locPapel, 10, 2.5D))
                                            Cadastros.Executa("UPDATE Movimento SET sldQuantidade = 11, vlCustoMedio = 2.5 WHERE nrLancamento = @p0", locDados.Requisicao(locAlmox, locDados.Requisitante("ORGAO DE TESTE"), "601", Today, locPapel, 3, 2.5D))
 
-                                           Dim locInicio = Sessao.Mensagens.Count
-                                           Dim locForm = Abre(locMdi)
-                                           Sessao.Digita(locForm, locForm.mskModelo21Exercicio, CStr(Today.Year), locForm.mskModelo21UnidadeGestora)
-                                           Sessao.Digita(locForm, locForm.mskModelo21UnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskModelo21AutenticacaoNome)
-                                           Sessao.Digita(locForm, locForm.mskModelo21AutenticacaoNome, "FULANO DE TAL", locForm.mskModelo21AutenticacaoMatricula)
-                                           Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                                           locDocumento = Sessao.Relatorio()
+                                           locRelatorio = Sessao.Imprime(Function() Sessao.AbrePeloControlador(Of frmRelatorioTCERJ2017)(locMdi, locMdi.mnuTCERJ_2017), locMensagens,
+                                               Sub(locForm)
+                                                   Sessao.Preenche(locForm, locForm.mskModelo21Exercicio, CStr(Today.Year),
+                                                                   locForm.mskModelo21UnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                                   locForm.mskModelo21AutenticacaoNome, "FULANO DE TAL",
+                                                                   locForm.mskModelo21AutenticacaoMatricula)
+                                                   Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                                   locDocumento = Sessao.Relatorio()
 
-                                           locForm.optModelo27.Checked = True
-                                           Application.DoEvents()
-                                           Sessao.Digita(locForm, locForm.mskModelo30FiltroDataFinal, Today.ToString("ddMMyyyy"), locForm.mskModelo30FiltroDataInicial)
-                                           Sessao.Digita(locForm, locForm.mskModelo30FiltroDataInicial, locMesPassado.ToString("ddMMyyyy"), locForm.mskModelo30FiltroUnidadeGestora)
-                                           Sessao.Digita(locForm, locForm.mskModelo30FiltroUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskModelo30FiltroAlmoxarifado)
-                                           Sessao.Digita(locForm, locForm.mskModelo30FiltroAlmoxarifado, CStr(locAlmox), locForm.mskModelo30ResponsavelAlmoxarifadoNome)
-                                           Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                                           locRelatorio = Sessao.Relatorio()
-                                           locMensagens = Sessao.MensagensDesde(locInicio)
-                                           locForm.Close()
+                                                   locForm.optModelo27.Checked = True
+                                                   Application.DoEvents()
+                                                   Sessao.Preenche(locForm, locForm.mskModelo30FiltroDataFinal, Today.ToString("ddMMyyyy"),
+                                                                   locForm.mskModelo30FiltroDataInicial, locMesPassado.ToString("ddMMyyyy"),
+                                                                   locForm.mskModelo30FiltroUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                                   locForm.mskModelo30FiltroAlmoxarifado, CStr(locAlmox),
+                                                                   locForm.mskModelo30ResponsavelAlmoxarifadoNome)
+                                               End Sub)
                                        End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Após preencher os dados necessários no documento gerado em Word ou Libre Office, antes de enviá-lo para a prestação de contas é necessário que este documento seja salvo no formato PDF conforme exigência do TCE/RJ."}, locMensagens)
         Dim locEsperado = {"nmorgaoentidade: " & locUnidade, "dtanoexercicio: " & Today.Year, "nome_elaborado: FULANO DE TAL", "nmmodelo: Modelo 17"}
@@ -91,32 +77,29 @@ Public Class RelatorioTCERJ2017Tests
     Public Sub RecusaExercicioFuturoEPeriodoInvertidoEGuardaORodape()
         Dim locMensagens As String() = Nothing
         Dim locNome As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             ComRodapes(Sub()
                                            locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
-                                           Dim locInicio = Sessao.Mensagens.Count
-                                           Dim locForm = Abre(locMdi)
-                                           Sessao.Digita(locForm, locForm.mskModelo21Exercicio, CStr(Today.Year + 1), locForm.mskModelo21UnidadeGestora)
-                                           Sessao.Digita(locForm, locForm.mskModelo21Exercicio, CStr(Today.Year), locForm.mskModelo21UnidadeGestora)
-                                           Sessao.Digita(locForm, locForm.mskModelo21UnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskModelo21AutenticacaoNome)
-                                           Sessao.Digita(locForm, locForm.mskModelo21AutenticacaoNome, "CICRANO DE TAL", locForm.mskModelo21AutenticacaoMatricula)
-                                           Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                                           Sessao.Relatorio()
+                                           Sessao.NaTela(Function() Sessao.AbrePeloControlador(Of frmRelatorioTCERJ2017)(locMdi, locMdi.mnuTCERJ_2017), locMensagens,
+                                               Sub(locForm)
+                                                   Sessao.Digita(locForm, locForm.mskModelo21Exercicio, CStr(Today.Year + 1), locForm.mskModelo21UnidadeGestora)
+                                                   Sessao.Preenche(locForm, locForm.mskModelo21Exercicio, CStr(Today.Year),
+                                                                   locForm.mskModelo21UnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                                   locForm.mskModelo21AutenticacaoNome, "CICRANO DE TAL",
+                                                                   locForm.mskModelo21AutenticacaoMatricula)
+                                                   Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                                   Sessao.Relatorio()
 
-                                           locForm.optModelo27.Checked = True
-                                           Application.DoEvents()
-                                           Sessao.Digita(locForm, locForm.mskModelo30FiltroDataInicial, "0101" & Today.Year, locForm.mskModelo30FiltroDataFinal)
-                                           locMensagens = Sessao.MensagensDesde(locInicio)
-                                           locForm.Close()
+                                                   locForm.optModelo27.Checked = True
+                                                   Application.DoEvents()
+                                                   Sessao.Digita(locForm, locForm.mskModelo30FiltroDataInicial, "0101" & Today.Year, locForm.mskModelo30FiltroDataFinal)
+                                               End Sub)
 
-                                           locForm = Abre(locMdi)
-                                           locNome = locForm.mskModelo21AutenticacaoNome.Text
-                                           locForm.Close()
+                                           Dim locTela = Sessao.AbrePeloControlador(Of frmRelatorioTCERJ2017)(locMdi, locMdi.mnuTCERJ_2017)
+                                           locNome = locTela.mskModelo21AutenticacaoNome.Text
+                                           locTela.Close()
                                        End Sub)
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"Ano do Exercício inválido.",
                       "Após preencher os dados necessários no documento gerado em Word ou Libre Office, antes de enviá-lo para a prestação de contas é necessário que este documento seja salvo no formato PDF conforme exigência do TCE/RJ.",

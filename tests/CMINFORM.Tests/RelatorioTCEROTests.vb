@@ -11,16 +11,6 @@ Imports Xunit
 ''' </summary>
 Public Class RelatorioTCEROTests
 
-    ''' <summary>Runs the entry's handler as mdiPrincipal's Click does and returns the screen it opened, shown.</summary>
-    Private Shared Function Abre(parMdi As mdiPrincipal) As frmRelatorioTCEROCM
-        parMdi.Controlador.mnuMenu = parMdi.mnuTCERO
-        parMdi.Controlador.mnuTCERO_Click()
-        Dim locForm = Application.OpenForms.OfType(Of frmRelatorioTCEROCM)().Last()
-        locForm.Refresh()
-        Application.DoEvents()
-        Return locForm
-    End Function
-
     ''' <summary>The entity's parameters the report needs, and the signatures' parameters emptied (Dispose gives them back).</summary>
     Private Shared Sub Parametros(parDados As Cadastros, parMunicipio As String)
         parDados.Parametro("Municipio", parMunicipio)
@@ -35,9 +25,7 @@ Public Class RelatorioTCEROTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
         Dim locPapel As Integer
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Parametros(locDados, "MUNICIPIO DE TESTE")
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             locPapel = locDados.Material("PAPEL A4 DE TESTE")
@@ -45,18 +33,13 @@ Public Class RelatorioTCEROTests
                             locDados.Nota(locAlmox, locDados.Fornecedor("FORNECEDOR DE TESTE"), "501", locMesPassado, locPapel, 10, 2.5D)
                             locDados.Requisicao(locAlmox, locDados.Requisitante("ORGAO DE TESTE"), "601", Today, locPapel, 3, 2.5D)
 
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Abre(locMdi)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskDtFinal)
-                            Sessao.Digita(locForm, locForm.mskDtFinal, Today.ToString("ddMMyyyy"), locForm.mskTitularUn)
-                            Sessao.Digita(locForm, locForm.mskTitularUn, "FULANO DE TAL", locForm.mskCargoTitular)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            locLinhas = Sessao.Imprime(Function() Sessao.AbrePeloControlador(Of frmRelatorioTCEROCM)(locMdi, locMdi.mnuTCERO), locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                    locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskDtFinal, Today.ToString("ddMMyyyy"),
+                                                    locForm.mskTitularUn, "FULANO DE TAL", locForm.mskCargoTitular)
+                                End Sub)
+                        End Sub)
 
         Assert.Empty(locMensagens)
         Dim locEsperado = {"Titular: FULANO DE TAL", "Municipio: MUNICIPIO DE TESTE",
@@ -74,24 +57,21 @@ Public Class RelatorioTCEROTests
     Public Sub RecusaSemDataESemMunicipioEGuardaAAssinatura()
         Dim locMensagens As String() = Nothing
         Dim locTitular As String = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Parametros(locDados, "MUNICIPIO DE TESTE")
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
 
                             Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Abre(locMdi)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskDtFinal)
+                            Dim locForm = Sessao.AbrePeloControlador(Of frmRelatorioTCEROCM)(locMdi, locMdi.mnuTCERO)
+                            Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                            locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskDtFinal)
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            Sessao.Digita(locForm, locForm.mskDtFinal, Today.ToString("ddMMyyyy"), locForm.mskTitularUn)
-                            Sessao.Digita(locForm, locForm.mskTitularUn, "BELTRANO DE TAL", locForm.mskCargoTitular)
+                            Sessao.Preenche(locForm, locForm.mskDtFinal, Today.ToString("ddMMyyyy"), locForm.mskTitularUn, "BELTRANO DE TAL", locForm.mskCargoTitular)
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                             Sessao.Relatorio()
                             locForm.Close()
 
-                            locForm = Abre(locMdi)
+                            locForm = Sessao.AbrePeloControlador(Of frmRelatorioTCEROCM)(locMdi, locMdi.mnuTCERO)
                             locTitular = locForm.mskTitularUn.Text
                             locDados.Parametro("Municipio", "")
                             Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
@@ -99,8 +79,7 @@ Public Class RelatorioTCEROTests
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                             locMensagens = Sessao.MensagensDesde(locInicio)
                             locForm.Close()
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal("BELTRANO DE TAL", locTitular)
         Assert.Equal({"O campo ""Data:"" deve ser preenchido.", "Nome do Município não informado nos Parâmetros Gerais do GOVBR CM."}, locMensagens)

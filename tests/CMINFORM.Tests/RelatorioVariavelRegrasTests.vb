@@ -12,9 +12,7 @@ Public Class RelatorioVariavelRegrasTests
     Public Sub RecusasDaReimpressao()
         Dim locMensagens As New List(Of String)
         Dim locRelatorio As List(Of String) = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locHoje = Today.ToString("dd/MM/yyyy")
                             Dim locOntem = Today.AddDays(-1).ToString("dd/MM/yyyy")
@@ -25,8 +23,7 @@ Public Class RelatorioVariavelRegrasTests
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                             Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.cboTipoDocumento)
                             locForm.cboTipoDocumento.SelectedIndex = 0
-                            Sessao.Digita(locForm, locForm.mskPeriodo0, locHoje, locForm.mskPeriodo1)
-                            Sessao.Digita(locForm, locForm.mskPeriodo1, locOntem, locForm.sbbButtonBar)
+                            Sessao.Preenche(locForm, locForm.mskPeriodo0, locHoje, locForm.mskPeriodo1, locOntem, locForm.sbbButtonBar)
                             Sessao.Digita(locForm, locForm.mskPeriodo1, locHoje, locForm.sbbButtonBar)
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                             locForm.Close()
@@ -35,14 +32,12 @@ Public Class RelatorioVariavelRegrasTests
                             locForm = Sessao.Abre(Of FrmRelatorioVariavel)(locMdi.mnuRequisicaoR)
                             Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.cboTipoDocumento)
                             locForm.cboTipoDocumento.SelectedIndex = 0
-                            Sessao.Digita(locForm, locForm.mskPeriodo0, locHoje, locForm.mskPeriodo1)
-                            Sessao.Digita(locForm, locForm.mskPeriodo1, locHoje, locForm.sbbButtonBar)
+                            Sessao.Preenche(locForm, locForm.mskPeriodo0, locHoje, locForm.mskPeriodo1, locHoje, locForm.sbbButtonBar)
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                             locRelatorio = Sessao.Relatorio()
                             locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
                             locForm.Close()
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"O campo ""Código do Almoxarifado:"" deve ser preenchido.",
                       "Data final não pode ser menor que a data inicial.",

@@ -13,9 +13,7 @@ Public Class RelatorioVariavelTests
     Public Sub CadaEntradaReimprimeSeusDocumentosDoPeriodo()
         Dim locDocumentos As New Dictionary(Of String, List(Of String))
         Dim locMensagens As New Dictionary(Of String, String())
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locOutro = locDados.Almoxarifado("OUTRO ALMOXARIFADO DE TESTE")
                             Dim locMaterial = locDados.Material("PAPEL A4 DE TESTE")
@@ -48,15 +46,14 @@ Public Class RelatorioVariavelTests
                                 Dim locForm = Sessao.Abre(Of FrmRelatorioVariavel)(locEntrada.Item1)
                                 Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.cboTipoDocumento)
                                 If locEntrada.Item3 >= 0 Then locForm.cboTipoDocumento.SelectedIndex = locEntrada.Item3
-                                Sessao.Digita(locForm, locForm.mskPeriodo0, Today.ToString("dd/MM/yyyy"), locForm.mskPeriodo1)
-                                Sessao.Digita(locForm, locForm.mskPeriodo1, Today.ToString("dd/MM/yyyy"), locForm.sbbButtonBar)
+                                Sessao.Preenche(locForm, locForm.mskPeriodo0, Today.ToString("dd/MM/yyyy"),
+                                                locForm.mskPeriodo1, Today.ToString("dd/MM/yyyy"), locForm.sbbButtonBar)
                                 Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
                                 locDocumentos(locEntrada.Item4) = Sessao.Relatorio()
                                 locMensagens(locEntrada.Item4) = Sessao.MensagensDesde(locInicio)
                                 locForm.Close()
                             Next
-                        End Using
-                    End Sub)
+                        End Sub)
 
         Dim locEsperado As New Dictionary(Of String, String()) From {
             {"R", {"nrrequisicao: 71", "dsmaterial: PAPEL A4 DE TESTE", "qtdesaida: 3,"}},

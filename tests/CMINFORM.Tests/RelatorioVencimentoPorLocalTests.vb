@@ -9,16 +9,13 @@ Public Class RelatorioVencimentoPorLocalTests
         Dim locLinhas As List(Of String) = Nothing
         Dim locEsperado As String() = Nothing
         Dim locMensagens As String() = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Using locDados As New Cadastros()
+        Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
                             Dim locInicial = New Date(Today.Year, Today.Month, 1).ToString("dd/MM/yyyy")
                             Dim locFinal = Today.ToString("dd/MM/yyyy")
-                            Dim locLocal = locDados.Novo("LocalFisico", "cdLocalFisicoReduzido")
-                            Cadastros.Executa("INSERT INTO LocalFisico (cdLocalFisicoReduzido, cdLocalFisico, dsLocalFisico, inNatureza) VALUES (@p0, @p1, @p2, @p3)", locLocal, Cadastros.Codigo(locLocal), "PRATELEIRA DE TESTE", "A")
+                            Dim locLocal = locDados.LocalFisico("PRATELEIRA DE TESTE")
                             locDados.Saldo(locAlmoxarifado, locPapel, 7, 17.5D)
                             locDados.Lote(locAlmoxarifado, locPapel, "L1", Today.AddDays(10), 4)
                             locDados.Lote(locAlmoxarifado, locPapel, "L2", Today.AddDays(40), 3)
@@ -30,21 +27,15 @@ Public Class RelatorioVencimentoPorLocalTests
                             locFinal = Today.AddDays(20).ToString("dd/MM/yyyy")
                             locEsperado = {"Local Físico: " & locLocal & " - PRATELEIRA DE TESTE",
                                            locDados.UnidadeGestora.ToString("0000") & " " & locAlmoxarifado & " - ALMOXARIFADO D " & locPapel & " - PAPEL A4 DE TESTE UT L1 " & Today.AddDays(10).ToString("dd/MM/yyyy") & " 4,0000"}
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmRelVencimentoPorLocal)(locMdi.mnuRValLocal)
-                            Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskdtInicial)
-                            Sessao.Digita(locForm, locForm.mskdtInicial, locInicial, locForm.mskdtFinal)
-                            Sessao.Digita(locForm, locForm.mskdtFinal, locFinal, locForm.mskcdClasseReduzido)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locLinhas = Sessao.Relatorio()
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
-                        End Using
-                    End Sub)
+                            locLinhas = Sessao.Imprime(Of frmRelVencimentoPorLocal)(locMdi.mnuRValLocal, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                    locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskdtInicial, locInicial,
+                                                    locForm.mskdtFinal, locFinal, locForm.mskcdClasseReduzido)
+                                End Sub)
+                        End Sub)
 
-        Assert.Empty(locMensagens)
-        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
 End Class

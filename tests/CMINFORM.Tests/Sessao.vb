@@ -6,6 +6,7 @@ Imports SULibrary.modSUSQL
 Imports CM.Comum
 Imports [AS].Comum.modXLIB
 Imports Torravo.CM
+Imports Xunit
 
 ''' <summary>
 ''' CMINFORM behind its licence check. modCMINFORM.Main opens the INI and the database, checks the
@@ -50,6 +51,16 @@ Friend Module Sessao
                     End Sub)
         If Not locFim.Wait(TimeSpan.FromMinutes(2)) Then Throw New TimeoutException("A tela não respondeu (uma mensagem aberta?).")
         If locErro IsNot Nothing Then Throw New Exception(locErro.Message, locErro)
+    End Sub
+
+    ''' <summary>Runs parAcao on the screens' thread with CMINFORM's main window (Inicia) and a new set of rows (Cadastros), removed after.</summary>
+    Public Sub ComDados(parAcao As Action(Of mdiPrincipal, Cadastros))
+        Tela(Sub()
+                 Dim locMdi = Inicia()
+                 Using locDados As New Cadastros()
+                     parAcao(locMdi, locDados)
+                 End Using
+             End Sub)
     End Sub
 
     ''' <summary>CMINFORM's main window, opened once (on the screens' thread).</summary>
@@ -105,6 +116,20 @@ Friend Module Sessao
         Return locForm
     End Function
 
+    ''' <summary>
+    ''' Runs a menu entry's handler as mdiPrincipal's Click does (Controlador.mnuMenu set, then the
+    ''' controller's method of the entry's name), for an entry the start-up keeps disabled for the
+    ''' tests' entity, and returns the screen it opened (of type T), shown.
+    ''' </summary>
+    Public Function AbrePeloControlador(Of T As Form)(parMdi As mdiPrincipal, parMenu As SUControls.SUMenu) As T
+        parMdi.Controlador.mnuMenu = parMenu
+        CallByName(parMdi.Controlador, parMenu.Name & "_Click", CallType.Method)
+        Dim locForm As T = Application.OpenForms.OfType(Of T)().Last()
+        locForm.Refresh()
+        Application.DoEvents()
+        Return locForm
+    End Function
+
     ''' <summary>A control of a screen by its name (for the screens the program keeps Friend).</summary>
     Public Function Controle(Of T As Control)(parForm As Form, parNome As String) As T
         Return DirectCast(parForm.Controls.Find(parNome, True).First(), T)
@@ -117,6 +142,139 @@ Friend Module Sessao
         parCampo.Text = parTexto
         parForm.ActiveControl = parProximo
         Application.DoEvents()
+    End Sub
+
+    ''' <summary>Types each field given with its text (control, text, control, text ...) and leaves it for the next one; the last control given is the one left to.</summary>
+    Public Sub Preenche(parForm As Form, ParamArray parCampos() As Object)
+        For locI As Integer = 0 To parCampos.Length - 3 Step 2
+            Digita(parForm, DirectCast(parCampos(locI), Control), CStr(parCampos(locI + 1)), DirectCast(parCampos(locI + 2), Control))
+        Next
+    End Sub
+
+    ''' <summary>Opens the screen of a menu entry (of type T), runs parAcao on it and closes it; parMensagens gets the messages shown meanwhile.</summary>
+    Public Sub NaTela(Of T As Form)(parMenu As ToolStripItem, ByRef parMensagens As String(), parAcao As Action(Of T))
+        NaTela(Function() Abre(Of T)(parMenu), parMensagens, parAcao)
+    End Sub
+
+    ''' <summary>Opens a screen with parAbre, runs parAcao on it and closes it; parMensagens gets the messages shown meanwhile.</summary>
+    Public Sub NaTela(Of T As Form)(parAbre As Func(Of T), ByRef parMensagens As String(), parAcao As Action(Of T))
+        Dim locInicio = Mensagens.Count
+        Dim locForm = parAbre()
+        parAcao(locForm)
+        parMensagens = MensagensDesde(locInicio)
+        locForm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Prints the report of a menu entry's screen (of type T): its filters typed by parPreenche (which
+    ''' may also print and be refused first), Imprime pressed, the screen closed. Returns the lines
+    ''' printed (Relatorio, empty when nothing was); parMensagens gets the messages shown meanwhile.
+    ''' </summary>
+    Public Function Imprime(Of T As Form)(parMenu As ToolStripItem, ByRef parMensagens As String(), parPreenche As Action(Of T)) As List(Of String)
+        Return Imprime(Function() Abre(Of T)(parMenu), parMensagens, parPreenche)
+    End Function
+
+    ''' <summary>Prints the report of the screen parAbre opens, as the other Imprime does.</summary>
+    Public Function Imprime(Of T As Form)(parAbre As Func(Of T), ByRef parMensagens As String(), parPreenche As Action(Of T)) As List(Of String)
+        Dim locLinhas As List(Of String) = Nothing
+        NaTela(parAbre, parMensagens, Sub(parForm)
+                                          parPreenche(parForm)
+                                          Aperta(Controle(Of SUControls.SUButtonBar)(parForm, "sbbButtonBar"), "Imprime")
+                                          locLinhas = Relatorio()
+                                      End Sub)
+        Return locLinhas
+    End Function
+
+    ''' <summary>
+    ''' A period report's refusals of its period (parInicial, parFinal: the names of its date fields),
+    ''' with a warehouse of a new set: the screen of the menu entry parMenu (of type T) opened, the
+    ''' warehouse typed into mskcdAlmoxarifado and left for the initial date (or what parAntes types
+    ''' instead), the period from today back to the first of last month printed, then the period from
+    ''' the first of last month to the same day (to today with parAteHoje) printed. Returns the
+    ''' messages shown; nothing may have been printed.
+    ''' </summary>
+    Public Function RecusasDoPeriodo(Of T As Form)(parMenu As Func(Of mdiPrincipal, ToolStripItem), parInicial As String, parFinal As String, Optional parAteHoje As Boolean = False, Optional parAntes As Action(Of T, Cadastros, Integer) = Nothing) As String()
+        Dim locMensagens As String() = Nothing
+        Dim locRelatorio As List(Of String) = Nothing
+        Tela(Sub()
+                 Dim locMdi = Inicia()
+                 Using locDados As New Cadastros()
+                     Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                     Dim locAnterior = New Date(Today.Year, Today.Month, 1).AddMonths(-1).ToString("dd/MM/yyyy")
+                     locRelatorio = Imprime(Of T)(parMenu(locMdi), locMensagens,
+                         Sub(parForm)
+                             Dim locInicial = Controle(Of Control)(parForm, parInicial)
+                             Dim locFinal = Controle(Of Control)(parForm, parFinal)
+                             Dim locBarra = Controle(Of SUControls.SUButtonBar)(parForm, "sbbButtonBar")
+                             If parAntes Is Nothing Then
+                                 Digita(parForm, Controle(Of Control)(parForm, "mskcdAlmoxarifado"), CStr(locAlmoxarifado), locInicial)
+                             Else
+                                 parAntes(parForm, locDados, locAlmoxarifado)
+                             End If
+                             Preenche(parForm, locInicial, Today.ToString("dd/MM/yyyy"), locFinal, locAnterior, locBarra)
+                             Aperta(locBarra, "Imprime")
+                             Preenche(parForm, locInicial, locAnterior, locFinal, If(parAteHoje, Today.ToString("dd/MM/yyyy"), locAnterior), locBarra)
+                         End Sub)
+                 End Using
+             End Sub)
+        Assert.Empty(locRelatorio)
+        Return locMensagens
+    End Function
+
+    ''' <summary>
+    ''' Consultas > Bens and Obras: a blocked product of the screen's type (parTipo 2 bens, 3 obras)
+    ''' abbreviated parNome (its description parNome & " COMPLETA"), typed into the screen of the menu
+    ''' entry parMenu (of type T) and consulted, shows its description, abbreviation, class, unit and
+    ''' block, and no message.
+    ''' </summary>
+    Public Sub ConsultaProduto(Of T As Form)(parMenu As Func(Of mdiPrincipal, ToolStripItem), parTipo As Integer, parNome As String)
+        Dim locTela As New List(Of String)
+        Dim locEsperada As String = ""
+        Dim locMensagens() As String = Nothing
+        Tela(Sub()
+                 Dim locMdi = Inicia()
+                 Using locDados As New Cadastros()
+                     Dim locProduto = locDados.Material(parNome, parTipo)
+                     Cadastros.Executa("UPDATE Produto SET dsMaterial = @p1, inBloqueio = -1 WHERE cdMaterial = @p0", locProduto, parNome & " COMPLETA")
+                     locEsperada = parNome & " COMPLETA|" & parNome & "|CLASSE DE TESTE " & locDados.ClasseDoTipo(parTipo) & "|UNIDADE DE TESTE|True"
+                     NaTela(Of T)(parMenu(locMdi), locMensagens,
+                         Sub(locForm)
+                             Dim locBloqueio = Controle(Of SUControls.SUCheckBox)(locForm, "chkBloqueio")
+                             Digita(locForm, Controle(Of Control)(locForm, "mskcdProduto"), CStr(locProduto), locBloqueio)
+                             Aperta(Controle(Of SUControls.SUButtonBar)(locForm, "sbbButtonBar"), "Consulta")
+                             locTela.Add(String.Join("|", {"lbldsProduto", "lbldaProduto", "lbldsClassificacao", "lbldsUnidadeMedida"}.Select(Function(n) Controle(Of SUControls.SULabel)(locForm, n).Caption).Concat({CStr(locBloqueio.Checked)})))
+                         End Sub)
+                 End Using
+             End Sub)
+        Assert.Empty(locMensagens)
+        Assert.Equal({locEsperada}, locTela)
+    End Sub
+
+    ''' <summary>
+    ''' Relatórios > Bens Patrimoniais and Obras e Serviços: two products of the screen's type (parTipo
+    ''' 2 bens, 3 obras) named parNomes, printed from the screen of the menu entry parMenu (of type T)
+    ''' for their classification: each listed (code, description, abbreviation, unit) and the count, no message.
+    ''' </summary>
+    Public Sub ImprimeProdutosDaClasse(Of T As Form)(parMenu As Func(Of mdiPrincipal, ToolStripItem), parTipo As Integer, ParamArray parNomes() As String)
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Tela(Sub()
+                 Dim locMdi = Inicia()
+                 Using locDados As New Cadastros()
+                     locEsperado = parNomes.Select(Function(n) locDados.Material(n, parTipo) & " " & n & " " & n & " UT").Concat({"Quantidade Listada: " & parNomes.Length}).ToArray()
+                     locLinhas = Imprime(Of T)(parMenu(locMdi), locMensagens,
+                         Sub(locForm) Digita(locForm, Controle(Of Control)(locForm, "mskcdClasseReduzido"), CStr(locDados.ClasseDoTipo(parTipo)), Controle(Of Control)(locForm, "mskcdProduto")))
+                 End Using
+             End Sub)
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+    End Sub
+
+    ''' <summary>What RecusasDoPeriodo types first on the expiry reports: Imprime with nothing typed, then the set's management unit and the warehouse, left for the initial date.</summary>
+    Public Sub UnidadeGestoraEAlmoxarifado(parForm As Form, parDados As Cadastros, parAlmoxarifado As Integer)
+        Aperta(Controle(Of SUControls.SUButtonBar)(parForm, "sbbButtonBar"), "Imprime")
+        Preenche(parForm, Controle(Of Control)(parForm, "mskUnidadeGestora"), CStr(parDados.UnidadeGestora), Controle(Of Control)(parForm, "mskcdAlmoxarifado"), CStr(parAlmoxarifado), Controle(Of Control)(parForm, "mskdtInicial"))
     End Sub
 
     ''' <summary>Presses a button of a screen's button bar.</summary>
@@ -142,6 +300,20 @@ Friend Module Sessao
             locLinhas.Add(String.Join("|", parColunas.Select(Function(c) parGrade.ColumnText(c).Trim())))
         Next
         Return locLinhas
+    End Function
+
+    ''' <summary>Checks a report printed without a message: its lines hold parEsperado's, in that order.</summary>
+    Public Sub ConfereImpressao(parEsperado As String(), parLinhas As List(Of String), parMensagens As String())
+        Assert.Empty(parMensagens)
+        Assert.Equal(parEsperado, parLinhas.Where(Function(l) parEsperado.Contains(l)).ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' The grid's lines (as Linhas gives them) with the column parData (from 0; -1: none) shown as a
+    ''' date dd/MM/yyyy and the columns from parNumeros on (but parExceto) as numbers without trailing zeros.
+    ''' </summary>
+    Public Function Formata(parLinhas As IEnumerable(Of String), parData As Integer, Optional parNumeros As Integer = Integer.MaxValue, Optional parExceto As Integer = -1) As IEnumerable(Of String)
+        Return parLinhas.Select(Function(l) String.Join("|", l.Split("|"c).Select(Function(c, i) If(i = parData, CDate(c).ToString("dd/MM/yyyy"), If(i >= parNumeros AndAlso i <> parExceto, CDec(c).ToString("0.##"), c)))))
     End Function
 
     ''' <summary>
