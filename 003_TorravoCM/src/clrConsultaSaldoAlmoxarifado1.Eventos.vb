@@ -1,24 +1,10 @@
 ' Look-up of the management unit (Unidade Gestora) that frmConsultaSaldoAlmoxarifado1.vb calls and the first commit's
-' controller lacks; written as the other 003 screens look it up (lookup 78, the units above 9990
-' offered too).
-Imports SULibrary.modSULIB
-Imports [AS].Comum.modXLIB
-Imports VBLibrary
+' controller lacks: modINFORM's, as the other 003 screens look it up.
 
 Partial Class clrConsultaSaldoAlmoxarifado1
 
     Public Sub mskUnidadeGestora_ButtonClick()
-        Try
-            glbCondicaoSQL = "OR UG.cdUnidadeGestora > 9990"
-            funConsultaTabela(78, "", False)
-            If glbItemSelect <> "" Then
-                mskUnidadeGestora.Text = glbItemSelect
-                glbItemSelect = VB6VariantMethods.Null6
-                SendKeys("{TAB}", False)
-            End If
-        Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
-        End Try
+        subConsultaUnidadeGestora(mskUnidadeGestora)
     End Sub
 
 End Class

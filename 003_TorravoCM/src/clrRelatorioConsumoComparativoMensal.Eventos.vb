@@ -42,17 +42,7 @@ Partial Class clrRelatorioConsumoComparativoMensal
     End Sub
 
     Public Sub mskUnidadeGestora_ButtonClick()
-        Try
-            glbCondicaoSQL = "OR UG.cdUnidadeGestora > 9990"
-            funConsultaTabela(78, "", False)
-            If glbItemSelect <> "" Then
-                mskUnidadeGestora.Text = glbItemSelect
-                glbItemSelect = VB6VariantMethods.Null6
-                SendKeys("{TAB}", False)
-            End If
-        Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
-        End Try
+        subConsultaUnidadeGestora(mskUnidadeGestora)
     End Sub
 
     Public Sub mskUnidadeGestora_Leave()

@@ -116,23 +116,7 @@ Partial Class clrRelatorioNotaCompra
     End Sub
 
     Public Sub mskUnidadeGestora_ButtonClick()
-        Try
-            ' A warehouse typed before any unit is cleared, so it is checked again against the unit
-            ' picked next.
-            If Not String.IsNullOrEmpty(mskcdAlmoxarifado.Text) And String.IsNullOrEmpty(mskUnidadeGestora.Text) Then
-                mskcdAlmoxarifado.Clear()
-                mskcdAlmoxarifado.Enabled = True
-            End If
-            glbCondicaoSQL = "OR UG.cdUnidadeGestora > 9990"
-            funConsultaTabela(78, "", False)
-            If glbItemSelect <> "" Then
-                mskUnidadeGestora.Text = glbItemSelect
-                glbItemSelect = VB6VariantMethods.Null6
-                SendKeys("{TAB}", False)
-            End If
-        Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
-        End Try
+        subConsultaUnidadeGestora(mskUnidadeGestora, mskcdAlmoxarifado)
     End Sub
 
     ''' <summary>The unit is optional here; once accepted (permission checked) it is locked.</summary>

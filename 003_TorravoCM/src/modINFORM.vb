@@ -8,8 +8,8 @@ Imports CM.Comum
 Imports VBLibrary
 
 ' Module-level names that only CMINFORM's screens use and the first commit lacks, written from
-' their callers: two mask kinds, the three-part SQL builder of some reports and the fillers of
-' three consultation grids.
+' their callers: two mask kinds, the management-unit look-up the screens' handlers share, the
+' three-part SQL builder of some reports and the fillers of three consultation grids.
 Module modINFORM
 
 #Region "Máscaras"
@@ -17,6 +17,38 @@ Module modINFORM
     ' (clrRelatorioConsumoProjeto.3, clrConsultaSaldoAlmoxarifado1).
     Public Const tpMATERIAL As [AS].Comum.enuTipoMascara = [AS].Comum.enuTipoMascara.Material
     Public Const pcNumerico As [AS].Comum.enuTipoMascara = [AS].Comum.enuTipoMascara.Formatacao
+#End Region
+
+#Region "Unidade gestora"
+    ' The management-unit look-up of the screens whose controllers lack it, as the other 003 screens
+    ' look it up (lookup 78, the units above 9990 offered too): the unit picked goes into parUnidade
+    ' and the focus moves on. With parAlmoxarifado, subLiberaAlmoxarifado runs first.
+    Public Sub subConsultaUnidadeGestora(ByVal parUnidade As SUControls.ISUMask, Optional ByVal parAlmoxarifado As SUControls.ISUMask = Nothing)
+        Try
+            If parAlmoxarifado IsNot Nothing Then subLiberaAlmoxarifado(parUnidade, parAlmoxarifado)
+            glbCondicaoSQL = "OR UG.cdUnidadeGestora > 9990"
+            funConsultaTabela(78, "", False)
+            If glbItemSelect <> "" Then
+                parUnidade.Text = glbItemSelect
+                glbItemSelect = VB6VariantMethods.Null6
+                SendKeys("{TAB}", False)
+            End If
+        Catch ex As Exception
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+        End Try
+    End Sub
+
+    ' A warehouse typed before any unit is cleared, so it is checked again against the unit picked next.
+    Public Sub subLiberaAlmoxarifado(ByVal parUnidade As SUControls.ISUMask, ByVal parAlmoxarifado As SUControls.ISUMask)
+        Try
+            If Not String.IsNullOrEmpty(parAlmoxarifado.Text) And String.IsNullOrEmpty(parUnidade.Text) Then
+                parAlmoxarifado.Clear()
+                parAlmoxarifado.Enabled = True
+            End If
+        Catch ex As Exception
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+        End Try
+    End Sub
 #End Region
 
 #Region "SQL em partes"
