@@ -1,16 +1,13 @@
 -- The product's tables that the programs' own SQL reads and writes, on PostgreSQL standing in
 -- for SQL Server. Only the tables and columns the code uses; plain types. Each table is created
--- when missing and each column added when missing, so the other files in this folder compose
--- with it in any order. Names are unquoted: PostgreSQL folds them to lower case, and the data
--- layer finds fields whatever their case.
+-- (in the first section that uses it) and each column added when missing, once, so the file runs
+-- again on an existing database. Names are unquoted: PostgreSQL folds them to lower case, and the
+-- data layer finds fields whatever their case.
 
 SET client_min_messages = warning;
 
--- The tables the stand-in of the maker's shared library (AS.Comum) reads and writes.
--- Tables and columns the AS.Comum stand-in (stubs/AS.Comum: lookups, look-ups, parameters,
--- units of measure, start-up) reads and writes, on PostgreSQL standing in for SQL Server. Each
--- table is created when missing (with the same key as database/schema.sql) and each column added
--- when missing, so this file composes with the others in any order. Plain types.
+-- The tables and columns the stand-in of the maker's shared library (stubs/AS.Comum: lookups,
+-- look-ups, parameters, units of measure, start-up) reads and writes.
 
 
 CREATE TABLE IF NOT EXISTS ParametrosGerais (dsChave varchar(50) PRIMARY KEY);
@@ -122,24 +119,18 @@ ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS cdMaterial integer;
 
 -- Lots (AS.Comum.clsMaterialVencimento keeps them by ID).
 ALTER TABLE MaterialVencimento ADD COLUMN IF NOT EXISTS ID serial;
--- The launch numbers taken (modXLIB.funProcuraProximoLancamento; CM.Comum's cm_comum.sql has the same table).
+-- The launch numbers taken (modXLIB.funProcuraProximoLancamento and CM.Comum's numbering).
 CREATE TABLE IF NOT EXISTS ControleLancamento (idControle integer PRIMARY KEY, nrUltimoLancamento bigint NOT NULL DEFAULT 0);
 
--- The tables the product's shared code (CMComum) reads and writes.
--- Tables and columns that CMComum (CM.Comum / Torravo.CM, the product's shared code) reads and
--- writes. Each table is created when missing and each column added when missing, so this file
--- composes with database/schema.sql whichever runs first. Plain types; keys where the code relies
--- on them (Movimento.nrLancamento identifies a movement; Saldo is one row per storeroom/material).
+-- The tables and columns the product's shared code (CMComum: CM.Comum / Torravo.CM) reads and
+-- writes; keys where the code relies on them (Movimento.nrLancamento identifies a movement; Saldo
+-- is one row per storeroom/material).
 
 
-CREATE TABLE IF NOT EXISTS ParametrosGerais (dsChave varchar(50) PRIMARY KEY);
-ALTER TABLE ParametrosGerais ADD COLUMN IF NOT EXISTS dsValor varchar(255);
 -- A flag the movement screens read with CBool (004 clrPedido.vb:649, clrRequisicao.5.vb:256 ...): its
 -- default, off (0), as Parâmetros Gerais writes it (-1/0).
 INSERT INTO ParametrosGerais (dsChave, dsValor) SELECT 'inPermiteClassificacaoDiferente', '0' WHERE NOT EXISTS (SELECT 1 FROM ParametrosGerais WHERE dsChave = 'inPermiteClassificacaoDiferente');
 
-CREATE TABLE IF NOT EXISTS Pais (cdPais integer PRIMARY KEY);
-ALTER TABLE Pais ADD COLUMN IF NOT EXISTS nmPais varchar(60);
 
 CREATE TABLE IF NOT EXISTS UnidadeFederacao (cdPais integer NOT NULL, cdUF integer NOT NULL, PRIMARY KEY (cdPais, cdUF));
 ALTER TABLE UnidadeFederacao ADD COLUMN IF NOT EXISTS nmUF varchar(60);
@@ -148,14 +139,8 @@ ALTER TABLE UnidadeFederacao ADD COLUMN IF NOT EXISTS sgUF varchar(2);
 CREATE TABLE IF NOT EXISTS Municipio (cdPais integer NOT NULL, cdUF integer NOT NULL, cdMunicipio integer NOT NULL, PRIMARY KEY (cdPais, cdUF, cdMunicipio));
 ALTER TABLE Municipio ADD COLUMN IF NOT EXISTS nmMunicipio varchar(60);
 
-CREATE TABLE IF NOT EXISTS Localizacao (cdLocalReduzido integer NOT NULL, dtAno integer NOT NULL DEFAULT 0);
-ALTER TABLE Localizacao ADD COLUMN IF NOT EXISTS dsLocalizacao varchar(100);
 
-CREATE TABLE IF NOT EXISTS Produto (cdMaterial integer PRIMARY KEY);
-ALTER TABLE Produto ADD COLUMN IF NOT EXISTS dsMaterial varchar(255);
 
-CREATE TABLE IF NOT EXISTS Motivo (cdMotivo integer PRIMARY KEY);
-ALTER TABLE Motivo ADD COLUMN IF NOT EXISTS dsMotivo varchar(60);
 
 CREATE TABLE IF NOT EXISTS ParametroEtiqueta (cdRelatorio integer PRIMARY KEY);
 ALTER TABLE ParametroEtiqueta ADD COLUMN IF NOT EXISTS nmRelatorio varchar(60);
@@ -163,19 +148,13 @@ ALTER TABLE ParametroEtiqueta ADD COLUMN IF NOT EXISTS nmRelatorio varchar(60);
 CREATE TABLE IF NOT EXISTS ParametroRelatorioVariavel (tpRelatorio varchar(1) NOT NULL, cdRelatorio integer NOT NULL, PRIMARY KEY (tpRelatorio, cdRelatorio));
 ALTER TABLE ParametroRelatorioVariavel ADD COLUMN IF NOT EXISTS nmRelatorio varchar(60);
 
-CREATE TABLE IF NOT EXISTS Almoxarifado (cdAlmoxarifado integer PRIMARY KEY);
 ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS dtBloqueio timestamp;
 
-CREATE TABLE IF NOT EXISTS PermissaoAlmoxarifado (cdUsuario integer NOT NULL, cdAlmoxarifado integer NOT NULL, PRIMARY KEY (cdUsuario, cdAlmoxarifado));
 
 CREATE TABLE IF NOT EXISTS ParametrosIntegracaoCMCP (dtExercicio integer NOT NULL, cdUnidadeGestora integer NOT NULL, PRIMARY KEY (dtExercicio, cdUnidadeGestora));
 ALTER TABLE ParametrosIntegracaoCMCP ADD COLUMN IF NOT EXISTS idIntegracao integer;
 
-CREATE TABLE IF NOT EXISTS FabricanteMaterial (cdFabricante integer NOT NULL, cdMaterial integer NOT NULL);
 
-CREATE TABLE IF NOT EXISTS Movimento (nrLancamento integer PRIMARY KEY);
-ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdAlmoxarifado integer;
-ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdMaterial integer;
 ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS dtMovimento timestamp;
 ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdMotivo integer;
 ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS qtdeEntrada numeric(22,8) DEFAULT 0;
@@ -185,15 +164,12 @@ ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS vlCustoMedio numeric(22,8) DEFAUL
 ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0;
 ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS sldValor numeric(18,2) DEFAULT 0;
 
-CREATE TABLE IF NOT EXISTS Saldo (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, PRIMARY KEY (cdAlmoxarifado, cdMaterial));
-ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0;
 ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS sldValor numeric(18,2) DEFAULT 0;
 ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS vlCustoMedio numeric(22,8) DEFAULT 0;
 ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS dtUltimoMovimento timestamp;
 
 CREATE TABLE IF NOT EXISTS MensagemErro (dsFuncao char(20) NOT NULL, tpMensagem char(10) NOT NULL, dsMensagem varchar(1000) NULL);
 
-ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdOperacao integer;
 ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdOrgaoReduzido integer;
 ALTER TABLE Localizacao ADD COLUMN IF NOT EXISTS ID serial;
 
@@ -209,7 +185,6 @@ ALTER TABLE COMISSAO_INVENTARIO ADD COLUMN IF NOT EXISTS DATA_PUBLICACAO timesta
 ALTER TABLE COMISSAO_INVENTARIO ADD COLUMN IF NOT EXISTS DATA_INICIO_VIGENCIA timestamp;
 ALTER TABLE COMISSAO_INVENTARIO ADD COLUMN IF NOT EXISTS DATA_FINAL_VIGENCIA timestamp;
 CREATE TABLE IF NOT EXISTS COMISSAO_INVENTARIO_INTEGRANTE (ID_COMISSAO_INVENTARIO integer NOT NULL, CODIGO_INTEGRANTE integer NOT NULL, CODIGO_CARGO integer NOT NULL);
-CREATE TABLE IF NOT EXISTS INVENTARIO (cdInventario integer PRIMARY KEY);
 ALTER TABLE INVENTARIO ADD COLUMN IF NOT EXISTS ID_COMISSAO_INVENTARIO integer;
 
 -- Cost centres: the mask of each year, the centres, and the organs linked to them.
@@ -221,20 +196,14 @@ ALTER TABLE CENTRO_CUSTO ADD COLUMN IF NOT EXISTS NOME_RESPONSAVEL varchar(100);
 CREATE TABLE IF NOT EXISTS CENTRO_CUSTO_LOCALIZACAO (ID serial PRIMARY KEY, FK_CENTRO_CUSTO integer NOT NULL, FK_LOCALIZACAO integer NOT NULL);
 
 -- Management units, storerooms' unit, units of measure of the audit court, suppliers.
-ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS cdUnidadeGestora integer DEFAULT -1;
 CREATE TABLE IF NOT EXISTS UNIDADE_MEDIDA_TCE (PK_ID serial PRIMARY KEY, CD_PAIS integer NOT NULL, CD_UF integer NOT NULL, SG_UNIDADE_MEDIDA varchar(10) NOT NULL);
 ALTER TABLE UNIDADE_MEDIDA_TCE ADD COLUMN IF NOT EXISTS DS_UNIDADE_MEDIDA varchar(60);
-ALTER TABLE Produto ADD COLUMN IF NOT EXISTS cdClasseReduzido integer;
-ALTER TABLE Produto ADD COLUMN IF NOT EXISTS tpMaterial integer;
-CREATE TABLE IF NOT EXISTS Fornecedor (cdFornecedor integer PRIMARY KEY);
 ALTER TABLE Fornecedor ADD COLUMN IF NOT EXISTS NrCGCCPF varchar(14);
 CREATE TABLE IF NOT EXISTS EnderecoFornecedor (cdFornecedor integer NOT NULL);
 CREATE TABLE IF NOT EXISTS ContatosFornecedor (cdFornecedor integer NOT NULL);
 CREATE TABLE IF NOT EXISTS CategoriaFornecedor (cdFornecedor integer NOT NULL);
 CREATE TABLE IF NOT EXISTS MaterialFornecedor (cdFornecedor integer NOT NULL, cdMaterial integer NOT NULL);
 ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdFornecedor integer;
-ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS dsAlmoxarifado varchar(60);
-ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS inTransferencia integer DEFAULT 0;
 ALTER TABLE ParametrosIntegracaoCMCP ADD COLUMN IF NOT EXISTS dsCaminho varchar(255);
 
 -- Tables the look-ups of the consultations read (only the columns CMComum uses).
@@ -242,7 +211,6 @@ CREATE TABLE IF NOT EXISTS UsuarioOrgao (cdUsuario integer NOT NULL, cdOrgao var
 CREATE TABLE IF NOT EXISTS UsuarioPermissao (cdUsuario integer PRIMARY KEY);
 ALTER TABLE UsuarioPermissao ADD COLUMN IF NOT EXISTS inImpressaoTotal integer DEFAULT 0;
 ALTER TABLE UsuarioPermissao ADD COLUMN IF NOT EXISTS inConsultaTotal integer DEFAULT 0;
-ALTER TABLE Localizacao ADD COLUMN IF NOT EXISTS cdLocalizacao varchar(30);
 CREATE TABLE IF NOT EXISTS Requisicao (cdAlmoxarifado integer NOT NULL, nrRequisicao varchar(15) NOT NULL, PRIMARY KEY (cdAlmoxarifado, nrRequisicao));
 ALTER TABLE Requisicao ADD COLUMN IF NOT EXISTS cdLocalReduzido integer;
 ALTER TABLE Requisicao ADD COLUMN IF NOT EXISTS cdProjeto integer;
@@ -251,26 +219,6 @@ ALTER TABLE Requisicao ADD COLUMN IF NOT EXISTS inAplicacao varchar(1);
 CREATE TABLE IF NOT EXISTS Pedido (cdAlmoxarifado integer NOT NULL, nrPedido varchar(15) NOT NULL, PRIMARY KEY (cdAlmoxarifado, nrPedido));
 CREATE TABLE IF NOT EXISTS ItemPedido (cdAlmoxarifado integer NOT NULL, nrPedido varchar(15) NOT NULL, cdMaterial integer NOT NULL);
 ALTER TABLE ItemPedido ADD COLUMN IF NOT EXISTS nrRequisicao varchar(15);
-CREATE TABLE IF NOT EXISTS Projeto (cdProjeto integer PRIMARY KEY);
-ALTER TABLE Projeto ADD COLUMN IF NOT EXISTS dsProjeto varchar(100);
-CREATE TABLE IF NOT EXISTS Classificacao (cdClasseReduzido integer PRIMARY KEY);
-ALTER TABLE Classificacao ADD COLUMN IF NOT EXISTS cdClassificacao varchar(30);
-ALTER TABLE Classificacao ADD COLUMN IF NOT EXISTS dsClassificacao varchar(100);
-CREATE TABLE IF NOT EXISTS Classificacao_Bens (cdClasseReduzido integer PRIMARY KEY);
-ALTER TABLE Classificacao_Bens ADD COLUMN IF NOT EXISTS cdClassificacao varchar(30);
-ALTER TABLE Classificacao_Bens ADD COLUMN IF NOT EXISTS dsClassificacao varchar(100);
-CREATE TABLE IF NOT EXISTS Classificacao_Obras (cdClasseReduzido integer PRIMARY KEY);
-ALTER TABLE Classificacao_Obras ADD COLUMN IF NOT EXISTS cdClassificacao varchar(30);
-ALTER TABLE Classificacao_Obras ADD COLUMN IF NOT EXISTS dsClassificacao varchar(100);
-CREATE TABLE IF NOT EXISTS UnidadeMedida (cdUnidadeMedida integer PRIMARY KEY);
-ALTER TABLE UnidadeMedida ADD COLUMN IF NOT EXISTS dsUnidadeMedida varchar(60);
-ALTER TABLE UnidadeMedida ADD COLUMN IF NOT EXISTS sgUnidadeMedida varchar(10);
-ALTER TABLE Produto ADD COLUMN IF NOT EXISTS cdUnidadeMedida integer;
-CREATE TABLE IF NOT EXISTS LocalFisico (cdLocalFisicoReduzido integer PRIMARY KEY);
-ALTER TABLE LocalFisico ADD COLUMN IF NOT EXISTS cdLocalFisico varchar(30);
-ALTER TABLE LocalFisico ADD COLUMN IF NOT EXISTS dsLocalFisico varchar(100);
-CREATE TABLE IF NOT EXISTS SaldoLocalFisico (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, cdLocalFisicoReduzido integer NOT NULL);
-ALTER TABLE SaldoLocalFisico ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0;
 CREATE TABLE IF NOT EXISTS NotaFiscal (cdAlmoxarifado integer NOT NULL, cdFornecedor integer NOT NULL, nrNota varchar(20) NOT NULL);
 ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS nrSerie varchar(10);
 CREATE TABLE IF NOT EXISTS ItemNota (cdAlmoxarifado integer NOT NULL, cdFornecedor integer NOT NULL, nrNota varchar(20) NOT NULL);
@@ -280,8 +228,6 @@ ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS nrRequisicao varchar(15);
 ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS qtdeFornecida numeric(22,8) DEFAULT 0;
 ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdAlmoxarifadoOrigem integer;
 ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdAlmoxarifadoDestino integer;
-ALTER TABLE Fornecedor ADD COLUMN IF NOT EXISTS nmFornecedor varchar(100);
-ALTER TABLE Fornecedor ADD COLUMN IF NOT EXISTS nmFantasia varchar(100);
 CREATE TABLE IF NOT EXISTS TipoLogradouro (cdTipoLogradouro integer PRIMARY KEY);
 ALTER TABLE TipoLogradouro ADD COLUMN IF NOT EXISTS naTipoLogradouro varchar(20);
 CREATE TABLE IF NOT EXISTS Logradouro (cdPais integer NOT NULL, cdUF integer NOT NULL, cdMunicipio integer NOT NULL, cdLogradouro integer NOT NULL, PRIMARY KEY (cdPais, cdUF, cdMunicipio, cdLogradouro));
@@ -294,7 +240,6 @@ ALTER TABLE Bairro ADD COLUMN IF NOT EXISTS nmBairro varchar(60);
 
 -- Reversed movements (copy of the movement rows with the reason and date), document number of a movement,
 -- version of the data exchanged with the purchasing system.
-ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS nrDocumento varchar(20);
 CREATE TABLE IF NOT EXISTS MovimentoEstorno (nrLancamento integer NOT NULL);
 ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdAlmoxarifado integer;
 ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdMaterial integer;
@@ -317,21 +262,15 @@ ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdAlmoxarifadoOrigem integ
 ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS cdAlmoxarifadoDestino integer;
 ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS dsJustificativaEstorno varchar(500);
 ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS dtEstorno timestamp;
-CREATE TABLE IF NOT EXISTS IntegraParametrosLCCM (nrVersao integer DEFAULT 0);
 ALTER TABLE Logradouro ADD COLUMN IF NOT EXISTS nrSegmento integer DEFAULT 0;
 
 -- Movement rules (CM.Comum.modCMLIB.Movimento): material flags, open inventories, physical-place
 -- nature, lots and places moved, makers, stock limits, requisition destination, note conference,
 -- launch and document counters, user preferences, fleet tanks, purchase-survey units, quotas.
-ALTER TABLE Produto ADD COLUMN IF NOT EXISTS inBloqueio smallint DEFAULT 0;
-ALTER TABLE Produto ADD COLUMN IF NOT EXISTS inEstocavel smallint DEFAULT -1;
 ALTER TABLE Produto ADD COLUMN IF NOT EXISTS inLiberaAF smallint DEFAULT 0;
-ALTER TABLE INVENTARIO ADD COLUMN IF NOT EXISTS cdAlmoxarifado integer;
 ALTER TABLE INVENTARIO ADD COLUMN IF NOT EXISTS dtInicio timestamp;
 ALTER TABLE INVENTARIO ADD COLUMN IF NOT EXISTS dtFim timestamp;
 ALTER TABLE LocalFisico ADD COLUMN IF NOT EXISTS inNatureza varchar(1) DEFAULT 'A';
-CREATE TABLE IF NOT EXISTS MaterialVencimento (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, nrLote varchar(30) NOT NULL, dtValidade timestamp);
-ALTER TABLE MaterialVencimento ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0;
 CREATE TABLE IF NOT EXISTS MovimentoVencimento (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, nrLote varchar(30) NOT NULL, nrLancamento integer NOT NULL);
 ALTER TABLE MovimentoVencimento ADD COLUMN IF NOT EXISTS dtValidade timestamp;
 ALTER TABLE MovimentoVencimento ADD COLUMN IF NOT EXISTS dtMovimento timestamp;
@@ -343,8 +282,6 @@ ALTER TABLE MovimentoLocalFisico ADD COLUMN IF NOT EXISTS dtMovimento timestamp;
 ALTER TABLE MovimentoLocalFisico ADD COLUMN IF NOT EXISTS qtdeEntrada numeric(22,8) DEFAULT 0;
 ALTER TABLE MovimentoLocalFisico ADD COLUMN IF NOT EXISTS qtdeSaida numeric(22,8) DEFAULT 0;
 ALTER TABLE MovimentoLocalFisico ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0;
-CREATE TABLE IF NOT EXISTS Fabricante (cdFabricante integer PRIMARY KEY);
-ALTER TABLE Fabricante ADD COLUMN IF NOT EXISTS dsFabricante varchar(100);
 CREATE TABLE IF NOT EXISTS ParametroEstoque (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, PRIMARY KEY (cdAlmoxarifado, cdMaterial));
 ALTER TABLE ParametroEstoque ADD COLUMN IF NOT EXISTS qtdeEstoqueMinimo numeric(22,8) DEFAULT 0;
 ALTER TABLE ParametroEstoque ADD COLUMN IF NOT EXISTS qtdeEstoqueMaximo numeric(22,8) DEFAULT 0;
@@ -371,21 +308,16 @@ ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS vlCustoMedioContabilizado 
 ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS nrBaixaInservivel integer;
 ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS dsJustificativaBaixa varchar(255);
 CREATE TABLE IF NOT EXISTS SolicitacaoTransferencia (cdAlmoxarifadoSolicitante integer NOT NULL, nrSolicitacao varchar(20) NOT NULL);
-CREATE TABLE IF NOT EXISTS ControleLancamento (idControle integer PRIMARY KEY, nrUltimoLancamento bigint NOT NULL DEFAULT 0);
 CREATE TABLE IF NOT EXISTS NumeracaoDocumento (tpDocumento varchar(2) NOT NULL, cdAlmoxarifado integer NOT NULL, nrAno integer NOT NULL, nrUltimo bigint NOT NULL DEFAULT 0, PRIMARY KEY (tpDocumento, cdAlmoxarifado, nrAno));
 CREATE TABLE IF NOT EXISTS PerfilUsuario (cdUsuario integer NOT NULL, dsSecao varchar(30) NOT NULL, dsChave varchar(50) NOT NULL, dsValor varchar(255), PRIMARY KEY (cdUsuario, dsSecao, dsChave));
-CREATE TABLE IF NOT EXISTS TanqueCombustivel (cdTqCombustivel integer PRIMARY KEY);
 ALTER TABLE TanqueCombustivel ADD COLUMN IF NOT EXISTS DsTqCombustivel varchar(60);
 ALTER TABLE TanqueCombustivel ADD COLUMN IF NOT EXISTS QtCapacidade numeric(18,4) DEFAULT 0;
 ALTER TABLE TanqueCombustivel ADD COLUMN IF NOT EXISTS QtSaldoRestante numeric(18,4) DEFAULT 0;
-ALTER TABLE TanqueCombustivel ADD COLUMN IF NOT EXISTS CdMaterial integer;
 CREATE TABLE IF NOT EXISTS UnidadeGestoraXProcessoPesquisa (dtAnoPesquisa integer NOT NULL, nrPesquisa integer NOT NULL, cdUnidadeGestora integer);
 CREATE TABLE IF NOT EXISTS TIPO_EXECUCAO (ID serial PRIMARY KEY, CODIGO integer NOT NULL);
-CREATE TABLE IF NOT EXISTS CotasConsumo (cdLocalReduzido integer NOT NULL);
 ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS cdLocalizacao varchar(30);
 ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS nrMes integer;
 ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS nrAno integer;
-ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS cdMaterial integer;
 ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS qtCota numeric(22,8) DEFAULT 0;
 ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS qtConsumido numeric(22,8) DEFAULT 0;
 ALTER TABLE CotasConsumo ADD COLUMN IF NOT EXISTS cdClasseReduzido integer;
@@ -423,7 +355,6 @@ ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS vlDecimaisCampo in
 ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS inImprimeDescricao integer DEFAULT 0;
 ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS inMascaraCampo varchar(1);
 ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS nrRepeticoes integer DEFAULT 1;
-ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS qtdeRequisitada numeric(22,8) DEFAULT 0;
 ALTER TABLE Requisicao ADD COLUMN IF NOT EXISTS dsObservacao varchar(255);
 ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS nrOrdemNota integer;
 ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS dtEmissao timestamp;
@@ -439,11 +370,9 @@ ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS FK_NFSE integer;
 ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS cdMaterial integer;
 ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS qtdeMaterial numeric(22,8) DEFAULT 0;
 ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS vlPrecoUnitario numeric(22,8) DEFAULT 0;
-ALTER TABLE Fornecedor ADD COLUMN IF NOT EXISTS nmFornecedor varchar(100);
 ALTER TABLE CategoriaFornecedor ADD COLUMN IF NOT EXISTS cdCategoria integer;
 ALTER TABLE Pedido ADD COLUMN IF NOT EXISTS dtEmissao timestamp;
 ALTER TABLE Pedido ADD COLUMN IF NOT EXISTS dtMovimento timestamp;
-ALTER TABLE UnidadeMedida ADD COLUMN IF NOT EXISTS sgUnidadeMedida varchar(6);
 
 -- Electronic invoices (CM.Comum.modNFeNFSE): NF-e with items and critiques, NFS-e with critiques,
 -- their kinds, situations and critique states, and the validation requests to the SEFAZ.
@@ -482,18 +411,11 @@ ALTER TABLE Classificacao ADD COLUMN IF NOT EXISTS nrNivel integer;
 CREATE TABLE IF NOT EXISTS CMR00002 (cdClasseReduzido integer, cdAlmoxarifado integer, cdMaterial integer, inNatureza varchar(1), nrNivel integer,
     cdClassificacao varchar(30), cdUnidadeMedida integer, QuantidadeAnterior numeric(22,8), ValorAnterior numeric(18,2), QuantidadeEntrada numeric(22,8),
     ValorEntrada numeric(18,2), QuantidadeSaida numeric(22,8), ValorSaida numeric(18,2), QuantidadeAtual numeric(22,8), ValorAtual numeric(18,2));
-ALTER TABLE Fornecedor ADD COLUMN IF NOT EXISTS NmFantasia varchar(100);
-ALTER TABLE Localizacao ADD COLUMN IF NOT EXISTS inNatureza varchar(1);
 ALTER TABLE Produto ADD COLUMN IF NOT EXISTS cdTpMaterialAF integer;
 CREATE TABLE IF NOT EXISTS TipoMaterial (cdTpMaterial integer PRIMARY KEY);
 ALTER TABLE TipoMaterial ADD COLUMN IF NOT EXISTS inControleIndividual smallint DEFAULT 0;
 
 -- The tables the programs' own code reads and writes.
-CREATE TABLE IF NOT EXISTS Almoxarifado (cdAlmoxarifado integer PRIMARY KEY);
-ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS dsAlmoxarifado varchar(60);
-ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS dtBloqueio timestamp;
-ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS inTransferencia smallint DEFAULT 0;
-ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS cdUnidadeGestora integer DEFAULT -1;
 ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS numeroMesesEstoqueMaximo integer NOT NULL DEFAULT 0;
 ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS numeroMesesEstoqueMinimo integer NOT NULL DEFAULT 0;
 ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS numeroMesesCalculoMediaConsumo integer NOT NULL DEFAULT 0;
@@ -501,10 +423,6 @@ ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS numeroMesesCalculoMediaConsumo
 CREATE TABLE IF NOT EXISTS UnidadeGestoraXAlmoxarifado (cdUnidadeGestora integer NOT NULL, cdAlmoxarifado integer NOT NULL, PRIMARY KEY (cdUnidadeGestora, cdAlmoxarifado));
 ALTER TABLE UnidadeGestoraXAlmoxarifado ADD COLUMN IF NOT EXISTS dtVigencia timestamp;
 
-CREATE TABLE IF NOT EXISTS Saldo (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, PRIMARY KEY (cdAlmoxarifado, cdMaterial));
-ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0;
-ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS sldValor numeric(18,2) DEFAULT 0;
-ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS vlCustoMedio numeric(22,8) DEFAULT 0;
 
 -- The last movement number, kept by Limpeza de Movimentação (002 clrLimpeza reads, empties and writes it).
 CREATE TABLE IF NOT EXISTS ProximoMovimento (nrMovimento integer);
@@ -513,49 +431,31 @@ ALTER TABLE SaldoMensal ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEF
 ALTER TABLE SaldoMensal ADD COLUMN IF NOT EXISTS sldValor numeric(18,2) DEFAULT 0;
 ALTER TABLE SaldoMensal ADD COLUMN IF NOT EXISTS vlCustoMedio numeric(22,8) DEFAULT 0;
 
-CREATE TABLE IF NOT EXISTS SaldoLocalFisico (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, cdLocalFisicoReduzido integer NOT NULL, PRIMARY KEY (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido));
-ALTER TABLE SaldoLocalFisico ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0;
 ALTER TABLE SaldoLocalFisico ADD COLUMN IF NOT EXISTS sldValor numeric(18,2) DEFAULT 0;
 
 CREATE TABLE IF NOT EXISTS SaldoLocalFisicoMensal (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, cdLocalFisicoReduzido integer NOT NULL, mesAnoSaldo integer NOT NULL, PRIMARY KEY (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, mesAnoSaldo));
 ALTER TABLE SaldoLocalFisicoMensal ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0;
 ALTER TABLE SaldoLocalFisicoMensal ADD COLUMN IF NOT EXISTS sldValor numeric(18,2) DEFAULT 0;
 
-CREATE TABLE IF NOT EXISTS DataMovimento (cdAlmoxarifado integer NOT NULL, dtMovimento timestamp NOT NULL);
 
-CREATE TABLE IF NOT EXISTS Movimento (nrLancamento integer PRIMARY KEY);
-ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdAlmoxarifado integer;
-ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS dtMovimento timestamp;
 
 CREATE TABLE IF NOT EXISTS ParametroEstoqueMeses (cdMaterial integer NOT NULL, cdAlmoxarifado integer NOT NULL, PRIMARY KEY (cdMaterial, cdAlmoxarifado));
 ALTER TABLE ParametroEstoqueMeses ADD COLUMN IF NOT EXISTS numeroMesesEstoqueMaximo integer NOT NULL DEFAULT 0;
 ALTER TABLE ParametroEstoqueMeses ADD COLUMN IF NOT EXISTS numeroMesesEstoqueMinimo integer NOT NULL DEFAULT 0;
 ALTER TABLE ParametroEstoqueMeses ADD COLUMN IF NOT EXISTS numeroMesesCalculoMediaConsumo integer NOT NULL DEFAULT 0;
 
-CREATE TABLE IF NOT EXISTS IntegraParametrosCMSP (idIntegracao integer PRIMARY KEY);
-ALTER TABLE IntegraParametrosCMSP ADD COLUMN IF NOT EXISTS dsCaminho varchar(255);
 
 CREATE TABLE IF NOT EXISTS Categoria (cdCategoria integer PRIMARY KEY);
 ALTER TABLE Categoria ADD COLUMN IF NOT EXISTS dsCategoria varchar(60);
 
-CREATE TABLE IF NOT EXISTS Projeto (cdProjeto integer PRIMARY KEY);
-ALTER TABLE Projeto ADD COLUMN IF NOT EXISTS dsProjeto varchar(60);
 
-CREATE TABLE IF NOT EXISTS Localizacao (cdLocalReduzido integer NOT NULL, dtAno integer NOT NULL DEFAULT 0);
-ALTER TABLE Localizacao ADD COLUMN IF NOT EXISTS cdLocalizacao varchar(30);
-ALTER TABLE Localizacao ADD COLUMN IF NOT EXISTS inNatureza varchar(1);
 ALTER TABLE Localizacao ADD COLUMN IF NOT EXISTS nrNivel integer;
-ALTER TABLE Localizacao ADD COLUMN IF NOT EXISTS dsLocalizacao varchar(100);
 ALTER TABLE Localizacao ADD COLUMN IF NOT EXISTS dsResponsavel varchar(60);
 ALTER TABLE Localizacao ADD COLUMN IF NOT EXISTS sgLocalizacao varchar(20);
 
-CREATE TABLE IF NOT EXISTS UnidadeFederacao (cdPais integer NOT NULL, cdUF integer NOT NULL, PRIMARY KEY (cdPais, cdUF));
-ALTER TABLE UnidadeFederacao ADD COLUMN IF NOT EXISTS nmUF varchar(60);
-ALTER TABLE UnidadeFederacao ADD COLUMN IF NOT EXISTS sgUF varchar(2);
 
 -- Tables and columns the module Movimentações (CMMOVTO) writes.
 
-CREATE TABLE IF NOT EXISTS Movimento ();
 ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS cdTqCombustivel integer;
 ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS dsJustificativaBaixa varchar(255);
 ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS dtEmissao timestamp;
@@ -572,7 +472,6 @@ ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS vlCustoMedioContabilizado numeric
 ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS vlFornecido numeric(22,8);
 ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS vlPrecoUnitario numeric(22,8);
 
-CREATE TABLE IF NOT EXISTS Produto ();
 ALTER TABLE Produto ADD COLUMN IF NOT EXISTS dtUltimaCompra timestamp;
 ALTER TABLE Produto ADD COLUMN IF NOT EXISTS dtUltimoMovimento timestamp;
 ALTER TABLE Produto ADD COLUMN IF NOT EXISTS nrLancamentoUltimaCompra integer;
@@ -581,13 +480,10 @@ ALTER TABLE Produto ADD COLUMN IF NOT EXISTS sldValor numeric(22,8);
 ALTER TABLE Produto ADD COLUMN IF NOT EXISTS vlCustoMedio numeric(22,8);
 ALTER TABLE Produto ADD COLUMN IF NOT EXISTS vlUltimaCompra numeric(22,8);
 
-CREATE TABLE IF NOT EXISTS Saldo ();
 ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS cdLocalFisico integer;
 
-CREATE TABLE IF NOT EXISTS MovimentoLocalFisico ();
 ALTER TABLE MovimentoLocalFisico ADD COLUMN IF NOT EXISTS vlCusto numeric(22,8);
 
-CREATE TABLE IF NOT EXISTS NotaFiscal ();
 ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS cdCFOP integer;
 ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS inAplicacao smallint;
 ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS inDoacao smallint;
@@ -597,20 +493,16 @@ ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS vlArredondamentoNota numeric(22,
 ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS vlBaseDesconto numeric(22,8);
 ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS vlBaseIPI numeric(22,8);
 
-CREATE TABLE IF NOT EXISTS ItemNota ();
 ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS cdFabricante integer;
 ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS inIncideDesconto smallint;
 ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS inIncideIPI smallint;
 ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS perIPI numeric(22,8);
-ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS InNecessitaConferencia smallint;
 
-CREATE TABLE IF NOT EXISTS ItemPedido ();
 ALTER TABLE ItemPedido ADD COLUMN IF NOT EXISTS cdLocalReduzido integer;
 ALTER TABLE ItemPedido ADD COLUMN IF NOT EXISTS dtCompra timestamp;
 ALTER TABLE ItemPedido ADD COLUMN IF NOT EXISTS qtdePedida numeric(22,8);
 ALTER TABLE ItemPedido ADD COLUMN IF NOT EXISTS qtdeRecebida numeric(22,8);
 
-CREATE TABLE IF NOT EXISTS Pedido ();
 ALTER TABLE Pedido ADD COLUMN IF NOT EXISTS cdTipoProcesso integer;
 ALTER TABLE Pedido ADD COLUMN IF NOT EXISTS dsGarantia varchar(255);
 ALTER TABLE Pedido ADD COLUMN IF NOT EXISTS dsPrazo varchar(255);
@@ -621,14 +513,11 @@ ALTER TABLE Pedido ADD COLUMN IF NOT EXISTS inAplicacao smallint;
 ALTER TABLE Pedido ADD COLUMN IF NOT EXISTS nrPesquisa integer;
 ALTER TABLE Pedido ADD COLUMN IF NOT EXISTS nrProcesso integer;
 
-CREATE TABLE IF NOT EXISTS Requisicao ();
 ALTER TABLE Requisicao ADD COLUMN IF NOT EXISTS dtMovimento timestamp;
 ALTER TABLE Requisicao ADD COLUMN IF NOT EXISTS idOrigem integer;
 
-CREATE TABLE IF NOT EXISTS NFE ();
 ALTER TABLE NFE ADD COLUMN IF NOT EXISTS HR_PROCESSAMENTO timestamp;
 
-CREATE TABLE IF NOT EXISTS Inventario ();
 ALTER TABLE Inventario ADD COLUMN IF NOT EXISTS cdMotivo integer;
 ALTER TABLE Inventario ADD COLUMN IF NOT EXISTS dsObservacao varchar(255);
 ALTER TABLE Inventario ADD COLUMN IF NOT EXISTS dsObservacaoAcerto varchar(255);

@@ -11,9 +11,8 @@ CREATE TABLE IF NOT EXISTS sulib_log (
 
 -- The users of the system (the library's user register), read by the sign-in stand-ins (the web
 -- API's AccessTokenProvider: nmUsuario and dsSenha) and by the programs (cdUsuario, nmUsuario,
--- nmCompletoUsuario).
+-- nmCompletoUsuario); database/schema.sql creates it too, with nmUsuario.
 CREATE TABLE IF NOT EXISTS Usuario (cdUsuario integer PRIMARY KEY);
-ALTER TABLE Usuario ADD COLUMN IF NOT EXISTS nmUsuario varchar(30);
 ALTER TABLE Usuario ADD COLUMN IF NOT EXISTS nmCompletoUsuario varchar(100);
 ALTER TABLE Usuario ADD COLUMN IF NOT EXISTS dsSenha varchar(50);
 
