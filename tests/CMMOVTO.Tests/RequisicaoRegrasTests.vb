@@ -74,6 +74,9 @@ Public Class RequisicaoRegrasTests
                                       locTela.Close()
                                   End Using
                                   Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM Requisicao WHERE cdAlmoxarifado = @p0", locAlmox)))
+                                  ' Nothing left the storeroom.
+                                  Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao <> 0", locAlmox)))
+                                  Assert.Equal({"10", "10"}, Cadastros.Linhas("SELECT sldQuantidade FROM Saldo WHERE cdAlmoxarifado = @p0", locAlmox))
                               End Sub)
     End Sub
 

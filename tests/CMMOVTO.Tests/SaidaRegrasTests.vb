@@ -2,41 +2,12 @@ Imports System.Windows.Forms
 Imports Xunit
 
 ''' <summary>
-''' The rules the exits of the storeroom rest on: the requisition refuses an unknown material, a zero
-''' quantity and more than the balance; the delivery refuses an unknown requisition, more than the
-''' balance and more than was requested; a delivery takes its quantity out of the balance at the
-''' average cost and its return (Devolução da Entrega, by the receipt) puts it back at that cost.
+''' The rules the exits of the storeroom rest on (the requisition's refusals: RequisicaoRegrasTests):
+''' the delivery refuses an unknown requisition, more than the balance and more than was requested; a
+''' delivery takes its quantity out of the balance at the average cost and its return (Devolução da
+''' Entrega, by the receipt) puts it back at that cost.
 ''' </summary>
 Public Class SaidaRegrasTests
-
-    <Fact>
-    Public Sub RequisicaoRefusesAnUnknownCodeAZeroQuantityAndMoreThanTheBalance()
-        Programa.ComCadastros(Sub(locCadastros)
-                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                  Dim locMaterial As Integer = locCadastros.Material(locCadastros.Unidade())
-                                  locCadastros.Saldo(locAlmox, locMaterial, 10D, 2.5D)
-                                  Dim locDesconhecido As Integer = Telas.Proximo("Produto", "cdMaterial")
-                                  Using locMensagens As New Mensagens(DialogResult.No)
-                                      Dim locTela = DirectCast(Telas.Abre("mnuDReqMaterial"), Torravo.CM.frmRequisicao)
-                                      Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox),
-                                                         locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrRequisicao, "",
-                                                         locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"),
-                                                         locTela.mskcdLocalReduzido, CStr(locCadastros.Orgao()),
-                                                         locTela.mskcdProjeto, CStr(locCadastros.Projeto()),
-                                                         locTela.mskcdMaterial, CStr(locDesconhecido), locTela.txtqtdePedida)
-                                      Assert.Equal({"Material não cadastrado."}, locMensagens.Textos)
-                                      Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.txtqtdePedida, "11", locTela.mskcdMaterial)
-                                      Assert.Equal("Não há saldo suficiente para a entrega.", locMensagens.Textos.Last())
-                                      Cadastros.Digita(locTela, locTela.txtqtdePedida, "0", locTela.mskcdMaterial)
-                                      Assert.Equal("O campo ""Quantidade Pedida:"" deve ser preenchido com um valor numérico diferente de zero.", locMensagens.Textos.Last())
-                                      Assert.Equal(3, locMensagens.Textos.Count)
-                                      locTela.Close()
-                                  End Using
-                                  ' Nothing left the storeroom.
-                                  Assert.Equal("0", CStr(Telas.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao <> 0", locAlmox)))
-                                  Assert.Equal("10", Cadastros.Linhas("SELECT sldQuantidade FROM Saldo WHERE cdAlmoxarifado = @p0", locAlmox).Single())
-                              End Sub)
-    End Sub
 
     <Fact>
     Public Sub EntregaRefusesAnUnknownRequisitionMoreThanTheBalanceAndMoreThanRequested()
