@@ -1,53 +1,14 @@
 ' Drives CMMOVTO as its Main (modCMMOVTO.Main) does once past the licence check (which always
 ' refuses) and the manager check: the database of GARTATOR.INI, the system start, the user, the
-' global parameters and mdiPrincipal shown with its menu adjusted to the client. The program's
-' default forms (My.Forms) belong to the thread that creates them, so all its screens run on one
-' UI thread of their own, with a message loop.
+' global parameters and mdiPrincipal shown with its menu adjusted to the client, on the program's
+' UI thread (Programa.Executa, in GARTATOR.Tests' Telas.vb).
 Imports System.Threading
 Imports System.Windows.Forms
 Imports Torravo.CM
 
-Friend Module Programa
+Partial Friend Module Programa
 
-    Private glfThread As Thread
-    Private glfInvocador As Form
-    Private ReadOnly glfPronto As New ManualResetEventSlim(False)
     Private glfIniciado As Boolean
-
-    ''' <summary>Runs parAcao on the program's UI thread and waits for it; an exception comes back to the caller.</summary>
-    Friend Sub Executa(parAcao As Action)
-        SyncLock glfPronto
-            If glfThread Is Nothing Then
-                glfThread = New Thread(Sub()
-                                           glfInvocador = New Form() With {.ShowInTaskbar = False}
-                                           Dim h = glfInvocador.Handle
-                                           glfPronto.Set()
-                                           Application.Run()
-                                       End Sub)
-                glfThread.SetApartmentState(ApartmentState.STA)
-                glfThread.IsBackground = True
-                glfThread.Start()
-                glfPronto.Wait()
-            End If
-        End SyncLock
-        Dim locErro As Exception = Nothing
-        glfInvocador.Invoke(Sub()
-                                Try
-                                    parAcao()
-                                Catch ex As Exception
-                                    locErro = ex
-                                End Try
-                            End Sub)
-        If locErro IsNot Nothing Then Throw New Exception(locErro.Message, locErro)
-    End Sub
-
-    ''' <summary>Lets the screens process their pending events (paint, focus ...).</summary>
-    Friend Sub ProcessaEventos()
-        For i As Integer = 1 To 5
-            Application.DoEvents()
-            Thread.Sleep(20)
-        Next
-    End Sub
 
     ''' <summary>Starts the session (IniciaSessao) and runs parAcao on the program's UI thread with a new Cadastros, whose rows are removed after.</summary>
     Friend Sub ComCadastros(parAcao As Action(Of Cadastros))

@@ -16,14 +16,67 @@ Public Class RecepcaoBensTests
         Return locTela
     End Function
 
-    ''' <summary>Types an item (material, quantity, unit price) and leaves its last field, which adds it to the grid.</summary>
-    Private Shared Sub Item(parTela As Torravo.CM.frmNotaBens, parMaterial As Integer, parQtde As String, parPreco As String)
+    ''' <summary>Types an item (material, quantity, unit price) into a receipt screen of goods or works and leaves its last field, which adds it to the grid.</summary>
+    Private Shared Sub Item(parTela As Object, parMaterial As Integer, parQtde As String, parPreco As String)
         Cadastros.Digita(parTela, parTela.mskcdMaterial, CStr(parMaterial), parTela.txtsgUnidade)
         Cadastros.Preenche(parTela, parTela.txtqtdeMaterial, parQtde, parTela.txtvlPrecoUnitario, parPreco, parTela.txtPerIPI)
         parTela.ActiveControl = parTela.chkinDesconto
         Programa.ProcessaEventos()
         parTela.ActiveControl = parTela.trgMaterial
         Programa.ProcessaEventos()
+    End Sub
+
+    ''' <summary>
+    ''' Records, through a receipt screen of goods or works (parAbre: opened with its header typed
+    ''' for the supplier given), two materials of parTipo (4 × 300,00 and 2 × 500,00; no discount, IPI,
+    ''' freight nor expenses: 2200,00) without a message, and reads back the nota (parNota, of
+    ''' application parAplicacao) and one receipt movement (operation parOperacao) per item, both
+    ''' outside any storeroom (storeroom 0).
+    ''' </summary>
+    Friend Shared Sub Recebe(parCadastros As Cadastros, parMensagens As Mensagens, parTipo As Integer, parNota As String, parAplicacao As String, parOperacao As Integer, parAbre As Func(Of Integer, Object))
+        Dim locUnidade As Integer = parCadastros.Unidade()
+        Dim locMaterial1 As Integer = parCadastros.Material(locUnidade, parTipo)
+        Dim locMaterial2 As Integer = parCadastros.Material(locUnidade, parTipo)
+        Dim locFornecedor As Integer = parCadastros.Fornecedor()
+        Dim locTela = parAbre(locFornecedor)
+        Item(locTela, locMaterial1, "4", "300,00")
+        Item(locTela, locMaterial2, "2", "500,00")
+        ' The totals' tab: no discount, IPI, freight nor expenses.
+        For Each locCampo In {locTela.txtvlDesconto, locTela.txtvlIPI, locTela.txtvlFrete, locTela.txtvlDespesa}
+            Cadastros.Digita(locTela, locCampo, "0", locTela.txtvlTotalNota)
+        Next
+        Assert.Equal("2200,00", locTela.txtvlTotalNota.Text)
+        Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+        Assert.Empty(parMensagens.Textos)
+        locTela.Close()
+
+        Assert.Equal({"0|" & parNota & "|" & parAplicacao & "|2200"}, Cadastros.Linhas("SELECT cdAlmoxarifado, nrNota, inAplicacao, vlTotalNota FROM NotaFiscal WHERE cdFornecedor = @p0", locFornecedor))
+        Assert.Equal({locMaterial1 & "|0|" & parOperacao & "|4|300", locMaterial2 & "|0|" & parOperacao & "|2|500"},
+                     Cadastros.Linhas("SELECT cdMaterial, cdAlmoxarifado, cdOperacao, qtdeEntrada, vlCustoItem FROM Movimento WHERE cdFornecedor = @p0 ORDER BY cdMaterial", locFornecedor))
+    End Sub
+
+    ''' <summary>
+    ''' The refusals of a receipt screen of goods or works (parAbre, for the supplier given): an
+    ''' unknown supplier, a consumption material (parRecusa: the screen's message) and a zero
+    ''' quantity of a material of its type (parTipo); no nota is recorded.
+    ''' </summary>
+    Friend Shared Sub Recusa(parCadastros As Cadastros, parMensagens As Mensagens, parTipo As Integer, parRecusa As String, parAbre As Func(Of Integer, Object))
+        Dim locUnidade As Integer = parCadastros.Unidade()
+        Dim locProprio As Integer = parCadastros.Material(locUnidade, parTipo)
+        Dim locConsumo As Integer = parCadastros.Material(locUnidade)
+        Dim locFornecedor As Integer = parCadastros.Fornecedor()
+        parAbre(locFornecedor + 1).Close()
+        Assert.Equal("Fornecedor não cadastrado.", parMensagens.Textos.First())
+        parMensagens.Textos.Clear()
+        Dim locTela = parAbre(locFornecedor)
+        Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locConsumo), locTela.txtsgUnidade)
+        Assert.Equal(parRecusa, parMensagens.Textos.First())
+        parMensagens.Textos.Clear()
+        Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locProprio), locTela.txtsgUnidade)
+        Cadastros.Digita(locTela, locTela.txtqtdeMaterial, "0", locTela.txtvlPrecoUnitario)
+        Assert.Equal("O campo ""Quantidade:"" deve ser preenchido com um valor numérico diferente de zero.", parMensagens.Textos.First())
+        locTela.Close()
+        Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM NotaFiscal WHERE cdFornecedor = @p0", locFornecedor)))
     End Sub
 
     <Fact>
@@ -33,25 +86,7 @@ Public Class RecepcaoBensTests
                              Using locCadastros As New Cadastros(), locMensagens As New Mensagens()
                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
                                  Dim locUG As Integer = CInt(Telas.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmox))
-                                 Dim locUnidade As Integer = locCadastros.Unidade()
-                                 Dim locMaterial1 As Integer = locCadastros.Material(locUnidade, 2)
-                                 Dim locMaterial2 As Integer = locCadastros.Material(locUnidade, 2)
-                                 Dim locFornecedor As Integer = locCadastros.Fornecedor()
-                                 Dim locTela = Abre(locUG, locFornecedor)
-                                 Item(locTela, locMaterial1, "4", "300,00")
-                                 Item(locTela, locMaterial2, "2", "500,00")
-                                 ' The totals' tab: no discount, IPI, freight nor expenses.
-                                 For Each locCampo In {locTela.txtvlDesconto, locTela.txtvlIPI, locTela.txtvlFrete, locTela.txtvlDespesa}
-                                     Cadastros.Digita(locTela, locCampo, "0", locTela.txtvlTotalNota)
-                                 Next
-                                 Assert.Equal("2200,00", locTela.txtvlTotalNota.Text)
-                                 Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
-                                 Assert.Empty(locMensagens.Textos)
-                                 locTela.Close()
-
-                                 Assert.Equal({"0|88|B|2200"}, Cadastros.Linhas("SELECT cdAlmoxarifado, nrNota, inAplicacao, vlTotalNota FROM NotaFiscal WHERE cdFornecedor = @p0", locFornecedor))
-                                 Assert.Equal({locMaterial1 & "|0|12|4|300", locMaterial2 & "|0|12|2|500"},
-                                              Cadastros.Linhas("SELECT cdMaterial, cdAlmoxarifado, cdOperacao, qtdeEntrada, vlCustoItem FROM Movimento WHERE cdFornecedor = @p0 ORDER BY cdMaterial", locFornecedor))
+                                 Recebe(locCadastros, locMensagens, 2, "88", "B", 12, Function(f) Abre(locUG, f))
                              End Using
                          End Sub)
     End Sub
@@ -63,22 +98,7 @@ Public Class RecepcaoBensTests
                              Using locCadastros As New Cadastros(), locMensagens As New Mensagens()
                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
                                  Dim locUG As Integer = CInt(Telas.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmox))
-                                 Dim locUnidade As Integer = locCadastros.Unidade()
-                                 Dim locBem As Integer = locCadastros.Material(locUnidade, 2)
-                                 Dim locConsumo As Integer = locCadastros.Material(locUnidade)
-                                 Dim locFornecedor As Integer = locCadastros.Fornecedor()
-                                 Abre(locUG, locFornecedor + 1).Close()
-                                 Assert.Equal("Fornecedor não cadastrado.", locMensagens.Textos.First())
-                                 locMensagens.Textos.Clear()
-                                 Dim locTela = Abre(locUG, locFornecedor)
-                                 Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locConsumo), locTela.txtsgUnidade)
-                                 Assert.Equal("Produto não cadastrado ou não é Bem Patrimonial.", locMensagens.Textos.First())
-                                 locMensagens.Textos.Clear()
-                                 Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locBem), locTela.txtsgUnidade)
-                                 Cadastros.Digita(locTela, locTela.txtqtdeMaterial, "0", locTela.txtvlPrecoUnitario)
-                                 Assert.Equal("O campo ""Quantidade:"" deve ser preenchido com um valor numérico diferente de zero.", locMensagens.Textos.First())
-                                 locTela.Close()
-                                 Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM NotaFiscal WHERE cdFornecedor = @p0", locFornecedor)))
+                                 Recusa(locCadastros, locMensagens, 2, "Produto não cadastrado ou não é Bem Patrimonial.", Function(f) Abre(locUG, f))
                              End Using
                          End Sub)
     End Sub

@@ -8,55 +8,18 @@ Imports Xunit
 ''' </summary>
 Public Class SuporteTests
 
-    Private Shared Function Janelas() As List(Of Form)
-        Return Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f.GetType().Name <> "MessageBoxForm").ToList()
-    End Function
-
     ''' <summary>Visualização de Relatórios shows the last report printed (its pages, from the file the printing wrote).</summary>
     <Fact>
     Public Sub VisualizacaoShowsTheLastReport()
         Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
-                             ' A report printed first (its window closed), as any report of the program prints.
-                             Dim locAntes = Janelas()
-                             Assert.True(SULibrary.modSUPRINT.supInicializaRelatorio(0, "TESTE DE VISUALIZACAO"))
-                             SULibrary.modSUPRINT.supImprimeLinha("linha impressa pelo teste")
-                             SULibrary.modSUPRINT.supFinalizaRelatorio()
-                             Programa.ProcessaEventos()
-                             Dim locImpresso = Janelas().Except(locAntes).Single()
-                             Dim locArquivo As String = IO.Path.Combine(SULibrary.modSULIB.supCaminhoAplicacao(), locImpresso.Text)
-                             locImpresso.Close()
-                             Try
-                                 locAntes = Janelas()
-                                 locMdi.mnuVisualizacaoRelatorios.PerformClick()
-                                 Programa.ProcessaEventos()
-                                 Dim locTela = Janelas().Except(locAntes).Single()
-                                 Assert.Equal(IO.Path.GetFileName(locArquivo), locTela.Text)
-                                 Dim locTexto As String = locTela.Controls.OfType(Of TextBox)().Single().Text
-                                 Assert.Contains("TESTE DE VISUALIZACAO", locTexto)
-                                 Assert.Contains("linha impressa pelo teste", locTexto)
-                                 locTela.Close()
-                             Finally
-                                 IO.File.Delete(locArquivo)
-                             End Try
-                         End Sub)
+        Programa.Executa(AddressOf Telas.ConfereVisualizacao)
     End Sub
 
     ''' <summary>Calculadora and Ajuda do CM: CALC.EXE and the help file are not here; each gives the code's own message.</summary>
     <Fact>
     Public Sub CalculadoraAndAjudaSayTheirProgramOrFileIsNotHere()
         Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
-                             Using locMensagens As New Mensagens()
-                                 locMdi.mnuCalculadora.PerformClick()
-                                 Programa.ProcessaEventos()
-                                 locMdi.mnuAjudaSistema.PerformClick()
-                                 Programa.ProcessaEventos()
-                                 Assert.Equal({"O arquivo CALC.EXE não foi encontrado !", "Arquivo de ajuda não encontrado."}, locMensagens.Textos)
-                             End Using
-                         End Sub)
+        Programa.Executa(Sub() Assert.Equal({"O arquivo CALC.EXE não foi encontrado !", "Arquivo de ajuda não encontrado."}, Telas.MensagensDoMenu("mnuCalculadora", "mnuAjudaSistema")))
     End Sub
 
     ''' <summary>

@@ -102,13 +102,7 @@ Public Class ModulosTests
     <Fact>
     Public Sub CadastrosSaysItsProgramIsNotHere()
         Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locMensagens As New Mensagens()
-                                 Telas.Menu("mnuModuloGeral").PerformClick()
-                                 Programa.ProcessaEventos()
-                                 Assert.Equal({"Programa não encontrado: " & SULibrary.modSULIB.supCaminhoAplicacao() & "\CADASTRO.EXE"}, locMensagens.Textos)
-                             End Using
-                         End Sub)
+        Programa.Executa(Sub() Assert.Equal({"Programa não encontrado: " & SULibrary.modSULIB.supCaminhoAplicacao() & "\CADASTRO.EXE"}, Telas.MensagensDoMenu("mnuModuloGeral")))
     End Sub
 
     <Fact>

@@ -77,42 +77,14 @@ Public Class SuporteTests
     <Fact>
     Public Sub VisualizacaoShowsTheLastReport()
         Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             ' A report printed first (its window closed), as any report of the programs prints.
-                             Dim locAntes = Telas.Janelas()
-                             Assert.True(SULibrary.modSUPRINT.supInicializaRelatorio(0, "TESTE DE VISUALIZACAO"))
-                             SULibrary.modSUPRINT.supImprimeLinha("linha impressa pelo teste")
-                             SULibrary.modSUPRINT.supFinalizaRelatorio()
-                             Programa.ProcessaEventos()
-                             Dim locImpresso = Telas.Janelas().Except(locAntes).Single()
-                             Dim locArquivo As String = IO.Path.Combine(SULibrary.modSULIB.supCaminhoAplicacao(), locImpresso.Text)
-                             locImpresso.Close()
-                             Try
-                                 Dim locTela = Telas.Abre("mnuVisualizacaoRelatorios")
-                                 Assert.Equal(IO.Path.GetFileName(locArquivo), locTela.Text)
-                                 Dim locTexto As String = locTela.Controls.OfType(Of TextBox)().Single().Text
-                                 Assert.Contains("TESTE DE VISUALIZACAO", locTexto)
-                                 Assert.Contains("linha impressa pelo teste", locTexto)
-                                 locTela.Close()
-                             Finally
-                                 IO.File.Delete(locArquivo)
-                             End Try
-                         End Sub)
+        Programa.Executa(AddressOf Telas.ConfereVisualizacao)
     End Sub
 
     ''' <summary>Calculadora and Ajuda do CM: CALC.EXE and the help file are not here; each gives the code's own message.</summary>
     <Fact>
     Public Sub CalculadoraAndAjudaSayTheirProgramOrFileIsNotHere()
         Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locMensagens As New Mensagens()
-                                 Telas.Menu("mnuCalculadora").PerformClick()
-                                 Programa.ProcessaEventos()
-                                 Telas.Menu("mnuAjudaSistema").PerformClick()
-                                 Programa.ProcessaEventos()
-                                 Assert.Equal({"O arquivo CALC.EXE não foi encontrado !", "Arquivo de ajuda não encontrado."}, locMensagens.Textos)
-                             End Using
-                         End Sub)
+        Programa.Executa(Sub() Assert.Equal({"O arquivo CALC.EXE não foi encontrado !", "Arquivo de ajuda não encontrado."}, Telas.MensagensDoMenu("mnuCalculadora", "mnuAjudaSistema")))
     End Sub
 
     ''' <summary>Licença de Uso: the licence screen configures nothing; the licence stays refused and no restart notice is given.</summary>

@@ -1,7 +1,8 @@
-' Fixture routines the GARTATOR tests share (run them on the program's UI thread, inside
-' Programa.Executa): a screen opened from its menu entry, fields typed into and left as the user
-' does, the button bar's buttons pressed, rows written and read back. Screens and controls are
-' found by name, since many of the program's forms are Friend.
+' Fixture routines the GARTATOR tests share, and CMMOVTO.Tests too (run them on the program's UI
+' thread, inside Programa.Executa, below): a screen opened from its menu entry, fields typed into
+' and left as the user does, the button bar's buttons pressed, rows written and read back. Screens
+' and controls are found by name, since many of the program's forms are Friend.
+Imports System.Threading
 Imports System.Windows.Forms
 Imports Xunit
 
@@ -40,6 +41,42 @@ Friend Module Telas
         Programa.ProcessaEventos()
         Return locTela
     End Function
+
+    ''' <summary>Clicks the menu entries in turn (each left to process its events) and returns the messages they showed.</summary>
+    Friend Function MensagensDoMenu(ParamArray parMenus() As String) As List(Of String)
+        Using locMensagens As New Mensagens()
+            For Each locMenu In parMenus
+                Menu(locMenu).PerformClick()
+                Programa.ProcessaEventos()
+            Next
+            Return locMensagens.Textos
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Visualização de Relatórios shows the last report printed: a report printed first (its window
+    ''' closed), as any report of the programs prints; the entry's window then holds its pages.
+    ''' </summary>
+    Friend Sub ConfereVisualizacao()
+        Dim locAntes = Janelas()
+        Assert.True(SULibrary.modSUPRINT.supInicializaRelatorio(0, "TESTE DE VISUALIZACAO"))
+        SULibrary.modSUPRINT.supImprimeLinha("linha impressa pelo teste")
+        SULibrary.modSUPRINT.supFinalizaRelatorio()
+        Programa.ProcessaEventos()
+        Dim locImpresso = Janelas().Except(locAntes).Single()
+        Dim locArquivo As String = IO.Path.Combine(SULibrary.modSULIB.supCaminhoAplicacao(), locImpresso.Text)
+        locImpresso.Close()
+        Try
+            Dim locTela = Abre("mnuVisualizacaoRelatorios")
+            Assert.Equal(IO.Path.GetFileName(locArquivo), locTela.Text)
+            Dim locTexto As String = locTela.Controls.OfType(Of TextBox)().Single().Text
+            Assert.Contains("TESTE DE VISUALIZACAO", locTexto)
+            Assert.Contains("linha impressa pelo teste", locTexto)
+            locTela.Close()
+        Finally
+            IO.File.Delete(locArquivo)
+        End Try
+    End Sub
 
     ''' <summary>The control named parNome on the screen, at any depth (or the form's field of that name).</summary>
     Friend Function Campo(parTela As Control, parNome As String) As Control
@@ -231,5 +268,80 @@ Friend Module Telas
     Friend Function Proximo(parTabela As String, parCampo As String, Optional parMinimo As Integer = 1) As Integer
         Return Math.Max(parMinimo, CInt(Valor("SELECT COALESCE(MAX(" & parCampo & "), 0) + 1 FROM " & parTabela)))
     End Function
+
+End Module
+
+''' <summary>
+''' The program's UI thread: its default forms (My.Forms) belong to the thread that creates them, so
+''' all its screens run on one thread of their own, with a message loop. Each test project's
+''' Programa.vb adds IniciaSessao, what its program's Main does.
+''' </summary>
+Partial Friend Module Programa
+
+    Private glfThread As Thread
+    Private glfInvocador As Form
+    Private ReadOnly glfPronto As New ManualResetEventSlim(False)
+
+    ''' <summary>Runs parAcao on the program's UI thread and waits for it; an exception comes back to the caller.</summary>
+    Friend Sub Executa(parAcao As Action)
+        SyncLock glfPronto
+            If glfThread Is Nothing Then
+                glfThread = New Thread(Sub()
+                                           glfInvocador = New Form() With {.ShowInTaskbar = False}
+                                           Dim h = glfInvocador.Handle
+                                           glfPronto.Set()
+                                           Application.Run()
+                                       End Sub)
+                glfThread.SetApartmentState(ApartmentState.STA)
+                glfThread.IsBackground = True
+                glfThread.Start()
+                glfPronto.Wait()
+            End If
+        End SyncLock
+        Dim locErro As Exception = Nothing
+        glfInvocador.Invoke(Sub()
+                                Try
+                                    parAcao()
+                                Catch ex As Exception
+                                    locErro = ex
+                                End Try
+                            End Sub)
+        If locErro IsNot Nothing Then Throw New Exception(locErro.Message, locErro)
+    End Sub
+
+    ''' <summary>Lets the screens process their pending events (paint, focus ...).</summary>
+    Friend Sub ProcessaEventos()
+        For i As Integer = 1 To 5
+            Application.DoEvents()
+            Thread.Sleep(20)
+        Next
+    End Sub
+
+    ''' <summary>Opens a screen the program shows modally (parAbre: its menu entry) and runs parAcao on it inside its modal loop; the screen is closed after.</summary>
+    Friend Sub NaTelaModal(Of T As Form)(parAbre As Action, parAcao As Action(Of T))
+        Dim locErro As Exception = Nothing
+        Dim locTimer As New System.Windows.Forms.Timer() With {.Interval = 100}
+        AddHandler locTimer.Tick, Sub()
+                                      Dim locTela As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                      If locTela Is Nothing OrElse Not locTela.Visible Then Return
+                                      locTimer.Stop()
+                                      Try
+                                          locTela.Refresh()
+                                          ProcessaEventos()
+                                          parAcao(locTela)
+                                      Catch ex As Exception
+                                          locErro = ex
+                                      Finally
+                                          locTela.Close()
+                                      End Try
+                                  End Sub
+        locTimer.Start()
+        Try
+            parAbre()
+        Finally
+            locTimer.Dispose()
+        End Try
+        If locErro IsNot Nothing Then Throw New Exception(locErro.Message, locErro)
+    End Sub
 
 End Module
