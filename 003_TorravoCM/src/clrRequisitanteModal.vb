@@ -19,12 +19,3 @@ Public Class clrRequisitanteModal
         Form.Close()
     End Sub
 End Class
-
-Module modRequisitanteModal
-
-    ''' <summary>The label of level parNivel (0 = top level) of the requisitioner window.</summary>
-    Public Function labelRequisitante(ByVal parNivel As Short, ByVal parControlador As clrRequisitanteModal) As ISULabel
-        Return parControlador.lblRequisitante(parNivel)
-    End Function
-
-End Module
