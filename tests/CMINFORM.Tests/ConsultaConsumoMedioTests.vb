@@ -23,15 +23,14 @@ Public Class ConsultaConsumoMedioTests
                             locDados.Requisicao(locAlmox, locRequisitante, "2/" & Today.Year, Today, locPapel, 20, 2.5D)
                             locEsperadas.Add(locDados.UnidadeGestora.ToString("0000") & "|ALMOXARIFADO CENTRAL DE TESTE|PAPEL A4 DE TESTE|UT|10,00|15,00|50,0000|0,0000")
 
-                            Dim locMensagensAntes = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaConsumoMedio)(locMdi.mnuCSaldoMedio)
-                            Sessao.Preenche(locForm, locForm.mskdtInicio, locInicio.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
-                                            locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado, CStr(locAlmox),
-                                            locForm.mskcdProduto)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoProduto, 2, 4, 7, 8, 9, 10, 11, 12))
-                            locMensagens = Sessao.MensagensDesde(locMensagensAntes)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaConsumoMedio)(locMdi.mnuCSaldoMedio, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicio, locInicio.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
+                                                    locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado, CStr(locAlmox),
+                                                    locForm.mskcdProduto)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoProduto, 2, 4, 7, 8, 9, 10, 11, 12))
+                                End Sub)
                         End Sub)
 
         Assert.Empty(locMensagens)

@@ -1,4 +1,3 @@
-Imports System.Windows.Forms
 Imports Torravo.CM
 Imports Xunit
 
@@ -11,30 +10,17 @@ Public Class ConsultaHistoricoPrecoRegrasTests
 
     <Fact>
     Public Sub ABackwardsPeriodIsRefusedWithTheScreensMessage()
-        Dim locMensagens As New List(Of String)
+        Dim locMensagens() As String = Nothing
         Sessao.Tela(Sub()
                         Dim locMdi = Sessao.Inicia()
-                        Dim locInicio As Integer = Sessao.Mensagens.Count
-                        locMdi.mnuConsultaHistoricoPreco.PerformClick()
-                        Application.DoEvents()
-                        Dim locForm As frmConsultaHistoricoPreco = Application.OpenForms.OfType(Of frmConsultaHistoricoPreco)().Last()
-                        locForm.Refresh()
-                        Application.DoEvents()
-
-                        locForm.ActiveControl = locForm.mskdtInicio
-                        locForm.mskdtInicio.Text = "31/03/2024"
-                        locForm.ActiveControl = locForm.mskdtFim
-                        Application.DoEvents()
-                        locForm.mskdtFim.Text = "01/03/2024"
-                        locForm.ActiveControl = locForm.sbbButtonBar
-                        Application.DoEvents()
-                        locForm.sbbButtonBar.Buttons("Consulta").PerformClick()
-                        Application.DoEvents()
-                        locMensagens.AddRange(Sessao.Mensagens.Skip(locInicio))
-                        locForm.Close()
+                        Sessao.NaTela(Of frmConsultaHistoricoPreco)(locMdi.mnuConsultaHistoricoPreco, locMensagens,
+                            Sub(locForm)
+                                Sessao.Preenche(locForm, locForm.mskdtInicio, "31/03/2024", locForm.mskdtFim, "01/03/2024", locForm.sbbButtonBar)
+                                Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                            End Sub)
                     End Sub)
 
-        Assert.Equal({"A data inicial não pode ser maior que a data final.", "A data inicial não pode ser maior que a data final."}, locMensagens.ToArray())
+        Assert.Equal({"A data inicial não pode ser maior que a data final.", "A data inicial não pode ser maior que a data final."}, locMensagens)
     End Sub
 
 End Class

@@ -22,16 +22,15 @@ Public Class ConsultaHistoricoPrecoTests
                             locEsperadas.Add("Material|PAPEL A4 DE TESTE|" & locInicio.AddDays(2).ToString("dd/MM/yyyy") & "|PAPELARIA DE TESTE|101|1|UT|4|3|12")
                             locEsperadas.Add("Material|PAPEL A4 DE TESTE|" & Today.ToString("dd/MM/yyyy") & "|GRAFICA DE TESTE|202|1|UT|10|2,5|25")
 
-                            Dim locAntes = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of frmConsultaHistoricoPreco)(locMdi.mnuConsultaHistoricoPreco)
-                            Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskcdFornecedor)
-                            Sessao.Preenche(locForm, locForm.mskdtInicio, locInicio.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
-                                            locForm.sbbButtonBar)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                            ' Quantities and prices as numbers (their masks are the program's), dates as dates.
-                            locLinhas.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgMovimento, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11), 2, 7))
-                            locMensagens = Sessao.MensagensDesde(locAntes)
-                            locForm.Close()
+                            Sessao.NaTela(Of frmConsultaHistoricoPreco)(locMdi.mnuConsultaHistoricoPreco, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskcdFornecedor)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicio, locInicio.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
+                                                    locForm.sbbButtonBar)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    ' Quantities and prices as numbers (their masks are the program's), dates as dates.
+                                    locLinhas.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgMovimento, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11), 2, 7))
+                                End Sub)
                         End Sub)
 
         Assert.Empty(locMensagens)
