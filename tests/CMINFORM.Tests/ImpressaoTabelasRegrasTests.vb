@@ -9,7 +9,6 @@ Public Class ImpressaoTabelasRegrasTests
         Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
         Sessao.ComDados(Sub(locMdi, locDados)
-                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             locRelatorio = Sessao.Imprime(Of frmImprimeTabelas)(locMdi.mnuRelatorioAgencia, locMensagens,
                                 Sub(locForm)
                                 End Sub)

@@ -12,7 +12,6 @@ Public Class RelatorioConsumoMedioTests
         Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
-                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
                             Dim locInicial = New Date(Today.Year, Today.Month, 1).ToString("dd/MM/yyyy")
                             Dim locFinal = Today.ToString("dd/MM/yyyy")
                             locDados.Saldo(locAlmoxarifado, locPapel, 7, 17.5D)

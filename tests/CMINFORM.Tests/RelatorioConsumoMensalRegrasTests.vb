@@ -9,7 +9,6 @@ Public Class RelatorioConsumoMensalRegrasTests
         Dim locMensagens As New List(Of String)
         Dim locRelatorio As List(Of String) = Nothing
         Sessao.ComDados(Sub(locMdi, locDados)
-                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locInicio = Sessao.Mensagens.Count
                             Dim locForm = Sessao.Abre(Of frmRelatorioConsumoComparativoMensal)(locMdi.mnuRConsumoMensal)
                             Sessao.Preenche(locForm, locForm.mskdtInicial, Today.ToString("MM/yyyy"),
@@ -26,7 +25,6 @@ Public Class RelatorioConsumoMensalRegrasTests
                             locForm2.Close()
                             locRelatorio = Sessao.Relatorio()
                             locMensagens.AddRange(Sessao.MensagensDesde(locInicio))
-                            locForm.Close()
                         End Sub)
 
         Assert.Equal({"Período Inicial maior que o Período Final.",

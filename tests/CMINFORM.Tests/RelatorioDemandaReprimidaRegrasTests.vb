@@ -9,7 +9,6 @@ Public Class RelatorioDemandaReprimidaRegrasTests
         Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
         Sessao.ComDados(Sub(locMdi, locDados)
-                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             locRelatorio = Sessao.Imprime(Of frmRelatorioDemandaReprimida)(locMdi.mnuRDemandaReprimida, locMensagens,
                                 Sub(locForm)
                                     locForm.chkTipoProduto1.Value = 1

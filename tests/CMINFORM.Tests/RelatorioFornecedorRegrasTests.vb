@@ -9,7 +9,6 @@ Public Class RelatorioFornecedorRegrasTests
         Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
         Sessao.ComDados(Sub(locMdi, locDados)
-                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             locRelatorio = Sessao.Imprime(Of frmRelatorioFornecedor)(locMdi.mnuRFornecedor, locMensagens,
                                 Sub(locForm)
                                     Sessao.Preenche(locForm, locForm.mskcdFornecedorInicial, "99998", locForm.mskcdFornecedorFinal, "99997", locForm.optFornecedorNumerico)

@@ -9,7 +9,6 @@ Public Class RelatorioMaterialFornecedorRegrasTests
         Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
         Sessao.ComDados(Sub(locMdi, locDados)
-                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locAnterior = New Date(Today.Year, Today.Month, 1).AddMonths(-1).ToString("dd/MM/yyyy")
                             Dim locFinal = Today.ToString("dd/MM/yyyy")
                             locRelatorio = Sessao.Imprime(Of frmRelatorioMaterialFornecedor)(locMdi.mnuRMaterialF, locMensagens,

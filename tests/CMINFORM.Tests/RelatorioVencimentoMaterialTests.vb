@@ -12,13 +12,11 @@ Public Class RelatorioVencimentoMaterialTests
         Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
-                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
                             Dim locInicial = New Date(Today.Year, Today.Month, 1).ToString("dd/MM/yyyy")
-                            Dim locFinal = Today.ToString("dd/MM/yyyy")
+                            Dim locFinal = Today.AddDays(20).ToString("dd/MM/yyyy")
                             locDados.Saldo(locAlmoxarifado, locPapel, 7, 17.5D)
                             locDados.Lote(locAlmoxarifado, locPapel, "L1", Today.AddDays(10), 4)
                             locDados.Lote(locAlmoxarifado, locPapel, "L2", Today.AddDays(40), 3)
-                            locFinal = Today.AddDays(20).ToString("dd/MM/yyyy")
                             ' L2 expires after the period.
                             locEsperado = {locDados.UnidadeGestora & " - UNIDADE GESTORA DE TEST " & locAlmoxarifado & " - ALMOXARIFADO DE TESTE " & locPapel & " - PAPEL A4 DE TESTE UT L1 " & Today.AddDays(10).ToString("dd/MM/yyyy") & " 4,0000"}
                             locLinhas = Sessao.Imprime(Of frmRelatorioVencimentoMaterial)(locMdi.mnuRMaterialVenc, locMensagens,

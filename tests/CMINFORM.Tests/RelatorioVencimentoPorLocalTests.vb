@@ -12,9 +12,8 @@ Public Class RelatorioVencimentoPorLocalTests
         Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
-                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
                             Dim locInicial = New Date(Today.Year, Today.Month, 1).ToString("dd/MM/yyyy")
-                            Dim locFinal = Today.ToString("dd/MM/yyyy")
+                            Dim locFinal = Today.AddDays(20).ToString("dd/MM/yyyy")
                             Dim locLocal = locDados.LocalFisico("PRATELEIRA DE TESTE")
                             locDados.Saldo(locAlmoxarifado, locPapel, 7, 17.5D)
                             locDados.Lote(locAlmoxarifado, locPapel, "L1", Today.AddDays(10), 4)
@@ -24,7 +23,6 @@ Public Class RelatorioVencimentoPorLocalTests
                                 Cadastros.Executa("INSERT INTO MovimentoLoteLocal (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, nrLancamento, nrLote, dtValidade, qtdeMovimentada) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6)",
                                                   locAlmoxarifado, locPapel, locLocal, locDados.Novo("Movimento", "nrLancamento"), locMovimento.Item1, Today.AddDays(locMovimento.Item2), locMovimento.Item3)
                             Next
-                            locFinal = Today.AddDays(20).ToString("dd/MM/yyyy")
                             locEsperado = {"Local Físico: " & locLocal & " - PRATELEIRA DE TESTE",
                                            locDados.UnidadeGestora.ToString("0000") & " " & locAlmoxarifado & " - ALMOXARIFADO D " & locPapel & " - PAPEL A4 DE TESTE UT L1 " & Today.AddDays(10).ToString("dd/MM/yyyy") & " 4,0000"}
                             locLinhas = Sessao.Imprime(Of frmRelVencimentoPorLocal)(locMdi.mnuRValLocal, locMensagens,
