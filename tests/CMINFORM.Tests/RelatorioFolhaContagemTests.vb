@@ -19,8 +19,8 @@ Public Class RelatorioFolhaContagemTests
                             Dim locLocal = locDados.LocalFisico("PRATELEIRA DE TESTE")
                             locDados.Saldo(locAlmoxarifado, locPapel, 7, 17.5D)
                             locDados.Saldo(locAlmoxarifado, locCaneta, 4, 6D)
-                            Cadastros.Executa("INSERT INTO SaldoLocalFisico (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, sldQuantidade, sldValor) VALUES (@p0, @p1, @p2, 7, 17.5)", locAlmoxarifado, locPapel, locLocal)
-                            Cadastros.Executa("INSERT INTO SaldoLocalFisico (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, sldQuantidade, sldValor) VALUES (@p0, @p1, @p2, 4, 6)", locAlmoxarifado, locCaneta, locLocal)
+                            locDados.SaldoLocal(locAlmoxarifado, locPapel, locLocal, 7, 17.5D)
+                            locDados.SaldoLocal(locAlmoxarifado, locCaneta, locLocal, 4, 6D)
                             locEsperado = {"ALMOXARIFADO: " & locAlmoxarifado.ToString("0000") & " - ALMOXARIFADO DE TESTE",
                                            "LOCAL FISICO: " & Cadastros.Codigo(locLocal) & " - PRATELEIRA DE TESTE",
                                            locPapel.ToString("000000") & " PAPEL A4 DE TESTE UT ______________ ______________ 7,0000 17,50",
