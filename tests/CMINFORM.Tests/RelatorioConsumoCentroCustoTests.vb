@@ -32,11 +32,10 @@ Public Class RelatorioConsumoCentroCustoTests
                                 End Sub)
                         End Sub)
 
-        Assert.Empty(locMensagens)
         Dim locEsperado = {"9901 CENTRO DE CUSTO DE TESTE RESPONSAVEL DE TESTE " & locCaneta & " CANETA AZUL DE TESTE 4,00 6,00",
                            "9901 CENTRO DE CUSTO DE TESTE RESPONSAVEL DE TESTE " & locPapel & " PAPEL A4 DE TESTE 5,00 12,50",
                            "TOTAL 9,00 18,50"}
-        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
     ''' <summary>

@@ -51,7 +51,7 @@ Public Class RelatorioConsumoMensalTests
                         End Sub)
 
         Sessao.ConfereImpressao(locEsperadoRequisitante, locRequisitante, locMensagens)
-        Assert.Equal(locEsperadoAlmoxarifado, locAlmoxarifado.Where(Function(l) locEsperadoAlmoxarifado.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperadoAlmoxarifado, locAlmoxarifado, locMensagens)
     End Sub
 
 End Class

@@ -45,9 +45,8 @@ Public Class RelatorioHistoricoRequisicaoTests
                                            End Sub)
                         End Sub)
 
-        Assert.Empty(locMensagens)
         Dim locEsperado = {"Requisição Nº: 701 - Material de Consumo", "801 " & locPapel & " - PAPEL A4 DE TESTE", "501", "901"}
-        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
     ''' <summary>

@@ -47,9 +47,8 @@ Public Class RelatorioRequisicaoAgrupadaTests
                                 End Sub)
                         End Sub)
 
-        Assert.Empty(locMensagens)
         Assert.Equal({"601 | ORGAO DE TESTE", "602 | OUTRO ORGAO DE TESTE", "603 | ORGAO DE TESTE"}, locLista.Select(Function(l) l.Substring(l.IndexOf("| ") + 2)).ToArray())
-        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
 End Class

@@ -41,10 +41,9 @@ Public Class RelatorioTCEROTests
                                 End Sub)
                         End Sub)
 
-        Assert.Empty(locMensagens)
         Dim locEsperado = {"Titular: FULANO DE TAL", "Municipio: MUNICIPIO DE TESTE",
                            "dtInicial: " & Today.ToString("yyyy-MM") & "-01 00:00", "dtFinal: " & Today.ToString("yyyy-MM-dd") & " 00:00"}
-        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
         Assert.Contains(locLinhas, Function(l) l.StartsWith(locPapel & " ") AndAlso l.EndsWith(" 7,00 17,50 PAPEL A4 DE TESTE UNIDADE DE TESTE PAPEL A4 DE TESTE UT 2,50"))
         Assert.Contains("TOTAL 7,00 17,50 2,50", locLinhas)
     End Sub

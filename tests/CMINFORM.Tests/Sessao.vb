@@ -267,8 +267,7 @@ Friend Module Sessao
                          Sub(locForm) Digita(locForm, Controle(Of Control)(locForm, "mskcdClasseReduzido"), CStr(locDados.ClasseDoTipo(parTipo)), Controle(Of Control)(locForm, "mskcdProduto")))
                  End Using
              End Sub)
-        Assert.Empty(locMensagens)
-        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+        ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
     ''' <summary>What RecusasDoPeriodo types first on the expiry reports: Imprime with nothing typed, then the set's management unit and the warehouse, left for the initial date.</summary>
