@@ -16,11 +16,8 @@ Public Class AnexosTCERJTests
         Dim locDepois As Integer = -1
         Dim locMensagens As String() = Nothing
         Dim locRestantes As Object = Nothing
-        Sessao.Tela(Sub()
-                        Dim locMdi = Sessao.Inicia()
-                        Dim locId = CInt(Cadastros.Valor("INSERT INTO ANEXO (TP_ORIGEM, NM_ARQUIVO, DS_ARQUIVO, DT_INCLUSAO, CD_USUARIO) VALUES ('TCERJ', 'REMESSA DE TESTE.PDF', @p0, @p1, @p2) RETURNING ID",
-                                                         New Byte(2047) {}, Today, Sessao.UsuarioTeste))
-                        Try
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            Dim locId = locDados.ComId("ANEXO", "TP_ORIGEM, NM_ARQUIVO, DS_ARQUIVO, DT_INCLUSAO, CD_USUARIO", "TCERJ", "REMESSA DE TESTE.PDF", New Byte(2047) {}, Today, Sessao.UsuarioTeste)
                             ' The window is modal: a timer of the screens' thread reads it, deletes the
                             ' attachment as the user does (row picked, Excluir, Yes) and closes it.
                             Dim locVigia As New Timer With {.Interval = 100}
@@ -44,10 +41,7 @@ Public Class AnexosTCERJTests
                             locVigia.Dispose()
                             locMensagens = Sessao.MensagensDesde(locInicio)
                             locRestantes = Cadastros.Valor("SELECT COUNT(*) FROM ANEXO WHERE ID = @p0", locId)
-                        Finally
-                            Cadastros.Executa("DELETE FROM ANEXO WHERE ID = @p0", locId)
-                        End Try
-                    End Sub)
+                        End Sub)
 
         Assert.Equal({"REMESSA DE TESTE.PDF", Today.ToString("dd/MM/yyyy"), CStr(Sessao.UsuarioTeste), "2,0 KB"}, locAntes)
         Assert.Equal({"Confirma a exclusão do anexo REMESSA DE TESTE.PDF?"}, locMensagens)
