@@ -136,6 +136,23 @@ Public Class Cadastros
         Saldo(parCentral, parCaneta, parCanetaCentral(0), parCanetaCentral(1))
     End Sub
 
+    ''' <summary>
+    ''' The stock the control-point consultas and reports read: a warehouse (ALMOXARIFADO DE TESTE)
+    ''' holding 7 (17,50) of the paper (PAPEL A4 DE TESTE, in parPapel), below its minimum of 10
+    ''' (average 30, maximum 50, reorder 20 %: at 12), and 40 (60,00) of the pen (CANETA AZUL DE
+    ''' TESTE), above the same levels. Returns the warehouse.
+    ''' </summary>
+    Public Function AbaixoDoMinimo(ByRef parPapel As Integer) As Integer
+        Dim locAlmoxarifado As Integer = Almoxarifado("ALMOXARIFADO DE TESTE")
+        parPapel = Material("PAPEL A4 DE TESTE")
+        Dim locCaneta As Integer = Material("CANETA AZUL DE TESTE")
+        Saldo(locAlmoxarifado, parPapel, 7, 17.5D)
+        Saldo(locAlmoxarifado, locCaneta, 40, 60D)
+        NiveisEstoque(locAlmoxarifado, parPapel, 10, 30, 50, 20)
+        NiveisEstoque(locAlmoxarifado, locCaneta, 10, 30, 50, 20)
+        Return locAlmoxarifado
+    End Function
+
     ''' <summary>The closing balance of a material in a warehouse for the month of parMes (SaldoMensal, mesAnoSaldo mmyyyy as the month turn writes it).</summary>
     Public Sub SaldoMensal(parAlmoxarifado As Integer, parMaterial As Integer, parMes As Date, parQuantidade As Decimal, parValor As Decimal)
         Executa("INSERT INTO SaldoMensal (cdAlmoxarifado, cdMaterial, mesAnoSaldo, sldQuantidade, sldValor, vlCustoMedio) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)",

@@ -10,15 +10,10 @@ Public Class ConsultaEstoqueMaximoTests
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
         Sessao.ComDados(Sub(locMdi, locDados)
-                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
-                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
-                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
-                            locDados.Saldo(locAlmox, locPapel, 3, 6)
-                            locDados.Saldo(locAlmox, locCaneta, 20, 20)
-                            ' The paper below its minimum of 5 (reorder at 5 + 20% = 6); the pen above it.
-                            locDados.NiveisEstoque(locAlmox, locPapel, 5, 10, 30, 20)
-                            locDados.NiveisEstoque(locAlmox, locCaneta, 5, 10, 30)
-                            locEsperadas.Add(locDados.UnidadeGestora.ToString("0000") & "|ALMOXARIFADO CENTRAL DE TESTE|" & locPapel & "|PAPEL A4 DE TESTE|UT|3,0000|5,0000|10,0000|30,0000|6,00")
+                            Dim locPapel As Integer
+                            Dim locAlmox = locDados.AbaixoDoMinimo(locPapel)
+                            ' The paper below its minimum of 10 (reorder at 10 + 20% = 12); the pen above it.
+                            locEsperadas.Add(locDados.UnidadeGestora.ToString("0000") & "|ALMOXARIFADO DE TESTE|" & locPapel & "|PAPEL A4 DE TESTE|UT|7,0000|10,0000|30,0000|50,0000|12,00")
 
                             Sessao.NaTela(Of frmConsultaEstoqueMaximo)(locMdi.mnuCEstoqueMaximo, locMensagens,
                                 Sub(locForm)

@@ -10,15 +10,10 @@ Public Class ConsultaSugestaoCompraTests
         Dim locEsperadas As New List(Of String)
         Dim locMensagens() As String = Nothing
         Sessao.ComDados(Sub(locMdi, locDados)
-                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
-                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
-                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
-                            locDados.Saldo(locAlmox, locPapel, 3, 6)
-                            locDados.Saldo(locAlmox, locCaneta, 20, 20)
-                            ' Paper: minimum 5 plus 20% is 6, less 3 in stock: buy 3. The pen is above its minimum.
-                            locDados.NiveisEstoque(locAlmox, locPapel, 5, 10, 30, 20)
-                            locDados.NiveisEstoque(locAlmox, locCaneta, 5, 10, 30)
-                            locEsperadas.Add(locDados.UnidadeGestora.ToString("0000") & "|ALMOXARIFADO CENTRAL DE TESTE|" & locPapel & "|PAPEL A4 DE TESTE|UT|3|5|3")
+                            Dim locPapel As Integer
+                            Dim locAlmox = locDados.AbaixoDoMinimo(locPapel)
+                            ' Paper: minimum 10 plus 20% is 12, less 7 in stock: buy 5. The pen is above its minimum.
+                            locEsperadas.Add(locDados.UnidadeGestora.ToString("0000") & "|ALMOXARIFADO DE TESTE|" & locPapel & "|PAPEL A4 DE TESTE|UT|7|10|5")
 
                             Sessao.NaTela(Of frmConsultaSugestaoCompra)(locMdi.mnuCSugestao, locMensagens,
                                 Sub(locForm)

@@ -10,13 +10,8 @@ Public Class RelatorioSugestaoCompraTests
         Dim locEsperado As String() = Nothing
         Dim locMensagens As String() = Nothing
         Sessao.ComDados(Sub(locMdi, locDados)
-                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
-                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
-                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
-                            locDados.Saldo(locAlmoxarifado, locPapel, 7, 17.5D)
-                            locDados.Saldo(locAlmoxarifado, locCaneta, 40, 60D)
-                            locDados.NiveisEstoque(locAlmoxarifado, locPapel, 10, 30, 50, 20)
-                            locDados.NiveisEstoque(locAlmoxarifado, locCaneta, 10, 30, 50, 20)
+                            Dim locPapel As Integer
+                            Dim locAlmoxarifado = locDados.AbaixoDoMinimo(locPapel)
                             ' The paper: 10 + 20 % - 7 = 5 to buy; the pen's 40 are above its minimum.
                             locEsperado = {"ALMOXARIFADO: " & locAlmoxarifado.ToString("0000") & " - ALMOXARIFADO DE TESTE",
                                            locPapel.ToString("000000") & " PAPEL A4 DE TESTE UT 7,0000 10,0000 5,0000",
