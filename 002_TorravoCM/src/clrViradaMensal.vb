@@ -97,8 +97,8 @@ Public Class clrViradaMensal
             If Not supValidaCampo(mskcdAlmoxarifado) Then Exit Sub
             If Not supCampoPreenchido(mskcdAlmoxarifado) Then Exit Sub
 
-            If Not Consulta("SELECT A.dsAlmoxarifado, D.dtMovimento FROM ALMOXARIFADO A LEFT JOIN DATAMOVIMENTO D ON D.cdAlmoxarifado = A.cdAlmoxarifado WHERE A.cdAlmoxarifado = @p0",
-                            rs, CInt(Val(mskcdAlmoxarifado.Text))) Then Exit Sub
+            If Not supCreateRecordsetParametros("SELECT A.dsAlmoxarifado, D.dtMovimento FROM ALMOXARIFADO A LEFT JOIN DATAMOVIMENTO D ON D.cdAlmoxarifado = A.cdAlmoxarifado WHERE A.cdAlmoxarifado = @p0",
+                                                rs, CInt(Val(mskcdAlmoxarifado.Text))) Then Exit Sub
             If rs.EOF Then
                 rs.Close()
                 supSMsgBox("Almoxarifado não cadastrado!", vbExclamation)
@@ -140,7 +140,7 @@ Public Class clrViradaMensal
 
     Private Function ExisteFechamento(parMesAno As Integer) As Boolean
         Dim rs As DAORecordset = Nothing
-        If Not Consulta("SELECT COUNT(*) AS nr FROM SaldoMensal WHERE cdAlmoxarifado = @p0 AND mesAnoSaldo = @p1", rs, CInt(Val(mskcdAlmoxarifado.Text)), parMesAno) Then Return False
+        If Not supCreateRecordsetParametros("SELECT COUNT(*) AS nr FROM SaldoMensal WHERE cdAlmoxarifado = @p0 AND mesAnoSaldo = @p1", rs, CInt(Val(mskcdAlmoxarifado.Text)), parMesAno) Then Return False
         ExisteFechamento = CInt(rs("nr").Value) > 0
         rs.Close()
     End Function
@@ -154,13 +154,13 @@ Public Class clrViradaMensal
 
         supBeginTrans()
         Try
-            Executa("DELETE FROM SaldoMensal WHERE cdAlmoxarifado = @p0 AND mesAnoSaldo = @p1", cdAlmoxarifado, MesAno(dtAtual))
-            Executa("INSERT INTO SaldoMensal (cdAlmoxarifado, cdMaterial, mesAnoSaldo, sldQuantidade, sldValor, vlCustoMedio)" &
-                    " SELECT cdAlmoxarifado, cdMaterial, @p1, sldQuantidade, sldValor, vlCustoMedio FROM Saldo WHERE cdAlmoxarifado = @p0", cdAlmoxarifado, MesAno(dtAtual))
-            Executa("DELETE FROM SaldoLocalFisicoMensal WHERE cdAlmoxarifado = @p0 AND mesAnoSaldo = @p1", cdAlmoxarifado, MesAno(dtAtual))
-            Executa("INSERT INTO SaldoLocalFisicoMensal (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, mesAnoSaldo, sldQuantidade, sldValor)" &
-                    " SELECT cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, @p1, sldQuantidade, sldValor FROM SaldoLocalFisico WHERE cdAlmoxarifado = @p0", cdAlmoxarifado, MesAno(dtAtual))
-            Executa("UPDATE DataMovimento SET dtMovimento = @p1 WHERE cdAlmoxarifado = @p0", cdAlmoxarifado, dtProxima)
+            supExecutaParametros("DELETE FROM SaldoMensal WHERE cdAlmoxarifado = @p0 AND mesAnoSaldo = @p1", cdAlmoxarifado, MesAno(dtAtual))
+            supExecutaParametros("INSERT INTO SaldoMensal (cdAlmoxarifado, cdMaterial, mesAnoSaldo, sldQuantidade, sldValor, vlCustoMedio)" &
+                                 " SELECT cdAlmoxarifado, cdMaterial, @p1, sldQuantidade, sldValor, vlCustoMedio FROM Saldo WHERE cdAlmoxarifado = @p0", cdAlmoxarifado, MesAno(dtAtual))
+            supExecutaParametros("DELETE FROM SaldoLocalFisicoMensal WHERE cdAlmoxarifado = @p0 AND mesAnoSaldo = @p1", cdAlmoxarifado, MesAno(dtAtual))
+            supExecutaParametros("INSERT INTO SaldoLocalFisicoMensal (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, mesAnoSaldo, sldQuantidade, sldValor)" &
+                                 " SELECT cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, @p1, sldQuantidade, sldValor FROM SaldoLocalFisico WHERE cdAlmoxarifado = @p0", cdAlmoxarifado, MesAno(dtAtual))
+            supExecutaParametros("UPDATE DataMovimento SET dtMovimento = @p1 WHERE cdAlmoxarifado = @p0", cdAlmoxarifado, dtProxima)
             If Not supLogAtualizacao(sbbButtonBar.Menu, "Virada Mensal - cdAlmoxarifado = " & cdAlmoxarifado & " - " & Format(dtAtual, "MM/yyyy")) Then Throw New ApplicationException(Err.Description)
             supCommitTrans()
         Catch
@@ -178,7 +178,7 @@ Public Class clrViradaMensal
         Dim dtAnterior As Date = dtAtual.AddMonths(-1)
         Dim rs As DAORecordset = Nothing
 
-        If Not Consulta("SELECT COUNT(*) AS nr FROM Movimento WHERE cdAlmoxarifado = @p0 AND dtMovimento >= @p1", rs, cdAlmoxarifado, dtAtual) Then Exit Sub
+        If Not supCreateRecordsetParametros("SELECT COUNT(*) AS nr FROM Movimento WHERE cdAlmoxarifado = @p0 AND dtMovimento >= @p1", rs, cdAlmoxarifado, dtAtual) Then Exit Sub
         Dim nrMovimentos As Integer = CInt(rs("nr").Value)
         rs.Close()
         If nrMovimentos > 0 Then
@@ -190,9 +190,9 @@ Public Class clrViradaMensal
 
         supBeginTrans()
         Try
-            Executa("DELETE FROM SaldoMensal WHERE cdAlmoxarifado = @p0 AND mesAnoSaldo = @p1", cdAlmoxarifado, MesAno(dtAnterior))
-            Executa("DELETE FROM SaldoLocalFisicoMensal WHERE cdAlmoxarifado = @p0 AND mesAnoSaldo = @p1", cdAlmoxarifado, MesAno(dtAnterior))
-            Executa("UPDATE DataMovimento SET dtMovimento = @p1 WHERE cdAlmoxarifado = @p0", cdAlmoxarifado, dtAnterior)
+            supExecutaParametros("DELETE FROM SaldoMensal WHERE cdAlmoxarifado = @p0 AND mesAnoSaldo = @p1", cdAlmoxarifado, MesAno(dtAnterior))
+            supExecutaParametros("DELETE FROM SaldoLocalFisicoMensal WHERE cdAlmoxarifado = @p0 AND mesAnoSaldo = @p1", cdAlmoxarifado, MesAno(dtAnterior))
+            supExecutaParametros("UPDATE DataMovimento SET dtMovimento = @p1 WHERE cdAlmoxarifado = @p0", cdAlmoxarifado, dtAnterior)
             If Not supLogAtualizacao(sbbButtonBar.Menu, "Exc Virada Mensal - cdAlmoxarifado = " & cdAlmoxarifado & " - " & Format(dtAnterior, "MM/yyyy")) Then Throw New ApplicationException(Err.Description)
             supCommitTrans()
         Catch
@@ -244,7 +244,7 @@ Public Class clrViradaMensal
         Dim sql As String = If(TipoFuncao = enuTipoFuncao.CopiaCentroCusto,
                                "SELECT COUNT(*) AS nr FROM CENTRO_CUSTO C INNER JOIN CENTRO_CUSTO_MASCARA M ON M.ID = C.FK_CENTRO_CUSTO_MASCARA WHERE M.ANO_EXERCICIO = @p0",
                                "SELECT COUNT(*) AS nr FROM Localizacao WHERE dtAno = @p0")
-        If Not Consulta(sql, rs, parAno) Then Return 0
+        If Not supCreateRecordsetParametros(sql, rs, parAno) Then Return 0
         ContaDoAno = CInt(rs("nr").Value)
         rs.Close()
     End Function
@@ -264,22 +264,22 @@ Public Class clrViradaMensal
         supBeginTrans()
         Try
             If TipoFuncao = enuTipoFuncao.CopiaCentroCusto Then
-                Executa("INSERT INTO CENTRO_CUSTO_MASCARA (ANO_EXERCICIO, MASCARA)" &
-                        " SELECT @p1, MASCARA FROM CENTRO_CUSTO_MASCARA WHERE ANO_EXERCICIO = @p0" &
-                        " AND NOT EXISTS (SELECT 1 FROM CENTRO_CUSTO_MASCARA WHERE ANO_EXERCICIO = @p1)", anoOrigem, anoDestino)
-                nrCopiados = Executa("INSERT INTO CENTRO_CUSTO (FK_CENTRO_CUSTO_MASCARA, CODIGO, DESCRICAO, NOME_RESPONSAVEL)" &
-                                     " SELECT MD.ID, O.CODIGO, O.DESCRICAO, O.NOME_RESPONSAVEL" &
-                                     " FROM CENTRO_CUSTO O INNER JOIN CENTRO_CUSTO_MASCARA MO ON MO.ID = O.FK_CENTRO_CUSTO_MASCARA," &
-                                     " CENTRO_CUSTO_MASCARA MD" &
-                                     " WHERE MO.ANO_EXERCICIO = @p0 AND MD.ANO_EXERCICIO = @p1" &
-                                     " AND NOT EXISTS (SELECT 1 FROM CENTRO_CUSTO D WHERE D.FK_CENTRO_CUSTO_MASCARA = MD.ID AND D.CODIGO = O.CODIGO)",
-                                     anoOrigem, anoDestino)
+                supExecutaParametros("INSERT INTO CENTRO_CUSTO_MASCARA (ANO_EXERCICIO, MASCARA)" &
+                                     " SELECT @p1, MASCARA FROM CENTRO_CUSTO_MASCARA WHERE ANO_EXERCICIO = @p0" &
+                                     " AND NOT EXISTS (SELECT 1 FROM CENTRO_CUSTO_MASCARA WHERE ANO_EXERCICIO = @p1)", anoOrigem, anoDestino)
+                nrCopiados = supExecutaParametros("INSERT INTO CENTRO_CUSTO (FK_CENTRO_CUSTO_MASCARA, CODIGO, DESCRICAO, NOME_RESPONSAVEL)" &
+                                                  " SELECT MD.ID, O.CODIGO, O.DESCRICAO, O.NOME_RESPONSAVEL" &
+                                                  " FROM CENTRO_CUSTO O INNER JOIN CENTRO_CUSTO_MASCARA MO ON MO.ID = O.FK_CENTRO_CUSTO_MASCARA," &
+                                                  " CENTRO_CUSTO_MASCARA MD" &
+                                                  " WHERE MO.ANO_EXERCICIO = @p0 AND MD.ANO_EXERCICIO = @p1" &
+                                                  " AND NOT EXISTS (SELECT 1 FROM CENTRO_CUSTO D WHERE D.FK_CENTRO_CUSTO_MASCARA = MD.ID AND D.CODIGO = O.CODIGO)",
+                                                  anoOrigem, anoDestino)
             Else
-                nrCopiados = Executa("INSERT INTO Localizacao (cdLocalizacao, cdLocalReduzido, inNatureza, nrNivel, dsLocalizacao, dsResponsavel, sgLocalizacao, dtAno)" &
-                                     " SELECT O.cdLocalizacao, (SELECT MAX(M.cdLocalReduzido) FROM Localizacao M) + ROW_NUMBER() OVER (ORDER BY O.cdLocalizacao)," &
-                                     " O.inNatureza, O.nrNivel, O.dsLocalizacao, O.dsResponsavel, O.sgLocalizacao, @p1 FROM Localizacao O" &
-                                     " WHERE O.dtAno = @p0 AND NOT EXISTS (SELECT 1 FROM Localizacao D WHERE D.dtAno = @p1 AND D.cdLocalizacao = O.cdLocalizacao)",
-                                     anoOrigem, anoDestino)
+                nrCopiados = supExecutaParametros("INSERT INTO Localizacao (cdLocalizacao, cdLocalReduzido, inNatureza, nrNivel, dsLocalizacao, dsResponsavel, sgLocalizacao, dtAno)" &
+                                                  " SELECT O.cdLocalizacao, (SELECT MAX(M.cdLocalReduzido) FROM Localizacao M) + ROW_NUMBER() OVER (ORDER BY O.cdLocalizacao)," &
+                                                  " O.inNatureza, O.nrNivel, O.dsLocalizacao, O.dsResponsavel, O.sgLocalizacao, @p1 FROM Localizacao O" &
+                                                  " WHERE O.dtAno = @p0 AND NOT EXISTS (SELECT 1 FROM Localizacao D WHERE D.dtAno = @p1 AND D.cdLocalizacao = O.cdLocalizacao)",
+                                                  anoOrigem, anoDestino)
             End If
             If Not supLogAtualizacao(sbbButtonBar.Menu, "Cópia de " & NomeItens() & " de " & anoOrigem & " para " & anoDestino) Then Throw New ApplicationException(Err.Description)
             supCommitTrans()
@@ -318,14 +318,5 @@ Public Class clrViradaMensal
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
-
-    ' The data layer's parameterised calls (values as parameters @p0, @p1 ...).
-    Private Function Consulta(parSQL As String, ByRef parRecordset As DAORecordset, ParamArray parValores() As Object) As Boolean
-        Return supCreateRecordsetParametros(parSQL, parRecordset, parValores)
-    End Function
-
-    Private Function Executa(parSQL As String, ParamArray parValores() As Object) As Integer
-        Return supExecutaParametros(parSQL, parValores)
-    End Function
 
 End Class
