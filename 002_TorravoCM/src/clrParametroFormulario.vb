@@ -646,7 +646,7 @@ Public Class clrParametroFormulario
         End If
     End Sub
 
-    Friend Function funFormataCampo(ByVal pvlTamanhoCampo As Int16, ByVal pvlDecimaisCampo As Int16, ByVal pMascaraCampo As String) As String
+    Friend Shared Function funFormataCampo(ByVal pvlTamanhoCampo As Int16, ByVal pvlDecimaisCampo As Int16, ByVal pMascaraCampo As String) As String
         Try
             Dim VL_tamint As Integer, VL_Total As String
             ' Decimals take their digits plus one for the separator. Example: size 8 with 2
