@@ -17,15 +17,7 @@ Namespace Global.CM.Comum
 
         ''' <summary>Primeiro valor da consulta (parâmetros @p0, @p1 ...) como texto; "" quando não há linha ou o valor é nulo.</summary>
         Private Function funValorConsulta(ByVal parSQL As String, ParamArray parValores() As Object) As String
-            Dim vlRecordset As DAORecordset = Nothing
-            If Not supCreateRecordsetParametros(parSQL, vlRecordset, parValores) Then Return ""
-            Dim vlRetorno As String = ""
-            If Not vlRecordset.EOF Then
-                Dim vlValor As Object = vlRecordset(0).Value
-                If vlValor IsNot Nothing AndAlso Not TypeOf vlValor Is DBNull Then vlRetorno = Trim(CStr(vlValor))
-            End If
-            vlRecordset.Close()
-            Return vlRetorno
+            Return funTexto(funValor(parSQL, parValores))
         End Function
 
         ''' <summary>True quando a consulta traz alguma linha.</summary>
@@ -37,20 +29,14 @@ Namespace Global.CM.Comum
             Return vlExiste
         End Function
 
-        ''' <summary>Código numérico de um campo ou texto (0 quando vazio ou não numérico).</summary>
-        Private Function funCodigo(ByVal parCodigo As Object) As Integer
-            If parCodigo Is Nothing OrElse TypeOf parCodigo Is DBNull Then Return 0
-            Return CInt(Val(CStr(parCodigo)))
-        End Function
-
         ''' <summary>Nome do país ("" quando não cadastrado).</summary>
         Public Function funProcuranmPais(ByVal parcdPais As Object) As String
-            Return funValorConsulta("SELECT nmPais FROM Pais WHERE cdPais = @p0", funCodigo(parcdPais))
+            Return funValorConsulta("SELECT nmPais FROM Pais WHERE cdPais = @p0", funNumero(parcdPais))
         End Function
 
         ''' <summary>Sigla da unidade da federação do país; com parNome, o nome dela ("" quando não cadastrada).</summary>
         Public Function funProcurasgUF(ByVal parcdPais As Object, ByVal parcdUF As Object, Optional ByVal parNome As Boolean = False) As String
-            Return funValorConsulta("SELECT " & If(parNome, "nmUF", "sgUF") & " FROM UnidadeFederacao WHERE cdPais = @p0 AND cdUF = @p1", funCodigo(parcdPais), funCodigo(parcdUF))
+            Return funValorConsulta("SELECT " & If(parNome, "nmUF", "sgUF") & " FROM UnidadeFederacao WHERE cdPais = @p0 AND cdUF = @p1", funNumero(parcdPais), funNumero(parcdUF))
         End Function
 
         ''' <summary>Nome da unidade da federação do país ("" quando não cadastrada).</summary>
@@ -60,19 +46,19 @@ Namespace Global.CM.Comum
 
         ''' <summary>Nome do município da UF do país ("" quando não cadastrado).</summary>
         Public Function funProcuraNmMunicipio(ByVal parcdPais As Object, ByVal parcdUF As Object, ByVal parcdMunicipio As Object) As String
-            Return funValorConsulta("SELECT nmMunicipio FROM Municipio WHERE cdPais = @p0 AND cdUF = @p1 AND cdMunicipio = @p2", funCodigo(parcdPais), funCodigo(parcdUF), funCodigo(parcdMunicipio))
+            Return funValorConsulta("SELECT nmMunicipio FROM Municipio WHERE cdPais = @p0 AND cdUF = @p1 AND cdMunicipio = @p2", funNumero(parcdPais), funNumero(parcdUF), funNumero(parcdMunicipio))
         End Function
 
         ''' <summary>True quando o país está cadastrado.</summary>
         Public Function funConsistePais(ByVal parcdPais As Object) As Boolean
-            If funCodigo(parcdPais) = 0 Then Return False
-            Return funExisteConsulta("SELECT cdPais FROM Pais WHERE cdPais = @p0", funCodigo(parcdPais))
+            If funNumero(parcdPais) = 0 Then Return False
+            Return funExisteConsulta("SELECT cdPais FROM Pais WHERE cdPais = @p0", funNumero(parcdPais))
         End Function
 
         ''' <summary>True quando a unidade da federação pertence ao país e está cadastrada.</summary>
         Public Function funConsisteUF(ByVal parcdPais As Object, ByVal parcdUF As Object) As Boolean
-            If funCodigo(parcdPais) = 0 OrElse funCodigo(parcdUF) = 0 Then Return False
-            Return funExisteConsulta("SELECT cdUF FROM UnidadeFederacao WHERE cdPais = @p0 AND cdUF = @p1", funCodigo(parcdPais), funCodigo(parcdUF))
+            If funNumero(parcdPais) = 0 OrElse funNumero(parcdUF) = 0 Then Return False
+            Return funExisteConsulta("SELECT cdUF FROM UnidadeFederacao WHERE cdPais = @p0 AND cdUF = @p1", funNumero(parcdPais), funNumero(parcdUF))
         End Function
 
         ''' <summary>
@@ -81,17 +67,17 @@ Namespace Global.CM.Comum
         ''' </summary>
         Public Function funProcuraDsLocal(ByVal parcdLocalReduzido As Object, ByVal pardtAno As Object) As String
             Return funValorConsulta("SELECT dsLocalizacao FROM Localizacao WHERE cdLocalReduzido = @p0 AND (@p1 = 0 OR dtAno IN (@p1, 0)) ORDER BY dtAno DESC LIMIT 1",
-                                    funCodigo(parcdLocalReduzido), funCodigo(pardtAno))
+                                    funNumero(parcdLocalReduzido), funNumero(pardtAno))
         End Function
 
         ''' <summary>Descrição do material ("" quando não cadastrado).</summary>
         Public Function funProcuradsMaterial(ByVal parcdMaterial As Object) As String
-            Return funValorConsulta("SELECT dsMaterial FROM Produto WHERE cdMaterial = @p0", funCodigo(parcdMaterial))
+            Return funValorConsulta("SELECT dsMaterial FROM Produto WHERE cdMaterial = @p0", funNumero(parcdMaterial))
         End Function
 
         ''' <summary>Descrição do motivo de movimentação ("" quando não cadastrado).</summary>
         Public Function funProcuraDsMotivo(ByVal parcdMotivo As Object) As String
-            Return funValorConsulta("SELECT dsMotivo FROM Motivo WHERE cdMotivo = @p0", funCodigo(parcdMotivo))
+            Return funValorConsulta("SELECT dsMotivo FROM Motivo WHERE cdMotivo = @p0", funNumero(parcdMotivo))
         End Function
 
         ''' <summary>
@@ -100,9 +86,9 @@ Namespace Global.CM.Comum
         ''' </summary>
         Public Function funProcuraNmRelatorio(ByVal parcdRelatorio As Object, ByVal partpRelatorio As String) As String
             If UCase(Trim(partpRelatorio)) = "Q" Then
-                Return funValorConsulta("SELECT nmRelatorio FROM ParametroEtiqueta WHERE cdRelatorio = @p0", funCodigo(parcdRelatorio))
+                Return funValorConsulta("SELECT nmRelatorio FROM ParametroEtiqueta WHERE cdRelatorio = @p0", funNumero(parcdRelatorio))
             End If
-            Return funValorConsulta("SELECT nmRelatorio FROM ParametroRelatorioVariavel WHERE cdRelatorio = @p0 AND tpRelatorio = @p1", funCodigo(parcdRelatorio), Trim(partpRelatorio))
+            Return funValorConsulta("SELECT nmRelatorio FROM ParametroRelatorioVariavel WHERE cdRelatorio = @p0 AND tpRelatorio = @p1", funNumero(parcdRelatorio), Trim(partpRelatorio))
         End Function
 
         ''' <summary>Nome do banco de dados (DATABASE=) de uma cadeia de conexão.</summary>
@@ -146,7 +132,7 @@ Namespace Global.CM.Comum
 
         ''' <summary>True quando o usuário em uso tem acesso ao almoxarifado (PermissaoAlmoxarifado).</summary>
         Public Function funPermissaoAlmoxarifado(ByVal parcdAlmoxarifado As Object) As Boolean
-            Return funExisteConsulta("SELECT cdAlmoxarifado FROM PermissaoAlmoxarifado WHERE cdUsuario = @p0 AND cdAlmoxarifado = @p1", glbCdUsuario, funCodigo(parcdAlmoxarifado))
+            Return funExisteConsulta("SELECT cdAlmoxarifado FROM PermissaoAlmoxarifado WHERE cdUsuario = @p0 AND cdAlmoxarifado = @p1", glbCdUsuario, funNumero(parcdAlmoxarifado))
         End Function
 
         ''' <summary>
@@ -155,12 +141,12 @@ Namespace Global.CM.Comum
         ''' grava). Com parMensagem, a recusa é informada ao usuário.
         ''' </summary>
         Public Function funVerificaDtBloqueio(ByVal parcdAlmoxarifado As Object, ByVal pardtMovimento As Object, Optional ByVal parMensagem As Boolean = True) As Boolean
-            Dim vlBloqueio As String = funValorConsulta("SELECT dtBloqueio FROM Almoxarifado WHERE cdAlmoxarifado = @p0", funCodigo(parcdAlmoxarifado))
+            Dim vlBloqueio As String = funValorConsulta("SELECT dtBloqueio FROM Almoxarifado WHERE cdAlmoxarifado = @p0", funNumero(parcdAlmoxarifado))
             If vlBloqueio = "" OrElse Not IsDate(pardtMovimento) Then Return True
             Dim vldtBloqueio As Date = CDate(vlBloqueio).Date
             If CDate(pardtMovimento).Date <= vldtBloqueio Then
                 If parMensagem Then
-                    supSMsgBox("Almoxarifado " & funCodigo(parcdAlmoxarifado) & " bloqueado para movimentação até " & Format(vldtBloqueio, "dd/MM/yyyy") & ".", MsgBoxStyle.Exclamation)
+                    supSMsgBox("Almoxarifado " & funNumero(parcdAlmoxarifado) & " bloqueado para movimentação até " & Format(vldtBloqueio, "dd/MM/yyyy") & ".", MsgBoxStyle.Exclamation)
                 End If
                 Return False
             End If
@@ -174,7 +160,7 @@ Namespace Global.CM.Comum
 
         ''' <summary>True quando a integração com a contabilidade (CP) está ativa no exercício.</summary>
         Public Function fugVerificaIntegracaoCP(ByVal pardtExercicio As Object) As Boolean
-            Return funExisteConsulta("SELECT dtExercicio FROM ParametrosIntegracaoCMCP WHERE dtExercicio = @p0 AND idIntegracao = 2", funCodigo(pardtExercicio))
+            Return funExisteConsulta("SELECT dtExercicio FROM ParametrosIntegracaoCMCP WHERE dtExercicio = @p0 AND idIntegracao = 2", funNumero(pardtExercicio))
         End Function
 
         ''' <summary>True quando a integração com a contabilidade (CP) está ativa em algum exercício.</summary>
@@ -192,7 +178,7 @@ Namespace Global.CM.Comum
 
         ''' <summary>True quando nenhum movimento usa o motivo (ele pode ser excluído).</summary>
         Public Function FunXRefMotivo(ByVal parcdMotivo As Object) As Boolean
-            Return Not funExisteConsulta("SELECT cdMotivo FROM Movimento WHERE cdMotivo = @p0 LIMIT 1", funCodigo(parcdMotivo))
+            Return Not funExisteConsulta("SELECT cdMotivo FROM Movimento WHERE cdMotivo = @p0 LIMIT 1", funNumero(parcdMotivo))
         End Function
 
         ''' <summary>
@@ -200,7 +186,7 @@ Namespace Global.CM.Comum
         ''' informa o usuário.
         ''' </summary>
         Public Function funVerificaIntegridade(ByVal parcdFabricante As Object) As Boolean
-            If funExisteConsulta("SELECT cdFabricante FROM FabricanteMaterial WHERE cdFabricante = @p0 LIMIT 1", funCodigo(parcdFabricante)) Then
+            If funExisteConsulta("SELECT cdFabricante FROM FabricanteMaterial WHERE cdFabricante = @p0 LIMIT 1", funNumero(parcdFabricante)) Then
                 supSMsgBox("Existe(m) material(is) vinculado(s) a este fabricante. Exclusão não permitida.", MsgBoxStyle.Exclamation)
                 Return False
             End If
@@ -215,7 +201,7 @@ Namespace Global.CM.Comum
             If Not glbInIntegradoPP OrElse glbDataBaseODBCPP Is Nothing Then Return True
             Dim vlRecordset As DAORecordset = Nothing
             ' A base do PP não é a do programa: o código, numérico, vai no texto do comando.
-            If Not supCreateRecordset("SELECT cdClassificacao FROM Item WHERE cdClassificacao = " & funCodigo(parcdClasseReduzido), 0, glbDataBasePP, glbDataBaseODBCPP, 0, glbPlataformaPP, vlRecordset) Then Return False
+            If Not supCreateRecordset("SELECT cdClassificacao FROM Item WHERE cdClassificacao = " & funNumero(parcdClasseReduzido), 0, glbDataBasePP, glbDataBaseODBCPP, 0, glbPlataformaPP, vlRecordset) Then Return False
             Dim vlLivre As Boolean = vlRecordset.EOF
             vlRecordset.Close()
             Return vlLivre
