@@ -6,7 +6,7 @@ Imports Xunit
 ''' Relatórios > Prestação de contas > Anexos TCE/RJ (mnuAnexosTCERJ_2017, clsAnexoController): the
 ''' window of the files attached to the remittances lists them (name, user, size) and deletes the
 ''' one picked, once confirmed. The entry is enabled only for an entity of Rio de Janeiro, which
-''' the tests' entity is not: the test runs its handler as the entry's Click does.
+''' the tests' entity is not: the test makes it one (Sessao.Entidade) and clicks the entry.
 ''' </summary>
 Public Class AnexosTCERJTests
 
@@ -17,6 +17,7 @@ Public Class AnexosTCERJTests
         Dim locMensagens As String() = Nothing
         Dim locRestantes As Object = Nothing
         Sessao.ComDados(Sub(locMdi, locDados)
+                            Sessao.Entidade(locDados, "RJ", locMdi.mnuAnexosTCERJ_2017)
                             Dim locId = locDados.ComId("ANEXO", "TP_ORIGEM, NM_ARQUIVO, DS_ARQUIVO, DT_INCLUSAO, CD_USUARIO", "TCERJ", "REMESSA DE TESTE.PDF", New Byte(2047) {}, Today, Sessao.UsuarioTeste)
                             ' The window is modal: a timer of the screens' thread reads it, deletes the
                             ' attachment as the user does (row picked, Excluir, Yes) and closes it.
@@ -36,8 +37,7 @@ Public Class AnexosTCERJTests
                                                       End Sub
                             Dim locInicio = Sessao.Mensagens.Count
                             locVigia.Start()
-                            locMdi.Controlador.mnuMenu = locMdi.mnuAnexosTCERJ_2017
-                            locMdi.Controlador.mnuAnexosTCERJ_2017_Click()
+                            locMdi.mnuAnexosTCERJ_2017.PerformClick()
                             locVigia.Dispose()
                             locMensagens = Sessao.MensagensDesde(locInicio)
                             locRestantes = Cadastros.Valor("SELECT COUNT(*) FROM ANEXO WHERE ID = @p0", locId)

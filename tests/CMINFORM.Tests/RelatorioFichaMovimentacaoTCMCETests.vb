@@ -7,7 +7,7 @@ Imports Xunit
 ''' for each warehouse and material, the balance before the period, each movement of the period
 ''' (entry or exit, quantity, value, operation, document, requester or supplier) and the balance
 ''' at its end. The entry is enabled only for an entity of Ceará, which the tests' entity is not:
-''' the tests run its handler as the entry's Click does.
+''' the tests make it one (Sessao.Entidade) and click the entry.
 ''' </summary>
 Public Class RelatorioFichaMovimentacaoTCMCETests
 
@@ -17,6 +17,7 @@ Public Class RelatorioFichaMovimentacaoTCMCETests
         Dim locMensagens As String() = Nothing
         Dim locEsperado As String() = Nothing
         Sessao.ComDados(Sub(locMdi, locDados)
+                            Sessao.Entidade(locDados, "CE", locMdi.mnuFichaMovimentacaoTCMCE)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locMesPassado = New Date(Today.Year, Today.Month, 1).AddMonths(-1)
@@ -29,7 +30,7 @@ Public Class RelatorioFichaMovimentacaoTCMCETests
                                            Today.ToString("dd/MM/yyyy") & " S 3,00 7,50 Requisição 601 ORGAO DE TESTE",
                                            "Saldo Final Quantidade: 7,00 Valor: 17,50"}
 
-                            locLinhas = Sessao.Imprime(Function() Sessao.AbrePeloControlador(Of FrmFichaMovimentoTCMCE)(locMdi, locMdi.mnuFichaMovimentacaoTCMCE), locMensagens,
+                            locLinhas = Sessao.Imprime(Of FrmFichaMovimentoTCMCE)(locMdi.mnuFichaMovimentacaoTCMCE, locMensagens,
                                 Sub(locForm)
                                     Sessao.Preenche(locForm, locForm.mskDtInicial, locMesPassado.AddDays(1).ToString("ddMMyyyy"),
                                                     locForm.mskDtFinal, Today.ToString("ddMMyyyy"), locForm.mskCdAlmoxarifado, CStr(locAlmox),
@@ -50,9 +51,10 @@ Public Class RelatorioFichaMovimentacaoTCMCETests
         Dim locMensagens As String() = Nothing
         Dim locRelatorio As List(Of String) = Nothing
         Sessao.ComDados(Sub(locMdi, locDados)
+                            Sessao.Entidade(locDados, "CE", locMdi.mnuFichaMovimentacaoTCMCE)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
 
-                            locRelatorio = Sessao.Imprime(Function() Sessao.AbrePeloControlador(Of FrmFichaMovimentoTCMCE)(locMdi, locMdi.mnuFichaMovimentacaoTCMCE), locMensagens,
+                            locRelatorio = Sessao.Imprime(Of FrmFichaMovimentoTCMCE)(locMdi.mnuFichaMovimentacaoTCMCE, locMensagens,
                                 Sub(locForm)
                                     Sessao.Digita(locForm, locForm.mskDtFinal, Today.AddDays(1).ToString("ddMMyyyy"), locForm.mskCdAlmoxarifado)
                                     Sessao.Preenche(locForm, locForm.mskDtFinal, Today.AddDays(-1).ToString("ddMMyyyy"),

@@ -7,7 +7,7 @@ Imports Xunit
 ''' documents of the management unit and the exercise with the footer the screen saves first;
 ''' Modelo 27 is the report of the period's values: opening, purchases, other entries,
 ''' requisitions, other exits and closing. The entry is enabled only for an entity of Rio de
-''' Janeiro, which the tests' entity is not: the tests run its handler as the entry's Click does.
+''' Janeiro, which the tests' entity is not: the tests make it one (Sessao.Entidade) and click the entry.
 ''' </summary>
 Public Class RelatorioTCERJ2017Tests
 
@@ -32,6 +32,7 @@ Public Class RelatorioTCERJ2017Tests
         Dim locUnidade As String = Nothing
         Sessao.ComDados(Sub(locMdi, locDados)
                             ComRodapes(Sub()
+                                           Sessao.Entidade(locDados, "RJ", locMdi.mnuTCERJ_2017)
                                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                                            Dim locMesPassado = New Date(Today.Year, Today.Month, 1).AddMonths(-1)
@@ -41,7 +42,7 @@ Public Class RelatorioTCERJ2017Tests
                                            Cadastros.Executa("UPDATE Movimento SET sldQuantidade = 14, vlCustoMedio = 2.5 WHERE nrLancamento = @p0", locDados.Nota(locAlmox, locDados.Fornecedor("OUTRO FORNECEDOR"), "501", locMesPassado, locPapel, 10, 2.5D))
                                            Cadastros.Executa("UPDATE Movimento SET sldQuantidade = 11, vlCustoMedio = 2.5 WHERE nrLancamento = @p0", locDados.Requisicao(locAlmox, locDados.Requisitante("ORGAO DE TESTE"), "601", Today, locPapel, 3, 2.5D))
 
-                                           locRelatorio = Sessao.Imprime(Function() Sessao.AbrePeloControlador(Of frmRelatorioTCERJ2017)(locMdi, locMdi.mnuTCERJ_2017), locMensagens,
+                                           locRelatorio = Sessao.Imprime(Of frmRelatorioTCERJ2017)(locMdi.mnuTCERJ_2017, locMensagens,
                                                Sub(locForm)
                                                    Sessao.Preenche(locForm, locForm.mskModelo21Exercicio, CStr(Today.Year),
                                                                    locForm.mskModelo21UnidadeGestora, CStr(locDados.UnidadeGestora),
@@ -79,8 +80,9 @@ Public Class RelatorioTCERJ2017Tests
         Dim locNome As String = Nothing
         Sessao.ComDados(Sub(locMdi, locDados)
                             ComRodapes(Sub()
+                                           Sessao.Entidade(locDados, "RJ", locMdi.mnuTCERJ_2017)
                                            locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
-                                           Sessao.NaTela(Function() Sessao.AbrePeloControlador(Of frmRelatorioTCERJ2017)(locMdi, locMdi.mnuTCERJ_2017), locMensagens,
+                                           Sessao.NaTela(Of frmRelatorioTCERJ2017)(locMdi.mnuTCERJ_2017, locMensagens,
                                                Sub(locForm)
                                                    Sessao.Digita(locForm, locForm.mskModelo21Exercicio, CStr(Today.Year + 1), locForm.mskModelo21UnidadeGestora)
                                                    Sessao.Preenche(locForm, locForm.mskModelo21Exercicio, CStr(Today.Year),
@@ -95,7 +97,7 @@ Public Class RelatorioTCERJ2017Tests
                                                    Sessao.Digita(locForm, locForm.mskModelo30FiltroDataInicial, "0101" & Today.Year, locForm.mskModelo30FiltroDataFinal)
                                                End Sub)
 
-                                           Dim locTela = Sessao.AbrePeloControlador(Of frmRelatorioTCERJ2017)(locMdi, locMdi.mnuTCERJ_2017)
+                                           Dim locTela = Sessao.Abre(Of frmRelatorioTCERJ2017)(locMdi.mnuTCERJ_2017)
                                            locNome = locTela.mskModelo21AutenticacaoNome.Text
                                            locTela.Close()
                                        End Sub)

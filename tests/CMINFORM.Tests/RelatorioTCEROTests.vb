@@ -6,13 +6,14 @@ Imports Xunit
 ''' Relatórios > Prestação de contas > TCE-RO (mnuTCERO, Anexo TC-13): the materials in stock at the
 ''' end of the month, each with its quantity, value and unit price summed over the warehouses, and
 ''' the signatures, which the screen keeps in the general parameters for the next time. The entry
-''' is enabled only for an entity of Rondônia, which the tests' entity is not: the tests run its
-''' handler as the entry's Click does.
+''' is enabled only for an entity of Rondônia, which the tests' entity is not: the tests make it
+''' one (Sessao.Entidade) and click the entry.
 ''' </summary>
 Public Class RelatorioTCEROTests
 
-    ''' <summary>The entity's parameters the report needs, and the signatures' parameters emptied (Dispose gives them back).</summary>
+    ''' <summary>An entity of Rondônia with the parameters the report needs, and the signatures' parameters emptied (Dispose gives them back).</summary>
     Private Shared Sub Parametros(parDados As Cadastros, parMunicipio As String)
+        Sessao.Entidade(parDados, "RO", Sessao.Inicia().mnuTCERO)
         parDados.Parametro("Municipio", parMunicipio)
         parDados.Parametro("Endereco", "RUA DE TESTE, 1")
         For Each locChave In {"TCEROTITULAR", "TCEROCARGO", "TCEROCONTADOR", "TCERONRCRC"}
@@ -33,7 +34,7 @@ Public Class RelatorioTCEROTests
                             locDados.Nota(locAlmox, locDados.Fornecedor("FORNECEDOR DE TESTE"), "501", locMesPassado, locPapel, 10, 2.5D)
                             locDados.Requisicao(locAlmox, locDados.Requisitante("ORGAO DE TESTE"), "601", Today, locPapel, 3, 2.5D)
 
-                            locLinhas = Sessao.Imprime(Function() Sessao.AbrePeloControlador(Of frmRelatorioTCEROCM)(locMdi, locMdi.mnuTCERO), locMensagens,
+                            locLinhas = Sessao.Imprime(Of frmRelatorioTCEROCM)(locMdi.mnuTCERO, locMensagens,
                                 Sub(locForm)
                                     Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
                                                     locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskDtFinal, Today.ToString("ddMMyyyy"),
@@ -61,7 +62,7 @@ Public Class RelatorioTCEROTests
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
 
                             Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.AbrePeloControlador(Of frmRelatorioTCEROCM)(locMdi, locMdi.mnuTCERO)
+                            Dim locForm = Sessao.Abre(Of frmRelatorioTCEROCM)(locMdi.mnuTCERO)
                             Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
                                             locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskDtFinal)
                             Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
@@ -70,7 +71,7 @@ Public Class RelatorioTCEROTests
                             Sessao.Relatorio()
                             locForm.Close()
 
-                            locForm = Sessao.AbrePeloControlador(Of frmRelatorioTCEROCM)(locMdi, locMdi.mnuTCERO)
+                            locForm = Sessao.Abre(Of frmRelatorioTCEROCM)(locMdi.mnuTCERO)
                             locTitular = locForm.mskTitularUn.Text
                             locDados.Parametro("Municipio", "")
                             Sessao.Digita(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdAlmoxarifado)

@@ -116,20 +116,6 @@ Friend Module Sessao
         Return locForm
     End Function
 
-    ''' <summary>
-    ''' Runs a menu entry's handler as mdiPrincipal's Click does (Controlador.mnuMenu set, then the
-    ''' controller's method of the entry's name), for an entry the start-up keeps disabled for the
-    ''' tests' entity, and returns the screen it opened (of type T), shown.
-    ''' </summary>
-    Public Function AbrePeloControlador(Of T As Form)(parMdi As mdiPrincipal, parMenu As SUControls.SUMenu) As T
-        parMdi.Controlador.mnuMenu = parMenu
-        CallByName(parMdi.Controlador, parMenu.Name & "_Click", CallType.Method)
-        Dim locForm As T = Application.OpenForms.OfType(Of T)().Last()
-        locForm.Refresh()
-        Application.DoEvents()
-        Return locForm
-    End Function
-
     ''' <summary>A control of a screen by its name (for the screens the program keeps Friend).</summary>
     Public Function Controle(Of T As Control)(parForm As Form, parNome As String) As T
         Return DirectCast(parForm.Controls.Find(parNome, True).First(), T)
