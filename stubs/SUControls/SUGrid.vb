@@ -437,24 +437,6 @@ Namespace Global.SUControls
             dgv.Invalidate()
         End Sub
 
-        Public Overrides Sub Refresh()
-            If mRepinta Then MyBase.Refresh() : Return
-            Refresh(0)
-        End Sub
-
-        ' Mono repaints a control whose Enabled changes by calling its Refresh(): a repaint, not the
-        ' program asking for its lines again (it may already have emptied what they come from).
-        Private mRepinta As Boolean
-
-        Protected Overrides Sub OnEnabledChanged(ByVal e As EventArgs)
-            mRepinta = True
-            Try
-                MyBase.OnEnabledChanged(e)
-            Finally
-                mRepinta = False
-            End Try
-        End Sub
-
         ' Empties the grid.
         Public Sub Clear() Implements ISUGrid.Clear
             Rows = 0
