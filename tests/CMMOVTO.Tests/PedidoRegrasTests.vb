@@ -7,13 +7,6 @@ Imports Xunit
 ''' </summary>
 Public Class PedidoRegrasTests
 
-    ''' <summary>Opens the screen and types the storeroom and today's date.</summary>
-    Private Shared Function AbrePedido(parAlmox As Integer) As Torravo.CM.frmPedido
-        Dim locTela = DirectCast(Telas.Abre("mnuPedMaterial"), Torravo.CM.frmPedido)
-        Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.txtnrPedido)
-        Return locTela
-    End Function
-
     ''' <summary>
     ''' A number of another year than the date's is refused, a code no material has and a zero
     ''' quantity too; with no item Grava records nothing.
@@ -26,7 +19,7 @@ Public Class PedidoRegrasTests
                                   Dim locMaterial As Integer = locCadastros.Material(locUnidade)
                                   Dim locOrgao As Integer = locCadastros.Orgao()
                                   Using locMensagens As New Mensagens(DialogResult.No)
-                                      Dim locTela = AbrePedido(locAlmox)
+                                      Dim locTela = PedidoTests.AbrePedido(locAlmox)
                                       Dim locRecusa = Function(parCampo As Control, parTexto As String, parProximo As Control) As String
                                                           locMensagens.Textos.Clear()
                                                           Cadastros.Digita(locTela, parCampo, parTexto, parProximo)
@@ -59,22 +52,10 @@ Public Class PedidoRegrasTests
                                   Dim locUnidade As Integer = locCadastros.Unidade()
                                   Dim locMateriais = {locCadastros.Material(locUnidade), locCadastros.Material(locUnidade)}
                                   Dim locOrgao As Integer = locCadastros.Orgao()
-                                  Dim locNumero As String
-                                  Using locMensagens As New Mensagens(DialogResult.No)
-                                      Dim locTela = AbrePedido(locAlmox)
-                                      Cadastros.Digita(locTela, locTela.txtnrPedido, "", locTela.mskcdLocalReduzido)
-                                      For i As Integer = 0 To 1
-                                          Cadastros.Preenche(locTela, locTela.mskcdLocalReduzido, CStr(locOrgao),
-                                                             locTela.mskcdMaterial, CStr(locMateriais(i)), locTela.txtqtdePedida, CStr(3 + i),
-                                                             locTela.mskcdLocalReduzido)
-                                      Next
-                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
-                                      locNumero = locMensagens.Textos.Single().Replace("Pedido gravado sob número ", "").TrimEnd("."c)
-                                      locTela.Close()
-                                  End Using
+                                  Dim locNumero As String = PedidoTests.GravaPedido(locAlmox, locOrgao, locMateriais)
 
                                   Using locMensagens As New Mensagens(DialogResult.Yes)
-                                      Dim locTela = AbrePedido(locAlmox)
+                                      Dim locTela = PedidoTests.AbrePedido(locAlmox)
                                       Cadastros.Digita(locTela, locTela.txtnrPedido, locNumero.Split("/"c)(0), locTela.txtnrRequisicao)
                                       Assert.Equal({"Pedido já cadastrado! Deseja Alterar? "}, locMensagens.Textos)
                                       Assert.Equal(2, locTela.trgMaterial.Rows)

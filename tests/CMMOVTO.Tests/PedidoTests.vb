@@ -15,6 +15,30 @@ Public Class PedidoTests
         Return locTexto.Substring("Pedido gravado sob número ".Length).TrimEnd("."c)
     End Function
 
+    ''' <summary>Opens the consumption materials' order screen and types the storeroom and today's date.</summary>
+    Friend Shared Function AbrePedido(parAlmox As Integer) As Torravo.CM.frmPedido
+        Dim locTela = DirectCast(Telas.Abre("mnuPedMaterial"), Torravo.CM.frmPedido)
+        Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.txtnrPedido)
+        Return locTela
+    End Function
+
+    ''' <summary>Records, through the screen, an order of the storeroom's materials for the órgão (3, 4 ... of each, a new number); gives its number.</summary>
+    Friend Shared Function GravaPedido(parAlmox As Integer, parOrgao As Integer, parMateriais As Integer()) As String
+        Using locMensagens As New Mensagens(DialogResult.No)
+            Dim locTela = AbrePedido(parAlmox)
+            Cadastros.Digita(locTela, locTela.txtnrPedido, "", locTela.mskcdLocalReduzido)
+            For i As Integer = 0 To parMateriais.Length - 1
+                Cadastros.Preenche(locTela, locTela.mskcdLocalReduzido, CStr(parOrgao),
+                                   locTela.mskcdMaterial, CStr(parMateriais(i)), locTela.txtqtdePedida, CStr(3 + i),
+                                   locTela.mskcdLocalReduzido)
+            Next
+            Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+            Dim locNumero As String = Numero(locMensagens)
+            locTela.Close()
+            Return locNumero
+        End Using
+    End Function
+
     <Fact>
     Public Sub RecordsAnOrderOfConsumptionMaterials()
         Programa.ComCadastros(Sub(locCadastros)
@@ -22,23 +46,11 @@ Public Class PedidoTests
                                   Dim locUnidade As Integer = locCadastros.Unidade()
                                   Dim locMateriais = {locCadastros.Material(locUnidade), locCadastros.Material(locUnidade)}
                                   Dim locOrgao As Integer = locCadastros.Orgao()
-                                  Using locMensagens As New Mensagens(DialogResult.No)
-                                      Dim locTela = DirectCast(Telas.Abre("mnuPedMaterial"), Torravo.CM.frmPedido)
-                                      Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox),
-                                                         locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdLocalReduzido)
-                                      For i As Integer = 0 To 1
-                                          Cadastros.Preenche(locTela, locTela.mskcdLocalReduzido, CStr(locOrgao),
-                                                             locTela.mskcdMaterial, CStr(locMateriais(i)), locTela.txtqtdePedida, CStr(3 + i),
-                                                             locTela.mskcdLocalReduzido)
-                                      Next
-                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
-                                      Dim locNumero As String = Numero(locMensagens)
-                                      locTela.Close()
+                                  Dim locNumero As String = GravaPedido(locAlmox, locOrgao, locMateriais)
 
-                                      Assert.Equal("C|" & Today.ToString("dd/MM/yyyy"), Cadastros.Linhas("SELECT inAplicacao, dtPedido FROM Pedido WHERE cdAlmoxarifado = @p0 AND nrPedido = @p1", locAlmox, locNumero).Single())
-                                      Assert.Equal({locMateriais(0) & "|3|" & locOrgao, locMateriais(1) & "|4|" & locOrgao},
-                                                   Cadastros.Linhas("SELECT cdMaterial, qtdePedida, cdLocalReduzido FROM ItemPedido WHERE cdAlmoxarifado = @p0 AND nrPedido = @p1 ORDER BY cdMaterial", locAlmox, locNumero))
-                                  End Using
+                                  Assert.Equal("C|" & Today.ToString("dd/MM/yyyy"), Cadastros.Linhas("SELECT inAplicacao, dtPedido FROM Pedido WHERE cdAlmoxarifado = @p0 AND nrPedido = @p1", locAlmox, locNumero).Single())
+                                  Assert.Equal({locMateriais(0) & "|3|" & locOrgao, locMateriais(1) & "|4|" & locOrgao},
+                                               Cadastros.Linhas("SELECT cdMaterial, qtdePedida, cdLocalReduzido FROM ItemPedido WHERE cdAlmoxarifado = @p0 AND nrPedido = @p1 ORDER BY cdMaterial", locAlmox, locNumero))
                               End Sub)
     End Sub
 
