@@ -22,69 +22,67 @@ Public Class AcertoInventarioTests
 
     <Fact>
     Public Sub SetsTheBalancesOfTwoMaterialsToTheirCount()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros(), locMensagens As New Mensagens()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locMateriais = locCadastros.Materiais(locAlmox, {10, 2.5D}, {4, 1.25D})
-                                 Dim locMaterial1 As Integer = locMateriais(0), locMaterial2 As Integer = locMateriais(1)
-                                 Dim locMotivo As Integer = locCadastros.Motivo()
-                                 Dim locTela = Abre()
-                                 ' 13 counted where 10 were, 3 where 4 were.
-                                 Assert.Equal("10,0000", Acerto(locTela, locAlmox, "", locMotivo, locMaterial1))
-                                 Cadastros.Digita(locTela, locTela.mskAlterarSaldo, "13", locTela.trgMaterial)
-                                 Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
-                                 Acerto(locTela, locAlmox, "", locMotivo, locMaterial2)
-                                 Cadastros.Digita(locTela, locTela.mskAlterarSaldo, "3", locTela.trgMaterial)
-                                 Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
-                                 Assert.Equal({"Acerto de Inventário gravado sob o número 1/" & Today.Year & ".", "Acerto de Inventário gravado sob o número 2/" & Today.Year & "."}, locMensagens.Textos)
-                                 locTela.Close()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens()
+                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                      Dim locMateriais = locCadastros.Materiais(locAlmox, {10, 2.5D}, {4, 1.25D})
+                                      Dim locMaterial1 As Integer = locMateriais(0), locMaterial2 As Integer = locMateriais(1)
+                                      Dim locMotivo As Integer = locCadastros.Motivo()
+                                      Dim locTela = Abre()
+                                      ' 13 counted where 10 were, 3 where 4 were.
+                                      Assert.Equal("10,0000", Acerto(locTela, locAlmox, "", locMotivo, locMaterial1))
+                                      Cadastros.Digita(locTela, locTela.mskAlterarSaldo, "13", locTela.trgMaterial)
+                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Acerto(locTela, locAlmox, "", locMotivo, locMaterial2)
+                                      Cadastros.Digita(locTela, locTela.mskAlterarSaldo, "3", locTela.trgMaterial)
+                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Assert.Equal({"Acerto de Inventário gravado sob o número 1/" & Today.Year & ".", "Acerto de Inventário gravado sob o número 2/" & Today.Year & "."}, locMensagens.Textos)
+                                      locTela.Close()
 
-                                 Assert.Equal({locMaterial1 & "|8|1/" & Today.Year & "|3|0|2.5", locMaterial2 & "|9|2/" & Today.Year & "|0|1|1.25"},
-                                              Cadastros.Linhas("SELECT cdMaterial, cdOperacao, nrDocumento, qtdeEntrada, qtdeSaida, vlCustoItem FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao <> 0 ORDER BY nrLancamento", locAlmox))
-                                 Assert.Equal({locMaterial1 & "|13|32.5|2.5", locMaterial2 & "|3|3.75|1.25"},
-                                              Cadastros.Saldos(locAlmox))
-                             End Using
-                         End Sub)
+                                      Assert.Equal({locMaterial1 & "|8|1/" & Today.Year & "|3|0|2.5", locMaterial2 & "|9|2/" & Today.Year & "|0|1|1.25"},
+                                                   Cadastros.Linhas("SELECT cdMaterial, cdOperacao, nrDocumento, qtdeEntrada, qtdeSaida, vlCustoItem FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao <> 0 ORDER BY nrLancamento", locAlmox))
+                                      Assert.Equal({locMaterial1 & "|13|32.5|2.5", locMaterial2 & "|3|3.75|1.25"},
+                                                   Cadastros.Saldos(locAlmox))
+                                  End Using
+                              End Sub)
     End Sub
 
     <Fact>
     Public Sub RefusesAnUnknownMaterialOrReasonAndReversesAnAdjustment()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros(), locMensagens As New Mensagens()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locMaterial As Integer = locCadastros.Material(locCadastros.Unidade())
-                                 locCadastros.Saldo(locAlmox, locMaterial, 10, 2.5D)
-                                 Dim locMotivo As Integer = locCadastros.Motivo()
-                                 Dim locTela = Abre()
-                                 Acerto(locTela, locAlmox, "", locMotivo + 1, locMaterial + 1)
-                                 Assert.Equal("Motivo não cadastrado.", locMensagens.Textos.First())
-                                 locMensagens.Textos.Clear()
-                                 Cadastros.Preenche(locTela, locTela.mskcdMotivo, CStr(locMotivo), locTela.mskcdMaterial, CStr(locMaterial + 1), locTela.mskAlterarSaldo)
-                                 Assert.Equal("Material não cadastro.", locMensagens.Textos.First())
-                                 locMensagens.Textos.Clear()
-                                 locTela.Close()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens()
+                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                      Dim locMaterial As Integer = locCadastros.Material(locCadastros.Unidade())
+                                      locCadastros.Saldo(locAlmox, locMaterial, 10, 2.5D)
+                                      Dim locMotivo As Integer = locCadastros.Motivo()
+                                      Dim locTela = Abre()
+                                      Acerto(locTela, locAlmox, "", locMotivo + 1, locMaterial + 1)
+                                      Assert.Equal("Motivo não cadastrado.", locMensagens.Textos.First())
+                                      locMensagens.Textos.Clear()
+                                      Cadastros.Preenche(locTela, locTela.mskcdMotivo, CStr(locMotivo), locTela.mskcdMaterial, CStr(locMaterial + 1), locTela.mskAlterarSaldo)
+                                      Assert.Equal("Material não cadastro.", locMensagens.Textos.First())
+                                      locMensagens.Textos.Clear()
+                                      locTela.Close()
 
-                                 locTela = Abre()
-                                 Acerto(locTela, locAlmox, "", locMotivo, locMaterial)
-                                 Cadastros.Digita(locTela, locTela.mskAlterarSaldo, "7", locTela.trgMaterial)
-                                 Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
-                                 Assert.Equal({locMaterial & "|7|17.5|2.5"}, Cadastros.Saldos(locAlmox))
-                                 locMensagens.Textos.Clear()
-                                 Acerto(locTela, locAlmox, "1/" & Today.Year, locMotivo, locMaterial)
-                                 ' Typed again with its number, the adjustment may be reversed.
-                                 Assert.True(locTela.sbbButtonBar.Buttons("Estorna").Enabled)
-                                 Using New DadosEstorno("Estorno de teste")
-                                     Cadastros.Clica(locTela, locTela.sbbButtonBar, "Estorna")
-                                 End Using
-                                 Assert.StartsWith("O estorno deste Acerto de Saldo irá alterar o saldo do material.", locMensagens.Textos.Single())
-                                 Assert.EndsWith("Confirma a Estorno?", locMensagens.Textos.Single())
-                                 locTela.Close()
-                                 Assert.Equal({locMaterial & "|10|25|2.5"}, Cadastros.Saldos(locAlmox))
-                                 Assert.Equal({"9|3|2.5"}, Cadastros.Linhas("SELECT cdOperacao, qtdeSaida, vlCustoItem FROM MovimentoEstorno WHERE cdAlmoxarifado = @p0", locAlmox))
-                             End Using
-                         End Sub)
+                                      locTela = Abre()
+                                      Acerto(locTela, locAlmox, "", locMotivo, locMaterial)
+                                      Cadastros.Digita(locTela, locTela.mskAlterarSaldo, "7", locTela.trgMaterial)
+                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Assert.Equal({locMaterial & "|7|17.5|2.5"}, Cadastros.Saldos(locAlmox))
+                                      locMensagens.Textos.Clear()
+                                      Acerto(locTela, locAlmox, "1/" & Today.Year, locMotivo, locMaterial)
+                                      ' Typed again with its number, the adjustment may be reversed.
+                                      Assert.True(locTela.sbbButtonBar.Buttons("Estorna").Enabled)
+                                      Using New DadosEstorno("Estorno de teste")
+                                          Cadastros.Clica(locTela, locTela.sbbButtonBar, "Estorna")
+                                      End Using
+                                      Assert.StartsWith("O estorno deste Acerto de Saldo irá alterar o saldo do material.", locMensagens.Textos.Single())
+                                      Assert.EndsWith("Confirma a Estorno?", locMensagens.Textos.Single())
+                                      locTela.Close()
+                                      Assert.Equal({locMaterial & "|10|25|2.5"}, Cadastros.Saldos(locAlmox))
+                                      Assert.Equal({"9|3|2.5"}, Cadastros.Linhas("SELECT cdOperacao, qtdeSaida, vlCustoItem FROM MovimentoEstorno WHERE cdAlmoxarifado = @p0", locAlmox))
+                                  End Using
+                              End Sub)
     End Sub
 
 End Class

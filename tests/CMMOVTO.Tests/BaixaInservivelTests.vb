@@ -22,47 +22,45 @@ Public Class BaixaInservivelTests
 
     <Fact>
     Public Sub WritesOffUnitsOfTwoMaterials()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros(), locMensagens As New Mensagens()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locMateriais = locCadastros.Materiais(locAlmox, {10, 2.5D}, {4, 1.25D})
-                                 Dim locMaterial1 As Integer = locMateriais(0), locMaterial2 As Integer = locMateriais(1)
-                                 Dim locTela = AbreBaixa(locAlmox, locCadastros.Motivo())
-                                 Item(locTela, locMaterial1, "3")
-                                 Item(locTela, locMaterial2, "1")
-                                 Assert.Empty(locMensagens.Textos)
-                                 Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
-                                 Assert.Equal({"Baixa de inservível número 1/" & Today.Year & " gravada."}, locMensagens.Textos)
-                                 locTela.Close()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens()
+                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                      Dim locMateriais = locCadastros.Materiais(locAlmox, {10, 2.5D}, {4, 1.25D})
+                                      Dim locMaterial1 As Integer = locMateriais(0), locMaterial2 As Integer = locMateriais(1)
+                                      Dim locTela = AbreBaixa(locAlmox, locCadastros.Motivo())
+                                      Item(locTela, locMaterial1, "3")
+                                      Item(locTela, locMaterial2, "1")
+                                      Assert.Empty(locMensagens.Textos)
+                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Assert.Equal({"Baixa de inservível número 1/" & Today.Year & " gravada."}, locMensagens.Textos)
+                                      locTela.Close()
 
-                                 Assert.Equal({"1/" & Today.Year}, Cadastros.Linhas("SELECT nrBaixaInservivel FROM BaixaInservivel WHERE cdAlmoxarifado = @p0", locAlmox))
-                                 Assert.Equal({locMaterial1 & "|1/" & Today.Year & "|3|2.5", locMaterial2 & "|1/" & Today.Year & "|1|1.25"},
-                                              Cadastros.Linhas("SELECT cdMaterial, nrBaixaInservivel, qtdeSaida, vlCustoItem FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 15 ORDER BY cdMaterial", locAlmox))
-                                 Assert.Equal({locMaterial1 & "|7|17.5|2.5", locMaterial2 & "|3|3.75|1.25"},
-                                              Cadastros.Saldos(locAlmox))
-                             End Using
-                         End Sub)
+                                      Assert.Equal({"1/" & Today.Year}, Cadastros.Linhas("SELECT nrBaixaInservivel FROM BaixaInservivel WHERE cdAlmoxarifado = @p0", locAlmox))
+                                      Assert.Equal({locMaterial1 & "|1/" & Today.Year & "|3|2.5", locMaterial2 & "|1/" & Today.Year & "|1|1.25"},
+                                                   Cadastros.Linhas("SELECT cdMaterial, nrBaixaInservivel, qtdeSaida, vlCustoItem FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 15 ORDER BY cdMaterial", locAlmox))
+                                      Assert.Equal({locMaterial1 & "|7|17.5|2.5", locMaterial2 & "|3|3.75|1.25"},
+                                                   Cadastros.Saldos(locAlmox))
+                                  End Using
+                              End Sub)
     End Sub
 
     <Fact>
     Public Sub RefusesAnUnknownMaterialAndMoreThanTheBalance()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros(), locMensagens As New Mensagens()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locMaterial As Integer = locCadastros.Material(locCadastros.Unidade())
-                                 locCadastros.Saldo(locAlmox, locMaterial, 4, 1.25D)
-                                 Dim locTela = AbreBaixa(locAlmox, locCadastros.Motivo())
-                                 Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial + 1), locTela.mskqtdBaixar)
-                                 Assert.Equal("Material não cadastrado.", locMensagens.Textos.First())
-                                 locMensagens.Textos.Clear()
-                                 Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.mskqtdBaixar, "5", locTela.mskdsJustificativa)
-                                 Assert.Equal("Não há saldo suficiente para efetuar a operação.", locMensagens.Textos.First())
-                                 locTela.Close()
-                                 Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 15", locAlmox)))
-                             End Using
-                         End Sub)
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens()
+                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                      Dim locMaterial As Integer = locCadastros.Material(locCadastros.Unidade())
+                                      locCadastros.Saldo(locAlmox, locMaterial, 4, 1.25D)
+                                      Dim locTela = AbreBaixa(locAlmox, locCadastros.Motivo())
+                                      Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMaterial + 1), locTela.mskqtdBaixar)
+                                      Assert.Equal("Material não cadastrado.", locMensagens.Textos.First())
+                                      locMensagens.Textos.Clear()
+                                      Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.mskqtdBaixar, "5", locTela.mskdsJustificativa)
+                                      Assert.Equal("Não há saldo suficiente para efetuar a operação.", locMensagens.Textos.First())
+                                      locTela.Close()
+                                      Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 15", locAlmox)))
+                                  End Using
+                              End Sub)
     End Sub
 
 End Class

@@ -25,55 +25,53 @@ Public Class DoacaoTests
 
     <Fact>
     Public Sub RecordsTheDonationOfTwoMaterials()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros(), locMensagens As New Mensagens()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locMateriais = locCadastros.Materiais(locAlmox, {10, 2.5D}, {})
-                                 Dim locMaterial1 As Integer = locMateriais(0), locMaterial2 As Integer = locMateriais(1)
-                                 locCadastros.Parametro("inNrOrdemNotaRecebimento", -1)
-                                 Dim locTela = AbreDoacao(locAlmox, locCadastros.Fornecedor(), locCadastros.CFOP())
-                                 Item(locTela, locMaterial1, "4", "3,00")
-                                 Item(locTela, locMaterial2, "2", "5,00")
-                                 Cadastros.Digita(locTela, locTela.txtVlNota, "22,00", locTela.trgMaterial)
-                                 Assert.Empty(locMensagens.Textos)
-                                 Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
-                                 Assert.Equal({"Nota de Compra gravação sob o número da Ordem de Recebimento 1."}, locMensagens.Textos)
-                                 locTela.Close()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens()
+                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                      Dim locMateriais = locCadastros.Materiais(locAlmox, {10, 2.5D}, {})
+                                      Dim locMaterial1 As Integer = locMateriais(0), locMaterial2 As Integer = locMateriais(1)
+                                      locCadastros.Parametro("inNrOrdemNotaRecebimento", -1)
+                                      Dim locTela = AbreDoacao(locAlmox, locCadastros.Fornecedor(), locCadastros.CFOP())
+                                      Item(locTela, locMaterial1, "4", "3,00")
+                                      Item(locTela, locMaterial2, "2", "5,00")
+                                      Cadastros.Digita(locTela, locTela.txtVlNota, "22,00", locTela.trgMaterial)
+                                      Assert.Empty(locMensagens.Textos)
+                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Assert.Equal({"Nota de Compra gravação sob o número da Ordem de Recebimento 1."}, locMensagens.Textos)
+                                      locTela.Close()
 
-                                 Assert.Equal({"55|-1|1|22"}, Cadastros.Linhas("SELECT nrNota, inDoacao, nrOrdemNota, vlTotalNota FROM NotaFiscal WHERE cdAlmoxarifado = @p0", locAlmox))
-                                 Assert.Equal({locMaterial1 & "|4|3", locMaterial2 & "|2|5"},
-                                              Cadastros.Linhas("SELECT cdMaterial, qtdeEntrada, vlCustoItem FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 7 ORDER BY cdMaterial", locAlmox))
-                                 Assert.Equal({locMaterial1 & "|14|37|2.6429", locMaterial2 & "|2|10|5"},
-                                              Cadastros.Saldos(locAlmox))
-                             End Using
-                         End Sub)
+                                      Assert.Equal({"55|-1|1|22"}, Cadastros.Linhas("SELECT nrNota, inDoacao, nrOrdemNota, vlTotalNota FROM NotaFiscal WHERE cdAlmoxarifado = @p0", locAlmox))
+                                      Assert.Equal({locMaterial1 & "|4|3", locMaterial2 & "|2|5"},
+                                                   Cadastros.Linhas("SELECT cdMaterial, qtdeEntrada, vlCustoItem FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 7 ORDER BY cdMaterial", locAlmox))
+                                      Assert.Equal({locMaterial1 & "|14|37|2.6429", locMaterial2 & "|2|10|5"},
+                                                   Cadastros.Saldos(locAlmox))
+                                  End Using
+                              End Sub)
     End Sub
 
     <Fact>
     Public Sub RefusesAnUnknownCFOPOrMaterialAndAZeroQuantity()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros(), locMensagens As New Mensagens()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locMaterial As Integer = locCadastros.Material(locCadastros.Unidade())
-                                 Dim locTela = AbreDoacao(locAlmox, locCadastros.Fornecedor(), 0)
-                                 Assert.Equal("Operação não cadastrada.", locMensagens.Textos.First())
-                                 locMensagens.Textos.Clear()
-                                 Cadastros.Preenche(locTela, locTela.mskcdCFOP, CStr(locCadastros.CFOP()),
-                                                    locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdMaterial, CStr(locMaterial + 1),
-                                                    locTela.txtqtdeMaterial)
-                                 Assert.Equal("Material não cadastrado ou não é Material de Consumo.", locMensagens.Textos.First())
-                                 locMensagens.Textos.Clear()
-                                 Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.txtqtdeMaterial, "0", locTela.txtvlCustoUnitario)
-                                 Assert.Equal("O campo ""Quantidade:"" deve ser preenchido com um valor numérico diferente de zero.", locMensagens.Textos.First())
-                                 locMensagens.Textos.Clear()
-                                 Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
-                                 Assert.Equal("Informe pelo menos um material.", locMensagens.Textos.Last())
-                                 locTela.Close()
-                                 Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM NotaFiscal WHERE cdAlmoxarifado = @p0", locAlmox)))
-                             End Using
-                         End Sub)
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens()
+                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                      Dim locMaterial As Integer = locCadastros.Material(locCadastros.Unidade())
+                                      Dim locTela = AbreDoacao(locAlmox, locCadastros.Fornecedor(), 0)
+                                      Assert.Equal("Operação não cadastrada.", locMensagens.Textos.First())
+                                      locMensagens.Textos.Clear()
+                                      Cadastros.Preenche(locTela, locTela.mskcdCFOP, CStr(locCadastros.CFOP()),
+                                                         locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdMaterial, CStr(locMaterial + 1),
+                                                         locTela.txtqtdeMaterial)
+                                      Assert.Equal("Material não cadastrado ou não é Material de Consumo.", locMensagens.Textos.First())
+                                      locMensagens.Textos.Clear()
+                                      Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.txtqtdeMaterial, "0", locTela.txtvlCustoUnitario)
+                                      Assert.Equal("O campo ""Quantidade:"" deve ser preenchido com um valor numérico diferente de zero.", locMensagens.Textos.First())
+                                      locMensagens.Textos.Clear()
+                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Assert.Equal("Informe pelo menos um material.", locMensagens.Textos.Last())
+                                      locTela.Close()
+                                      Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM NotaFiscal WHERE cdAlmoxarifado = @p0", locAlmox)))
+                                  End Using
+                              End Sub)
     End Sub
 
 End Class

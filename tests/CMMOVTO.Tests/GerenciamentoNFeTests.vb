@@ -35,52 +35,50 @@ Public Class GerenciamentoNFeTests
 
     <Fact>
     Public Sub DiscardsTwoNFeWithTheirReason()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros(), locMensagens As New Mensagens()
-                                 Dim locFornecedor As Integer = locCadastros.Fornecedor()
-                                 Dim locMotivo As Integer = locCadastros.Motivo()
-                                 Try
-                                     NFe(locFornecedor, "501")
-                                     NFe(locFornecedor, "502")
-                                     Dim locTela = Consulta()
-                                     ' Both are listed, checked as the list starts.
-                                     Assert.Equal({"-1|Compra||35260000000000000000000000000000000000000501|Fornecedor de teste|" & Today.ToString("dd/MM/yyyy") & "|501",
-                                                   "-1|Compra||35260000000000000000000000000000000000000502|Fornecedor de teste|" & Today.ToString("dd/MM/yyyy") & "|502"},
-                                                  Telas.Celulas(Telas.Grade(locTela, "trgDocumentos")).Select(Function(l) String.Join("|", l.Split("|"c).Take(7))).ToList())
-                                     Descarta(locTela, "Motivo de teste")
-                                     Assert.Equal({"Descarte concluído com sucesso."}, locMensagens.Textos)
-                                     locTela.Close()
-                                     Assert.Equal({"501|12|" & Today.ToString("dd/MM/yyyy") & "|" & SULibrary.modSULIB.glbCdUsuario & "|" & locMotivo, "502|12|" & Today.ToString("dd/MM/yyyy") & "|" & SULibrary.modSULIB.glbCdUsuario & "|" & locMotivo},
-                                                  Cadastros.Linhas("SELECT NR_NOTA_FISCAL, FK_NFE_NFSE_SITUACAO, DT_DESCARTE, CD_USUARIO_DESCARTE, CD_MOTIVO_DESCARTE FROM NFE WHERE CD_FORNECEDOR = @p0 ORDER BY NR_NOTA_FISCAL", locFornecedor))
-                                 Finally
-                                     SULibrary.modSUSQL.supExecutaParametros("DELETE FROM NFE WHERE CD_FORNECEDOR = @p0", locFornecedor)
-                                 End Try
-                             End Using
-                         End Sub)
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens()
+                                      Dim locFornecedor As Integer = locCadastros.Fornecedor()
+                                      Dim locMotivo As Integer = locCadastros.Motivo()
+                                      Try
+                                          NFe(locFornecedor, "501")
+                                          NFe(locFornecedor, "502")
+                                          Dim locTela = Consulta()
+                                          ' Both are listed, checked as the list starts.
+                                          Assert.Equal({"-1|Compra||35260000000000000000000000000000000000000501|Fornecedor de teste|" & Today.ToString("dd/MM/yyyy") & "|501",
+                                                        "-1|Compra||35260000000000000000000000000000000000000502|Fornecedor de teste|" & Today.ToString("dd/MM/yyyy") & "|502"},
+                                                       Telas.Celulas(Telas.Grade(locTela, "trgDocumentos")).Select(Function(l) String.Join("|", l.Split("|"c).Take(7))).ToList())
+                                          Descarta(locTela, "Motivo de teste")
+                                          Assert.Equal({"Descarte concluído com sucesso."}, locMensagens.Textos)
+                                          locTela.Close()
+                                          Assert.Equal({"501|12|" & Today.ToString("dd/MM/yyyy") & "|" & SULibrary.modSULIB.glbCdUsuario & "|" & locMotivo, "502|12|" & Today.ToString("dd/MM/yyyy") & "|" & SULibrary.modSULIB.glbCdUsuario & "|" & locMotivo},
+                                                       Cadastros.Linhas("SELECT NR_NOTA_FISCAL, FK_NFE_NFSE_SITUACAO, DT_DESCARTE, CD_USUARIO_DESCARTE, CD_MOTIVO_DESCARTE FROM NFE WHERE CD_FORNECEDOR = @p0 ORDER BY NR_NOTA_FISCAL", locFornecedor))
+                                      Finally
+                                          SULibrary.modSUSQL.supExecutaParametros("DELETE FROM NFE WHERE CD_FORNECEDOR = @p0", locFornecedor)
+                                      End Try
+                                  End Using
+                              End Sub)
     End Sub
 
     <Fact>
     Public Sub RefusesToDiscardAnNFeANotaUses()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros(), locMensagens As New Mensagens()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locFornecedor As Integer = locCadastros.Fornecedor()
-                                 locCadastros.Motivo()
-                                 Try
-                                     Dim locPkid As Integer = NFe(locFornecedor, "503")
-                                     SULibrary.modSUSQL.supExecutaParametros("INSERT INTO NotaFiscal (cdAlmoxarifado, cdFornecedor, nrNota, nrSerie, FK_NFE) VALUES (@p0, @p1, '503', '1', @p2)", locAlmox, locFornecedor, locPkid)
-                                     Dim locTela = Consulta()
-                                     Descarta(locTela, "Motivo de teste")
-                                     locTela.Close()
-                                     Assert.Equal({"O documento está vinculado a uma nota de compra e não pode ser descartado."}, locMensagens.Textos)
-                                     Assert.Equal({"10|"}, Cadastros.Linhas("SELECT FK_NFE_NFSE_SITUACAO, DT_DESCARTE FROM NFE WHERE PKID = @p0", locPkid))
-                                 Finally
-                                     SULibrary.modSUSQL.supExecutaParametros("DELETE FROM NFE WHERE CD_FORNECEDOR = @p0", locFornecedor)
-                                 End Try
-                             End Using
-                         End Sub)
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens()
+                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                      Dim locFornecedor As Integer = locCadastros.Fornecedor()
+                                      locCadastros.Motivo()
+                                      Try
+                                          Dim locPkid As Integer = NFe(locFornecedor, "503")
+                                          SULibrary.modSUSQL.supExecutaParametros("INSERT INTO NotaFiscal (cdAlmoxarifado, cdFornecedor, nrNota, nrSerie, FK_NFE) VALUES (@p0, @p1, '503', '1', @p2)", locAlmox, locFornecedor, locPkid)
+                                          Dim locTela = Consulta()
+                                          Descarta(locTela, "Motivo de teste")
+                                          locTela.Close()
+                                          Assert.Equal({"O documento está vinculado a uma nota de compra e não pode ser descartado."}, locMensagens.Textos)
+                                          Assert.Equal({"10|"}, Cadastros.Linhas("SELECT FK_NFE_NFSE_SITUACAO, DT_DESCARTE FROM NFE WHERE PKID = @p0", locPkid))
+                                      Finally
+                                          SULibrary.modSUSQL.supExecutaParametros("DELETE FROM NFE WHERE CD_FORNECEDOR = @p0", locFornecedor)
+                                      End Try
+                                  End Using
+                              End Sub)
     End Sub
 
 End Class

@@ -27,26 +27,25 @@ Public Class ManutencaoLoteTests
 
     <Fact>
     Public Sub RenamesTheLotsOfTwoMaterialsAndChangesTheirValidity()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros(), locMensagens As New Mensagens(DialogResult.Yes)
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locMateriais = locCadastros.Materiais(locAlmox, {10, 2.5D}, {4, 1.25D})
-                                 Dim locMaterial1 As Integer = locMateriais(0), locMaterial2 As Integer = locMateriais(1)
-                                 locCadastros.Lote(locAlmox, locMaterial1, "L1", Today.AddYears(1), 10)
-                                 locCadastros.Lote(locAlmox, locMaterial2, "L2", Today.AddYears(1), 4)
-                                 Dim locTela = Abre()
-                                 Altera(locTela, locMaterial1, "L1", "N1", Today.AddYears(2))
-                                 Altera(locTela, locMaterial2, "L2", "N2", Today.AddYears(3))
-                                 Assert.Equal(2, locMensagens.Textos.Count)
-                                 Assert.StartsWith("Deseja alterar:", locMensagens.Textos(0))
-                                 Assert.Contains("a decrição do Lote De: L1 Para: N1", locMensagens.Textos(0))
-                                 Assert.Contains("a data de validade do Lote L1 De: " & Today.AddYears(1).ToString("dd/MM/yyyy") & " Para: " & Today.AddYears(2).ToString("dd/MM/yyyy"), locMensagens.Textos(0))
-                                 locTela.Close()
-                                 Assert.Equal({locMaterial1 & "|N1|" & Today.AddYears(2).ToString("dd/MM/yyyy") & "|10|N1|" & Today.AddYears(2).ToString("dd/MM/yyyy"),
-                                               locMaterial2 & "|N2|" & Today.AddYears(3).ToString("dd/MM/yyyy") & "|4|N2|" & Today.AddYears(3).ToString("dd/MM/yyyy")}, Lotes(locAlmox))
-                             End Using
-                         End Sub)
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens(DialogResult.Yes)
+                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                      Dim locMateriais = locCadastros.Materiais(locAlmox, {10, 2.5D}, {4, 1.25D})
+                                      Dim locMaterial1 As Integer = locMateriais(0), locMaterial2 As Integer = locMateriais(1)
+                                      locCadastros.Lote(locAlmox, locMaterial1, "L1", Today.AddYears(1), 10)
+                                      locCadastros.Lote(locAlmox, locMaterial2, "L2", Today.AddYears(1), 4)
+                                      Dim locTela = Abre()
+                                      Altera(locTela, locMaterial1, "L1", "N1", Today.AddYears(2))
+                                      Altera(locTela, locMaterial2, "L2", "N2", Today.AddYears(3))
+                                      Assert.Equal(2, locMensagens.Textos.Count)
+                                      Assert.StartsWith("Deseja alterar:", locMensagens.Textos(0))
+                                      Assert.Contains("a decrição do Lote De: L1 Para: N1", locMensagens.Textos(0))
+                                      Assert.Contains("a data de validade do Lote L1 De: " & Today.AddYears(1).ToString("dd/MM/yyyy") & " Para: " & Today.AddYears(2).ToString("dd/MM/yyyy"), locMensagens.Textos(0))
+                                      locTela.Close()
+                                      Assert.Equal({locMaterial1 & "|N1|" & Today.AddYears(2).ToString("dd/MM/yyyy") & "|10|N1|" & Today.AddYears(2).ToString("dd/MM/yyyy"),
+                                                    locMaterial2 & "|N2|" & Today.AddYears(3).ToString("dd/MM/yyyy") & "|4|N2|" & Today.AddYears(3).ToString("dd/MM/yyyy")}, Lotes(locAlmox))
+                                  End Using
+                              End Sub)
     End Sub
 
     <Fact>

@@ -81,26 +81,24 @@ Public Class RecepcaoBensTests
 
     <Fact>
     Public Sub RecordsTheReceiptOfTwoGoods()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros(), locMensagens As New Mensagens()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locUG As Integer = CInt(Telas.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmox))
-                                 Recebe(locCadastros, locMensagens, 2, "88", "B", 12, Function(f) Abre(locUG, f))
-                             End Using
-                         End Sub)
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens()
+                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                      Dim locUG As Integer = CInt(Telas.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmox))
+                                      Recebe(locCadastros, locMensagens, 2, "88", "B", 12, Function(f) Abre(locUG, f))
+                                  End Using
+                              End Sub)
     End Sub
 
     <Fact>
     Public Sub RefusesAnUnknownSupplierAConsumptionMaterialAndAZeroQuantity()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros(), locMensagens As New Mensagens()
-                                 Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                 Dim locUG As Integer = CInt(Telas.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmox))
-                                 Recusa(locCadastros, locMensagens, 2, "Produto não cadastrado ou não é Bem Patrimonial.", Function(f) Abre(locUG, f))
-                             End Using
-                         End Sub)
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens()
+                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                      Dim locUG As Integer = CInt(Telas.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmox))
+                                      Recusa(locCadastros, locMensagens, 2, "Produto não cadastrado ou não é Bem Patrimonial.", Function(f) Abre(locUG, f))
+                                  End Using
+                              End Sub)
     End Sub
 
 End Class

@@ -18,22 +18,20 @@ Public Class RecepcaoObrasTests
 
     <Fact>
     Public Sub RecordsTheReceiptOfTwoWorksItems()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros(), locMensagens As New Mensagens()
-                                 RecepcaoBensTests.Recebe(locCadastros, locMensagens, 3, "99", "O", 13, AddressOf Abre)
-                             End Using
-                         End Sub)
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens()
+                                      RecepcaoBensTests.Recebe(locCadastros, locMensagens, 3, "99", "O", 13, AddressOf Abre)
+                                  End Using
+                              End Sub)
     End Sub
 
     <Fact>
     Public Sub RefusesAnUnknownSupplierAConsumptionMaterialAndAZeroQuantity()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Using locCadastros As New Cadastros(), locMensagens As New Mensagens()
-                                 RecepcaoBensTests.Recusa(locCadastros, locMensagens, 3, "Produto não cadastrado ou não é Obras e Serviços.", AddressOf Abre)
-                             End Using
-                         End Sub)
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens()
+                                      RecepcaoBensTests.Recusa(locCadastros, locMensagens, 3, "Produto não cadastrado ou não é Obras e Serviços.", AddressOf Abre)
+                                  End Using
+                              End Sub)
     End Sub
 
 End Class
