@@ -16,7 +16,6 @@ Public Class SolicitacaoTransferenciaTests
                                   Dim locMateriais = locCadastros.Materiais(locSolicitado, {10D, 2.5D}, {10D, 2.5D})
 
                                   Using locMensagens As New Mensagens(DialogResult.No)
-                                      Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
                                       Dim locTela = DirectCast(Telas.Abre("mnuSolicitaTransf"), Torravo.CM.frmSolicitaTransferencia)
                                       Cadastros.Preenche(locTela, locTela.mskSolicitante, CStr(locSolicitante),
                                                          locTela.mskDtSolicitacao, Today.ToString("dd/MM/yyyy"), locTela.mskNrSolicitacao, "",
