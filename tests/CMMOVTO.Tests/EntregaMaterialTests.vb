@@ -56,13 +56,8 @@ Public Class EntregaMaterialTests
                              Try
                                  Using locCadastros As New Cadastros()
                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                     Dim locUnidade As Integer = locCadastros.Unidade()
-                                     Dim locMateriais = {locCadastros.Material(locUnidade), locCadastros.Material(locUnidade)}
-                                     For Each locMaterial In locMateriais
-                                         locCadastros.Saldo(locAlmox, locMaterial, 10D, 2.5D)
-                                         SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET inLiberaAF = -1 WHERE cdMaterial = @p0", locMaterial)
-                                     Next
-                                     RequisicaoTests.IntegracaoAF(locCadastros)
+                                     Dim locMateriais = locCadastros.Materiais(locAlmox, {10D, 2.5D}, {10D, 2.5D})
+                                     RequisicaoTests.IntegracaoAF(locCadastros, locMateriais)
                                      locCadastros.Parametro("inRequisicaoPendente", -1)
                                      Dim locRequisicao As String = RequisicaoTests.DigitaRequisicao(True, locAlmox, locCadastros.Orgao(), locCadastros.Projeto(), locMateriais, {3, 4})
 

@@ -52,9 +52,13 @@ Public Class RequisicaoTests
 
     ''' <summary>
     ''' The AF integration switched on as Parâmetros Gerais does (the parameter restored by the
-    ''' register's Dispose), with the AF menu entries a start with it on leaves enabled.
+    ''' register's Dispose), with the AF menu entries a start with it on leaves enabled, and the
+    ''' materials given released to AF (inLiberaAF).
     ''' </summary>
-    Friend Shared Sub IntegracaoAF(parCadastros As Cadastros)
+    Friend Shared Sub IntegracaoAF(parCadastros As Cadastros, parMateriais As Integer())
+        For Each locMaterial In parMateriais
+            SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET inLiberaAF = -1 WHERE cdMaterial = @p0", locMaterial)
+        Next
         parCadastros.Parametro("inIntegradoAF", -1)
         Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
         For Each locMenu In {locMdi.mnuAFcetil, locMdi.mnuDReqAFcetil, locMdi.mnuEntregaAFcetil}
@@ -140,15 +144,10 @@ Public Class RequisicaoTests
                              Try
                                  Using locCadastros As New Cadastros()
                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                     Dim locUnidade As Integer = locCadastros.Unidade()
-                                     Dim locMateriais = {locCadastros.Material(locUnidade), locCadastros.Material(locUnidade)}
+                                     Dim locMateriais = locCadastros.Materiais(locAlmox, {10D, 2.5D}, {10D, 2.5D})
                                      Dim locOrgao As Integer = locCadastros.Orgao()
                                      Dim locProjeto As Integer = locCadastros.Projeto()
-                                     For Each locMaterial In locMateriais
-                                         locCadastros.Saldo(locAlmox, locMaterial, 10D, 2.5D)
-                                         SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET inLiberaAF = -1 WHERE cdMaterial = @p0", locMaterial)
-                                     Next
-                                     IntegracaoAF(locCadastros)
+                                     IntegracaoAF(locCadastros, locMateriais)
 
                                      Dim locNumero As String = DigitaRequisicao(True, locAlmox, locOrgao, locProjeto, locMateriais, {3, 4})
                                      Assert.Equal("AF|" & locOrgao, Cadastros.Linhas("SELECT dsSistemaDestino, cdLocalReduzido FROM Requisicao WHERE cdAlmoxarifado = @p0 AND nrRequisicao = @p1", locAlmox, locNumero).Single())
