@@ -35,8 +35,7 @@ Public Class DevolucaoRequisicaoTests
                                   Assert.Matches("^Devolução número \S+ gravada\.$", locTexto)
                                   Assert.Equal({locMateriais(0) & "|" & locRequisicao & "|1|8", locMateriais(1) & "|" & locRequisicao & "|2|8"},
                                                Cadastros.Linhas("SELECT cdMaterial, nrRequisicao, qtdeEntrada, sldQuantidade FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 3 ORDER BY cdMaterial", locAlmox))
-                                  Assert.Equal({locMateriais(0) & "|8|20", locMateriais(1) & "|8|20"},
-                                               Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
+                                  Assert.Equal({locMateriais(0) & "|8|20|2.5", locMateriais(1) & "|8|20|2.5"}, Cadastros.Saldos(locAlmox))
                               End Sub)
     End Sub
 

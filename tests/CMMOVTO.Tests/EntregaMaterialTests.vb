@@ -43,8 +43,7 @@ Public Class EntregaMaterialTests
                                   Assert.Equal(locRequisicao, Telas.Valor("SELECT nrRequisicao FROM Recibo WHERE cdAlmoxarifado = @p0 AND nrRecibo = @p1", locAlmox, locRecibo))
                                   Assert.Equal({locMateriais(0) & "|2|8", locMateriais(1) & "|4|6"},
                                                Cadastros.Linhas("SELECT cdMaterial, qtdeFornecida, sldQuantidade FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1 AND nrRecibo = @p1 ORDER BY cdMaterial", locAlmox, locRecibo))
-                                  Assert.Equal({locMateriais(0) & "|8|20", locMateriais(1) & "|6|15"},
-                                               Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
+                                  Assert.Equal({locMateriais(0) & "|8|20|2.5", locMateriais(1) & "|6|15|2.5"}, Cadastros.Saldos(locAlmox))
                               End Sub)
     End Sub
 
@@ -66,8 +65,7 @@ Public Class EntregaMaterialTests
                                      Assert.Contains("Recibo número " & locRecibo & " gravado.", locMensagens)
                                      Assert.Equal({locMateriais(0) & "|2|8", locMateriais(1) & "|4|6"},
                                                   Cadastros.Linhas("SELECT cdMaterial, qtdeFornecida, sldQuantidade FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1 AND nrRecibo = @p1 ORDER BY cdMaterial", locAlmox, locRecibo))
-                                     Assert.Equal({locMateriais(0) & "|8|20", locMateriais(1) & "|6|15"},
-                                                  Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
+                                     Assert.Equal({locMateriais(0) & "|8|20|2.5", locMateriais(1) & "|6|15|2.5"}, Cadastros.Saldos(locAlmox))
                                  End Using
                              Finally
                                  RequisicaoTests.SemIntegracaoAF()

@@ -41,8 +41,7 @@ Public Class RequisicaoRegrasTests
                                                 locMateriais(1) & "||4|0|0|10", locMateriais(1) & "|" & locRecibo & "|0|4|4|6"},
                                                Cadastros.Linhas("SELECT cdMaterial, CASE WHEN qtdeFornecida = 0 THEN '' ELSE nrRecibo END, qtdeRequisitada, qtdeFornecida, qtdeSaida, sldQuantidade FROM Movimento" &
                                                                 " WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1 AND nrDocumento = @p1 ORDER BY cdMaterial, nrLancamento", locAlmox, locRequisicao))
-                                  Assert.Equal({locMateriais(0) & "|7|17.5", locMateriais(1) & "|6|15"},
-                                               Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
+                                  Assert.Equal({locMateriais(0) & "|7|17.5|2.5", locMateriais(1) & "|6|15|2.5"}, Cadastros.Saldos(locAlmox))
                               End Sub)
     End Sub
 
