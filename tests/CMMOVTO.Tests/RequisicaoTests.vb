@@ -52,9 +52,13 @@ Public Class RequisicaoTests
 
     ''' <summary>
     ''' The AF integration switched on as Parâmetros Gerais does (the parameter restored by the
-    ''' register's Dispose), with the AF menu entries a start with it on leaves enabled.
+    ''' register's Dispose), with the AF menu entries a start with it on leaves enabled, and the
+    ''' materials given released to AF (inLiberaAF).
     ''' </summary>
-    Friend Shared Sub IntegracaoAF(parCadastros As Cadastros)
+    Friend Shared Sub IntegracaoAF(parCadastros As Cadastros, parMateriais As Integer())
+        For Each locMaterial In parMateriais
+            SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET inLiberaAF = -1 WHERE cdMaterial = @p0", locMaterial)
+        Next
         parCadastros.Parametro("inIntegradoAF", -1)
         Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
         For Each locMenu In {locMdi.mnuAFcetil, locMdi.mnuDReqAFcetil, locMdi.mnuEntregaAFcetil}
@@ -82,8 +86,7 @@ Public Class RequisicaoTests
                                   Assert.Equal(locOrgao & "|" & locProjeto & "|E", Cadastros.Linhas("SELECT cdLocalReduzido, cdProjeto, inAplicacao FROM Requisicao WHERE cdAlmoxarifado = @p0 AND nrRequisicao = @p1", locAlmox, locNumero).Single())
                                   Assert.Equal({locMateriais(0) & "|3|3|3|7", locMateriais(1) & "|4|4|4|6"},
                                                Cadastros.Linhas("SELECT cdMaterial, qtdeRequisitada, qtdeFornecida, qtdeSaida, sldQuantidade FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1 AND nrDocumento = @p1 ORDER BY cdMaterial", locAlmox, locNumero))
-                                  Assert.Equal({locMateriais(0) & "|7|17.5", locMateriais(1) & "|6|15"},
-                                               Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
+                                  Assert.Equal({locMateriais(0) & "|7|17.5|2.5", locMateriais(1) & "|6|15|2.5"}, Cadastros.Saldos(locAlmox))
                               End Sub)
     End Sub
 
@@ -140,15 +143,10 @@ Public Class RequisicaoTests
                              Try
                                  Using locCadastros As New Cadastros()
                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                     Dim locUnidade As Integer = locCadastros.Unidade()
-                                     Dim locMateriais = {locCadastros.Material(locUnidade), locCadastros.Material(locUnidade)}
+                                     Dim locMateriais = locCadastros.Materiais(locAlmox, {10D, 2.5D}, {10D, 2.5D})
                                      Dim locOrgao As Integer = locCadastros.Orgao()
                                      Dim locProjeto As Integer = locCadastros.Projeto()
-                                     For Each locMaterial In locMateriais
-                                         locCadastros.Saldo(locAlmox, locMaterial, 10D, 2.5D)
-                                         SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET inLiberaAF = -1 WHERE cdMaterial = @p0", locMaterial)
-                                     Next
-                                     IntegracaoAF(locCadastros)
+                                     IntegracaoAF(locCadastros, locMateriais)
 
                                      Dim locNumero As String = DigitaRequisicao(True, locAlmox, locOrgao, locProjeto, locMateriais, {3, 4})
                                      Assert.Equal("AF|" & locOrgao, Cadastros.Linhas("SELECT dsSistemaDestino, cdLocalReduzido FROM Requisicao WHERE cdAlmoxarifado = @p0 AND nrRequisicao = @p1", locAlmox, locNumero).Single())
