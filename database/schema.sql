@@ -388,7 +388,9 @@ CREATE TABLE IF NOT EXISTS NFE (PKID serial PRIMARY KEY, NR_NFE varchar(44), NR_
 CREATE TABLE IF NOT EXISTS NFE_ITEM (FK_NFE integer NOT NULL, NR_ITEM integer NOT NULL, CD_PRODUTO varchar(60), DS_PRODUTO varchar(255), CD_NCM varchar(10),
     CD_CFOP varchar(6), DS_UNIDADE varchar(10), QT_PRODUTO numeric(22,8), VL_UNITARIO numeric(22,8), VL_TOTAL numeric(18,2));
 CREATE TABLE IF NOT EXISTS NFE_CRITICA (FK_NFE integer NOT NULL, CD_CRITICA integer, DS_CRITICA varchar(500), FK_NFE_NFSE_CRITICA_PROCESSAMENTO integer);
-CREATE TABLE IF NOT EXISTS NFE_VOLUME_TRANSPORTADO (FK_NFE integer NOT NULL, QT_VOLUME numeric(18,4), DS_ESPECIE varchar(60), VL_PESO_LIQUIDO numeric(18,4), VL_PESO_BRUTO numeric(18,4));
+-- The transported volumes: Gerenciamento de NF-e only copies the table's form for its work table
+-- (SELECT * INTO ... WHERE 1 = 0); nothing reads or writes a column of it.
+CREATE TABLE IF NOT EXISTS NFE_VOLUME_TRANSPORTADO ();
 CREATE TABLE IF NOT EXISTS NFSE (PKID serial PRIMARY KEY, NR_NFSE varchar(20), CD_NFSE_VERIFICACAO varchar(60), NR_CPF_CNPJ_PRESTADOR varchar(14),
     DS_RAZAO_SOCIAL_PRESTADOR varchar(150), DT_EMISSAO timestamp, VL_SERVICOS numeric(18,2), NR_RPS varchar(20), SERIE_RPS varchar(10), NM_ARQUIVO varchar(255),
     FK_NFSE_TIPO integer, FK_NFE_NFSE_SITUACAO integer, CD_FORNECEDOR integer, DT_RECEBIMENTO timestamp, DT_IMPORTACAO timestamp, CD_USUARIO_IMPORTACAO integer,
