@@ -88,7 +88,7 @@ Namespace Global.VBLibrary
 
         ''' <summary>
         ''' Moves to the first row that meets a DAO criteria of the form "campo = valor" (parts
-        ''' joined by AND); NoMatch tells whether one was found, and the position stays otherwise.
+        ''' joined by AND); the position stays when none does.
         ''' </summary>
         Public Sub FindFirst(parCriterio As String)
             Dim locCondicoes As New List(Of KeyValuePair(Of Integer, String))
@@ -108,14 +108,10 @@ Namespace Global.VBLibrary
                 Next
                 If locAchou Then
                     glfPosicao = i
-                    NoMatch = False
                     Exit Sub
                 End If
             Next
-            NoMatch = True
         End Sub
-
-        Public Property NoMatch As Boolean
 
         ''' <summary>A copy with its own cursor over the same rows (DAO Clone).</summary>
         Public Function Clone() As DAORecordset
