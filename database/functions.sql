@@ -255,7 +255,7 @@ END $$;
 -- jobs run now (sp_help_job: none).
 CREATE SCHEMA IF NOT EXISTS msdb;
 CREATE TABLE IF NOT EXISTS msdb.sysjobs (job_id uuid PRIMARY KEY, name varchar(128));
-CREATE TABLE IF NOT EXISTS msdb.sysjobschedules (schedule_id integer, job_id uuid, freq_type integer, freq_interval integer, active_start_time integer);
+CREATE TABLE IF NOT EXISTS msdb.sysjobschedules (schedule_id integer, job_id uuid);
 CREATE TABLE IF NOT EXISTS msdb.sysschedules (schedule_id integer PRIMARY KEY, freq_type integer, freq_interval integer, active_start_time integer);
 CREATE TABLE IF NOT EXISTS msdb.sysjobhistory (job_id uuid, run_date integer, run_time integer, message varchar(4000));
 CREATE OR REPLACE PROCEDURE msdb.sp_help_job(execution_status integer DEFAULT NULL)
