@@ -61,7 +61,7 @@ Partial Public Class clrGerenciaNFE
         'diretório, abrindo o XML é facil identificar a critica sobre a NF-e
         If cboSituacao.ItemData(cboSituacao.ListIndex) = enumSituacaoArquivoNF.criticas And cboCritica.ItemData(cboCritica.ListIndex) <> 99 Then
             ' Used only for the critiques situation when a specific critique is chosen (item data
-            ' other than -99). It keeps invoices that have at least one NFE_CRITICA row with that
+            ' other than 99, "Todos"). It keeps invoices that have at least one NFE_CRITICA row with that
             ' critique code.
             strConsulta = strConsulta & " AND EXISTS ("
             strConsulta = strConsulta & "    SELECT TOP 1 0"
