@@ -73,7 +73,7 @@ Public Class VerificadorDePontoDeControlePorConsumoMensal
 
         If supCreateRecordsetParametros("SELECT SUM(sldQuantidade) AS sldQuantidade FROM Saldo WHERE cdMaterial = @p0 AND cdAlmoxarifado = @p1",
                                         locRs, parCdMaterial, parCdAlmoxarifado) Then
-            If Not locRs.EOF AndAlso Not IsDBNull(locRs("sldQuantidade").Value) Then SaldoAtual = CDec(locRs("sldQuantidade").Value)
+            If Not locRs.EOF Then SaldoAtual = CDec(locRs("sldQuantidade").Value)
             locRs.Close()
         End If
 
@@ -83,7 +83,7 @@ Public Class VerificadorDePontoDeControlePorConsumoMensal
                                             " WHERE cdMaterial = @p0 AND cdAlmoxarifado = @p1 AND cdOperacao IN (1, 2, 3)" &
                                             " AND dtMovimento >= @p2 AND dtMovimento < @p3",
                                             locRs, parCdMaterial, parCdAlmoxarifado, locFim.AddMonths(-NumeroMesesCalculoMediaConsumo), locFim) Then
-                If Not locRs.EOF AndAlso Not IsDBNull(locRs("qtdeConsumida").Value) Then
+                If Not locRs.EOF Then
                     ConsumoMedioMensal = CDec(locRs("qtdeConsumida").Value) / NumeroMesesCalculoMediaConsumo
                 End If
                 locRs.Close()
@@ -92,9 +92,9 @@ Public Class VerificadorDePontoDeControlePorConsumoMensal
     End Sub
 
     Private Sub LeMeses(ByVal parRs As DAORecordset)
-        _NumeroMesesEstoqueMaximo = If(IsDBNull(parRs("numeroMesesEstoqueMaximo").Value), 0, CInt(parRs("numeroMesesEstoqueMaximo").Value))
-        _NumeroMesesEstoqueMinimo = If(IsDBNull(parRs("numeroMesesEstoqueMinimo").Value), 0, CInt(parRs("numeroMesesEstoqueMinimo").Value))
-        _NumeroMesesCalculoMediaConsumo = If(IsDBNull(parRs("numeroMesesCalculoMediaConsumo").Value), 0, CInt(parRs("numeroMesesCalculoMediaConsumo").Value))
+        _NumeroMesesEstoqueMaximo = CInt(parRs("numeroMesesEstoqueMaximo").Value)
+        _NumeroMesesEstoqueMinimo = CInt(parRs("numeroMesesEstoqueMinimo").Value)
+        _NumeroMesesCalculoMediaConsumo = CInt(parRs("numeroMesesCalculoMediaConsumo").Value)
     End Sub
 
 End Class

@@ -169,7 +169,7 @@ Partial Class clrRelatorioMaterialEtiqueta
     End Sub
 
     Private Shared Function Numero(ByVal parValor As Object, ByVal parPadrao As Integer) As Integer
-        Return If(parValor Is Nothing OrElse IsDBNull(parValor), parPadrao, CInt(parValor))
+        Return If(parValor Is Nothing, parPadrao, CInt(parValor))
     End Function
 
 End Class

@@ -93,7 +93,7 @@ Module modINFORM
                 .qtdeRequisitada = Numero(parRecordset("qtdeRequisitada").Value)
                 .qtdeEntregue = Numero(parRecordset("qtdeEntregue").Value)
                 .qtdeDevolvida = Numero(parRecordset("qtdeDevolvida").Value)
-                .Valor = VB6Methods.Format6(ValorOuZero(parRecordset("Valor").Value), "#,##0.00", 0, 0)
+                .Valor = VB6Methods.Format6(CDec(parRecordset("Valor").Value), "#,##0.00", 0, 0)
             End With
             parRecordset.MoveNext()
         Loop
@@ -115,7 +115,7 @@ Module modINFORM
                 .qtdeRequisitada = Numero(parRecordset("qtdeRequisitada").Value)
                 .qtdeEntregue = Numero(parRecordset("qtdeEntregue").Value)
                 .qtdeDevolvida = Numero(parRecordset("qtdeDevolvida").Value)
-                .Valor = VB6Methods.Format6(ValorOuZero(parRecordset("Valor").Value), "#,##0.00", 0, 0)
+                .Valor = VB6Methods.Format6(CDec(parRecordset("Valor").Value), "#,##0.00", 0, 0)
             End With
             parRecordset.MoveNext()
         Loop
@@ -131,7 +131,7 @@ Module modINFORM
         Dim locNivel As Integer
         ReDim parMaterialExclusivo(0)
         Do While Not parRecordset.EOF
-            locNivel = CInt(ValorOuZero(parRecordset("nrNivel").Value))
+            locNivel = CInt(parRecordset("nrNivel").Value)
             With parMaterialExclusivo(UBound(parMaterialExclusivo))
                 .dsOrgao = Space(Math.Max(0, locNivel - 1) * 3) & supEditaMascara(parRecordset("cdLocalizacao").Value, glbMascLocal) & " - " &
                            funProcuradsLocalizacao(parRecordset("cdLocalizacao").Value, glbdtAnoCorrente)
@@ -148,13 +148,9 @@ Module modINFORM
         Loop
     End Sub
 
-    Private Function ValorOuZero(ByVal parValor As Object) As Decimal
-        Return If(parValor Is Nothing OrElse IsDBNull(parValor), 0D, CDec(parValor))
-    End Function
-
     ''' <summary>A quantity as the grid shows it, in the screen's culture and the column's mask (no thousands separator, so Val still reads its whole part).</summary>
     Private Function Numero(ByVal parValor As Object) As String
-        Return CStr(ValorOuZero(parValor))
+        Return CStr(CDec(parValor))
     End Function
 #End Region
 

@@ -56,7 +56,7 @@ Partial Public Class clrDevolucaoRequisicao
                     locCusto = 0
                     If supCreateRecordsetParametros("SELECT vlCustoMedio FROM Movimento WHERE cdAlmoxarifado = @p0 AND (cdOperacao = 1 OR cdOperacao = 2) AND nrDocumento = @p1 AND cdMaterial = @p2" &
                                                     " ORDER BY nrLancamento DESC", rs, locAlmoxarifado, locRequisicao, CInt(.cdMaterial)) Then
-                        If Not rs.EOF AndAlso Not IsDBNull(rs("vlCustoMedio").Value) Then locCusto = CDec(rs("vlCustoMedio").Value)
+                        If Not rs.EOF Then locCusto = CDec(rs("vlCustoMedio").Value)
                         rs.Close()
                     End If
 

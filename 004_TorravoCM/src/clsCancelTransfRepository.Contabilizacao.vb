@@ -42,7 +42,7 @@ Partial Public Class clsCancelTransfRepository
                     cmEngreg.InsereLancamento(CInt(operacao), almox, classificacao, Math.Round(custo * quantidade, 2), dataEstorno, ug,
                                               "Ajuste de Inventário referente a " & historico, "0", rs("nrLancamento").Value, 0, enumTipoExecucao_DLL.Normal, 1)
                 Else
-                    Dim nrLancamentoCP As Long = cmEngreg.funProcuraNrLancamentoCP(If(IsDBNull(rs("nrLancamentoContabil").Value), 0, rs("nrLancamentoContabil").Value))
+                    Dim nrLancamentoCP As Long = cmEngreg.funProcuraNrLancamentoCP(rs("nrLancamentoContabil").Value)
                     If nrLancamentoCP <> 0 Then
                         cmEngreg.InsereLancamento(CInt(operacao), almox, classificacao, Math.Round(CDec(Val(rs("vlCustoMedioContabilizado").Value & "")) * quantidade, 2), dataEstorno, ug,
                                                   historico, "0", rs("nrLancamento").Value, nrLancamentoCP, enumTipoExecucao_DLL.Normal, 0)

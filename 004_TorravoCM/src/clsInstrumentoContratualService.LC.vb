@@ -38,7 +38,7 @@ Friend Module modInstrumentoContratual
         Dim rs As DAORecordset = Nothing
         funSomaParametros = 0
         If supCreateRecordsetParametros(parSQL, rs, parValores) Then
-            If Not rs.EOF AndAlso Not IsDBNull(rs(0).Value) Then funSomaParametros = CDec(rs(0).Value)
+            If Not rs.EOF Then funSomaParametros = CDec(rs(0).Value)
             rs.Close()
         End If
     End Function
@@ -112,8 +112,8 @@ Partial Public Class clsInstrumentoContratualService
                                         rs, ano, CInt(tipoInstrumentoContratual), numero, codigoFornecedor, codigoUnidadeGestora) Then
             While Not rs.EOF
                 lista.Add(New clsInstrumentoContratualViewModel(String.Empty, CInt(rs("cdMaterial").Value),
-                                                                If(IsDBNull(rs("vlCotacaoProposta").Value), 0D, CDec(rs("vlCotacaoProposta").Value)),
-                                                                CDec(rs("qtItem").Value), If(IsDBNull(rs("vlItem").Value), 0D, CDec(rs("vlItem").Value)),
+                                                                CDec(rs("vlCotacaoProposta").Value),
+                                                                CDec(rs("qtItem").Value), CDec(rs("vlItem").Value),
                                                                 CShort(rs("cdUnidadeGestora").Value), CInt(rs("Lote").Value), CInt(rs("nrItem").Value),
                                                                 rs("dsMaterial").Value & "", CShort(Val(rs("tpMaterial").Value & "")), data) With {.CodigoUnidadeGestoraDespesa = CShort(rs("cdUnidadeGestora").Value)})
                 rs.MoveNext()
