@@ -60,14 +60,9 @@ Partial Public Class clrDevolucaoRequisicao
                         rs.Close()
                     End If
 
-                    locnrLancamento = funProcuraProximoLancamento()
-                    supExecutaParametros("INSERT INTO Movimento (cdAlmoxarifado, cdOperacao, nrDocumento, cdFornecedor, cdMaterial, dtMovimento, nrLancamento, vlCustoMedio, vlCustoItem, cdMotivo," &
-                                         " qtdeRequisitada, qtdeFornecida, qtdeDevolvida, qtdeTransferida, qtdeComprada, vlPrecoUnitario, nrNota, nrSerie, nrRequisicao, nrRecibo," &
-                                         " cdAlmoxarifadoOrigem, cdAlmoxarifadoDestino, inIncideDesconto, inAplicacaoImediata, sldQuantidade, sldValor, dtEmissao, cdOrgaoReduzido," &
-                                         " qtdeEntrada, qtdeSaida, cdTqCombustivel, inIncideIPI, perIPI, vlFornecido)" &
-                                         " VALUES (@p0, 3, @p1, 0, @p2, @p3, @p4, @p5, @p6, @p7, 0, 0, @p8, 0, 0, 0, ' ', ' ', @p9, @p10, 0, 0, 0, 0, 0, 0, @p11, @p12, @p8, 0, 0, 0, 0, 0)",
-                                         locAlmoxarifado, txtnrDevolucao.Text, CInt(.cdMaterial), locDtMovimento, locnrLancamento, locCusto, locCusto,
-                                         CInt(Val(mskcdMotivo.Text)), CDec(.qtdeDevolvida), locRequisicao, locRecibo, CDate(mskdtEmissao.FormattedText).Date, CInt(Val(mskcdLocalReduzido.Text)))
+                    locnrLancamento = funInsereMovimento(locAlmoxarifado, 3, txtnrDevolucao.Text, CInt(.cdMaterial), locDtMovimento, locCusto, locCusto, CDec(.qtdeDevolvida), 0D,
+                                                         cdMotivo:=CInt(Val(mskcdMotivo.Text)), qtdeDevolvida:=CDec(.qtdeDevolvida), nrRequisicao:=locRequisicao, nrRecibo:=locRecibo,
+                                                         dtEmissao:=mskdtEmissao.FormattedText, cdOrgaoReduzido:=CInt(Val(mskcdLocalReduzido.Text)))
 
                     supExecutaParametros("UPDATE Movimento SET qtdeDevolvida = COALESCE(qtdeDevolvida, 0) + @p0 WHERE nrLancamento = (SELECT MAX(nrLancamento) FROM Movimento" &
                                          " WHERE cdAlmoxarifado = @p1 AND (cdOperacao = 1 OR cdOperacao = 2) AND nrDocumento = @p2 AND cdMaterial = @p3)",

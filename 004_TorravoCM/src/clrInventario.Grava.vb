@@ -145,13 +145,8 @@ Desfaz:
         End If
         If glbinAcertoGeral = 0 Then locNrAutorizacao &= "/" & VB6Methods.Format6(mskdtFinal.FormattedText, "yyyy", 0, 0)
 
-        locNrLancamento = funProcuraProximoLancamento()
-        supExecutaParametros("INSERT INTO Movimento (cdAlmoxarifado, cdOperacao, nrDocumento, cdFornecedor, cdMaterial, dtMovimento, nrLancamento, vlCustoMedio, vlCustoItem, cdMotivo," &
-                             " qtdeRequisitada, qtdeFornecida, qtdeDevolvida, qtdeTransferida, qtdeComprada, vlPrecoUnitario, nrNota, nrSerie, nrRequisicao, nrRecibo," &
-                             " cdAlmoxarifadoOrigem, cdAlmoxarifadoDestino, inIncideDesconto, inAplicacaoImediata, sldQuantidade, sldValor, dtEmissao, cdOrgaoReduzido," &
-                             " qtdeEntrada, qtdeSaida, cdTqCombustivel, inIncideIPI, perIPI, vlFornecido)" &
-                             " VALUES (@p0, 8, @p1, 0, @p2, @p3, @p4, @p5, @p6, @p7, 0, 0, 0, 0, 0, @p5, ' ', ' ', ' ', ' ', 0, 0, 0, 0, 0, 0, @p3, 0, @p8, 0, 0, 0, 0, 0)",
-                             pcdAlmoxarifado, locNrAutorizacao, pcdMaterial, locDtMovimento, locNrLancamento, pvlCustoMedio, pvlCustoMedio, CInt(Val(mskcdMotivo.Text)), pQtdeOperacao)
+        locNrLancamento = funInsereMovimento(pcdAlmoxarifado, 8, locNrAutorizacao, pcdMaterial, locDtMovimento, pvlCustoMedio, pvlCustoMedio, pQtdeOperacao, 0D,
+                                            cdMotivo:=CInt(Val(mskcdMotivo.Text)), vlPrecoUnitario:=pvlCustoMedio)
 
         ' The quantity at its physical location.
         supExecutaParametros("INSERT INTO MovimentoLocalFisico (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, dtMovimento, nrLancamento, vlCusto, qtdeEntrada, qtdeSaida, sldQuantidade)" &

@@ -70,16 +70,8 @@ Partial Public Class clrSaldo
             End If
             snpAux.Close()
 
-            locNrLanc = funProcuraProximoLancamento()
+            locNrLanc = funInsereMovimento(locAlmoxarifado, 0, "", locMaterial, locDtMovimento, locCusto, locCusto, locQtde, 0D, cdMotivo:=CInt(Val(mskcdMotivo.Text)))
             locnrLancamento = locNrLanc
-
-            modSUSQL.supExecutaParametros("INSERT INTO Movimento (cdAlmoxarifado, cdOperacao, nrDocumento, cdFornecedor, cdMaterial, dtMovimento, nrLancamento," &
-                                          " vlCustoMedio, vlCustoItem, cdMotivo, qtdeRequisitada, qtdeFornecida, qtdeDevolvida, qtdeTransferida, qtdeComprada," &
-                                          " vlPrecoUnitario, nrNota, nrSerie, nrRequisicao, nrRecibo, cdAlmoxarifadoOrigem, cdAlmoxarifadoDestino," &
-                                          " inIncideDesconto, inAplicacaoImediata, sldQuantidade, sldValor, dtEmissao, cdOrgaoReduzido, qtdeEntrada, qtdeSaida," &
-                                          " cdTqCombustivel, inIncideIPI, perIPI, vlFornecido)" &
-                                          " VALUES (@p0, 0, ' ', 0, @p1, @p2, @p3, @p4, @p4, @p6, 0, 0, 0, 0, 0, 0, ' ', ' ', ' ', ' ', 0, 0, 0, 0, @p7, @p5, @p2, 0, @p7, 0, 0, 0, 0, 0)",
-                                          locAlmoxarifado, locMaterial, locDtMovimento.Date, locNrLanc, locCusto, locValor, CInt(Val(mskcdMotivo.Text)), locQtde)
 
             ' Balances of the material in the storeroom, from its movements.
             If Not funRecalculaMovimento(locAlmoxarifado, locMaterial, locDtMovimento, locMsg, locNBCasp, "Implantação de Saldo") Then
