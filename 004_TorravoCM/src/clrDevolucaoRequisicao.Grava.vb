@@ -172,13 +172,7 @@ Desfaz:
                 If .cdMaterial <> parMaterial OrElse Val(.cdLocalFisicoReduzido & "") = 0 OrElse Trim(.qtdeMaterial & "") = "" Then Continue For
                 locQtde = CDec(.qtdeMaterial)
                 If locQtde <= 0 Then Continue For
-                supExecutaParametros("INSERT INTO MovimentoLocalFisico (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, dtMovimento, nrLancamento, vlCusto, qtdeEntrada, qtdeSaida, sldQuantidade)" &
-                                     " VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, 0, @p6)", parAlmoxarifado, parMaterial, CInt(Val(.cdLocalFisicoReduzido)), parDtMovimento, parNrLancamento, parCusto, locQtde)
-                If supExecutaParametros("UPDATE SaldoLocalFisico SET sldQuantidade = sldQuantidade + @p0, sldValor = sldValor + @p1 WHERE cdAlmoxarifado = @p2 AND cdMaterial = @p3 AND cdLocalFisicoReduzido = @p4",
-                                        locQtde, Math.Round(locQtde * parCusto, 2), parAlmoxarifado, parMaterial, CInt(Val(.cdLocalFisicoReduzido))) = 0 Then
-                    supExecutaParametros("INSERT INTO SaldoLocalFisico (cdAlmoxarifado, cdLocalFisicoReduzido, cdMaterial, sldQuantidade, sldValor) VALUES (@p0, @p1, @p2, @p3, @p4)",
-                                         parAlmoxarifado, CInt(Val(.cdLocalFisicoReduzido)), parMaterial, locQtde, Math.Round(locQtde * parCusto, 2))
-                End If
+                subMovimentaLocalFisico(parAlmoxarifado, parMaterial, CInt(Val(.cdLocalFisicoReduzido)), parDtMovimento, parNrLancamento, parCusto, locQtde, True)
             End With
         Next
 

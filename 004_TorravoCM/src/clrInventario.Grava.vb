@@ -129,9 +129,7 @@ Desfaz:
                                           ByVal pqtdeMaterial As Decimal) As Short
         Dim locNrLancamento As Integer
         Dim locDtMovimento As Date = CDate(mskdtFinal.FormattedText).Date
-        Dim locValor As Decimal = Math.Round(pQtdeOperacao * pvlCustoMedio, 2)
         Dim locMensagem As String = ""
-        Dim locSaldoLocal As DAORecordset = Nothing
         Dim locVencimento As [AS].Comum.clsMaterialVencimento
 
         subAcertoAcrescentar = 0
@@ -149,18 +147,7 @@ Desfaz:
                                             cdMotivo:=CInt(Val(mskcdMotivo.Text)), vlPrecoUnitario:=pvlCustoMedio)
 
         ' The quantity at its physical location.
-        supExecutaParametros("INSERT INTO MovimentoLocalFisico (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, dtMovimento, nrLancamento, vlCusto, qtdeEntrada, qtdeSaida, sldQuantidade)" &
-                             " VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, 0, @p6)", pcdAlmoxarifado, pcdMaterial, pcdLocalFisico, locDtMovimento, locNrLancamento, pvlCustoMedio, pQtdeOperacao)
-        If Not supCreateRecordsetParametros("SELECT sldQuantidade FROM SaldoLocalFisico WHERE cdAlmoxarifado = @p0 AND cdMaterial = @p1 AND cdLocalFisicoReduzido = @p2",
-                                            locSaldoLocal, pcdAlmoxarifado, pcdMaterial, pcdLocalFisico) Then Exit Function
-        If locSaldoLocal.EOF Then
-            supExecutaParametros("INSERT INTO SaldoLocalFisico (cdAlmoxarifado, cdLocalFisicoReduzido, cdMaterial, sldQuantidade, sldValor) VALUES (@p0, @p1, @p2, @p3, @p4)",
-                                 pcdAlmoxarifado, pcdLocalFisico, pcdMaterial, pQtdeOperacao, locValor)
-        Else
-            supExecutaParametros("UPDATE SaldoLocalFisico SET sldQuantidade = sldQuantidade + @p0, sldValor = sldValor + @p1 WHERE cdAlmoxarifado = @p2 AND cdMaterial = @p3 AND cdLocalFisicoReduzido = @p4",
-                                 pQtdeOperacao, locValor, pcdAlmoxarifado, pcdMaterial, pcdLocalFisico)
-        End If
-        locSaldoLocal.Close()
+        subMovimentaLocalFisico(pcdAlmoxarifado, pcdMaterial, pcdLocalFisico, locDtMovimento, locNrLancamento, pvlCustoMedio, pQtdeOperacao, True)
 
         ' The lots counted for this material at this location.
         If funProcurainVencimento(pcdMaterial) Then

@@ -130,7 +130,6 @@ Desfaz:
     ''' </summary>
     Private Function funGravaLocaisFisicos(parAlmoxarifado As Short, parMaterial As Integer, parDtMovimento As Date, parNrLancamento As Integer, parCusto As Decimal) As Boolean
         Dim locQtdePorLocal As New Dictionary(Of Integer, Decimal)
-        Dim locSaldo As DAORecordset = Nothing
 
         For i As Integer = 1 To UBound6(glbLocalFisico, 1)
             If Val(glbLocalFisico(i).cdLocalFisicoReduzido & "") <> 0 Then
@@ -139,20 +138,7 @@ Desfaz:
         Next
 
         For Each locLocal As KeyValuePair(Of Integer, Decimal) In locQtdePorLocal
-            If locLocal.Value <= 0 Then Continue For
-            modSUSQL.supExecutaParametros("INSERT INTO MovimentoLocalFisico (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, dtMovimento, nrLancamento, vlCusto, qtdeEntrada, qtdeSaida, sldQuantidade)" &
-                                          " VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, 0, @p6)",
-                                          parAlmoxarifado, parMaterial, locLocal.Key, parDtMovimento.Date, parNrLancamento, parCusto, locLocal.Value)
-            If Not modSUSQL.supCreateRecordsetParametros("SELECT sldQuantidade FROM SaldoLocalFisico WHERE cdAlmoxarifado = @p0 AND cdMaterial = @p1 AND cdLocalFisicoReduzido = @p2",
-                                                        locSaldo, parAlmoxarifado, parMaterial, locLocal.Key) Then Return False
-            If locSaldo.EOF Then
-                modSUSQL.supExecutaParametros("INSERT INTO SaldoLocalFisico (cdAlmoxarifado, cdLocalFisicoReduzido, cdMaterial, sldQuantidade, sldValor) VALUES (@p0, @p1, @p2, @p3, @p4)",
-                                              parAlmoxarifado, locLocal.Key, parMaterial, locLocal.Value, Math.Round(locLocal.Value * parCusto, 2))
-            Else
-                modSUSQL.supExecutaParametros("UPDATE SaldoLocalFisico SET sldQuantidade = sldQuantidade + @p0, sldValor = sldValor + @p1 WHERE cdAlmoxarifado = @p2 AND cdMaterial = @p3 AND cdLocalFisicoReduzido = @p4",
-                                              locLocal.Value, Math.Round(locLocal.Value * parCusto, 2), parAlmoxarifado, parMaterial, locLocal.Key)
-            End If
-            locSaldo.Close()
+            If locLocal.Value > 0 Then subMovimentaLocalFisico(parAlmoxarifado, parMaterial, locLocal.Key, parDtMovimento, parNrLancamento, parCusto, locLocal.Value, True)
         Next
         Return True
     End Function
