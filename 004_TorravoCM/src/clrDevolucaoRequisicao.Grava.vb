@@ -20,7 +20,6 @@ Partial Public Class clrDevolucaoRequisicao
         Dim locDtMovimento As Date
         Dim locRequisicao As String
         Dim locRecibo As String = " "
-        Dim locMensagem As String = ""
         Dim locCusto As Decimal
         Dim rs As DAORecordset = Nothing
 
@@ -70,10 +69,7 @@ Partial Public Class clrDevolucaoRequisicao
 
                     If Not funGravaLocaisLotes(locAlmoxarifado, CInt(.cdMaterial), locDtMovimento, locnrLancamento, locCusto) Then GoTo Desfaz
 
-                    If Not funRecalculaMovimento(locAlmoxarifado, CInt(.cdMaterial), locDtMovimento, locMensagem, glfIntegradoCP, "Devolução de Requisição") Then
-                        If locMensagem <> "" Then supSMsgBox(locMensagem, 48)
-                        GoTo Desfaz
-                    End If
+                    If Not funRecalcula(locAlmoxarifado, CInt(.cdMaterial), locDtMovimento, "Devolução de Requisição") Then GoTo Desfaz
 
                     If Not supLogAtualizacao(mdiPrincipal.mnuDevRequisicao, "INC MOVIMENTO DEVOLUÇÃO DE REQUISIÇÃO-cdAlmoxarifado:" & locAlmoxarifado & ";cdMaterial:" & .cdMaterial &
                                              ";QtdeOperacao:" & .qtdeDevolvida & ";nrDocumento:" & txtnrDevolucao.Text & ";nrLancamento:" & locnrLancamento) Then GoTo Desfaz
@@ -105,7 +101,6 @@ Desfaz:
     ''' </summary>
     Private Sub subEstornaDevolucaoRequisicao()
         Dim locAlmoxarifado As Short = CShort(mskcdAlmoxarifado.Text)
-        Dim locMensagem As String = ""
         Dim rs As DAORecordset = Nothing
         Dim locLinhas As New List(Of Object())
 
@@ -137,10 +132,7 @@ Desfaz:
                 supExecutaParametros("DELETE FROM MovimentoVencimento WHERE nrLancamento = @p0", locLinha(0))
                 If Not funExcluiMovimentoLoteLocal(locAlmoxarifado, CInt(locLinha(1)), CInt(locLinha(0))) Then GoTo Desfaz
                 supExecutaParametros("DELETE FROM Movimento WHERE nrLancamento = @p0", locLinha(0))
-                If Not funRecalculaMovimento(locAlmoxarifado, CInt(locLinha(1)), CDate(locLinha(4)), locMensagem, glfIntegradoCP, "Estorno da Devolução de Requisição") Then
-                    If locMensagem <> "" Then supSMsgBox(locMensagem, 48)
-                    GoTo Desfaz
-                End If
+                If Not funRecalcula(locAlmoxarifado, CInt(locLinha(1)), CDate(locLinha(4)), "Estorno da Devolução de Requisição") Then GoTo Desfaz
                 If Not supLogAtualizacao(mdiPrincipal.mnuDevRequisicao, "EXC MOVIMENTO DEVOLUÇÃO DE REQUISIÇÃO-cdAlmoxarifado:" & locAlmoxarifado & ";cdMaterial:" & locLinha(1) &
                                          ";nrDocumento:" & txtnrDevolucao.Text & ";nrLancamento:" & locLinha(0) & ";Justificativa:" & glbJustificativaEstorno) Then GoTo Desfaz
             Next

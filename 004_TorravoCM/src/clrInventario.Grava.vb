@@ -129,7 +129,6 @@ Desfaz:
                                           ByVal pqtdeMaterial As Decimal) As Short
         Dim locNrLancamento As Integer
         Dim locDtMovimento As Date = CDate(mskdtFinal.FormattedText).Date
-        Dim locMensagem As String = ""
         Dim locVencimento As [AS].Comum.clsMaterialVencimento
 
         subAcertoAcrescentar = 0
@@ -176,10 +175,7 @@ Desfaz:
         dados.cdOperacao = CShort(pcdOperacao)
         If Not funGravaMovimentoLoteLocal(dados, locLoteLocal) Then Exit Function
 
-        If Not funRecalculaMovimento(pcdAlmoxarifado, pcdMaterial, locDtMovimento, locMensagem, False, "Inventário") Then
-            If locMensagem <> "" Then supSMsgBox(locMensagem, vbExclamation)
-            Exit Function
-        End If
+        If Not funRecalcula(pcdAlmoxarifado, pcdMaterial, locDtMovimento, "Inventário") Then Exit Function
 
         subAcertoAcrescentar = -1
     End Function

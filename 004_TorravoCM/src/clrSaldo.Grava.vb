@@ -25,7 +25,6 @@ Partial Public Class clrSaldo
         Dim locCusto As Decimal
         Dim locValor As Decimal
         Dim locNrLanc As Integer
-        Dim locMsg As String = ""
         Dim locNBCasp As Boolean
         Dim snpAux As DAORecordset = Nothing
 
@@ -74,10 +73,7 @@ Partial Public Class clrSaldo
             locnrLancamento = locNrLanc
 
             ' Balances of the material in the storeroom, from its movements.
-            If Not funRecalculaMovimento(locAlmoxarifado, locMaterial, locDtMovimento, locMsg, locNBCasp, "Implantação de Saldo") Then
-                If locMsg <> "" Then supSMsgBox(locMsg, 48)
-                GoTo Desfaz
-            End If
+            If Not funRecalcula(locAlmoxarifado, locMaterial, locDtMovimento, "Implantação de Saldo") Then GoTo Desfaz
             modSUSQL.supExecutaParametros("UPDATE Saldo SET cdLocalFisico = @p0 WHERE cdAlmoxarifado = @p1 AND cdMaterial = @p2",
                                           CInt(Val(snpMaterial("cdLocalFisico").Value & "")), locAlmoxarifado, locMaterial)
 
