@@ -180,7 +180,7 @@ Namespace Global.CM.Comum
 
         Private Sub ExecutaIAES(ByVal parOpcao As String)
             Dim vlPasta As String = supCaminhoAplicacao()
-            Dim vlPrograma As String = Global.Torravo.CM.modRotinas.funLocalizaArquivo(IO.Path.Combine(vlPasta, "IAES.EXE"))
+            Dim vlPrograma As String = supLocalizaArquivo(IO.Path.Combine(vlPasta, "IAES.EXE"))
             If Not IO.File.Exists(vlPrograma) Then
                 supSMsgBox("O programa de geração dos arquivos do TCE-ES (IAES.EXE) não foi encontrado em " & vlPasta & ".", MsgBoxStyle.Exclamation)
                 Exit Sub

@@ -263,7 +263,7 @@ Namespace Global.CM.Comum
                     supSMsgBox("O XML do documento " & vlNome & " não está guardado.", MsgBoxStyle.Exclamation)
                     Return False
                 End If
-                Dim vlPasta As String = Global.Torravo.CM.modRotinas.funLocalizaArquivo(If(parPasta, ""))
+                Dim vlPasta As String = supLocalizaArquivo(If(parPasta, ""))
                 IO.Directory.CreateDirectory(vlPasta)
                 IO.File.WriteAllText(IO.Path.Combine(vlPasta, vlNome), vlXml, New Text.UTF8Encoding(False))
                 Return True
@@ -391,7 +391,7 @@ Namespace Global.CM.Comum
         Private Function CaminhoArquivo(ByVal parArquivo As Object) As String
             If parArquivo Is Nothing Then Return ""
             If TypeOf parArquivo Is VB6File Then Return DirectCast(parArquivo, VB6File).Path
-            Return Global.Torravo.CM.modRotinas.funLocalizaArquivo(CStr(parArquivo))
+            Return supLocalizaArquivo(CStr(parArquivo))
         End Function
 
         ''' <summary>

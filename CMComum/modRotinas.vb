@@ -73,7 +73,7 @@ Namespace Global.Torravo.CM
         ''' </summary>
         Public Function WritePrivateProfileString(ByVal parSecao As String, ByVal parChave As String, ByVal parValor As String, ByVal parArquivo As String) As Integer
             Try
-                parArquivo = funLocalizaArquivo(parArquivo)
+                parArquivo = supLocalizaArquivo(parArquivo)
                 Dim vlLinhas As New List(Of String)
                 If File.Exists(parArquivo) Then vlLinhas.AddRange(File.ReadAllLines(parArquivo, System.Text.Encoding.Default))
                 Dim vlInicio As Integer = -1
@@ -115,28 +115,10 @@ Namespace Global.Torravo.CM
             Return GetPrivateProfileString(parSecao, parChave, parPadrao, parRetorno, parTamanho, Path.Combine(SULibrary.modSULIB.supCaminhoAplicacao(), "WIN.INI"))
         End Function
 
-        ''' <summary>
-        ''' O arquivo como está no disco: as barras invertidas do caminho viram separadores e o nome é
-        ''' achado sem distinção de maiúsculas (GARTATOR.INI / GartaTor.INI).
-        ''' </summary>
-        Friend Function funLocalizaArquivo(ByVal parArquivo As String) As String
-            Dim vlCaminho As String = If(parArquivo, "")
-            If Path.DirectorySeparatorChar <> "\"c Then vlCaminho = vlCaminho.Replace("\"c, Path.DirectorySeparatorChar)
-            If File.Exists(vlCaminho) Then Return vlCaminho
-            Dim vlPasta As String = Path.GetDirectoryName(vlCaminho)
-            If String.IsNullOrEmpty(vlPasta) Then vlPasta = "."
-            If Directory.Exists(vlPasta) Then
-                For Each vlEntrada As String In Directory.GetFiles(vlPasta)
-                    If String.Equals(Path.GetFileName(vlEntrada), Path.GetFileName(vlCaminho), StringComparison.OrdinalIgnoreCase) Then Return vlEntrada
-                Next
-            End If
-            Return vlCaminho
-        End Function
-
         ''' <summary>Valor da chave no arquivo INI (Nothing quando o arquivo, a seção ou a chave falta).</summary>
         Private Function funLeChaveIni(ByVal parSecao As String, ByVal parChave As String, ByVal parArquivo As String) As String
             Try
-                parArquivo = funLocalizaArquivo(parArquivo)
+                parArquivo = supLocalizaArquivo(parArquivo)
                 If Not File.Exists(parArquivo) Then Return Nothing
                 Dim vlNaSecao As Boolean = False
                 For Each vlLinhaOriginal As String In File.ReadAllLines(parArquivo, System.Text.Encoding.Default)

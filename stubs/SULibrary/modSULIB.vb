@@ -612,7 +612,7 @@ Namespace Global.SULibrary
         End Sub
 
         ''' <summary>A file by its path written with backslashes and in any case of letters, as the code names it.</summary>
-        Friend Function supLocalizaArquivo(parCaminho As String) As String
+        Public Function supLocalizaArquivo(parCaminho As String) As String
             Dim locCaminho As String = supCaminhoLocal(parCaminho)
             If IO.File.Exists(locCaminho) OrElse IO.Directory.Exists(locCaminho) Then Return locCaminho
             Dim locPasta As String = IO.Path.GetDirectoryName(locCaminho)
