@@ -39,7 +39,7 @@ Namespace Global.CM.Comum
         ''' 0 quando nunca foi comprado.
         ''' </summary>
         Public Function funProcuravlUltimaCompraMaterial(ByVal parcdMaterial As Object) As Decimal
-            Return funDecimalValor(funValor("SELECT CASE WHEN COALESCE(qtdeEntrada, 0) = 0 THEN 0 ELSE vlCustoItem / qtdeEntrada END FROM Movimento" &
+            Return funDecimalValor(funValor("SELECT vlCustoItem FROM Movimento" &
                                             " WHERE cdMaterial = @p0 AND cdOperacao = 7 AND COALESCE(qtdeEntrada, 0) > 0 ORDER BY dtMovimento DESC, nrLancamento DESC LIMIT 1",
                                             funNumero(parcdMaterial)))
         End Function
