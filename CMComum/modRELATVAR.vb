@@ -291,7 +291,7 @@ Namespace Global.CM.Comum
             Dim vlTotal As Decimal = 0
             For Each vlItem As Dictionary(Of String, Object) In vlItens
                 Dim vlValor As Object = Nothing
-                If vlItem.TryGetValue("vlCustoItem", vlValor) Then vlTotal += DecimalCampo(vlValor)
+                If vlItem.TryGetValue("vlCustoItem", vlValor) Then vlTotal += DecimalCampo(vlItem("qtdeMaterial")) * DecimalCampo(vlValor)
             Next
             parDocumento("vlTotalDocumento") = vlTotal
             parDocumento("qtdeItens") = vlItens.Count
