@@ -43,8 +43,7 @@ Public Class EntregaMaterialTests
                                   Assert.Equal(locRequisicao, Telas.Valor("SELECT nrRequisicao FROM Recibo WHERE cdAlmoxarifado = @p0 AND nrRecibo = @p1", locAlmox, locRecibo))
                                   Assert.Equal({locMateriais(0) & "|2|8", locMateriais(1) & "|4|6"},
                                                Cadastros.Linhas("SELECT cdMaterial, qtdeFornecida, sldQuantidade FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1 AND nrRecibo = @p1 ORDER BY cdMaterial", locAlmox, locRecibo))
-                                  Assert.Equal({locMateriais(0) & "|8|20", locMateriais(1) & "|6|15"},
-                                               Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
+                                  Assert.Equal({locMateriais(0) & "|8|20|2.5", locMateriais(1) & "|6|15|2.5"}, Cadastros.Saldos(locAlmox))
                               End Sub)
     End Sub
 
@@ -56,13 +55,8 @@ Public Class EntregaMaterialTests
                              Try
                                  Using locCadastros As New Cadastros()
                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                     Dim locUnidade As Integer = locCadastros.Unidade()
-                                     Dim locMateriais = {locCadastros.Material(locUnidade), locCadastros.Material(locUnidade)}
-                                     For Each locMaterial In locMateriais
-                                         locCadastros.Saldo(locAlmox, locMaterial, 10D, 2.5D)
-                                         SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET inLiberaAF = -1 WHERE cdMaterial = @p0", locMaterial)
-                                     Next
-                                     RequisicaoTests.IntegracaoAF(locCadastros)
+                                     Dim locMateriais = locCadastros.Materiais(locAlmox, {10D, 2.5D}, {10D, 2.5D})
+                                     RequisicaoTests.IntegracaoAF(locCadastros, locMateriais)
                                      locCadastros.Parametro("inRequisicaoPendente", -1)
                                      Dim locRequisicao As String = RequisicaoTests.DigitaRequisicao(True, locAlmox, locCadastros.Orgao(), locCadastros.Projeto(), locMateriais, {3, 4})
 
@@ -71,8 +65,7 @@ Public Class EntregaMaterialTests
                                      Assert.Contains("Recibo número " & locRecibo & " gravado.", locMensagens)
                                      Assert.Equal({locMateriais(0) & "|2|8", locMateriais(1) & "|4|6"},
                                                   Cadastros.Linhas("SELECT cdMaterial, qtdeFornecida, sldQuantidade FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1 AND nrRecibo = @p1 ORDER BY cdMaterial", locAlmox, locRecibo))
-                                     Assert.Equal({locMateriais(0) & "|8|20", locMateriais(1) & "|6|15"},
-                                                  Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
+                                     Assert.Equal({locMateriais(0) & "|8|20|2.5", locMateriais(1) & "|6|15|2.5"}, Cadastros.Saldos(locAlmox))
                                  End Using
                              Finally
                                  RequisicaoTests.SemIntegracaoAF()
