@@ -260,18 +260,16 @@ Namespace Global.CM.Comum
         Private Function ItensDocumento(ByVal parTipo As String, ByVal parDocumento As Dictionary(Of String, Object)) As List(Of Dictionary(Of String, Object))
             Dim vlcdAlmoxarifado As Object = parDocumento("cdAlmoxarifado")
             Dim vlSQL As String
+            Dim vlNumero As Object
             Select Case parTipo
-                Case "R" : vlSQL = modCMFD.SQLItensDocumento(vlcdAlmoxarifado, "1, 2", "nrDocumento", parDocumento("nrRequisicao"))
-                Case "E" : vlSQL = modCMFD.SQLItensDocumento(vlcdAlmoxarifado, "1, 2", "nrRecibo", parDocumento("nrRecibo"))
-                Case "P"
-                    vlSQL = "SELECT i.*, p.dsMaterial, u.sgUnidadeMedida FROM ItemPedido i LEFT JOIN Produto p ON p.cdMaterial = i.cdMaterial" &
-                            " LEFT JOIN UnidadeMedida u ON u.cdUnidadeMedida = p.cdUnidadeMedida" &
-                            " WHERE i.cdAlmoxarifado = " & modCMFD.SQLNumero(vlcdAlmoxarifado) & " AND i.nrPedido = " & modCMFD.SQLTexto(parDocumento("nrPedido")) & " ORDER BY p.dsMaterial"
-                Case Else : vlSQL = modCMFD.SQLItensDocumento(vlcdAlmoxarifado, OperacoesTipo(parTipo), "nrDocumento", parDocumento("nrDocumento"))
+                Case "R" : vlSQL = modCMFD.SQLItensDocumento("1, 2", "nrDocumento") : vlNumero = parDocumento("nrRequisicao")
+                Case "E" : vlSQL = modCMFD.SQLItensDocumento("1, 2", "nrRecibo") : vlNumero = parDocumento("nrRecibo")
+                Case "P" : vlSQL = modCMFD.SQL_ITENS_PEDIDO : vlNumero = parDocumento("nrPedido")
+                Case Else : vlSQL = modCMFD.SQLItensDocumento(OperacoesTipo(parTipo), "nrDocumento") : vlNumero = parDocumento("nrDocumento")
             End Select
             Dim vlItens As New List(Of Dictionary(Of String, Object))
             Dim vlRecordset As DAORecordset = Nothing
-            If Not supCreateRecordset(vlSQL, 0, glbDataBase, glbDataBaseODBC, TipoRecordset.Snapshot, glbPlataforma, vlRecordset) Then Return vlItens
+            If Not supCreateRecordsetParametros(vlSQL, vlRecordset, modCMConsulta.funInteiro(vlcdAlmoxarifado), modCMConsulta.funTexto(vlNumero)) Then Return vlItens
             Dim vlSequencia As Integer = 0
             Do While Not vlRecordset.EOF
                 vlSequencia += 1

@@ -59,11 +59,12 @@ Namespace Global.SULibrary
             Return CInt(locRs(0).Value) = 0 OrElse CInt(locRs(1).Value) > 0
         End Function
 
-        ''' <summary>Loads the rows of a data source into the document; parUltimo gets the upper bound of its rows (-1 when none).</summary>
+        ''' <summary>Loads the rows of a data source into the document; parUltimo gets the upper bound of its rows (-1 when none); parValores, when given, are its parameters @p0, @p1 ... (supCreateRecordsetParametros).</summary>
         Public Function supCreateRecordsetMatrizSnapshot(parSQL As String, parOpcoes As Integer, parDatabase As DAODatabase, parDatabaseODBC As DAODatabase,
-                                                         parTipo As TipoRecordset, parPlataforma As Integer, ByRef parUltimo As Integer) As Boolean
+                                                         parTipo As TipoRecordset, parPlataforma As Integer, ByRef parUltimo As Integer, ParamArray parValores() As Object) As Boolean
             Dim locRecordset As DAORecordset = Nothing
-            If Not supCreateRecordset(parSQL, parOpcoes, parDatabase, parDatabaseODBC, parTipo, parPlataforma, locRecordset) Then Return False
+            If Not If(parValores.Length = 0, supCreateRecordset(parSQL, parOpcoes, parDatabase, parDatabaseODBC, parTipo, parPlataforma, locRecordset),
+                      supCreateRecordsetParametros(parSQL, locRecordset, parValores)) Then Return False
             parUltimo = locRecordset.RecordCount - 1
             If glfDocumento IsNot Nothing Then
                 glfDocumento.AppendLine()
