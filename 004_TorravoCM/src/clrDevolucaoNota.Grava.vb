@@ -118,12 +118,7 @@ Desfaz:
 
             For Each locLinha In locLinhas
                 If Not funGravaMovimentoEstorno(CInt(locLinha(0))) Then GoTo Desfaz
-                supExecutaParametros("UPDATE SaldoLocalFisico SET sldQuantidade = SaldoLocalFisico.sldQuantidade + M.qtdeSaida FROM MovimentoLocalFisico M" &
-                                     " WHERE M.nrLancamento = @p0 AND SaldoLocalFisico.cdAlmoxarifado = M.cdAlmoxarifado AND SaldoLocalFisico.cdMaterial = M.cdMaterial" &
-                                     " AND SaldoLocalFisico.cdLocalFisicoReduzido = M.cdLocalFisicoReduzido", locLinha(0))
-                supExecutaParametros("DELETE FROM MovimentoLocalFisico WHERE nrLancamento = @p0", locLinha(0))
-                supExecutaParametros("DELETE FROM MovimentoVencimento WHERE nrLancamento = @p0", locLinha(0))
-                If Not funExcluiMovimentoLoteLocal(locAlmoxarifado, CInt(locLinha(1)), CInt(locLinha(0))) Then GoTo Desfaz
+                If Not funEstornaLotesLocais(locAlmoxarifado, CInt(locLinha(1)), CInt(locLinha(0)), False) Then GoTo Desfaz
                 supExecutaParametros("DELETE FROM Movimento WHERE nrLancamento = @p0", locLinha(0))
                 If Not funRecalcula(locAlmoxarifado, CInt(locLinha(1)), CDate(locLinha(3)), "Estorno da Devolução de Nota") Then GoTo Desfaz
                 If Not supLogAtualizacao(mdiPrincipal.mnuDevNota, "EXC MOVIMENTO DEVOLUÇÃO DE NOTA-cdAlmoxarifado:" & locAlmoxarifado & ";cdMaterial:" & locLinha(1) &

@@ -125,12 +125,7 @@ Desfaz:
                 supExecutaParametros("UPDATE Movimento SET qtdeDevolvida = qtdeDevolvida - @p0 WHERE nrLancamento = (SELECT MAX(nrLancamento) FROM Movimento" &
                                      " WHERE cdAlmoxarifado = @p1 AND (cdOperacao = 1 OR cdOperacao = 2) AND nrDocumento = @p2 AND cdMaterial = @p3)",
                                      locLinha(2), locAlmoxarifado, Trim(CStr(locLinha(3))), locLinha(1))
-                supExecutaParametros("UPDATE SaldoLocalFisico SET sldQuantidade = SaldoLocalFisico.sldQuantidade - M.qtdeEntrada FROM MovimentoLocalFisico M" &
-                                     " WHERE M.nrLancamento = @p0 AND SaldoLocalFisico.cdAlmoxarifado = M.cdAlmoxarifado AND SaldoLocalFisico.cdMaterial = M.cdMaterial" &
-                                     " AND SaldoLocalFisico.cdLocalFisicoReduzido = M.cdLocalFisicoReduzido", locLinha(0))
-                supExecutaParametros("DELETE FROM MovimentoLocalFisico WHERE nrLancamento = @p0", locLinha(0))
-                supExecutaParametros("DELETE FROM MovimentoVencimento WHERE nrLancamento = @p0", locLinha(0))
-                If Not funExcluiMovimentoLoteLocal(locAlmoxarifado, CInt(locLinha(1)), CInt(locLinha(0))) Then GoTo Desfaz
+                If Not funEstornaLotesLocais(locAlmoxarifado, CInt(locLinha(1)), CInt(locLinha(0)), True) Then GoTo Desfaz
                 supExecutaParametros("DELETE FROM Movimento WHERE nrLancamento = @p0", locLinha(0))
                 If Not funRecalcula(locAlmoxarifado, CInt(locLinha(1)), CDate(locLinha(4)), "Estorno da Devolução de Requisição") Then GoTo Desfaz
                 If Not supLogAtualizacao(mdiPrincipal.mnuDevRequisicao, "EXC MOVIMENTO DEVOLUÇÃO DE REQUISIÇÃO-cdAlmoxarifado:" & locAlmoxarifado & ";cdMaterial:" & locLinha(1) &

@@ -268,7 +268,6 @@ Desfaz:
         Dim locMateriais As New List(Of Integer)
         Dim locRequisicoes As New List(Of String)
         Dim rs As DAORecordset = Nothing
-        Dim locLote As New [AS].Comum.clsMaterialVencimento
         Dim locMensagem As String = ""
 
         Try
@@ -301,23 +300,7 @@ Desfaz:
                 If CInt(locLinha(2)) = 7 AndAlso Not funValidaSaldoMaterial_MovimentoEntrada(locAlmoxarifado, locCdMaterial, CDate(locLinha(4)), locNrLanc,
                                                                                             "o estorno da Nota Fiscal", CDec(locLinha(3))) Then GoTo Desfaz
                 If Not funGravaMovimentoEstorno(locNrLanc) Then GoTo Desfaz
-                If Not supCreateRecordsetParametros("SELECT nrLote, dtValidade, qtdeMovimentada FROM MovimentoVencimento WHERE cdAlmoxarifado = @p0 AND nrLancamento = @p1",
-                                                    rs, locAlmoxarifado, locNrLanc) Then GoTo Desfaz
-                While Not rs.EOF
-                    If Not locLote.Inicializa(locAlmoxarifado, locCdMaterial, rs("nrLote").Value) Then GoTo Desfaz
-                    If locLote.ID > 0 Then
-                        locLote.sldQuantidade = locLote.sldQuantidade - CDec(rs("qtdeMovimentada").Value)
-                        If Not locLote.Grava() Then GoTo Desfaz
-                    End If
-                    rs.MoveNext()
-                End While
-                rs.Close()
-                supExecutaParametros("DELETE FROM MovimentoVencimento WHERE cdAlmoxarifado = @p0 AND nrLancamento = @p1", locAlmoxarifado, locNrLanc)
-                If Not funExcluiMovimentoLoteLocal(locAlmoxarifado, locCdMaterial, locNrLanc) Then GoTo Desfaz
-                supExecutaParametros("UPDATE SaldoLocalFisico SET sldQuantidade = SaldoLocalFisico.sldQuantidade - M.qtdeEntrada, sldValor = SaldoLocalFisico.sldValor - ROUND(M.qtdeEntrada * M.vlCusto, 2)" &
-                                     " FROM MovimentoLocalFisico M WHERE M.nrLancamento = @p0 AND SaldoLocalFisico.cdAlmoxarifado = M.cdAlmoxarifado" &
-                                     " AND SaldoLocalFisico.cdMaterial = M.cdMaterial AND SaldoLocalFisico.cdLocalFisicoReduzido = M.cdLocalFisicoReduzido", locNrLanc)
-                supExecutaParametros("DELETE FROM MovimentoLocalFisico WHERE nrLancamento = @p0", locNrLanc)
+                If Not funEstornaLotesLocais(locAlmoxarifado, locCdMaterial, locNrLanc, True) Then GoTo Desfaz
                 supExecutaParametros("DELETE FROM Movimento WHERE nrLancamento = @p0", locNrLanc)
                 If CInt(locLinha(2)) = 2 Then
                     supExecutaParametros("DELETE FROM Recibo WHERE cdAlmoxarifado = @p0 AND nrRecibo = @p1", locAlmoxarifado, locLinha(6))

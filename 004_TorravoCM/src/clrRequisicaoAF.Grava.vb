@@ -136,7 +136,6 @@ Desfaz:
         Dim locMovimentoAntigo As Boolean
         Dim locLinhas As New List(Of Object())
         Dim rs As DAORecordset = Nothing
-        Dim locLote As New [AS].Comum.clsMaterialVencimento
 
         Try
             For locIndice = 1 To UBound6(locMaterial, 1)
@@ -168,25 +167,8 @@ Desfaz:
                 End If
                 If Not funGravaMovimentoEstorno(CInt(locLinha(0))) Then GoTo Desfaz
 
-                ' The lots get back what left them.
-                If Not supCreateRecordsetParametros("SELECT cdMaterial, nrLote, dtValidade, qtdeMovimentada FROM MovimentoVencimento WHERE cdAlmoxarifado = @p0 AND nrLancamento = @p1",
-                                                    rs, locAlmoxarifado, locLinha(0)) Then GoTo Desfaz
-                While Not rs.EOF
-                    If Not locLote.Inicializa(locAlmoxarifado, CInt(rs("cdMaterial").Value), rs("nrLote").Value) Then GoTo Desfaz
-                    locLote.dtValidade = rs("dtValidade").Value
-                    locLote.sldQuantidade = If(locLote.ID > 0, locLote.sldQuantidade, 0) + CDec(rs("qtdeMovimentada").Value)
-                    If Not locLote.Grava() Then GoTo Desfaz
-                    rs.MoveNext()
-                End While
-                rs.Close()
-                supExecutaParametros("DELETE FROM MovimentoVencimento WHERE cdAlmoxarifado = @p0 AND nrLancamento = @p1", locAlmoxarifado, locLinha(0))
-                If Not funExcluiMovimentoLoteLocal(locAlmoxarifado, CInt(locLinha(1)), CInt(locLinha(0))) Then GoTo Desfaz
-
-                ' And the physical locations too.
-                supExecutaParametros("UPDATE SaldoLocalFisico SET sldQuantidade = SaldoLocalFisico.sldQuantidade + M.qtdeSaida, sldValor = SaldoLocalFisico.sldValor + ROUND(M.qtdeSaida * M.vlCusto, 2)" &
-                                     " FROM MovimentoLocalFisico M WHERE M.nrLancamento = @p0 AND SaldoLocalFisico.cdAlmoxarifado = M.cdAlmoxarifado" &
-                                     " AND SaldoLocalFisico.cdMaterial = M.cdMaterial AND SaldoLocalFisico.cdLocalFisicoReduzido = M.cdLocalFisicoReduzido", locLinha(0))
-                supExecutaParametros("DELETE FROM MovimentoLocalFisico WHERE nrLancamento = @p0", locLinha(0))
+                ' The lots and physical locations get back what left them.
+                If Not funEstornaLotesLocais(locAlmoxarifado, CInt(locLinha(1)), CInt(locLinha(0)), False) Then GoTo Desfaz
                 supExecutaParametros("DELETE FROM Movimento WHERE nrLancamento = @p0", locLinha(0))
                 If CDec(locLinha(2)) > 0 AndAlso Not funRecalcula(locAlmoxarifado, CInt(locLinha(1)), CDate(locLinha(3)), "Estorno da Requisição de Material - AF") Then GoTo Desfaz
                 If Not supLogAtualizacao(mdiPrincipal.mnuDReqAFcetil, "EXC MOVIMENTO REQUISIÇÃO AF-cdAlmoxarifado:" & locAlmoxarifado & ";cdMaterial:" & locLinha(1) &

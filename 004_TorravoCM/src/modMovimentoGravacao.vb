@@ -82,6 +82,38 @@ Friend Module modMovimentoGravacao
     End Function
 
     ''' <summary>
+    ''' Undoes a launch at its lots and physical locations, for its reversal: the lots get back what
+    ''' it moved (an entry is taken off a lot that still exists, an exit put back), the locations'
+    ''' balances too, and its MovimentoVencimento, MovimentoLoteLocal and MovimentoLocalFisico rows go.
+    ''' </summary>
+    Friend Function funEstornaLotesLocais(ByVal cdAlmoxarifado As Short, ByVal cdMaterial As Integer, ByVal nrLancamento As Integer, ByVal entrada As Boolean) As Boolean
+        Dim rs As DAORecordset = Nothing
+        If Not supCreateRecordsetParametros("SELECT nrLote, dtValidade, qtdeMovimentada FROM MovimentoVencimento WHERE cdAlmoxarifado = @p0 AND nrLancamento = @p1",
+                                            rs, cdAlmoxarifado, nrLancamento) Then Return False
+        While Not rs.EOF
+            Dim lote As New [AS].Comum.clsMaterialVencimento
+            If Not lote.Inicializa(cdAlmoxarifado, cdMaterial, rs("nrLote").Value) Then Return False
+            If entrada Then
+                lote.sldQuantidade -= CDec(rs("qtdeMovimentada").Value)
+            Else
+                lote.dtValidade = rs("dtValidade").Value
+                lote.sldQuantidade += CDec(rs("qtdeMovimentada").Value)
+            End If
+            If (lote.ID > 0 OrElse Not entrada) AndAlso Not lote.Grava() Then Return False
+            rs.MoveNext()
+        End While
+        rs.Close()
+        supExecutaParametros("DELETE FROM MovimentoVencimento WHERE cdAlmoxarifado = @p0 AND nrLancamento = @p1", cdAlmoxarifado, nrLancamento)
+        If Not funExcluiMovimentoLoteLocal(cdAlmoxarifado, cdMaterial, nrLancamento) Then Return False
+        supExecutaParametros("UPDATE SaldoLocalFisico SET sldQuantidade = SaldoLocalFisico.sldQuantidade + M.qtdeSaida - M.qtdeEntrada," &
+                             " sldValor = SaldoLocalFisico.sldValor + ROUND((M.qtdeSaida - M.qtdeEntrada) * M.vlCusto, 2)" &
+                             " FROM MovimentoLocalFisico M WHERE M.nrLancamento = @p0 AND SaldoLocalFisico.cdAlmoxarifado = M.cdAlmoxarifado" &
+                             " AND SaldoLocalFisico.cdMaterial = M.cdMaterial AND SaldoLocalFisico.cdLocalFisicoReduzido = M.cdLocalFisicoReduzido", nrLancamento)
+        supExecutaParametros("DELETE FROM MovimentoLocalFisico WHERE nrLancamento = @p0", nrLancamento)
+        Return True
+    End Function
+
+    ''' <summary>
     ''' Recalculates the material's balances from the date; shows the reason when it cannot.
     ''' </summary>
     Friend Function funRecalcula(ByVal cdAlmoxarifado As Integer, ByVal cdMaterial As Integer, ByVal dtMovimento As Date, ByVal parRotina As String) As Boolean
