@@ -15,8 +15,8 @@ Friend Class Cadastros
 
     ''' <summary>What was written, in order: the table's key column and the code.</summary>
     Private ReadOnly glfEscritos As New List(Of KeyValuePair(Of String, Integer))
-    ''' <summary>The general parameters changed, with the values they had.</summary>
-    Private ReadOnly glfParametros As New Dictionary(Of String, String)
+    ''' <summary>The general parameters changed (Telas.Parametros), given back their values by Dispose.</summary>
+    Private ReadOnly glfParametros As New List(Of IDisposable)
 
     ''' <summary>The rows, each as its columns' values joined by "|" (numbers with a point, as in 2.5).</summary>
     Friend Shared Function Linhas(parSQL As String, ParamArray parValores() As Object) As List(Of String)
@@ -185,12 +185,9 @@ Friend Class Cadastros
         Return Insere("Motivo", "cdMotivo", "dsMotivo", "'Motivo de teste'")
     End Function
 
-    ''' <summary>Sets a general parameter as Parâmetros Gerais saves it (the globals read again); Dispose gives it back its value.</summary>
+    ''' <summary>Sets a general parameter as Parâmetros Gerais saves it (Telas.Parametros: the globals read again); Dispose gives it back its value.</summary>
     Friend Sub Parametro(parNome As String, parValor As Object)
-        If Not glfParametros.ContainsKey(parNome) Then glfParametros(parNome) = [AS].Comum.modXLIB.funLeParametro(parNome)
-        Assert.True([AS].Comum.modXLIB.funGravaParametro(parNome, parValor))
-        ' The programs hold the parameters in globals, read again as at the start.
-        Assert.True(CM.Comum.modCMLIB.fugCarregaParametrosGlobais())
+        glfParametros.Add(Telas.Parametros(parNome, CStr(parValor)))
     End Sub
 
     ''' <summary>
@@ -198,10 +195,9 @@ Friend Class Cadastros
     ''' that column.
     ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each locParametro In glfParametros
-            [AS].Comum.modXLIB.funGravaParametro(locParametro.Key, locParametro.Value)
+        For i As Integer = glfParametros.Count - 1 To 0 Step -1
+            glfParametros(i).Dispose()
         Next
-        If glfParametros.Count > 0 Then CM.Comum.modCMLIB.fugCarregaParametrosGlobais()
         For i As Integer = glfEscritos.Count - 1 To 0 Step -1
             Dim locTabela As String = glfEscritos(i).Key.Split("."c)(0)
             Dim locCampo As String = glfEscritos(i).Key.Split("."c)(1)
