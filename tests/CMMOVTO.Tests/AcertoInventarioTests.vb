@@ -32,10 +32,10 @@ Public Class AcertoInventarioTests
                                       ' 13 counted where 10 were, 3 where 4 were.
                                       Assert.Equal("10,0000", Acerto(locTela, locAlmox, "", locMotivo, locMaterial1))
                                       Cadastros.Digita(locTela, locTela.mskAlterarSaldo, "13", locTela.trgMaterial)
-                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Telas.Clica(locTela, "Grava")
                                       Acerto(locTela, locAlmox, "", locMotivo, locMaterial2)
                                       Cadastros.Digita(locTela, locTela.mskAlterarSaldo, "3", locTela.trgMaterial)
-                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Telas.Clica(locTela, "Grava")
                                       Assert.Equal({"Acerto de Inventário gravado sob o número 1/" & Today.Year & ".", "Acerto de Inventário gravado sob o número 2/" & Today.Year & "."}, locMensagens.Textos)
                                       locTela.Close()
 
@@ -67,14 +67,14 @@ Public Class AcertoInventarioTests
                                       locTela = Abre()
                                       Acerto(locTela, locAlmox, "", locMotivo, locMaterial)
                                       Cadastros.Digita(locTela, locTela.mskAlterarSaldo, "7", locTela.trgMaterial)
-                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Telas.Clica(locTela, "Grava")
                                       Assert.Equal({locMaterial & "|7|17.5|2.5"}, Cadastros.Saldos(locAlmox))
                                       locMensagens.Textos.Clear()
                                       Acerto(locTela, locAlmox, "1/" & Today.Year, locMotivo, locMaterial)
                                       ' Typed again with its number, the adjustment may be reversed.
                                       Assert.True(locTela.sbbButtonBar.Buttons("Estorna").Enabled)
                                       Using New DadosEstorno("Estorno de teste")
-                                          Cadastros.Clica(locTela, locTela.sbbButtonBar, "Estorna")
+                                          Telas.Clica(locTela, "Estorna")
                                       End Using
                                       Assert.StartsWith("O estorno deste Acerto de Saldo irá alterar o saldo do material.", locMensagens.Textos.Single())
                                       Assert.EndsWith("Confirma a Estorno?", locMensagens.Textos.Single())

@@ -31,7 +31,7 @@ Public Class BaixaInservivelTests
                                       Item(locTela, locMaterial1, "3")
                                       Item(locTela, locMaterial2, "1")
                                       Assert.Empty(locMensagens.Textos)
-                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Telas.Clica(locTela, "Grava")
                                       Assert.Equal({"Baixa de inservível número 1/" & Today.Year & " gravada."}, locMensagens.Textos)
                                       locTela.Close()
 

@@ -6,7 +6,7 @@
 ' (and gives the parameters back their values), and with a storeroom, material or supplier every row
 ' of any table that names it (movements, balances, notas, requisições ...).
 ' Also the small helpers the tests share (beside GARTATOR.Tests' Telas, which this project compiles
-' too): reading rows, typing into fields, clicking a button, answering the reversal's dialog (DadosEstorno).
+' too): reading rows, typing into fields (a button is pressed with Telas.Clica), answering the reversal's dialog (DadosEstorno).
 Imports System.Windows.Forms
 Imports Xunit
 
@@ -55,14 +55,6 @@ Friend Class Cadastros
         For i As Integer = 0 To parCampos.Length - 3 Step 2
             Digita(parTela, DirectCast(parCampos(i), Control), CStr(parCampos(i + 1)), DirectCast(parCampos(i + 2), Control))
         Next
-    End Sub
-
-    ''' <summary>Clicks a button of the screen's bar; as with the mouse, the bar takes the focus first.</summary>
-    Friend Shared Sub Clica(parTela As Form, parBarra As SUControls.SUButtonBar, parBotao As String)
-        parTela.ActiveControl = parBarra
-        Programa.ProcessaEventos()
-        parBarra.Buttons(parBotao).PerformClick()
-        Programa.ProcessaEventos()
     End Sub
 
     Private Function Insere(parTabela As String, parCampo As String, parColunas As String, parValores As String, ParamArray parOutros() As Object) As Integer

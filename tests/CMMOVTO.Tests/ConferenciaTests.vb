@@ -24,14 +24,14 @@ Public Class ConferenciaTests
                                   Try
                                       Using locMensagens As New Mensagens()
                                           Dim locTela = DirectCast(Telas.Abre("mnuConferencia"), Torravo.CM.frmConferencia)
-                                          Cadastros.Clica(locTela, locTela.sbbButtonBar, "Consulta")
+                                          Telas.Clica(locTela, "Consulta")
                                           Assert.Empty(locMensagens.Textos)
                                           Assert.Equal({"123|1|" & Today.ToString("dd/MM/yyyy") & "|Fornecedor de teste|1|22,00|Não"}, Telas.Celulas(Telas.Grade(locTela, "trgNotaFiscal")))
                                           ' The items' query has no ORDER BY: they come in the database's order.
                                           Assert.Equal({locMaterial1 & "|Material de teste " & locMaterial1 & "|7/" & Today.Year & "|4,0000|4,0000|12,00",
                                                         locMaterial2 & "|Material de teste " & locMaterial2 & "|7/" & Today.Year & "|2,0000|2,0000|10,00"},
                                                        Telas.Celulas(Telas.Grade(locTela, "trgItemsNota")).OrderBy(Function(l) l))
-                                          Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                          Telas.Clica(locTela, "Grava")
                                           Assert.Equal("Não existe integração com o sistema GARMETIX CP ativa.", locMensagens.Textos.Last())
                                           locTela.Close()
                                       End Using

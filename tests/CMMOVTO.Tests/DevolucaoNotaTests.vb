@@ -44,7 +44,7 @@ Public Class DevolucaoNotaTests
                                       Item(locTela, locMaterial1, "1")
                                       Item(locTela, locMaterial2, "1")
                                       Assert.Empty(locMensagens.Textos)
-                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Telas.Clica(locTela, "Grava")
                                       Assert.Equal({"Devolução número 1/" & Today.Year & " gravada."}, locMensagens.Textos)
                                       locTela.Close()
                                   End Using
@@ -84,7 +84,7 @@ Public Class DevolucaoNotaTests
                                       ' All four units of the first go back; then the return is reversed.
                                       Cadastros.Digita(locTela, locTela.txtqtdeMaterial, "4", locTela.txtvlCustoItem)
                                       locMensagens.Textos.Clear()
-                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Telas.Clica(locTela, "Grava")
                                       Assert.Equal({"Devolução número 1/" & Today.Year & " gravada."}, locMensagens.Textos)
                                       Assert.Equal({locMaterial1 & "|0|0|3", locMaterial2 & "|2|10|5"}, Cadastros.Saldos(locAlmox))
 
@@ -96,7 +96,7 @@ Public Class DevolucaoNotaTests
                                       Assert.Equal("Nota de devolução já cadastrada. Não é permitida a alteração.", locMensagens.Textos.Last())
                                       locMensagens.Textos.Clear()
                                       Using New DadosEstorno("Estorno de teste")
-                                          Cadastros.Clica(locTela, locTela.sbbButtonBar, "Estorna")
+                                          Telas.Clica(locTela, "Estorna")
                                       End Using
                                       Assert.Empty(locMensagens.Textos)
                                       locTela.Close()

@@ -18,7 +18,7 @@ Public Class DevolucaoRequisicaoTests
             For i As Integer = 0 To parMateriais.Length - 1
                 Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(parMateriais(i)), locTela.txtqtdeDevolvida, CStr(parQuantidades(i)), locTela.mskcdMaterial)
             Next
-            Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+            Telas.Clica(locTela, "Grava")
             locTela.Close()
             Return locMensagens.Textos
         End Using

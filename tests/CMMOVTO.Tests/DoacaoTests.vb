@@ -36,7 +36,7 @@ Public Class DoacaoTests
                                       Item(locTela, locMaterial2, "2", "5,00")
                                       Cadastros.Digita(locTela, locTela.txtVlNota, "22,00", locTela.trgMaterial)
                                       Assert.Empty(locMensagens.Textos)
-                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Telas.Clica(locTela, "Grava")
                                       Assert.Equal({"Nota de Compra gravação sob o número da Ordem de Recebimento 1."}, locMensagens.Textos)
                                       locTela.Close()
 
@@ -66,7 +66,7 @@ Public Class DoacaoTests
                                       Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(locMaterial), locTela.txtqtdeMaterial, "0", locTela.txtvlCustoUnitario)
                                       Assert.Equal("O campo ""Quantidade:"" deve ser preenchido com um valor numérico diferente de zero.", locMensagens.Textos.First())
                                       locMensagens.Textos.Clear()
-                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Telas.Clica(locTela, "Grava")
                                       Assert.Equal("Informe pelo menos um material.", locMensagens.Textos.Last())
                                       locTela.Close()
                                       Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM NotaFiscal WHERE cdAlmoxarifado = @p0", locAlmox)))

@@ -21,7 +21,7 @@ Public Class EntregaMaterialTests
                 Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(parMateriais(i)), locTela.txtqtdeFornecida, CStr(parQuantidades(i)),
                                    If(parAF, locTela.trgMaterial, locTela.chkZerarSaldoRemanescente))
             Next
-            Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+            Telas.Clica(locTela, "Grava")
             locTela.Close()
             Return locMensagens.Textos
         End Using

@@ -21,13 +21,13 @@ Public Class GerenciamentoNFeTests
         Assert.Equal("Com críticas", locTela.cboSituacao.Text)
         locTela.cboTpNFE_NFSE.SelectedIndex = locTela.cboTpNFE_NFSE.FindStringExact("Todos")
         Programa.ProcessaEventos()
-        Cadastros.Clica(locTela, locTela.sbbButtonBar, "Consulta")
+        Telas.Clica(locTela, "Consulta")
         Return locTela
     End Function
 
     ''' <summary>Discards the documents checked in the list, with the reason given.</summary>
     Private Shared Sub Descarta(parTela As Torravo.CM.frmGerenciaNFE, parMotivo As String)
-        Cadastros.Clica(parTela, parTela.sbbButtonBar, "Descarta")
+        Telas.Clica(parTela, "Descarta")
         parTela.cboMotivoDescarte.SelectedIndex = parTela.cboMotivoDescarte.FindStringExact(parMotivo)
         parTela.btnGravar.PerformClick()
         Programa.ProcessaEventos()

@@ -39,21 +39,21 @@ Public Class ImplantacaoSaldoRegrasTests
                                                          locTela.txtvlCustoMedio, "2,50", locTela.sbbButtonBar)
                                       Assert.Equal({"Quantidade não pode ser zerada."}, locMensagens.Textos)
                                       locMensagens.Textos.Clear()
-                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Telas.Clica(locTela, "Grava")
                                       Assert.Equal({"Quantidade não pode ser zerada."}, locMensagens.Textos)
 
                                       ' A quantity with a zero cost is refused as well.
                                       locMensagens.Textos.Clear()
                                       Cadastros.Preenche(locTela, locTela.txtqtdeMaterial, "10", locTela.txtvlCustoMedio, "0", locTela.sbbButtonBar)
                                       Assert.Equal({"Valor do custo unitário não pode ser zerado."}, locMensagens.Textos)
-                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Telas.Clica(locTela, "Grava")
                                       Assert.All(locMensagens.Textos, Sub(t) Assert.Equal("Valor do custo unitário não pode ser zerado.", t))
                                       Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0", locAlmox)))
 
                                       ' With both, the balance is implanted.
                                       locMensagens.Textos.Clear()
                                       Cadastros.Preenche(locTela, locTela.txtvlCustoMedio, "2,50", locTela.mskcdMotivo, CStr(locMotivo), locTela.mskcdAlmoxarifado)
-                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Telas.Clica(locTela, "Grava")
                                       Assert.Empty(locMensagens.Textos)
                                       Assert.Equal(1, CInt(Telas.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 0", locAlmox)))
                                   End Using
@@ -76,7 +76,7 @@ Public Class ImplantacaoSaldoRegrasTests
                                       Assert.True(locTela.sbbButtonBar.Buttons("Estorna").Enabled)
                                       Assert.False(locTela.sbbButtonBar.Buttons("Grava").Enabled)
                                       locMensagens.Textos.Clear()
-                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Estorna")
+                                      Telas.Clica(locTela, "Estorna")
                                       Assert.Equal({"Existe movimento para este material. Não é permitido estornar o movimento de saldo."}, locMensagens.Textos)
                                       Assert.Equal(1, CInt(Telas.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 0", locAlmox)))
 
@@ -84,7 +84,7 @@ Public Class ImplantacaoSaldoRegrasTests
                                       SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1", locAlmox)
                                       locMensagens.Textos.Clear()
                                       Using New DadosEstorno("Estorno de teste")
-                                          Cadastros.Clica(locTela, locTela.sbbButtonBar, "Estorna")
+                                          Telas.Clica(locTela, "Estorna")
                                       End Using
                                       Assert.Empty(locMensagens.Textos)
                                       Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado = @p0", locAlmox)))

@@ -48,7 +48,7 @@ Public Class InventarioTests
                                           Cadastros.Preenche(locTela, locTela.mskdtFinal, Today.ToString("dd/MM/yyyy"),
                                                              locTela.mskcdMotivo, CStr(locMotivo), locTela.txtobsAcerto)
                                           Assert.Empty(locMensagens.Textos)
-                                          Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                          Telas.Clica(locTela, "Grava")
                                           locTela.Close()
                                       End Using
 

@@ -17,7 +17,7 @@ Public Class ManutencaoLoteTests
     Private Shared Sub Altera(parTela As Torravo.CM.frmAcertoDataValidade, parMaterial As Integer, parLote As String, parNovoLote As String, parValidade As Date)
         Cadastros.Preenche(parTela, parTela.mskcdMaterial, CStr(parMaterial), parTela.mskLote, parLote, parTela.mskNovoLote, parNovoLote,
                            parTela.mskdtValidade, parValidade.ToString("dd/MM/yyyy"), parTela.sbbButtonBar)
-        Cadastros.Clica(parTela, parTela.sbbButtonBar, "Grava")
+        Telas.Clica(parTela, "Grava")
     End Sub
 
     Private Shared Function Lotes(parAlmox As Integer) As List(Of String)
@@ -69,7 +69,7 @@ Public Class ManutencaoLoteTests
                                       ' The question answered No leaves the lot as it was.
                                       locMensagens.Textos.Clear()
                                       Cadastros.Preenche(locTela, locTela.mskLote, "L1", locTela.mskNovoLote, "N1", locTela.mskdtValidade)
-                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Telas.Clica(locTela, "Grava")
                                       Assert.StartsWith("Deseja alterar:", locMensagens.Textos.Single())
                                       locTela.Close()
                                   End Using

@@ -29,7 +29,7 @@ Public Class ManutencaoValorTests
                                       Telas.DigitaCelula(locGrade, 1, 4, "3,25")
                                       Telas.DigitaCelula(locGrade, 2, 3, Today.AddDays(-1).ToString("dd/MM/yyyy"))
                                       Telas.DigitaCelula(locGrade, 2, 4, "1,5")
-                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Telas.Clica(locTela, "Grava")
                                       Assert.Equal({"Registro alterado com sucesso."}, locMensagens.Textos)
                                       locTela.Close()
                                       Assert.Equal({locMaterial1 & "|" & Today.ToString("dd/MM/yyyy") & "|3.25", locMaterial2 & "|" & Today.AddDays(-1).ToString("dd/MM/yyyy") & "|1.5"},
@@ -61,7 +61,7 @@ Public Class ManutencaoValorTests
 
                                       ' Without a value nothing is recorded.
                                       locMensagens.Textos.Clear()
-                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Telas.Clica(locTela, "Grava")
                                       Assert.Equal({"Nenhum registro foi alterado."}, locMensagens.Textos)
                                       locTela.Close()
                                       Assert.Null(Telas.Valor("SELECT vlUltimaCompra FROM Produto WHERE cdMaterial = @p0", locMaterial))

@@ -37,7 +37,7 @@ Public Class NotaCompraTests
             Dim locTela = AbreNota(parAlmox, parFornecedor, parNrNota)
             Item(locTela, parMaterial1, "4", "3,00")
             Item(locTela, parMaterial2, "2", "5,00")
-            Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+            Telas.Clica(locTela, "Grava")
             locTela.Close()
             Return locMensagens.Textos
         End Using
@@ -90,7 +90,7 @@ Public Class NotaCompraTests
                                       locTela = AbreNota(locAlmox, locFornecedor, "123")
                                       Assert.Equal({"Nota já digitada para este fornecedor. Deseja Visualizar?"}, locMensagens.Textos)
                                       Using New DadosEstorno("Estorno de teste")
-                                          Cadastros.Clica(locTela, locTela.sbbButtonBar, "Estorna")
+                                          Telas.Clica(locTela, "Estorna")
                                       End Using
                                       locTela.Close()
                                   End Using

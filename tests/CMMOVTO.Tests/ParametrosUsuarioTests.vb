@@ -31,7 +31,7 @@ Public Class ParametrosUsuarioTests
                                          Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox),
                                                             locTela.mskcdLocalReduzido, CStr(locOrgao), locTela.mskcdProjeto, CStr(locProjeto),
                                                             locTela.mskcdAlmoxarifado)
-                                         Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                         Telas.Clica(locTela, "Grava")
                                          Assert.Empty(locMensagens.Textos)
                                          Assert.False(locTela.Visible)
                                      End Using

@@ -32,7 +32,7 @@ Public Class PedidoRegrasTests
                                       Assert.Equal("O campo ""Quantidade Pedida:"" deve ser preenchido com um valor numérico diferente de zero.", locRecusa(locTela.txtqtdePedida, "0", locTela.mskcdLocalReduzido))
                                       Assert.Equal(0, locTela.trgMaterial.Rows)
                                       locMensagens.Textos.Clear()
-                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Telas.Clica(locTela, "Grava")
                                       Assert.Contains("Produto não digitado.", locMensagens.Textos)
                                       locTela.Close()
                                   End Using
@@ -62,7 +62,7 @@ Public Class PedidoRegrasTests
                                       Cadastros.Preenche(locTela, locTela.txtnrRequisicao, "", locTela.txtDsPrazo, "10 dias", locTela.txtDsGarantia, "",
                                                          locTela.mskcdLocalReduzido, CStr(locOrgao), locTela.mskcdMaterial, CStr(locMateriais(0)),
                                                          locTela.txtqtdePedida, "7", locTela.mskcdLocalReduzido)
-                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Telas.Clica(locTela, "Grava")
                                       locTela.Close()
                                   End Using
 

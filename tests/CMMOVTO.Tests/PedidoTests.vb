@@ -32,7 +32,7 @@ Public Class PedidoTests
                                    locTela.mskcdMaterial, CStr(parMateriais(i)), locTela.txtqtdePedida, CStr(3 + i),
                                    locTela.mskcdLocalReduzido)
             Next
-            Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+            Telas.Clica(locTela, "Grava")
             Dim locNumero As String = Numero(locMensagens)
             locTela.Close()
             Return locNumero
@@ -76,7 +76,7 @@ Public Class PedidoTests
                                                                  locTela.mskcdMaterial, CStr(locMateriais(i)), locTela.txtqtdePedida, CStr(3 + i),
                                                                  locTela.mskcdLocalReduzido)
                                           Next
-                                          Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                          Telas.Clica(locTela, "Grava")
                                           locNumero = Numero(locMensagens)
                                           locTela.Close()
                                       End Using

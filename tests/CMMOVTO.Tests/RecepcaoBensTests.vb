@@ -46,7 +46,7 @@ Public Class RecepcaoBensTests
             Cadastros.Digita(locTela, locCampo, "0", locTela.txtvlTotalNota)
         Next
         Assert.Equal("2200,00", locTela.txtvlTotalNota.Text)
-        Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+        Telas.Clica(locTela, "Grava")
         Assert.Empty(parMensagens.Textos)
         locTela.Close()
 

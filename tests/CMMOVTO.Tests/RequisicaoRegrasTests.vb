@@ -29,7 +29,7 @@ Public Class RequisicaoRegrasTests
                                           Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(locMateriais(i)), locTela.txtqtdePedida, CStr(3 + i),
                                                              locTela.mskcdMaterial)
                                       Next
-                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Telas.Clica(locTela, "Grava")
                                       locTela.Close()
                                       Dim locTexto As String = locMensagens.Textos.Single()
                                       Assert.Matches("^Requisição cadastrada sob número \S+\. Recibo de entrega gravado sob número \S+\.$", locTexto)

@@ -41,7 +41,7 @@ Public Class RequisicaoTests
             For i As Integer = 0 To parMateriais.Length - 1
                 Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(parMateriais(i)), locTela.txtqtdePedida, CStr(parQuantidades(i)), locTela.mskcdMaterial)
             Next
-            Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+            Telas.Clica(locTela, "Grava")
             locTela.Close()
             Dim locTexto As String = locMensagens.Textos.Single()
             Dim locInicio As String = If(parAF, "Requisição gravada sob número ", "Requisição cadastrada sob número ")
@@ -115,7 +115,7 @@ Public Class RequisicaoTests
                                               Cadastros.Preenche(locTela, locTela.mskcdProduto, CStr(locMateriais(i)),
                                                                  locTela.txtqtdePedida, CStr(3 + i), locTela.mskcdProduto)
                                           Next
-                                          Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                          Telas.Clica(locTela, "Grava")
                                           Dim locTexto As String = locMensagens.Textos.Single()
                                           Assert.StartsWith("Requisição gravada sob número ", locTexto)
                                           locNumero = locTexto.Substring("Requisição gravada sob número ".Length).TrimEnd("."c)

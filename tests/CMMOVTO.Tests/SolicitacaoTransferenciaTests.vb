@@ -26,7 +26,7 @@ Public Class SolicitacaoTransferenciaTests
                                           Telas.DigitaCelula(locGrade, i, 1, CStr(locMateriais(i - 1)))
                                           Telas.DigitaCelula(locGrade, i, 4, CStr(i + 2))
                                       Next
-                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Telas.Clica(locTela, "Grava")
                                       Dim locNumero As String = "1/" & Today.Year
                                       Assert.Equal({"Solicitação de transferência gravada sob número " & locNumero, "Deseja imprimir a Solicitação de Transferência?"}, locMensagens.Textos)
                                       locTela.Close()

@@ -28,7 +28,7 @@ Public Class TransferenciaLocalFisicoTests
                                                              locTela.mskcdLocalFisicoDestino, CStr(locItem(0)),
                                                              locTela.txtqtdeMaterial, CStr(locItem(1)), locTela.mskcdLocalFisicoOrigem)
                                       Next
-                                      Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                                      Telas.Clica(locTela, "Grava")
                                       Assert.Empty(locMensagens.Textos)
                                       locTela.Close()
                                   End Using

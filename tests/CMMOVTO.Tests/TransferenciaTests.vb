@@ -24,7 +24,7 @@ Public Class TransferenciaTests
                 Telas.DigitaCelula(locGrade, i, 1, CStr(parMateriais(i - 1)))
                 Telas.DigitaCelula(locGrade, i, 6, "3")
             Next
-            Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+            Telas.Clica(locTela, "Grava")
             locTela.Close()
             Return locMensagens.Textos
         End Using
@@ -41,7 +41,7 @@ Public Class TransferenciaTests
             For i As Integer = 1 To locGrade.RowCount
                 Telas.DigitaCelula(locGrade, i, 6, "2")
             Next
-            Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+            Telas.Clica(locTela, "Grava")
             locTela.Close()
             Return locMensagens.Textos
         End Using
@@ -121,10 +121,10 @@ Public Class TransferenciaTests
                         Cadastros.Preenche(locTela, locTela.mskcdAlmoxOrigem, CStr(locOrigem), locTela.mskDocCancelamento, "",
                                            locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"),
                                            locTela.mskcdAlmoxDestino)
-                        Cadastros.Clica(locTela, locTela.sbbButtonBar, "Consulta")
+                        Telas.Clica(locTela, "Consulta")
                         ' The transfer listed is chosen (Space on its line) and the cancellation recorded.
                         Telas.Tecla(Telas.Grade(locTela, "trgTransferencias"), Keys.Space)
-                        Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                        Telas.Clica(locTela, "Grava")
                         locTela.Close()
                         Assert.StartsWith("Cancelamento gravado com sucesso.", locMensagens.Textos.Single())
                     End Using
@@ -150,7 +150,7 @@ Public Class TransferenciaTests
                                                locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrDocumento, "",
                                                locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdAlmoxarifadoDestino, CStr(locDestino),
                                                locTela.mskcdClasseReduzido, CStr(locClasse), locTela.trgMaterial)
-                            Cadastros.Clica(locTela, locTela.sbbButtonBar, "Grava")
+                            Telas.Clica(locTela, "Grava")
                             locTela.Close()
                             Assert.Equal({"Transferência gravada sob número 1/" & Today.Year & "."}, locMensagens.Textos)
                         End Using
