@@ -20,7 +20,6 @@ Partial Public Class clrDevolucaoRequisicao
         Dim locDtMovimento As Date
         Dim locRequisicao As String
         Dim locRecibo As String = " "
-        Dim locMensagem As String = ""
         Dim locCusto As Decimal
         Dim rs As DAORecordset = Nothing
 
@@ -56,18 +55,13 @@ Partial Public Class clrDevolucaoRequisicao
                     locCusto = 0
                     If supCreateRecordsetParametros("SELECT vlCustoMedio FROM Movimento WHERE cdAlmoxarifado = @p0 AND (cdOperacao = 1 OR cdOperacao = 2) AND nrDocumento = @p1 AND cdMaterial = @p2" &
                                                     " ORDER BY nrLancamento DESC", rs, locAlmoxarifado, locRequisicao, CInt(.cdMaterial)) Then
-                        If Not rs.EOF AndAlso Not IsDBNull(rs("vlCustoMedio").Value) Then locCusto = CDec(rs("vlCustoMedio").Value)
+                        If Not rs.EOF Then locCusto = CDec(rs("vlCustoMedio").Value)
                         rs.Close()
                     End If
 
-                    locnrLancamento = funProcuraProximoLancamento()
-                    supExecutaParametros("INSERT INTO Movimento (cdAlmoxarifado, cdOperacao, nrDocumento, cdFornecedor, cdMaterial, dtMovimento, nrLancamento, vlCustoMedio, vlCustoItem, cdMotivo," &
-                                         " qtdeRequisitada, qtdeFornecida, qtdeDevolvida, qtdeTransferida, qtdeComprada, vlPrecoUnitario, nrNota, nrSerie, nrRequisicao, nrRecibo," &
-                                         " cdAlmoxarifadoOrigem, cdAlmoxarifadoDestino, inIncideDesconto, inAplicacaoImediata, sldQuantidade, sldValor, dtEmissao, cdOrgaoReduzido," &
-                                         " qtdeEntrada, qtdeSaida, cdTqCombustivel, inIncideIPI, perIPI, vlFornecido)" &
-                                         " VALUES (@p0, 3, @p1, 0, @p2, @p3, @p4, @p5, @p6, @p7, 0, 0, @p8, 0, 0, 0, ' ', ' ', @p9, @p10, 0, 0, 0, 0, 0, 0, @p11, @p12, @p8, 0, 0, 0, 0, 0)",
-                                         locAlmoxarifado, txtnrDevolucao.Text, CInt(.cdMaterial), locDtMovimento, locnrLancamento, locCusto, locCusto,
-                                         CInt(Val(mskcdMotivo.Text)), CDec(.qtdeDevolvida), locRequisicao, locRecibo, CDate(mskdtEmissao.FormattedText).Date, CInt(Val(mskcdLocalReduzido.Text)))
+                    locnrLancamento = funInsereMovimento(locAlmoxarifado, 3, txtnrDevolucao.Text, CInt(.cdMaterial), locDtMovimento, locCusto, locCusto, CDec(.qtdeDevolvida), 0D,
+                                                         cdMotivo:=CInt(Val(mskcdMotivo.Text)), qtdeDevolvida:=CDec(.qtdeDevolvida), nrRequisicao:=locRequisicao, nrRecibo:=locRecibo,
+                                                         dtEmissao:=mskdtEmissao.FormattedText, cdOrgaoReduzido:=CInt(Val(mskcdLocalReduzido.Text)))
 
                     supExecutaParametros("UPDATE Movimento SET qtdeDevolvida = COALESCE(qtdeDevolvida, 0) + @p0 WHERE nrLancamento = (SELECT MAX(nrLancamento) FROM Movimento" &
                                          " WHERE cdAlmoxarifado = @p1 AND (cdOperacao = 1 OR cdOperacao = 2) AND nrDocumento = @p2 AND cdMaterial = @p3)",
@@ -75,10 +69,7 @@ Partial Public Class clrDevolucaoRequisicao
 
                     If Not funGravaLocaisLotes(locAlmoxarifado, CInt(.cdMaterial), locDtMovimento, locnrLancamento, locCusto) Then GoTo Desfaz
 
-                    If Not funRecalculaMovimento(locAlmoxarifado, CInt(.cdMaterial), locDtMovimento, locMensagem, glfIntegradoCP, "Devolução de Requisição") Then
-                        If locMensagem <> "" Then supSMsgBox(locMensagem, 48)
-                        GoTo Desfaz
-                    End If
+                    If Not funRecalcula(locAlmoxarifado, CInt(.cdMaterial), locDtMovimento, "Devolução de Requisição") Then GoTo Desfaz
 
                     If Not supLogAtualizacao(mdiPrincipal.mnuDevRequisicao, "INC MOVIMENTO DEVOLUÇÃO DE REQUISIÇÃO-cdAlmoxarifado:" & locAlmoxarifado & ";cdMaterial:" & .cdMaterial &
                                              ";QtdeOperacao:" & .qtdeDevolvida & ";nrDocumento:" & txtnrDevolucao.Text & ";nrLancamento:" & locnrLancamento) Then GoTo Desfaz
@@ -110,7 +101,6 @@ Desfaz:
     ''' </summary>
     Private Sub subEstornaDevolucaoRequisicao()
         Dim locAlmoxarifado As Short = CShort(mskcdAlmoxarifado.Text)
-        Dim locMensagem As String = ""
         Dim rs As DAORecordset = Nothing
         Dim locLinhas As New List(Of Object())
 
@@ -142,10 +132,7 @@ Desfaz:
                 supExecutaParametros("DELETE FROM MovimentoVencimento WHERE nrLancamento = @p0", locLinha(0))
                 If Not funExcluiMovimentoLoteLocal(locAlmoxarifado, CInt(locLinha(1)), CInt(locLinha(0))) Then GoTo Desfaz
                 supExecutaParametros("DELETE FROM Movimento WHERE nrLancamento = @p0", locLinha(0))
-                If Not funRecalculaMovimento(locAlmoxarifado, CInt(locLinha(1)), CDate(locLinha(4)), locMensagem, glfIntegradoCP, "Estorno da Devolução de Requisição") Then
-                    If locMensagem <> "" Then supSMsgBox(locMensagem, 48)
-                    GoTo Desfaz
-                End If
+                If Not funRecalcula(locAlmoxarifado, CInt(locLinha(1)), CDate(locLinha(4)), "Estorno da Devolução de Requisição") Then GoTo Desfaz
                 If Not supLogAtualizacao(mdiPrincipal.mnuDevRequisicao, "EXC MOVIMENTO DEVOLUÇÃO DE REQUISIÇÃO-cdAlmoxarifado:" & locAlmoxarifado & ";cdMaterial:" & locLinha(1) &
                                          ";nrDocumento:" & txtnrDevolucao.Text & ";nrLancamento:" & locLinha(0) & ";Justificativa:" & glbJustificativaEstorno) Then GoTo Desfaz
             Next
@@ -177,13 +164,7 @@ Desfaz:
                 If .cdMaterial <> parMaterial OrElse Val(.cdLocalFisicoReduzido & "") = 0 OrElse Trim(.qtdeMaterial & "") = "" Then Continue For
                 locQtde = CDec(.qtdeMaterial)
                 If locQtde <= 0 Then Continue For
-                supExecutaParametros("INSERT INTO MovimentoLocalFisico (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, dtMovimento, nrLancamento, vlCusto, qtdeEntrada, qtdeSaida, sldQuantidade)" &
-                                     " VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, 0, @p6)", parAlmoxarifado, parMaterial, CInt(Val(.cdLocalFisicoReduzido)), parDtMovimento, parNrLancamento, parCusto, locQtde)
-                If supExecutaParametros("UPDATE SaldoLocalFisico SET sldQuantidade = sldQuantidade + @p0, sldValor = sldValor + @p1 WHERE cdAlmoxarifado = @p2 AND cdMaterial = @p3 AND cdLocalFisicoReduzido = @p4",
-                                        locQtde, Math.Round(locQtde * parCusto, 2), parAlmoxarifado, parMaterial, CInt(Val(.cdLocalFisicoReduzido))) = 0 Then
-                    supExecutaParametros("INSERT INTO SaldoLocalFisico (cdAlmoxarifado, cdLocalFisicoReduzido, cdMaterial, sldQuantidade, sldValor) VALUES (@p0, @p1, @p2, @p3, @p4)",
-                                         parAlmoxarifado, CInt(Val(.cdLocalFisicoReduzido)), parMaterial, locQtde, Math.Round(locQtde * parCusto, 2))
-                End If
+                subMovimentaLocalFisico(parAlmoxarifado, parMaterial, CInt(Val(.cdLocalFisicoReduzido)), parDtMovimento, parNrLancamento, parCusto, locQtde, True)
             End With
         Next
 

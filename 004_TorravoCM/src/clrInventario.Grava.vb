@@ -129,9 +129,6 @@ Desfaz:
                                           ByVal pqtdeMaterial As Decimal) As Short
         Dim locNrLancamento As Integer
         Dim locDtMovimento As Date = CDate(mskdtFinal.FormattedText).Date
-        Dim locValor As Decimal = Math.Round(pQtdeOperacao * pvlCustoMedio, 2)
-        Dim locMensagem As String = ""
-        Dim locSaldoLocal As DAORecordset = Nothing
         Dim locVencimento As [AS].Comum.clsMaterialVencimento
 
         subAcertoAcrescentar = 0
@@ -145,27 +142,11 @@ Desfaz:
         End If
         If glbinAcertoGeral = 0 Then locNrAutorizacao &= "/" & VB6Methods.Format6(mskdtFinal.FormattedText, "yyyy", 0, 0)
 
-        locNrLancamento = funProcuraProximoLancamento()
-        supExecutaParametros("INSERT INTO Movimento (cdAlmoxarifado, cdOperacao, nrDocumento, cdFornecedor, cdMaterial, dtMovimento, nrLancamento, vlCustoMedio, vlCustoItem, cdMotivo," &
-                             " qtdeRequisitada, qtdeFornecida, qtdeDevolvida, qtdeTransferida, qtdeComprada, vlPrecoUnitario, nrNota, nrSerie, nrRequisicao, nrRecibo," &
-                             " cdAlmoxarifadoOrigem, cdAlmoxarifadoDestino, inIncideDesconto, inAplicacaoImediata, sldQuantidade, sldValor, dtEmissao, cdOrgaoReduzido," &
-                             " qtdeEntrada, qtdeSaida, cdTqCombustivel, inIncideIPI, perIPI, vlFornecido)" &
-                             " VALUES (@p0, 8, @p1, 0, @p2, @p3, @p4, @p5, @p6, @p7, 0, 0, 0, 0, 0, @p5, ' ', ' ', ' ', ' ', 0, 0, 0, 0, 0, 0, @p3, 0, @p8, 0, 0, 0, 0, 0)",
-                             pcdAlmoxarifado, locNrAutorizacao, pcdMaterial, locDtMovimento, locNrLancamento, pvlCustoMedio, pvlCustoMedio, CInt(Val(mskcdMotivo.Text)), pQtdeOperacao)
+        locNrLancamento = funInsereMovimento(pcdAlmoxarifado, 8, locNrAutorizacao, pcdMaterial, locDtMovimento, pvlCustoMedio, pvlCustoMedio, pQtdeOperacao, 0D,
+                                            cdMotivo:=CInt(Val(mskcdMotivo.Text)), vlPrecoUnitario:=pvlCustoMedio)
 
         ' The quantity at its physical location.
-        supExecutaParametros("INSERT INTO MovimentoLocalFisico (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, dtMovimento, nrLancamento, vlCusto, qtdeEntrada, qtdeSaida, sldQuantidade)" &
-                             " VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, 0, @p6)", pcdAlmoxarifado, pcdMaterial, pcdLocalFisico, locDtMovimento, locNrLancamento, pvlCustoMedio, pQtdeOperacao)
-        If Not supCreateRecordsetParametros("SELECT sldQuantidade FROM SaldoLocalFisico WHERE cdAlmoxarifado = @p0 AND cdMaterial = @p1 AND cdLocalFisicoReduzido = @p2",
-                                            locSaldoLocal, pcdAlmoxarifado, pcdMaterial, pcdLocalFisico) Then Exit Function
-        If locSaldoLocal.EOF Then
-            supExecutaParametros("INSERT INTO SaldoLocalFisico (cdAlmoxarifado, cdLocalFisicoReduzido, cdMaterial, sldQuantidade, sldValor) VALUES (@p0, @p1, @p2, @p3, @p4)",
-                                 pcdAlmoxarifado, pcdLocalFisico, pcdMaterial, pQtdeOperacao, locValor)
-        Else
-            supExecutaParametros("UPDATE SaldoLocalFisico SET sldQuantidade = sldQuantidade + @p0, sldValor = sldValor + @p1 WHERE cdAlmoxarifado = @p2 AND cdMaterial = @p3 AND cdLocalFisicoReduzido = @p4",
-                                 pQtdeOperacao, locValor, pcdAlmoxarifado, pcdMaterial, pcdLocalFisico)
-        End If
-        locSaldoLocal.Close()
+        subMovimentaLocalFisico(pcdAlmoxarifado, pcdMaterial, pcdLocalFisico, locDtMovimento, locNrLancamento, pvlCustoMedio, pQtdeOperacao, True)
 
         ' The lots counted for this material at this location.
         If funProcurainVencimento(pcdMaterial) Then
@@ -194,10 +175,7 @@ Desfaz:
         dados.cdOperacao = CShort(pcdOperacao)
         If Not funGravaMovimentoLoteLocal(dados, locLoteLocal) Then Exit Function
 
-        If Not funRecalculaMovimento(pcdAlmoxarifado, pcdMaterial, locDtMovimento, locMensagem, False, "Inventário") Then
-            If locMensagem <> "" Then supSMsgBox(locMensagem, vbExclamation)
-            Exit Function
-        End If
+        If Not funRecalcula(pcdAlmoxarifado, pcdMaterial, locDtMovimento, "Inventário") Then Exit Function
 
         subAcertoAcrescentar = -1
     End Function
