@@ -6,7 +6,7 @@
 ' (and gives the parameters back their values), and with a storeroom, material or supplier every row
 ' of any table that names it (movements, balances, notas, requisições ...).
 ' Also the small helpers the tests share (beside GARTATOR.Tests' Telas, which this project compiles
-' too): reading rows, typing into fields, clicking a button, answering the reversal's dialog (DadosEstorno).
+' too): reading rows, typing into fields (a button is pressed with Telas.Clica), answering the reversal's dialog (DadosEstorno).
 Imports System.Windows.Forms
 Imports Xunit
 
@@ -15,8 +15,8 @@ Friend Class Cadastros
 
     ''' <summary>What was written, in order: the table's key column and the code.</summary>
     Private ReadOnly glfEscritos As New List(Of KeyValuePair(Of String, Integer))
-    ''' <summary>The general parameters changed, with the values they had.</summary>
-    Private ReadOnly glfParametros As New Dictionary(Of String, String)
+    ''' <summary>The general parameters changed (Telas.Parametros), given back their values by Dispose.</summary>
+    Private ReadOnly glfParametros As New List(Of IDisposable)
 
     ''' <summary>The rows, each as its columns' values joined by "|" (numbers with a point, as in 2.5).</summary>
     Friend Shared Function Linhas(parSQL As String, ParamArray parValores() As Object) As List(Of String)
@@ -55,14 +55,6 @@ Friend Class Cadastros
         For i As Integer = 0 To parCampos.Length - 3 Step 2
             Digita(parTela, DirectCast(parCampos(i), Control), CStr(parCampos(i + 1)), DirectCast(parCampos(i + 2), Control))
         Next
-    End Sub
-
-    ''' <summary>Clicks a button of the screen's bar; as with the mouse, the bar takes the focus first.</summary>
-    Friend Shared Sub Clica(parTela As Form, parBarra As SUControls.SUButtonBar, parBotao As String)
-        parTela.ActiveControl = parBarra
-        Programa.ProcessaEventos()
-        parBarra.Buttons(parBotao).PerformClick()
-        Programa.ProcessaEventos()
     End Sub
 
     Private Function Insere(parTabela As String, parCampo As String, parColunas As String, parValores As String, ParamArray parOutros() As Object) As Integer
@@ -185,12 +177,9 @@ Friend Class Cadastros
         Return Insere("Motivo", "cdMotivo", "dsMotivo", "'Motivo de teste'")
     End Function
 
-    ''' <summary>Sets a general parameter as Parâmetros Gerais saves it (the globals read again); Dispose gives it back its value.</summary>
+    ''' <summary>Sets a general parameter as Parâmetros Gerais saves it (Telas.Parametros: the globals read again); Dispose gives it back its value.</summary>
     Friend Sub Parametro(parNome As String, parValor As Object)
-        If Not glfParametros.ContainsKey(parNome) Then glfParametros(parNome) = [AS].Comum.modXLIB.funLeParametro(parNome)
-        Assert.True([AS].Comum.modXLIB.funGravaParametro(parNome, parValor))
-        ' The programs hold the parameters in globals, read again as at the start.
-        Assert.True(CM.Comum.modCMLIB.fugCarregaParametrosGlobais())
+        glfParametros.Add(Telas.Parametros(parNome, CStr(parValor)))
     End Sub
 
     ''' <summary>
@@ -198,10 +187,9 @@ Friend Class Cadastros
     ''' that column.
     ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each locParametro In glfParametros
-            [AS].Comum.modXLIB.funGravaParametro(locParametro.Key, locParametro.Value)
+        For i As Integer = glfParametros.Count - 1 To 0 Step -1
+            glfParametros(i).Dispose()
         Next
-        If glfParametros.Count > 0 Then CM.Comum.modCMLIB.fugCarregaParametrosGlobais()
         For i As Integer = glfEscritos.Count - 1 To 0 Step -1
             Dim locTabela As String = glfEscritos(i).Key.Split("."c)(0)
             Dim locCampo As String = glfEscritos(i).Key.Split("."c)(1)
