@@ -178,12 +178,12 @@ Namespace Global.AS.Comum
             End Select
         End Function
 
-        ''' <summary>N (number), D (date), B (yes/no) or T (text) for a container data type (1 text, 2 whole, 3 decimal, 4 date, 5 yes/no).</summary>
+        ''' <summary>N (number), D (date), B (yes/no) or T (text) for a container data type (1 text, 2 whole, 3 decimal, 4 date, 6 yes/no).</summary>
         Private Function TipoSQL(parTipo As enuContainerDataType) As String
             Select Case CInt(parTipo)
                 Case 2, 3 : Return "N"
                 Case 4 : Return "D"
-                Case 5 : Return "B"
+                Case 6 : Return "B"
                 Case Else : Return "T"
             End Select
         End Function

@@ -1,5 +1,5 @@
 ' Stands in for SULibrary.enuContainerDataType: the type of a field of a clsContainer, under the
-' many names the programs use: 1 text, 2 whole number, 3 decimal number, 4 date, 5 yes/no.
+' many names the programs use: 1 text, 2 whole number, 3 decimal number, 4 date, 6 yes/no (5, as clrDoacao passes it for a note's number and series, is text).
 Namespace Global.SULibrary
 
     Public Enum enuContainerDataType
@@ -23,7 +23,7 @@ Namespace Global.SULibrary
         CTNDTTIPOTexto = 1
         ctnNumber = 3
         ctnString = 1
-        ctvtBoolean = 5
+        ctvtBoolean = 6
         ctvtString = 1
         Currency = 3
         cWord = 1
@@ -31,7 +31,7 @@ Namespace Global.SULibrary
         DataHora = 4
         DateTime = 4
         [Decimal] = 3
-        dtBoolean = 5
+        dtBoolean = 6
         dtDate = 4
         dtDC_TEXTO = 1
         dtFlat = 1
