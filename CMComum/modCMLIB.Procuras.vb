@@ -10,12 +10,12 @@ Namespace Global.CM.Comum
 
     Partial Public Module modCMLIB
 
-        Private Function funNumero(ByVal parValor As Object) As Integer
+        Friend Function funNumero(ByVal parValor As Object) As Integer
             If parValor Is Nothing OrElse TypeOf parValor Is DBNull Then Return 0
             Return CInt(Val(CStr(parValor)))
         End Function
 
-        Private Function funDecimalValor(ByVal parValor As Object) As Decimal
+        Friend Function funDecimalValor(ByVal parValor As Object) As Decimal
             If parValor Is Nothing OrElse TypeOf parValor Is DBNull Then Return 0
             Return CDec(parValor)
         End Function

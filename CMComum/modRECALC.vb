@@ -60,9 +60,9 @@ Namespace Global.CM.Comum
                                                     " ORDER BY dtMovimento DESC, nrLancamento DESC LIMIT 1",
                                                     vlSaldo, parcdAlmoxarifado, parcdMaterial, pardtMovimento.Date) Then Return False
                 If Not vlSaldo.EOF Then
-                    vlSldQuantidade = funDecimal(vlSaldo("sldQuantidade").Value)
-                    vlSldValor = funDecimal(vlSaldo("sldValor").Value)
-                    vlCustoMedio = funDecimal(vlSaldo("vlCustoMedio").Value)
+                    vlSldQuantidade = funDecimalValor(vlSaldo("sldQuantidade").Value)
+                    vlSldValor = funDecimalValor(vlSaldo("sldValor").Value)
+                    vlCustoMedio = funDecimalValor(vlSaldo("vlCustoMedio").Value)
                 End If
                 vlSaldo.Close()
 
@@ -73,9 +73,9 @@ Namespace Global.CM.Comum
                 Do While Not vlMovimento.EOF
                     vlLinhas.Add(New clsLinhaMovimento With {
                         .nrLancamento = CInt(vlMovimento("nrLancamento").Value),
-                        .qtdeEntrada = funDecimal(vlMovimento("qtdeEntrada").Value),
-                        .qtdeSaida = funDecimal(vlMovimento("qtdeSaida").Value),
-                        .vlCustoItem = funDecimal(vlMovimento("vlCustoItem").Value)})
+                        .qtdeEntrada = funDecimalValor(vlMovimento("qtdeEntrada").Value),
+                        .qtdeSaida = funDecimalValor(vlMovimento("qtdeSaida").Value),
+                        .vlCustoItem = funDecimalValor(vlMovimento("vlCustoItem").Value)})
                     vlDtUltimo = vlMovimento("dtMovimento").Value
                     vlMovimento.MoveNext()
                 Loop
@@ -240,11 +240,6 @@ Namespace Global.CM.Comum
             vlProgresso.Mensagem(4) = ""
             vlProgresso.BotaoCancela = False
             Return vlProgresso
-        End Function
-
-        Friend Function funDecimal(ByVal parValor As Object) As Decimal
-            If parValor Is Nothing OrElse TypeOf parValor Is DBNull Then Return 0
-            Return CDec(parValor)
         End Function
 
     End Module

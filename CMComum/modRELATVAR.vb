@@ -86,17 +86,17 @@ Namespace Global.CM.Comum
             Dim vlCampos As New List(Of clsCampoLeiaute)
             Do While Not vlRecordset.EOF
                 vlCampos.Add(New clsCampoLeiaute With {
-                    .nrLinha = Inteiro(vlRecordset("nrlinha").Value),
-                    .nrColuna = Math.Max(1, Inteiro(vlRecordset("nrColuna").Value)),
-                    .vlTamanho = Math.Max(1, Inteiro(vlRecordset("vlTamanhoCampo").Value)),
-                    .vlDecimais = Inteiro(vlRecordset("vlDecimaisCampo").Value),
-                    .nrRepeticoes = Math.Max(1, Inteiro(vlRecordset("nrRepeticoes").Value)),
+                    .nrLinha = funNumero(vlRecordset("nrlinha").Value),
+                    .nrColuna = Math.Max(1, funNumero(vlRecordset("nrColuna").Value)),
+                    .vlTamanho = Math.Max(1, funNumero(vlRecordset("vlTamanhoCampo").Value)),
+                    .vlDecimais = funNumero(vlRecordset("vlDecimaisCampo").Value),
+                    .nrRepeticoes = Math.Max(1, funNumero(vlRecordset("nrRepeticoes").Value)),
                     .dsIdentificacao = TextoCampo(vlRecordset("dsIdentificacaoCampo").Value),
                     .dsRotulo = TextoCampo(vlRecordset("dsLabelCabecalho").Value),
                     .dsConteudoInformado = TextoCampo(vlRecordset("dsConteudoInformado").Value),
                     .tpCampo = UCase(TextoCampo(vlRecordset("tpCampo").Value)),
                     .inRepete = UCase(TextoCampo(vlRecordset("idRepeticao").Value)) = "S",
-                    .inImprimeRotulo = Inteiro(vlRecordset("inImprimeDescricao").Value) <> 0,
+                    .inImprimeRotulo = funNumero(vlRecordset("inImprimeDescricao").Value) <> 0,
                     .inMascara = UCase(TextoCampo(vlRecordset("inMascaraCampo").Value))})
                 vlRecordset.MoveNext()
             Loop
@@ -307,11 +307,6 @@ Namespace Global.CM.Comum
         Private Function TextoCampo(ByVal parValor As Object) As String
             If parValor Is Nothing OrElse TypeOf parValor Is DBNull Then Return ""
             Return CStr(parValor).TrimEnd()
-        End Function
-
-        Private Function Inteiro(ByVal parValor As Object) As Integer
-            If parValor Is Nothing OrElse TypeOf parValor Is DBNull Then Return 0
-            Return CInt(Val(CStr(parValor)))
         End Function
 
         Private Function DecimalCampo(ByVal parValor As Object) As Decimal
