@@ -11,7 +11,8 @@ as_pg "psql -tAc \"select 1 from pg_roles where rolname='cm'\"" | grep -q 1 ||
   as_pg "psql -qc \"create role cm login superuser password 'cm'\""
 as_pg "psql -tAc \"select 1 from pg_database where datname='$db'\"" | grep -q 1 ||
   as_pg "createdb -O cm -E UTF8 -T template0 $db"
-# Every statement in these files is idempotent (IF NOT EXISTS / OR REPLACE), so they run each time.
+# Every statement in these files is idempotent (IF NOT EXISTS / OR REPLACE / ON CONFLICT), so they
+# run each time; seed.sql, the rows the product ships, comes after schema.sql.
 for f in "$root"/database/*.sql "$root"/stubs/*.sql; do
   [ -f "$f" ] && PGOPTIONS="-c client_min_messages=warning" PGPASSWORD=cm psql -q -h 127.0.0.1 -U cm -d $db -v ON_ERROR_STOP=1 -f "$f" >/dev/null
 done

@@ -1,0 +1,9 @@
+-- Rows the product ships with its database, which jobs read and no screen of the programs writes.
+-- Loaded after schema.sql by scripts/db-up.sh; each row goes in only when its key is not there yet,
+-- so the file can be loaded again and a row the user changed stays as the user left it.
+
+-- CampoEtiqueta: the fields a label layout can hold (GARTATOR Parâmetros\Etiqueta de Material).
+
+-- CampoRelatorioVariavel: the fields of each document kind (GARTATOR Parâmetros\Formulários).
+
+-- ParametrosRelatorio: the reports' settings that the reports read.
