@@ -355,6 +355,8 @@ ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS vlDecimaisCampo in
 ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS inImprimeDescricao integer DEFAULT 0;
 ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS inMascaraCampo varchar(1);
 ALTER TABLE PosicaoRelatorioVariavel ADD COLUMN IF NOT EXISTS nrRepeticoes integer DEFAULT 1;
+-- As Parâmetros\Formulários writes them: inTotal 'Não', a mask such as '#,##0.00' or 'DD/MM/YYYY'.
+ALTER TABLE PosicaoRelatorioVariavel ALTER COLUMN inTotal TYPE varchar(3), ALTER COLUMN inMascaraCampo TYPE varchar(20);
 ALTER TABLE Requisicao ADD COLUMN IF NOT EXISTS dsObservacao varchar(255);
 ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS nrOrdemNota integer;
 ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS dtEmissao timestamp;

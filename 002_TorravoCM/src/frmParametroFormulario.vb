@@ -421,8 +421,8 @@ Friend Class frmParametroFormulario
             ' then go negative, hence the floor at 0.
             If x < 0 Then x = 0
 
-            ' Snaps Y to the start of a line. For example, Y = 500 gives 500 \ 225 * 225 = 450.
-            Y = Y \ 225 * 225
+            ' Snaps Y to the start of a line. For example, Y = 500 gives (500 \ 225) * 225 = 450.
+            Y = (Y \ 225) * 225
 
             lbldsCampo(li_Novo).Move(x, Y, Single.MinValue, Single.MinValue)
             lbldsCampo(li_Novo).ZOrder(0)

@@ -4,19 +4,21 @@ Imports Xunit
 ''' <summary>
 ''' Parâmetros\Formulários (Requisição, Pedido de Compra, Acerto do Inventário, Devolução da Nota,
 ''' Devolução de Entrega, Nota de Recebimento, Recibo de Entrega, Transferência): each entry opens
-''' frmParametroFormulario for its document; a layout's name, size and copies typed in are saved under that
-''' document's letter and read back.
+''' frmParametroFormulario for its document; a layout's name, size and copies typed in, and the
+''' document's number dragged from the fields the product ships for it onto the layout, are saved
+''' under that document's letter and read back.
 ''' </summary>
 Public Class ParametroFormularioTests
 
+    ''' <summary>Each entry, its document's letter and title, and the label and column of its number among the document's fields.</summary>
     Private Shared ReadOnly glfEntradas As String()() = {
-        New String() {"mnuRequisicaoF", "R", "Requisição "}, New String() {"mnuPedidoF", "P", "Pedido de Compra"},
-        New String() {"mnuAcertoF", "A", "Acerto do Inventário"}, New String() {"mnuDevolucaoF", "N", "Devolução da Nota"},
-        New String() {"mnuEntregaF", "D", "Devolução de Requisição"}, New String() {"mnuParNotaRecebimento", "O", "Nota de Recebimento"},
-        New String() {"mnuParametroE", "E", "Recibo de Entrega"}, New String() {"mnuTransferenciaF", "T", "Transferência de Almoxarifado"}}
+        New String() {"mnuRequisicaoF", "R", "Requisição ", "Requisição", "nrRequisicao"}, New String() {"mnuPedidoF", "P", "Pedido de Compra", "Pedido", "nrPedido"},
+        New String() {"mnuAcertoF", "A", "Acerto do Inventário", "Acerto", "nrDocumento"}, New String() {"mnuDevolucaoF", "N", "Devolução da Nota", "Devolução", "nrDocumento"},
+        New String() {"mnuEntregaF", "D", "Devolução de Requisição", "Devolução", "nrDocumento"}, New String() {"mnuParNotaRecebimento", "O", "Nota de Recebimento", "Nota Fiscal", "nrDocumento"},
+        New String() {"mnuParametroE", "E", "Recibo de Entrega", "Recibo", "nrRecibo"}, New String() {"mnuTransferenciaF", "T", "Transferência de Almoxarifado", "Transferência", "nrDocumento"}}
 
     Friend Shared Sub Apaga()
-        Telas.Executa("DELETE FROM PosicaoRelatorioVariavel WHERE cdRelatorio IN (SELECT cdRelatorio FROM ParametroRelatorioVariavel WHERE nmRelatorio LIKE 'Teste Formulario%')")
+        Telas.Executa("DELETE FROM PosicaoRelatorioVariavel p WHERE EXISTS (SELECT 1 FROM ParametroRelatorioVariavel r WHERE r.tpRelatorio = p.tpRelatorio AND r.cdRelatorio = p.cdRelatorio AND r.nmRelatorio LIKE 'Teste Formulario%')")
         Telas.Executa("DELETE FROM ParametroRelatorioVariavel WHERE nmRelatorio LIKE 'Teste Formulario%'")
     End Sub
 
@@ -34,9 +36,12 @@ Public Class ParametroFormularioTests
                                          Telas.Preenche(locTela, "mskcdRelatorio", CStr(locProximo),
                                                         "txtnmRelatorio", "Teste Formulario " & locEntrada(1), "msknrLinha", "40", "msknrColuna", "80",
                                                         "msknrOcorrencia", "2")
+                                         Coloca(locTela, locEntrada(3), 240, 225)
                                          Telas.Clica(locTela, "Grava")
                                          locTela.Close()
                                          Assert.Equal({"Teste Formulario " & locEntrada(1) & "|40|80|2"}, Telas.Linhas("SELECT nmRelatorio, nrLinhaGuia, nrColunaGuia, nrOcorrenciaGuia FROM ParametroRelatorioVariavel WHERE tpRelatorio = @p0 AND cdRelatorio = @p1", locEntrada(1), locProximo))
+                                         Assert.Equal({locEntrada(4) & "|225|240|" & locEntrada(3)}, Telas.Linhas("SELECT c.dsIdentificacaoCampo, p.nrlinha, p.nrColuna, p.dsLabelCabecalho FROM PosicaoRelatorioVariavel p" &
+                                                      " JOIN CampoRelatorioVariavel c ON c.tpRelatorio = p.tpRelatorio AND c.nrCampoBoletim = p.nrCampoBoletim WHERE p.tpRelatorio = @p0 AND p.cdRelatorio = @p1", locEntrada(1), locProximo))
                                      Next
                                      Assert.Empty(locMensagens.Textos)
                                  End Using
@@ -44,6 +49,24 @@ Public Class ParametroFormularioTests
                                  Apaga()
                              End Try
                          End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Opens the layout's tab, picks the field of that label in the list of the document's fields
+    ''' it opens (frmParametroRelCadastroCampo) and drops it on the layout at the point given.
+    ''' </summary>
+    Private Shared Sub Coloca(parTela As Form, parRotulo As String, parX As Integer, parY As Integer)
+        DirectCast(Telas.Campo(parTela, "picPrincipal"), TabControl).SelectedIndex = 1
+        Programa.ProcessaEventos()
+        Dim locGrade = Telas.Grade(Application.OpenForms.Cast(Of Form)().Single(Function(f) f.GetType().Name = "frmParametroRelCadastroCampo"), "trgCampoBoletim")
+        Dim locLinha = Telas.Celulas(locGrade).FindIndex(Function(c) c.Split("|"c)(1) = parRotulo)
+        Assert.True(locLinha >= 0, parRotulo & " is not among the fields.")
+        locGrade.CurrentCell = locGrade.Rows(locLinha).Cells(0)
+        Dim locGuia = Telas.Campo(parTela, "picGuia")
+        Dim locPonto = locGuia.PointToScreen(New Drawing.Point(parX, parY))
+        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(locGuia,
+            {New DragEventArgs(New DataObject(GetType(Control).FullName, locGrade.Parent), 0, locPonto.X, locPonto.Y, DragDropEffects.Move, DragDropEffects.Move)})
+        Programa.ProcessaEventos()
     End Sub
 
 End Class
