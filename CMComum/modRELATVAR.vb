@@ -85,9 +85,10 @@ Namespace Global.CM.Comum
                                                 vlRecordset, parTipo, parcdRelatorio) Then Return Nothing
             Dim vlCampos As New List(Of clsCampoLeiaute)
             Do While Not vlRecordset.EOF
+                ' Parâmetros de Formulário guarda a posição em twips: 225 por linha, 120 por coluna, a partir de 0.
                 vlCampos.Add(New clsCampoLeiaute With {
-                    .nrLinha = funNumero(vlRecordset("nrlinha").Value),
-                    .nrColuna = Math.Max(1, funNumero(vlRecordset("nrColuna").Value)),
+                    .nrLinha = funNumero(vlRecordset("nrlinha").Value) \ 225 + 1,
+                    .nrColuna = funNumero(vlRecordset("nrColuna").Value) \ 120 + 1,
                     .vlTamanho = Math.Max(1, funNumero(vlRecordset("vlTamanhoCampo").Value)),
                     .vlDecimais = funNumero(vlRecordset("vlDecimaisCampo").Value),
                     .nrRepeticoes = Math.Max(1, funNumero(vlRecordset("nrRepeticoes").Value)),

@@ -340,8 +340,7 @@ Public Class Cadastros
     ''' table uses). Returns its cdRelatorio.
     '''
     Public Function Etiqueta(parNotaFiscal As Boolean, ParamArray parCampos() As String) As Integer
-        Dim locCodigo As Integer = CInt(Valor("SELECT COALESCE(MAX(c), 0) + 1 FROM (SELECT cdRelatorio AS c FROM ParametroEtiqueta UNION ALL SELECT cdRelatorio FROM ParametrosRelatorio UNION ALL SELECT cdRelatorio FROM ParametroRelatorioVariavel) t"))
-        Lembra("cdRelatorio", locCodigo)
+        Dim locCodigo As Integer = NovoRelatorio()
         Executa("INSERT INTO ParametroEtiqueta (cdRelatorio, nmRelatorio, nrLinhaEtiqueta, nrColunaEtiqueta, nrOcorrenciaEtiqueta, nrLinhaEntreEtiqueta, nrColunaEntreEtiqueta, nrVias, nrEtiquetaVertical, inNotaFiscal)" &
                 " VALUES (@p0, 'ETIQUETA DE TESTE', @p1, 40, 1, 1, 0, 1, 1, @p2)", locCodigo, parCampos.Length, If(parNotaFiscal, -1, 0))
         Dim locCampo As Integer = CInt(Valor("SELECT COALESCE(MAX(c), 0) FROM (SELECT nrCampoBoletim AS c FROM CampoEtiqueta UNION ALL SELECT nrCampoBoletim FROM CampoRelatorioVariavel) t"))
@@ -352,6 +351,32 @@ Public Class Cadastros
             Executa("INSERT INTO PosicaoCampoEtiqueta (cdRelatorio, nrCampoBoletim, nrLinha, nrColuna, vlTamanhoCampo) VALUES (@p0, @p1, @p2, 1, 40)", locCodigo, locCampo, locLinha)
         Next
         Parametro("cdEtiquetaMaterial", CStr(locCodigo))
+        Return locCodigo
+    End Function
+
+    ''' <summary>A report code no label, report or document layout uses, remembered.</summary>
+    Private Function NovoRelatorio() As Integer
+        Dim locCodigo As Integer = CInt(Valor("SELECT COALESCE(MAX(c), 0) + 1 FROM (SELECT cdRelatorio AS c FROM ParametroEtiqueta UNION ALL SELECT cdRelatorio FROM ParametrosRelatorio UNION ALL SELECT cdRelatorio FROM ParametroRelatorioVariavel) t"))
+        Lembra("cdRelatorio", locCodigo)
+        Return locCodigo
+    End Function
+
+    '''
+    ''' A layout of the document kind parTipo as Parâmetros\Formulários saves it (ParametroRelatorioVariavel,
+    ''' 40 lines of 80 columns, and PosicaoRelatorioVariavel): each field of parCampos a shipped one
+    ''' (CampoRelatorioVariavel) named by its dsIdentificacaoCampo, followed by its line and column as
+    ''' the screen shows them (from 0; kept in twips, 225 a line and 120 a column) and its repetitions.
+    ''' Returns its cdRelatorio.
+    '''
+    Public Function Formulario(parTipo As String, ParamArray parCampos() As Object) As Integer
+        Dim locCodigo As Integer = NovoRelatorio()
+        Executa("INSERT INTO ParametroRelatorioVariavel (tpRelatorio, cdRelatorio, nmRelatorio, nrLinhaGuia, nrColunaGuia, nrOcorrenciaGuia, nrLinhaEntreGuia, nrColunaEntreGuia) VALUES (@p0, @p1, 'FORMULARIO DE TESTE', 40, 80, 2, 0, 0)", parTipo, locCodigo)
+        For locI As Integer = 0 To parCampos.Length - 4 Step 4
+            Executa("INSERT INTO PosicaoRelatorioVariavel (tpRelatorio, cdRelatorio, nrCampoBoletim, nrlinha, nrColuna, inTotal, dsLabelCabecalho, dsConteudoInformado, vlTamanhoCampo, vlDecimaisCampo, inImprimeDescricao, inMascaraCampo, nrRepeticoes)" &
+                    " SELECT tpRelatorio, @p1, nrCampoBoletim, @p2, @p3, 'Não', dsLabelRelatorio, ' ', vlTamanhoCampo, vlDecimaisCampo, 0," &
+                    " CASE tpCampo WHEN 'D' THEN 'DD/MM/YYYY' WHEN 'N' THEN '#0' || CASE WHEN vlDecimaisCampo > 0 THEN '.' || repeat('0', vlDecimaisCampo) ELSE '' END ELSE '#' END, @p4" &
+                    " FROM CampoRelatorioVariavel WHERE tpRelatorio = @p0 AND dsIdentificacaoCampo = @p5", parTipo, locCodigo, CInt(parCampos(locI + 1)) * 225, CInt(parCampos(locI + 2)) * 120, parCampos(locI + 3), parCampos(locI))
+        Next
         Return locCodigo
     End Function
 

@@ -71,4 +71,43 @@ Public Class RelatorioVariavelTests
         Next
     End Sub
 
+    ''' <summary>
+    ''' The reprint by the entity's own layout (parameter inImprimeRequisicao 1, the layout cdRequisicao)
+    ''' as Parâmetros\Formulários saves it, of the fields the product ships: each at its line and
+    ''' column, the items one a line in the lines kept for them, the document's value.
+    ''' </summary>
+    <Fact>
+    Public Sub ReimprimeARequisicaoNoLeiauteDaEntidade()
+        Dim locDocumento As List(Of String) = Nothing
+        Dim locMensagens As String() = Nothing
+        Dim locPapel, locCaneta As Integer
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locRequisitante = locDados.Requisitante("ORGAO DE TESTE")
+                            locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            locCaneta = locDados.Material("CANETA DE TESTE")
+                            locDados.Requisicao(locAlmoxarifado, locRequisitante, "71", Today, locPapel, 3, 2.5D)
+                            locDados.Requisicao(locAlmoxarifado, locRequisitante, "71", Today, locCaneta, 2, 1.25D)
+                            locDados.Parametro("cdRequisicao", CStr(locDados.Formulario("R", "nrRequisicao", 0, 0, 1, "dtRequisicao", 0, 20, 1, "dsLocalizacao", 1, 0, 1,
+                                                                                          "cdMaterial", 3, 0, 3, "dsMaterial", 3, 9, 3, "sgUnidadeMedida", 3, 60, 3, "qtdeMaterial", 3, 66, 3,
+                                                                                          "vlTotalDocumento", 7, 64, 1)))
+                            locDados.Parametro("inImprimeRequisicao", "1")
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of FrmRelatorioVariavel)(locMdi.mnuRequisicaoR)
+                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.cboTipoDocumento)
+                            locForm.cboTipoDocumento.SelectedIndex = 0
+                            Sessao.Preenche(locForm, locForm.mskPeriodo0, Today.ToString("dd/MM/yyyy"), locForm.mskPeriodo1, Today.ToString("dd/MM/yyyy"), locForm.sbbButtonBar)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locDocumento = Sessao.Relatorio(True)
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal({"71".PadRight(20) & Today.ToString("dd/MM/yyyy"), "ORGAO DE TESTE", "",
+                      CStr(locCaneta).PadLeft(8) & " " & "CANETA DE TESTE".PadRight(51) & "UT".PadRight(6) & "2,00".PadLeft(12),
+                      CStr(locPapel).PadLeft(8) & " " & "PAPEL A4 DE TESTE".PadRight(51) & "UT".PadRight(6) & "3,00".PadLeft(12),
+                      "", "", "10,00".PadLeft(78)}, locDocumento.Skip(2).Take(8))
+    End Sub
+
 End Class

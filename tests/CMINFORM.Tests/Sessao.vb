@@ -303,16 +303,16 @@ Friend Module Sessao
 
     ''' <summary>
     ''' The lines of the report last shown (modSUPRINT's window over the RELATORIO_*.txt it wrote, or
-    ''' the formatted document's over its DOCUMENTO_*.txt), each with its runs of blanks made one; the
-    ''' window is closed. Empty when none is open.
+    ''' the formatted document's over its DOCUMENTO_*.txt), each with its runs of blanks made one (with
+    ''' parComoImpresso as printed, its trailing blanks cut); the window is closed. Empty when none is open.
     ''' </summary>
-    Public Function Relatorio() As List(Of String)
+    Public Function Relatorio(Optional parComoImpresso As Boolean = False) As List(Of String)
         Application.DoEvents()
         Dim locJanela As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Text.StartsWith("RELATORIO_") OrElse f.Text.StartsWith("DOCUMENTO_"))
         If locJanela Is Nothing Then Return New List(Of String)
         Dim locTexto As String = locJanela.Controls.OfType(Of TextBox)().First().Text
         locJanela.Close()
-        Return locTexto.Split({vbCrLf}, StringSplitOptions.None).Select(Function(l) Text.RegularExpressions.Regex.Replace(l.Trim(), " {2,}", " ")).ToList()
+        Return locTexto.Split({vbCrLf}, StringSplitOptions.None).Select(Function(l) If(parComoImpresso, l.TrimEnd(), Text.RegularExpressions.Regex.Replace(l.Trim(), " {2,}", " "))).ToList()
     End Function
 
     ''' <summary>
