@@ -370,7 +370,7 @@ Partial Friend Class frmParametroEtiqueta
 
             ' Snap the drop point down to the start of its text line, since each line is 225 units
             ' high. For example, Y = 500 gives 500 \ 225 = 2, so Y becomes 450.
-            Y = Y \ 225 * 225
+            Y = (Y \ 225) * 225
             lbldsCampo(lngIndex).Move(x, Y)
             ' nrlinha and nrColuna hold canvas coordinates in units, not line or column numbers.
             ' nrlinha is always a multiple of 225.
@@ -384,7 +384,7 @@ Partial Friend Class frmParametroEtiqueta
             x = If(x + lbldsCampo(Source.Tag).Width > picEtiqueta.Width, picEtiqueta.Width - lbldsCampo(Source.Tag).Width - 2, x)
             If x < 0 Then x = 0
 
-            Y = Y \ 225 * 225
+            Y = (Y \ 225) * 225
             lbldsCampo(Source.Tag).Move(x, Y)
             glfPosicaoCampo(Source.Tag).nrlinha = Y
             glfPosicaoCampo(Source.Tag).nrColuna = x
@@ -575,7 +575,7 @@ Partial Friend Class frmParametroEtiqueta
         If parX < 0 Then parX = 0
 
         'Posiciona o campo de forma sincronizada com a impress„o
-        parY = parY \ 225 * 225
+        parY = (parY \ 225) * 225
         ' Clamp to the bottom with 2 units spare. A label taller than the canvas drives parY
         ' negative, so it is reset to 0.
         parY = If(parY + lbldsCampo(parIndex).Height > picEtiqueta.Height, _
