@@ -19,7 +19,7 @@ Namespace Global.CM.Comum
         Public dsConteudoInformado As String
         Public vlTamanhoCampo As Integer
         Public vlDecimaisCampo As Integer
-        Public inImprimeDescricao As Boolean
+        Public inImprimeDescricao As Short ' VB6 Integer, -1 or 0: the screens write it into an integer column
         Public inMascaraCampo As String
         Public nrIndexTotal As Integer
         Public nrRepeticoes As Integer

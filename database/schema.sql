@@ -692,7 +692,9 @@ ALTER TABLE PosicaoCampoEtiqueta ADD COLUMN IF NOT EXISTS dsConteudoInformado va
 ALTER TABLE PosicaoCampoEtiqueta ADD COLUMN IF NOT EXISTS vlTamanhoCampo integer;
 ALTER TABLE PosicaoCampoEtiqueta ADD COLUMN IF NOT EXISTS vlDecimaisCampo integer;
 ALTER TABLE PosicaoCampoEtiqueta ADD COLUMN IF NOT EXISTS inImprimeDescricao integer DEFAULT 0;
-ALTER TABLE PosicaoCampoEtiqueta ADD COLUMN IF NOT EXISTS inMascaraCampo varchar(1);
+ALTER TABLE PosicaoCampoEtiqueta ADD COLUMN IF NOT EXISTS inMascaraCampo varchar(20);
+-- The screen keeps a field's mask there ('#', '#0.00', 'DD/MM/YYYY'): widened on an existing database.
+ALTER TABLE PosicaoCampoEtiqueta ALTER COLUMN inMascaraCampo TYPE varchar(20);
 
 -- Address tables of Consulta/Impressão de Tabelas (003) and of the suppliers' addresses.
 ALTER TABLE Pais ADD COLUMN IF NOT EXISTS sgPais varchar(3);
