@@ -43,23 +43,25 @@ Partial Class clrRelatorioMaterialEtiqueta
         If Not supCreateRecordsetParametros("SELECT PosicaoCampoEtiqueta.nrCampoBoletim, PosicaoCampoEtiqueta.nrLinha, PosicaoCampoEtiqueta.nrColuna," &
                                             " PosicaoCampoEtiqueta.dsConteudoInformado, PosicaoCampoEtiqueta.vlTamanhoCampo, PosicaoCampoEtiqueta.vlDecimaisCampo," &
                                             " CampoEtiqueta.dsLabelRelatorio, CampoEtiqueta.tpCampo, CampoEtiqueta.dsIdentificacaoCampo" &
-                                            " FROM PosicaoCampoEtiqueta, CampoEtiqueta" &
-                                            " WHERE PosicaoCampoEtiqueta.nrCampoBoletim = CampoEtiqueta.nrCampoBoletim AND PosicaoCampoEtiqueta.cdRelatorio = @p0" &
+                                            " FROM PosicaoCampoEtiqueta LEFT JOIN CampoEtiqueta ON PosicaoCampoEtiqueta.nrCampoBoletim = CampoEtiqueta.nrCampoBoletim" &
+                                            " WHERE PosicaoCampoEtiqueta.cdRelatorio = @p0" &
                                             " ORDER BY PosicaoCampoEtiqueta.nrLinha, PosicaoCampoEtiqueta.nrColuna", locRs, locCdRelatorio) Then Return False
         ReDim TabPosicaoCampo(0)
         Do While Not locRs.EOF
             ReDim Preserve TabPosicaoCampo(UBound(TabPosicaoCampo) + 1)
             With TabPosicaoCampo(UBound(TabPosicaoCampo))
                 .nrCampoBoletim = CInt(locRs("nrCampoBoletim").Value)
-                .nrlinha = CInt(Numero(locRs("nrLinha").Value, 1))
-                .nrColuna = CInt(Numero(locRs("nrColuna").Value, 1))
+                ' GARTATOR keeps the place in twips from the label's corner: 225 a line, 120 a column.
+                .nrlinha = CInt(Numero(locRs("nrLinha").Value, 0)) \ 225 + 1
+                .nrColuna = CInt(Numero(locRs("nrColuna").Value, 0)) \ 120 + 1
                 .dsConteudoInformado = Trim(locRs("dsConteudoInformado").Value & "")
                 .vlTamanhoCampo = CInt(Numero(locRs("vlTamanhoCampo").Value, 0))
                 .vlDecimaisCampo = CInt(Numero(locRs("vlDecimaisCampo").Value, 0))
                 .dsLabelRelatorio = locRs("dsLabelRelatorio").Value & ""
                 .tpCampo = locRs("tpCampo").Value & ""
-                ' A field with no column of the selection keeps a single space, which
-                ' funConteudoCampo prints blank (its fixed text, dsConteudoInformado, goes instead).
+                ' A field with no column of the selection (the typed text, 9999, which the catalogue
+                ' does not hold) keeps a single space, which funConteudoCampo prints blank (its fixed
+                ' text, dsConteudoInformado, goes instead).
                 .dsIdentificacaoCampo = If(Trim(locRs("dsIdentificacaoCampo").Value & "") = "", " ", Trim(locRs("dsIdentificacaoCampo").Value & ""))
             End With
             locRs.MoveNext()
