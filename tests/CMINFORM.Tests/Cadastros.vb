@@ -334,22 +334,26 @@ Public Class Cadastros
     End Sub
 
     '''
-    ''' The system's label (parameter cdEtiquetaMaterial), from notas fiscais or from the register:
-    ''' one label across, 40 columns wide, a line for each column of its selection named in
-    ''' parCampos (ParametroEtiqueta, CampoEtiqueta, PosicaoCampoEtiqueta, of codes no report or field
-    ''' table uses). Returns its cdRelatorio.
+    ''' The system's label (parameter cdEtiquetaMaterial), from notas fiscais or from the register,
+    ''' as Parâmetros\Etiqueta de Material saves it (ParametroEtiqueta, PosicaoCampoEtiqueta, of a
+    ''' code no report uses): one label across, 40 columns wide, a line for each of parCampos, the
+    ''' shipped field (CampoEtiqueta) of that dsIdentificacaoCampo or, in quotes, a typed text (field
+    ''' 9999); places in twips, as the screen keeps them (225 a line). Returns its cdRelatorio.
     '''
     Public Function Etiqueta(parNotaFiscal As Boolean, ParamArray parCampos() As String) As Integer
         Dim locCodigo As Integer = CInt(Valor("SELECT COALESCE(MAX(c), 0) + 1 FROM (SELECT cdRelatorio AS c FROM ParametroEtiqueta UNION ALL SELECT cdRelatorio FROM ParametrosRelatorio UNION ALL SELECT cdRelatorio FROM ParametroRelatorioVariavel) t"))
         Lembra("cdRelatorio", locCodigo)
         Executa("INSERT INTO ParametroEtiqueta (cdRelatorio, nmRelatorio, nrLinhaEtiqueta, nrColunaEtiqueta, nrOcorrenciaEtiqueta, nrLinhaEntreEtiqueta, nrColunaEntreEtiqueta, nrVias, nrEtiquetaVertical, inNotaFiscal)" &
                 " VALUES (@p0, 'ETIQUETA DE TESTE', @p1, 40, 1, 1, 0, 1, 1, @p2)", locCodigo, parCampos.Length, If(parNotaFiscal, -1, 0))
-        Dim locCampo As Integer = CInt(Valor("SELECT COALESCE(MAX(c), 0) FROM (SELECT nrCampoBoletim AS c FROM CampoEtiqueta UNION ALL SELECT nrCampoBoletim FROM CampoRelatorioVariavel) t"))
-        For locLinha As Integer = 1 To parCampos.Length
-            locCampo += 1
-            Lembra("nrCampoBoletim", locCampo)
-            Executa("INSERT INTO CampoEtiqueta (nrCampoBoletim, dsLabelRelatorio, tpCampo, dsIdentificacaoCampo) VALUES (@p0, @p1, 'A', @p1)", locCampo, parCampos(locLinha - 1))
-            Executa("INSERT INTO PosicaoCampoEtiqueta (cdRelatorio, nrCampoBoletim, nrLinha, nrColuna, vlTamanhoCampo) VALUES (@p0, @p1, @p2, 1, 40)", locCodigo, locCampo, locLinha)
+        For locLinha As Integer = 0 To parCampos.Length - 1
+            Dim locTexto As String = parCampos(locLinha).Trim("'"c)
+            If locTexto <> parCampos(locLinha) Then
+                Executa("INSERT INTO PosicaoCampoEtiqueta VALUES (@p0, 9999, @p1, 0, @p2, @p3, 0, 0, '#')", locCodigo, locLinha * 225, locTexto, locTexto.Length)
+            Else
+                Executa("INSERT INTO PosicaoCampoEtiqueta SELECT @p0, nrCampoBoletim, @p1, 0, ' ', vlTamanhoCampo, vlDecimaisCampo, 0," &
+                        " CASE tpCampo WHEN 'N' THEN '#0' || CASE WHEN vlDecimaisCampo > 0 THEN '.' || repeat('0', vlDecimaisCampo) ELSE '' END WHEN 'D' THEN 'DD/MM/YYYY' ELSE '#' END" &
+                        " FROM CampoEtiqueta WHERE dsIdentificacaoCampo = @p2", locCodigo, locLinha * 225, locTexto)
+            End If
         Next
         Parametro("cdEtiquetaMaterial", CStr(locCodigo))
         Return locCodigo

@@ -5,7 +5,8 @@ Imports Xunit
 ''' Relatórios > Etiquetas (frmRelatorioMaterialEtiqueta), by the system's label (Parâmetros de
 ''' Etiqueta): a Cadastro (mnuEtqCad) the materials moved in a warehouse, as many copies as typed;
 ''' a partir da Nota Fiscal (mnuEtqNF) the items of a purchase note, one copy per unit bought. The
-''' list is consulted into the grid, then printed, each label a line for each of its fields.
+''' list is consulted into the grid, then printed, each label a line for each of its fields (the
+''' fields shipped in CampoEtiqueta, and a typed text).
 ''' </summary>
 Public Class RelatorioEtiquetaTests
 
@@ -24,7 +25,7 @@ Public Class RelatorioEtiquetaTests
                             locDados.Nota(locAlmox, locFornecedor, "501", Today, locPapel, 2, 2.5D)
 
                             Dim locInicio = Sessao.Mensagens.Count
-                            locDados.Etiqueta(False, "cdMaterial", "daMaterial", "dsAlmoxarifado")
+                            locDados.Etiqueta(False, "cdMaterial", "daMaterial", "dsAlmoxarifado", "'USO INTERNO'")
                             Dim locForm = Sessao.Abre(Of frmRelatorioMaterialEtiqueta)(locMdi.mnuEtqCad)
                             Sessao.Preenche(locForm, locForm.mskcdAlmoxarifado2, CStr(locAlmox), locForm.mskQtdEtiqueta, "3", locForm.mskcdClasseReduzido)
                             Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
@@ -48,7 +49,7 @@ Public Class RelatorioEtiquetaTests
         Assert.Empty(locMensagens)
         Assert.Equal({locPapel & "|PAPEL A4 DE TESTE|3"}, locGradeCadastro)
         Assert.Equal(3, locCadastro.Where(Function(l) l = "ALMOXARIFADO DE TESTE").Count())
-        Assert.Equal({CStr(locPapel), "PAPEL A4 DE TESTE", "ALMOXARIFADO DE TESTE"}, locCadastro.SkipWhile(Function(l) l <> CStr(locPapel)).Take(3).ToArray())
+        Assert.Equal({CStr(locPapel), "PAPEL A4 DE TESTE", "ALMOXARIFADO DE TESTE", "USO INTERNO"}, locCadastro.SkipWhile(Function(l) l <> CStr(locPapel)).Take(4).ToArray())
         Assert.Equal({locPapel & "|PAPEL A4 DE TESTE|2"}, locGradeNota)
         Assert.Equal(2, locNota.Where(Function(l) l = "FORNECEDOR DE TESTE").Count())
         Assert.Equal({CStr(locPapel), "PAPEL A4 DE TESTE", "FORNECEDOR DE TESTE", "501"}, locNota.SkipWhile(Function(l) l <> CStr(locPapel)).Take(4).ToArray())

@@ -166,6 +166,13 @@ Friend Module Telas
         Programa.ProcessaEventos()
     End Sub
 
+    ''' <summary>Drops parOrigem on parAlvo at (parX, parY) of its area, as the mouse ends a drag of it.</summary>
+    Friend Sub Solta(parAlvo As Control, parOrigem As Control, parX As Integer, parY As Integer)
+        Dim locPonto = parAlvo.PointToScreen(New Drawing.Point(parX, parY))
+        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(parAlvo, {New DragEventArgs(New DataObject(GetType(Control).FullName, parOrigem), 0, locPonto.X, locPonto.Y, DragDropEffects.All, DragDropEffects.Move)})
+        Programa.ProcessaEventos()
+    End Sub
+
     ''' <summary>The table of the screen's grid (the DataGridView inside the SUGrid), focused as when the user enters it (unless only read).</summary>
     Friend Function Grade(parTela As Form, parNome As String, Optional parEntra As Boolean = True) As DataGridView
         Dim locGrade = Campo(parTela, parNome)
