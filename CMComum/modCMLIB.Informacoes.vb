@@ -213,13 +213,16 @@ Namespace Global.CM.Comum
         End Sub
 
         ''' <summary>
-        ''' Preenche a grade de saldos por local físico do almoxarifado (a partir da posição 1) com as
-        ''' linhas da consulta, uma por local (as linhas de um mesmo local, uma por material, somadas);
-        ''' a descrição do local vem da tabela LocalFisico.
+        ''' Acrescenta à grade de saldos por local físico, a partir da posição parIndice, os locais do
+        ''' almoxarifado parcdAlmoxarifado com as linhas da consulta, uma por local (as linhas de um
+        ''' mesmo local, uma por material, somadas; a descrição do local vem da tabela LocalFisico),
+        ''' depois a linha do almoxarifado e a da unidade gestora (em branco quando parcdUnidadeGestora
+        ''' é -1): quem a lê do fim para o início tem a unidade, o almoxarifado e os seus locais.
+        ''' parIndice fica na posição seguinte à última preenchida, para o almoxarifado seguinte.
         ''' </summary>
         Public Sub subMontaTrueGridLocalFisico(ByVal parRecordset As DAORecordset, ByRef parLocais() As typLocalFisicoMaterial, ByVal parcdAlmoxarifado As Object,
-                                               ByVal parIndice As Object, ByVal parcdUnidadeGestora As Object)
-            Dim vlLista As New List(Of typLocalFisicoMaterial) From {New typLocalFisicoMaterial}
+                                               ByRef parIndice As Object, ByVal parcdUnidadeGestora As Object)
+            Dim vlLista As New List(Of typLocalFisicoMaterial)(parLocais.Take(CInt(parIndice)))
             Dim vlSomas As New Dictionary(Of String, Decimal())
             Do While Not parRecordset.EOF
                 Dim vlCodigo As String = CStr(If(funCampoRS(parRecordset, "cdLocalFisico"), ""))
@@ -228,7 +231,7 @@ Namespace Global.CM.Comum
                 If vlSomas.ContainsKey(vlCodigo) AndAlso vlQuantidade IsNot Nothing Then
                     Dim vlSoma() As Decimal = vlSomas(vlCodigo)
                     vlSoma(0) += CDec(vlQuantidade) : vlSoma(1) += CDec(If(vlValor, 0D))
-                    Dim vlIndice As Integer = vlLista.FindIndex(Function(l) l.LocalFisico IsNot Nothing AndAlso l.LocalFisico.StartsWith(supEditaMascara(vlCodigo, glbMascLocalFisico)))
+                    Dim vlIndice As Integer = vlLista.FindLastIndex(Function(l) l.LocalFisico IsNot Nothing AndAlso l.LocalFisico.StartsWith(supEditaMascara(vlCodigo, glbMascLocalFisico)))
                     Dim vlLinha As typLocalFisicoMaterial = vlLista(vlIndice)
                     vlLinha.sldQuantidade = funFormataQuantidade(vlSoma(0)) : vlLinha.sldValor = funFormataValor(vlSoma(1))
                     vlLista(vlIndice) = vlLinha
@@ -243,7 +246,10 @@ Namespace Global.CM.Comum
                 parRecordset.MoveNext()
             Loop
             parRecordset.Close()
+            vlLista.Add(New typLocalFisicoMaterial With {.LocalFisico = "Almoxarifado: " & CStr(parcdAlmoxarifado) & " - " & [AS].Comum.modXLIB.funProcuraDsAlmoxarifado(parcdAlmoxarifado)})
+            vlLista.Add(New typLocalFisicoMaterial With {.LocalFisico = If(CInt(parcdUnidadeGestora) = -1, "", "Unidade Gestora: " & CStr(parcdUnidadeGestora) & " - " & modCMUG.FunRetornaDsUnidadeGestora(parcdUnidadeGestora))})
             parLocais = vlLista.ToArray()
+            parIndice = vlLista.Count
         End Sub
 
         ''' <summary>

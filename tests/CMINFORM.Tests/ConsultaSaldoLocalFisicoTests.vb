@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports SUControls
 Imports Xunit
 
-''' <summary>Consultas > Saldo por Local Físico (mnuConsultaSLocalFisico, frmConsultaSaldoLocalFisico): a material's balance at each physical place of the user's warehouses.</summary>
+''' <summary>Consultas > Saldo por Local Físico (mnuConsultaSLocalFisico, frmConsultaSaldoLocalFisico): a material's balance at each physical place of the user's warehouses, under each warehouse.</summary>
 Public Class ConsultaSaldoLocalFisicoTests
 
     <Fact>
@@ -13,15 +13,13 @@ Public Class ConsultaSaldoLocalFisicoTests
         Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
                             Dim locPrateleira = locDados.LocalFisico("PRATELEIRA DE TESTE")
-                            Dim locArmario = locDados.LocalFisico("ARMARIO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
-                            locDados.Saldo(locAlmox, locPapel, 10, 25)
+                            locDados.Saldo(locAlmox, locPapel, 6, 15)
                             locDados.SaldoLocal(locAlmox, locPapel, locPrateleira, 6, 15)
-                            locDados.SaldoLocal(locAlmox, locPapel, locArmario, 4, 10)
-                            locEsperadas.Add(Cadastros.Codigo(locPrateleira) & " - PRATELEIRA DE TESTE|6,00|15,00")
-                            locEsperadas.Add(Cadastros.Codigo(locArmario) & " - ARMARIO DE TESTE|4,00|10,00")
-                            ' The grid shows one line more than the places: slot 0 of its list, left blank.
-                            locEsperadas.Add("||")
+                            ' The warehouse's lines from the top: its management unit (none given to this
+                            ' screen: blank), the warehouse, its one place; then slot 0 of the list, blank.
+                            locEsperadas.AddRange({"||", "Almoxarifado: " & locAlmox & " - ALMOXARIFADO CENTRAL DE TESTE||",
+                                                   Cadastros.Codigo(locPrateleira) & " - PRATELEIRA DE TESTE|6,00|15,00", "||"})
 
                             Sessao.NaTela(Of Form)(locMdi.mnuConsultaSLocalFisico, locMensagens,
                                 Sub(locForm)

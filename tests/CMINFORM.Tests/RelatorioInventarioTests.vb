@@ -11,25 +11,29 @@ Imports Xunit
 Public Class RelatorioInventarioTests
 
     ''' <summary>
-    ''' A warehouse holding 7 of a material today (17,50) that closed parMes with 10 (25,00): the
-    ''' screen of parMenu prints parReferencia. Returns the report's lines, the messages and the
-    ''' material's code and description as the line prints them.
+    ''' A warehouse holding 7 of a material today (17,50) that closed parMes with 10 (25,00), all at
+    ''' one physical place: the screen of parMenu prints parReferencia with the places. Returns the
+    ''' report's lines, the messages and the material's line and its place's as they print.
     ''' </summary>
-    Private Shared Function Imprime(parMenu As Func(Of mdiPrincipal, ToolStripItem), parMes As Date, parReferencia As String, ByRef parMensagens As String(), ByRef parMaterial As String) As List(Of String)
+    Private Shared Function Imprime(parMenu As Func(Of mdiPrincipal, ToolStripItem), parMes As Date, parReferencia As String, ByRef parMensagens As String(), ByRef parMaterial As String()) As List(Of String)
         Dim locLinhas As List(Of String) = Nothing
         Dim locMensagens As String() = Nothing
-        Dim locMaterial As String = Nothing
+        Dim locMaterial As String() = Nothing
         Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             locDados.Saldo(locAlmox, locPapel, 7, 17.5D)
                             locDados.SaldoMensal(locAlmox, locPapel, parMes, 10, 25)
-                            locMaterial = locPapel & "PAPEL A4 DE TESTE CLASSE DE TESTE " & locDados.Classe
+                            Dim locLocal = locDados.LocalFisico("PRATELEIRA DE TESTE")
+                            Cadastros.Executa("INSERT INTO SaldoLocalFisicoMensal (cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, mesAnoSaldo, sldQuantidade, sldValor) VALUES (@p0, @p1, @p2, @p3, 10, 25)",
+                                              locAlmox, locPapel, locLocal, CInt(parMes.ToString("MMyyyy")))
+                            locMaterial = {locPapel & "PAPEL A4 DE TESTE CLASSE DE TESTE " & locDados.Classe, Cadastros.Codigo(locLocal) & " - PRATELEIRA DE TESTE 10,0000"}
 
                             locLinhas = Sessao.Imprime(Of frmInventarioMensal)(parMenu(locMdi), locMensagens,
                                 Sub(locForm)
                                     Sessao.Digita(locForm, locForm.mskDataReferencia, parReferencia, locForm.mskUnidadeGestora)
                                     Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdClasseReduzido)
+                                    locForm.chkLocalFisico.Value = 1
                                 End Sub)
                         End Sub)
         parMensagens = locMensagens
@@ -37,9 +41,9 @@ Public Class RelatorioInventarioTests
         Return locLinhas
     End Function
 
-    ''' <summary>The material's line and the totals of the warehouse and of the report.</summary>
-    Private Shared Sub ConfereSaldo(parLinhas As List(Of String), parMaterial As String)
-        Dim locEsperado = {parMaterial & " 10,0000 UNIDADE DE TE 25,00 2,5000",
+    ''' <summary>The material's line, its place's and the totals of the warehouse and of the report.</summary>
+    Private Shared Sub ConfereSaldo(parLinhas As List(Of String), parMaterial As String())
+        Dim locEsperado = {parMaterial(0) & " 10,0000 UNIDADE DE TE 25,00 2,5000", parMaterial(1),
                            "TOTAL FINANCEIRO DO ALMOXARIFADO: 25,00",
                            "TOTAL FINANCEIRO DOS ALMOXARIFADOS: 25,00"}
         Assert.Equal(locEsperado, parLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
@@ -48,7 +52,7 @@ Public Class RelatorioInventarioTests
     <Fact>
     Public Sub MensalImprimeOSaldoDoMesFechado()
         Dim locMensagens As String() = Nothing
-        Dim locMaterial As String = Nothing
+        Dim locMaterial As String() = Nothing
         Dim locMes = New Date(Today.Year, Today.Month, 1).AddMonths(-1)
         Dim locLinhas = Imprime(Function(m) m.mnuRInventario, locMes, locMes.ToString("MMyyyy"), locMensagens, locMaterial)
 
@@ -60,7 +64,7 @@ Public Class RelatorioInventarioTests
     <Fact>
     Public Sub AnualImprimeOSaldoDoUltimoMesFechadoDoAno()
         Dim locMensagens As String() = Nothing
-        Dim locMaterial As String = Nothing
+        Dim locMaterial As String() = Nothing
         Dim locLinhas = Imprime(Function(m) m.mnuRInventarioAnual, New Date(Today.Year - 1, 12, 1), CStr(Today.Year - 1), locMensagens, locMaterial)
 
         Assert.Empty(locMensagens)
