@@ -320,7 +320,7 @@ Trata_Erro:
     ''' <summary>
     ''' Gives the next receipt note number for a warehouse and year, writes it into pNumeroOrdem and
     ''' stores it. If parameter inNrOrdemNotaRecebimento is 0, numbering is off: the field shows 0
-    ''' and the function returns False.
+    ''' and the function returns True, so that the note is saved under 0.
     ''' </summary>
     Public Function funProximoNumeroOrdem(ByVal pcdAlmoxarifado As Short, ByVal pdtAno As Short, ByVal pNumeroOrdem As SUControls.ISUMask) As Boolean
 
@@ -331,6 +331,7 @@ Trata_Erro:
 
         If Val(funLeParametro("inNrOrdemNotaRecebimento")) = 0 Then
             pNumeroOrdem.Text = 0
+            funProximoNumeroOrdem = True
             Exit Function
         End If
 

@@ -3,7 +3,7 @@ Imports Xunit
 ''' <summary>
 ''' Movimentações\Doação (frmDoacao, clrDoacao): a donation's invoice typed with its items enters
 ''' them into the storeroom (operation 7, the nota marked as a donation) at the value given, under
-''' the storeroom's next receipt number.
+''' the storeroom's next receipt number (0 without the numbering).
 ''' </summary>
 Public Class DoacaoTests
 
@@ -23,29 +23,39 @@ Public Class DoacaoTests
                            parTela.txtvlCustoMedio)
     End Sub
 
+    ''' <summary>Records, through the screen, the donation by parFornecedor of parMaterial1 4 × 3,00 and parMaterial2 2 × 5,00 (22,00); gives the screen's messages.</summary>
+    Private Shared Function Doa(parAlmox As Integer, parFornecedor As Integer, parCFOP As Integer, parMaterial1 As Integer, parMaterial2 As Integer) As List(Of String)
+        Using locMensagens As New Mensagens()
+            Dim locTela = AbreDoacao(parAlmox, parFornecedor, parCFOP)
+            Item(locTela, parMaterial1, "4", "3,00")
+            Item(locTela, parMaterial2, "2", "5,00")
+            Cadastros.Digita(locTela, locTela.txtVlNota, "22,00", locTela.trgMaterial)
+            Telas.Clica(locTela, "Grava")
+            locTela.Close()
+            Return locMensagens.Textos
+        End Using
+    End Function
+
     <Fact>
     Public Sub RecordsTheDonationOfTwoMaterials()
         Programa.ComCadastros(Sub(locCadastros)
-                                  Using locMensagens As New Mensagens()
-                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                      Dim locMateriais = locCadastros.Materiais(locAlmox, {10, 2.5D}, {})
-                                      Dim locMaterial1 As Integer = locMateriais(0), locMaterial2 As Integer = locMateriais(1)
-                                      locCadastros.Parametro("inNrOrdemNotaRecebimento", -1)
-                                      Dim locTela = AbreDoacao(locAlmox, locCadastros.Fornecedor(), locCadastros.CFOP())
-                                      Item(locTela, locMaterial1, "4", "3,00")
-                                      Item(locTela, locMaterial2, "2", "5,00")
-                                      Cadastros.Digita(locTela, locTela.txtVlNota, "22,00", locTela.trgMaterial)
-                                      Assert.Empty(locMensagens.Textos)
-                                      Telas.Clica(locTela, "Grava")
-                                      Assert.Equal({"Nota de Compra gravação sob o número da Ordem de Recebimento 1."}, locMensagens.Textos)
-                                      locTela.Close()
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locMateriais = locCadastros.Materiais(locAlmox, {10, 2.5D}, {})
+                                  Dim locMaterial1 As Integer = locMateriais(0), locMaterial2 As Integer = locMateriais(1)
+                                  Dim locCFOP As Integer = locCadastros.CFOP()
+                                  ' Without receipt numbering (as shipped) the screen hides the number: the nota goes in under 0, without a word.
+                                  Dim locDoador1 As Integer = locCadastros.Fornecedor()
+                                  Assert.Empty(Doa(locAlmox, locDoador1, locCFOP, locMaterial1, locMaterial2))
+                                  locCadastros.Parametro("inNrOrdemNotaRecebimento", -1)
+                                  Dim locDoador2 As Integer = locCadastros.Fornecedor()
+                                  Assert.Equal({"Nota de Compra gravação sob o número da Ordem de Recebimento 1."}, Doa(locAlmox, locDoador2, locCFOP, locMaterial1, locMaterial2))
 
-                                      Assert.Equal({"55|-1|1|22"}, Cadastros.Linhas("SELECT nrNota, inDoacao, nrOrdemNota, vlTotalNota FROM NotaFiscal WHERE cdAlmoxarifado = @p0", locAlmox))
-                                      Assert.Equal({locMaterial1 & "|4|3", locMaterial2 & "|2|5"},
-                                                   Cadastros.Linhas("SELECT cdMaterial, qtdeEntrada, vlCustoItem FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 7 ORDER BY cdMaterial", locAlmox))
-                                      Assert.Equal({locMaterial1 & "|14|37|2.6429", locMaterial2 & "|2|10|5"},
-                                                   Cadastros.Saldos(locAlmox))
-                                  End Using
+                                  Assert.Equal({locDoador1 & "|55|-1|0|22", locDoador2 & "|55|-1|1|22"},
+                                               Cadastros.Linhas("SELECT cdFornecedor, nrNota, inDoacao, nrOrdemNota, vlTotalNota FROM NotaFiscal WHERE cdAlmoxarifado = @p0 ORDER BY nrOrdemNota", locAlmox))
+                                  Assert.Equal({locMaterial1 & "|4|3", locMaterial1 & "|4|3", locMaterial2 & "|2|5", locMaterial2 & "|2|5"},
+                                               Cadastros.Linhas("SELECT cdMaterial, qtdeEntrada, vlCustoItem FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 7 ORDER BY cdMaterial", locAlmox))
+                                  Assert.Equal({locMaterial1 & "|18|49|2.7222", locMaterial2 & "|4|20|5"},
+                                               Cadastros.Saldos(locAlmox))
                               End Sub)
     End Sub
 

@@ -3,7 +3,7 @@ Imports Xunit
 ''' <summary>
 ''' Movimentações\Nota de Compra (frmNota, clrNota): a supplier's invoice typed with its items enters
 ''' them into the storeroom (operation 7) at their cost, under the next receipt number of the
-''' storeroom (the numbering Parâmetros Gerais turns on); its reversal takes them out again.
+''' storeroom (the numbering Parâmetros Gerais turns on; 0 without it); its reversal takes them out again.
 ''' </summary>
 Public Class NotaCompraTests
 
@@ -29,10 +29,12 @@ Public Class NotaCompraTests
 
     ''' <summary>
     ''' Records, through the screen, the invoice parNrNota of two items: parMaterial1 4 × 3,00 and
-    ''' parMaterial2 2 × 5,00 (total 22,00). Gives the screen's messages.
+    ''' parMaterial2 2 × 5,00 (total 22,00), with the receipt numbering turned on unless parSemOrdem
+    ''' (then as shipped). Gives the screen's messages.
     ''' </summary>
-    Friend Shared Function GravaNota(parCadastros As Cadastros, parAlmox As Integer, parFornecedor As Integer, parNrNota As String, parMaterial1 As Integer, parMaterial2 As Integer) As List(Of String)
-        parCadastros.Parametro("inNrOrdemNotaRecebimento", -1)
+    Friend Shared Function GravaNota(parCadastros As Cadastros, parAlmox As Integer, parFornecedor As Integer, parNrNota As String, parMaterial1 As Integer, parMaterial2 As Integer,
+                                     Optional parSemOrdem As Boolean = False) As List(Of String)
+        If Not parSemOrdem Then parCadastros.Parametro("inNrOrdemNotaRecebimento", -1)
         Using locMensagens As New Mensagens()
             Dim locTela = AbreNota(parAlmox, parFornecedor, parNrNota)
             Item(locTela, parMaterial1, "4", "3,00")
@@ -51,13 +53,15 @@ Public Class NotaCompraTests
                                   Dim locMaterial1 As Integer = locMateriais(0), locMaterial2 As Integer = locMateriais(1)
                                   Dim locFornecedor As Integer = locCadastros.Fornecedor()
 
+                                  ' Without receipt numbering (as shipped) the nota goes in under number 0.
+                                  Assert.Equal({"Nota fiscal gravada sob número de ordem 0."}, GravaNota(locCadastros, locAlmox, locFornecedor, "122", locMaterial1, locMaterial2, True))
                                   Assert.Equal({"Nota fiscal gravada sob número de ordem 1."}, GravaNota(locCadastros, locAlmox, locFornecedor, "123", locMaterial1, locMaterial2))
 
-                                  Assert.Equal({"1|22"}, Cadastros.Linhas("SELECT nrOrdemNota, vlTotalNota FROM NotaFiscal WHERE cdAlmoxarifado = @p0 AND nrNota = '123'", locAlmox))
-                                  Assert.Equal({locMaterial1 & "|4|3", locMaterial2 & "|2|5"},
+                                  Assert.Equal({"122|0|22", "123|1|22"}, Cadastros.Linhas("SELECT nrNota, nrOrdemNota, vlTotalNota FROM NotaFiscal WHERE cdAlmoxarifado = @p0 ORDER BY nrNota", locAlmox))
+                                  Assert.Equal({locMaterial1 & "|4|3", locMaterial1 & "|4|3", locMaterial2 & "|2|5", locMaterial2 & "|2|5"},
                                                Cadastros.Linhas("SELECT cdMaterial, qtdeEntrada, vlCustoItem FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 7 ORDER BY cdMaterial", locAlmox))
-                                  ' The first material's average cost takes in the purchase: (25 + 12) / 14.
-                                  Assert.Equal({locMaterial1 & "|14|37|2.6429", locMaterial2 & "|2|10|5"},
+                                  ' The first material's average cost takes in the purchases: (25 + 12 + 12) / 18.
+                                  Assert.Equal({locMaterial1 & "|18|49|2.7222", locMaterial2 & "|4|20|5"},
                                                Cadastros.Saldos(locAlmox))
                               End Sub)
     End Sub
