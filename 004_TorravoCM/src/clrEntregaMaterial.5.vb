@@ -358,13 +358,13 @@ LocalErr:
 
       Select Case col
          Case 1
-            Value = Format(locMaterial(Row).cdMaterial, "0")
+            Value = Format6(locMaterial(Row).cdMaterial, "0")
          Case 2
             Value = locMaterial(Row).nmMaterial
          Case 3
             Value = locMaterial(Row).NmUnidade
          Case 4
-            Value = Format(locMaterial(Row).qtdeFornecida, glbMascaraQtdeMaterial.Mascara(enuTipoMascara_TotalReal))
+            Value = Format6(locMaterial(Row).qtdeFornecida, glbMascaraQtdeMaterial.Mascara(enuTipoMascara_TotalReal))
          Case 5
             ' Column 5 states which controls apply to the item: physical place, expiry date, both,
             ' or none.
@@ -378,7 +378,7 @@ LocalErr:
                         Value = "Nenhum"
                     End If
          Case 6 ' #ALMOX-1315 Requisição qtdeCancelada
-            Value = Format(locMaterial(Row).qtdeCancelada, glbMascaraQtdeMaterial.Mascara(enuTipoMascara_TotalReal))
+            Value = Format6(locMaterial(Row).qtdeCancelada, glbMascaraQtdeMaterial.Mascara(enuTipoMascara_TotalReal))
       End Select
 
       Exit Sub

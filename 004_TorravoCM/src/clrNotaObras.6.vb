@@ -49,7 +49,7 @@ trgMaterial_DblClick_Error:
         On Error GoTo Erro
         Select Case col
             Case 1
-                Value = Format(locMaterial(Row).cdMaterial, "0")
+                Value = Format6(locMaterial(Row).cdMaterial, "0")
             Case 2
                 Value = locMaterial(Row).nmMaterial
             Case 3
@@ -57,15 +57,15 @@ trgMaterial_DblClick_Error:
             Case 4
                 Value = locMaterial(Row).nrEmpenho
             Case 5
-                Value = Format(locMaterial(Row).qtdeMaterial, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.mascaraSaldo))
+                Value = Format6(locMaterial(Row).qtdeMaterial, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.mascaraSaldo))
             Case 6
-                Value = Format(locMaterial(Row).vlPrecoUnitario, "0.0000")
+                Value = Format6(locMaterial(Row).vlPrecoUnitario, "0.0000")
             Case 7
                 ' Decimal multiplication avoids floating-point drift in the line total. For
                 ' example, 2.5 × 10.0000 shows as 25.00.
                 Value = Format(CDec(locMaterial(Row).qtdeMaterial) * CDec(locMaterial(Row).vlPrecoUnitario), "0.00")
             Case 8
-                Value = Format(locMaterial(Row).perIPI, "0.00")
+                Value = Format6(locMaterial(Row).perIPI, "0.00")
             Case 9
                 Value = locMaterial(Row).inDesconto.Value
         End Select

@@ -84,17 +84,17 @@ Partial Public Class clrTransferencia
 
                 Case 1
                     ' The "0" format prints the code as a bare integer.
-                    Value = Format(locMaterial(Row).cdMaterial, "0")
+                    Value = Format6(locMaterial(Row).cdMaterial, "0")
                 Case 2
                     Value = locMaterial(Row).nmMaterial
                 Case 3
                     Value = locMaterial(Row).NmUnidade
                 Case 4
-                    Value = Format(locMaterial(Row).qtdePendente, glbMascaraQtdeMaterial.Mascara)
+                    Value = Format6(locMaterial(Row).qtdePendente, glbMascaraQtdeMaterial.Mascara)
                 Case 5
-                    Value = Format(locMaterial(Row).qtdeMaterialGravada, glbMascaraQtdeMaterial.Mascara)
+                    Value = Format6(locMaterial(Row).qtdeMaterialGravada, glbMascaraQtdeMaterial.Mascara)
                 Case 6
-                    Value = Format(locMaterial(Row).qtdeMaterial, glbMascaraQtdeMaterial.Mascara)
+                    Value = Format6(locMaterial(Row).qtdeMaterial, glbMascaraQtdeMaterial.Mascara)
 
             End Select
 

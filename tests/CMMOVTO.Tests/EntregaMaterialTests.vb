@@ -10,8 +10,12 @@ Imports Xunit
 ''' </summary>
 Public Class EntregaMaterialTests
 
-    ''' <summary>Types the delivery of the quantities given for the requisition's materials and records it; returns the screen's messages.</summary>
-    Friend Shared Function Entrega(parAF As Boolean, parAlmox As Integer, parRequisicao As String, parMateriais As Integer(), parQuantidades As Integer()) As List(Of String)
+    ''' <summary>
+    ''' Types the delivery of the quantities given for the requisition's materials and records it;
+    ''' returns the screen's messages (and adds the item grid's lines, as shown before recording, to parGrade).
+    ''' </summary>
+    Friend Shared Function Entrega(parAF As Boolean, parAlmox As Integer, parRequisicao As String, parMateriais As Integer(), parQuantidades As Integer(),
+                                   Optional parGrade As List(Of String) = Nothing) As List(Of String)
         Using locMensagens As New Mensagens(DialogResult.No)
             Dim locTela As Object = Telas.Abre(If(parAF, "mnuEntregaAFcetil", "mnuEntrega"))
             Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
@@ -21,6 +25,7 @@ Public Class EntregaMaterialTests
                 Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(parMateriais(i)), locTela.txtqtdeFornecida, CStr(parQuantidades(i)),
                                    If(parAF, locTela.trgMaterial, locTela.chkZerarSaldoRemanescente))
             Next
+            If parGrade IsNot Nothing Then parGrade.AddRange(Telas.Celulas(Telas.Grade(locTela, "trgMaterial", False)))
             Telas.Clica(locTela, "Grava")
             locTela.Close()
             Return locMensagens.Textos
@@ -37,7 +42,11 @@ Public Class EntregaMaterialTests
                                   ' A pending requisition leaves the balances as they were.
                                   Assert.Equal({"10", "10"}, Cadastros.Linhas("SELECT sldQuantidade FROM Saldo WHERE cdAlmoxarifado = @p0", locAlmox))
 
-                                  Dim locTexto As String = Entrega(False, locAlmox, locRequisicao, locMateriais, {2, 4}).Single()
+                                  Dim locGrade As New List(Of String)
+                                  Dim locTexto As String = Entrega(False, locAlmox, locRequisicao, locMateriais, {2, 4}, locGrade).Single()
+                                  ' Each line (in the order the requisition's movements come, unsorted): code, name, unit, quantity delivered, controls, quantity cancelled.
+                                  Assert.Equivalent({locMateriais(0) & "|Material de teste " & locMateriais(0) & "|Unidade de teste|2,0000|Nenhum|0,0000",
+                                                     locMateriais(1) & "|Material de teste " & locMateriais(1) & "|Unidade de teste|4,0000|Nenhum|0,0000"}, locGrade, True)
                                   Assert.StartsWith("Recibo de Entrega gravado sob número ", locTexto)
                                   Dim locRecibo As String = locTexto.Substring("Recibo de Entrega gravado sob número ".Length).TrimEnd("."c)
                                   Assert.Equal(locRequisicao, Telas.Valor("SELECT nrRequisicao FROM Recibo WHERE cdAlmoxarifado = @p0 AND nrRecibo = @p1", locAlmox, locRecibo))

@@ -41,6 +41,9 @@ Public Class RecepcaoBensTests
         Dim locTela = parAbre(locFornecedor)
         Item(locTela, locMaterial1, "4", "300,00")
         Item(locTela, locMaterial2, "2", "500,00")
+        ' Each line: code, name, unit, commitment, quantity, unit price, total, IPI %, discount.
+        Assert.Equal({locMaterial1 & "|Material de teste " & locMaterial1 & "|UT||4,0000|300,0000|1200,00|0,00|N",
+                      locMaterial2 & "|Material de teste " & locMaterial2 & "|UT||2,0000|500,0000|1000,00|0,00|N"}, Telas.Celulas(Telas.Grade(locTela, "trgMaterial", False)))
         ' The totals' tab: no discount, IPI, freight nor expenses.
         For Each locCampo In {locTela.txtvlDesconto, locTela.txtvlIPI, locTela.txtvlFrete, locTela.txtvlDespesa}
             Cadastros.Digita(locTela, locCampo, "0", locTela.txtvlTotalNota)

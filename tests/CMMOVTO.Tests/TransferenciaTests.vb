@@ -24,6 +24,9 @@ Public Class TransferenciaTests
                 Telas.DigitaCelula(locGrade, i, 1, CStr(parMateriais(i - 1)))
                 Telas.DigitaCelula(locGrade, i, 6, "3")
             Next
+            ' Each line: code, name, unit, quantity pending, balance, quantity to transfer (on the last line still as typed).
+            Assert.Equal({parMateriais(0) & "|Material de teste " & parMateriais(0) & "|UT||10,0000|3,0000",
+                          parMateriais(1) & "|Material de teste " & parMateriais(1) & "|UT||10,0000|3"}, Telas.Celulas(locGrade))
             Telas.Clica(locTela, "Grava")
             locTela.Close()
             Return locMensagens.Textos
