@@ -320,7 +320,7 @@ LocalErr:
       mskcdMaterial.Text = locMaterial(trgMaterial.RowIndex).cdMaterial
       lbldaMaterial.Caption = locMaterial(trgMaterial.RowIndex).nmMaterial
       lblDsUnidade.Caption = locMaterial(trgMaterial.RowIndex).NmUnidade
-        txtqtdeFornecida.Text = Format(locMaterial(trgMaterial.RowIndex).qtdeFornecida, glbMascaraQtdeMaterial.Mascara(enuTipoMascara_Entrada))
+        txtqtdeFornecida.Text = Format6(locMaterial(trgMaterial.RowIndex).qtdeFornecida, glbMascaraQtdeMaterial.Mascara(enuTipoMascara_Entrada))
 
         Dim locSaldoQuantidade As Decimal = (New clsMovimento).RetornaSaldoQuantidadeEntregaPorMaterialPorRequisicao(mskcdAlmoxarifado.Text, locMaterial(trgMaterial.RowIndex).cdMaterial, txtnrRequisicao.Text)
 

@@ -27,9 +27,9 @@ Partial Public Class clrNotaObras
         Else
             txtnrEmpenho.Text = locMaterial(trgMaterial.RowIndex).nrEmpenho
         End If
-        txtqtdeMaterial.Text = Format(locMaterial(trgMaterial.RowIndex).qtdeMaterial, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.mascaraEntrada))
-        txtvlPrecoUnitario.Text = Format(locMaterial(trgMaterial.RowIndex).vlPrecoUnitario, "0.0000")
-        txtPerIPI.Text = Format(locMaterial(trgMaterial.RowIndex).perIPI, "0.00")
+        txtqtdeMaterial.Text = Format6(locMaterial(trgMaterial.RowIndex).qtdeMaterial, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.mascaraEntrada))
+        txtvlPrecoUnitario.Text = Format6(locMaterial(trgMaterial.RowIndex).vlPrecoUnitario, "0.0000")
+        txtPerIPI.Text = Format6(locMaterial(trgMaterial.RowIndex).perIPI, "0.00")
         ' The check box takes 1 for "S" and 0 for any other flag value.
         chkinDesconto.Value = IIf(locMaterial(trgMaterial.RowIndex).inDesconto.Value = "S", 1, 0)
 
