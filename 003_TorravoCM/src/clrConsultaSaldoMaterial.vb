@@ -289,6 +289,7 @@ Trata_Erro:
         Dim locTotalVl As Decimal
         Dim locTotalQt As Decimal
         Dim locTotalCu As Decimal
+        Dim locQtAlmoxarifados As Short
         Dim locTotalVlCs As Decimal
         Dim locCdProduto As Integer
         Dim locDaProduto As String = ""
@@ -300,7 +301,7 @@ Trata_Erro:
         If locdtHoje Then
 
             locTmSQL = "SELECT Saldo.cdMaterial, daMaterial, cdUnidadeMedida, "
-            locTmSQL = locTmSQL & "SUM(Saldo.sldQuantidade) sldQuantidade, SUM(Saldo.sldValor) sldValor, SUM(Saldo.vlCustoMedio) vlCustoMedio "
+            locTmSQL = locTmSQL & "SUM(Saldo.sldQuantidade) sldQuantidade, SUM(Saldo.sldValor) sldValor, AVG(Saldo.vlCustoMedio) vlCustoMedio "
             locTmSQL = locTmSQL & "FROM Saldo "
             locTmSQL = locTmSQL & "INNER JOIN "
             locTmSQL = locTmSQL & " PRODUTO ON SALDO.cdMaterial = PRODUTO.cdMaterial "
@@ -369,6 +370,7 @@ Trata_Erro:
                     locTotalQt += locRs("sldQuantidade").Value
                     locTotalVl += locRs("sldValor").Value
                     locTotalCu += locRs("vlCustoMedio").Value
+                    locQtAlmoxarifados += 1
                     locCdProduto = locRs("cdMaterial").Value
                     locDaProduto = locRs("daMaterial").Value
                     locCdUnidade = locRs("cdUnidadeMedida").Value
@@ -391,7 +393,7 @@ Trata_Erro:
             locSaldoMaterial(locIndice).dsUnidadeMedida = CR.modPROCURA.funProcuraSgUnidadeMedida(CShort(locCdUnidade))
             locSaldoMaterial(locIndice).sldQuantidade = Format6(locTotalQt, CR.modXLIB.glbMascaraQtdeMaterial.Mascara(CR.enuTipoMascara.EntradaSaida))
             locSaldoMaterial(locIndice).sldValor = Format6(locTotalVl, "#,##0.00")
-            locSaldoMaterial(locIndice).vlCustoMedio = Format6(locTotalCu, "#,##0.0000")
+            locSaldoMaterial(locIndice).vlCustoMedio = Format6(If(locQtAlmoxarifados = 0, 0, locTotalCu / locQtAlmoxarifados), "#,##0.0000")
 
             locIndice = locIndice + 2
             ReDim Preserve locSaldoMaterial(UBound6(locSaldoMaterial, 1) + 2)

@@ -3,8 +3,9 @@ Imports Xunit
 
 ''' <summary>
 ''' Consultas > Saldo de Materiais (mnuConsultaSaldoMaterial, frmConsultaSaldoMaterial): today's
-''' balance of each material summed over the user's warehouses; on a past date, one material's
-''' balance rebuilt from the last movement up to that date in each warehouse.
+''' balance of each material summed over the user's warehouses, with the average of their average
+''' costs; on a past date, one material's balance (and average cost) rebuilt from the last movement
+''' up to that date in each warehouse.
 ''' </summary>
 Public Class ConsultaSaldoMaterialTests
 
@@ -16,13 +17,13 @@ Public Class ConsultaSaldoMaterialTests
         Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locCentral, locSaude, locPapel, locCaneta As Integer
                             locDados.Saldos(locCentral, locSaude, locPapel, locCaneta, {10, 25}, {7, 14}, {4, 5})
-                            locEsperadas.Add(locPapel & "|PAPEL A4 DE TESTE|UT|17,00|39,00")
-                            locEsperadas.Add(locCaneta & "|CANETA AZUL DE TESTE|UT|4,00|5,00")
+                            locEsperadas.Add(locPapel & "|PAPEL A4 DE TESTE|UT|17,00|39,00|2,2500")
+                            locEsperadas.Add(locCaneta & "|CANETA AZUL DE TESTE|UT|4,00|5,00|1,2500")
 
                             Sessao.NaTela(Of frmConsultaSaldoMaterial)(locMdi.mnuConsultaSaldoMaterial, locMensagens,
                                 Sub(locForm)
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoMaterial, 2, 3, 4, 5, 6))
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoMaterial, 2, 3, 4, 5, 6, 7))
                                 End Sub)
                         End Sub)
 
@@ -53,12 +54,12 @@ Public Class ConsultaSaldoMaterialTests
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
                                     Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.txtcdClassificacao)
                                     Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
-                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoMaterial, 2, 3, 5, 6))
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgSaldoMaterial, 2, 3, 5, 6, 7))
                                 End Sub)
                         End Sub)
 
         Assert.Equal({"Não é possível buscar vários materiais com esta data!"}, locMensagens)
-        Assert.Equal({locPapel & "|PAPEL A4 DE TESTE|11,0000|25,00", "|||", "|Valor Total||25,00"}, locLinhas)
+        Assert.Equal({locPapel & "|PAPEL A4 DE TESTE|11,0000|25,00|2,5000", "||||", "|Valor Total||25,00|"}, locLinhas)
     End Sub
 
 End Class
