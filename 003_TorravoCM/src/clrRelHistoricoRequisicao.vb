@@ -1561,7 +1561,7 @@ TRATA_ERRO:
             locnrRequisicao.Value = snpParametro("nrRequisicao").Value
             loctpAplicacao = snpParametro("inAplicacao").Value
 
-            loctpAplicacao = If(snpParametro("inAplicacao").Value = "E", "Material de Consumo", If(snpParametro("inAplicacao").Value = "B", "Bens Patrimoniais  ", "Obras e Serviços   "))
+            loctpAplicacao = If(snpParametro("inAplicacao").Value = "E" Or snpParametro("inAplicacao").Value = "I", "Material de Consumo", If(snpParametro("inAplicacao").Value = "B", "Bens Patrimoniais  ", "Obras e Serviços   "))
 
             Dim locTexto As String = "CM - Requisição de Compra"
 

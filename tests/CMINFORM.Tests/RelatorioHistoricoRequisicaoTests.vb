@@ -14,6 +14,7 @@ Public Class RelatorioHistoricoRequisicaoTests
         Return Cadastros.Valor("SELECT dsCabecalho1 || '|' || dsNomeArquivo FROM ParametrosRelatorio WHERE cdRelatorio = 26")
     End Function
 
+    ''' <summary>An immediate-application requisition ("I") is one of consumption material.</summary>
     <Fact>
     Public Sub ImprimeARequisicaoOPedidoANotaEORecibo()
         Dim locLinhas As List(Of String) = Nothing
@@ -25,7 +26,7 @@ Public Class RelatorioHistoricoRequisicaoTests
                             Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
                             locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locOrgao = locDados.Requisitante("ORGAO DE TESTE")
-                            Cadastros.Executa("INSERT INTO Requisicao (cdAlmoxarifado, nrRequisicao, cdLocalReduzido, dtRequisicao, dtMovimento, inAplicacao) VALUES (@p0, '701', @p1, @p2, @p2, 'E')", locAlmox, locOrgao, Today)
+                            Cadastros.Executa("INSERT INTO Requisicao (cdAlmoxarifado, nrRequisicao, cdLocalReduzido, dtRequisicao, dtMovimento, inAplicacao) VALUES (@p0, '701', @p1, @p2, @p2, 'I')", locAlmox, locOrgao, Today)
                             Cadastros.Executa("INSERT INTO Pedido (cdAlmoxarifado, nrPedido, dtPedido, dtEmissao, inAplicacao, nrPesquisa, nrProcesso) VALUES (@p0, '801', @p1, @p1, 'C', 0, 0)", locAlmox, Today)
                             Cadastros.Executa("INSERT INTO ItemPedido (cdAlmoxarifado, nrPedido, cdMaterial, nrRequisicao, qtdePedida) VALUES (@p0, '801', @p1, '701', 5)", locAlmox, locPapel)
                             Cadastros.Executa("INSERT INTO NotaFiscalPedido (cdAlmoxarifado, nrNota, nrSerie, cdFornecedor, nrPedido) VALUES (@p0, '501', '1', @p1, '801')", locAlmox, locDados.Fornecedor("FORNECEDOR DE TESTE"))
