@@ -41,7 +41,7 @@ Partial Class clrRelatorioMaterialEtiqueta
         locRs.Close()
 
         If Not supCreateRecordsetParametros("SELECT PosicaoCampoEtiqueta.nrCampoBoletim, PosicaoCampoEtiqueta.nrLinha, PosicaoCampoEtiqueta.nrColuna," &
-                                            " PosicaoCampoEtiqueta.dsConteudoInformado, PosicaoCampoEtiqueta.vlTamanhoCampo, PosicaoCampoEtiqueta.vlDecimaisCampo," &
+                                            " PosicaoCampoEtiqueta.dsConteudoInformado, PosicaoCampoEtiqueta.vlTamanhoCampo, PosicaoCampoEtiqueta.vlDecimaisCampo, PosicaoCampoEtiqueta.inMascaraCampo," &
                                             " CampoEtiqueta.dsLabelRelatorio, CampoEtiqueta.tpCampo, CampoEtiqueta.dsIdentificacaoCampo" &
                                             " FROM PosicaoCampoEtiqueta LEFT JOIN CampoEtiqueta ON PosicaoCampoEtiqueta.nrCampoBoletim = CampoEtiqueta.nrCampoBoletim" &
                                             " WHERE PosicaoCampoEtiqueta.cdRelatorio = @p0" &
@@ -57,6 +57,7 @@ Partial Class clrRelatorioMaterialEtiqueta
                 .dsConteudoInformado = Trim(locRs("dsConteudoInformado").Value & "")
                 .vlTamanhoCampo = CInt(Numero(locRs("vlTamanhoCampo").Value, 0))
                 .vlDecimaisCampo = CInt(Numero(locRs("vlDecimaisCampo").Value, 0))
+                .inMascaraCampo = Trim(locRs("inMascaraCampo").Value & "")
                 .dsLabelRelatorio = locRs("dsLabelRelatorio").Value & ""
                 .tpCampo = locRs("tpCampo").Value & ""
                 ' A field with no column of the selection (the typed text, 9999, which the catalogue
@@ -145,7 +146,7 @@ Partial Class clrRelatorioMaterialEtiqueta
             x = CShort(locCampo)
             With TabPosicaoCampo(x)
                 If .nrlinha < 1 OrElse .nrlinha > locnrLinhaEtiqueta Then Continue For
-                Dim locTexto As String = If(.dsIdentificacaoCampo = " ", .dsConteudoInformado, CStr(funConteudoCampo()))
+                Dim locTexto As String = If(.dsIdentificacaoCampo = " ", .dsConteudoInformado, VB6Methods.Format6(funConteudoCampo(), .inMascaraCampo))
                 Dim locTamanho As Integer = If(.vlTamanhoCampo > 0, .vlTamanhoCampo, locTexto.Length)
                 locTamanho = Math.Min(locTamanho, locnrColunaEtiqueta - .nrColuna + 1)
                 If locTamanho > 0 Then supMontaLinha(locLinhas(.nrlinha - 1), locTexto, locTamanho, "E", .nrColuna)

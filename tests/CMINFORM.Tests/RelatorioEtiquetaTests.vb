@@ -34,7 +34,7 @@ Public Class RelatorioEtiquetaTests
                             locCadastro = Sessao.Relatorio()
                             locForm.Close()
 
-                            locDados.Etiqueta(True, "cdMaterial", "dsMaterial", "nmFornecedor", "nrNota")
+                            locDados.Etiqueta(True, "cdMaterial", "dsMaterial", "nmFornecedor", "nrNota", "vlCustoItem")
                             locForm = Sessao.Abre(Of frmRelatorioMaterialEtiqueta)(locMdi.mnuEtqNF)
                             Sessao.Preenche(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdFornecedor, CStr(locFornecedor),
                                             locForm.mskNrNota, "501", locForm.mskNrSerie, "1", locForm.mskUnidadeGestora)
@@ -52,7 +52,7 @@ Public Class RelatorioEtiquetaTests
         Assert.Equal({CStr(locPapel), "PAPEL A4 DE TESTE", "ALMOXARIFADO DE TESTE", "USO INTERNO"}, locCadastro.SkipWhile(Function(l) l <> CStr(locPapel)).Take(4).ToArray())
         Assert.Equal({locPapel & "|PAPEL A4 DE TESTE|2"}, locGradeNota)
         Assert.Equal(2, locNota.Where(Function(l) l = "FORNECEDOR DE TESTE").Count())
-        Assert.Equal({CStr(locPapel), "PAPEL A4 DE TESTE", "FORNECEDOR DE TESTE", "501"}, locNota.SkipWhile(Function(l) l <> CStr(locPapel)).Take(4).ToArray())
+        Assert.Equal({CStr(locPapel), "PAPEL A4 DE TESTE", "FORNECEDOR DE TESTE", "501", "2,50"}, locNota.SkipWhile(Function(l) l <> CStr(locPapel)).Take(5).ToArray())
     End Sub
 
     ''' <summary>
