@@ -62,11 +62,7 @@ Public Class ParametroFormularioTests
         Dim locLinha = Telas.Celulas(locGrade).FindIndex(Function(c) c.Split("|"c)(1) = parRotulo)
         Assert.True(locLinha >= 0, parRotulo & " is not among the fields.")
         locGrade.CurrentCell = locGrade.Rows(locLinha).Cells(0)
-        Dim locGuia = Telas.Campo(parTela, "picGuia")
-        Dim locPonto = locGuia.PointToScreen(New Drawing.Point(parX, parY))
-        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(locGuia,
-            {New DragEventArgs(New DataObject(GetType(Control).FullName, locGrade.Parent), 0, locPonto.X, locPonto.Y, DragDropEffects.Move, DragDropEffects.Move)})
-        Programa.ProcessaEventos()
+        Telas.Solta(Telas.Campo(parTela, "picGuia"), locGrade.Parent, parX, parY)
     End Sub
 
 End Class
