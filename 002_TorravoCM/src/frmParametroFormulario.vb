@@ -447,7 +447,7 @@ Friend Class frmParametroFormulario
                 x = 0
             End If
 
-            Y = Y \ 225 * 225
+            Y = (Y \ 225) * 225
 
             If glfPosicaoCampo(Source.Tag).tpCampo = "M" Then
                 Call zzzMontaCampoMultLinha(CShort(Source.Tag), x, Y)
@@ -694,9 +694,9 @@ Friend Class frmParametroFormulario
         parX = If(parX - glfDragX < 0, 0, parX - glfDragX)
 
         ' Snaps X to whole characters after a 15 offset. With a character width of 120, 1000
-        ' becomes 985 \ 120 * 120 = 960.
-        parX = CLng(parX - 15) \ CLng(picEscalaH.TextWidth("A")) * picEscalaH.TextWidth("A")
-        parY = CLng(parY) \ 225 * 225
+        ' becomes (985 \ 120) * 120 = 960.
+        parX = (CLng(parX - 15) \ CLng(picEscalaH.TextWidth("A"))) * picEscalaH.TextWidth("A")
+        parY = (CLng(parY) \ 225) * 225
 
         parY += lbldsCampo(parIndex).Top
 
