@@ -53,11 +53,11 @@ Namespace Global.SUControls
             End Set
         End Property
 
-        ' VB6 Move: new position and, when given, size.
+        ' VB6 Move: new position and, when given, size (Single.MinValue, as the upgraded code passes it, keeps it).
         Public Shadows Sub Move(ByVal Left As Single, Optional ByVal Top As Object = Nothing,
                                 Optional ByVal Width As Object = Nothing, Optional ByVal Height As Object = Nothing)
             SetBounds(CInt(Left), If(Top Is Nothing, Me.Top, CInt(Top)),
-                      If(Width Is Nothing, Me.Width, CInt(Width)), If(Height Is Nothing, Me.Height, CInt(Height)))
+                      If(Width Is Nothing OrElse Width = Single.MinValue, Me.Width, CInt(Width)), If(Height Is Nothing OrElse Height = Single.MinValue, Me.Height, CInt(Height)))
         End Sub
 
         ' VB6 ZOrder: 0 brings the label to the front, 1 sends it to the back.

@@ -53,11 +53,11 @@ Namespace Global.VBLibrary
             End Set
         End Property
 
-        ''' <summary>VB6 Move: Left, and optionally Top, Width and Height.</summary>
+        ''' <summary>VB6 Move: Left, and optionally Top, Width and Height (Single.MinValue, as the upgraded code passes it, keeps the size).</summary>
         Public Sub Move(ByVal Left As Single, Optional ByVal Top As Object = Nothing,
                         Optional ByVal Width As Object = Nothing, Optional ByVal Height As Object = Nothing)
             SetBounds(CInt(Left), If(Top Is Nothing, Me.Top, CInt(Top)),
-                      If(Width Is Nothing, Me.Width, CInt(Width)), If(Height Is Nothing, Me.Height, CInt(Height)))
+                      If(Width Is Nothing OrElse Width = Single.MinValue, Me.Width, CInt(Width)), If(Height Is Nothing OrElse Height = Single.MinValue, Me.Height, CInt(Height)))
         End Sub
 
         Public Function TextWidth(ByVal Text As String) As Single
