@@ -199,13 +199,19 @@ Namespace Global.CM.Comum
                                     SQLItensDocumento(If(parEntrada, "8", "9"), "nrDocumento"), funInteiro(parcdAlmoxarifado), funTexto(parnrDocumento))
         End Function
 
+        ''' <summary>As notas fiscais do almoxarifado @p0 (o cabeçalho da nota de recebimento).</summary>
+        Friend Const SQL_CABECALHO_NOTA_RECEBIMENTO As String =
+            "SELECT n.*, a.dsAlmoxarifado FROM NotaFiscal n LEFT JOIN Almoxarifado a ON a.cdAlmoxarifado = n.cdAlmoxarifado WHERE n.cdAlmoxarifado = @p0"
+
+        ''' <summary>Os itens (operação 7) da nota de recebimento do almoxarifado @p0 com a ordem de entrada @p1 no ano @p2.</summary>
+        Friend Const SQL_ITENS_NOTA_RECEBIMENTO As String =
+            SQL_ITENS_MOVIMENTO & " INNER JOIN NotaFiscal n ON n.cdAlmoxarifado = m.cdAlmoxarifado AND n.cdFornecedor = m.cdFornecedor AND n.nrNota = m.nrNota" &
+            " WHERE m.cdAlmoxarifado = @p0 AND m.cdOperacao = 7 AND n.nrOrdemNota = @p1 AND EXTRACT(YEAR FROM n.dtMovimento) = @p2 ORDER BY p.dsMaterial"
+
         ''' <summary>Documento da nota de recebimento (a ordem de entrada da nota no ano).</summary>
         Public Function funFDImprimeNotaRecebimento(ByVal parcdAlmoxarifado As Object, ByVal parnrOrdemNota As Object, ByVal parAno As Object, Optional ByVal parReimpressao As Boolean = False) As Boolean
             Return ImprimeDocumento(DOC_NOTA_RECEBIMENTO, parReimpressao,
-                                    "SELECT n.*, a.dsAlmoxarifado FROM NotaFiscal n LEFT JOIN Almoxarifado a ON a.cdAlmoxarifado = n.cdAlmoxarifado" &
-                                    " WHERE n.cdAlmoxarifado = @p0 AND n.nrOrdemNota = @p1 AND EXTRACT(YEAR FROM n.dtMovimento) = @p2",
-                                    SQL_ITENS_MOVIMENTO & " INNER JOIN NotaFiscal n ON n.cdAlmoxarifado = m.cdAlmoxarifado AND n.cdFornecedor = m.cdFornecedor AND n.nrNota = m.nrNota" &
-                                    " WHERE m.cdAlmoxarifado = @p0 AND m.cdOperacao = 7 AND n.nrOrdemNota = @p1 AND EXTRACT(YEAR FROM n.dtMovimento) = @p2 ORDER BY p.dsMaterial",
+                                    SQL_CABECALHO_NOTA_RECEBIMENTO & " AND n.nrOrdemNota = @p1 AND EXTRACT(YEAR FROM n.dtMovimento) = @p2", SQL_ITENS_NOTA_RECEBIMENTO,
                                     funInteiro(parcdAlmoxarifado), funInteiro(parnrOrdemNota), funInteiro(parAno))
         End Function
 

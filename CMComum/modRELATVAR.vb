@@ -171,6 +171,8 @@ Namespace Global.CM.Comum
                 If modCMFD.funFDCamposInternos(0, 0, vlId, vlInterno) = 0 Then vlValor = vlInterno Else Return Trim(parCampo.dsConteudoInformado)
             End If
             If vlValor Is Nothing OrElse TypeOf vlValor Is DBNull Then Return ""
+            ' A máscara que Parâmetros de Formulário gravou com o campo (#0.00, DD/MM/YYYY, # ...).
+            If parCampo.inMascara <> "" Then Return Trim(VB6Methods.Format6(vlValor, parCampo.inMascara))
             If TypeOf vlValor Is Date Then Return Format(CDate(vlValor), "dd/MM/yyyy")
             If parCampo.tpCampo = "N" OrElse TypeOf vlValor Is Decimal OrElse TypeOf vlValor Is Double Then
                 If IsNumeric(vlValor) Then
@@ -204,6 +206,9 @@ Namespace Global.CM.Comum
                             " FROM Movimento m LEFT JOIN Almoxarifado a ON a.cdAlmoxarifado = m.cdAlmoxarifado WHERE m.cdAlmoxarifado = @p0 AND m.cdOperacao IN (1, 2)" &
                             " AND COALESCE(m.nrRecibo, '') <> '' GROUP BY m.cdAlmoxarifado, a.dsAlmoxarifado, m.nrRecibo"
                     vlColuna = "nrRecibo"
+                Case "O"
+                    vlSQL = modCMFD.SQL_CABECALHO_NOTA_RECEBIMENTO
+                    vlColuna = "nrOrdemNota"
                 Case Else
                     vlSQL = "SELECT m.cdAlmoxarifado, a.dsAlmoxarifado, m.nrDocumento, MIN(m.dtMovimento) AS dtMovimento, MIN(m.cdFornecedor) AS cdFornecedor," &
                             " MIN(m.cdAlmoxarifadoDestino) AS cdAlmoxarifadoDestino, MIN(m.cdOrgaoReduzido) AS cdOrgaoReduzido" &
@@ -224,6 +229,8 @@ Namespace Global.CM.Comum
             Do While Not vlRecordset.EOF
                 Dim vlLinha As Dictionary(Of String, Object) = LinhaDicionario(vlRecordset)
                 Dim vlNumero As String = TextoCampo(vlLinha(vlColuna))
+                ' A ordem de entrada da nota é por ano: o ano do recebimento completa o número.
+                If parTipo = "O" AndAlso TypeOf vlLinha("dtMovimento") Is Date Then vlNumero &= "/" & Year(CDate(vlLinha("dtMovimento")))
                 Dim vlPartes() As String = vlNumero.Split("/"c)
                 Dim vlEscolhido As Boolean
                 If vlDtInicial IsNot Nothing AndAlso vlDtFinal IsNot Nothing Then
@@ -266,11 +273,13 @@ Namespace Global.CM.Comum
                 Case "R" : vlSQL = modCMFD.SQLItensDocumento("1, 2", "nrDocumento") : vlNumero = parDocumento("nrRequisicao")
                 Case "E" : vlSQL = modCMFD.SQLItensDocumento("1, 2", "nrRecibo") : vlNumero = parDocumento("nrRecibo")
                 Case "P" : vlSQL = modCMFD.SQL_ITENS_PEDIDO : vlNumero = parDocumento("nrPedido")
+                Case "O" : vlSQL = modCMFD.SQL_ITENS_NOTA_RECEBIMENTO : vlNumero = parDocumento("nrOrdemNota")
                 Case Else : vlSQL = modCMFD.SQLItensDocumento(OperacoesTipo(parTipo), "nrDocumento") : vlNumero = parDocumento("nrDocumento")
             End Select
             Dim vlItens As New List(Of Dictionary(Of String, Object))
             Dim vlRecordset As DAORecordset = Nothing
-            If Not supCreateRecordsetParametros(vlSQL, vlRecordset, modCMConsulta.funInteiro(vlcdAlmoxarifado), modCMConsulta.funTexto(vlNumero)) Then Return vlItens
+            If Not supCreateRecordsetParametros(vlSQL, vlRecordset, modCMConsulta.funInteiro(vlcdAlmoxarifado), modCMConsulta.funTexto(vlNumero),
+                                                If(parTipo = "O", Year(CDate(parDocumento("dtMovimento"))), 0)) Then Return vlItens
             Dim vlSequencia As Integer = 0
             Do While Not vlRecordset.EOF
                 vlSequencia += 1

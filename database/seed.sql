@@ -189,15 +189,19 @@ INSERT INTO CampoRelatorioVariavel (tpRelatorio, nrCampoBoletim, dsLabelTela, ds
 ('A', 44, 'Hora de Emissão', 'Hora de Emissão', 'A', 8, 0, 'N', 'HoraAtual', 'N')
 ON CONFLICT (tpRelatorio, nrCampoBoletim) DO NOTHING;
 
--- O Nota de Recebimento: the header (modRELATVAR.SelecionaDocumentos, with the items' count and value), the items (idRepeticao 'S'), the internal fields.
+-- O Nota de Recebimento: the header (the nota, NotaFiscal, as modCMFD.SQL_CABECALHO_NOTA_RECEBIMENTO gives it, with the items' count), the items (idRepeticao 'S'), the internal fields.
 INSERT INTO CampoRelatorioVariavel (tpRelatorio, nrCampoBoletim, dsLabelTela, dsLabelRelatorio, tpCampo, vlTamanhoCampo, vlDecimaisCampo, idConsistencia, dsIdentificacaoCampo, idRepeticao) VALUES
 ('O', 1, 'Código do Almoxarifado', 'Almoxarifado', 'N', 4, 0, 'N', 'cdAlmoxarifado', 'N'),
 ('O', 2, 'Descrição do Almoxarifado', 'Descrição do Almoxarifado', 'A', 50, 0, 'N', 'dsAlmoxarifado', 'N'),
-('O', 3, 'Número da Nota Fiscal', 'Nota Fiscal', 'A', 20, 0, 'N', 'nrDocumento', 'N'),
+('O', 3, 'Número da Nota Fiscal', 'Nota Fiscal', 'A', 20, 0, 'N', 'nrNota', 'N'),
 ('O', 4, 'Data do Recebimento', 'Data do Recebimento', 'D', 10, 0, 'N', 'dtMovimento', 'N'),
 ('O', 5, 'Código do Fornecedor', 'Fornecedor', 'N', 8, 0, 'N', 'cdFornecedor', 'N'),
 ('O', 6, 'Quantidade de Itens', 'Quantidade de Itens', 'N', 4, 0, 'N', 'qtdeItens', 'N'),
-('O', 7, 'Valor Total do Documento', 'Valor Total', 'N', 14, 2, 'N', 'vlTotalDocumento', 'N'),
+('O', 7, 'Valor Total da Nota', 'Valor Total', 'N', 14, 2, 'N', 'vlTotalNota', 'N'),
+('O', 8, 'Série da Nota Fiscal', 'Série', 'A', 10, 0, 'N', 'nrSerie', 'N'),
+('O', 9, 'Ordem de Entrada da Nota', 'Ordem', 'N', 6, 0, 'N', 'nrOrdemNota', 'N'),
+('O', 10, 'Data de Emissão da Nota Fiscal', 'Emissão da Nota', 'D', 10, 0, 'N', 'dtEmissao', 'N'),
+('O', 11, 'Valor Total dos Produtos', 'Valor dos Produtos', 'N', 14, 2, 'N', 'vlTotalProduto', 'N'),
 ('O', 21, 'Número do Item', 'Item', 'N', 3, 0, 'N', 'nrItem', 'S'),
 ('O', 22, 'Código do Material', 'Material', 'N', 8, 0, 'N', 'cdMaterial', 'S'),
 ('O', 23, 'Descrição do Material', 'Descrição do Material', 'A', 50, 0, 'N', 'dsMaterial', 'S'),
@@ -208,7 +212,8 @@ INSERT INTO CampoRelatorioVariavel (tpRelatorio, nrCampoBoletim, dsLabelTela, ds
 ('O', 42, 'Nome do Usuário', 'Usuário', 'A', 30, 0, 'N', 'nmUsuario', 'N'),
 ('O', 43, 'Data de Emissão', 'Data de Emissão', 'D', 10, 0, 'N', 'DataAtual', 'N'),
 ('O', 44, 'Hora de Emissão', 'Hora de Emissão', 'A', 8, 0, 'N', 'HoraAtual', 'N')
-ON CONFLICT (tpRelatorio, nrCampoBoletim) DO NOTHING;
+ON CONFLICT (tpRelatorio, nrCampoBoletim) DO UPDATE SET dsLabelTela = EXCLUDED.dsLabelTela, dsLabelRelatorio = EXCLUDED.dsLabelRelatorio, tpCampo = EXCLUDED.tpCampo,
+  vlTamanhoCampo = EXCLUDED.vlTamanhoCampo, vlDecimaisCampo = EXCLUDED.vlDecimaisCampo, dsIdentificacaoCampo = EXCLUDED.dsIdentificacaoCampo;
 
 -- ParametrosRelatorio: the reports' settings that the reports read.
 -- Report 26, Relatórios\Histórico de Requisição (003 clrRelHistoricoRequisicao): it reads this row's

@@ -110,4 +110,40 @@ Public Class RelatorioVariavelTests
                       "", "", "10,00".PadLeft(78)}, locDocumento.Skip(2).Take(8))
     End Sub
 
+    ''' <summary>
+    ''' The nota de recebimento reprinted by its order number in the year (parameter
+    ''' inImprimeNotaRecebimento 1, the layout cdNotaRecebimento) on a layout of shipped fields: the
+    ''' nota's fields and its item at their places, the total by the mask #0.00 its field was saved with.
+    ''' </summary>
+    <Fact>
+    Public Sub ReimprimeANotaDeRecebimentoPelaOrdemNoLeiauteDaEntidade()
+        Dim locDocumento As List(Of String) = Nothing
+        Dim locMensagens As String() = Nothing
+        Dim locFornecedor, locPapel As Integer
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            locFornecedor = locDados.Fornecedor("FORNECEDOR DE TESTE")
+                            locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            locDados.Nota(locAlmoxarifado, locFornecedor, "5501", Today, locPapel, 500, 2.5D)
+                            Cadastros.Executa("UPDATE NotaFiscal SET nrOrdemNota = 3 WHERE cdAlmoxarifado = @p0", locAlmoxarifado)
+                            locDados.Parametro("cdNotaRecebimento", CStr(locDados.Formulario("O", "nrNota", 0, 0, 1, "nrOrdemNota", 0, 20, 1, "dtEmissao", 0, 30, 1, "cdFornecedor", 1, 0, 1,
+                                                                                               "cdMaterial", 3, 0, 3, "dsMaterial", 3, 9, 3, "qtdeMaterial", 3, 60, 3, "vlTotalNota", 5, 64, 1)))
+                            locDados.Parametro("inImprimeNotaRecebimento", "1")
+                            Sessao.NaTela(Of FrmRelatorioVariavel)(locMdi.mnuReeNotaRecebimento, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.cboTipoDocumento)
+                                    locForm.cboTipoDocumento.SelectedIndex = 0
+                                    locForm.optNumero.Checked = True
+                                    Sessao.Preenche(locForm, locForm.txtnrDocumento0, "3", locForm.txtnrDocumento1, "3", locForm.sbbButtonBar)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                    locDocumento = Sessao.Relatorio(True)
+                                End Sub)
+                        End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal({"5501".PadRight(20) & "3".PadLeft(6).PadRight(10) & Today.ToString("dd/MM/yyyy"), CStr(locFornecedor).PadLeft(8), "",
+                      CStr(locPapel).PadLeft(8) & " " & "PAPEL A4 DE TESTE".PadRight(51) & "500,00".PadLeft(12),
+                      "", "1250,00".PadLeft(78)}, locDocumento.Skip(2).Take(6))
+    End Sub
+
 End Class

@@ -14,7 +14,7 @@ Public Class ParametroFormularioTests
     Private Shared ReadOnly glfEntradas As String()() = {
         New String() {"mnuRequisicaoF", "R", "Requisição ", "Requisição", "nrRequisicao"}, New String() {"mnuPedidoF", "P", "Pedido de Compra", "Pedido", "nrPedido"},
         New String() {"mnuAcertoF", "A", "Acerto do Inventário", "Acerto", "nrDocumento"}, New String() {"mnuDevolucaoF", "N", "Devolução da Nota", "Devolução", "nrDocumento"},
-        New String() {"mnuEntregaF", "D", "Devolução de Requisição", "Devolução", "nrDocumento"}, New String() {"mnuParNotaRecebimento", "O", "Nota de Recebimento", "Nota Fiscal", "nrDocumento"},
+        New String() {"mnuEntregaF", "D", "Devolução de Requisição", "Devolução", "nrDocumento"}, New String() {"mnuParNotaRecebimento", "O", "Nota de Recebimento", "Nota Fiscal", "nrNota"},
         New String() {"mnuParametroE", "E", "Recibo de Entrega", "Recibo", "nrRecibo"}, New String() {"mnuTransferenciaF", "T", "Transferência de Almoxarifado", "Transferência", "nrDocumento"}}
 
     Friend Shared Sub Apaga()
