@@ -259,7 +259,6 @@ Namespace Global.CM.Comum
                 Case "N" : Return "4"
                 Case "T" : Return "5"
                 Case "A" : Return "8, 9"
-                Case "O" : Return "7"
                 Case Else : Return "1, 2"
             End Select
         End Function

@@ -212,8 +212,7 @@ INSERT INTO CampoRelatorioVariavel (tpRelatorio, nrCampoBoletim, dsLabelTela, ds
 ('O', 42, 'Nome do Usuário', 'Usuário', 'A', 30, 0, 'N', 'nmUsuario', 'N'),
 ('O', 43, 'Data de Emissão', 'Data de Emissão', 'D', 10, 0, 'N', 'DataAtual', 'N'),
 ('O', 44, 'Hora de Emissão', 'Hora de Emissão', 'A', 8, 0, 'N', 'HoraAtual', 'N')
-ON CONFLICT (tpRelatorio, nrCampoBoletim) DO UPDATE SET dsLabelTela = EXCLUDED.dsLabelTela, dsLabelRelatorio = EXCLUDED.dsLabelRelatorio, tpCampo = EXCLUDED.tpCampo,
-  vlTamanhoCampo = EXCLUDED.vlTamanhoCampo, vlDecimaisCampo = EXCLUDED.vlDecimaisCampo, dsIdentificacaoCampo = EXCLUDED.dsIdentificacaoCampo;
+ON CONFLICT (tpRelatorio, nrCampoBoletim) DO NOTHING;
 
 -- ParametrosRelatorio: the reports' settings that the reports read.
 -- Report 26, Relatórios\Histórico de Requisição (003 clrRelHistoricoRequisicao): it reads this row's
