@@ -92,15 +92,14 @@ Public Class RelatorioVariavelTests
                                                                                           "cdMaterial", 3, 0, 3, "dsMaterial", 3, 9, 3, "sgUnidadeMedida", 3, 60, 3, "qtdeMaterial", 3, 66, 3,
                                                                                           "vlTotalDocumento", 7, 64, 1)))
                             locDados.Parametro("inImprimeRequisicao", "1")
-                            Dim locInicio = Sessao.Mensagens.Count
-                            Dim locForm = Sessao.Abre(Of FrmRelatorioVariavel)(locMdi.mnuRequisicaoR)
-                            Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.cboTipoDocumento)
-                            locForm.cboTipoDocumento.SelectedIndex = 0
-                            Sessao.Preenche(locForm, locForm.mskPeriodo0, Today.ToString("dd/MM/yyyy"), locForm.mskPeriodo1, Today.ToString("dd/MM/yyyy"), locForm.sbbButtonBar)
-                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
-                            locDocumento = Sessao.Relatorio(True)
-                            locMensagens = Sessao.MensagensDesde(locInicio)
-                            locForm.Close()
+                            Sessao.NaTela(Of FrmRelatorioVariavel)(locMdi.mnuRequisicaoR, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.cboTipoDocumento)
+                                    locForm.cboTipoDocumento.SelectedIndex = 0
+                                    Sessao.Preenche(locForm, locForm.mskPeriodo0, Today.ToString("dd/MM/yyyy"), locForm.mskPeriodo1, Today.ToString("dd/MM/yyyy"), locForm.sbbButtonBar)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                    locDocumento = Sessao.Relatorio(True)
+                                End Sub)
                         End Sub)
 
         Assert.Empty(locMensagens)
