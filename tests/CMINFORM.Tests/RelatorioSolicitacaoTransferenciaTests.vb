@@ -54,7 +54,8 @@ Public Class RelatorioSolicitacaoTransferenciaTests
         Dim locInicio = " " & locSolicitante & " " & locSolicitado & " "
         Dim locMaterial = " " & Today.ToString("dd/MM/yyyy") & "PAPEL A4 DE TESTE UT "
         Dim locEsperado = {locInicio & "701" & locMaterial & "10,0000 10,0000", locInicio & "702" & locMaterial & "8,0000 3,0000"}
-        Assert.Equal(locEsperado, locLinhas.Select(Function(l) locEsperado.FirstOrDefault(Function(e) l.EndsWith(e))).Where(Function(e) e IsNot Nothing).ToArray())
+        ' The report sorts by warehouses and material only, so the two requests may come in either order.
+        Assert.Equal(locEsperado, locLinhas.Select(Function(l) locEsperado.FirstOrDefault(Function(e) l.EndsWith(e))).Where(Function(e) e IsNot Nothing).OrderBy(Function(e) e).ToArray())
     End Sub
 
     ''' <summary>
