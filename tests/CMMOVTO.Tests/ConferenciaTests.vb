@@ -27,10 +27,10 @@ Public Class ConferenciaTests
                                           Telas.Clica(locTela, "Consulta")
                                           Assert.Empty(locMensagens.Textos)
                                           Assert.Equal({"123|1|" & Today.ToString("dd/MM/yyyy") & "|Fornecedor de teste|1|22,00|Não"}, Telas.Celulas(Telas.Grade(locTela, "trgNotaFiscal")))
-                                          ' The items' query has no ORDER BY: they come in the database's order.
+                                          ' The items' query has no ORDER BY: they come in the database's order, compared by material code.
                                           Assert.Equal({locMaterial1 & "|Material de teste " & locMaterial1 & "|7/" & Today.Year & "|4,0000|4,0000|12,00",
                                                         locMaterial2 & "|Material de teste " & locMaterial2 & "|7/" & Today.Year & "|2,0000|2,0000|10,00"},
-                                                       Telas.Celulas(Telas.Grade(locTela, "trgItemsNota")).OrderBy(Function(l) l))
+                                                       Telas.Celulas(Telas.Grade(locTela, "trgItemsNota")).OrderBy(Function(l) CInt(l.Split("|"c)(0))))
                                           Telas.Clica(locTela, "Grava")
                                           Assert.Equal("Não existe integração com o sistema GARMETIX CP ativa.", locMensagens.Textos.Last())
                                           locTela.Close()

@@ -43,10 +43,10 @@ Public Class GerenciamentoNFeTests
                                           NFe(locFornecedor, "501")
                                           NFe(locFornecedor, "502")
                                           Dim locTela = Consulta()
-                                          ' Both are listed, checked as the list starts.
+                                          ' Both are listed (the query has no ORDER BY: in either order), checked as the list starts.
                                           Assert.Equal({"-1|Compra||35260000000000000000000000000000000000000501|Fornecedor de teste|" & Today.ToString("dd/MM/yyyy") & "|501",
                                                         "-1|Compra||35260000000000000000000000000000000000000502|Fornecedor de teste|" & Today.ToString("dd/MM/yyyy") & "|502"},
-                                                       Telas.Celulas(Telas.Grade(locTela, "trgDocumentos")).Select(Function(l) String.Join("|", l.Split("|"c).Take(7))).ToList())
+                                                       Telas.Celulas(Telas.Grade(locTela, "trgDocumentos")).Select(Function(l) String.Join("|", l.Split("|"c).Take(7))).OrderBy(Function(l) l))
                                           Descarta(locTela, "Motivo de teste")
                                           Assert.Equal({"Descarte concluído com sucesso."}, locMensagens.Textos)
                                           locTela.Close()
