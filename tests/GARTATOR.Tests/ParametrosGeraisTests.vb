@@ -41,8 +41,9 @@ Public Class ParametrosGeraisTests
                                                    Assert.Equal({"Parâmetros Gerais atualizados com sucesso." & vbCrLf & vbCrLf & "Deseja continuar na janela de Parâmetros Gerais?"}, locMensagens.Textos)
                                                    If Not locTela.IsDisposed Then locTela.Close()
                                                End Using
+                                               ' Sorted here, ordinally: an ORDER BY puts Entidade first or last as the database's collation (its cluster's locale) has it.
                                                Assert.Equal({"Entidade|Teste Prefeitura", "dsMascaraClassificacao|#.##.###", "dsMascaraLocalFisico|##.##", "dsMascaraLocalizacao|#.##"},
-                                                            Telas.Linhas("SELECT dsChave, dsValor FROM ParametrosGerais WHERE dsChave IN ('dsMascaraClassificacao', 'dsMascaraLocalizacao', 'dsMascaraLocalFisico', 'Entidade') ORDER BY 1"))
+                                                            Telas.Linhas("SELECT dsChave, dsValor FROM ParametrosGerais WHERE dsChave IN ('dsMascaraClassificacao', 'dsMascaraLocalizacao', 'dsMascaraLocalFisico', 'Entidade')").OrderBy(Function(l) l, StringComparer.Ordinal))
                                                Assert.Equal("#.##.###", [AS].Comum.modXLIB.glbMascClasse)
                                            End Sub)
                          End Sub)

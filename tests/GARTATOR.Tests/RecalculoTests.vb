@@ -47,7 +47,9 @@ Public Class RecalculoTests
                              ComMovimentos(4, Sub(parAlmoxarifado, parMaterial, parLancamento)
                                                   Dim locTextos = Recalcula(parAlmoxarifado)
                                                   Assert.Equal("Confirma o recálculo do movimento a partir de 01/03/2024?", locTextos(0))
-                                                  Assert.StartsWith("Término do recálculo." & vbNewLine & vbNewLine & "Recálculo do movimento a partir de 01/03/2024 - almoxarifado " & parAlmoxarifado, locTextos(1))
+                                                  ' The screen reads the statistics from MensagemErro without ORDER BY, so its lines may come in any order.
+                                                  Assert.StartsWith("Término do recálculo." & vbNewLine & vbNewLine, locTextos(1))
+                                                  Assert.Contains("Recálculo do movimento a partir de 01/03/2024 - almoxarifado " & parAlmoxarifado, locTextos(1))
                                                   Assert.Contains("Materiais recalculados: 1; com erro: 0", locTextos(1))
                                                   Assert.Equal({"10.00000000|25.00|2.50000000", "6.00000000|15.00|2.50000000"},
                                                                Telas.Linhas("SELECT sldQuantidade, sldValor, vlCustoMedio FROM Movimento WHERE cdAlmoxarifado = @p0 ORDER BY nrLancamento", parAlmoxarifado))
