@@ -33,7 +33,8 @@ Public Class ConsultaPedidoTests
                                     locPedidos.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgPedido, 1, 4, 5, 6, 7), 4))
                                     locForm.picConsulta.SelectedIndex = 1
                                     System.Windows.Forms.Application.DoEvents()
-                                    locItens.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgItemPedido, 1, 3, 4, 5, 6, 7), -1, 4).OrderBy(Function(l) l))
+                                    ' The items are read without an ORDER BY: sorted by material code, not as text, which puts 10 before 9.
+                                    locItens.AddRange(Sessao.Formata(Sessao.Linhas(locForm.trgItemPedido, 1, 3, 4, 5, 6, 7), -1, 4).OrderBy(Function(l) CInt(l.Split("|"c)(1))))
                                 End Sub)
                         End Sub)
 

@@ -31,7 +31,8 @@ Public Class RelatorioFornecedorMaterialTests
                                 Sub(locForm) Sessao.Digita(locForm, locForm.mskcdProduto, CStr(locPapel), locForm.mskcdClasseReduzido))
                         End Sub)
 
-        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
+        ' The report sorts by material only, so the material's two suppliers may come in either order.
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens, 1, 2)
     End Sub
 
 End Class

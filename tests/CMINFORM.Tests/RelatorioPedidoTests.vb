@@ -24,7 +24,8 @@ Public Class RelatorioPedidoTests
                                 Sub(locForm) Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskdtInicial))
                         End Sub)
 
-        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
+        ' The order's items are read without an ORDER BY, so they may come in either order.
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens, 1, 2)
     End Sub
 
 End Class

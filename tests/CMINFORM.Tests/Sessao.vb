@@ -287,10 +287,14 @@ Friend Module Sessao
         Return locLinhas
     End Function
 
-    ''' <summary>Checks a report printed without a message: its lines hold parEsperado's, in that order.</summary>
-    Public Sub ConfereImpressao(parEsperado As String(), parLinhas As List(Of String), parMensagens As String())
+    ''' <summary>
+    ''' Checks a report printed without a message: its lines hold parEsperado's, in that order but for
+    ''' the parQuantas from parDe (from 0), which the report's SQL leaves in any order among themselves.
+    ''' </summary>
+    Public Sub ConfereImpressao(parEsperado As String(), parLinhas As List(Of String), parMensagens As String(), Optional parDe As Integer = 0, Optional parQuantas As Integer = 0)
+        Dim locOrdena = Function(t As String()) t.Take(parDe).Concat(t.Skip(parDe).Take(parQuantas).OrderBy(Function(l) l, StringComparer.Ordinal)).Concat(t.Skip(parDe + parQuantas)).ToArray()
         Assert.Empty(parMensagens)
-        Assert.Equal(parEsperado, parLinhas.Where(Function(l) parEsperado.Contains(l)).ToArray())
+        Assert.Equal(locOrdena(parEsperado), locOrdena(parLinhas.Where(Function(l) parEsperado.Contains(l)).ToArray()))
     End Sub
 
     ''' <summary>
