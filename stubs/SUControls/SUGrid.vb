@@ -326,7 +326,8 @@ Namespace Global.SUControls
         Private Sub MoveTo(ByVal row As Integer, ByVal col As Integer)
             If row < 1 OrElse row > dgv.RowCount OrElse col < 1 OrElse col > dgv.ColumnCount Then Return
             If Not dgv.Columns(col - 1).Visible Then
-                Dim first As DataGridViewColumn = dgv.Columns.GetFirstColumn(DataGridViewElementStates.Visible)
+                ' Mono's Columns.GetFirstColumn always gives Nothing: the first visible column by hand.
+                Dim first As DataGridViewColumn = dgv.Columns.Cast(Of DataGridViewColumn)().FirstOrDefault(Function(dc) dc.Visible)
                 If first Is Nothing Then Return
                 col = first.Index + 1
             End If

@@ -34,7 +34,7 @@ Public Class ConsultaTabelasTests
         Assert.Equal({"9311|ALMOXARIFADO CENTRAL DE TESTE", "9312|ALMOXARIFADO DA SAUDE DE TESTE"}, locLinhas.ToArray())
     End Sub
 
-    ''' <summary>Every other entry of Consultas > Tabelas lists its own table: the test's row shows with its columns.</summary>
+    ''' <summary>Every other entry of Consultas > Tabelas lists its own table: the test's row shows with its columns (Localização: both of its rows, each line its own).</summary>
     <Fact>
     Public Sub CadaEntradaListaSuaTabela()
         Dim locFaltando As New List(Of String)
@@ -46,8 +46,9 @@ Public Class ConsultaTabelasTests
                             Dim locMotivo = locDados.Tabela("Motivo", "cdMotivo", "dsMotivo", "MOTIVO DE TESTE")
                             Dim locProjeto = locDados.Projeto("PROJETO DE TESTE")
                             Dim locLocal = locDados.LocalFisico("LOCAL FISICO DE TESTE")
-                            Dim locRequisitante = locDados.Requisitante("ORGAO DE TESTE")
-                            Cadastros.Executa("UPDATE Localizacao SET dsResponsavel = 'RESPONSAVEL DE TESTE' WHERE cdLocalReduzido = @p0", locRequisitante)
+                            ' Two organs of this year: the grid hides its first column, and each line read back is its own.
+                            Dim locRequisitantes = {locDados.Requisitante("ORGAO DE TESTE"), locDados.Requisitante("ORGAO DE TESTE")}
+                            Cadastros.Executa("UPDATE Localizacao SET dsResponsavel = 'RESPONSAVEL DE TESTE' WHERE cdLocalReduzido IN (@p0, @p1)", locRequisitantes(0), locRequisitantes(1))
                             Dim locClasses = {1, 2, 3}.Select(Function(t) locDados.ClasseDoTipo(t)).ToArray()
                             Dim locUnidade = locDados.UnidadeMedida
                             Dim locClasse = Function(c As Integer) Cadastros.Codigo(c) & "|" & Cadastros.Codigo(c) & "|" & c & "|CLASSE DE TESTE " & c
@@ -59,7 +60,9 @@ Public Class ConsultaTabelasTests
                             locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCCBens, locClasse(locClasses(1))))
                             locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCCObras, locClasse(locClasses(2))))
                             locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCLocalFisico, Cadastros.Codigo(locLocal) & "|LOCAL FISICO DE TESTE"))
-                            locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCLocalizacao, Cadastros.Codigo(locRequisitante) & "|" & Cadastros.Codigo(locRequisitante) & "|" & locRequisitante & "|ORGAO DE TESTE|RESPONSAVEL DE TESTE|REQ" & locRequisitante))
+                            For Each locRequisitante In locRequisitantes
+                                locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCLocalizacao, Cadastros.Codigo(locRequisitante) & "|" & Cadastros.Codigo(locRequisitante) & "|" & locRequisitante & "|ORGAO DE TESTE|RESPONSAVEL DE TESTE|REQ" & locRequisitante))
+                            Next
                             locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCLogradouro, "1|LOGRADOURO DE TESTE|LOG TESTE|MUNICIPIO DE TESTE|ET|PT"))
                             locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCMotivoMovimentacao, locMotivo & "|MOTIVO DE TESTE"))
                             locEntradas.Add(Tuple.Create(Of Windows.Forms.ToolStripItem, String)(locMdi.mnuCMunicipio, "1|MUNICIPIO DE TESTE|MT|ET|PT"))
