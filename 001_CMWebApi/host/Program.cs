@@ -1,8 +1,10 @@
 // The web API's host: a short OWIN self-host (Microsoft.Owin.Hosting on HttpListener) bound to
 // 127.0.0.1, doing the ASP.NET host's part: Web API configured by WebApiConfig.Register with the
 // JSON settings of WebApiApplication.Application_Start, behind the OWIN Startup (CORS, the
-// library's start-up, the token endpoint and bearer tokens).
-// Usage: mono CM.WebApi.Host.exe [port]   (default 8080)
+// library's start-up, the token endpoint and bearer tokens). Like a site bound to http and https,
+// it listens on both; the token is given over https only. Mono's HttpListener reads the https
+// port's certificate from ~/.config/.mono/httplistener/<https port>.cer and .pvk.
+// Usage: mono CM.WebApi.Host.exe [port] [https port]   (default 8080 and 8443)
 using System;
 using System.Threading;
 using System.Web.Http;
@@ -18,10 +20,11 @@ namespace CM.WebApi.Host
     {
         public static void Main(string[] args)
         {
-            var url = "http://127.0.0.1:" + (args.Length > 0 ? args[0] : "8080") + "/";
-            using (WebApp.Start(url, Configuration))
+            var opcoes = new StartOptions("http://127.0.0.1:" + (args.Length > 0 ? args[0] : "8080") + "/");
+            opcoes.Urls.Add("https://127.0.0.1:" + (args.Length > 1 ? args[1] : "8443") + "/");
+            using (WebApp.Start(opcoes, Configuration))
             {
-                Console.WriteLine("CM.WebApi: " + url);
+                Console.WriteLine("CM.WebApi: " + string.Join(" ", opcoes.Urls));
                 Thread.Sleep(Timeout.Infinite);
             }
         }

@@ -29,7 +29,7 @@ namespace CM.WebApi
 
             var OAuthServerOption = new OAuthAuthorizationServerOptions
             {
-                AllowInsecureHttp = true,
+                AllowInsecureHttp = false,
 
                 TokenEndpointPath = new Microsoft.Owin.PathString("/api/token"),
 

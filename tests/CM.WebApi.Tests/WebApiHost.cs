@@ -1,4 +1,5 @@
-// Starts the web API's host (out/web/CM.WebApi.Host.exe under Mono) on a free port of 127.0.0.1
+// Starts the web API's host (out/web/CM.WebApi.Host.exe under Mono) on two free ports of 127.0.0.1,
+// http and https (with a certificate of its own made by Mono's makecert, which the client trusts),
 // with rows of its own in the database: a user, three almoxarifados (the user may see the first
 // two: PermissaoAlmoxarifado), and the entity's state (UF RJ,
 // not integrated with the asset system) that the menu depends on. Everything is put back at the end.
@@ -31,8 +32,11 @@ namespace CM.WebApi.Tests
         private static readonly string[] Parametros = { "UF", "inIntegradoAF" };
         private readonly Dictionary<string, string> parametrosAnteriores = new Dictionary<string, string>();
         private readonly Process host;
+        private readonly string configuracao = Path.Combine(Path.GetTempPath(), "cm-webapi-" + Guid.NewGuid().ToString("N"));
 
+        /// <summary>The client over https; <see cref="Http"/> is the same host over plain http.</summary>
         public HttpClient Client { get; }
+        public HttpClient Http { get; }
 
         public WebApiHost()
         {
@@ -60,12 +64,21 @@ namespace CM.WebApi.Tests
 
             var pasta = Path.Combine(PastaRaiz(), "out", "web");
             var porta = PortaLivre();
-            var inicio = new ProcessStartInfo("mono", "CM.WebApi.Host.exe " + porta) { WorkingDirectory = pasta, UseShellExecute = false };
+            var portaHttps = PortaLivre();
+            // Mono's HttpListener reads the https port's certificate from $XDG_CONFIG_HOME/.mono/httplistener.
+            var certificados = Directory.CreateDirectory(Path.Combine(configuracao, ".mono", "httplistener")).FullName;
+            var certificado = Path.Combine(certificados, portaHttps + ".cer");
+            Process.Start(new ProcessStartInfo("makecert", "-r -n CN=127.0.0.1 -sv " + Path.Combine(certificados, portaHttps + ".pvk") + " " + certificado) { UseShellExecute = false, RedirectStandardOutput = true }).WaitForExit();
+            var inicio = new ProcessStartInfo("mono", "CM.WebApi.Host.exe " + porta + " " + portaHttps) { WorkingDirectory = pasta, UseShellExecute = false };
             inicio.EnvironmentVariables["MONO_IOMAP"] = "all";
+            inicio.EnvironmentVariables["XDG_CONFIG_HOME"] = configuracao;
             // A server shows no windows: a message of the libraries becomes an error of the request.
             inicio.EnvironmentVariables.Remove("DISPLAY");
             host = Process.Start(inicio);
-            Client = new HttpClient { BaseAddress = new Uri("http://127.0.0.1:" + porta + "/"), Timeout = TimeSpan.FromSeconds(60) };
+            var bytesCertificado = File.ReadAllBytes(certificado);
+            var https = new HttpClientHandler { ServerCertificateCustomValidationCallback = (pedido, cert, cadeia, erros) => cert.GetRawCertData().SequenceEqual(bytesCertificado) };
+            Client = new HttpClient(https) { BaseAddress = new Uri("https://127.0.0.1:" + portaHttps + "/"), Timeout = TimeSpan.FromSeconds(60) };
+            Http = new HttpClient { BaseAddress = new Uri("http://127.0.0.1:" + porta + "/"), Timeout = TimeSpan.FromSeconds(60) };
             // Ready when it answers (the menu without a token: 401).
             for (var i = 0; ; i++)
             {
@@ -82,10 +95,10 @@ namespace CM.WebApi.Tests
         }
 
         /// <summary>Signs in as a client does (grant_type=password); the token endpoint's answer.</summary>
-        public HttpResponseMessage PedeToken(string usuario, string senha)
+        public HttpResponseMessage PedeToken(string usuario, string senha, HttpClient cliente = null)
         {
             var corpo = new FormUrlEncodedContent(new Dictionary<string, string> { ["grant_type"] = "password", ["username"] = usuario, ["password"] = senha });
-            return Client.PostAsync("api/token", corpo).Result;
+            return (cliente ?? Client).PostAsync("api/token", corpo).Result;
         }
 
         private string token;
@@ -120,8 +133,10 @@ namespace CM.WebApi.Tests
         public void Dispose()
         {
             Client.Dispose();
+            Http.Dispose();
             if (!host.HasExited) host.Kill();
             host.WaitForExit();
+            Directory.Delete(configuracao, true);
             using (var db = Abre())
             {
                 Executa(db, "DELETE FROM Usuario WHERE cdUsuario = @p0", CdUsuario);

@@ -31,6 +31,12 @@ namespace CM.WebApi.Tests
                 Assert.Equal("invalid_grant", (string)resposta["error"]);
                 Assert.Null(resposta["access_token"]);
             }
+            // Over plain http the password would travel unencrypted: no token is given there.
+            using (var semCriptografia = host.PedeToken(WebApiHost.Usuario, WebApiHost.Senha, host.Http))
+            {
+                Assert.Equal(HttpStatusCode.NotFound, semCriptografia.StatusCode);
+                Assert.DoesNotContain("access_token", semCriptografia.Content.ReadAsStringAsync().Result);
+            }
         }
 
         [Fact]
