@@ -2,7 +2,7 @@
 ' Form_Load, Form_Paint and the Leave of fourteen fields) is missing from the first commit. It is
 ' written from the rest of the class: the load (sbbButtonBar_OutrosEventos "Restaura", the same
 ' lookups and captions, "Nenhum" for an empty default), the save (sbbButtonBar_Grava: the same
-' checks and messages) and the Leave handlers that stand (clrParametrosGerais.4.vb).
+' checks and messages) and the Leave handlers that stand (clrParametrosGerais.CamposExternos.vb).
 Imports [AS].Comum
 Imports CM.Comum
 Imports SULibrary
