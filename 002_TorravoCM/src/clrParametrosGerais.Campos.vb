@@ -1,4 +1,4 @@
-' Written for GARTATOR: the part of clrParametrosGerais that its form calls (frmParametrosGerais.2.vb:
+' Written for GARTATOR: the part of clrParametrosGerais that its form calls (frmParametrosGerais.Eventos.vb:
 ' Form_Load, Form_Paint and the Leave of fourteen fields) is missing from the first commit. It is
 ' written from the rest of the class: the load (sbbButtonBar_OutrosEventos "Restaura", the same
 ' lookups and captions, "Nenhum" for an empty default), the save (sbbButtonBar_Grava: the same
