@@ -1,7 +1,7 @@
 ' Entrada por Doação with immediate application: GravaAplicacaoImediata, which the recording of
-' the donation (clrDoacao.4) calls after filling glbMaterial and numbering the requisition and
+' the donation (clrDoacao.Grava) calls after filling glbMaterial and numbering the requisition and
 ' the receipt, missing in the first commit. Written from what the donation's reversal
-' (clrDoacao.3) undoes: a Requisicao with inAplicacao "I", per material one row of operation 1
+' (clrDoacao.Estorno) undoes: a Requisicao with inAplicacao "I", per material one row of operation 1
 ' (the requisition, supplied) and one of operation 2 (the delivery), both carrying the donation
 ' note and inAplicacaoImediata, and the Recibo of the delivery.
 Imports SULibrary
