@@ -827,7 +827,7 @@ ALTER TABLE Produto ADD COLUMN IF NOT EXISTS inIncideIPI smallint;
 ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS vlUltimaCompra numeric(22,8);
 ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS dtUltimaCompra timestamp;
 ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS cdUltimoFornecedor integer;
--- Entrega de Materiais keeps the pending requisitions and the quantity still to deliver by material (clrEntregaMaterial.3.vb:786).
+-- Entrega de Materiais keeps the pending requisitions and the quantity still to deliver by material (clrEntregaMaterial.Grava.vb:786).
 ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS qtdeRequisicaoPendente numeric(22,8) DEFAULT 0;
 ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS qtdePedida numeric(22,8) DEFAULT 0;
 
