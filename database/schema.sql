@@ -127,7 +127,7 @@ CREATE TABLE IF NOT EXISTS ControleLancamento (idControle integer PRIMARY KEY, n
 -- is one row per storeroom/material).
 
 
--- A flag the movement screens read with CBool (004 clrPedido.vb:649, clrRequisicao.5.vb:256 ...): its
+-- A flag the movement screens read with CBool (004 clrPedido.vb:649, clrRequisicao.FormularioValidaCampos.vb:256 ...): its
 -- default, off (0), as Parâmetros Gerais writes it (-1/0).
 INSERT INTO ParametrosGerais (dsChave, dsValor) SELECT 'inPermiteClassificacaoDiferente', '0' WHERE NOT EXISTS (SELECT 1 FROM ParametrosGerais WHERE dsChave = 'inPermiteClassificacaoDiferente');
 
