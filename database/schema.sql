@@ -127,7 +127,7 @@ CREATE TABLE IF NOT EXISTS ControleLancamento (idControle integer PRIMARY KEY, n
 -- is one row per storeroom/material).
 
 
--- A flag the movement screens read with CBool (004 clrPedido.vb:649, clrRequisicao.5.vb:256 ...): its
+-- A flag the movement screens read with CBool (004 clrPedido.vb:649, clrRequisicao.FormularioValidaCampos.vb:256 ...): its
 -- default, off (0), as Parâmetros Gerais writes it (-1/0).
 INSERT INTO ParametrosGerais (dsChave, dsValor) SELECT 'inPermiteClassificacaoDiferente', '0' WHERE NOT EXISTS (SELECT 1 FROM ParametrosGerais WHERE dsChave = 'inPermiteClassificacaoDiferente');
 
@@ -827,7 +827,7 @@ ALTER TABLE Produto ADD COLUMN IF NOT EXISTS inIncideIPI smallint;
 ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS vlUltimaCompra numeric(22,8);
 ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS dtUltimaCompra timestamp;
 ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS cdUltimoFornecedor integer;
--- Entrega de Materiais keeps the pending requisitions and the quantity still to deliver by material (clrEntregaMaterial.3.vb:786).
+-- Entrega de Materiais keeps the pending requisitions and the quantity still to deliver by material (clrEntregaMaterial.Grava.vb:786).
 ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS qtdeRequisicaoPendente numeric(22,8) DEFAULT 0;
 ALTER TABLE Saldo ADD COLUMN IF NOT EXISTS qtdePedida numeric(22,8) DEFAULT 0;
 
