@@ -73,7 +73,7 @@ Namespace Global.CM.Comum
                                                 vlRecordset, parChave.Origem, parChave.cdFornecedor, parChave.nrNota, parChave.nrSerie) Then Exit Sub
             Do While Not vlRecordset.EOF
                 Dim vlItem As New ListViewItem(New String() {Texto(vlRecordset("NM_ARQUIVO").Value), modCMConsulta.funTextoData(vlRecordset("DT_INCLUSAO").Value),
-                                                             Texto(vlRecordset("CD_USUARIO").Value), Format(CDbl(Val(Texto(vlRecordset("TAMANHO").Value))) / 1024, "#,##0.0") & " KB"}) With {
+                                                             Texto(vlRecordset("CD_USUARIO").Value), Format(Val(Texto(vlRecordset("TAMANHO").Value)) / 1024, "#,##0.0") & " KB"}) With {
                                                              .Tag = CInt(vlRecordset("ID").Value)}
                 parLista.Items.Add(vlItem)
                 vlRecordset.MoveNext()

@@ -52,11 +52,11 @@ Partial Class clrRelatorioMaterialEtiqueta
             With TabPosicaoCampo(UBound(TabPosicaoCampo))
                 .nrCampoBoletim = CInt(locRs("nrCampoBoletim").Value)
                 ' GARTATOR keeps the place in twips from the label's corner: 225 a line, 120 a column.
-                .nrlinha = CInt(Numero(locRs("nrLinha").Value, 0)) \ 225 + 1
-                .nrColuna = CInt(Numero(locRs("nrColuna").Value, 0)) \ 120 + 1
+                .nrlinha = Numero(locRs("nrLinha").Value, 0) \ 225 + 1
+                .nrColuna = Numero(locRs("nrColuna").Value, 0) \ 120 + 1
                 .dsConteudoInformado = Trim(locRs("dsConteudoInformado").Value & "")
-                .vlTamanhoCampo = CInt(Numero(locRs("vlTamanhoCampo").Value, 0))
-                .vlDecimaisCampo = CInt(Numero(locRs("vlDecimaisCampo").Value, 0))
+                .vlTamanhoCampo = Numero(locRs("vlTamanhoCampo").Value, 0)
+                .vlDecimaisCampo = Numero(locRs("vlDecimaisCampo").Value, 0)
                 .inMascaraCampo = Trim(locRs("inMascaraCampo").Value & "")
                 .dsLabelRelatorio = locRs("dsLabelRelatorio").Value & ""
                 .tpCampo = locRs("tpCampo").Value & ""

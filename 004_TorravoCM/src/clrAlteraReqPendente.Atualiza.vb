@@ -27,7 +27,7 @@ Partial Public Class clrAlteraReqPendente
 
             For locIndice = 1 To UBound6(locItensRequisicao, 1)
                 With locItensRequisicao(locIndice)
-                    locLiberado = CDec(.qtPedida) - CDec(.qtFornecida) - CDec(.qtPendente)
+                    locLiberado = .qtPedida - .qtFornecida - .qtPendente
                     If locLiberado = 0 Then Continue For
 
                     ' The quantity no longer pending goes back to the quota ("E"), as the deletion does.
@@ -44,7 +44,7 @@ Partial Public Class clrAlteraReqPendente
 
                     supExecutaParametros("UPDATE Movimento SET qtdeRequisitada = @p0 WHERE cdAlmoxarifado = @p1 AND (cdOperacao = 1 OR cdOperacao = 2)" &
                                          " AND nrDocumento = @p2 AND cdMaterial = @p3",
-                                         CDec(.qtFornecida) + CDec(.qtPendente), CInt(Val(mskcdAlmoxarifado.Text)), locRequisicao.nrRequisicao, .cdMaterial)
+                                         .qtFornecida + .qtPendente, CInt(Val(mskcdAlmoxarifado.Text)), locRequisicao.nrRequisicao, .cdMaterial)
 
                     If Not supLogAtualizacao(mdiPrincipal.mnuAltReqPen, "ALT MOVIMENTO REQUISIÇÃO-cdAlmoxarifado:" & mskcdAlmoxarifado.Text & ";Requisição: " & locRequisicao.nrRequisicao &
                                              ";cdMaterial:" & .cdMaterial & ";qtdePendente:" & .qtPendente) Then

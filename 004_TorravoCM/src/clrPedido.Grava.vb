@@ -37,7 +37,7 @@ Partial Public Class clrPedido
 
             If String.IsNullOrEmpty(txtnrPedido.Text) Then
                 locNovo = True
-                txtnrPedido.Text = CStr(funProximoPedido2(locAlmoxarifado, Format6(mskdtEmissao.FormattedText, "dd/mm/yyyy", 0, 0)))
+                txtnrPedido.Text = funProximoPedido2(locAlmoxarifado, Format6(mskdtEmissao.FormattedText, "dd/mm/yyyy", 0, 0))
                 If glbinPedidoGeral = 0 Then txtnrPedido.Text &= "/" & Format6(mskdtEmissao.FormattedText, "yyyy", 0, 0)
             End If
 

@@ -26,7 +26,7 @@ Friend Module modInstrumentoContratual
         Dim chaves As New List(Of String)
         For Each item In pedido
             If item.nrAutorizacao = 0 Then Continue For
-            Dim chave = String.Format("(dtAnoInstrumentoContratual = {0} AND nrInstrumentoContratual = {1})", CInt(item.dtAnoAutorizacao), CInt(item.nrAutorizacao))
+            Dim chave = String.Format("(dtAnoInstrumentoContratual = {0} AND nrInstrumentoContratual = {1})", CInt(item.dtAnoAutorizacao), item.nrAutorizacao)
             If Not chaves.Contains(chave) Then chaves.Add(chave)
         Next
         Return String.Format("cdUnidadeGestora = {0} AND tpInstrumentoContratual = {1} AND ({2})",
@@ -175,7 +175,7 @@ Partial Public Class clsInstrumentoContratualService
         glbRetorno = "cdMaterial"
         Dim instrumentos As New List(Of String)
         For Each item In pedido
-            If item.nrAutorizacao <> 0 Then instrumentos.Add(String.Format("(AC.dtAnoInstrumentoContratual = {0} AND AC.nrInstrumentoContratual = {1})", CInt(item.dtAnoAutorizacao), CInt(item.nrAutorizacao)))
+            If item.nrAutorizacao <> 0 Then instrumentos.Add(String.Format("(AC.dtAnoInstrumentoContratual = {0} AND AC.nrInstrumentoContratual = {1})", CInt(item.dtAnoAutorizacao), item.nrAutorizacao))
         Next
         glbSQL = "SELECT AC.cdMaterial, MAX(P.dsMaterial) AS Material, SUM(AC.qtItem) AS qtItem" &
                  " FROM AutorizacaoCompra AC INNER JOIN Produto P ON P.cdMaterial = AC.cdMaterial" &

@@ -194,7 +194,7 @@ namespace CM.WebApi.Tests
         {
             using (var cmd = new NpgsqlCommand(sql, db))
             {
-                for (var i = 0; i < valores.Length; i++) cmd.Parameters.AddWithValue("p" + i, valores[i] ?? (object)DBNull.Value);
+                for (var i = 0; i < valores.Length; i++) cmd.Parameters.AddWithValue("p" + i, valores[i] ?? DBNull.Value);
                 cmd.ExecuteNonQuery();
             }
         }
