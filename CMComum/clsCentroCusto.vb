@@ -103,8 +103,7 @@ Namespace Global.CM.Comum
         ''' centro de custo do nível acima existe. Se não, informa o usuário.
         ''' </summary>
         Public Function ConsisteNivelSuperior(ByVal parCodigo As String) As Boolean
-            Dim vlCodigo As String = funSoDigitos(parCodigo)
-            Dim vlSuperior As String = funCodigoSuperior(vlCodigo)
+            Dim vlSuperior As String = funCodigoSuperior(funSoDigitos(parCodigo))
             If vlSuperior = "" Then Return True
             If funValor("SELECT ID FROM CENTRO_CUSTO WHERE FK_CENTRO_CUSTO_MASCARA = @p0 AND CODIGO = @p1", FK_Centro_Custo_Mascara, vlSuperior) Is Nothing Then
                 supSMsgBox("Nível superior (" & supEditaMascara(vlSuperior, Mascara) & ") não cadastrado.", MsgBoxStyle.Exclamation)

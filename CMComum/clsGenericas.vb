@@ -50,8 +50,7 @@ Namespace Global.Torravo.CM
                     Dim vlPid As Integer
                     If Integer.TryParse(File.ReadAllText(vlArquivo).Trim(), vlPid) AndAlso vlPid <> vlAtual Then
                         Try
-                            Dim vlProcesso As Process = Process.GetProcessById(vlPid)
-                            If Not vlProcesso.HasExited AndAlso funMesmoPrograma(vlPid) Then Return True
+                            If Not Process.GetProcessById(vlPid).HasExited AndAlso funMesmoPrograma(vlPid) Then Return True
                         Catch ex As ArgumentException
                             ' O processo registrado já terminou.
                         End Try

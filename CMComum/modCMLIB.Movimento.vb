@@ -543,8 +543,7 @@ Namespace Global.CM.Comum
                 Dim vlRecordset As DAORecordset = Nothing
                 If supCreateRecordsetParametros(parSQLDocumentos, vlRecordset, vlcdAlmoxarifado) Then
                     Do While Not vlRecordset.EOF
-                        Dim vlTexto As String = funTexto(vlRecordset(0).Value)
-                        Dim vlPartes() As String = vlTexto.Split("/"c)
+                        Dim vlPartes() As String = funTexto(vlRecordset(0).Value).Split("/"c)
                         If vlAno = 0 OrElse (vlPartes.Length > 1 AndAlso Val(vlPartes(1)) = vlAno) Then
                             vlMaior = Math.Max(vlMaior, CLng(Val(vlPartes(0))))
                         End If

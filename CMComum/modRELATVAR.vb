@@ -60,8 +60,7 @@ Namespace Global.CM.Comum
                 Dim vlPrimeiro As Boolean = True
                 For Each vlDocumento As Dictionary(Of String, Object) In vlDocumentos
                     If glbRelatorioCancelado Then Exit For
-                    Dim vlItens As List(Of Dictionary(Of String, Object)) = ItensDocumento(vlTipo, vlDocumento)
-                    For Each vlPagina As List(Of String) In MontaPaginas(vlCampos, vlDocumento, vlItens)
+                    For Each vlPagina As List(Of String) In MontaPaginas(vlCampos, vlDocumento, ItensDocumento(vlTipo, vlDocumento))
                         If Not vlPrimeiro Then supNovaPagina()
                         vlPrimeiro = False
                         For Each vlLinha As String In vlPagina

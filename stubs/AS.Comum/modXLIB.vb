@@ -154,8 +154,7 @@ Namespace Global.AS.Comum
             If Not parSempre AndAlso funLeParametro(locChave) = clsVersaoSistema.CompletaFormatada Then Exit Sub
             Dim locTexto As New Text.StringBuilder()
             Try
-                Dim locXml As XDocument = XDocument.Load(locCaminho)
-                For Each locElemento As XElement In locXml.Descendants()
+                For Each locElemento As XElement In XDocument.Load(locCaminho).Descendants()
                     If Not locElemento.HasElements AndAlso Trim(locElemento.Value) <> "" Then locTexto.AppendLine(Trim(locElemento.Value))
                 Next
             Catch ex As Exception

@@ -186,8 +186,7 @@ Namespace Global.SUControls
             Dim found() As Control = f.Controls.Find(TabObject, True)
             Dim t As SUSSTab = If(found.Length > 0, TryCast(found(0), SUSSTab), Nothing)
             If t Is Nothing OrElse t.TabPages.Count = 0 Then Return
-            Dim n As Short = CShort((TabPage + 1) Mod t.TabPages.Count)
-            t.Tab = n
+            t.Tab = CShort((TabPage + 1) Mod t.TabPages.Count)
             If t.SelectedTab IsNot Nothing Then t.SelectedTab.SelectNextControl(t.SelectedTab, True, True, True, True)
         End Sub
     End Class

@@ -312,8 +312,7 @@ Namespace Global.SULibrary
         Public Function supNumericoPreenchido(parCampo As Object, Optional parAceitaZero As Boolean = False) As Boolean
             Dim locTexto As String = TextoSemMascara(parCampo)
             Dim locValor As Decimal
-            Dim locNumero As Boolean = Decimal.TryParse(locTexto, NumberStyles.Any, CultureInfo.CurrentCulture, locValor)
-            If locNumero AndAlso (parAceitaZero OrElse locValor <> 0) Then Return True
+            If Decimal.TryParse(locTexto, NumberStyles.Any, CultureInfo.CurrentCulture, locValor) AndAlso (parAceitaZero OrElse locValor <> 0) Then Return True
             supSMsgBox("O campo " & NomeCampo(parCampo) & " deve ser preenchido com um valor numérico" & If(parAceitaZero, ".", " diferente de zero."), MsgBoxStyle.Exclamation)
             supVoltaCampo(parCampo)
             Return False
@@ -509,8 +508,7 @@ Namespace Global.SULibrary
 
         ''' <summary>The first parNiveis levels of a code written with its mask ("1.02.003", 2 → "1.02").</summary>
         Public Function supRetornaNNiveisMascara(parCodigo As String, parNiveis As Integer) As String
-            Dim locPartes As String() = If(parCodigo, "").Split("."c)
-            Return String.Join(".", locPartes.Take(Math.Max(0, parNiveis)))
+            Return String.Join(".", If(parCodigo, "").Split("."c).Take(Math.Max(0, parNiveis)))
         End Function
 
         ''' <summary>The code written with the mask, the rest of its last level filled with parCaracter.</summary>

@@ -16,8 +16,7 @@ Public Class AcertoInventarioTests
     End Function
 
     Private Shared Function Abre() As Torravo.CM.frmAcertoVenc
-        Dim locTela = DirectCast(Telas.Abre("mnuAcerto"), Torravo.CM.frmAcertoVenc)
-        Return locTela
+        Return DirectCast(Telas.Abre("mnuAcerto"), Torravo.CM.frmAcertoVenc)
     End Function
 
     <Fact>

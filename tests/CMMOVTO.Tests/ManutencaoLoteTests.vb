@@ -9,8 +9,7 @@ Imports Xunit
 Public Class ManutencaoLoteTests
 
     Private Shared Function Abre() As Torravo.CM.frmAcertoDataValidade
-        Dim locTela = DirectCast(Telas.Abre("mnuAcertoData"), Torravo.CM.frmAcertoDataValidade)
-        Return locTela
+        Return DirectCast(Telas.Abre("mnuAcertoData"), Torravo.CM.frmAcertoDataValidade)
     End Function
 
     ''' <summary>Types the material and its lot, the new name and the new validity, and clicks Grava.</summary>
