@@ -70,7 +70,7 @@ Partial Public Class clrBaixaInservivel
 
             For locIndice = 1 To UBound(locMaterialInservivel)
                 With locMaterialInservivel(locIndice)
-                    locNrLanc = funInsereMovimento(locAlmoxarifado, 15, msknrBaixa.Text, .cdMaterial, locDtMovimento, .vlCustoMedio, .vlCustoMedio,
+                    locNrLanc = funInsereMovimento(locAlmoxarifado, Enum_TipoOperacao.BaixaInservivel, msknrBaixa.Text, .cdMaterial, locDtMovimento, .vlCustoMedio, .vlCustoMedio,
                                                    0, .qtdMaterial, cdMotivo:=CInt(Val(mskcdMotivo.Text)), qtdeDevolvida:=.qtdMaterial)
                     supExecutaParametros("UPDATE Movimento SET nrBaixaInservivel = @p0, vlCustoMedioContabilizado = @p1, dsJustificativaBaixa = @p2 WHERE nrLancamento = @p3",
                                          msknrBaixa.Text, .vlLiquido, .dsJustificativa & "", locNrLanc)
@@ -85,7 +85,7 @@ Partial Public Class clrBaixaInservivel
                     For i As Integer = 1 To UBound(locMaterialVencimento)
                         If locMaterialVencimento(i).cdMaterial = .cdMaterial Then
                             If Not funMovimentaLote(locAlmoxarifado, .cdMaterial, locMaterialVencimento(i).lote, locMaterialVencimento(i).dtValidade, locDtMovimento,
-                                                    locNrLanc, CDec(Val(locMaterialVencimento(i).qtdeMaterial & "")), False, 15) Then GoTo Desfaz
+                                                    locNrLanc, CDec(Val(locMaterialVencimento(i).qtdeMaterial & "")), False, Enum_TipoOperacao.BaixaInservivel) Then GoTo Desfaz
                         End If
                     Next
                     Dim dados As typMovimentoLoteLocal
@@ -94,7 +94,7 @@ Partial Public Class clrBaixaInservivel
                     dados.cdMaterial = .cdMaterial
                     dados.nrLancamento = locNrLanc
                     dados.dtMovimento = mskdtMovimento.FormattedText
-                    dados.cdOperacao = 15
+                    dados.cdOperacao = Enum_TipoOperacao.BaixaInservivel
                     If Not funGravaMovimentoLoteLocal(dados, locLoteLocal) Then GoTo Desfaz
 
                     If Not funRecalcula(locAlmoxarifado, .cdMaterial, locDtMovimento, BAIXA_INSERVIVEL) Then GoTo Desfaz

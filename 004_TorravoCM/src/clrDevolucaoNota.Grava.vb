@@ -39,14 +39,14 @@ Partial Public Class clrDevolucaoNota
             VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
             supBeginTrans()
             If Not supBloqueiaTabela(glbDataBaseODBC, "CTRLMULTIUSUARIO" & locAlmoxarifado, glbPlataforma) Then GoTo Desfaz
-            If Trim(txtnrDevolucao.Text) = "" Then txtnrDevolucao.Text = funProximoNumeroDocumento(locAlmoxarifado, 4, Year(locDtMovimento))
+            If Trim(txtnrDevolucao.Text) = "" Then txtnrDevolucao.Text = funProximoNumeroDocumento(locAlmoxarifado, Enum_TipoOperacao.DevolucaoNota, Year(locDtMovimento))
 
             For locIndice = 1 To UBound(locMaterial)
                 With locMaterial(locIndice)
                     locQtde = CDec(Val(.qtdeMaterial))
                     If CInt(Val(.cdMaterial)) = 0 OrElse locQtde = 0 Then Continue For
                     locValor = TryParseDecimal(.vlCustoItem)
-                    locNrLanc = funInsereMovimento(locAlmoxarifado, 4, txtnrDevolucao.Text, CInt(.cdMaterial), locDtMovimento, locValor, locValor, 0, locQtde,
+                    locNrLanc = funInsereMovimento(locAlmoxarifado, Enum_TipoOperacao.DevolucaoNota, txtnrDevolucao.Text, CInt(.cdMaterial), locDtMovimento, locValor, locValor, 0, locQtde,
                                                    cdMotivo:=CInt(Val(mskcdMotivo.Text)), cdFornecedor:=CInt(Val(mskcdFornecedor.Text)), qtdeDevolvida:=locQtde,
                                                    nrNota:= .nrDocumento, nrSerie:= .nrSerie, dtEmissao:=mskdtEmissao.FormattedText,
                                                    inAplicacaoImediata:=CInt(Val(.inAplicacao & "")))
@@ -61,7 +61,7 @@ Partial Public Class clrDevolucaoNota
                     For i As Integer = 1 To UBound(locMaterialVencimento)
                         If locMaterialVencimento(i).cdMaterial = CInt(.cdMaterial) Then
                             If Not funMovimentaLote(locAlmoxarifado, CInt(.cdMaterial), locMaterialVencimento(i).lote, locMaterialVencimento(i).dtValidade, locDtMovimento,
-                                                    locNrLanc, CDec(Val(locMaterialVencimento(i).qtdeMaterial & "")), False, 4) Then GoTo Desfaz
+                                                    locNrLanc, CDec(Val(locMaterialVencimento(i).qtdeMaterial & "")), False, Enum_TipoOperacao.DevolucaoNota) Then GoTo Desfaz
                         End If
                     Next
 

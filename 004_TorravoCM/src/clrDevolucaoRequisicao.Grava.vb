@@ -59,7 +59,7 @@ Partial Public Class clrDevolucaoRequisicao
                         rs.Close()
                     End If
 
-                    locnrLancamento = funInsereMovimento(locAlmoxarifado, 3, txtnrDevolucao.Text, CInt(.cdMaterial), locDtMovimento, locCusto, locCusto, CDec(.qtdeDevolvida), 0D,
+                    locnrLancamento = funInsereMovimento(locAlmoxarifado, Enum_TipoOperacao.DevolucaoRequisicao, txtnrDevolucao.Text, CInt(.cdMaterial), locDtMovimento, locCusto, locCusto, CDec(.qtdeDevolvida), 0D,
                                                          cdMotivo:=CInt(Val(mskcdMotivo.Text)), qtdeDevolvida:=CDec(.qtdeDevolvida), nrRequisicao:=locRequisicao, nrRecibo:=locRecibo,
                                                          dtEmissao:=mskdtEmissao.FormattedText, cdOrgaoReduzido:=CInt(Val(mskcdLocalReduzido.Text)))
 
@@ -182,7 +182,7 @@ Desfaz:
         dados.cdMaterial = parMaterial
         dados.nrLancamento = parNrLancamento
         dados.dtMovimento = Format6(parDtMovimento, "dd/mm/yyyy", 0, 0)
-        dados.cdOperacao = 3
+        dados.cdOperacao = Enum_TipoOperacao.DevolucaoRequisicao
         Return funGravaMovimentoLoteLocal(dados, locLoteLocal)
     End Function
 

@@ -34,10 +34,10 @@ Partial Public Class clrDoacao
                     locQtde = CDec(Val(.qtdeFornecida & ""))
                     If CInt(Val(.cdMaterial & "")) = 0 OrElse locQtde = 0 Then Continue For
                     locCusto = CDec(Val(.vlCustoMedio & ""))
-                    locNrLanc = funInsereMovimento(locAlmoxarifado, 1, parNrRequisicao, CInt(.cdMaterial), locDtMovimento, locCusto, 0D, 0D, 0D, cdFornecedor:=locFornecedor,
+                    locNrLanc = funInsereMovimento(locAlmoxarifado, Enum_TipoOperacao.Requisicao, parNrRequisicao, CInt(.cdMaterial), locDtMovimento, locCusto, 0D, 0D, 0D, cdFornecedor:=locFornecedor,
                                                    qtdeRequisitada:=CDec(Val(.qtdePedida & "")), qtdeFornecida:=locQtde, nrNota:=msknrNota.Text, nrSerie:=locSerie,
                                                    dtEmissao:=locDtMovimento, cdOrgaoReduzido:=locOrgao, inAplicacaoImediata:=-1)
-                    locNrLanc = funInsereMovimento(locAlmoxarifado, 2, parNrRequisicao, CInt(.cdMaterial), locDtMovimento, locCusto, locCusto, 0D, locQtde,
+                    locNrLanc = funInsereMovimento(locAlmoxarifado, Enum_TipoOperacao.RequisicaoImediato, parNrRequisicao, CInt(.cdMaterial), locDtMovimento, locCusto, locCusto, 0D, locQtde,
                                                    cdFornecedor:=locFornecedor, qtdeRequisitada:=CDec(Val(.qtdePedida & "")), qtdeFornecida:=locQtde,
                                                    vlPrecoUnitario:=CDec(Val(.vlPrecoUnitario & "")), nrNota:=msknrNota.Text, nrSerie:=locSerie, nrRequisicao:=parNrRequisicao,
                                                    nrRecibo:=txtnrRecibo.Text, dtEmissao:=locDtMovimento, cdOrgaoReduzido:=locOrgao, inAplicacaoImediata:=-1)

@@ -49,7 +49,7 @@ Partial Public Class clrEntregaMaterialAF
                     locQtde = CDec(Val(.qtdeFornecida))
                     If CInt(Val(.cdMaterial)) = 0 OrElse locQtde = 0 Then Continue For
                     locCusto = funProcuravlCustoMedioSaldoData(locAlmoxarifado, CInt(.cdMaterial), locDtMovimento, 0)
-                    locNrLanc = funInsereMovimento(locAlmoxarifado, 1, txtnrRequisicao.Text, CInt(.cdMaterial), locDtMovimento, locCusto, locCusto, 0, locQtde,
+                    locNrLanc = funInsereMovimento(locAlmoxarifado, Enum_TipoOperacao.Requisicao, txtnrRequisicao.Text, CInt(.cdMaterial), locDtMovimento, locCusto, locCusto, 0, locQtde,
                                                    qtdeRequisitada:=CDec(Val(.qtdePedida)), qtdeFornecida:=locQtde, nrRequisicao:=txtnrRequisicao.Text, nrRecibo:=txtnrRecibo.Text,
                                                    dtEmissao:=mskdtEmissao.FormattedText, cdOrgaoReduzido:=locOrgao)
                     supExecutaParametros("UPDATE Movimento SET cdTqCombustivel = @p0 WHERE nrLancamento = @p1", CInt(Val(.cdTanqueCombustivel & "")), locNrLanc)
@@ -64,7 +64,7 @@ Partial Public Class clrEntregaMaterialAF
                     For i As Integer = 1 To UBound6(locMaterialVencimento, 1)
                         If locMaterialVencimento(i).cdMaterial = CInt(.cdMaterial) Then
                             If Not funMovimentaLote(locAlmoxarifado, CInt(.cdMaterial), locMaterialVencimento(i).lote, locMaterialVencimento(i).dtValidade, locDtMovimento,
-                                                    locNrLanc, CDec(Val(locMaterialVencimento(i).qtdeMaterial & "")), False, 1) Then GoTo Desfaz
+                                                    locNrLanc, CDec(Val(locMaterialVencimento(i).qtdeMaterial & "")), False, Enum_TipoOperacao.Requisicao) Then GoTo Desfaz
                         End If
                     Next
                     If Not funRecalcula(locAlmoxarifado, CInt(.cdMaterial), locDtMovimento, "Entrega de Materiais - AF") Then GoTo Desfaz

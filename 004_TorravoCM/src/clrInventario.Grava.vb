@@ -142,7 +142,7 @@ Desfaz:
         End If
         If glbinAcertoGeral = 0 Then locNrAutorizacao &= "/" & VB6Methods.Format6(mskdtFinal.FormattedText, "yyyy", 0, 0)
 
-        locNrLancamento = funInsereMovimento(pcdAlmoxarifado, 8, locNrAutorizacao, pcdMaterial, locDtMovimento, pvlCustoMedio, pvlCustoMedio, pQtdeOperacao, 0D,
+        locNrLancamento = funInsereMovimento(pcdAlmoxarifado, Enum_TipoOperacao.EntradaInventario, locNrAutorizacao, pcdMaterial, locDtMovimento, pvlCustoMedio, pvlCustoMedio, pQtdeOperacao, 0D,
                                             cdMotivo:=CInt(Val(mskcdMotivo.Text)), vlPrecoUnitario:=pvlCustoMedio)
 
         ' The quantity at its physical location.

@@ -108,7 +108,7 @@ Partial Public Class clrNota
                                          locAlmoxarifado, msknrNota.Text, locSerie, locFornecedor, CInt(.cdMaterial), If(Val(.perIPI & "") <> 0, -1, 0), If(.inDesconto.Value = "S", -1, 0),
                                          CDec(Val(.perIPI & "")), locQtde, locUnitario, If(Val(.cdfabricante & "") = 0, CObj(DBNull.Value), CObj(CInt(Val(.cdfabricante & "")))),
                                          If(chkConferenciaNota.Value = 1, -1, 0))
-                    locNrLanc = funInsereMovimento(locAlmoxarifado, 7, msknrNota.Text, CInt(.cdMaterial), locDtMovimento, Math.Round(locCusto, 4), Math.Round(locCusto, 8),
+                    locNrLanc = funInsereMovimento(locAlmoxarifado, Enum_TipoOperacao.NotaFiscal, msknrNota.Text, CInt(.cdMaterial), locDtMovimento, Math.Round(locCusto, 4), Math.Round(locCusto, 8),
                                                    locQtde, 0D, cdFornecedor:=locFornecedor, qtdeComprada:=locQtde, vlPrecoUnitario:=locUnitario, nrNota:=msknrNota.Text,
                                                    nrSerie:=locSerie, dtEmissao:=locDtEmissao, inAplicacaoImediata:=If(locAplicacaoNota, -1, 0))
                     supExecutaParametros("UPDATE Movimento SET inIncideDesconto = @p0, inIncideIPI = @p1, perIPI = @p2 WHERE nrLancamento = @p3",
@@ -126,7 +126,7 @@ Partial Public Class clrNota
                         For i As Integer = 1 To UBound6(locMaterialVencimento, 1)
                             If Val(locMaterialVencimento(i).cdMaterial & "") = CInt(.cdMaterial) Then
                                 If Not funMovimentaLote(locAlmoxarifado, CInt(.cdMaterial), locMaterialVencimento(i).lote, locMaterialVencimento(i).dtValidade, locDtMovimento,
-                                                        locNrLanc, TryParseDecimal(locMaterialVencimento(i).qtdeMaterial), True, 7) Then GoTo Desfaz
+                                                        locNrLanc, TryParseDecimal(locMaterialVencimento(i).qtdeMaterial), True, Enum_TipoOperacao.NotaFiscal) Then GoTo Desfaz
                             End If
                         Next
                     End If
@@ -233,7 +233,7 @@ Desfaz:
             For Each locItem In locAplic.Itens
                 If locItem.Value <= 0 Then Continue For
                 Dim locCusto As Decimal = If(parCustos.ContainsKey(locItem.Key), parCustos(locItem.Key), 0D)
-                Dim locNrLanc As Integer = funInsereMovimento(parAlmoxarifado, 2, locAplic.nrRequisicao, locItem.Key, parDtMovimento, Math.Round(locCusto, 4), Math.Round(locCusto, 8),
+                Dim locNrLanc As Integer = funInsereMovimento(parAlmoxarifado, Enum_TipoOperacao.RequisicaoImediato, locAplic.nrRequisicao, locItem.Key, parDtMovimento, Math.Round(locCusto, 4), Math.Round(locCusto, 8),
                                                               0D, locItem.Value, cdFornecedor:=parFornecedor, qtdeRequisitada:=locItem.Value, qtdeFornecida:=locItem.Value,
                                                               nrNota:=msknrNota.Text, nrSerie:=parSerie, nrRequisicao:=locAplic.nrRequisicao, nrRecibo:=locAplic.nrRecibo,
                                                               dtEmissao:=parDtEmissao, cdOrgaoReduzido:=locAplic.cdLocalReduzido, inAplicacaoImediata:=-1)

@@ -74,7 +74,7 @@ Partial Public Class clrRequisicaoAF
                 With locMaterial(locIndice)
                     locQtde = CDec(.qtdePedida)
                     locCusto = If(locEntregue, funProcuravlCustoMedioSaldoData(locAlmoxarifado, CInt(.cdMaterial), locDtMovimento, 0), 0D)
-                    locNrLanc = funInsereMovimento(locAlmoxarifado, 1, txtnrRequisicao.Text, CInt(.cdMaterial), locDtMovimento, locCusto,
+                    locNrLanc = funInsereMovimento(locAlmoxarifado, Enum_TipoOperacao.Requisicao, txtnrRequisicao.Text, CInt(.cdMaterial), locDtMovimento, locCusto,
                                                    locCusto, 0D, If(locEntregue, locQtde, 0D),
                                                    qtdeRequisitada:=locQtde, qtdeFornecida:=If(locEntregue, locQtde, 0D), dtEmissao:=mskdtEmissao.FormattedText,
                                                    cdOrgaoReduzido:=CInt(mskcdLocalReduzido.Text))
@@ -91,7 +91,7 @@ Partial Public Class clrRequisicaoAF
                         For i As Integer = 1 To UBound6(locMaterialVencimento, 1)
                             If Val(locMaterialVencimento(i).cdMaterial & "") = CInt(.cdMaterial) Then
                                 If Not funMovimentaLote(locAlmoxarifado, CInt(.cdMaterial), locMaterialVencimento(i).lote, locMaterialVencimento(i).dtValidade, locDtMovimento,
-                                                        locNrLanc, CDec(Val(locMaterialVencimento(i).qtdeMaterial & "")), False, 1) Then GoTo Desfaz
+                                                        locNrLanc, CDec(Val(locMaterialVencimento(i).qtdeMaterial & "")), False, Enum_TipoOperacao.Requisicao) Then GoTo Desfaz
                             End If
                         Next
                         If Not funRecalcula(locAlmoxarifado, CInt(.cdMaterial), locDtMovimento, "Requisição de Material - AF") Then GoTo Desfaz

@@ -44,7 +44,7 @@ Partial Public Class clrSaldo
             locNBCasp = glfEngrenagemCM.funNBCaspAtivo(CShort(Year(locDtMovimento)))
             If locNBCasp Then
                 glfEngrenagemCM.InicializaLancamentos()
-                glfEngrenagemCM.InsereLancamento(0, mskcdAlmoxarifado.Text, funProcuraClassificacaoMaterial(mskcdMaterial.Text), locValor, locDtMovimento,
+                glfEngrenagemCM.InsereLancamento(Enum_TipoOperacao.Implantacao, mskcdAlmoxarifado.Text, funProcuraClassificacaoMaterial(mskcdMaterial.Text), locValor, locDtMovimento,
                                                  funProcuraUGAlmoxarifado(mskcdAlmoxarifado.Text, glfMensagem), "", "0", -1, 0, enumTipoExecucao_DLL.Validacao, 0)
                 glfEngrenagemCM.Conectar(CShort(Year(locDtMovimento)))
                 If Not glfEngrenagemCM.ValidaContasLancamentos() Then
@@ -69,7 +69,7 @@ Partial Public Class clrSaldo
             End If
             snpAux.Close()
 
-            locNrLanc = funInsereMovimento(locAlmoxarifado, 0, "", locMaterial, locDtMovimento, locCusto, locCusto, locQtde, 0D, cdMotivo:=CInt(Val(mskcdMotivo.Text)))
+            locNrLanc = funInsereMovimento(locAlmoxarifado, Enum_TipoOperacao.Implantacao, "", locMaterial, locDtMovimento, locCusto, locCusto, locQtde, 0D, cdMotivo:=CInt(Val(mskcdMotivo.Text)))
             locnrLancamento = locNrLanc
 
             ' Balances of the material in the storeroom, from its movements.
@@ -93,7 +93,7 @@ Partial Public Class clrSaldo
                                "Almoxarifado: " & mskcdAlmoxarifado.Text & " - " & mskcdAlmoxarifado.Description & vbCrLf &
                                "Material: " & mskcdMaterial.Text & " - " & mskcdMaterial.Description
                 glfEngrenagemCM.InicializaLancamentos()
-                glfEngrenagemCM.InsereLancamento(0, mskcdAlmoxarifado.Text, funProcuraClassificacaoMaterial(mskcdMaterial.Text), locValor, locDtMovimento,
+                glfEngrenagemCM.InsereLancamento(Enum_TipoOperacao.Implantacao, mskcdAlmoxarifado.Text, funProcuraClassificacaoMaterial(mskcdMaterial.Text), locValor, locDtMovimento,
                                                  funProcuraUGAlmoxarifado(mskcdAlmoxarifado.Text, glfMensagem), glfHistorico, "0", locNrLanc, 0, enumTipoExecucao_DLL.Normal, 0)
                 glfEngrenagemCM.Conectar(CShort(Year(locDtMovimento)))
                 If Not glfEngrenagemCM.GravaLancamentos("Implantação de Saldo", False, "", locDtMovimento) Then
@@ -172,7 +172,7 @@ Desfaz:
         locParam.cdMaterial = parMaterial
         locParam.nrLancamento = parNrLancamento
         locParam.dtMovimento = Format6(parDtMovimento, "dd/mm/yyyy", 0, 0)
-        locParam.cdOperacao = 0
+        locParam.cdOperacao = Enum_TipoOperacao.Implantacao
         Return funGravaMovimentoLoteLocal(locParam, glbLoteLocal)
     End Function
 
