@@ -3,8 +3,8 @@
 ' the same test is this predicate.
 Partial Public Class clrNotaObras
 
-    Private Function funPedidoCarregado(ByVal x As clsPedido) As Boolean
-        Return x.nrPedido.Equals(txtnrPedido.Text)
+    Private Function funPedidoCarregado(ByVal parPedido As clsPedido) As Boolean
+        Return parPedido.nrPedido.Equals(txtnrPedido.Text)
     End Function
 
 End Class

@@ -84,7 +84,7 @@ Namespace Global.SULibrary
             Dim locLinha As String = If(parLinha Is Nothing OrElse TypeOf parLinha Is DBNull, "", CStr(parLinha))
             ' The caller's line is emptied once printed: it builds the next one over it (supMontaLinha).
             parLinha = ""
-            Dim locRetorno As Boolean = (CStr(If(parAtributos, "")) & locLinha).Contains("<CR>")
+            Dim locSobreposta As Boolean = (CStr(If(parAtributos, "")) & locLinha).Contains("<CR>")
             For Each locMarca As String In {"<N>", "<CR>", "</N>"}
                 locLinha = locLinha.Replace(locMarca, "")
             Next
@@ -96,7 +96,7 @@ Namespace Global.SULibrary
                 locLinha = New String(locSobre)
                 glfLinhaSobreposta = Nothing
             End If
-            If locRetorno Then glfLinhaSobreposta = locLinha : Exit Sub
+            If locSobreposta Then glfLinhaSobreposta = locLinha : Exit Sub
             If glbLinhasRestantes <= 0 Then NovaPagina()
             glfPaginas.AppendLine(locLinha.TrimEnd())
             glbLinhasRestantes -= 1
