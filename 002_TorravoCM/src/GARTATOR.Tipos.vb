@@ -44,8 +44,8 @@ Friend Structure glbBoletim
     Dim nmTabela As String
 End Structure
 
-''' <summary>A running total of a numeric field of a form (clrParametroFormulario: glfTotaLCCMpo; a field's nrIndexTotal points at its slot).</summary>
-Friend Structure glbTotaLCCMpo
+''' <summary>A running total of a numeric field of a form (clrParametroFormulario: glfTotalCampo; a field's nrIndexTotal points at its slot).</summary>
+Friend Structure glbTotalCampo
     Dim vlTotal As Decimal
 End Structure
 

@@ -18,7 +18,7 @@ Public Class clrParametroFormulario
     Private glfRegistroExiste As Boolean
     Private Const TWIPS_POR_PIXEL As Int16 = 15
     Private Const FONTE_PADRAO As Single = 9.75F
-    Private glfTotaLCCMpo() As glbTotaLCCMpo
+    Private glfTotalCampo() As glbTotalCampo
     Friend glfPosicao() As glbPosicao
     Friend glfPosicaoCampo() As glbPosicaoCampo
     Friend Const CN_MILIMETRO As Double = 56.7
@@ -91,20 +91,20 @@ Public Class clrParametroFormulario
                 vlTotal = UBound6(glfPosicaoCampo, 1) + 1
                 Call subIncluiCampo(vlTotal, varCaption, frmParametro.trgCampoBoletim.RowIndex)
 
-                Dim londel As New CanvasLabelModel
-                londel.FontSize = FONTE_PADRAO
-                londel.LabelDescription = glfPosicaoCampo(vlTotal).dsLabelRelatorio
-                londel.NewItem = True
+                Dim locLabel As New CanvasLabelModel
+                locLabel.FontSize = FONTE_PADRAO
+                locLabel.LabelDescription = glfPosicaoCampo(vlTotal).dsLabelRelatorio
+                locLabel.NewItem = True
                 ' One repetition is 16 pixels tall at scale 1, 32 at scale 2.
-                londel.RepeatedLabelHeight = 16 * cnvWEscala
-                londel.RepeatNumber = glfPosicaoCampo(vlTotal).nrRepeticoes
-                londel.Text = varCaption
+                locLabel.RepeatedLabelHeight = 16 * cnvWEscala
+                locLabel.RepeatNumber = glfPosicaoCampo(vlTotal).nrRepeticoes
+                locLabel.Text = varCaption
                 ' A new field starts at row 0, column 0, so the label starts at the top-left
                 ' corner.
-                londel.XPosition = CInt(glfPosicaoCampo(vlTotal).nrColuna / TWIPS_POR_PIXEL)
-                londel.YPosition = CInt(glfPosicaoCampo(vlTotal).nrlinha / TWIPS_POR_PIXEL)
+                locLabel.XPosition = CInt(glfPosicaoCampo(vlTotal).nrColuna / TWIPS_POR_PIXEL)
+                locLabel.YPosition = CInt(glfPosicaoCampo(vlTotal).nrlinha / TWIPS_POR_PIXEL)
 
-                cnvWParametros.Add(londel)
+                cnvWParametros.Add(locLabel)
 
             End If
         Catch
@@ -158,7 +158,7 @@ Public Class clrParametroFormulario
             ' Positions and totals start with a single unused slot 0. Real entries begin at 1.
             Redim6(glfPosicaoCampo, 0, 0)
 
-            ReDim glfTotaLCCMpo(0)
+            ReDim glfTotalCampo(0)
 
 
         Catch
@@ -614,7 +614,7 @@ Public Class clrParametroFormulario
             ' positions.
             ReDim TabBoletim(0)
 
-            ReDim glfTotaLCCMpo(0)
+            ReDim glfTotalCampo(0)
 
             ReDim glfPosicao(0)
             mskcdRelatorio.Clear()
@@ -928,7 +928,7 @@ Public Class clrParametroFormulario
                                     glfPosicaoCampo(Index).inMascaraCampo = glfPosicaoCampo(Index).inMascaraCampo & "." & String6(glfPosicaoCampo(Index).vlDecimaisCampo, "0")
                                 End If
                             End If
-                            glfPosicaoCampo(Index).nrIndexTotal = UBound6(glfTotaLCCMpo, 1)
+                            glfPosicaoCampo(Index).nrIndexTotal = UBound6(glfTotalCampo, 1)
                         Case "M"
                             funMontaCampoMultiLinhaWeb(glfPosicaoCampo(Index))
                     End Select
@@ -1120,19 +1120,19 @@ Public Class clrParametroFormulario
             For Each posicaoCampo In glfPosicaoCampo.Skip(1)
 
                 For Each TodosCampos In TabBoletim.Skip(1).Where(Function(x) x.nrCampoBoletim = posicaoCampo.nrCampoBoletim)
-                    Dim londel As New CanvasLabelModel
-                    londel.FontSize = FONTE_PADRAO
-                    londel.LabelDescription = posicaoCampo.dsLabelRelatorio
+                    Dim locLabel As New CanvasLabelModel
+                    locLabel.FontSize = FONTE_PADRAO
+                    locLabel.LabelDescription = posicaoCampo.dsLabelRelatorio
                     ' 16 pixels per repetition, times the scale of 2, gives 32.
-                    londel.RepeatedLabelHeight = 16 * cnvWEscala
-                    londel.RepeatNumber = posicaoCampo.nrRepeticoes
-                    londel.Text = funObtemCaptionCanvas(posicaoCampo, TodosCampos)
+                    locLabel.RepeatedLabelHeight = 16 * cnvWEscala
+                    locLabel.RepeatNumber = posicaoCampo.nrRepeticoes
+                    locLabel.Text = funObtemCaptionCanvas(posicaoCampo, TodosCampos)
                     ' Twips to pixels. Example: column 1800 twips becomes 120 px.
-                    londel.XPosition = CInt(posicaoCampo.nrColuna / TWIPS_POR_PIXEL)
-                    londel.YPosition = CInt(posicaoCampo.nrlinha / TWIPS_POR_PIXEL)
+                    locLabel.XPosition = CInt(posicaoCampo.nrColuna / TWIPS_POR_PIXEL)
+                    locLabel.YPosition = CInt(posicaoCampo.nrlinha / TWIPS_POR_PIXEL)
 
 
-                    cnvWParametros.Add(londel)
+                    cnvWParametros.Add(locLabel)
                 Next
             Next
 

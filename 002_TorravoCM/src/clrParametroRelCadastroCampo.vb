@@ -69,7 +69,7 @@ Public Class clrParametroRelCadastroCampo
     ' Considerações: -
 
     Private Sub zzzMoveCampoBoletim()
-        Dim TTDText As String
+        Dim strCamposInvalidos As String
         Dim intIndexCampo As Integer
         Dim rsCampoBoletim As New SULibrary.clsContainer
         Dim SQLBoletim As String
@@ -101,41 +101,41 @@ Public Class clrParametroRelCadastroCampo
         If rsCampoBoletim.LoadFromSQL(SQLBoletim, glbDataBaseODBC, 0, False) = False Then Exit Sub
 
         Do While Not rsCampoBoletim.EOF
-            TTDText = String.Empty
+            strCamposInvalidos = String.Empty
             If IsNull(rsCampoBoletim.Fields("dsLabelTela")) = True Then
-                TTDText = TTDText & ", Label tela"
+                strCamposInvalidos = strCamposInvalidos & ", Label tela"
             End If
             If IsNull(rsCampoBoletim.Fields("dsLabelRelatorio")) = True Then
-                TTDText = TTDText & ", Label relatório"
+                strCamposInvalidos = strCamposInvalidos & ", Label relatório"
             End If
             If IsNull(rsCampoBoletim.Fields("tpCampo")) = True Then
-                TTDText = TTDText & ", Tipo de campo"
+                strCamposInvalidos = strCamposInvalidos & ", Tipo de campo"
             End If
             If IsNull(rsCampoBoletim.Fields("vlTamanhoCampo")) = True Then
-                TTDText = TTDText & ", Tamanho do campo"
+                strCamposInvalidos = strCamposInvalidos & ", Tamanho do campo"
             End If
             If IsNull(rsCampoBoletim.Fields("vlDecimaisCampo")) = True Then
-                TTDText = TTDText & ", Quantidade de decimais"
+                strCamposInvalidos = strCamposInvalidos & ", Quantidade de decimais"
             End If
             If IsNull(rsCampoBoletim.Fields("idConsistencia")) = True Then
-                TTDText = TTDText & ", Consistência de campo"
+                strCamposInvalidos = strCamposInvalidos & ", Consistência de campo"
             End If
             If IsNull(rsCampoBoletim.Fields("dsIdentificacaoCampo")) = True Then
-                TTDText = TTDText & ", Identificação do campo inexistente"
+                strCamposInvalidos = strCamposInvalidos & ", Identificação do campo inexistente"
             End If
             ' Label fields (Q) are neither checked nor loaded for idRepeticao, so that member
             ' keeps its default for them.
             If Relatorio <> "Q" Then
                 If IsNull(rsCampoBoletim.Fields("idRepeticao")) = True Then
-                    TTDText = TTDText & ", Indicador de Repetição inexistente"
+                    strCamposInvalidos = strCamposInvalidos & ", Indicador de Repetição inexistente"
                 End If
             End If
 
             ' A row with any missing setting raises its own warning and is left out of the
             ' grid, so each bad row means another dialog.
-            If TTDText <> "" Then
+            If strCamposInvalidos <> "" Then
                 supSMsgBox("Parâmetro(s) do campo " & rsCampoBoletim.Fields("nrCampoBoletim").AsString() & _
-                           " com valores inválidos em: " & TTDText & ".", vbExclamation)
+                           " com valores inválidos em: " & strCamposInvalidos & ".", vbExclamation)
             Else
                 'indice para variável que monta coleção de campos disponíveis para layout de relatório
                 intIndexCampo = VBLibrary.VB6ArrayMethods.UBound6(TabBoletim, 1) + 1
