@@ -144,9 +144,9 @@ Public Class clrInventarioMensal
     Sub sbbButtonBar_Imprime()
 
         Dim snpData As VBLibrary.DAORecordset
-        Dim lng1 As Decimal
-        Dim lng2 As Decimal
-        Dim lng3 As Decimal
+        Dim decSldValor As Decimal
+        Dim decSldQuantidade As Decimal
+        Dim decVlCustoMedio As Decimal
         Dim intTotalFinal As Integer
         Dim intTotalParcial As Integer = 0
         Dim strdsClassificacao As String = ""
@@ -460,11 +460,11 @@ Public Class clrInventarioMensal
                 frmCancelaRelatorio.lblPrimeiraLinha(3).Text = "Almoxarifado: " & snpAlmoxarifado.Item("cdAlmoxarifado").Value & " - " & Format6(intTotalParcial * 100 / intTotalFinal, "0.0", 0, 0) & " %"
                 frmCancelaRelatorio.lblPrimeiraLinha(3).Refresh()
 
-                lng1 = snpData.Item("sldValor").Value
+                decSldValor = snpData.Item("sldValor").Value
 
-                lng2 = snpData.Item("sldQuantidade").Value
+                decSldQuantidade = snpData.Item("sldQuantidade").Value
 
-                lng3 = snpData.Item("vlCustoMedio").Value
+                decVlCustoMedio = snpData.Item("vlCustoMedio").Value
 
                 If chkClasse.Value = 1 Then
                     ' The classification changed: print the total of the previous one, reset it,
@@ -530,12 +530,12 @@ Public Class clrInventarioMensal
                 supMontaLinha(strImpressao, snpData.Item("cdMaterial").Value, 6, "D", 1)                 'CODIGO DO MATERIAL
                 supMontaLinha(strImpressao, strdsClassificacao, 25, "E", 48)
 
-                supMontaLinha(strImpressao, Format6(lng2, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Exibicao), 0, 0), 17, "D", 71)
+                supMontaLinha(strImpressao, Format6(decSldQuantidade, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Exibicao), 0, 0), 17, "D", 71)
 
                 supMontaLinha(strImpressao, funProcuraDsUnidadeMedida(snpData.Item("cdUnidadeMedida").Value), _
                               15, "E", 90)                 'UNIDADE
-                supMontaLinha(strImpressao, Format6(lng1, "#,##0.00", 0, 0), 17, "D", 103)                 'VALOR
-                supMontaLinha(strImpressao, Format6(lng3, "#,##0.0000", 0, 0), 17, "D", 120)   'CUSTO MÉDIO
+                supMontaLinha(strImpressao, Format6(decSldValor, "#,##0.00", 0, 0), 17, "D", 103)                 'VALOR
+                supMontaLinha(strImpressao, Format6(decVlCustoMedio, "#,##0.0000", 0, 0), 17, "D", 120)   'CUSTO MÉDIO
 
                 ' optDescricaoMaterial0 prints dsMaterial and the other option prints daMaterial.
                 ' Either is wrapped to COL_DESCRICAO_MATERIAL (39) characters, which fits columns

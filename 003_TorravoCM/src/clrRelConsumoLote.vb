@@ -270,9 +270,9 @@ Trata_Erro:
 	
 	Public Sub sbbButtonBar_Imprime()
 		Dim snpRelatorio As DAORecordset
-		Dim clgtdtRelatorio, vrsGtcdParametroCabec As String
-		clgtdtRelatorio = ""
-		vrsGtcdParametroCabec = ""
+		Dim locdtHoje, vrsParametroCabec As String
+		locdtHoje = ""
+		vrsParametroCabec = ""
 		
 		Try
 			'   Valida o intervalo de datas do relatório (os valores inseridos
@@ -282,11 +282,11 @@ Trata_Erro:
 			If Not supValidaData(Me.mskdtFinal, Me.locdtFinal) Then GoTo firsexi
 			If funComparaData(Me.mskdtInicial, Me.mskdtFinal) Then GoTo firsexi
 			
-			clgtdtRelatorio = VB.Today
+			locdtHoje = VB.Today
 			
 			' Header parameters for supInicializaRelatorio: client name, start date and end date,
 			' each wrapped in <@ @>.
-			vrsGtcdParametroCabec = "<@" & glbGenericas.NomeCliente & "@><@" & locdtInicial & "@><@" & locdtFinal & "@>"
+			vrsParametroCabec = "<@" & glbGenericas.NomeCliente & "@><@" & locdtInicial & "@><@" & locdtFinal & "@>"
 			VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 			
 			glbSQL = " SELECT V.DATA_FABRICACAO, Produto.dsMaterial, Movimento.vlCustoMedio, Movimento.cdOrgaoReduzido, MovimentoVencimento.*, "
@@ -346,7 +346,7 @@ Trata_Erro:
 			If Me.chkinVencido.Value = System.Windows.Forms.CheckState.Checked Then
 				' A batch expiring today counts as expired, because the cutoff is today's date
 				' with <=.
-				glbSQL = glbSQL & " AND MovimentoVencimento.dtValidade <= #" & Format6(clgtdtRelatorio, "mm/dd/yyyy", 0, 0) & "#"
+				glbSQL = glbSQL & " AND MovimentoVencimento.dtValidade <= #" & Format6(locdtHoje, "mm/dd/yyyy", 0, 0) & "#"
 			End If
 			
 			If optMaterialNumerico.Value = True Then
@@ -373,7 +373,7 @@ Trata_Erro:
 			
 			VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 			
-			If supInicializaRelatorio(58, vrsGtcdParametroCabec) = False Then GoTo firsexi
+			If supInicializaRelatorio(58, vrsParametroCabec) = False Then GoTo firsexi
 			
 			VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 			
@@ -671,36 +671,36 @@ firsexi:
 		' the lines printed so far.
 		On Error GoTo Trata_Erro
 		'   As variáveis abaixo whstoram o valores anteriores de cada quebra
-		Dim vrslnAlmoxarifado As Integer
+		Dim vrslnOrgao As Integer
 		Dim vrslnCodigoMaterial As Integer
 		Dim vrsdsProduto As String
 		Dim vrsdtMovimento As String
-		Dim vrsStSoma As String
-		Dim cgcplvlCustoMedio, cgcpqtdEntregue As Decimal
-		Dim cgcpValorTotal As Decimal
-		Dim cgcvltotalproduto As Decimal
-		Dim vrsinOrgao, vrsinAlmoxarifado, vrsinProduto As Short
+		Dim vrsnrLote As String
+		Dim vrsqtdEntregue, vrsqtdDevolvido As Decimal
+		Dim vrsvlTotalProduto As Decimal
+		Dim vrsvlTotal As Decimal
+		Dim vrslnAlmoxarifado, vrsinAlmoxarifado, vrsinProduto As Short
 		Dim vrsinLote As Short
 		Dim vrsinRelatorio As Short
-		Dim mastvlCustoMedio As Decimal
+		Dim vrsvlCustoMedio As Decimal
 		
 		
 		'------------------------------------------------------------------------
 		'   Inicialização de variáveis
 		'------------------------------------------------------------------------
 
-		vrsStSoma = ""
+		vrsnrLote = ""
 		' Starting with the first row's requester keeps the first row from triggering a subtotal.
 		' The caller reaches this only after checking that the recordset is not at EOF.
-		vrslnAlmoxarifado = snpParametro("cdOrgaoReduzido").Value
+		vrslnOrgao = snpParametro("cdOrgaoReduzido").Value
 		vrsdsProduto = ""
 		vrsdtMovimento = ""
 		vrsinRelatorio = -1
 		
 		While Not snpParametro.EOF
 			
-			' vrsinOrgao starts at 0, so the first row marks a new warehouse unless its code is 0.
-			If vrsinOrgao <> snpParametro("cdAlmoxarifado").Value Then
+			' vrslnAlmoxarifado starts at 0, so the first row marks a new warehouse unless its code is 0.
+			If vrslnAlmoxarifado <> snpParametro("cdAlmoxarifado").Value Then
 				vrsinAlmoxarifado = -1
 			End If
 			
@@ -708,7 +708,7 @@ firsexi:
 				vrsinProduto = -1
 			End If
 			
-			If vrsStSoma <> snpParametro("nrLote").Value Then
+			If vrsnrLote <> snpParametro("nrLote").Value Then
 				vrsinLote = -1
 			End If
 			
@@ -717,64 +717,64 @@ firsexi:
 			' row. The flags hold only -1 or 0, so Or and And Not act as logical operators.
 			' vrsinRelatorio is -1 only on the first row, which keeps an empty subtotal from
 			' printing before any data.
-			If (vrslnAlmoxarifado <> snpParametro("cdOrgaoReduzido").Value) Or ((vrsinAlmoxarifado Or vrsinProduto Or vrsinLote) And Not vrsinRelatorio) Then
+			If (vrslnOrgao <> snpParametro("cdOrgaoReduzido").Value) Or ((vrsinAlmoxarifado Or vrsinProduto Or vrsinLote) And Not vrsinRelatorio) Then
 				
 				
 				' Average cost is net value over net quantity, with 1 as the divisor when the net
 				' quantity is zero. Example: 10 delivered worth 50.00 and 2 returned worth 10.00
 				' give 40.00 / 8 = 5.00.
-				mastvlCustoMedio = cgcvltotalproduto / If(cgcplvlCustoMedio - cgcpqtdEntregue = 0, 1, cgcplvlCustoMedio - cgcpqtdEntregue)
+				vrsvlCustoMedio = vrsvlTotal / If(vrsqtdEntregue - vrsqtdDevolvido = 0, 1, vrsqtdEntregue - vrsqtdDevolvido)
 				
 				'   Use o campo dsLocal para MasCaracterística
-				vrsdsProduto = Space(10) & Left(funProcuraDsLocal(vrslnAlmoxarifado, Year(vrsdtMovimento)), 40) & String6(40 - Len6(Left(funProcuraDsLocal(vrslnAlmoxarifado, Year(vrsdtMovimento)), 40)), " ")
-				vrsdsProduto = vrsdsProduto & String6(17 - Len6(Format6(cgcplvlCustoMedio, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tp_mstQuantidade), 0, 0)), " ") & Format6(cgcplvlCustoMedio, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tp_mstQuantidade), 0, 0)
-				vrsdsProduto = vrsdsProduto & String6(17 - Len6(Format6(cgcpqtdEntregue, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tp_mstQuantidade), 0, 0)), " ") & Format6(cgcpqtdEntregue, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tp_mstQuantidade), 0, 0)
-				vrsdsProduto = vrsdsProduto & String6(17 - Len6(Format6(mastvlCustoMedio, "#,##0.00", 0, 0)), " ") & Format6(mastvlCustoMedio, "#,##0.00", 0, 0)
-				vrsdsProduto = vrsdsProduto & String6(11 - Len6(Format6(cgcvltotalproduto, "#,##0.00", 0, 0)), " ") & Format6(cgcvltotalproduto, "#,##0.00", 0, 0)
+				vrsdsProduto = Space(10) & Left(funProcuraDsLocal(vrslnOrgao, Year(vrsdtMovimento)), 40) & String6(40 - Len6(Left(funProcuraDsLocal(vrslnOrgao, Year(vrsdtMovimento)), 40)), " ")
+				vrsdsProduto = vrsdsProduto & String6(17 - Len6(Format6(vrsqtdEntregue, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tp_mstQuantidade), 0, 0)), " ") & Format6(vrsqtdEntregue, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tp_mstQuantidade), 0, 0)
+				vrsdsProduto = vrsdsProduto & String6(17 - Len6(Format6(vrsqtdDevolvido, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tp_mstQuantidade), 0, 0)), " ") & Format6(vrsqtdDevolvido, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tp_mstQuantidade), 0, 0)
+				vrsdsProduto = vrsdsProduto & String6(17 - Len6(Format6(vrsvlCustoMedio, "#,##0.00", 0, 0)), " ") & Format6(vrsvlCustoMedio, "#,##0.00", 0, 0)
+				vrsdsProduto = vrsdsProduto & String6(11 - Len6(Format6(vrsvlTotal, "#,##0.00", 0, 0)), " ") & Format6(vrsvlTotal, "#,##0.00", 0, 0)
 				supImprimeLinha(vrsdsProduto)
 				
-				vrslnAlmoxarifado = snpParametro("cdOrgaoReduzido").Value
-				cgcplvlCustoMedio = 0
-				cgcpqtdEntregue = 0
+				vrslnOrgao = snpParametro("cdOrgaoReduzido").Value
+				vrsqtdEntregue = 0
+				vrsqtdDevolvido = 0
 				' The product total gathers every closed requester group, across all lots, until
 				' the product total line prints and resets it.
-				cgcpValorTotal = cgcpValorTotal + cgcvltotalproduto
-				cgcvltotalproduto = 0
+				vrsvlTotalProduto = vrsvlTotalProduto + vrsvlTotal
+				vrsvlTotal = 0
 				
 				' The current row opens the new group after the reset, so it counts toward the
 				' next subtotal. Operations 1 and 2 add to the delivered quantity and value. Any
 				' other code adds to the returned quantity and subtracts its value.
 				If snpParametro("cdOperacao").Value = 1 Or snpParametro("cdOperacao").Value = 2 Then
-					cgcplvlCustoMedio = CDec(cgcplvlCustoMedio) + snpParametro("qtdeMovimentada").Value
-					cgcvltotalproduto = CDec(cgcvltotalproduto) + snpParametro("Valor").Value
+					vrsqtdEntregue = CDec(vrsqtdEntregue) + snpParametro("qtdeMovimentada").Value
+					vrsvlTotal = CDec(vrsvlTotal) + snpParametro("Valor").Value
 				Else
-					cgcpqtdEntregue = CDec(cgcpqtdEntregue) + snpParametro("qtdeMovimentada").Value
-					cgcvltotalproduto = CDec(cgcvltotalproduto) - snpParametro("Valor").Value
+					vrsqtdDevolvido = CDec(vrsqtdDevolvido) + snpParametro("qtdeMovimentada").Value
+					vrsvlTotal = CDec(vrsvlTotal) - snpParametro("Valor").Value
 				End If
 				' Stored only after the print, so the description lookup above used the previous
 				' group's date.
 				vrsdtMovimento = snpParametro("dtMovimento").Value
 			Else
 				If snpParametro("cdOperacao").Value = 1 Or snpParametro("cdOperacao").Value = 2 Then
-					cgcplvlCustoMedio = CDec(cgcplvlCustoMedio) + snpParametro("qtdeMovimentada").Value
-					cgcvltotalproduto = CDec(cgcvltotalproduto) + snpParametro("Valor").Value
+					vrsqtdEntregue = CDec(vrsqtdEntregue) + snpParametro("qtdeMovimentada").Value
+					vrsvlTotal = CDec(vrsvlTotal) + snpParametro("Valor").Value
 				Else
-					cgcpqtdEntregue = CDec(cgcpqtdEntregue) + snpParametro("qtdeMovimentada").Value
-					cgcvltotalproduto = CDec(cgcvltotalproduto) - snpParametro("Valor").Value
+					vrsqtdDevolvido = CDec(vrsqtdDevolvido) + snpParametro("qtdeMovimentada").Value
+					vrsvlTotal = CDec(vrsvlTotal) - snpParametro("Valor").Value
 				End If
 				vrsdtMovimento = snpParametro("dtMovimento").Value
 			End If
 			
 			' The product total prints when the warehouse or product changed, never on the first
 			' row. It must follow the requester subtotal above, because that subtotal was just
-			' added into cgcpValorTotal.
+			' added into vrsvlTotalProduto.
 			If (vrsinAlmoxarifado Or vrsinProduto) And Not vrsinRelatorio Then
 				Call supImprimeLinha("")
 				' Right-aligns the total in 112 columns: 94 minus the value's length, then the
 				' 18-character label, then the value.
-				vrsdsProduto = String6(94 - Len6(Format6(cgcpValorTotal, "#,##0.00", 0, 0)), " ") & "TOTAL DO PRODUTO: " & Format6(cgcpValorTotal, "#,##0.00", 0, 0)
+				vrsdsProduto = String6(94 - Len6(Format6(vrsvlTotalProduto, "#,##0.00", 0, 0)), " ") & "TOTAL DO PRODUTO: " & Format6(vrsvlTotalProduto, "#,##0.00", 0, 0)
 				Call supImprimeLinha(vrsdsProduto)
-				cgcpValorTotal = 0
+				vrsvlTotalProduto = 0
 			End If
 			
 			If vrsinAlmoxarifado Then
@@ -785,7 +785,7 @@ firsexi:
 				
 				' Remembering the warehouse here means the flag rises again only when the next
 				' warehouse appears.
-				vrsinOrgao = snpParametro("cdAlmoxarifado").Value
+				vrslnAlmoxarifado = snpParametro("cdAlmoxarifado").Value
 			End If
 			
 			
@@ -820,7 +820,7 @@ firsexi:
 				Call supImprimeLinha(vrsdsProduto)
 				
 				
-				vrsStSoma = snpParametro("nrLote").Value
+				vrsnrLote = snpParametro("nrLote").Value
 				vrsinLote = 0
 				
 			End If
@@ -840,20 +840,20 @@ firsexi:
 		
 		' After the last row, the open requester group and product total are still unprinted. They
 		' are closed here.
-		mastvlCustoMedio = cgcvltotalproduto / If(cgcplvlCustoMedio - cgcpqtdEntregue = 0, 1, cgcplvlCustoMedio - cgcpqtdEntregue)
+		vrsvlCustoMedio = vrsvlTotal / If(vrsqtdEntregue - vrsqtdDevolvido = 0, 1, vrsqtdEntregue - vrsqtdDevolvido)
 		
 		'   Use campo dsLocal para MasCaracterística
-		vrsdsProduto = Space(10) & Left(funProcuraDsLocal(vrslnAlmoxarifado, Year(vrsdtMovimento)), 35) & String6(35 - Len6(Left(funProcuraDsLocal(vrslnAlmoxarifado, Year(vrsdtMovimento)), 35)), " ")
-		vrsdsProduto = Space(10) & Left(funProcuraDsLocal(vrslnAlmoxarifado, Year(vrsdtMovimento)), 40) & String6(40 - Len6(Left(funProcuraDsLocal(vrslnAlmoxarifado, Year(vrsdtMovimento)), 40)), " ")
-		vrsdsProduto = vrsdsProduto & String6(17 - Len6(Format6(cgcplvlCustoMedio, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tp_mstQuantidade), 0, 0)), " ") & Format6(cgcplvlCustoMedio, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tp_mstQuantidade), 0, 0)
-		vrsdsProduto = vrsdsProduto & String6(17 - Len6(Format6(cgcpqtdEntregue, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tp_mstQuantidade), 0, 0)), " ") & Format6(cgcpqtdEntregue, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tp_mstQuantidade), 0, 0)
-		vrsdsProduto = vrsdsProduto & String6(17 - Len6(Format6(mastvlCustoMedio, "#,##0.00", 0, 0)), " ") & Format6(mastvlCustoMedio, "#,##0.00", 0, 0)
-		vrsdsProduto = vrsdsProduto & String6(11 - Len6(Format6(cgcvltotalproduto, "#,##0.00", 0, 0)), " ") & Format6(cgcvltotalproduto, "#,##0.00", 0, 0)
+		vrsdsProduto = Space(10) & Left(funProcuraDsLocal(vrslnOrgao, Year(vrsdtMovimento)), 35) & String6(35 - Len6(Left(funProcuraDsLocal(vrslnOrgao, Year(vrsdtMovimento)), 35)), " ")
+		vrsdsProduto = Space(10) & Left(funProcuraDsLocal(vrslnOrgao, Year(vrsdtMovimento)), 40) & String6(40 - Len6(Left(funProcuraDsLocal(vrslnOrgao, Year(vrsdtMovimento)), 40)), " ")
+		vrsdsProduto = vrsdsProduto & String6(17 - Len6(Format6(vrsqtdEntregue, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tp_mstQuantidade), 0, 0)), " ") & Format6(vrsqtdEntregue, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tp_mstQuantidade), 0, 0)
+		vrsdsProduto = vrsdsProduto & String6(17 - Len6(Format6(vrsqtdDevolvido, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tp_mstQuantidade), 0, 0)), " ") & Format6(vrsqtdDevolvido, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tp_mstQuantidade), 0, 0)
+		vrsdsProduto = vrsdsProduto & String6(17 - Len6(Format6(vrsvlCustoMedio, "#,##0.00", 0, 0)), " ") & Format6(vrsvlCustoMedio, "#,##0.00", 0, 0)
+		vrsdsProduto = vrsdsProduto & String6(11 - Len6(Format6(vrsvlTotal, "#,##0.00", 0, 0)), " ") & Format6(vrsvlTotal, "#,##0.00", 0, 0)
 		Call supImprimeLinha(vrsdsProduto)
-		cgcpValorTotal = cgcpValorTotal + cgcvltotalproduto
+		vrsvlTotalProduto = vrsvlTotalProduto + vrsvlTotal
 		
 		supImprimeLinha("")
-		vrsdsProduto = String6(94 - Len6(Format6(cgcpValorTotal, "#,##0.00", 0, 0)), " ") & "TOTAL DO PRODUTO: " & Format6(cgcpValorTotal, "#,##0.00", 0, 0)
+		vrsdsProduto = String6(94 - Len6(Format6(vrsvlTotalProduto, "#,##0.00", 0, 0)), " ") & "TOTAL DO PRODUTO: " & Format6(vrsvlTotalProduto, "#,##0.00", 0, 0)
 		Call supImprimeLinha(vrsdsProduto)
 		Exit Sub
 		

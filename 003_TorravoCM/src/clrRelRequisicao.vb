@@ -737,9 +737,9 @@ Trata_Erro:
         Dim flStatusItem As New VB6FixedString(11)
         Dim flDescricaoItem As New VB6FixedString(37)
         Dim flSiglaUnidade As New VB6FixedString(4)
-        Dim lscdMaterial As String = ""
-        Dim lsQtdeFornecida As String = ""
+        Dim lsQuantidade As String = ""
         Dim lsValor As String = ""
+        Dim lsCustoMedio As String = ""
         Dim lsCodMaterial As Integer
         Dim nQtdeRequisitada As Decimal
 
@@ -859,9 +859,9 @@ Trata_Erro:
                         flStatusItem.Value = "Pendente"
                         flDescricaoItem.Value = String6(37, " ")
                         flSiglaUnidade.Value = funProcuraSgUnidadeMedidaMaterial(lsCodMaterial)
-                        lscdMaterial = Format6(nQtdeRequisitada, glbMascaraQtdeMaterial.Mascara, 0, 0)
-                        lsQtdeFornecida = ""
+                        lsQuantidade = Format6(nQtdeRequisitada, glbMascaraQtdeMaterial.Mascara, 0, 0)
                         lsValor = ""
+                        lsCustoMedio = ""
                         lsLinhaItem1 = String6(8, " ")
                         lsLinhaItem1 = lsLinhaItem1 & String6(10, " ")
                         lsLinhaItem1 = lsLinhaItem1 & String6(3, " ")
@@ -870,12 +870,12 @@ Trata_Erro:
                         lsLinhaItem1 = lsLinhaItem1 & flDescricaoItem.Value
                         lsLinhaItem1 = lsLinhaItem1 & String6(3, " ")
                         lsLinhaItem1 = lsLinhaItem1 & flSiglaUnidade.Value
-                        lsLinhaItem1 = lsLinhaItem1 & String6(14 - Len6(lscdMaterial), " ")
-                        lsLinhaItem1 = lsLinhaItem1 & lscdMaterial
-                        lsLinhaItem1 = lsLinhaItem1 & String6(24 - Len6(lsQtdeFornecida), " ")
-                        lsLinhaItem1 = lsLinhaItem1 & lsQtdeFornecida
-                        lsLinhaItem1 = lsLinhaItem1 & String6(17 - Len6(lsValor), " ")
+                        lsLinhaItem1 = lsLinhaItem1 & String6(14 - Len6(lsQuantidade), " ")
+                        lsLinhaItem1 = lsLinhaItem1 & lsQuantidade
+                        lsLinhaItem1 = lsLinhaItem1 & String6(24 - Len6(lsValor), " ")
                         lsLinhaItem1 = lsLinhaItem1 & lsValor
+                        lsLinhaItem1 = lsLinhaItem1 & String6(17 - Len6(lsCustoMedio), " ")
+                        lsLinhaItem1 = lsLinhaItem1 & lsCustoMedio
 
                         lsLinhaTitulo = "  UG    Almoxarifado/Tipo Produto    Requisição        Requisitante                Projeto                  Emissão  Aplicação"
                         lsLinhaItem2 = "        Movimento    Operação      Material                                Unid       Quantidade                Valor      Custo Médio"
@@ -905,32 +905,32 @@ Trata_Erro:
                     flStatusItem.Value = "Requisitado"
                     flDescricaoItem.Value = String6(37, " ")
                     flSiglaUnidade.Value = funProcuraSgUnidadeMedidaMaterial(rs("cdMaterial").Value)
-                    lscdMaterial = Format6(rs("qtdeRequisitada").Value, glbMascaraQtdeMaterial.Mascara, 0, 0)
-                    lsQtdeFornecida = ""
+                    lsQuantidade = Format6(rs("qtdeRequisitada").Value, glbMascaraQtdeMaterial.Mascara, 0, 0)
                     lsValor = ""
+                    lsCustoMedio = ""
                     nQtdeRequisitada = rs("qtdeRequisitada").Value
                 Else
                     flStatusItem.Value = "Entregue"
                     flDescricaoItem.Value = String6(37, " ")
                     flSiglaUnidade.Value = funProcuraSgUnidadeMedidaMaterial(rs("cdMaterial").Value)
-                    lscdMaterial = Format6(rs("qtdeFornecida").Value, glbMascaraQtdeMaterial.Mascara, 0, 0)
+                    lsQuantidade = Format6(rs("qtdeFornecida").Value, glbMascaraQtdeMaterial.Mascara, 0, 0)
 
                     ' For operation 2 the unit column shows vlCustoItem; for the other
                     ' operations it shows vlCustoMedio. In both cases the line value is
                     ' quantity times vlCustoItem.
                     If rs("cdOperacao").Value = 2 Then
-                        lsQtdeFornecida = Format6(lscdMaterial * rs("vlCustoItem").Value, "#,##0.00", 0, 0)
-                        lsValor = Format6(rs("vlCustoItem").Value, "#,##0.0000", 0, 0)
+                        lsValor = Format6(lsQuantidade * rs("vlCustoItem").Value, "#,##0.00", 0, 0)
+                        lsCustoMedio = Format6(rs("vlCustoItem").Value, "#,##0.0000", 0, 0)
                         ' Here the totals take the value after it is formatted to two
                         ' decimals, while the other branch adds the unrounded product.
                         ' Example: 3 × 1.2345 adds 3.70 here and 3.7035 there.
-                        locValorTotal += lsQtdeFornecida
-                        locValorRequisitante += lsQtdeFornecida
+                        locValorTotal += lsValor
+                        locValorRequisitante += lsValor
                     Else
-                        lsQtdeFornecida = Format6(lscdMaterial * rs("vlCustoItem").Value, "#,##0.00", 0, 0)
-                        lsValor = Format6(rs("vlCustoMedio").Value, "#,##0.0000", 0, 0)
-                        locValorTotal += lscdMaterial * rs("vlCustoItem").Value
-                        locValorRequisitante += lscdMaterial * rs("vlCustoItem").Value
+                        lsValor = Format6(lsQuantidade * rs("vlCustoItem").Value, "#,##0.00", 0, 0)
+                        lsCustoMedio = Format6(rs("vlCustoMedio").Value, "#,##0.0000", 0, 0)
+                        locValorTotal += lsQuantidade * rs("vlCustoItem").Value
+                        locValorRequisitante += lsQuantidade * rs("vlCustoItem").Value
                     End If
 
                     nQtdeRequisitada = nQtdeRequisitada - rs("qtdeFornecida").Value
@@ -945,12 +945,12 @@ Trata_Erro:
                 lsLinhaItem1 = lsLinhaItem1 & flDescricaoItem.Value
                 lsLinhaItem1 = lsLinhaItem1 & String6(3, " ")
                 lsLinhaItem1 = lsLinhaItem1 & flSiglaUnidade.Value
-                lsLinhaItem1 = lsLinhaItem1 & String6(16 - Len6(lscdMaterial), " ")
-                lsLinhaItem1 = lsLinhaItem1 & lscdMaterial
-                lsLinhaItem1 = lsLinhaItem1 & String6(21 - Len6(lsQtdeFornecida), " ")
-                lsLinhaItem1 = lsLinhaItem1 & lsQtdeFornecida
-                lsLinhaItem1 = lsLinhaItem1 & String6(17 - Len6(lsValor), " ")
+                lsLinhaItem1 = lsLinhaItem1 & String6(16 - Len6(lsQuantidade), " ")
+                lsLinhaItem1 = lsLinhaItem1 & lsQuantidade
+                lsLinhaItem1 = lsLinhaItem1 & String6(21 - Len6(lsValor), " ")
                 lsLinhaItem1 = lsLinhaItem1 & lsValor
+                lsLinhaItem1 = lsLinhaItem1 & String6(17 - Len6(lsCustoMedio), " ")
+                lsLinhaItem1 = lsLinhaItem1 & lsCustoMedio
 
                 lsLinhaTitulo = "  UG    Almoxarifado/Tipo Produto    Requisição        Requisitante                Projeto                  Emissão  Aplicação"
                 lsLinhaItem2 = "        Movimento    Operação      Material                                Unid       Quantidade                Valor      Custo Médio"
@@ -982,9 +982,9 @@ Trata_Erro:
                 flStatusItem.Value = "Pendente"
                 flDescricaoItem.Value = String6(37, " ")
                 flSiglaUnidade.Value = funProcuraSgUnidadeMedidaMaterial(lsCodMaterial)
-                lscdMaterial = Format6(nQtdeRequisitada, glbMascaraQtdeMaterial.Mascara, 0, 0)
-                lsQtdeFornecida = ""
+                lsQuantidade = Format6(nQtdeRequisitada, glbMascaraQtdeMaterial.Mascara, 0, 0)
                 lsValor = ""
+                lsCustoMedio = ""
                 lsLinhaItem1 = String6(8, " ")
                 lsLinhaItem1 = lsLinhaItem1 & String6(10, " ")
                 lsLinhaItem1 = lsLinhaItem1 & String6(3, " ")
@@ -993,12 +993,12 @@ Trata_Erro:
                 lsLinhaItem1 = lsLinhaItem1 & flDescricaoItem.Value
                 lsLinhaItem1 = lsLinhaItem1 & String6(3, " ")
                 lsLinhaItem1 = lsLinhaItem1 & flSiglaUnidade.Value
-                lsLinhaItem1 = lsLinhaItem1 & String6(16 - Len6(lscdMaterial), " ")
-                lsLinhaItem1 = lsLinhaItem1 & lscdMaterial
-                lsLinhaItem1 = lsLinhaItem1 & String6(21 - Len6(lsQtdeFornecida), " ")
-                lsLinhaItem1 = lsLinhaItem1 & lsQtdeFornecida
-                lsLinhaItem1 = lsLinhaItem1 & String6(17 - Len6(lsValor), " ")
+                lsLinhaItem1 = lsLinhaItem1 & String6(16 - Len6(lsQuantidade), " ")
+                lsLinhaItem1 = lsLinhaItem1 & lsQuantidade
+                lsLinhaItem1 = lsLinhaItem1 & String6(21 - Len6(lsValor), " ")
                 lsLinhaItem1 = lsLinhaItem1 & lsValor
+                lsLinhaItem1 = lsLinhaItem1 & String6(17 - Len6(lsCustoMedio), " ")
+                lsLinhaItem1 = lsLinhaItem1 & lsCustoMedio
 
                 lsLinhaTitulo = "  UG    Almoxarifado/Tipo Produto    Requisição        Requisitante                Projeto                  Emissão  Aplicação"
                 lsLinhaItem2 = "        Movimento    Operação      Material                                Unid       Quantidade                Valor      Custo Médio"

@@ -15,8 +15,8 @@ Partial Public Class clrRelatorioConsumo
 		Dim iAno As Short
 		Dim matTexto() As Global.CM.Comum.typString
 		Dim iUltLinha As Short
-		Dim cTotalDestePrd As Decimal
-		Dim cTotalTodosPrds As Decimal
+		Dim cTotalRequisitado As Decimal
+		Dim cTotalEntregue As Decimal
 		Dim cTotalDevolvido As Decimal
 		Dim cTotalGeral As Decimal
 		Dim sImpress As String = ""
@@ -73,8 +73,8 @@ Partial Public Class clrRelatorioConsumo
 					' a stored -150.005 style value adds the same amount that a line shows, for
 					' example -150.00 becomes 150.00.
 					cValorPrd = cValorPrd + VBLibrary.VB6Methods.Format6(snpParametro("Valor").Value * -1, "0.00", 0, 0) 'NOPMD
-					cTotalDestePrd = cTotalDestePrd + CDec(snpParametro("qtdeRequisitada").Value)
-					cTotalTodosPrds = cTotalTodosPrds + CDec(snpParametro("qtdeEntregue").Value)
+					cTotalRequisitado = cTotalRequisitado + CDec(snpParametro("qtdeRequisitada").Value)
+					cTotalEntregue = cTotalEntregue + CDec(snpParametro("qtdeEntregue").Value)
 					cTotalDevolvido = cTotalDevolvido + CDec(snpParametro("qtdeDevolvida").Value)
 				End If
 			Else
@@ -83,8 +83,8 @@ Partial Public Class clrRelatorioConsumo
 				If sPrimeiraVez = "S" Then
 					If parAgrupa <> "REQUISITANTE" Then
 						cValorPrd = VBLibrary.VB6Methods.Format6(snpParametro("Valor").Value * -1, "0.00", 0, 0)
-						cTotalDestePrd = snpParametro("qtdeRequisitada").Value
-						cTotalTodosPrds = snpParametro("qtdeEntregue").Value
+						cTotalRequisitado = snpParametro("qtdeRequisitada").Value
+						cTotalEntregue = snpParametro("qtdeEntregue").Value
 						cTotalDevolvido = snpParametro("qtdeDevolvida").Value
 					End If
 					sPrimeiraVez = "N"
@@ -110,11 +110,11 @@ Partial Public Class clrRelatorioConsumo
 						zfCodMaterial.Value = CStr(sChaveAnterior)
 						SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, zfCodMaterial.Value & " " & sProduto, 44, "E", 2)
 
-						SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cTotalDestePrd, [AS].Comum.modXLIB.glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.StrQuantidade), 0, 0), 15, "D", 52)
-						SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cTotalTodosPrds, [AS].Comum.modXLIB.glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.StrQuantidade), 0, 0), 16, "D", 68)
+						SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cTotalRequisitado, [AS].Comum.modXLIB.glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.StrQuantidade), 0, 0), 15, "D", 52)
+						SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cTotalEntregue, [AS].Comum.modXLIB.glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.StrQuantidade), 0, 0), 16, "D", 68)
 						' The pending quantity is requested minus delivered. For example, 10
 						' requested and 7 delivered prints 3.
-						SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cTotalDestePrd - cTotalTodosPrds, [AS].Comum.modXLIB.glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.StrQuantidade), 0, 0), 16, "D", 84)
+						SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cTotalRequisitado - cTotalEntregue, [AS].Comum.modXLIB.glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.StrQuantidade), 0, 0), 16, "D", 84)
 						SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cTotalDevolvido, [AS].Comum.modXLIB.glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.StrQuantidade), 0, 0), 16, "D", 100)
 					Else
 						zf.Value = sChaveAnterior & " - " & [AS].Comum.modPROCURA.funProcuradsLocalizacao(SULibrary.modSULIB.supTiraMascara(sChaveAnterior, modRotinas.glbErro), iAno)
@@ -129,8 +129,8 @@ Partial Public Class clrRelatorioConsumo
 						SULibrary.modSULIB.glbSQL = SULibrary.modSULIB.supTiraMascara(sChave, iTamMascara)
 					Else
 						cValorPrd = VBLibrary.VB6Methods.Format6(snpParametro("Valor").Value * -1, "0.00", 0, 0)
-						cTotalDestePrd = snpParametro("qtdeRequisitada").Value
-						cTotalTodosPrds = snpParametro("qtdeEntregue").Value
+						cTotalRequisitado = snpParametro("qtdeRequisitada").Value
+						cTotalEntregue = snpParametro("qtdeEntregue").Value
 						cTotalDevolvido = snpParametro("qtdeDevolvida").Value
 					End If
 
@@ -234,9 +234,9 @@ Partial Public Class clrRelatorioConsumo
 			zfCodMaterial.Value = sChaveAnterior
 			sProduto = Left([AS].Comum.modXLIB.funProcuraDaProduto(CInt(Val(sChaveAnterior)), 0, 0), 36)
 			SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, zfCodMaterial.Value & "  " & sProduto, 44, "E", 2)
-			SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cTotalDestePrd, [AS].Comum.modXLIB.glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.StrQuantidade), 0, 0), 15, "D", 52)
-			SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cTotalTodosPrds, [AS].Comum.modXLIB.glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.StrQuantidade), 0, 0), 16, "D", 68)
-			SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cTotalDestePrd - cTotalTodosPrds, [AS].Comum.modXLIB.glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.StrQuantidade), 0, 0), 16, "D", 84)
+			SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cTotalRequisitado, [AS].Comum.modXLIB.glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.StrQuantidade), 0, 0), 15, "D", 52)
+			SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cTotalEntregue, [AS].Comum.modXLIB.glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.StrQuantidade), 0, 0), 16, "D", 68)
+			SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cTotalRequisitado - cTotalEntregue, [AS].Comum.modXLIB.glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.StrQuantidade), 0, 0), 16, "D", 84)
 			SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cTotalDevolvido, [AS].Comum.modXLIB.glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.StrQuantidade), 0, 0), 16, "D", 100)
 		Else
 			zf.Value = sChaveAnterior & " - " & [AS].Comum.modPROCURA.funProcuradsLocalizacao(SULibrary.modSULIB.supTiraMascara(sChaveAnterior, modRotinas.glbErro), iAno)

@@ -46,9 +46,9 @@ Partial Public Class clrRelatorioConsumo
         Dim shtQtdeLinhas As Short
         Dim intChave As Short
 
-        Dim decTotMaterial As Decimal
-        Dim decTotRequisicao As Decimal
+        Dim decTotRequisitado As Decimal
         Dim decTotEntregue As Decimal
+        Dim decTotDevolvido As Decimal
         Dim shtAlmAuxTotalizador As Short
         Dim decTotAlmTotalizador As Decimal
 
@@ -128,12 +128,12 @@ Partial Public Class clrRelatorioConsumo
                     ' Each value has its sign inverted and is rounded to two decimals before it is
                     ' added. Totals therefore match the sum of the rounded amounts.
                     decTotLinha = decTotLinha + Format6(snpParametro("Valor").Value * -1, "0.00", 0, 0)
-                    ' decTotMaterial sums qtdeRequisitada, decTotRequisicao sums qtdeEntregue and
-                    ' decTotEntregue sums qtdeDevolvida. These are the requested, delivered and
+                    ' decTotRequisitado sums qtdeRequisitada, decTotEntregue sums qtdeEntregue and
+                    ' decTotDevolvido sums qtdeDevolvida. These are the requested, delivered and
                     ' returned columns. In REQUISITANTE mode they are not kept.
-                    decTotMaterial = decTotMaterial + CDec(snpParametro("qtdeRequisitada").Value)
-                    decTotRequisicao = decTotRequisicao + CDec(snpParametro("qtdeEntregue").Value)
-                    decTotEntregue = decTotEntregue + CDec(snpParametro("qtdeDevolvida").Value)
+                    decTotRequisitado = decTotRequisitado + CDec(snpParametro("qtdeRequisitada").Value)
+                    decTotEntregue = decTotEntregue + CDec(snpParametro("qtdeEntregue").Value)
+                    decTotDevolvido = decTotDevolvido + CDec(snpParametro("qtdeDevolvida").Value)
                 End If
                 decTotAlmTotalizador = decTotAlmTotalizador + Format6(snpParametro("Valor").Value * -1, "0.00", 0, 0)
             Else
@@ -142,9 +142,9 @@ Partial Public Class clrRelatorioConsumo
                 If strPrimeiroRegistro = "S" Then
                     If parAgrupa <> "REQUISITANTE" Then
                         decTotLinha = Format6(snpParametro("Valor").Value * -1, "0.00", 0, 0)
-                        decTotMaterial = snpParametro("qtdeRequisitada").Value
-                        decTotRequisicao = snpParametro("qtdeEntregue").Value
-                        decTotEntregue = snpParametro("qtdeDevolvida").Value
+                        decTotRequisitado = snpParametro("qtdeRequisitada").Value
+                        decTotEntregue = snpParametro("qtdeEntregue").Value
+                        decTotDevolvido = snpParametro("qtdeDevolvida").Value
                     End If
                     decTotAlmTotalizador = Format6(snpParametro("Valor").Value * -1, "0.00", 0, 0)
                     strPrimeiroRegistro = "N"
@@ -171,12 +171,12 @@ Partial Public Class clrRelatorioConsumo
                         strDetalhe.Value = modXLIB.funProcuraDaProduto(CInt(Val(strCdItemMaterialAux)), 0, 0)
                         strCdMaterialAuxCabec.Value = strCdItemMaterialAux
                         supMontaLinha(vetImpressao(shtQtdeLinhas).Texto, strCdMaterialAuxCabec.Value & "  " & strDetalhe.Value, 44, "E", 2)
-                        supMontaLinha(vetImpressao(shtQtdeLinhas).Texto, Format6(decTotMaterial, modXLIB.glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tipo9), 0, 0), 15, "D", 52)
-                        supMontaLinha(vetImpressao(shtQtdeLinhas).Texto, Format6(decTotRequisicao, modXLIB.glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tipo9), 0, 0), 16, "D", 68)
+                        supMontaLinha(vetImpressao(shtQtdeLinhas).Texto, Format6(decTotRequisitado, modXLIB.glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tipo9), 0, 0), 15, "D", 52)
+                        supMontaLinha(vetImpressao(shtQtdeLinhas).Texto, Format6(decTotEntregue, modXLIB.glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tipo9), 0, 0), 16, "D", 68)
                         ' The pending column is requested minus delivered. For example, 10
                         ' requested and 7 delivered prints 3.
-                        supMontaLinha(vetImpressao(shtQtdeLinhas).Texto, Format6(decTotMaterial - decTotRequisicao, modXLIB.glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tipo9), 0, 0), 16, "D", 84)
-                        supMontaLinha(vetImpressao(shtQtdeLinhas).Texto, Format6(decTotEntregue, modXLIB.glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tipo9), 0, 0), 16, "D", 100)
+                        supMontaLinha(vetImpressao(shtQtdeLinhas).Texto, Format6(decTotRequisitado - decTotEntregue, modXLIB.glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tipo9), 0, 0), 16, "D", 84)
+                        supMontaLinha(vetImpressao(shtQtdeLinhas).Texto, Format6(decTotDevolvido, modXLIB.glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tipo9), 0, 0), 16, "D", 100)
                     Else
                         'Localização
                         strDesc.Value = strCdItemMaterialAux & " - " & funProcuradsLocalizacao(supTiraMascara(strCdItemMaterialAux, glbErro), y)
@@ -189,9 +189,9 @@ Partial Public Class clrRelatorioConsumo
                         decTotReq(impAlmoxAux) = Format6(snpParametro("Valor").Value * -1, "0.00", 0, 0)
                     Else
                         decTotLinha = Format6(snpParametro("Valor").Value * -1, "0.00", 0, 0)
-                        decTotMaterial = snpParametro("qtdeRequisitada").Value
-                        decTotRequisicao = snpParametro("qtdeEntregue").Value
-                        decTotEntregue = snpParametro("qtdeDevolvida").Value
+                        decTotRequisitado = snpParametro("qtdeRequisitada").Value
+                        decTotEntregue = snpParametro("qtdeEntregue").Value
+                        decTotDevolvido = snpParametro("qtdeDevolvida").Value
                     End If
 
                     If parAgrupa = "REQUISITANTE" Then
@@ -323,10 +323,10 @@ Partial Public Class clrRelatorioConsumo
             strCdMaterialAuxCabec.Value = strCdItemMaterialAux
             strDetalhe.Value = modXLIB.funProcuraDaProduto(CInt(Val(strCdItemMaterialAux)), 0, 0)
             supMontaLinha(vetImpressao(shtQtdeLinhas).Texto, strCdMaterialAuxCabec.Value & "  " & strDetalhe.Value, 44, "E", 2)
-            supMontaLinha(vetImpressao(shtQtdeLinhas).Texto, Format6(decTotMaterial, modXLIB.glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tipo9), 0, 0), 15, "D", 52)
-            supMontaLinha(vetImpressao(shtQtdeLinhas).Texto, Format6(decTotRequisicao, modXLIB.glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tipo9), 0, 0), 16, "D", 68)
-            supMontaLinha(vetImpressao(shtQtdeLinhas).Texto, Format6(decTotMaterial - decTotRequisicao, modXLIB.glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tipo9), 0, 0), 16, "D", 84)
-            supMontaLinha(vetImpressao(shtQtdeLinhas).Texto, Format6(decTotEntregue, modXLIB.glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tipo9), 0, 0), 16, "D", 100)
+            supMontaLinha(vetImpressao(shtQtdeLinhas).Texto, Format6(decTotRequisitado, modXLIB.glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tipo9), 0, 0), 15, "D", 52)
+            supMontaLinha(vetImpressao(shtQtdeLinhas).Texto, Format6(decTotEntregue, modXLIB.glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tipo9), 0, 0), 16, "D", 68)
+            supMontaLinha(vetImpressao(shtQtdeLinhas).Texto, Format6(decTotRequisitado - decTotEntregue, modXLIB.glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tipo9), 0, 0), 16, "D", 84)
+            supMontaLinha(vetImpressao(shtQtdeLinhas).Texto, Format6(decTotDevolvido, modXLIB.glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tipo9), 0, 0), 16, "D", 100)
         Else
             strDesc.Value = strCdItemMaterialAux & " - " & funProcuradsLocalizacao(supTiraMascara(strCdItemMaterialAux, glbErro), y)
             supMontaLinha(vetImpressao(shtQtdeLinhas).Texto, strDesc.Value, 44, "E", 2)

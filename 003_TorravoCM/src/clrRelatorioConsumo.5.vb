@@ -27,8 +27,8 @@ Partial Public Class clrRelatorioConsumo
         Dim locdtValidade As String
         Dim locLocalFisico As String
         Dim locCabecalho As String
-        Dim locutParametro As Short
-        Dim locutConsumo As Short
+        Dim locInVencimento As Short
+        Dim locInLocalFisico As Short
         Dim locOptBranco As Short
 
         On Error GoTo TrataErro
@@ -38,9 +38,9 @@ Partial Public Class clrRelatorioConsumo
         locLotePesquisa = ""
         locdtValidade = ""
 
-        locutParametro = funProcurainVencimento(parcdMaterial)
-        locutConsumo = funProcurainLocalFisico(parcdMaterial)
-        If (locutParametro And locutConsumo) Then
+        locInVencimento = funProcurainVencimento(parcdMaterial)
+        locInLocalFisico = funProcurainLocalFisico(parcdMaterial)
+        If (locInVencimento And locInLocalFisico) Then
             ' imprime movimentação para material controlado por data de vencmento e local físico
 
             glbSQL = " SELECT Movimento.cdOperacao, IIF(MovimentoLoteLocal.qtdeMovimentada < 0,MovimentoLoteLocal.qtdeMovimentada * -1, MovimentoLoteLocal.qtdeMovimentada) as QtdMovimentada, "
@@ -76,7 +76,7 @@ Partial Public Class clrRelatorioConsumo
             locCabecalho = "          LOTE                   VALIDADE       LOCAL FÍSICO                            ENTREGUE         DEVOLVIDO           VALOR"
             ' -1 adds the location column to each line. The expiry-only branch leaves this at 0.
             locOptBranco = -1 'TRUE
-        ElseIf locutParametro Then
+        ElseIf locInVencimento Then
             ' imprime movimentação para material controlado por data de vencmento
             glbSQL = " SELECT MovimentoVencimento.cdOperacao, MovimentoVencimento.qtdeMovimentada as QtdMovimentada, "
             glbSQL = glbSQL & " MovimentoVencimento.nrLote, MovimentoVencimento.dtValidade, "

@@ -805,7 +805,7 @@ Public Class clrRelatorioPedidoMaterial
         Dim stNRPED As New VB6FixedString(15)
         Dim stDatPed As New VB6FixedString(10)
         Dim stNrproc As New VB6FixedString(6)
-        Dim stNpanop As New VB6FixedString(2)
+        Dim stAnoProc As New VB6FixedString(2)
         Dim stTipoProc As New VB6FixedString(20)
 
         Try
@@ -836,7 +836,7 @@ Public Class clrRelatorioPedidoMaterial
                 stDatPed.Value = VB6Methods.Format6(snpParametro("dtPedido").Value, "dd/mm/yyyy", 0, 0)
                 stNrproc.Value = snpParametro("nrProcesso").Value
                 ' A null process year prints as 0 in a 2-character field.
-                stNpanop.Value = If(IsNull(snpParametro("dtAnoProcesso")), 0, snpParametro("dtAnoProcesso").Value)
+                stAnoProc.Value = If(IsNull(snpParametro("dtAnoProcesso")), 0, snpParametro("dtAnoProcesso").Value)
 
                 ' The process type description is looked up only when the integration is on and
                 ' the code is positive. Otherwise the column is blank.
@@ -859,7 +859,7 @@ Public Class clrRelatorioPedidoMaterial
                 stLin = stLin & stNrproc.Value
 
                 stLin = stLin & VB6Methods.String6(5, " ")
-                stLin = stLin & stNpanop.Value
+                stLin = stLin & stAnoProc.Value
 
                 stLin = stLin & VB6Methods.String6(3, " ")
                 stLin = stLin & stTipoProc.Value
