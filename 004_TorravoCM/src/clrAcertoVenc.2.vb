@@ -23,8 +23,8 @@ Partial Public Class clrAcertoVenc
         Dim rsLocFisico As DAORecordset
         Dim rsSldLocal As DAORecordset
         Dim intContLocal As Short
-        Dim lbyQdt As Decimal
-        Dim lbyQtdeSaida As Decimal
+        Dim lbySaldoLocalFisico As Decimal
+        Dim lbyQtdeDigitada As Decimal
         Dim intRetorno As Short
 
         funGravaLocalFisico = False
@@ -135,7 +135,7 @@ Partial Public Class clrAcertoVenc
                 ' first row, and later rows find it by nrLancamento and skip, so the insert below
                 ' must run before the next row is read.
                 For intContLocal = 1 To UBound6(locLoteLocal, 1)
-                    lbyQtdeSaida = 0
+                    lbyQtdeDigitada = 0
                     glbSQL = "SELECT cdLocalFisicoReduzido FROM MOVIMENTOLOCALFISICO"
                     glbSQL = glbSQL & " WHERE CDALMOXARIFADO = " & CShort(mskcdAlmoxarifado.Text)
                     glbSQL = glbSQL & " AND CDMATERIAL = " & CInt(mskcdMaterial.Text)
@@ -149,16 +149,16 @@ Partial Public Class clrAcertoVenc
                         ' this location; for example, rows of 3 and 5 give 8.
                         For intCont = 1 To UBound6(locLoteLocal, 1)
                             If locLoteLocal(intContLocal).cdLocalFisico = locLoteLocal(intCont).cdLocalFisico Then
-                                lbyQtdeSaida = lbyQtdeSaida + CDec(locLoteLocal(intCont).qtdeDigitada)
+                                lbyQtdeDigitada = lbyQtdeDigitada + CDec(locLoteLocal(intCont).qtdeDigitada)
                             End If
                         Next
-                        lbyQdt = funProcuraQtdeSaldoLocalFisico(mskcdAlmoxarifado.Text, mskcdMaterial.Text, CInt(locLoteLocal(intContLocal).cdLocalFisico))
+                        lbySaldoLocalFisico = funProcuraQtdeSaldoLocalFisico(mskcdAlmoxarifado.Text, mskcdMaterial.Text, CInt(locLoteLocal(intContLocal).cdLocalFisico))
                         ' The current balance is compared with that target. A higher balance means
                         ' stock goes out (intRetorno 0), and a lower balance means stock comes in
                         ' (intRetorno 1).
-                        If lbyQdt > lbyQtdeSaida Then
+                        If lbySaldoLocalFisico > lbyQtdeDigitada Then
                             intRetorno = 0
-                        ElseIf lbyQdt < lbyQtdeSaida Then
+                        ElseIf lbySaldoLocalFisico < lbyQtdeDigitada Then
                             intRetorno = 1
                         Else
                             ' An equal balance needs no movement; the jump still closes
@@ -178,16 +178,16 @@ Partial Public Class clrAcertoVenc
                         If intRetorno = 1 Then
                             ' Balance 4 and target 10 give qtdeEntrada 6, qtdeSaida 0 and
                             ' sldQuantidade 10.
-                            glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(lbyQtdeSaida - lbyQdt, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
+                            glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(lbyQtdeDigitada - lbySaldoLocalFisico, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
                             glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(0, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
-                            glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(lbyQtdeSaida, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
+                            glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(lbyQtdeDigitada, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
                         Else
                             glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(0, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
-                            ' In this branch lbyQdt is larger than the target, so the difference
+                            ' In this branch lbySaldoLocalFisico is larger than the target, so the difference
                             ' is negative and is written as its magnitude; balance 10 and target 4
                             ' give qtdeSaida 6.
-                            glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(If(lbyQtdeSaida - lbyQdt >= 0, lbyQtdeSaida - lbyQdt, (lbyQtdeSaida - lbyQdt) * -1), glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
-                            glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(lbyQtdeSaida, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
+                            glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(If(lbyQtdeDigitada - lbySaldoLocalFisico >= 0, lbyQtdeDigitada - lbySaldoLocalFisico, (lbyQtdeDigitada - lbySaldoLocalFisico) * -1), glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
+                            glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(lbyQtdeDigitada, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
                         End If
                         glbSQL = glbSQL & ")"
                         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpLeituraEGravacao, glbPlataforma) Then
@@ -203,10 +203,10 @@ Partial Public Class clrAcertoVenc
                         ' Whether a balance row already exists decides between updating it and
                         ' inserting it.
                         If Not rsSldLocal.EOF Then
-                            glbSQL = "UPDATE SALDOLOCALFISICO SET SLDQUANTIDADE = " & supConverteNumeroFormatoAmericano(Format6(lbyQtdeSaida, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
+                            glbSQL = "UPDATE SALDOLOCALFISICO SET SLDQUANTIDADE = " & supConverteNumeroFormatoAmericano(Format6(lbyQtdeDigitada, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
                             ' The stored value is the target quantity times the average cost,
                             ' rounded to two places; for example, 8 × 2.5 gives 20.00.
-                            glbSQL = glbSQL & ", SLDVALOR = " & supConverteNumeroFormatoAmericano(Format6(lbyQtdeSaida * CDec(lblCustoMedio.Caption), "0.00", 0, 0))
+                            glbSQL = glbSQL & ", SLDVALOR = " & supConverteNumeroFormatoAmericano(Format6(lbyQtdeDigitada * CDec(lblCustoMedio.Caption), "0.00", 0, 0))
                             glbSQL = glbSQL & " WHERE CDALMOXARIFADO = " & CShort(mskcdAlmoxarifado.Text)
                             glbSQL = glbSQL & " AND CDMATERIAL = " & CInt(mskcdMaterial.Text)
                             glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & CInt(locLoteLocal(intContLocal).cdLocalFisico)
@@ -215,8 +215,8 @@ Partial Public Class clrAcertoVenc
                             glbSQL = glbSQL & " VALUES (" & CShort(mskcdAlmoxarifado.Text)
                             glbSQL = glbSQL & ", " & CInt(locLoteLocal(intContLocal).cdLocalFisico)
                             glbSQL = glbSQL & ", " & CInt(mskcdMaterial.Text)
-                            glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(lbyQtdeSaida, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
-                            glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(lbyQtdeSaida * CDec(lblCustoMedio.Caption), "0.00", 0, 0))
+                            glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(lbyQtdeDigitada, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
+                            glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(lbyQtdeDigitada * CDec(lblCustoMedio.Caption), "0.00", 0, 0))
                             glbSQL = glbSQL & ")"
                         End If
                         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpLeituraEGravacao, glbPlataforma) Then

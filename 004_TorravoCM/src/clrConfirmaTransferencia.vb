@@ -561,8 +561,8 @@ Public Class clrConfirmaTransferencia
 
         'Verifica se o local físico está compatível com as quantidades do material
         locFim = 0
-        Dim IndRecearb As Boolean
-        IndRecearb = False
+        Dim IndReceber As Boolean
+        IndReceber = False
         For intI = 1 To UBound6(locMaterial, 1)
             If CDec(locMaterial(intI).qtdeReceber) > 0 Then
                 If funProcurainLocalFisico(locMaterial(intI).cdMaterial) = -1 Then
@@ -601,10 +601,10 @@ Public Class clrConfirmaTransferencia
                     End If
                 End If
                 'Há ao menos um material com quantidade a receber
-                IndRecearb = True
+                IndReceber = True
             End If
         Next intI
-        If IndRecearb = False Then
+        If IndReceber = False Then
             supSMsgBox("Para efetuar o recebimento da transferência é necessário que ao menos um dos materiais apresentados na grade tenha quantidade a receber maior que zero.", 48)
             supVoltaCampo(trgMaterial)
             trgMaterial.RowIndex = intI

@@ -437,9 +437,9 @@ Partial Public Class clrEntregaMaterial
                 End If
 
                 locIndice = 0
-                Dim flag As Int16, Flag3 As Int16
-                flag = 0
-                Flag3 = 0
+                Dim locIndiceVencimento As Int16, locIndiceLocalFisico As Int16
+                locIndiceVencimento = 0
+                locIndiceLocalFisico = 0
                 If Not snpMovimento.EOF Then
                     ' Lot and location data are loaded once, keyed by the first movement row's
                     ' nrLancamento.
@@ -479,17 +479,17 @@ Partial Public Class clrEntregaMaterial
 
                         While Not snpMovimentoLocalFisico.EOF
                             'cada vez que retirar do local fisico add ao controle
-                            Flag3 = Flag3 + 1
+                            locIndiceLocalFisico = locIndiceLocalFisico + 1
                             ReDim Preserve locMaterialLocalFisico(UBound6(locMaterialLocalFisico) + 1)
-                            locMaterialLocalFisico(Flag3).cdAlmoxarifado = mskcdAlmoxarifado.Text
-                            locMaterialLocalFisico(Flag3).cdMaterial = snpMovimentoLocalFisico("cdMaterial").Value
-                            locMaterialLocalFisico(Flag3).cdLocalFisicoReduzido = snpMovimentoLocalFisico("cdLocalFisicoReduzido").Value
-                            locMaterialLocalFisico(Flag3).dsLocalFisico = funProcuraDsLocalFisico(snpMovimentoLocalFisico("cdLocalFisicoReduzido").Value)
-                            locMaterialLocalFisico(Flag3).qtdeMaterial = snpMovimentoLocalFisico("qtdeSaida").Value
+                            locMaterialLocalFisico(locIndiceLocalFisico).cdAlmoxarifado = mskcdAlmoxarifado.Text
+                            locMaterialLocalFisico(locIndiceLocalFisico).cdMaterial = snpMovimentoLocalFisico("cdMaterial").Value
+                            locMaterialLocalFisico(locIndiceLocalFisico).cdLocalFisicoReduzido = snpMovimentoLocalFisico("cdLocalFisicoReduzido").Value
+                            locMaterialLocalFisico(locIndiceLocalFisico).dsLocalFisico = funProcuraDsLocalFisico(snpMovimentoLocalFisico("cdLocalFisicoReduzido").Value)
+                            locMaterialLocalFisico(locIndiceLocalFisico).qtdeMaterial = snpMovimentoLocalFisico("qtdeSaida").Value
                             ' The location balance is kept as text formatted with the quantity
                             ' mask.
-                            locMaterialLocalFisico(Flag3).sldQuantidade = Format6(funProcuraQtdeSaldoLocalFisico(snpMovimentoLocalFisico("cdAlmoxarifado").Value, CInt(snpMovimentoLocalFisico("cdMaterial").Value), CInt(snpMovimentoLocalFisico("cdLocalFisicoReduzido").Value)), glbMascaraQtdeMaterial.Mascara)
-                            locMaterialLocalFisico(Flag3).qtdeMaterialAnterior = snpMovimentoLocalFisico("qtdeSaida").Value
+                            locMaterialLocalFisico(locIndiceLocalFisico).sldQuantidade = Format6(funProcuraQtdeSaldoLocalFisico(snpMovimentoLocalFisico("cdAlmoxarifado").Value, CInt(snpMovimentoLocalFisico("cdMaterial").Value), CInt(snpMovimentoLocalFisico("cdLocalFisicoReduzido").Value)), glbMascaraQtdeMaterial.Mascara)
+                            locMaterialLocalFisico(locIndiceLocalFisico).qtdeMaterialAnterior = snpMovimentoLocalFisico("qtdeSaida").Value
 
                             snpMovimentoLocalFisico.MoveNext()
                         End While
@@ -509,14 +509,14 @@ Partial Public Class clrEntregaMaterial
                     End If
 
                     While Not snpMovimentoVencimento.EOF
-                        flag = flag + 1
+                        locIndiceVencimento = locIndiceVencimento + 1
                         ReDim Preserve locMaterialVencimento(UBound6(locMaterialVencimento) + 1)
-                        locMaterialVencimento(flag).lote = snpMovimentoVencimento("nrLote").Value
-                        locMaterialVencimento(flag).dtValidade = snpMovimentoVencimento("dtValidade").Value
-                        locMaterialVencimento(flag).qtdeMaterial = snpMovimentoVencimento("qtdeMovimentada").Value
-                        locMaterialVencimento(flag).cdMaterial = snpMovimentoVencimento("cdMaterial").Value
-                        locMaterialVencimento(flag).cdAlmoxarifado = snpMovimentoVencimento("cdAlmoxarifado").Value
-                        locMaterialVencimento(flag).sldMaterial = snpMovimentoVencimento("sldQuantidade").Value
+                        locMaterialVencimento(locIndiceVencimento).lote = snpMovimentoVencimento("nrLote").Value
+                        locMaterialVencimento(locIndiceVencimento).dtValidade = snpMovimentoVencimento("dtValidade").Value
+                        locMaterialVencimento(locIndiceVencimento).qtdeMaterial = snpMovimentoVencimento("qtdeMovimentada").Value
+                        locMaterialVencimento(locIndiceVencimento).cdMaterial = snpMovimentoVencimento("cdMaterial").Value
+                        locMaterialVencimento(locIndiceVencimento).cdAlmoxarifado = snpMovimentoVencimento("cdAlmoxarifado").Value
+                        locMaterialVencimento(locIndiceVencimento).sldMaterial = snpMovimentoVencimento("sldQuantidade").Value
 
                         snpMovimentoVencimento.MoveNext()
                     End While

@@ -20,10 +20,10 @@ Partial Public Class clrInventario
         ' Returns 0 on any early exit and -1 (True converted to Short) once every matching lot is
         ' written. Rows inserted before an early exit are not removed here.
         Dim rst, rstMOV As DAORecordset
-        Dim lcdCustoMedio As Integer
+        Dim locNrLancamento As Integer
         '
         Dim clsVencimento As clsMaterialVencimento
-        Dim feSal As Double = 0
+        Dim locSldLoteAnterior As Double = 0
         Dim var_CusPrecoMedio As Double
         Dim var_CusPrecoUnit As Double
         '
@@ -106,7 +106,7 @@ Partial Public Class clrInventario
         End If
         '
         '
-        lcdCustoMedio = funProcuraProximoLancamento()
+        locNrLancamento = funProcuraProximoLancamento()
         ' =======================================================================
         ''
         ' MONTA INSERT PARA A TABELA DE MOVIMENTO (PRIMEIRA E ÚNICA OPERAÇÃO DO MATERIAL)
@@ -156,7 +156,7 @@ Partial Public Class clrInventario
         ' The date is written as a # literal in month/day/year order whatever the screen format
         ' is.
         glbSQL = glbSQL & ", #" & VB6Methods.Format6(mskdtFinal.FormattedText, "mm/dd/yyyy", 0, 0) & "#"
-        glbSQL = glbSQL & ", " & lcdCustoMedio
+        glbSQL = glbSQL & ", " & locNrLancamento
         '
         glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(var_CusPrecoMedio)
         glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(var_CusPrecoUnit)
@@ -215,7 +215,7 @@ Partial Public Class clrInventario
         glbSQL = glbSQL & ", " & pcdMaterial
         glbSQL = glbSQL & ", " & pcdLocalFisico
         glbSQL = glbSQL & ", #" & VB6Methods.Format6(mskdtFinal.FormattedText, "mm/dd/yyyy", 0, 0) & "#"
-        glbSQL = glbSQL & ", " & lcdCustoMedio
+        glbSQL = glbSQL & ", " & locNrLancamento
         ' The location row stores the average cost as vlCusto and the same carried balance, with
         ' no entry or exit.
         glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(var_CusPrecoMedio)
@@ -241,7 +241,7 @@ Partial Public Class clrInventario
                 End If
                 '
                 ' Saldo Atual do Lote muda para obter a quantidade correta do estoque antes da inclusao destes valores no vencimento
-                feSal = clsVencimento.sldQuantidade
+                locSldLoteAnterior = clsVencimento.sldQuantidade
 
                 ' Aqui salva a quantidade que será o novo saldo do lote
                 clsVencimento.sldQuantidade = locMaterialVencimento(glfContador).qtdeMaterial
@@ -269,7 +269,7 @@ Partial Public Class clrInventario
                 glbSQL = glbSQL & ", """ & supDuplicaAspas(locMaterialVencimento(glfContador).lote) & """"
                 glbSQL = glbSQL & ", " & funRetornaDataValidadeLote(locMaterialVencimento(glfContador).cdMaterial, locMaterialVencimento(glfContador).lote, VB6Methods.CDate6(locMaterialVencimento(glfContador).dtValidade), False)
                 glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(CDec(locMaterialVencimento(glfContador).qtdeMaterial), glbMascaraQtdeMaterial.Mascara, 0, 0))
-                glbSQL = glbSQL & ", " & lcdCustoMedio
+                glbSQL = glbSQL & ", " & locNrLancamento
                 glbSQL = glbSQL & ", #" & VB6Methods.Format6(mskdtFinal.FormattedText, "mm/dd/yyyy", 0, 0) & "#"
 
                 'Caso se trate de um novo vencimento a qtde movimentada deve ser negativa
@@ -277,7 +277,7 @@ Partial Public Class clrInventario
                     locsldQuantidade = CDec(locMaterialVencimento(glfContador).qtdeMaterial) * -1
                 Else
                     'Se já existir um vencimento, retira-se a qtde acertada do saldo
-                    locsldQuantidade = CDec(feSal) - CDec(locMaterialVencimento(glfContador).qtdeMaterial)
+                    locsldQuantidade = CDec(locSldLoteAnterior) - CDec(locMaterialVencimento(glfContador).qtdeMaterial)
                 End If
                 '
                 If locsldQuantidade > 0 Then
@@ -296,9 +296,9 @@ Partial Public Class clrInventario
                 If funProcurainLocalFisico(pcdMaterial) = 0 Then
                     ' aqui grava a diferença de entrada
                     If locsldQuantidade > 0 Then
-                        If Not modCMVENLOC.funGravaMovimentoLote(locMaterialVencimento(glfContador).cdAlmoxarifado, locMaterialVencimento(glfContador).cdMaterial, lcdCustoMedio, locMaterialVencimento(glfContador).lote, locMaterialVencimento(glfContador).dtValidade, CStr(locsldQuantidade), False) Then Exit Function
+                        If Not modCMVENLOC.funGravaMovimentoLote(locMaterialVencimento(glfContador).cdAlmoxarifado, locMaterialVencimento(glfContador).cdMaterial, locNrLancamento, locMaterialVencimento(glfContador).lote, locMaterialVencimento(glfContador).dtValidade, CStr(locsldQuantidade), False) Then Exit Function
                     Else
-                        If Not modCMVENLOC.funGravaMovimentoLote(locMaterialVencimento(glfContador).cdAlmoxarifado, locMaterialVencimento(glfContador).cdMaterial, lcdCustoMedio, locMaterialVencimento(glfContador).lote, locMaterialVencimento(glfContador).dtValidade, CStr(locsldQuantidade * -1), True) Then Exit Function
+                        If Not modCMVENLOC.funGravaMovimentoLote(locMaterialVencimento(glfContador).cdAlmoxarifado, locMaterialVencimento(glfContador).cdMaterial, locNrLancamento, locMaterialVencimento(glfContador).lote, locMaterialVencimento(glfContador).dtValidade, CStr(locsldQuantidade * -1), True) Then Exit Function
                     End If
                 End If
             End If

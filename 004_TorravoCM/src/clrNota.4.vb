@@ -17,7 +17,7 @@ Partial Public Class clrNota
 
     Public Sub chkinDesconto_Leave()
         Dim snpMovimentoLocalFisico As DAORecordset
-        Dim manProc As Short
+        Dim inLocalFisico As Short
         Dim inVencimento As Short
         Dim mensagem As String = ""
 
@@ -41,7 +41,7 @@ Partial Public Class clrNota
             If Form.ActiveControl6 Is txtPerIPI Then Exit Sub
 
             'verifica se o material controla local físico e vencimento
-            manProc = funProcurainLocalFisico(mskcdMaterial.Text)
+            inLocalFisico = funProcurainLocalFisico(mskcdMaterial.Text)
             inVencimento = funProcurainVencimento(mskcdMaterial.Text)
 
             If inVencimento Then
@@ -129,7 +129,7 @@ Partial Public Class clrNota
 
                 glbdtMovimento = Nothing
 
-                If Not funChamaJanelaVencimento("", "ENTRADA", mskdtMovimento.FormattedText, txtqtdeMaterial.Text, manProc, False) Then Exit Sub
+                If Not funChamaJanelaVencimento("", "ENTRADA", mskdtMovimento.FormattedText, txtqtdeMaterial.Text, inLocalFisico, False) Then Exit Sub
 
                 'MONTA A MATRIZ COM OS LOTES E LOCAIS FÍSICOS DO MATERIAL NA DATA DO MOVIMENTO
                 If Not funOperacaoMatrizLoteLocal(0, mskcdMaterial.Text, locLoteLocal) Then Exit Sub
@@ -152,7 +152,7 @@ Partial Public Class clrNota
             ' VALIDA CAMPO - FIM
             ' =======================================================
 
-            If manProc Then
+            If inLocalFisico Then
 
                 '==========================================================
                 'Matriz de Entrada : locMaterial()
@@ -181,7 +181,7 @@ Partial Public Class clrNota
                     End If
                 Next
 
-                If manProc And inVencimento Then
+                If inLocalFisico And inVencimento Then
 
                     If Not funMontaMatrizLocalFisico(mskcdAlmoxarifado.Text, mskcdMaterial.Text, glbLoteLocal, glbLocalFisico) Then Exit Sub
 

@@ -73,12 +73,12 @@ Partial Public Class clrNotaBens
 
    Public Sub mskNrNFe_Leave()
 
-      Dim pFornecedorTercerizado As String = ""
+      Dim pMensagem As String = ""
       Dim pAdvertencia As String = ""
 
 
      Try
-         pFornecedorTercerizado = ""
+         pMensagem = ""
          pAdvertencia = ""
 
          VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
@@ -126,24 +126,24 @@ Partial Public Class clrNotaBens
 
          Select Case RegistroNFe("FK_NFE_TIPO").Value
             Case enumTipoNFe.Complementar
-               pFornecedorTercerizado = "A NF-e selecionada é uma NF-e Complementar"
+               pMensagem = "A NF-e selecionada é uma NF-e Complementar"
             Case enumTipoNFe.Ajuste
-               pFornecedorTercerizado = "A NF-e selecionada é uma NF-e de Ajuste"
+               pMensagem = "A NF-e selecionada é uma NF-e de Ajuste"
             Case enumTipoNFe.Cancelamento
-               pFornecedorTercerizado = "A NF-e selecionada é uma NF-e de Cancelamento"
+               pMensagem = "A NF-e selecionada é uma NF-e de Cancelamento"
             Case enumTipoNFe.CartaCorrecao
-               pFornecedorTercerizado = "A NF-e selecionada é uma Carta de Correção"
+               pMensagem = "A NF-e selecionada é uma Carta de Correção"
          End Select
 
-         If pFornecedorTercerizado <> "" Then
+         If pMensagem <> "" Then
             RegistroNFe.Close() 'Fecha snpNFe
             VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
-            supSMsgBox(pFornecedorTercerizado & pAdvertencia, vbExclamation)
+            supSMsgBox(pMensagem & pAdvertencia, vbExclamation)
             supVoltaCampo(mskNrNFe)
             Exit Sub
          End If
 
-         pFornecedorTercerizado = ""
+         pMensagem = ""
 
          ' Only the listed situations are handled. Any other situation fills no data and still
          ' disables the key field below.
@@ -174,18 +174,18 @@ Partial Public Class clrNotaBens
                If snpxRef.EOF Then
                   Call Me.mskNrNFe_Leave_RepassaDadosNota(RegistroNFe, glfPkNFe)
                Else
-                  pFornecedorTercerizado = "A NF-e selecionada possui a(s) seguinte(s) crítica(s):" & vbCrLf
-                  pFornecedorTercerizado = pFornecedorTercerizado & vbCrLf
+                  pMensagem = "A NF-e selecionada possui a(s) seguinte(s) crítica(s):" & vbCrLf
+                  pMensagem = pMensagem & vbCrLf
 
                   ' All remaining criticism descriptions go into one message, each ending with a
                   ' period.
                   Do While Not Me.snpxRef.EOF
-                     pFornecedorTercerizado = pFornecedorTercerizado & Me.snpxRef("DS_CRITICA").Value & "." & vbCrLf
+                     pMensagem = pMensagem & Me.snpxRef("DS_CRITICA").Value & "." & vbCrLf
                      Me.snpxRef.MoveNext()
                   Loop
-                  pFornecedorTercerizado = pFornecedorTercerizado & vbCrLf
-                  pFornecedorTercerizado = pFornecedorTercerizado & "Não será possível sua vinculação."
-                  supSMsgBox(pFornecedorTercerizado, vbExclamation)
+                  pMensagem = pMensagem & vbCrLf
+                  pMensagem = pMensagem & "Não será possível sua vinculação."
+                  supSMsgBox(pMensagem, vbExclamation)
                   Me.snpxRef.Close()
                   supVoltaCampo(mskNrNFe)
                   Exit Sub
@@ -212,11 +212,11 @@ Partial Public Class clrNotaBens
                ' through to disabling the key.
                If RegistroUsuarioDescarte.EOF = False Then
 
-                  pFornecedorTercerizado = "A NF-e selecionada foi descartada na Data " & RegistroNFe("DT_DESCARTE").Value & "." & Chr(13)
-                  pFornecedorTercerizado = pFornecedorTercerizado & "Motivo :  " & RegistroUsuarioDescarte("dsMotivo").Value & Chr(13)
-                  pFornecedorTercerizado = pFornecedorTercerizado & "Usuário:  " & RegistroUsuarioDescarte("cdUsuario").Value & " - " & RegistroUsuarioDescarte("nmUsuario").Value
+                  pMensagem = "A NF-e selecionada foi descartada na Data " & RegistroNFe("DT_DESCARTE").Value & "." & Chr(13)
+                  pMensagem = pMensagem & "Motivo :  " & RegistroUsuarioDescarte("dsMotivo").Value & Chr(13)
+                  pMensagem = pMensagem & "Usuário:  " & RegistroUsuarioDescarte("cdUsuario").Value & " - " & RegistroUsuarioDescarte("nmUsuario").Value
 
-                  supSMsgBox(pFornecedorTercerizado, vbExclamation)
+                  supSMsgBox(pMensagem, vbExclamation)
 
                   RegistroUsuarioDescarte.Close()
                   RegistroNFe.Close()

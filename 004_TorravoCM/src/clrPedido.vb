@@ -846,7 +846,7 @@ TrataErroGeral:
 
         funIntLicitacaoPesquisa = 0
         Dim locRGF As String = ""
-        Dim locrgpPrevio As String = ""
+        Dim locCdOrgao As String = ""
 
         On Error GoTo TrataErro
 
@@ -1205,7 +1205,7 @@ TrataErroGeral:
                 'incluí órgãos da requisição
                 If locRequisicao <> Trim(locMaterial(locIndice).nrDocumento) Then
                     locRequisicao = Trim(locMaterial(locIndice).nrDocumento)
-                    locrgpPrevio = "0"
+                    locCdOrgao = "0"
                     glbSQL = "INSERT INTO OrgaoPesquisa ("
                     glbSQL = glbSQL & "dtAnoPesquisa, "
                     glbSQL = glbSQL & "nrPesquisa, "
@@ -1218,7 +1218,7 @@ TrataErroGeral:
                     glbSQL = glbSQL & ", " & locNrPesquisa
                     ' cdOrgaoReduzido is written as 0; the requisition number and emission year
                     ' identify the row.
-                    glbSQL = glbSQL & ", " & locrgpPrevio
+                    glbSQL = glbSQL & ", " & locCdOrgao
                     glbSQL = glbSQL & ", """ & supDuplicaAspas(locMaterial(locIndice).nrDocumento) & """"
                     glbSQL = glbSQL & ", ' '"
                     glbSQL = glbSQL & ", " & Mid(mskdtEmissao.FormattedText, 7, 4)

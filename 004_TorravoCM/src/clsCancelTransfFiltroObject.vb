@@ -22,11 +22,11 @@ Public Class clsCancelTransfFiltroObject
         ' An empty destination is stored as 0. Any other text must convert to a Short: "12" gives
         ' 12, while non-numeric or out-of-range text throws. A Nothing argument throws on the
         ' Equals call.
-        Dim coda As Short = 0
+        Dim codigoDestino As Short = 0
         If Not codigoAlmoxarifadoDestino.Equals(String.Empty) Then
-            coda = CType(codigoAlmoxarifadoDestino, Short)
+            codigoDestino = CType(codigoAlmoxarifadoDestino, Short)
         End If
-        Me.CodigoAlmoxarifadoDestino = coda
+        Me.CodigoAlmoxarifadoDestino = codigoDestino
         Me.DocumentoTransferencia = documentoTransferencia
         Me.DataMovimento = dataMovimento
         Me.CodigoMaterial = codigoMaterial

@@ -24,12 +24,12 @@ Partial Public Module modCMMOVTO
         Dim vlCustoMedioMovimento As Object
         Dim vlCustoItemMovimento As Object
         Dim vlCustoMedioSaldo As Object
-        Dim vlSaldoValor As Decimal
+        Dim vlSaldoQuantidade As Decimal
         Dim sldQuantidadeNova As Decimal
-        Dim vlNovoCustoMedio As Decimal
+        Dim vlNovoSaldoQuantidade As Decimal
         Dim vlNovoCustoTotal As Decimal
         Dim varvlLancamentoSaldoCustoMedio As Object
-        Dim decvlLancamentoSaldoCustoMedio As Decimal
+        Dim decSldQuantidadeOrigem As Decimal
         Dim rmSaldoCustoMedio As VBLibrary.DAORecordset
 
         Dim strDtFechamentoEstoque As String = ""
@@ -183,7 +183,7 @@ Partial Public Module modCMMOVTO
                 varvlLancamentoSaldoCustoMedio = 0
                 ' Reset for each material, so a material with no origin Saldo row never inherits
                 ' the previous material's values.
-                decvlLancamentoSaldoCustoMedio = 0
+                decSldQuantidadeOrigem = 0
                 ' Reads the origin's current balance, not the balance at the movement date. With
                 ' no row, both values stay 0, the remaining quantity goes negative, and the
                 ' transfer is refused.
@@ -200,25 +200,25 @@ Partial Public Module modCMMOVTO
 
                 If Not rmSaldoCustoMedio.EOF Then
                     varvlLancamentoSaldoCustoMedio = funConverteDecimal(rmSaldoCustoMedio("vlCustoMedio").Value)
-                    decvlLancamentoSaldoCustoMedio = CDec(rmSaldoCustoMedio("sldQuantidade").Value)
+                    decSldQuantidadeOrigem = CDec(rmSaldoCustoMedio("sldQuantidade").Value)
                 End If
 
                 ' Retira a quantidade do saldo do material do almoxarifado de origem.
                 'Retira, tb, o valor proporcional.
                 ' Variável para guardar o saldo novo
-                vlNovoCustoMedio = 0
+                vlNovoSaldoQuantidade = 0
                 vlNovoCustoTotal = 0
 
-                ' vlNovoCustoMedio holds the origin's remaining quantity, not a cost: current
+                ' vlNovoSaldoQuantidade holds the origin's remaining quantity: current
                 ' balance minus the transferred quantity, rounded to the quantity mask.
                 ' vlNovoCustoTotal is that quantity times the current average cost. Example: 10 on
                 ' hand at 2.50, transfer 4, gives 6 and 15.00.
-                vlNovoCustoMedio = VB6Methods.Format6(decvlLancamentoSaldoCustoMedio - CDec(parMaterial(inOrdem).qtdeMaterial), glbMascaraQtdeMaterial.Mascara)
-                vlNovoCustoTotal = VB6Methods.Format6(vlNovoCustoMedio * varvlLancamentoSaldoCustoMedio, glbMascaraQtdeMaterial.Mascara)
+                vlNovoSaldoQuantidade = VB6Methods.Format6(decSldQuantidadeOrigem - CDec(parMaterial(inOrdem).qtdeMaterial), glbMascaraQtdeMaterial.Mascara)
+                vlNovoCustoTotal = VB6Methods.Format6(vlNovoSaldoQuantidade * varvlLancamentoSaldoCustoMedio, glbMascaraQtdeMaterial.Mascara)
 
                 ' Verifica se o saldo fica negativo, caso haja
                 ' permissão para isso no parâmetro
-                If vlNovoCustoMedio < 0 Then
+                If vlNovoSaldoQuantidade < 0 Then
                     ' rollback
                     supRollback()
                     ' glbSQL is reused as a text buffer for the message. A remaining quantity of
@@ -235,7 +235,7 @@ Partial Public Module modCMMOVTO
                 ' Withdrawal changes only quantity and value at the origin. vlCustoMedio there
                 ' stays as it was.
                 glbSQL = "UPDATE Saldo SET "
-                glbSQL = glbSQL & "sldQuantidade = " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlNovoCustoMedio, glbMascaraQtdeMaterial.Mascara))
+                glbSQL = glbSQL & "sldQuantidade = " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlNovoSaldoQuantidade, glbMascaraQtdeMaterial.Mascara))
                 glbSQL = glbSQL & ", sldValor = " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlNovoCustoTotal, "0.00"))
                 ' Dates are written as #mm/dd/yyyy# literals whatever the regional format of
                 ' pardtMovimento.
@@ -433,7 +433,7 @@ Partial Public Module modCMMOVTO
                 glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(CDec(parMaterial(inOrdem).qtdeMaterial), glbMascaraQtdeMaterial.Mascara))
                 glbSQL = glbSQL & ", " & 0
                 glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(CDec(parMaterial(inOrdem).qtdeMaterial) * vlCustoMedioMovimento, "0.00"))
-                glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlNovoCustoMedio, glbMascaraQtdeMaterial.Mascara))
+                glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlNovoSaldoQuantidade, glbMascaraQtdeMaterial.Mascara))
                 glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlNovoCustoTotal, "0.00"))
                 glbSQL = glbSQL & ", " & 0
                 glbSQL = glbSQL & ", """ & supDuplicaAspas(" ") & """"
@@ -598,9 +598,9 @@ Partial Public Module modCMMOVTO
                                     ' Remaining lot balance, for example a lot of 5 minus 3
                                     ' transferred leaves 2. A negative result cancels the transfer
                                     ' and names the lot.
-                                    vlSaldoValor = VB6Methods.Format6(clsMaterialVencimentoAS.sldQuantidade - CDec(parMaterialVencimento(inOrdemLote).qtdeMaterial), glbMascaraQtdeMaterial.Mascara)
+                                    vlSaldoQuantidade = VB6Methods.Format6(clsMaterialVencimentoAS.sldQuantidade - CDec(parMaterialVencimento(inOrdemLote).qtdeMaterial), glbMascaraQtdeMaterial.Mascara)
 
-                                    If vlSaldoValor < 0 Then
+                                    If vlSaldoQuantidade < 0 Then
                                         ' rollback
                                         supRollback()
                                         glbSQL = "Não há saldo disponível para a gravação desta operação para o material " & parMaterialVencimento(inOrdemLote).cdMaterial
@@ -613,7 +613,7 @@ Partial Public Module modCMMOVTO
                                         Exit Function
                                     End If
 
-                                    clsMaterialVencimentoAS.sldQuantidade = vlSaldoValor
+                                    clsMaterialVencimentoAS.sldQuantidade = vlSaldoQuantidade
 
                                     ' Grava o saldo deste item vencimento.
                                     If Not clsMaterialVencimentoAS.Grava() Then
@@ -653,7 +653,7 @@ Partial Public Module modCMMOVTO
                                             VB6Methods.CDate6(parMaterialVencimento(inOrdemLote).dtValidade), _
                                             False)
                                 'Paralelo 17032 - Fim
-                                glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlSaldoValor, glbMascaraQtdeMaterial.Mascara))
+                                glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlSaldoQuantidade, glbMascaraQtdeMaterial.Mascara))
                                 glbSQL = glbSQL & ", " & nrLanExistente
                                 glbSQL = glbSQL & ", #" & VB6Methods.Format6(pardtMovimento, "mm/dd/yyyy") & "#"
                                 glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(CDec(parMaterialVencimento(inOrdemLote).qtdeMaterial), glbMascaraQtdeMaterial.Mascara))
@@ -731,9 +731,9 @@ Partial Public Module modCMMOVTO
 
                                 ' Example: 8 at the location minus 3 leaves 5. The remaining value
                                 ' uses the movement cost, 5 × 2.50 = 12.50.
-                                vlSaldoValor = VB6Methods.Format6(rmSaldoLocalFisico("sldQuantidade").Value - CDec(parMaterialLocalFisicoSaida(inOrdemLote).qtdeMaterial), glbMascaraQtdeMaterial.Mascara)
+                                vlSaldoQuantidade = VB6Methods.Format6(rmSaldoLocalFisico("sldQuantidade").Value - CDec(parMaterialLocalFisicoSaida(inOrdemLote).qtdeMaterial), glbMascaraQtdeMaterial.Mascara)
 
-                                If vlSaldoValor < 0 Then
+                                If vlSaldoQuantidade < 0 Then
                                     ' rollback
                                     supRollback()
                                     glbSQL = "Não há saldo disponível para a gravação desta operação para o material " & parMaterialLocalFisicoSaida(inOrdemLote).cdMaterial & "."
@@ -748,9 +748,9 @@ Partial Public Module modCMMOVTO
                                 ' Local Fisico de Movimento de Estoque
                                 glbSQL = "UPDATE SaldoLocalFisico SET "
                                 glbSQL = glbSQL & "sldQuantidade = " & _
-                                    supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlSaldoValor, glbMascaraQtdeMaterial.Mascara))
+                                    supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlSaldoQuantidade, glbMascaraQtdeMaterial.Mascara))
                                 glbSQL = glbSQL & ", sldValor = " & _
-                                    supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlSaldoValor * vlCustoMedioMovimento, "0.00"))
+                                    supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlSaldoQuantidade * vlCustoMedioMovimento, "0.00"))
                                 glbSQL = glbSQL & " WHERE cdMaterial = " & parMaterialLocalFisicoSaida(inOrdemLote).cdMaterial
                                 glbSQL = glbSQL & " AND cdAlmoxarifado = " & parcdAlmoxarifadoOrigem
                                 glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & Val(parMaterialLocalFisicoSaida(inOrdemLote).cdLocalFisicoReduzido)
@@ -782,7 +782,7 @@ Partial Public Module modCMMOVTO
                                 ' decimals.
                                 glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(0, glbMascaraQtdeMaterial.Mascara))
                                 glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(CDec(parMaterialLocalFisicoSaida(inOrdemLote).qtdeMaterial), glbMascaraQtdeMaterial.Mascara))
-                                glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlSaldoValor, glbMascaraQtdeMaterial.Mascara))
+                                glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlSaldoQuantidade, glbMascaraQtdeMaterial.Mascara))
                                 glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlCustoMedioMovimento, "0.0000"))
                                 glbSQL = glbSQL & ", " & nrLanExistente
                                 glbSQL = glbSQL & ", #" & VB6Methods.Format6(pardtMovimento, "mm/dd/yyyy") & "#"
@@ -1090,16 +1090,16 @@ Partial Public Module modCMMOVTO
                                 ' A lot not yet at the destination starts from the transferred
                                 ' quantity; an existing lot adds it, for example 2 + 3 = 5.
                                 If Not clsMaterialVencimentoAS.ID > 0 Then
-                                    vlSaldoValor = parMaterialVencimento(inOrdemLote).qtdeMaterial
+                                    vlSaldoQuantidade = parMaterialVencimento(inOrdemLote).qtdeMaterial
                                 Else
-                                    vlSaldoValor = clsMaterialVencimentoAS.sldQuantidade + CDec(parMaterialVencimento(inOrdemLote).qtdeMaterial)
+                                    vlSaldoQuantidade = clsMaterialVencimentoAS.sldQuantidade + CDec(parMaterialVencimento(inOrdemLote).qtdeMaterial)
                                 End If
 
                                 ' The incoming lot's validity date overwrites the stored one, even
                                 ' for an existing lot.
                                 clsMaterialVencimentoAS.dtValidade = parMaterialVencimento(inOrdemLote).dtValidade
 
-                                clsMaterialVencimentoAS.sldQuantidade = vlSaldoValor
+                                clsMaterialVencimentoAS.sldQuantidade = vlSaldoQuantidade
 
                                 ' Grava o saldo deste item vencimento.
                                 If Not clsMaterialVencimentoAS.Grava() Then
@@ -1131,7 +1131,7 @@ Partial Public Module modCMMOVTO
                                         VB6Methods.CDate6(parMaterialVencimento(inOrdemLote).dtValidade), _
                                         False)
                                 'Paralelo 17032 - Fim
-                                glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlSaldoValor, glbMascaraQtdeMaterial.Mascara))
+                                glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlSaldoQuantidade, glbMascaraQtdeMaterial.Mascara))
                                 glbSQL = glbSQL & ", " & nrLanExistente
                                 glbSQL = glbSQL & ", #" & VB6Methods.Format6(pardtMovimento, "mm/dd/yyyy") & "#"
                                 glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(CDec(parMaterialVencimento(inOrdemLote).qtdeMaterial), glbMascaraQtdeMaterial.Mascara))
@@ -1192,7 +1192,7 @@ Partial Public Module modCMMOVTO
                                 End If
 
                                 If rmSaldoLocalFisico.EOF Then
-                                    vlSaldoValor = VB6Methods.Format6(CDec(parMaterialLocalFisicoEntrada(inOrdemLote).qtdeMaterial), glbMascaraQtdeMaterial.Mascara)
+                                    vlSaldoQuantidade = VB6Methods.Format6(CDec(parMaterialLocalFisicoEntrada(inOrdemLote).qtdeMaterial), glbMascaraQtdeMaterial.Mascara)
 
                                     ' Local Fisico de Movimento de Estoque
                                     glbSQL = "INSERT INTO SaldoLocalFisico ("
@@ -1211,12 +1211,12 @@ Partial Public Module modCMMOVTO
 
                                 Else
                                     ' Local Fisico de Movimento de Estoque
-                                    vlSaldoValor = VB6Methods.Format6(rmSaldoLocalFisico("sldQuantidade").Value + CDec(parMaterialLocalFisicoEntrada(inOrdemLote).qtdeMaterial), glbMascaraQtdeMaterial.Mascara)
+                                    vlSaldoQuantidade = VB6Methods.Format6(rmSaldoLocalFisico("sldQuantidade").Value + CDec(parMaterialLocalFisicoEntrada(inOrdemLote).qtdeMaterial), glbMascaraQtdeMaterial.Mascara)
                                     glbSQL = "UPDATE SaldoLocalFisico SET "
                                     glbSQL = glbSQL & "sldQuantidade = " & _
-                                        supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlSaldoValor, glbMascaraQtdeMaterial.Mascara))
+                                        supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlSaldoQuantidade, glbMascaraQtdeMaterial.Mascara))
                                     glbSQL = glbSQL & ", sldValor = " & _
-                                        supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlSaldoValor * vlCustoItemMovimento, "0.00"))
+                                        supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlSaldoQuantidade * vlCustoItemMovimento, "0.00"))
                                     glbSQL = glbSQL & " WHERE cdMaterial = " & parMaterialLocalFisicoEntrada(inOrdemLote).cdMaterial
                                     glbSQL = glbSQL & " AND cdAlmoxarifado = " & parcdAlmoxarifadoDestino
                                     glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & CInt(parMaterialLocalFisicoEntrada(inOrdemLote).cdLocalFisicoReduzido)
@@ -1267,7 +1267,7 @@ Partial Public Module modCMMOVTO
                                     glbSQL = glbSQL & ", " & CInt(parMaterialLocalFisicoEntrada(inOrdemLote).cdLocalFisicoReduzido)
                                     glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(CDec(parMaterialLocalFisicoEntrada(inOrdemLote).qtdeMaterial), glbMascaraQtdeMaterial.Mascara))
                                     glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(0, glbMascaraQtdeMaterial.Mascara))
-                                    glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlSaldoValor, glbMascaraQtdeMaterial.Mascara))
+                                    glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlSaldoQuantidade, glbMascaraQtdeMaterial.Mascara))
                                     glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlCustoItemMovimento, "0.0000"))
                                     glbSQL = glbSQL & ", #" & VB6Methods.Format6(pardtMovimento, "mm/dd/yyyy") & "#"
                                     glbSQL = glbSQL & ", " & nrLanExistente
@@ -1276,7 +1276,7 @@ Partial Public Module modCMMOVTO
                                     glbSQL = "UPDATE MovimentoLocalFisico SET"
                                     glbSQL = glbSQL & "  qtdeEntrada = " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(rmSaldoLocalFisico("qtdeEntrada").Value + CDec(parMaterialLocalFisicoEntrada(inOrdemLote).qtdeMaterial), glbMascaraQtdeMaterial.Mascara))
                                     glbSQL = glbSQL & ", qtdeSaida = " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(0, glbMascaraQtdeMaterial.Mascara))
-                                    glbSQL = glbSQL & ", sldQuantidade = " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlSaldoValor, glbMascaraQtdeMaterial.Mascara))
+                                    glbSQL = glbSQL & ", sldQuantidade = " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlSaldoQuantidade, glbMascaraQtdeMaterial.Mascara))
                                     glbSQL = glbSQL & ", vlCusto = " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlCustoItemMovimento, "0.0000"))
                                     glbSQL = glbSQL & " WHERE cdAlmoxarifado = " & parcdAlmoxarifadoDestino
                                     glbSQL = glbSQL & " AND cdMaterial = " & parMaterialLocalFisicoEntrada(inOrdemLote).cdMaterial

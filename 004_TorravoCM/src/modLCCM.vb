@@ -1068,7 +1068,7 @@ L0:
             If pedidoRequisicao.Count = 1 Then ' achou item com uma requisição vinculada,  insere quantidade na única requisição
                 pedidoRequisicao(0).qtdeEntregue = parQtdeProduto
             Else
-                Dim inificador As Boolean = False
+                Dim locNecessitaRateio As Boolean = False
 
                 If pedidoRequisicao.Count > 1 Then ' achou item com mais de uma requisição vinculada,  verifica se há mais de uma Autorização / Pedido de compra
 
@@ -1080,13 +1080,13 @@ L0:
                         If (item.dtAnoAutorizacao <> dtAnoAutorizacao) Or _
                            (item.nrAutorizacao <> nrAutorizacao) Or _
                            (item.nrPedido <> nrPedido) Then
-                            inificador = True
+                            locNecessitaRateio = True
                             Exit For
                         End If
                     Next
                 End If
 
-                If inificador Then
+                If locNecessitaRateio Then
 
                     For Each requisicao In pedidoRequisicao
                         requisicao.inNecessitaRateio = True
