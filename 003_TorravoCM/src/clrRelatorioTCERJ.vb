@@ -670,7 +670,7 @@ Trata_Erro:
         Dim locRodape As String = ""
         On Error GoTo Trata_Erro
         Screen6.MousePointer = MousePointerConstants.vbHourglass
-        Dim locRegistro As Short = 0
+        Dim locPagina As Short = 0
         Dim oUnidadeGestora As clsContainer = New clsContainer
         With oUnidadeGestora
             .AddField("cdUnidadeGestora", eInteger)
@@ -803,13 +803,13 @@ AcheiReg:
         Dim locValorPagina As Decimal = 0
         Dim locTotalAlmox As Decimal = 0
 
-        ' locRegistro counts pages across all groups and is shown as a four-digit page number.
+        ' locPagina counts pages across all groups and is shown as a four-digit page number.
         Do While Not oUnidadeGestora.EOF
-            locRegistro = locRegistro + 1
+            locPagina = locPagina + 1
             If glbRelatorioCancelado Then Exit Do
             Call supImprimeLinha("+-------------------------------------------------------------------------------------------------------------------------------------------------------------------------------------+", "")
             Call supImprimeLinha("| BENS EM ALMOXARIFADO - Arrolamento das Existências em " & mskdtFim.FormattedText & _
-                "                                                                                                       Página: " & Format6(locRegistro, "0000", 0, 0) & " |", "")
+                "                                                                                                       Página: " & Format6(locPagina, "0000", 0, 0) & " |", "")
             Call supImprimeLinha("|                                                                                                                                                                                     |", "")
             Call supImprimeLinha("+-------------------------------------------------------------------------+-----------------------------------------------------+-----------------------------------------------------+", "")
             Call supImprimeLinha("| Entidade" & Space(64) & "| Município                                           | Unidade de Controle                                 |", "")
@@ -1096,10 +1096,10 @@ Processa_Material:
                             ' After a form feed the group header is printed again before the next
                             ' line.
                             If glbSaltouPagina = True Then
-                                locRegistro = locRegistro + 1
+                                locPagina = locPagina + 1
                                 Call supImprimeLinha("+-------------------------------------------------------------------------------------------------------------------------------------------------------------------------------------+", "")
                                 Call supImprimeLinha("| BENS EM ALMOXARIFADO - Arrolamento das Existências em " & mskdtFim.FormattedText & _
-                                    "                                                                                                       Pagina: " & Format6(locRegistro, "0000", 0, 0) & " |", "")
+                                    "                                                                                                       Pagina: " & Format6(locPagina, "0000", 0, 0) & " |", "")
                                 Call supImprimeLinha("|                                                                                                                                                                                     |", "")
                                 Call supImprimeLinha("+-------------------------------------------------------------------------+-----------------------------------------------------+-----------------------------------------------------+", "")
                                 Call supImprimeLinha("| Entidade" & Space(64) & "| Município                                           | Unidade de Controle                                 |", "")

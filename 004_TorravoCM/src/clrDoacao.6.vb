@@ -83,9 +83,9 @@ Partial Public Class clrDoacao
                         Exit Sub
                     End If
 
-                    Dim locNaoExiste As Boolean = False
+                    Dim locMaterialHabilitado As Boolean = False
                     If snpxRef.EOF Then
-                        locNaoExiste = True
+                        locMaterialHabilitado = True
                         locIncluiMaterialFornecedor = -1
                     End If
 
@@ -93,7 +93,7 @@ Partial Public Class clrDoacao
                         ' CInt raises an error on non-numeric text or values beyond Integer
                         ' range, and the outer handler reports it.
                         If snpxRef("cdMaterial").Value = CInt(mskcdMaterial.Text) Then
-                            locNaoExiste = True
+                            locMaterialHabilitado = True
                         End If
                         snpxRef.MoveNext()
                     End While
@@ -102,7 +102,7 @@ Partial Public Class clrDoacao
                     snpxRef.Close()
 
                     'Pergunta para incluir Material para o Fornecedor
-                    If Not locNaoExiste Then
+                    If Not locMaterialHabilitado Then
                         ' Answering Yes sets the flag, so the question is asked at most once
                         ' per note. Any other answer returns focus to the material field
                         ' before the balances are loaded.

@@ -133,18 +133,18 @@ Partial Public Class clrRequisicao
                ' The flag ends True when this material already has location rows in
                ' locMaterialLocalFisico. That keeps them from being loaded twice. Locations are
                ' only handled when glbinRequisicaoPendente is 0 or delivery is immediate.
-               Dim locInSemLocalFisico As Boolean = True
+               Dim locInComLocalFisico As Boolean = True
                If glbinRequisicaoPendente = 0 Or chkEntregaImediata.Value = VBRUN.CheckBoxConstants.vbChecked Then
-                  locInSemLocalFisico = False
+                  locInComLocalFisico = False
                   If UBound(locMaterialLocalFisico) > 0 Then
                      For locIndice = 1 To UBound(locMaterialLocalFisico) Step 1
                         If CDbl(Me.mskcdMaterial.Text) = locMaterialLocalFisico(locIndice).cdMaterial Then
-                           locInSemLocalFisico = True
+                           locInComLocalFisico = True
                         End If
                      Next locIndice
                   End If
 
-                  If locInSemLocalFisico = False Then
+                  If locInComLocalFisico = False Then
                      ' SE ESTIVER EM UMA REQUISIÇÃO PENDENTE E IGUAL A 0, EU ABORTO A GRAVAÇÃO DO LOCALFÍSICO
                      If glbDtAnterior <> 0 Then
                         ' Per-location balance up to the movement date: entries minus exits. For
