@@ -432,7 +432,6 @@ Partial Public Class clrParametrosGerais
             Call supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
         End Try
     End Sub
-    '--------------------------------------ALTERAÇÃO Nº CHAMADO 58443 - DEMANDA 55264 - INÍCIO-----------------------------------------
 
     Public Sub mskcdPedido_ButtonClick()
         Try
@@ -452,7 +451,6 @@ Partial Public Class clrParametrosGerais
         End Try
     End Sub
 
-    '--------------------------------------ALTERAÇÃO Nº CHAMADO 58443 - DEMANDA 55264 - FIM--------------------------------------------
     'Chama a Tela de Projeto
     Public Sub mskcdProjeto_ButtonClick()
         Try

@@ -103,7 +103,7 @@ Partial Friend Class clsClassificacaoMaterial
 			
 			' Inserindo Novo
 			Call cInfo.Data.Insert()
-			' 2009-06-17 #16937. Trocando o Tratamento da máscara.
+			' 2009-06-17. Trocando o Tratamento da máscara.
 			' Incluindo função supDesceNivelMascara
 			cInfo.Data.FieldByName("cdClassificacaoPai").AsString = supDesceNivelMascara(supTiraMascara(parCdClassificacao, VB6SpecialMethods.ByVal6(cInfo.Data.FieldByName("nrNivel").AsInteger)), Mascara)
 			cInfo.Data.FieldByName("nrNivel").AsInteger = locNivel
@@ -118,7 +118,7 @@ Partial Friend Class clsClassificacaoMaterial
 			' $NOVA 07.6289
 			
 			' Populando O Pai - $NOVA 07.6289
-			' 2009-06-17 #16937. Trocando o Tratamento da máscara.
+			' 2009-06-17. Trocando o Tratamento da máscara.
 			' Incluindo função supDesceNivelMascara
 			cInfo.Data.FieldByName("cdClassificacaoPai").AsString = supDesceNivelMascara(supTiraMascara(cInfo.Data.FieldByName("cdClassificacao").AsString, VB6SpecialMethods.ByVal6(cInfo.Data.FieldByName("nrNivel").AsInteger)), Mascara)
 			
@@ -156,7 +156,7 @@ Erro:
 		On Error GoTo Erro
 		
 		' Pega o Código Anterior
-		' 2009-06-17 #16937. Trocando o Tratamento da máscara.
+		' 2009-06-17. Trocando o Tratamento da máscara.
 		' Incluindo função supDesceNivelMascara
 		locAuxNivel = supDesceNivelMascara(supTiraMascara(parCdClassificacao, locNivel), Mascara)
 		locTexSql = "SELECT * FROM Classificacao "

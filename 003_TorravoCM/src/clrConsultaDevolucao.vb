@@ -114,7 +114,7 @@ TrataErro:
 
             If funComparaData(mskdtInicio, mskdtFim) Then Exit Sub
             '--------------------------------------------------------------------------
-            'ALTERADO EM 26/09/2003 - inclusão da coluna cdOrgaoReduzido - Ticket #604
+            'ALTERADO EM 26/09/2003 - inclusão da coluna cdOrgaoReduzido
             '--------------------------------------------------------------------------
             VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
 

@@ -783,7 +783,7 @@ Public Class clrRelSolicitaTransf
 
         Try
 
-            'solicitação 108507 : fica possível consultar unidades gestoras inclusive 
+            'fica possível consultar unidades gestoras inclusive 
             'aquelas - torravo (maiores que 9990). 
             'E quando vai listar almoxarifados (duplo-clique), 
             'somente serão listados os almoxarifados vinculados a unidade gestora selecionada

@@ -76,7 +76,7 @@ Partial Public Class clrAcertoVenc
                         ' Apostrophes in the batch number are doubled so they cannot end the
                         ' string literal.
                         glbSQL = glbSQL & ", '" & Replace(locLoteLocal(intI).lote, "'", "''") & "'"
-                        'AS-131 - n esta gravando o lote complementar quando efetua o acerto do vcto
+                        'n esta gravando o lote complementar quando efetua o acerto do vcto
                         glbSQL = glbSQL & ", " & funRetornaDataValidadeLote(mskcdMaterial.Text, locLoteLocal(intI).lote, VB6Methods.CDate6(locLoteLocal(intI).dtValidade), False)
                         glbSQL = glbSQL & ", " & CStr(parNrLancamento)
                         glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(locLoteLocal(intI).qtdeDigitada, glbMascaraQtdeMaterial.Mascara, 0, 0))
@@ -85,7 +85,6 @@ Partial Public Class clrAcertoVenc
                         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.tpSOMENTELEITURA, glbPlataforma) Then Exit Function
 
                         Dim dblQtd As Double = 0
-                        'AS-131
                         If InStr(1, locLoteLocal(intI).tpOperacao, "Antigo") <> 0 Then
                             dblQtd = VB6Methods.Format6(locLoteLocal(intI).qtdeMovimentada, glbMascaraQtdeMaterial.Mascara, 0, 0)
                         Else
@@ -154,7 +153,7 @@ Partial Public Class clrAcertoVenc
                         glbSQL = glbSQL & ", " & CStr(CShort(mskcdAlmoxarifado.Text))
                         glbSQL = glbSQL & ", " & CStr(CInt(mskcdMaterial.Text))
                         glbSQL = glbSQL & ", '" & Replace(locLoteLocal(intI).lote, "'", "''") & "'"
-                        'AS-131 - n esta gravando o lote complementar quando efetua o acerto do vcto
+                        'n esta gravando o lote complementar quando efetua o acerto do vcto
                         glbSQL = glbSQL & ", " & funRetornaDataValidadeLote(mskcdMaterial.Text, locLoteLocal(intI).lote, VB6Methods.CDate6(locLoteLocal(intI).dtValidade), False)
 
                         glbSQL = glbSQL & ", " & CStr(parNrLancamento)
@@ -247,7 +246,6 @@ funGravaLote_Error:
             End If
 
             glbSQL = glbSQL & ", '" & Replace(locLoteLocal(X).lote, "'", "''") & "'"
-            'AS-131
             glbSQL = glbSQL & ", " & funRetornaDataValidadeLote(mskcdMaterial.Text, locLoteLocal(X).lote, VB6Methods.CDate6(locLoteLocal(X).dtValidade), False)
 
             If qtdeNovoLoteLocal < 0 Then

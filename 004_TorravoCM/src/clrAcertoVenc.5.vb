@@ -399,7 +399,7 @@ Partial Public Class clrAcertoVenc
             ' 999999999.99 keeps "999999999" (9 chars) and passes, while 1000000000.00 keeps 10
             ' chars and is rejected.
             If VB6Methods.Len6(vlTotal) > 9 Then
-                ' Questão #22718: 1.000.000.000,00 --> 999.999.999,99
+                ' 1.000.000.000,00 --> 999.999.999,99
                 supSMsgBox("O valor total da operação não pode ser maior ou igual a 1.000.000.000,00.", MB_ICONEXCLAMATION)
                 supVoltaCampo(mskAlterarSaldo)
                 Exit Sub

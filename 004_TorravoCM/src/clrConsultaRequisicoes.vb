@@ -88,7 +88,6 @@ TrataErro:
         Dim locSQL As String
 
         Try
-            'AS.2857
             'Data		:	19-01-2018
             'Ajuste		:	Permitir seleciona almoxarifado e UG vazia
             If String.IsNullOrEmpty(mskcdAlmoxarifado.Text) Then
@@ -159,11 +158,10 @@ TrataErro:
             locSQL = locSQL & "                              FROM PermissaoAlmoxarifado"
             locSQL = locSQL & "                              WHERE PermissaoAlmoxarifado.cdUsuario = " & CInt(glbCdUsuario) & ")"
             locSQL = locSQL & " OR M.cdAlmoxarifado = 0)"
-            locSQL = locSQL & " AND r.cdAlmoxarifado = a.cdAlmoxarifado" 'AS.2530
+            locSQL = locSQL & " AND r.cdAlmoxarifado = a.cdAlmoxarifado"
             ' The items query uses the same cdOperacao list, so item totals add up to the
             ' requisition totals shown here.
             locSQL = locSQL & " AND cdOperacao IN (1,2)"
-            'AS.2857
 
             If mskUnidadeGestora.Text <> "" Then
                 locSQL = locSQL & " AND A.cdUnidadeGestora = " & CLng(mskUnidadeGestora.Text)
@@ -222,7 +220,6 @@ TrataErro:
                 Case 8
                     locOrderBy = " RIGHT ( '0000' + CAST ( A.cdUnidadeGestora as VARCHAR ( 4 ) ) , 4 )"
             End Select
-            'AS.2530
             If funChkTipoRequisicao(enuSituacao.Pendentes).Value = 1 And funChkTipoRequisicao(enuSituacao.Atendidas).Value = 0 Then
                 ' Situation filter on the grouped totals. Pendentes alone keeps requisitions with
                 ' requested above supplied, such as 10 requested and 4 supplied. Atendidas alone
@@ -230,11 +227,10 @@ TrataErro:
                 ' With both boxes ticked no HAVING is added and every requisition is listed.
                 ' HAVING must sit between GROUP BY and ORDER BY, so locOrderBy is appended only
                 ' afterwards.
-                locSQL = locSQL & "HAVING (SUM(M.qtdeRequisitada) > SUM(M.qtdeFornecida) ) " 'AS.1992
+                locSQL = locSQL & "HAVING (SUM(M.qtdeRequisitada) > SUM(M.qtdeFornecida) ) "
             ElseIf funChkTipoRequisicao(enuSituacao.Pendentes).Value = 0 And funChkTipoRequisicao(enuSituacao.Atendidas).Value = 1 Then
-                locSQL = locSQL & "HAVING (SUM(M.qtdeRequisitada) > 0 and SUM(M.qtdeRequisitada) <= SUM(M.qtdeFornecida) ) " 'AS.1992
+                locSQL = locSQL & "HAVING (SUM(M.qtdeRequisitada) > 0 and SUM(M.qtdeRequisitada) <= SUM(M.qtdeFornecida) ) "
             End If
-            'AS.2530
             locSQL = locSQL & " ORDER BY " & locOrderBy
 
             If parOrdem = enuOrdem.Decrescente Then
@@ -328,7 +324,6 @@ TrataErro:
         ' and the printed report.
         glfListaRequisicao.Clear()
 
-        'AS.2530
         While Not SnpRequisicao.EOF
             locConRequisicao.cdUnidadeGestora = SnpRequisicao("cdUnidadeGestora").Value
             locConRequisicao.cdAlmoxarifado = SnpRequisicao("cdAlmoxarifado").Value
@@ -346,7 +341,6 @@ TrataErro:
             glfListaRequisicao.Add(locConRequisicao)
             SnpRequisicao.MoveNext()
         End While
-        'AS.2530
     End Sub
 
     ''' <summary>
@@ -361,7 +355,6 @@ TrataErro:
 
         glfListaItensRequisicao.Clear()
 
-        'AS.2530
         While Not snpItemRequisicao.EOF
             locConItemRequisicao.cdItem = snpItemRequisicao("cdMaterial").Value
             locConItemRequisicao.dsItem = snpItemRequisicao("dsMaterial").Value
@@ -373,7 +366,6 @@ TrataErro:
             Call glfListaItensRequisicao.Add(locConItemRequisicao)
             snpItemRequisicao.MoveNext()
         End While
-        'AS.2530
     End Sub
 
     Private Sub subReCarregaTreeView()
@@ -388,8 +380,8 @@ TrataErro:
 
             ' An empty year falls back to glbdtAnoCorrente. Locations with an empty dtano appear
             ' for every year.
-            glbSQL = glbSQL & " AND (dtano = " & CLng(If(String.IsNullOrEmpty(mskAno.Text), glbdtAnoCorrente, mskAno.Text)) & "" 'AS.1285
-            glbSQL = glbSQL & " OR dtano = '') order by cdlocalizacao" 'AS.1285
+            glbSQL = glbSQL & " AND (dtano = " & CLng(If(String.IsNullOrEmpty(mskAno.Text), glbdtAnoCorrente, mskAno.Text)) & ""
+            glbSQL = glbSQL & " OR dtano = '') order by cdlocalizacao"
 
             If Not supCreateRecordset(glbSQL, 512, glbDatabase, glbDataBaseODBC, supOpenRecordset, glbPlataforma, snpLocalizacao) Then
                 Call supVoltaCampo(mskPesquisar)
@@ -459,7 +451,6 @@ TrataErro:
     Private Function funRetornaSQLItensRequisicao(ByVal locPosicao As Integer) As String
         Dim locItensRequisicaoSQL As String = ""
 
-        'AS.2530
         locItensRequisicaoSQL = " SELECT movimento.cdMaterial, sum(qtdeRequisitada) as qtdeRequisitada, sum(qtdeFornecida) As qtdeFornecida, nrDocumento, cdAlmoxarifado"
         locItensRequisicaoSQL = locItensRequisicaoSQL & " ,Cast(produto.dsMaterial as varchar(50)) as dsMaterial "
         locItensRequisicaoSQL = locItensRequisicaoSQL & " ,UnidadeMedida.dsUnidadeMedida "
@@ -471,7 +462,6 @@ TrataErro:
         locItensRequisicaoSQL = locItensRequisicaoSQL & "       AND cdAlmoxarifado = " & glfListaRequisicao(locPosicao).cdAlmoxarifado
         locItensRequisicaoSQL = locItensRequisicaoSQL & "       AND nrdocumento = """ & supDuplicaAspas(glfListaRequisicao(locPosicao).nrRequisicao) & """"
         locItensRequisicaoSQL = locItensRequisicaoSQL & " GROUP BY Movimento.cdmaterial, movimento.nrDocumento ,UnidadeMedida.dsUnidadeMedida ,Cast(produto.dsMaterial as varchar(50)), cdAlmoxarifado "
-        'AS.2530
 
         If funChkTipoRequisicao(enuSituacao.Pendentes).Value = 1 And funChkTipoRequisicao(enuSituacao.Atendidas).Value = 0 Then
             ' Same situation filter as the requisition list, applied per material. Under Pendentes
@@ -592,7 +582,7 @@ TrataErro:
                         Exit Sub
                     End If
 
-                    If trwOrgao.Nodes.Count = 0 Then 'AS.2530
+                    If trwOrgao.Nodes.Count = 0 Then
                         Call supSMsgBox("Não há Órgãos Requisitantes cadastrados para o ano de " & mskAno.Text, MsgBoxStyle.Exclamation)
                         Call supVoltaCampo(mskAno)
                         Exit Sub
@@ -622,7 +612,7 @@ TrataErro:
         Try
             ' The lookup receives the management unit through glbCondicaoSQL.
             glbCondicaoSQL = Trim(mskUnidadeGestora.Text)
-            Call funConsultaTabela(16, "", False) 'AS.2530
+            Call funConsultaTabela(16, "", False)
 
             If glbItemSelect <> "" Then
                 mskcdAlmoxarifado.Text = glbItemSelect
@@ -963,7 +953,7 @@ TrataErro:
 
             trgItensRequisicao.Rows = glfListaItensRequisicao.Count
             trgItensRequisicao.Refresh(0)
-            VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault    'AS.2246
+            VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
         Catch ex As System.Exception
             Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
@@ -1105,7 +1095,7 @@ TrataErro:
             impressaoRequisicao.Situacao &= IIf(funChkTipoRequisicao(enuSituacao.Pendentes).Value = 1, IIf(funChkTipoRequisicao(enuSituacao.Atendidas).Value = 1, " e ", "") & "Pendentes", "")
             impressaoRequisicao.Orgaos = funMontaContainerOrgaos()
 
-            Call impressaoRequisicao.Imprime(imprimeDetalhado, funChkTipoRequisicao(enuSituacao.Pendentes).Value = 1, funChkTipoRequisicao(enuSituacao.Atendidas).Value = 1) 'AS.2530
+            Call impressaoRequisicao.Imprime(imprimeDetalhado, funChkTipoRequisicao(enuSituacao.Pendentes).Value = 1, funChkTipoRequisicao(enuSituacao.Atendidas).Value = 1)
 
         Catch ex As System.Exception
             Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
@@ -1113,7 +1103,7 @@ TrataErro:
     End Sub
 
     Public Sub sbbButtonBar_Imprime()
-        Call subImprime() 'AS.2530
+        Call subImprime()
     End Sub
 
     ''' <summary>

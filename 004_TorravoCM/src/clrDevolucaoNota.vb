@@ -2062,7 +2062,6 @@ Err_Renamed:
                     'fazendo com que os lançamentos contabeis e os saldos fossem 
                     'gerado errado, ou seja, a alteração inclusive de um customiza
                     'era permitido no Estorna de Movimentos.
-                    'bug 867
                     If inVencimento Then
                         'Carrega o Array Global Material
                         If Not funMontaMatrizLocalFisico(CShort(mskcdAlmoxarifado.Text), CInt(mskcdMaterial.Text), glbLoteLocal, glbLocalFisico) Then Exit Sub

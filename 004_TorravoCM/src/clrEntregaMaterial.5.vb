@@ -327,7 +327,7 @@ LocalErr:
         ' The checkbox starts checked when some quantity of this item has already been cancelled.
         chkZerarSaldoRemanescente.Value = If(locMaterial(trgMaterial.RowIndex).qtdeCancelada > 0, 1, 0)
 
-        ' #ALMOX-1315 condicao que verifica se o usuário logado possui permissao para visualizacao dos campos "Cancelar Saldo Pendente Requisição"'
+        ' condicao que verifica se o usuário logado possui permissao para visualizacao dos campos "Cancelar Saldo Pendente Requisição"'
         If Convert.ToDecimal(txtqtdeFornecida.Text) < locSaldoQuantidade And glfPossuiPermissaoCancelarSaldoPendente Then
             ' The option is shown only when the supplied quantity is below the remaining balance
             ' and the user has the permission; the info button always follows the checkbox.
@@ -377,7 +377,7 @@ LocalErr:
                     Else
                         Value = "Nenhum"
                     End If
-         Case 6 ' #ALMOX-1315 Requisição qtdeCancelada
+         Case 6 ' Requisição qtdeCancelada
             Value = Format6(locMaterial(Row).qtdeCancelada, glbMascaraQtdeMaterial.Mascara(enuTipoMascara_TotalReal))
       End Select
 

@@ -125,7 +125,7 @@ Partial Public Class clrInventario
                 Case 2 '==> Baixa Operacional
 
 
-                    'SUF-33 e SUF-1 - Tratar erro na Baixa Operacional - 05/02/2018
+                    'Tratar erro na Baixa Operacional - 05/02/2018
                     subFazSeForTipo(Of SUControls.SUPictureBox)(picAcerto, Sub(x)
                                                                               With x
                                                                                   .Left = 80
@@ -159,7 +159,7 @@ Partial Public Class clrInventario
                     picTransferencia.Enabled = False
                     picTransferenciaAlmox.Visible = False
                     picTransferenciaAlmox.Enabled = False
-                    'SUF-33 e SUF-1 - Tratar erro na Baixa Operacional - 05/02/2018
+                    'Tratar erro na Baixa Operacional - 05/02/2018
 
 
                 Case 3 '==> Transferência Local Físico

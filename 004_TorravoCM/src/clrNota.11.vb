@@ -178,7 +178,7 @@ Partial Public Class clrNota
                 Dim valida = False
                 str.Clear()
 
-                'ALX-11832 para não trazer outros itens sem requisição por false positive
+                'para não trazer outros itens sem requisição por false positive
                 str.AppendLine("Select TOP 1 NrRequisicao")
                 str.AppendLine("  FROM ITEMPEDIDO")
                 str.AppendLine(" WHERE cdAlmoxarifado = {0}", CInt(Val(mskcdAlmoxarifado.Text)))

@@ -306,7 +306,7 @@ FimLoopLocal:
 
                     ' A requisition with no order fills the header fields from the first row only;
                     ' otherwise every row goes to the grid.
-                    If Not locTemPedidoComRequisicao And Not snpObjetoMovimento.EOF Then ' #17202 - 07/01/2013
+                    If Not locTemPedidoComRequisicao And Not snpObjetoMovimento.EOF Then
                         txtnrRequisicao.Text = snpObjetoMovimento.Item("nrDocumento").Value
                         If glbinRequisicaoPendente <> 0 Then
                             txtnrRecibo.Text = snpObjetoMovimento.Item("nrRecibo").Value
@@ -453,7 +453,7 @@ FimLoopLocal:
                 locPedido = clsItemEntregueService.RetornaListaItensEntregues(mskcdAlmoxarifado.Text, mskcdFornecedor.Text, msknrNota.Text, txtnrSerie.Text, enuTpInstrumentoContratual.Pedido)
                 ' If the first delivered item has no order number, the items were entered without
                 ' an order. The contract-instrument grid is shown and order entry is locked.
-                If locPedido.Count > 0 AndAlso locPedido.Item(0).nrPedido = "" Then ' #17202 - 07/01/2013
+                If locPedido.Count > 0 AndAlso locPedido.Item(0).nrPedido = "" Then
                     ConfiguraGridInstrumentoContratual()
                     glfEntradaNota = True
                     txtnrPedido.Enabled = False

@@ -24,7 +24,6 @@ Partial Public Class clrNotaObras
     ' pois voltando a partir do evento de Unidade Medida CD_SERVICO. O objetivo é saber
     ' se esta tratando ou não uma movimentação por apuração de encargos.
 
-    '#129891
 
 
 
@@ -64,7 +63,6 @@ Partial Public Class clrNotaObras
     End Function
 
     Public Sub mskcdCFOP_Leave()
-        '#120437
         Try
             If Not supValidaCampo(mskcdCFOP) Then Exit Sub
 
@@ -129,8 +127,7 @@ Partial Public Class clrNotaObras
                 Exit Sub
             End If
 
-            '#129891
-            mskNrAutorizacao.Text = funNotaNrAutorizacaoClickButton(0, Me.glfCodigoUnidadeGestora, Me.mskcdFornecedor.Text, Me.txtnrPedido.Text, enuTpInstrumentoContratual.Pedido, "CONSUMOPORUG", CShort(Val(mskAnoAutorizacao.Text)), -1) ' Solicitação 213242
+            mskNrAutorizacao.Text = funNotaNrAutorizacaoClickButton(0, Me.glfCodigoUnidadeGestora, Me.mskcdFornecedor.Text, Me.txtnrPedido.Text, enuTpInstrumentoContratual.Pedido, "CONSUMOPORUG", CShort(Val(mskAnoAutorizacao.Text)), -1)
 
         Catch
             ExibeException(Nothing)
@@ -236,7 +233,6 @@ Partial Public Class clrNotaObras
     End Sub
 
     Public Sub mskNrNFSe_ButtonClick()
-        '#199200
         'Criado NFSe para deixar somente notas de servico vincular
 
         Try
@@ -263,7 +259,6 @@ Partial Public Class clrNotaObras
     End Sub
 
     Public Sub mskNrNFSe_Leave()
-        '#199200
         'Recuperar dados da NFSE
 
         Const cINADMITIDO = 9 '01-XSD: Criticas de NFS-e inadmitidas;
@@ -414,7 +409,6 @@ Partial Public Class clrNotaObras
     End Sub
 
     Private Sub mskNrNFSe_Leave_RepassaDadosNFSE(ByRef snpNFSe As DAORecordset)
-        '#199200
         mskcdFornecedor.Text = snpNFSe("CD_FORNECEDOR_PRESTADOR").Value
         msknrNota.Text = snpNFSe("NR_RPS").Value
         txtnrSerie.Text = snpNFSe("SERIE_RPS").Value
@@ -520,7 +514,6 @@ Partial Public Class clrNotaObras
                         End If
                     End If
 
-                    '#129891
                     'Consultar data de Base de Contrato
                     If glbSistema.IntegracaoLC.Integrado Then
                         ' Both values must be above 0 before the CShort and CInt conversions

@@ -42,7 +42,7 @@ Partial Public Class clrNotaObras
                 mskNrAutorizacao.Visible = False
             End If
 
-            'SUGAESP-1643 - Caso seja uma UG diferente do DF, não visualiza o CFOP
+            'Caso seja uma UG diferente do DF, não visualiza o CFOP
             modSULIB.supCentralizaForm(Form)
 
             If glbcdUF <> 23 Then
@@ -175,7 +175,7 @@ trata_erro1:
             If Not ValidaNrNota() Then Exit Function
             If Not ValidaNrSerie(False, snpSerie) Then Exit Function
 
-            'SUGAESP-1643- Obrigatório somente na UG DF
+            'Obrigatório somente na UG DF
             If mskcdCFOP.Visible Then
                 If Not ValidaCdCFOP() Then Exit Function
             End If
@@ -294,7 +294,7 @@ trata_erro1:
                 Exit Function
             End If
 
-            'SUGESP-1635: não vai no fornecedor e não traz empenhado caso não seja uma exclusão
+            'não vai no fornecedor e não traz empenhado caso não seja uma exclusão
             Dim copiaPedido As Boolean = False
 
             ' Quantity and price are filled only when orders are linked and this call comes from
@@ -433,12 +433,12 @@ trata_erro1:
 
             End If
 
-            'SUGESP-1532: caso o componente de selecao de pedido perca o foco e fique VAZIO, significa que o usuario deixou a tentativa de lancar pelo pedido. Nao prossegue.
+            'caso o componente de selecao de pedido perca o foco e fique VAZIO, significa que o usuario deixou a tentativa de lancar pelo pedido. Nao prossegue.
             If Form.ActiveControl6 Is trgMaterial Then
                 Exit Sub
             End If
 
-            'SUGESP-1532: separado porque esta regra so deve ser verdade quando o usuario esta lancando pelo pedido de compra ou requisicao.
+            'separado porque esta regra so deve ser verdade quando o usuario esta lancando pelo pedido de compra ou requisicao.
             If String.IsNullOrEmpty(Me.mskcdMaterial.Text) And VB6ArrayMethods.UBound6(locMaterial, 1) > 0 Then
                 supVoltaCampoComSSTab(tabAbas, txtvlTotalProduto, 2)
                 Exit Sub
@@ -494,7 +494,7 @@ trata_erro1:
                 Exit Function
             End If
 
-            'SUGESP-464 Consiste data da Emissão com a data de entrada
+            'Consiste data da Emissão com a data de entrada
             If VB6VariantMethods.DateDiff6("d", mskdtEmissao.FormattedText, mskdtMovimento.FormattedText, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) < 0 Then
                 supSMsgBox("Data de Emissão não pode ser maior que a data de Movimento.", vbExclamation)
                 supVoltaCampo(mskdtEmissao)
@@ -663,7 +663,6 @@ trata_erro1:
     End Sub
 #End Region
 
-    'SUG-1587
     Public Sub trgMaterial_ButtonClick()
 
         Try
@@ -703,11 +702,9 @@ trata_erro1:
 
                 Dim frmPedido As clrPedidoRequisicaoMaterial = supInicializaFormModal(Of frmPedidoRequisicaoMaterial, clrPedidoRequisicaoMaterial)()
 
-                'SUGAINF-271
                 frmPedido.Pedido = locPedido
                 frmPedido.cdMaterial = locMaterial(trgMaterial.RowIndex).cdMaterial
                 frmPedido.qtdeMaterial = locMaterial(trgMaterial.RowIndex).qtdeMaterial
-                'SUGAINF-271
 
                 supAbreFormModal(frmPedido, "", True)
 

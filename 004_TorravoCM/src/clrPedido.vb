@@ -1015,7 +1015,7 @@ TrataErroGeral:
             glbSQL = glbSQL & ", " & 0
             glbSQL = glbSQL & ", """ & supDuplicaAspas(" ") & """"
             glbSQL = glbSQL & ", """ & supDuplicaAspas(IIf(String.IsNullOrEmpty(txtDsPrazo.Text), " ", txtDsPrazo.Text)) & """"
-            glbSQL = glbSQL & ", """ & supDuplicaAspas(IIf(String.IsNullOrEmpty(txtDsGarantia.Text), " ", txtDsGarantia.Text)) & """" ' SUP-7755
+            glbSQL = glbSQL & ", """ & supDuplicaAspas(IIf(String.IsNullOrEmpty(txtDsGarantia.Text), " ", txtDsGarantia.Text)) & """"
             If clsVersaoSistema.Sistema >= 5010300 Then
                 glbSQL = glbSQL & ",0"
             End If
@@ -1056,7 +1056,7 @@ TrataErroGeral:
             glbSQL = glbSQL & "VALUES ("
             glbSQL = glbSQL & supRetornaDataSQL(locDtVigenciaUG)
             glbSQL = glbSQL & ", " & Val(funProcuraUGAlmoxarifado(mskcdAlmoxarifado.Text, locRGF))
-            glbSQL = glbSQL & ", " & Mid(mskdtEmissao.FormattedText, 7, 4) ' SUP-1686
+            glbSQL = glbSQL & ", " & Mid(mskdtEmissao.FormattedText, 7, 4)
             glbSQL = glbSQL & ", " & locNrPesquisa
             glbSQL = glbSQL & ")"
         End If
@@ -1346,7 +1346,6 @@ TrataErroGeral:
             'it happens when the user clicks in the pedido number button for a created pedido to change
             'the mskCdAlmoxarifado gets disabled so it can't trigger an event to do the validation
             mskcdAlmoxarifado.Description = funProcuraDsAlmoxarifado(mskcdAlmoxarifado.Text)
-            'SUP-1699
             If String.IsNullOrWhiteSpace(mskcdAlmoxarifado.Description) Then
                 supSMsgBox("Almoxarifado não cadastrado.", vbExclamation)
                 supVoltaCampo(mskcdAlmoxarifado)
@@ -1444,7 +1443,6 @@ TrataErroGeral:
                 End If
             End If
 
-            'SUP-2441
             'Procura se existe controle de estoque (se for controlado)
             lbldaMaterial.Caption = funProcuraDaProduto(mskcdMaterial.Text, 1, 0)
             ' An empty consumable description means the code is not a consumable. A description
@@ -1507,7 +1505,6 @@ TrataErroGeral:
             'Testando para ver se está ativada a ação do botão cancelar.
 
             If Me.Form.ActiveControl6 Is trgMaterial Then Exit Sub
-            'SUP-3500
             If Not supValidaCampo(mskcdMaterial) Then Exit Sub
             'não insere itens se campo estiver em branco ( a não ser que seja o inicio do pedido).
             If String.IsNullOrEmpty(mskcdMaterial.Text) And VB6ArrayMethods.UBound6(locMaterial, 1) > 0 Then
@@ -1653,7 +1650,6 @@ TrataErroGeral:
                 lbldaMaterial.Caption = locMaterial(trgMaterial.RowIndex).nmMaterial
                 lblDsUnidade.Caption = locMaterial(trgMaterial.RowIndex).NmUnidade
                 txtqtdePedida.Text = locMaterial(trgMaterial.RowIndex).qtdePedida
-                'SUP-1223
                 If String.IsNullOrEmpty(txtnrRequisicao.Text) Then
                     supVoltaCampo(mskcdMaterial)
                 Else
@@ -1685,7 +1681,7 @@ TrataErroGeral:
     End Sub
 
     '
-    'SUP-4574 - Efeito cascata de alterações em Pedido de Compra 
+    'Efeito cascata de alterações em Pedido de Compra 
     '
     Sub txtnrPedido_Leave()
 
@@ -1714,7 +1710,7 @@ TrataErroGeral:
                     ' plus that year. Val must be positive, so "0" or text starting with a letter
                     ' stays as typed.
                     If InStr(txtnrPedido.Text, "/") > 0 Then
-                        ' as vezes ainda nao tem o ano, nesse caso dá problema - SUP-6089 - verificando caso o numero seja maior que 5 caracteres
+                        ' as vezes ainda nao tem o ano, nesse caso dá problema - verificando caso o numero seja maior que 5 caracteres
                         txtnrPedido.Text = VB6Methods.Format6(Mid(txtnrPedido.Text, 1, InStr(txtnrPedido.Text, "/") - 1), "0", 0, 0) & Mid(txtnrPedido.Text, InStr(txtnrPedido.Text, "/"), VB6Methods.Len6(txtnrPedido.Text))
                     Else
                         txtnrPedido.Text = VB6Methods.Format6(txtnrPedido.Text, "0", 0, 0) & "/" & VB6Methods.Format6(mskdtEmissao.FormattedText, "yyyy", 0, 0)
@@ -1841,7 +1837,7 @@ TrataErroGeral:
                                 supVoltaCampo(txtnrPedido)
                                 Exit Sub
                             End If
-                            ' SUP-7880 pedido veio do requisitante, o orgao veio da requisicao 
+                            ' pedido veio do requisitante, o orgao veio da requisicao 
                         Else
                             ' A Null órgão on the item means the órgão comes from the requisition.
                             ' Permission is then checked for the order through its requisitions,
@@ -1902,7 +1898,7 @@ TrataErroGeral:
 
             Else 'Efeito Cascata...
 
-                ' Se for Geral, verifica - SUP-7411
+                ' Se for Geral, verifica
                 If Not glbinPedidoGeral Then
                     If Val(txtnrPedido.Text) > 0 Then
                         ' For a new order, a bare number gets the emission year appended. A number
@@ -2112,7 +2108,6 @@ TrataErroGeral:
 
             If Not supValidaData(mskdtEmissao, VB6SpecialMethods.ByVal6(VB6VariantMethods.Null6)) Then Exit Sub
 
-            'SUP-11284
             If Trim(txtnrRequisicao.Text) = "" And VB6ArrayMethods.UBound6(locMaterial, 1) = 0 Then
                 ' A blank requisition with an empty grid switches the screen to manual entry. The
                 ' requisition field is locked, and material, órgão and quantity are opened.
@@ -2130,7 +2125,7 @@ TrataErroGeral:
                 supVoltaCampo(txtDsPrazo)
                 Exit Sub
             End If
-            'Efeito Cascata SUP-335.
+            'Efeito Cascata.
             If Not ValidaNrRequisicao(True, snpxMovimento) Then Exit Sub
 
             snpxMovimento.MoveFirst()

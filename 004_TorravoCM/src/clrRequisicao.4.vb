@@ -107,7 +107,7 @@ Partial Public Class clrRequisicao
 
             quantidadePedida = If(locMaterial(locIndice).qtdePedida = "", 0, locMaterial(locIndice).qtdePedida)
 
-            ' Ticket#2016030710000096 - Verifica se já existe requisição pendente para o material em questão.
+            ' Verifica se já existe requisição pendente para o material em questão.
 
             If Not glfIntegradoCP Then
 
@@ -1516,7 +1516,6 @@ Partial Public Class clrRequisicao
             If (glbinImprimeRecibo = TipoImpressaoMovimento.PerguntaRespostaNao Or glbinImprimeRecibo = TipoImpressaoMovimento.Pergunta) Then
                 locManterDigitacao = chkManterDigitacao.Value <> 0
                 If modSULIB.supFMsgBox("Deseja imprimir o Recibo de Entrega?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, 0) = MsgBoxResult.Yes Then
-                    'Solução #1110476
                     If modSULIB.supAmbienteDesktop() Then
                         modSULIB.supLimpaForm(Form)
                     End If
@@ -1528,7 +1527,6 @@ Partial Public Class clrRequisicao
             If (glbinImprimeRequisicao = TipoImpressaoMovimento.Pergunta Or glbinImprimeRequisicao = TipoImpressaoMovimento.PerguntaRespostaNao) Then
                 locManterDigitacao = chkManterDigitacao.Value <> 0
                 If modSULIB.supFMsgBox("Deseja imprimir a Requisição?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, 0) = MsgBoxResult.Yes Then
-                    'Solução #1110476
                     If modSULIB.supAmbienteDesktop() Then
                         modSULIB.supLimpaForm(Form)
                     End If

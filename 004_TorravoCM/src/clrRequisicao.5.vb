@@ -25,7 +25,7 @@ Partial Public Class clrRequisicao
             ' These globals use -1 for True and 0 for False, not Boolean values.
             glbImpClasse = If(parClasse, -1, 0)
             glbImpLocal = If(parLocal, -1, 0)
-            glbPorCodigo = If(parOrdena, -1, 0) 'TORRAVO-7074
+            glbPorCodigo = If(parOrdena, -1, 0)
             ' The flag is reset on every print so a previous ordered print does not carry
             ' over.
             glbImprimeOrdenado = False
@@ -45,7 +45,7 @@ Partial Public Class clrRequisicao
                     ' locInAplicacaoImediata selects the immediate-application layout.
                     ' Clearing the screen resets it to False.
                     If locInAplicacaoImediata Then
-                        funFDImprimeRequisicaoMaterialImediata(parnrRequisicao, parcdAlmoxarifado) 'TORRAVO-5073
+                        funFDImprimeRequisicaoMaterialImediata(parnrRequisicao, parcdAlmoxarifado)
                     Else
                         funFDImprimeRequisicaoMaterial(parnrRequisicao, parcdAlmoxarifado)
                     End If
@@ -86,16 +86,16 @@ Partial Public Class clrRequisicao
 
             chkOrdena.Value = 0
 
-            glfMaterial = Nothing 'POG-466
-            glfAlmoxarifado = Nothing 'TORRAVO-4109
+            glfMaterial = Nothing
+            glfAlmoxarifado = Nothing
 
             ' Reverse and Print stay disabled after a clear until a requisition is loaded or
             ' saved again.
             sbbButtonBar.Buttons.Item("Estorna").Enabled = False
             sbbButtonBar.Buttons.Item("Imprime").Enabled = False
 
-            locNaoGrava = 0 'CSCLM-913 - Assuntos Jurídicos
-            locBloqueado = 0 'CSCLM-913 - Assuntos Jurídicos
+            locNaoGrava = 0
+            locBloqueado = 0
             ' ReDim with an upper bound of 0 leaves a one-element array, not an empty one.
             ReDim tmpControle(0)
 
@@ -132,7 +132,7 @@ Partial Public Class clrRequisicao
                 Me.txtnrRequisicao.Enabled = True
                 Me.mskdtEmissao.Enabled = True
                 Me.mskcdLocalReduzido.Enabled = True
-                mskcdProjeto.Enabled = True 'TORRAVO-3970
+                mskcdProjeto.Enabled = True
                 mskcdMaterial.Enabled = True
                 txtqtdePedida.Enabled = True
 
@@ -166,11 +166,11 @@ Partial Public Class clrRequisicao
                 ReDim locMaterial(0)
                 trgMaterial.Rows = 0
                 trgMaterial.Refresh(0)
-                ReDim locMaterialVencimento(0) 'CSCLM-1160 - Melhorias no Controle de Validade de Materiais
+                ReDim locMaterialVencimento(0)
                 ReDim glbLoteMaterial(0)
-                ReDim locMaterialLocalFisico(0) 'CSCLM-1160 - Melhorias no Controle de Validade de Materiais
-                ReDim glbLoteLocal(0) 'CSCLM-1160 - Melhorias no Controle de Validade de Materiais
-                ReDim locLoteLocal(0) 'CSCLM-1160 - Melhorias no Controle de Validade de Materiais
+                ReDim locMaterialLocalFisico(0)
+                ReDim glbLoteLocal(0)
+                ReDim locLoteLocal(0)
                 ' The keep-typing checkbox is reset here and in the lines below. This block
                 ' only runs when that checkbox is already off.
                 chkManterDigitacao.Value = 0
@@ -203,8 +203,8 @@ Partial Public Class clrRequisicao
             Me.ocxTab.Tab = 0
             Me.ocxTab.Enabled = False
 
-            locInAplicacaoImediata = False 'TORRAVO-5073
-            locManterDigitacao = False 'PROS-2769
+            locInAplicacaoImediata = False
+            locManterDigitacao = False
 
             ' A clear always returns to inclusion mode, which the Save rule in
             ' mskcdLocalReduzido_Leave depends on.
@@ -296,16 +296,15 @@ Partial Public Class clrRequisicao
             If SnpRequisicao IsNot Nothing Then SnpRequisicao.Close()
             If snpSaldoMensal IsNot Nothing Then snpSaldoMensal.Close()
             If snpSaldoLocalFisico IsNot Nothing Then snpSaldoLocalFisico.Close()
-            If snpMaterialVencimento IsNot Nothing Then snpMaterialVencimento.Close() 'CSCLM-1160 - Melhorias no Controle de Validade de Materiais
-            If snpMovimentoVencimento IsNot Nothing Then snpMovimentoVencimento.Close() 'CSCLM-1160 - Melhorias no Controle de Validade de Materiais
-            If snpMovimentoLocalFisico IsNot Nothing Then snpMovimentoLocalFisico.Close()  'CSCLM-1880 - Melhorias CM
+            If snpMaterialVencimento IsNot Nothing Then snpMaterialVencimento.Close()
+            If snpMovimentoVencimento IsNot Nothing Then snpMovimentoVencimento.Close()
+            If snpMovimentoLocalFisico IsNot Nothing Then snpMovimentoLocalFisico.Close()
 
         Catch ex As Exception
             supTrataErro(VB.Err, Nothing)
         End Try
     End Sub
 
-    'TORRAVO-6024
     Private Function ValidaCampos() As Boolean
 
         ValidaCampos = False
@@ -331,7 +330,6 @@ Partial Public Class clrRequisicao
 
 #Region "CdAlmoxarifado"
 
-    'TORRAVO-6024
     Private Function ValidaCdAlmoxarifado() As Boolean
 
         Dim mensagem As String = String.Empty
@@ -345,7 +343,7 @@ Partial Public Class clrRequisicao
 
             ' The inventory check is skipped only for a requisition opened from the pending
             ' screen without immediate delivery.
-            If chkEntregaImediata.Checked = True OrElse Not glbinRequisicaoPendente Then 'CSCLM-1532
+            If chkEntregaImediata.Checked = True OrElse Not glbinRequisicaoPendente Then
                 If funAlmoxEmInventario(CShort(mskcdAlmoxarifado.Text)) Then
                     supVoltaCampo(mskcdAlmoxarifado)
                     Exit Function
@@ -369,14 +367,12 @@ Partial Public Class clrRequisicao
                 Exit Function
             End If
 
-            'TORRAVO_7919 PRS-123
             If glfAlmoxarifado.EhAlmoxarifaTransferencia(mensagem) = True Then
                 supSMsgBox(mensagem, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation)
                 supVoltaCampo(mskcdAlmoxarifado)
                 Exit Function
             End If
 
-            'PROS-2653
             'Verificando se o usuário está cadastrado como almoxarife
             'para o almoxarifado selecionado quando o recurso
             'Entrega Imeditata está acionado.                
@@ -450,7 +446,6 @@ Partial Public Class clrRequisicao
 
 #Region "mskcdLocalReduzido"
 
-    'TORRAVO-6024
     Private Function ValidaCdLocalReduzido() As Boolean
 
         ValidaCdLocalReduzido = False
@@ -495,7 +490,6 @@ Partial Public Class clrRequisicao
 
                 End If
 
-                'PROS-2653
                 If Not funUsuarioXOrgaoVerificaPermissao(mskcdLocalReduzido.Text, Year(mskdtMovimento.FormattedText)) Then
                     supSMsgBox("Usuário " & glbnmUsuario & " sem permissão para uso deste Órgão Requisitante.", vbExclamation + vbOKOnly)
                     supVoltaCampo(mskcdLocalReduzido)

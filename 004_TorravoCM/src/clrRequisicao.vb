@@ -153,7 +153,6 @@ Partial Public Class clrRequisicao
     Public Sub mskcdLocalReduzido_ButtonClick()
         Try
 
-            'Chamado 518
             glbParametro = Year(mskdtMovimento.FormattedText)
 
             funConsultaTabela(53, "", False)

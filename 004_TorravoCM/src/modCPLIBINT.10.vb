@@ -39,7 +39,6 @@ Partial Module modCPLIBINT
                 tmMsg = "Para efetuar o estorno de uma nota de compra que teve o seu empenho liquidado, é necessário efetuar o estorno da liquidação do empenho no " & modCP.callCPNO & " antes de executar o procedimento de estorno da nota."
             End If
             tmMsg = tmMsg & vbCrLf & vbCrLf & "Empenho(s):" & vbCrLf
-            'CORREÇÃO DO BUG 48682 em 16/05/2018
             'BUSCAR POR NOTA/SERIE NA MOVTO, SE NADA RETORNAR INSERE OS VALORES DO PARAMETRO
             'PARA PODER BUSCAR A VERSÃO E NÃO CONDICIONAR  AO PARÂMETRO DE VERSÃO, JÁ OBTIDO DO VB-ADM
 
