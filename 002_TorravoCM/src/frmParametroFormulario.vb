@@ -1163,7 +1163,7 @@ Friend Class frmParametroFormulario
                 Case "M"
 
                     'CALCULANDO O TAMANHO DO CAMPO MULTILINHA - CRIANDO O FORMATO DA GRADE
-                    zzzMontaCampoMultLinha(CShort(Index),
+                    zzzMontaCampoMultLinha(Index,
                                            glfPosicaoCampo(Index).nrColuna,
                                            glfPosicaoCampo(Index).nrlinha)
 

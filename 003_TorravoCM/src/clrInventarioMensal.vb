@@ -913,7 +913,7 @@ Err_subImprimeVencimentoPorLocal:
                 Exit Sub
             End If
 
-            If funProcuraTpMaterial(CStr(mskcdMaterial.Text)) <> 1 Then
+            If funProcuraTpMaterial(mskcdMaterial.Text) <> 1 Then
                 supSMsgBox("Produto não é material de consumo.", vbExclamation)
                 supVoltaCampo(mskcdMaterial)
                 Exit Sub

@@ -745,22 +745,22 @@ firsexi:
 				' next subtotal. Operations 1 and 2 add to the delivered quantity and value. Any
 				' other code adds to the returned quantity and subtracts its value.
 				If snpParametro("cdOperacao").Value = 1 Or snpParametro("cdOperacao").Value = 2 Then
-					vrsqtdEntregue = CDec(vrsqtdEntregue) + snpParametro("qtdeMovimentada").Value
-					vrsvlTotal = CDec(vrsvlTotal) + snpParametro("Valor").Value
+					vrsqtdEntregue = vrsqtdEntregue + snpParametro("qtdeMovimentada").Value
+					vrsvlTotal = vrsvlTotal + snpParametro("Valor").Value
 				Else
-					vrsqtdDevolvido = CDec(vrsqtdDevolvido) + snpParametro("qtdeMovimentada").Value
-					vrsvlTotal = CDec(vrsvlTotal) - snpParametro("Valor").Value
+					vrsqtdDevolvido = vrsqtdDevolvido + snpParametro("qtdeMovimentada").Value
+					vrsvlTotal = vrsvlTotal - snpParametro("Valor").Value
 				End If
 				' Stored only after the print, so the description lookup above used the previous
 				' group's date.
 				vrsdtMovimento = snpParametro("dtMovimento").Value
 			Else
 				If snpParametro("cdOperacao").Value = 1 Or snpParametro("cdOperacao").Value = 2 Then
-					vrsqtdEntregue = CDec(vrsqtdEntregue) + snpParametro("qtdeMovimentada").Value
-					vrsvlTotal = CDec(vrsvlTotal) + snpParametro("Valor").Value
+					vrsqtdEntregue = vrsqtdEntregue + snpParametro("qtdeMovimentada").Value
+					vrsvlTotal = vrsvlTotal + snpParametro("Valor").Value
 				Else
-					vrsqtdDevolvido = CDec(vrsqtdDevolvido) + snpParametro("qtdeMovimentada").Value
-					vrsvlTotal = CDec(vrsvlTotal) - snpParametro("Valor").Value
+					vrsqtdDevolvido = vrsqtdDevolvido + snpParametro("qtdeMovimentada").Value
+					vrsvlTotal = vrsvlTotal - snpParametro("Valor").Value
 				End If
 				vrsdtMovimento = snpParametro("dtMovimento").Value
 			End If

@@ -107,7 +107,7 @@ Partial Public Class clrRelatorioConsumo
 					matTexto(iUltLinha).Texto = Space(136)
 					If parAgrupa = "MATERIAL" Then
 						sProduto = Left([AS].Comum.modXLIB.funProcuraDaProduto(CInt(Val(sChaveAnterior)), 0, 0), 37)
-						zfCodMaterial.Value = CStr(sChaveAnterior)
+						zfCodMaterial.Value = sChaveAnterior
 						SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, zfCodMaterial.Value & " " & sProduto, 44, "E", 2)
 
 						SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cTotalRequisitado, [AS].Comum.modXLIB.glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.StrQuantidade), 0, 0), 15, "D", 52)

@@ -82,7 +82,7 @@ Partial Public Class clrRelatorioConsumoProjeto
                 ' subtotal line.
                 If wProjeto = wProjetoAnt Then
                     If parAgrupa <> "MATERIAL" Then
-                        wValorProjeto = CDec(wValorProjeto) + Format6(snpParametro("Valor").Value * -1, "0.00")
+                        wValorProjeto = wValorProjeto + Format6(snpParametro("Valor").Value * -1, "0.00")
                     End If
                 Else
                     'Não imprime na primeira vez para evitar uma linha em branco.
@@ -216,7 +216,7 @@ Partial Public Class clrRelatorioConsumoProjeto
 
                 ' The value is negated here and everywhere else it is read, so totals and printed
                 ' amounts carry the opposite sign of the stored Valor.
-                wValorTotal = CDec(wValorTotal) + snpParametro("Valor").Value * -1
+                wValorTotal = wValorTotal + snpParametro("Valor").Value * -1
 
                 If parAgrupa = "MATERIAL" Then
 

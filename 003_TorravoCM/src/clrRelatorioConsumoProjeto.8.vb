@@ -298,7 +298,7 @@ Partial Public Class clrRelatorioConsumoProjeto
                     supImprimeLinha(vlDsMaterial, "<N>")
                     If mskCdAlmoxarifado.Text <> "" Then
                         ' This header uses the unit and warehouse of the first row read.
-                        supImprimeLinha("UNIDADE GESTORA: " & Format6(vlUnidGest, "0000") & " - " & FunRetornaDsUnidadeGestora(CInt(vlUnidGest)), "<N>")
+                        supImprimeLinha("UNIDADE GESTORA: " & Format6(vlUnidGest, "0000") & " - " & FunRetornaDsUnidadeGestora(vlUnidGest), "<N>")
                         supImprimeLinha("ALMOXARIFADO: " & CStr(vlAlmoxa) & " - " & funProcuraDsAlmoxarifado(vlAlmoxa), "<N>")
                     End If
                     supImprimeLinha("", "")

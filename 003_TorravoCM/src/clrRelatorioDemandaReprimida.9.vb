@@ -101,7 +101,7 @@ Partial Public Class clrRelatorioDemandaReprimida
                 ' Only the first checked product type decides which classification table is
                 ' joined. The JOIN has to be appended before the WHERE, which is why each
                 ' branch writes its own WHERE.
-                If chkTipoProduto0.Value = CInt(CInt(1)) Then
+                If chkTipoProduto0.Value = 1 Then
                     glbSQL = glbSQL &
                                         "INNER JOIN Classificacao ON " &
                                         "Produto.cdClasseReduzido = Classificacao.cdClasseReduzido "
@@ -118,7 +118,7 @@ Partial Public Class clrRelatorioDemandaReprimida
                         glbSQL = glbSQL &
                                             " AND Classificacao.cdClasseReduzido = " & mskcdClasseReduzido.Text
                     End If
-                ElseIf chkTipoProduto1.Value = CInt(CInt(1)) Then
+                ElseIf chkTipoProduto1.Value = 1 Then
                     glbSQL = glbSQL &
                                         "INNER JOIN Classificacao_Bens ON " &
                                         "Produto.cdClasseReduzido = Classificacao_Bens.cdClasseReduzido "
@@ -133,7 +133,7 @@ Partial Public Class clrRelatorioDemandaReprimida
                                             " AND Classificacao_Bens.cdClasseReduzido = " & mskcdClasseReduzido.Text
                     End If
 
-                ElseIf chkTipoProduto2.Value = CInt(CInt(1)) Then
+                ElseIf chkTipoProduto2.Value = 1 Then
                     glbSQL = glbSQL &
                                         "INNER JOIN Classificacao_Obras ON " &
                                         "Produto.cdClasseReduzido = Classificacao_Obras.cdClasseReduzido "
@@ -172,19 +172,19 @@ Partial Public Class clrRelatorioDemandaReprimida
             ' Checkboxes 0, 1 and 2 map to tpMaterial 1, 2 and 3, and each checked one adds an
             ' OR term.
             locSQL = ""
-            If chkTipoProduto0.Value = CInt(CInt(1)) Then
+            If chkTipoProduto0.Value = 1 Then
                 If locSQL <> "" Then
                     locSQL &= " OR "
                 End If
                 locSQL &= " tpMaterial = 1 "
             End If
-            If chkTipoProduto1.Value = CInt(CInt(1)) Then
+            If chkTipoProduto1.Value = 1 Then
                 If locSQL <> "" Then
                     locSQL &= " OR "
                 End If
                 locSQL &= " tpMaterial = 2 "
             End If
-            If chkTipoProduto2.Value = CInt(CInt(1)) Then
+            If chkTipoProduto2.Value = 1 Then
                 If locSQL <> "" Then
                     locSQL &= " OR "
                 End If
@@ -311,7 +311,7 @@ Partial Public Class clrRelatorioDemandaReprimida
             End If
             lbldsClassificacao.Caption = ""
             If mskcdClasseReduzido.Text <> "" Then
-                If chkTipoProduto0.Value = CInt(CInt(1)) Then
+                If chkTipoProduto0.Value = 1 Then
                     locdsClassificacao = funProcuraClassificacao_CM(CInt(mskcdClasseReduzido.Text))
                 ElseIf chkTipoProduto1.Value = 1 Then
                     locdsClassificacao = funProcuraClassificacaoBens(CInt(mskcdClasseReduzido.Text))
@@ -492,9 +492,9 @@ Partial Public Class clrRelatorioDemandaReprimida
             mskcdMaterial.Clear()
             lbldaMaterial.Caption = ""
             ' Product type 0 starts checked, so the tpMaterial filter starts with one term.
-            chkTipoProduto0.Value = CInt(CInt(1))
-            chkTipoProduto1.Value = CInt(CInt(0))
-            chkTipoProduto2.Value = CInt(CInt(0))
+            chkTipoProduto0.Value = 1
+            chkTipoProduto1.Value = 0
+            chkTipoProduto2.Value = 0
             optMaterialNumerico.Value = True
             optMaterialAlfabetico.Value = False
             optAgrupaRequisitante.Value = True

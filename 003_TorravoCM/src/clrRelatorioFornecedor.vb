@@ -327,7 +327,7 @@ Trata_Erro:
         End If
 
         ''2. Passo: Caso digitou algum valor fazer
-        If CStr(mskcdFornecedorFinal.Text) = vbNullString Or Val(mskcdFornecedorFinal.Text) = 0 Then
+        If mskcdFornecedorFinal.Text = vbNullString Or Val(mskcdFornecedorFinal.Text) = 0 Then
 
             ' An empty or zero code is not looked up, and the field stays enabled.
             Exit Sub
@@ -365,7 +365,7 @@ Trata_Erro:
         End If
 
         ''2. Passo: Caso digitou algum valor fazer
-        If CStr(mskcdFornecedorInicial.Text) = vbNullString Or Val(mskcdFornecedorInicial.Text) = 0 Then
+        If mskcdFornecedorInicial.Text = vbNullString Or Val(mskcdFornecedorInicial.Text) = 0 Then
 
             Exit Sub
         End If

@@ -588,7 +588,7 @@ TrataErroGeral:
             Dim locEmp As Short, locAno As Short
             locEmp = CShort(Row)
             glfFiltros.Index = Row
-            Select Case CShort(col)
+            Select Case col
                 Case 1
                     If Value = "" Then
                         supSMsgBox("O campo a ser filtrado é obrigatório.", vbExclamation)

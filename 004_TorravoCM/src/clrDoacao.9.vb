@@ -327,7 +327,7 @@ SaiLocal:
 					Dim locIndUltimo As Short
 					locIndUltimo = UBound6(locMaterial, 1)
 					For locInd As Short = 1 To locIndUltimo
-						txtVlNota.Text = Format6(CDec(CDec(txtVlNota.Text) + (CDec(locMaterial(locInd).vlPrecoUnitario) * CDec(locMaterial(locInd).qtdeMaterial))), "#,##0.00", 0, 0)
+						txtVlNota.Text = Format6(CDec(txtVlNota.Text) + (CDec(locMaterial(locInd).vlPrecoUnitario) * CDec(locMaterial(locInd).qtdeMaterial)), "#,##0.00", 0, 0)
 					Next
 
 					Call supVoltaCampo(mskcdMaterial)
@@ -355,7 +355,7 @@ SaiLocal:
 			locMaterial(locIndice).cdClassificacao = funProcuraClassificacaoMaterial(CInt(mskcdMaterial.Text))
 
 			'TRATANDO A COLUNAS TOTAL
-			txtVlNota.Text = Format6(CDec(CDec(txtVlNota.Text) + (CDec(locMaterial(locIndice).vlPrecoUnitario) * CDec(locMaterial(locIndice).qtdeMaterial))), "#,##0.00", 0, 0)
+			txtVlNota.Text = Format6(CDec(txtVlNota.Text) + (CDec(locMaterial(locIndice).vlPrecoUnitario) * CDec(locMaterial(locIndice).qtdeMaterial)), "#,##0.00", 0, 0)
 
 			' Rows equals the upper bound because index 0 holds no row.
 			trgMaterial.Rows = UBound6(locMaterial, 1)

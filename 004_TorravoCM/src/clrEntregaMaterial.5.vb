@@ -52,7 +52,7 @@ Partial Public Class clrEntregaMaterial
                 locSql.AppendLine(" WHERE (cdOperacao = 1 Or cdOperacao = 2)")
                 locSql.AppendLine("   And cdAlmoxarifado = {0}", fugAjustaCampoSQL(mskcdAlmoxarifado.Text, enuContainerDataType.enuContainerDataType_Numeric))
                 locSql.AppendLine("   And cdMaterial = {0}", mskcdMaterial.Text)
-                locSql.AppendLine("   And nrDocumento= {0}", fugAjustaCampoSQL(CStr(txtnrRequisicao.Text), enuContainerDataType.enuContainerDataType_Numeric))
+                locSql.AppendLine("   And nrDocumento= {0}", fugAjustaCampoSQL(txtnrRequisicao.Text, enuContainerDataType.enuContainerDataType_Numeric))
                 locSql.AppendLine(" GROUP BY cdMaterial")
                 If Not supCreateRecordset(locSql.ToString(), Nothing, glbDatabase, glbDataBaseODBC, enuRecordsetType.enuRecordsetType_ForwardOnly, glbPlataforma, snpxRef) Then
                 supVoltaCampo(mskcdMaterial)

@@ -87,7 +87,7 @@ Partial Public Class clrNota
                                         ' balance does not cover the item cost, only the balance
                                         ' is taken, otherwise the full cost. Example: balance 80
                                         ' and cost 100 give 80; balance 150 and cost 100 give 100.
-                                        lngSaldoNaoLiquidado = [AS].Comum.modXLIB.TryParseDecimal(CDec(lngSaldoEmpenho) - [AS].Comum.modXLIB.TryParseDecimal((locCustoItem * locEmpenhoMaterial(indEmpenho).qtdeEmpenho)))
+                                        lngSaldoNaoLiquidado = [AS].Comum.modXLIB.TryParseDecimal(lngSaldoEmpenho - [AS].Comum.modXLIB.TryParseDecimal((locCustoItem * locEmpenhoMaterial(indEmpenho).qtdeEmpenho)))
                                         If [AS].Comum.modXLIB.TryParseDecimal(lngSaldoNaoLiquidado) <= 0 Then
                                             lngSaldoNaoLiquidado = lngSaldoEmpenho
                                         Else

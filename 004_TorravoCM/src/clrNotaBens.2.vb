@@ -486,7 +486,7 @@ Partial Public Class clrNotaBens
         Try
 
             ' With a key present, the report is filtered by the electronic invoice as well.
-            If CStr(mskNrNFe.Text) <> "" Then
+            If mskNrNFe.Text <> "" Then
                 NNFE = True
             End If
 

@@ -282,7 +282,7 @@ Partial Public Class clrNotaBens
 
                 ' Each line adds price × quantity × percentage / 100. For example, 3 × 12.50 at
                 ' 10% adds 3.75.
-                vlPercentualIPI += CDec(CDec(TryParseDecimal(locMaterial(indice).vlPrecoUnitario, CDec(0)) * TryParseDecimal(locMaterial(indice).qtdeMaterial, 0)) * TryParseDecimal(locMaterial(indice).perIPI, 0)) / 100
+                vlPercentualIPI += ((TryParseDecimal(locMaterial(indice).vlPrecoUnitario, CDec(0)) * TryParseDecimal(locMaterial(indice).qtdeMaterial, 0)) * TryParseDecimal(locMaterial(indice).perIPI, 0)) / 100
 
             Next
 

@@ -200,7 +200,7 @@ txtnrPedido_ButtonClick_Error:
             End If
 
             If sbbButtonBar.Buttons("Exclui").Enabled = True Then
-                If Not funEmpDelTabelaItemNotaEmpenho("0", CStr(mskcdFornecedor.Text), msknrNota.Text, txtnrSerie.Text) Then
+                If Not funEmpDelTabelaItemNotaEmpenho("0", mskcdFornecedor.Text, msknrNota.Text, txtnrSerie.Text) Then
                     supRollBack()
                     GoTo sbbButtonBar_ExcluiFim
                 End If

@@ -1277,7 +1277,7 @@ TrataErro:
             'Altera processo pesquisa
             glbSQL = "UPDATE UNIDADEGESTORAxPROCESSOPESQUISA SET "
             ' A survey keeps a single UG row. It is updated when present and inserted otherwise.
-            glbSQL = glbSQL & "dtVigenciaUnidadeGestora = '" & CDate(locDtVigenciaUG) & "'"
+            glbSQL = glbSQL & "dtVigenciaUnidadeGestora = '" & locDtVigenciaUG & "'"
             glbSQL = glbSQL & ", cdUnidadeGestora = " & CStr(Val(Me.mskcdUnidadeGestora.Text))
             glbSQL = glbSQL & ", dtAnoPesquisa = " & Mid(mskdtEmissao.FormattedText, 7, 4)
             glbSQL = glbSQL & " WHERE "
@@ -1293,7 +1293,7 @@ TrataErro:
             glbSQL = glbSQL & "dtAnoPesquisa, "
             glbSQL = glbSQL & "nrPesquisa)"
             glbSQL = glbSQL & "VALUES ("
-            glbSQL = glbSQL & "'" & CDate(locDtVigenciaUG) & "'"
+            glbSQL = glbSQL & "'" & locDtVigenciaUG & "'"
             glbSQL = glbSQL & ", " & CStr(Val(Me.mskcdUnidadeGestora.Text))
             glbSQL = glbSQL & ", " & Mid(mskdtEmissao.FormattedText, 7, 4)
             glbSQL = glbSQL & ", " & CStr(locNrPesquisa)

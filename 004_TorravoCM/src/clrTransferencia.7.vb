@@ -58,7 +58,7 @@ Partial Public Class clrTransferencia
             ' or after the number passes validation.
             Do While True
 
-                If Trim(CStr(txtnrDocumento.Text)) = "" Then
+                If Trim(txtnrDocumento.Text) = "" Then
 
                     Exit Do
 

@@ -472,7 +472,7 @@ Partial Public Module modCMMOVTO
                     ' Amount = movement cost × quantity, for example 2.50 × 4 = 10.00.
                     objEngrenagemCM.InsereLancamento( _
                                                     5, _
-                                                    CShort(parcdAlmoxarifadoOrigem), _
+                                                    parcdAlmoxarifadoOrigem, _
                                                     funProcuraClassificacaoMaterial(parMaterial(inOrdem).cdMaterial), _
                                                     vlCustoMedioMovimento * parMaterial(inOrdem).qtdeMaterial, _
                                                     CDate(pardtMovimento), _
@@ -982,7 +982,7 @@ Partial Public Module modCMMOVTO
                     ' entry, so both entries carry the same amount, for example 10.00 each.
                     objEngrenagemCM.InsereLancamento( _
                                                     6, _
-                                                    CShort(parcdAlmoxarifadoDestino), _
+                                                    parcdAlmoxarifadoDestino, _
                                                     funProcuraClassificacaoMaterial(parMaterial(inOrdem).cdMaterial), _
                                                     vlCustoItemMovimento * parMaterial(inOrdem).qtdeMaterial, _
                                                     CDate(pardtMovimento), _
