@@ -639,7 +639,6 @@ TrataErro:
     End Sub
 
     Public Sub trgItemDevolucao_FetchUnBound(ByRef Row As Integer, ByRef col As Short, ByRef Bookmark As Object, ByRef Value As String) Handles trgItemDevolucao.FetchUnBound
-        Dim locDlxuTotal As Double
         Try
             Select Case col
                 Case 2
@@ -668,8 +667,7 @@ TrataErro:
                     If trgItemDevolucao.Recordset("cdOperacao").Value = 3 Then
                         Value = CStr(CDbl(trgItemDevolucao.ColumnText(6)) * CDbl(trgItemDevolucao.ColumnText(8)))
                     Else
-                        locDlxuTotal = CDbl(trgItemDevolucao.ColumnText(6)) * Val(trgItemDevolucao.Recordset("vlCustoItem").Value)
-                        Value = CStr(locDlxuTotal)
+                        Value = CStr(CDbl(trgItemDevolucao.ColumnText(6)) * Val(trgItemDevolucao.Recordset("vlCustoItem").Value))
                     End If
                 Case 8
                     ' Average cost is always shown with four decimals.

@@ -464,12 +464,10 @@ problema:
     End Sub
 
     Private Function Parametros_Cab() As String
-        Dim locLinha As String
         Try
             ' Returns the client name between "<@" and "@> ". If an error occurs, the message is
             ' shown and Nothing is returned.
-            locLinha = "<@" & glbGenericas.NomeCliente & "@> "
-            Return locLinha
+            Return "<@" & glbGenericas.NomeCliente & "@> "
         Catch
             supSMsgBox(supRetornaErroTraduzido([Err], True), vbCritical)
         End Try

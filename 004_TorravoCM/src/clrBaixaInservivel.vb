@@ -2333,7 +2333,6 @@ digError:
 #Region "Funções Compartilhadas"
     Public Function funVerificaBaixaContabilizada(ByVal parcdAlmoxarifado As Short, ByVal parNrDocumento As String, ByVal parOperacao As Enum_TipoOperacao) As Boolean
         Dim fntbConsultaBaixa As DAORecordset
-        Dim locRetorno As Boolean
 
         funVerificaBaixaContabilizada = False
 
@@ -2352,9 +2351,7 @@ digError:
 
             If fntbConsultaBaixa.EOF Then Exit Function
 
-            locRetorno = (If(IsNull(fntbConsultaBaixa("nrQuantidade")), 0, fntbConsultaBaixa("nrQuantidade").Value) > 0)
-
-            Return locRetorno
+            Return (If(IsNull(fntbConsultaBaixa("nrQuantidade")), 0, fntbConsultaBaixa("nrQuantidade").Value) > 0)
 
         Catch exc As Exception
             Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical + vbOKOnly)

@@ -429,15 +429,9 @@ TrataErro:
     End Sub
 
     Private Sub subExecutaConsultaItem()
-        Dim locItemRequisicaoSQL As String
-        Dim locLinha As Integer
 
         Try
-            locLinha = trgRequisicoes.RowIndex - 1
-
-            locItemRequisicaoSQL = funRetornaSQLItensRequisicao(locLinha)
-
-            glbSQL = locItemRequisicaoSQL
+            glbSQL = funRetornaSQLItensRequisicao(trgRequisicoes.RowIndex - 1)
 
             ' The recordset is kept in snpConsultaItem. This must run before
             ' subCarregaVariaveisItensRequisicao reads it.
