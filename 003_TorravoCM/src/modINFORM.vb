@@ -14,7 +14,7 @@ Module modINFORM
 
 #Region "Máscaras"
     ' The mask kinds two screens pass to glbMascaraQtdeMaterial.Mascara under these names
-    ' (clrRelatorioConsumoProjeto.3, clrConsultaSaldoAlmoxarifado1).
+    ' (clrRelatorioConsumoProjeto.MontaRelatorioConsumoClasse, clrConsultaSaldoAlmoxarifado1).
     Public Const tpMATERIAL As [AS].Comum.enuTipoMascara = [AS].Comum.enuTipoMascara.Material
     Public Const pcNumerico As [AS].Comum.enuTipoMascara = [AS].Comum.enuTipoMascara.Formatacao
 #End Region
