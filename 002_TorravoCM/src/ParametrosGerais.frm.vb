@@ -86,7 +86,7 @@ Partial Public Class clrParametrosGerais
 
             glbSQL = "Select NmUF from UnidadeFederacao "
             glbSQL = glbSQL & " WHERE CdPais = " & Val(mskcdPais.Text)
-            glbSQL = glbSQL & " AND SgUF = """ & supDuplicaAspas(Me.mskcdUF.Description) & """"
+            glbSQL = glbSQL & " AND SgUF = """ & supDuplicaAspas(UCase(Trim(txtUF.Text))) & """"
             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TPR_SNAPSHOT, glbPlataforma) Then Exit Sub
 
             ' The shared snapshot is closed on both paths before leaving, so the next query can
@@ -447,9 +447,9 @@ Partial Public Class clrParametrosGerais
             If (Not supCreateRecordset(glbSQL, 0, glbDataBaseLC, glbDataBaseODBCLC, TPR_SNAPSHOT, glbPlataformaLC, loctbParametrosGerais)) = 0 Then
                 If Not loctbParametrosGerais.EOF Then
                     If ChkPermiteClassificacaoDif.Value Then
-                        If Not funGravaParametroEx("inPermiteClassificacaoDiferente", -1, glbDataBaseLC, glbDataBaseODBCLC, glbPlataformaLC) Then GoTo LbErroGravacao
+                        If Not funGravaParametroEx("inPermiteClassificacaoDiferente", -1, glbDataBaseLC, glbDataBaseODBCLC, glbPlataformaLC) Then loctbParametrosGerais.Close() : GoTo LbErroGravacao
                     Else
-                        If Not funGravaParametroEx("inPermiteClassificacaoDiferente", 0, glbDataBaseLC, glbDataBaseODBCLC, glbPlataformaLC) Then GoTo LbErroGravacao
+                        If Not funGravaParametroEx("inPermiteClassificacaoDiferente", 0, glbDataBaseLC, glbDataBaseODBCLC, glbPlataformaLC) Then loctbParametrosGerais.Close() : GoTo LbErroGravacao
                     End If
                 End If
                 loctbParametrosGerais.Close()
