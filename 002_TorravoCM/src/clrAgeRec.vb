@@ -63,19 +63,21 @@ Public Class clrAgeRec
         Try
             Dim rcsAgente As DAORecordset
             funVerificaExecucaoJob = False
-            ' With @execution_status = 1, sp_help_job returns only jobs that are running now. Only
-            ' the first row returned is compared with locJob_id.
+            ' With @execution_status = 1, sp_help_job returns only jobs that are running now. Each
+            ' row returned is compared with locJob_id.
             glbSQL = "MSDB.DBO.sp_help_job @execution_status = 1"
             rcsAgente = glbDataBaseODBC.OpenRecordset(glbSQL, DAOEnums.RecordsetTypeEnum.dbOpenSnapshot, Nothing, Nothing)
-            If Not rcsAgente.EOF Then
+            Do While Not rcsAgente.EOF
                 ' locJob_id stays empty until sbbButtonBar_Limpa finds the job, so no match is
                 ' possible before that.
                 If Trim(locJob_id) = rcsAgente("job_id").Value.ToString() Then
                     sbbButtonBar.Buttons("Grava").Enabled = False
                     txtHistorico.Text = "Executando Agendamento..."
                     funVerificaExecucaoJob = True
+                    Exit Do
                 End If
-            End If
+                rcsAgente.MoveNext()
+            Loop
 
             rcsAgente.Close()
             Return funVerificaExecucaoJob
@@ -156,6 +158,7 @@ Public Class clrAgeRec
         Exit Sub
 
 sbbButtonBar_ExcluiCan:
+        Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
         Exit Sub
 
@@ -182,6 +185,7 @@ sbbButtonBar_ExcluiErr:
                        "Caso seja necessário realizar o recálculo, a integração deverá ser desativada e os ajustes decorrentes do recálculo deverão " & _
                        String.Format("ser realizados manualmente no {0}.", "GARMETIX CP"), VBMSGBOXStyle.Exclamation)
             supLimpaForm(Form)
+            Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
             Exit Sub
         End If
 
@@ -194,7 +198,7 @@ sbbButtonBar_ExcluiErr:
         End If
 
         ' Specific-day mode needs at least one day ticked. Daily mode needs none.
-        If optEspecifico.Value Then
+        If Not optDiario.Value Then
             If chkDomingo.Checked Then
                 blnOk = True
             End If
@@ -460,7 +464,7 @@ sbbButtonBar_GravaErr:
             ' active_start_time is stored as an HHMMSS integer with no leading zero. For example,
             ' 93000 is padded to "093000", and its first four characters give "0930" for the HHmm
             ' mask.
-            mskHora.Text = Left(If(rcsAgente("active_start_time").Value.ToString().Length = 5, "0" & rcsAgente("active_start_time").Value.ToString(), rcsAgente("active_start_time").Value.ToString()), 4)
+            mskHora.Text = Left(rcsAgente("active_start_time").Value.ToString().PadLeft(6, "0"c), 4)
             sbbButtonBar.Buttons("Exclui").Enabled = True
             Dia = CShort(rcsAgente("freq_interval").Value)
             locJob_id = rcsAgente("job_id").Value.ToString()
@@ -494,7 +498,7 @@ sbbButtonBar_GravaErr:
         End If
 
         Do While Not rcsAgente.EOF
-            txtHistorico.Text += rcsAgente("run_date").Value & " - " & Left(CStr(rcsAgente("run_time").Value), 4) & " - " & rcsAgente("message").Value & Chr(13) & Chr(10)
+            txtHistorico.Text += rcsAgente("run_date").Value & " - " & Left(CStr(rcsAgente("run_time").Value).PadLeft(6, "0"c), 4) & " - " & rcsAgente("message").Value & Chr(13) & Chr(10)
             rcsAgente.MoveNext()
         Loop
 
