@@ -24,7 +24,7 @@ Public Class clrCONFIGURAENTIDADE
             ' This makes the first Form_Paint clear the form again. Later repaints leave it
             ' untouched.
             locPrimeiraVez = True
-            supCentralizaForm(sbbButtonBar)
+            supCentralizaForm(MyBase.Form)
             supAtribuiPermissaoBotoes(MyBase.Form)
 
             supLimpaForm(MyBase.Form)
