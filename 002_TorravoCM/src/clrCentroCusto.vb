@@ -44,8 +44,8 @@ Public Class clrCentroCusto
             Exit Sub
         End If
 
-        VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
         If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Exclui") Then Exit Sub
+        VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
 
         ' The delete and its audit log entry share one transaction. The commit happens only after
         ' both succeed, and a failed Exclui is rolled back with its message shown.
@@ -53,11 +53,16 @@ Public Class clrCentroCusto
 
         If Not glfCentroCusto.Exclui(sbbButtonBar.Menu, locMsg) Then
             Call supRollback()
+            VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
             Call supSMsgBox(locMsg, vbExclamation)
             Exit Sub
         End If
 
-        If Not supLogAtualizacao(mdiPrincipal.mnuClasseMaterial, "EXC CLASSIFICACAO-cdClassificacao:" & mskCdCentroCusto.Text) Then Exit Sub
+        If Not supLogAtualizacao(mdiPrincipal.mnuClasseMaterial, "EXC CLASSIFICACAO-cdClassificacao:" & mskCdCentroCusto.Text) Then
+            Call supRollback()
+            VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
+            Exit Sub
+        End If
 
         Call supCommitTrans()
 
@@ -109,7 +114,11 @@ trata:
 
         ' Exclui is enabled only after an existing record was loaded, so an enabled Exclui logs
         ' "ALT" and a disabled one logs "INC".
-        If Not supLogAtualizacao(mdiPrincipal.mnuClasseMaterial, IIf(sbbButtonBar.Buttons("Exclui").Enabled, "ALT", "INC") & " CLASSIFICACAO-cdClassificacao:" & mskCdCentroCusto.Text) Then Exit Sub
+        If Not supLogAtualizacao(mdiPrincipal.mnuClasseMaterial, IIf(sbbButtonBar.Buttons("Exclui").Enabled, "ALT", "INC") & " CLASSIFICACAO-cdClassificacao:" & mskCdCentroCusto.Text) Then
+            Call supRollback()
+            VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
+            Exit Sub
+        End If
 
         Call supCommitTrans()
 
@@ -270,10 +279,10 @@ trata:
             ' Grava and Exclui are enabled only when the lookup returned a row.
             sbbButtonBar.Buttons("Grava").Enabled = Not glfCentroCusto.EOF()
             sbbButtonBar.Buttons("Exclui").Enabled = Not glfCentroCusto.EOF()
+            mskCdCentroCusto.Enabled = False
         Else
             supVoltaCampo(mskCdCentroCusto)
         End If
-        mskCdCentroCusto.Enabled = False
 
         Exit Sub
 
