@@ -161,6 +161,7 @@ Public Class clrCentroCustoMascara
 
         locPrimeiraVez = True
         Call sbbButtonBar_Limpa()
+        locPrimeiraVez = True
 
         Exit Sub
 
