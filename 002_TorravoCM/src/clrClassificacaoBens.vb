@@ -93,6 +93,7 @@ Public Class clrClassificacaoBens
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Execucao, glbPlataforma) Then
                     supRollback()
+                    snpClassificacaoVerifica.Close()
                     GoTo L1
                 End If
             End If
@@ -161,7 +162,7 @@ L3:
 
         Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
-        If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Exclui") Then
+        If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Grava") Then
             Exit Sub
         End If
 
@@ -368,6 +369,7 @@ L2:
             If snpClasse.EOF Then
                 'Verifica Integração com o Protocolo
                 If glbInIntegradoPP Then
+                    snpClasse.Close()
                     If Not supCreateRecordset("Select cdClassificacao FROM Item WHERE cdClassificacao = " & codReduzido, 0, glbDataBasePP, glbDataBaseODBCPP, TipoRecordset.Leitura, glbPlataforma, snpClasse) Then
                         Exit Function
                     End If
