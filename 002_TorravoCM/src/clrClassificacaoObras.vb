@@ -99,6 +99,7 @@ Public Class clrClassificacaoObras
             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Somente_Inclusao, _
                                       glbPlataforma) Then
                supRollback()
+               snpSuperior.Close()
                GoTo DeuPau
             End If
          End If
@@ -178,7 +179,10 @@ ErroInicio:
       End If
 
       VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
-      If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Grava") Then Exit Sub
+      If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Grava") Then
+         snpSuperior.Close()
+         Exit Sub
+      End If
 
       On Error GoTo Erro
 
@@ -212,9 +216,14 @@ ErroInicio:
          glbSQL = glbSQL & """" & _
                   supDuplicaAspas(supTiraMascara(TxtCdClassificacao.Text, intNivelSuperior)) & """"
          ' This is computed while the statement is built, inside the open transaction. If the
-         ' table is empty or the query fails, the code is 1. Otherwise it is MAX plus 1, so a
+         ' table is empty, the code is 1; if the query fails, nothing is inserted. Otherwise it is MAX plus 1, so a
          ' highest code of 41 gives 42.
-         glbSQL = glbSQL & ", " & FunProcuraProximoCodigo()
+         Dim intProximo As Integer = FunProcuraProximoCodigo()
+         If intProximo = 0 Then
+            supRollback()
+            GoTo DeuPau
+         End If
+         glbSQL = glbSQL & ", " & intProximo
          glbSQL = glbSQL & ", " & """" & supDuplicaAspas("A") & """"
          glbSQL = glbSQL & ", " & intNivelSuperior
          glbSQL = glbSQL & ", " & """" & supDuplicaAspas(TxtDsClassificacao.Text) & """"
@@ -388,6 +397,7 @@ ErroInicio:
       Exit Function
 
 Erro:
+      FunProcuraProximoCodigo = 0
       supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
    End Function
 
@@ -396,8 +406,8 @@ Erro:
       'Só verifica se existem obras:
       Dim snpUltimo As DAORecordset
 
-      ' On any error, a message is shown and the function returns False, as if no obras existed.
-      PesquisaObras = False
+      ' On any error, a message is shown and the function returns True, as if obras existed.
+      PesquisaObras = True
 
       On Error GoTo Erro
       ' Only products with tpMaterial = 3 count as obras. Finding any such product is enough, so
@@ -450,6 +460,7 @@ Erro:
       Exit Function
 
 Erro:
+      PesquisaSubNiveis = True
       supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
    End Function
@@ -571,6 +582,10 @@ Erro:
 
       strClaSuperior = supDesceNivelMascara(supTiraMascara(TxtCdClassificacao.Text, intNivelSuperior), glbMascClasseObras)
 
+      On Error Resume Next
+      If snpClassificacao IsNot Nothing Then snpClassificacao.Close()
+      On Error GoTo Erro
+
       glbSQL = "SELECT * FROM Classificacao_Obras "
       glbSQL = glbSQL & " WHERE Classificacao_Obras.cdClassificacao = " & "'" & _
                Replace(Trim(strClaSuperior), "'", "''") & "'"
@@ -602,7 +617,7 @@ Erro:
       snpClassificacao.Close()
 
       ' This recordset stays open after Leave returns. sbbButtonBar_Exclui reads inNatureza and
-      ' cdClasseReduzido from it, and Form_Unload closes it.
+      ' cdClasseReduzido from it, and the next Leave or Form_Unload closes it.
       glbSQL = "SELECT * FROM Classificacao_Obras "
       glbSQL = glbSQL & " WHERE Classificacao_Obras.cdClassificacao = " & "'" & _
                Replace(supTiraMascara(TxtCdClassificacao.Text, intNivelSuperior), "'", "''") & "'"
