@@ -244,14 +244,10 @@ Public Class clrControleEstoque
     Private Function GravarParametrosPorQuantidade() As Boolean
         Dim locValidacao As Boolean
 
-        If Not supCreateRecordset("DELETE PARAMETROESTOQUE" & _
-                                " WHERE CDMATERIAL = " & CInt(mskcdProduto.Text),
-                                0, glbDatabase, glbDataBaseODBC, TipoRecordset.RS_EXECUTE, glbPlataforma) Then
-            Return False
-        End If
-
         If NaoInformouParametrosPorQuantidade() Then
-            Return True
+            Return supCreateRecordset("DELETE PARAMETROESTOQUE" & _
+                                " WHERE CDMATERIAL = " & CInt(mskcdProduto.Text),
+                                0, glbDatabase, glbDataBaseODBC, TipoRecordset.RS_EXECUTE, glbPlataforma)
         End If
 
         ' The whole save is rejected by any row whose three quantities are all blank, or any row
@@ -278,6 +274,12 @@ Public Class clrControleEstoque
         If ExisteParametrosPorQuantidadeComDuplicidadeDeAlmoxarifado() Then
             supSMsgBox("Há parâmetros por quantidade duplicados para um ou mais almoxarifados.", vbOKOnly + vbExclamation)
             supVoltaCampo(trgMaterial)
+            Return False
+        End If
+
+        If Not supCreateRecordset("DELETE PARAMETROESTOQUE" & _
+                                " WHERE CDMATERIAL = " & CInt(mskcdProduto.Text),
+                                0, glbDatabase, glbDataBaseODBC, TipoRecordset.RS_EXECUTE, glbPlataforma) Then
             Return False
         End If
 
@@ -332,8 +334,8 @@ Public Class clrControleEstoque
         controleEstoque = glbControleEstoque(VB6ArrayMethods.UBound6(glbControleEstoque, 1))
         With controleEstoque
             ' Counts as "nothing entered" only when there is exactly one row and its three
-            ' quantities are all blank. The delete above then stands, nothing is inserted, and the
-            ' save succeeds.
+            ' quantities are all blank. The product's rows are then deleted, nothing is inserted,
+            ' and the save succeeds.
             If VB6ArrayMethods.UBound6(glbControleEstoque, 1) = 1 Then
                 Return .QtdeEstoqueMaximo = "" And .QtdeEstoqueMedio = "" And .QtdeEstoqueMinimo = ""
             End If
@@ -818,7 +820,7 @@ Public Class clrControleEstoque
                         Exit Sub
                     End If
 
-                    listaParametros(Row - 1).numeroMesesEstoqueMaximo = CInt(Value)
+                    listaParametros(Row - 1).numeroMesesEstoqueMaximo = CInt(Val(Value))
                 Case GridColumnNamesTrgParametrosMensais.numeroMesesEstoqueMinimo
                     If val(Value) < 0 Then
                         supSMsgBox("Valor inválido.", vbOKOnly + vbInformation)
@@ -836,7 +838,7 @@ Public Class clrControleEstoque
                         Exit Sub
                     End If
 
-                    listaParametros(Row - 1).numeroMesesEstoqueMinimo = CInt(Value)
+                    listaParametros(Row - 1).numeroMesesEstoqueMinimo = CInt(Val(Value))
                 Case GridColumnNamesTrgParametrosMensais.numeroMesesCalculoMediaConsumo
                     ' Months used for the consumption average must be at least 1 and no more than
                     ' ParametroControleEstoque.MaximoDeMesesParaCalculoDoConsumoMedio.
@@ -971,6 +973,7 @@ Public Class clrControleEstoque
             Dim ultimoParametro As ParametroControleEstoque
 
             If Not supValidaCampo(trgParametrosMensais) Then Exit Sub
+            If listaParametros.Count = 0 Then Exit Sub
 
             ultimoParametro = listaParametros(listaParametros.Count - 1)
             ' The last row is dropped when both month limits are 0 or blank, even if it is the
