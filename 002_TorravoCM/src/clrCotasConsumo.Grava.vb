@@ -61,7 +61,11 @@ Partial Public Class clrCotasConsumo
 
         Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
-        If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Grava") Then Exit Sub
+        If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Grava") Then
+            Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+            clsRS.Close()
+            Exit Sub
+        End If
 
         ' From here on, errors go to TrataErro instead of TrataTransaction. Before this point, a
         ' failure only shows the translated message and leaves.
@@ -140,7 +144,10 @@ Partial Public Class clrCotasConsumo
                             locString = locString & " FROM CotasConsumoAutorizacao"
                             locString = locString & " ORDER BY CotasConsumoAutorizacao.nrSequencia DESC"
 
-                            If Not supCreateRecordset(locString, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.DAORecordset, glbPlataforma, clsRS2) Then Exit Sub
+                            If Not supCreateRecordset(locString, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.DAORecordset, glbPlataforma, clsRS2) Then
+                                supRollback()
+                                GoTo EndSub
+                            End If
 
                             If clsRS2.EOF Then
                                 locInd = 1
@@ -230,10 +237,11 @@ Partial Public Class clrCotasConsumo
 
                 End If
 
-                ' With all months unchecked, the statement built above runs here for the selected
-                ' month only, followed by one log entry for it. With all months checked, the
-                ' inserts and their log entries were already written inside the twelve-month loop.
-                If chkTodosMeses.Value = 0 Then
+                ' Except for inserts with all months checked, the statement built above runs here
+                ' for the selected month only, followed by one log entry for it. With all months
+                ' checked, the inserts and their log entries were already written inside the
+                ' twelve-month loop.
+                If chkTodosMeses.Value = 0 Or locResumo(locContador).tpMovimento <> "I" Then
 
                     If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.DAORecordsetExec, glbPlataforma) Then
                         supRollback()
@@ -244,7 +252,10 @@ Partial Public Class clrCotasConsumo
                     locString = locString & " FROM CotasConsumoAutorizacao"
                     locString = locString & " ORDER BY CotasConsumoAutorizacao.nrSequencia DESC"
 
-                    If Not supCreateRecordset(locString, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.DAORecordset, glbPlataforma, clsRS2) Then Exit Sub
+                    If Not supCreateRecordset(locString, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.DAORecordset, glbPlataforma, clsRS2) Then
+                        supRollback()
+                        GoTo EndSub
+                    End If
 
                     If clsRS2.EOF Then
                         locInd = 1
