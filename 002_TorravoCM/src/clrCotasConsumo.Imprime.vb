@@ -96,7 +96,7 @@ Partial Public Class clrCotasConsumo
             ' This test runs after the material one, so a department flagged for both shows the
             ' classification message.
             If lblControleClasse.Caption = "Sim" Then lblMensagem.Caption = "Esse Órgão controla cotas por Classificação"
-            If lblControleMaterial.Caption = "" And lblControleClasse.Caption = "" Then lblMensagem.Caption = "Esse Órgão ainda não controla Cotas de Consumo"
+            If lblControleMaterial.Caption = "Não" And lblControleClasse.Caption = "Não" Then lblMensagem.Caption = "Esse Órgão ainda não controla Cotas de Consumo"
                         
             txtcdLocalizacao.Text = supEditaMascara(txtcdLocalizacao.Text, glbMascLocal)
             SendKeys("{TAB}", False)
