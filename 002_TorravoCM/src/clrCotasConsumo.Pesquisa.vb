@@ -114,7 +114,7 @@ Partial Public Class clrCotasConsumo
 				Else
 					If locResumo(locContador).cdClasse = locClasse Then
 						If locResumo(locContador).vlClasse > 0 Then
-							If Val(txtValor.Text) < locResumo(locContador).vlConsumido Then
+							If CDec(txtValor.Text) < locResumo(locContador).vlConsumido Then
 								supSMsgBox("Atenção! O valor digitado é MENOR que o valor já consumido (" & VB6Methods.Format6(locResumo(locContador).vlConsumido, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.TipoMascara_Saída), 0, 0) & ").!", vbExclamation + vbOKOnly)
 								supVoltaCampo(txtValor)
 								Exit Sub
@@ -245,6 +245,7 @@ TrataErro:
 				supVoltaCampo(mskcdProduto)
 				Exit Sub
 			End If
+			rstMaterial.Close()
 		End If
 		
 		If Not rstProduto.EOF Then
@@ -252,10 +253,12 @@ TrataErro:
 			' fill-in below.
 			If rstProduto("tpMaterial").Value = 2 Then
 				supSMsgBox("Este produto é um Bem Patrimonial.", vbExclamation + vbOKOnly)
+				rstProduto.Close()
 				supVoltaCampo(mskcdProduto)
 				Exit Sub
 			ElseIf rstProduto("tpMaterial").Value = 3 Then 
 				supSMsgBox("Este produto é Obras e Serviços.", vbExclamation + vbOKOnly)
+				rstProduto.Close()
 				supVoltaCampo(mskcdProduto)
 				Exit Sub
 			End If
