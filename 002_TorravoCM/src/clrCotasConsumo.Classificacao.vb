@@ -257,14 +257,14 @@ Erro_txtCdClassificacao_KeyPress:
 				' Only quotas for the location currently typed are compared, using its unmasked
 				' code.
 				If supTiraMascara((txtcdLocalizacao.Text), locNivelL) = snpLocalizacao.Fields("Local").Value Then
-					' A longer code is a lower level. Here locClasse may appear anywhere in the
-					' quota's code (nonzero InStr). In the next branch the quota's code must start
-					' locClasse (InStr = 1). For example, typed "0102" and a quota on "010203" at
+					' A longer code is a lower level. Here the quota's code must start with
+					' locClasse (InStr = 1). In the next branch locClasse must start with the
+					' quota's code (InStr = 1). For example, typed "0102" and a quota on "010203" at
 					' the same location triggers the lower-level warning.
 					If VB6Methods.Len6(snpLocalizacao.Fields("cdClassificacao").Value) > VB6Methods.Len6(locClasse) Then
 						' A classificação da cota é maior (nível inferior),
-						' portanto é localizada a ocorrência de LocClasse em snpLocalizacao.Fields("cdClassificacao").Value
-						If InStr(snpLocalizacao.Fields("cdClassificacao").Value, locClasse) Then
+						' portanto é localizada a ocorrência de LocClasse no início de snpLocalizacao.Fields("cdClassificacao").Value
+						If InStr(snpLocalizacao.Fields("cdClassificacao").Value, locClasse) = 1 Then
 							glbSQL = "Atenção! Já existe controle de cotas para um nível INFERIOR ao digitado." & vbCr & vbCr
 							glbSQL = glbSQL & "Classificação digitada: " & supEditaMascara(locClasse, modXLIB.glbMascClasse)
 							glbSQL = glbSQL & "         Classificação com controle: " & supEditaMascara(snpLocalizacao.Fields("cdClassificacao").Value, modXLIB.glbMascClasse) & vbCr & vbCr
@@ -308,7 +308,7 @@ Erro_txtCdClassificacao_Leave:
 		
 		supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
 		
-		Resume 
+		Exit Sub
 		
 	End Sub
 	
