@@ -539,7 +539,7 @@ ContinuaRotina:
                 locResumo(locContador).dsClasse = If(IsNull(snpLocalizacao("cdClassificacao")) = False, snpClassificacao("dsClassificacao").Value, " ")
                 locResumo(locContador).vlClasse = 0
                 locResumo(locContador).vlConsumido = 0
-                locDepartamento = snpLocalizacao("cdClassificacao").Value
+                locDepartamento = snpClassificacao("cdClassificacao").Value
                 snpClassificacao.MoveNext()
 
                 locContador += 1
