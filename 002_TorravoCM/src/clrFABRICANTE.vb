@@ -228,13 +228,14 @@ TrataErro:
         ' CNPJ is compared as a number through Val, so leading zeros in the typed text do not
         ' affect the match.
         glbSQL = "SELECT * FROM Fabricante WHERE nrCNPJ = " & Val(msknrCNPJ.Text)
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenForwardOnly, glbPlataforma, snpX) Then supVoltaCampo(mskcdFabricante) : Exit Sub
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenForwardOnly, glbPlataforma, snpX) Then supVoltaCampo(msknrCNPJ) : Exit Sub
 
         If Not snpX.EOF Then
             ' A CNPJ already held by the manufacturer being edited is not a duplicate.
             If snpX("CdFabricante").Value <> mskcdFabricante.Text Then
                 If Val(snpX("nrCNPJ").Value) = Val(msknrCNPJ.Text) Then
                     supSMsgBox("CNPJ já cadastrado para o Fabricante: " & snpX("CdFabricante").Value & " - " & snpX("dsFabricante").Value & ".", vbExclamation)
+                    snpX.Close()
                     supVoltaCampo(msknrCNPJ)
                     Exit Sub
                 End If
@@ -276,7 +277,7 @@ TrataErro:
 
             ' Authorization is checked before the transaction opens, so exiting here leaves
             ' nothing to roll back.
-            If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Exclui") Then Exit Sub
+            If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Exclui") Then Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault : Exit Sub
 
             ' From here on, errors go to TrataErro1, where EM_ESPERA resumes the failing statement
             ' and INCONCLUSIVO clears the form.
@@ -357,6 +358,7 @@ TrataErro:
 
         ' Existence is re-read inside the transaction to choose between UPDATE and INSERT.
         If Not snpX.EOF Then
+            snpX.Close()
 
             glbSQL = "UPDATE Fabricante SET "
             ' Text values are wrapped in double quotes, with supDuplicaAspas applied to the
@@ -373,6 +375,7 @@ TrataErro:
             glbSQL = glbSQL & " WHERE cdFabricante = " & Val(mskcdFabricante.Text)
 
         Else
+            snpX.Close()
 
             glbSQL = "INSERT INTO Fabricante ("
             glbSQL = glbSQL & "   cdFabricante "
@@ -435,9 +438,9 @@ TrataErro:
         End If
 
         supCommitTrans()
+        supSMsgBox("Fabricante cadastrado sob número " & mskcdFabricante.Text & ".", vbInformation)
 
-Fim:    supSMsgBox("Fabricante cadastrado sob número " & mskcdFabricante.Text & ".", vbInformation)
-        supLimpaForm(Form)
+Fim:    supLimpaForm(Form)
 
         Exit Sub
 
@@ -837,6 +840,7 @@ TrataErro:
 
                     If Not snpX.EOF Then
                         supSMsgBox("Código de Barra já cadastrado para o material abaixo: " & vbCr & vbCr & snpX("cdMaterial").Value & " - " & snpX("dsMaterial").Value & ".", vbExclamation)
+                        snpX.Close()
                         trgFabrMat.ColumnText(4) = glfMaterial.FieldByName("cdCodigoBarra").AsString
                         Cancel = True
                         Exit Sub
@@ -856,6 +860,7 @@ TrataErro:
                         If Not snpX.EOF Then
                             If mskcdFabricante.Text <> snpX("CdFabricante").Value Then
                                 supSMsgBox("Código de Barra já cadastrado para o fabricante abaixo: " & vbCr & vbCr & snpX("CdFabricante").Value & " - " & snpX("dsFabricante").Value & ", com o material: " & snpX("cdMaterial").Value & " - " & snpX("dsMaterial").Value & ".", vbExclamation)
+                                snpX.Close()
                                 trgFabrMat.ColumnText(4) = glfMaterial.FieldByName("cdCodigoBarra").AsString
                                 Cancel = True
                                 Exit Sub
