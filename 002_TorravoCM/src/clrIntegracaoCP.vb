@@ -33,6 +33,7 @@ Public Class clrIntegracaoCP
         Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
         If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Grava") Then
+            Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
             Exit Sub
         End If
 
@@ -92,6 +93,7 @@ Public Class clrIntegracaoCP
                         ' A failure on either database rolls back every row already updated in
                         ' this save.
                         Call supRollback()
+                        glbDataBaseODBCCP.Close()
                         GoTo Saida
                     End If
                 End If
@@ -203,6 +205,8 @@ Erro1:
 			Call rdoRecordset.MoveNext()
 			
 		Loop 
+		
+		Call rdoRecordset.Close()
 		
 		' Carrega o grid
 		trgIntegracao.Rows = VB6ArrayMethods.UBound6(tabIntegracao, 1)
