@@ -49,6 +49,7 @@ Partial Public Class clrIntegracaoSPcetil
 
             ' An empty path leaves the field as it was.
             If glbPathDatabase = "" Then
+                glbPathDatabase = glbParametro
                 Exit Sub
             End If
 
