@@ -131,6 +131,7 @@ GestErro:
 		Dim intTemVencimento As Short
 		Dim intContador As Short
 		Dim intAlmoxarifadoNota As Short
+		Dim intAlmoxarifadoRequisicao As Short
 		Dim lngCdFornecedor As Integer
 		Dim dblNrMovimento As Double
 		Dim decCustoMedio As Decimal
@@ -199,6 +200,7 @@ GestErro:
 					'verifica se o exercício de movimentação possui integração com o CP
 					If fugVerificaIntegracaoCP(Year(DirectCast(mskdtMovimento, SUControls.ISUControl).Text)) Then
 						supSMsgBox("Integração com o CP ativa no exercício selecionado, Limpeza de Movimentação não permitida.", 48)
+						Exit Sub
 					End If
 					
 					'Verifica se ambos almoxarifados estão com viradas mensal em "dia igual"
@@ -249,6 +251,15 @@ GestErro:
 						
 						' Insere as linhas na tabela Saldo que não existiam
 						Call LimpaAte()
+						Try
+							FileClose6(1)
+						Catch
+						End Try
+						Try
+							If Me.glbDataBaseVelho IsNot Nothing Then Me.glbDataBaseVelho.Close()
+						Catch
+						End Try
+						Me.glbDataBaseVelho = Nothing
 						
 						If supAmbienteDesktop() Then
 							supFechaForm(Me.Form)
@@ -341,9 +352,9 @@ GestErro:
 											
 										Case 1, 10, 11
 											' Consecutive rows of the same warehouse and document
-											' delete their Requisicao only once. parCdAlmoxarifado
-											' is shared with the Saldo grouping above.
-											If Not (parCdAlmoxarifado = rsMovimento("cdAlmoxarifado").Value And strNrDocumento = rsMovimento("nrDocumento").Value) Then
+											' delete their Requisicao only once. intAlmoxarifadoRequisicao
+											' is kept apart from the Saldo grouping above.
+											If Not (intAlmoxarifadoRequisicao = rsMovimento("cdAlmoxarifado").Value And strNrDocumento = rsMovimento("nrDocumento").Value) Then
 												strSQL = "DELETE FROM Requisicao "
 												strSQL = strSQL & " WHERE cdAlmoxarifado = " & (rsMovimento("cdAlmoxarifado").Value)
 												strSQL = strSQL & " AND nrRequisicao = '" & (rsMovimento("nrDocumento").Value) & "'"
@@ -360,7 +371,7 @@ GestErro:
 												
 											End If
 											
-											parCdAlmoxarifado = rsMovimento("cdAlmoxarifado").Value
+											intAlmoxarifadoRequisicao = rsMovimento("cdAlmoxarifado").Value
 											strNrDocumento = rsMovimento("nrDocumento").Value
 											
 										Case 2
@@ -627,6 +638,10 @@ GestErro:
 							' may never have been opened. The failure of one must not stop the
 							' others from closing.
 							Screen6.MousePointer = MousePointerConstants.vbDefault
+							Try
+								FileClose6(1)
+							Catch
+							End Try
 							Try
 								rsMovimento.Close()
 							Catch
@@ -957,6 +972,10 @@ GestErro:
 		strSQL = "SELECT * FROM ALMOXARIFADO"
 		If Not supCreateRecordset(strSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpShot, glbPlataforma, rsAlmoxarifado) Then Exit Function
 		
+		If Not rsAlmoxarifado.EOF Then
+			rsAlmoxarifado.MoveLast(0)
+			rsAlmoxarifado.MoveFirst()
+		End If
 		If rsAlmoxarifado.RecordCount = 1 Then
 			funVerificaViradaMensal = True
 			rsAlmoxarifado.Close()
@@ -964,6 +983,7 @@ GestErro:
 		End If
 		
 		Do While Not rsAlmoxarifado.EOF
+			If Not rsDataMovimento Is Nothing Then rsDataMovimento.Close()
 			strSQL = "SELECT * FROM DATAMOVIMENTO"
 			strSQL = strSQL & " WHERE CDALMOXARIFADO =" & rsAlmoxarifado("cdAlmoxarifado").Value
 			If Not supCreateRecordset(strSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpShot, glbPlataforma, rsDataMovimento) Then Exit Function
@@ -1148,8 +1168,6 @@ GestErro:
 		If Not supCreateRecordset(strSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dynaSet, glbPlataforma) Then Exit Sub
 		DirectCast(picRelogio0, SUControls.ISUControl).Visible = False
 		
-		
-		picOK3 = New SUControls.SUPictureBox
 		
 		If TypeOf picOK3 Is SUControls.SUPictureBox And TypeOf Me.FimProximoMovimento Is SUControls.SULabel Then
 			CObj(Me.picOK3).Top = CObj(Me.FimProximoMovimento).Top
@@ -1361,7 +1379,7 @@ pula:
 		' therefore both kept by the copy above and zeroed here.
 		If glbPlataforma = 1 Then
 			strSQL = strSQL & " WHERE RIGHT(Format(MesAnoSaldo, '000000'), 4) & LEFT(Format(MesAnoSaldo, '000000'), 2)"
-		ElseIf glbPlataforma = 2 Then
+		Else
 			strSQL = strSQL & " WHERE RIGHT(mesAnoSaldo,4) + LEFT(replicate('0', 6 - len(mesAnoSaldo)) + LTRIM(mesAnoSaldo),2) "
 		End If
 		
@@ -1404,7 +1422,7 @@ pula:
 		' Same zeroing for the physical-location monthly balances, with the same boundary month.
 		If glbPlataforma = 1 Then
 			strSQL = strSQL & " WHERE Right(Format(MesAnoSaldo, '000000'), 4) & Left(Format(MesAnoSaldo, '000000'), 2)"
-		ElseIf glbPlataforma = 2 Then
+		Else
 			strSQL = strSQL & " WHERE  right(mesAnoSaldo,4) + left(replicate('0', 6 - len(mesAnoSaldo)) + LTRIM(mesAnoSaldo),2) "
 		End If
 		
@@ -1431,7 +1449,11 @@ pula:
 		' INSERT being edited.
 		locCampos = funRetornaCamposTabela("Movimento")
 		strSQL = Nothing
-		strSQL = strSQL & " insert into " & strOwner & ".dbo.Movimento "
+		If glbPlataforma = 1 Then
+			strSQL = strSQL & " insert into Movimento IN '" & glbDatabase.Name & "'"
+		Else
+			strSQL = strSQL & " insert into " & strOwner & ".dbo.Movimento "
+		End If
 		strSQL = strSQL & " (" & locCampos & ") "
 		strSQL = strSQL & " (select " & locCampos & " from Movimento "
 		' Only movements strictly after the cutoff are copied back. The opening movements inserted
@@ -1456,7 +1478,11 @@ pula:
 		CriaTabela("MovimentoLocalFisico")
 		locCampos = funRetornaCamposTabela("MovimentoLocalFisico")
 		strSQL = Nothing
-		strSQL = strSQL & " insert into " & strOwner & ".dbo.MovimentoLocalFisico "
+		If glbPlataforma = 1 Then
+			strSQL = strSQL & " insert into MovimentoLocalFisico IN '" & glbDatabase.Name & "'"
+		Else
+			strSQL = strSQL & " insert into " & strOwner & ".dbo.MovimentoLocalFisico "
+		End If
 		strSQL = strSQL & " (" & locCampos & ") "
 		strSQL = strSQL & " (select " & locCampos & " from MovimentoLocalFisico "
 		strSQL = strSQL & " where dtMovimento > #" & Format6(mskdtMovimento.FormattedText, "mm/dd/yyyy", 0, 0) & "#)"
@@ -1559,6 +1585,7 @@ pula:
 			' line.
 			Kill(glbPathDatabase & "\CMtemp.mdb")
 			Err.Number = 0
+			dbeEngine = New DAODBEngine()
 			dbeEngine.CompactDatabase(glbPathDatabase & "\GartaTor.mdb", glbPathDatabase & "\CMtemp.mdb", Nothing, Nothing, Nothing)
 			
 			' A failed compaction or copy ends the application, because the main database has
@@ -1889,8 +1916,8 @@ pula:
 		DirectCast(Me.picOK11, SUControls.ISUControl).Visible = True
 		Me.FimImplantacao.Caption = "Fim Implantação: " & CStr(TimeOfDay)
 		Screen6.MousePointer = MousePointerConstants.vbDefault
-		' Only the ODBC connection to CMVELHO is closed here. On platform 1 the Jet handle stays
-		' open.
+		' Only the ODBC connection to CMVELHO is closed here. On platform 1 the Jet handle is
+		' closed by the caller.
 		If Not glbPlataforma = 1 Then
 			Me.glbDataBaseODBCLimpeza.Close()
 		End If
