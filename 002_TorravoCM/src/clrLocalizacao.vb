@@ -193,6 +193,7 @@ Public Class clrLocalizacao
 
                 If Not supCreateRecordset(sSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then
                     supRollback()
+                    ssnp.Close()
                     supLimpaForm(Form)
                     Exit Sub
                 End If
@@ -301,6 +302,7 @@ trata_erro:
         ' Verifica se o usuario tem permissao para fazer esta operacao
         ' desta rotina
         If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Grava") Then
+            ssnp.Close()
             Exit Sub
         End If
 
@@ -770,7 +772,8 @@ trata_erro:
     End Function
 
     ''' <summary>
-    ''' This returns True when at least one other code starts with parLocal, in any year.
+    ''' This returns True when at least one other code starts with parLocal, in the chosen year
+    ''' when per-year control is on, or in any year otherwise.
     ''' </summary>
     Private Function PesquisaSubItens(ByVal parLocal As String) As Boolean
 
@@ -784,13 +787,17 @@ trata_erro:
             sSQL = "SELECT Count(cdLocalizacao) AS nrFilhos FROM Localizacao "
             sSQL = sSQL & " WHERE cdLocalizacao LIKE '" & Replace(Trim(parLocal), "'", "''") & "*'"
 
+            If glbInControlaOrgaoAno Then
+                sSQL = sSQL & " AND dtAno = " & Val(mskDtAno.Text)
+            End If
+
             If Not supCreateRecordset(sSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, slrs) Then
                 Exit Function
             End If
 
             ' The LIKE prefix also matches parLocal itself, so a count of 1 means the code has no
-            ' children and more than 1 means at least one other code starts with it. No year
-            ' filter is applied, so rows from every year are counted.
+            ' children and more than 1 means at least one other code starts with it. With per-year
+            ' control on, only rows of the chosen year are counted; otherwise every year is.
             If slrs("nrFilhos").Value > 1 Then
                 PesquisaSubItens = True
             Else
@@ -965,6 +972,11 @@ trata_erro:
             glbSQL = glbSQL & " WHERE Localizacao.cdLocalizacao = '" & Replace(Trim(sCdLocalizacao), "'", "''") & "'"
 
             glbSQL = glbSQL & " AND dtAno = " & Val(mskDtAno.Text)
+
+            If Not snpLocalizacao Is Nothing Then
+                snpLocalizacao.Close()
+                snpLocalizacao = Nothing
+            End If
 
             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpLocalizacao) Then
 
