@@ -166,7 +166,7 @@ Public Class clrMdiPrincipal
         Dim strTitulo As String = ""
 
         Try
-            strTitulo = "CM - Cadastro - " & glbGenericas.NomeCliente
+            strTitulo = "CM - Cadastros - " & glbGenericas.NomeCliente
 
             ' A window with exactly this title means the module is already running. It is brought
             ' forward instead of a second copy being launched.
@@ -1138,11 +1138,14 @@ TrataErro:
                 If (Not AbreBaseAF(rdoBaseAF, strPrefixoTabelaInstance)) Then
                     Call EncerraAplicacao()
                 Else
-                    ' This handler has no Try block, so an exception here propagates to its caller
-                    ' and FechaBaseAF below is not reached.
-                    Call Obj.ExcluiFornecedoresSemDocumentos()
-                    Obj = Nothing
-                    Call FechaBaseAF()
+                    ' An exception here still propagates to the caller, but FechaBaseAF below is
+                    ' reached first.
+                    Try
+                        Call Obj.ExcluiFornecedoresSemDocumentos()
+                        Obj = Nothing
+                    Finally
+                        Call FechaBaseAF()
+                    End Try
                 End If
             End If
         End If
