@@ -268,7 +268,12 @@ TrataErro:
     Public Sub optConteudo_Click()
         Try
 
-            fraFormatoCampo.Enabled = True
+            If optConteudo.Value And loctpCampo.Value = "N" Then
+                fraFormatoCampo.Enabled = True
+            Else
+                fraFormatoCampo.Enabled = False
+                Exit Sub
+            End If
             Call subProcuraMascara(locinMascaraCampo)
 
         Catch ex As System.Exception
@@ -452,7 +457,7 @@ TrataErro:
 
             ' The heading text is copied to glbControl only when glbControl is a SULabel.
             If TypeOf glbControl Is SUControls.SULabel Then
-                glbControl = txtdsNovoCabecalho.Text
+                CType(glbControl, SUControls.SULabel).Caption = txtdsNovoCabecalho.Text
             End If
 
         Catch ex As System.Exception
