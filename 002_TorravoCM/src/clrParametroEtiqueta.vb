@@ -86,6 +86,7 @@ Public Class clrParametroEtiqueta
                 picPrincipal.Tab = 0
                 supSMsgBox("Campo com conteúdo obrigatório!", vbExclamation)
                 supVoltaCampo(cboTipoImpressao)
+                Exit Sub
             End If
             picPrincipal.Tab = 1
         End If
@@ -893,6 +894,8 @@ Public Class clrParametroEtiqueta
                 End If
             Case "D"
                 funObtemCaptionCanvas = "DD/MM/AAAA"
+            Case "H"
+                funObtemCaptionCanvas = "HH:MM:SS"
             Case Else
                 If parPosicaoCampo.nrCampoBoletim = 9999 Then
                     funObtemCaptionCanvas = parPosicaoCampo.dsConteudoInformado
@@ -1090,21 +1093,23 @@ Public Class clrParametroEtiqueta
     Private Sub subPreparaLayoutCanvasWeb()
         Try
             cnvWParametros.Clear()
-            ' The canvas is rebuilt from scratch: one item per stored position that has a matching
-            ' catalog entry. Twips become pixels by dividing by 15.
+            ' The canvas is rebuilt from scratch: one item per stored position, captioned from the
+            ' first matching catalog entry when there is one. Twips become pixels by dividing by 15.
             For Each vlItemEtiqueta In glfPosicaoCampo.Skip(1)
+                Dim labelDesktop As New CanvasLabelModel
+                labelDesktop.FontSize = FONTE_PADRAO
+                labelDesktop.LabelDescription = vlItemEtiqueta.dsLabelRelatorio
+                labelDesktop.RepeatedLabelHeight = 16 * cnvWEscala
+                labelDesktop.RepeatNumber = vlItemEtiqueta.nrRepeticoes
+                labelDesktop.Text = VB6Methods.String6(vlItemEtiqueta.vlTamanhoCampo, "X")
                 For Each vlItem In TabBoletim.Skip(1).Where(Function(x) x.nrCampoBoletim = vlItemEtiqueta.nrCampoBoletim)
-                    Dim labelDesktop As New CanvasLabelModel
-                    labelDesktop.FontSize = FONTE_PADRAO
-                    labelDesktop.LabelDescription = vlItemEtiqueta.dsLabelRelatorio
-                    labelDesktop.RepeatedLabelHeight = 16 * cnvWEscala
-                    labelDesktop.RepeatNumber = vlItemEtiqueta.nrRepeticoes
                     'atualiza o caption do parametro com um valor de máscara ou não
                     labelDesktop.Text = funObtemCaptionCanvas(vlItemEtiqueta, vlItem)
-                    labelDesktop.XPosition = CInt(vlItemEtiqueta.nrColuna / TWIPS_POR_PIXEL)
-                    labelDesktop.YPosition = CInt(vlItemEtiqueta.nrlinha / TWIPS_POR_PIXEL)
-                    cnvWParametros.Add(labelDesktop)
+                    Exit For
                 Next
+                labelDesktop.XPosition = CInt(vlItemEtiqueta.nrColuna / TWIPS_POR_PIXEL)
+                labelDesktop.YPosition = CInt(vlItemEtiqueta.nrlinha / TWIPS_POR_PIXEL)
+                cnvWParametros.Add(labelDesktop)
             Next
 
         Catch excErro As Exception
