@@ -186,6 +186,7 @@ Erro:
                 supSMsgBox("Formulário não cadastrado !", 48)
                 supVoltaCampo(mskNotaRecebimento)
                 lblNotaRecebimento.Caption = ""
+                rdoTemp.Close()
                 Exit Sub
             End If
             rdoTemp.Close()
