@@ -39,9 +39,9 @@ Partial Public Class clrParametrosGerais
             mskcdRequisicao.Text = Val(mskcdRequisicao.Text)
             'UPGRADE_WARNING: Couldn't resolve default property of object lblnmRequisicao.Caption. Click for more: 'ms-help://MS.VSCC.v120/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
             lblnmRequisicao.Caption = ""
-            ' This test is on blank text, not on zero as in the other three handlers, so a code of
-            ' 0 still goes on to the lookup.
-            If Trim(mskcdRequisicao.Text) = "" Then Exit Sub
+            ' This test is on zero, as in the other three handlers, so a code of 0 does not go on
+            ' to the lookup.
+            If CDbl(mskcdRequisicao.Text) = 0 Then Exit Sub
 
             'UPGRADE_WARNING: Couldn't resolve default property of object lblnmRequisicao.Caption. Click for more: 'ms-help://MS.VSCC.v120/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
             lblnmRequisicao.Caption = funProcuraNmRelatorio(mskcdRequisicao.Text, "R")
