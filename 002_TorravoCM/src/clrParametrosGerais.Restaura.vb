@@ -340,7 +340,7 @@ Partial Public Class clrParametrosGerais
 			'Nr. Ordem Nota Recebimento
 			'-------------------------------------------------------------
 
-			If funLeParametro("inNrOrdemNotaRecebimento") = -1 Then
+			If Val(funLeParametro("inNrOrdemNotaRecebimento")) = -1 Then
 				chkNotaRecebimento.Value = 1
 				' The sequence is loaded for the calendar year of the machine clock, not for
 				' glbdtAnoCorrente.
@@ -442,7 +442,10 @@ Partial Public Class clrParametrosGerais
 			' Any single requisition row is enough to lock the pending-requisition choice, so TOP
 			' 1 avoids reading the table. If the query cannot be opened, the load stops here and
 			' every later field keeps whatever it held before.
-			If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Snapshot, glbPlataforma, lcl_rst1) Then Exit Sub
+			If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Snapshot, glbPlataforma, lcl_rst1) Then
+				Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+				Exit Sub
+			End If
 
 			If Not lcl_rst1.EOF Then
 				optExisteRequisicao.Enabled = False
