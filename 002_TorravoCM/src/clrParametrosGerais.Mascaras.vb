@@ -641,7 +641,7 @@ TrataErro:
         glbSQL = glbSQL & " Where "
 
         glbSQL = glbSQL & " UnidadeFederacao.cdPais = " & Val(mskcdPais.Text) & " and "
-        glbSQL = glbSQL & " sgUF in (" & supDuplicaAspas(UF_VALIDA) & ")"
+        glbSQL = glbSQL & " sgUF in (" & UF_VALIDA & ")"
 
         glbSQL = glbSQL & " Order By "
         glbSQL = glbSQL & " UnidadeFederacao.nmUF"
