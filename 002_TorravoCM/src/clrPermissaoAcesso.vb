@@ -50,9 +50,8 @@ Partial Public Class clrPermissaoAcesso
                 Else
                     glfAlmoxarife.FieldByName("INALMOXARIFE").AsString = "Não"
                 End If
-                ' A match returns here, so the grid reset below runs only when no row has this
-                ' code.
-                Exit Sub
+                ' A match leaves the loop here, and the grid reset below runs in every case.
+                Exit For
             End If
             glfAlmoxarife.MoveNext()
         Next
@@ -98,9 +97,9 @@ trata_erro:
         End If
 
 
-        ' Only a warehouse with no stored grant for this user is added. Locate also keeps
-        ' duplicate codes out of the list.
-        If rs.EOF Then
+        ' A warehouse is added when it is not already in the list, even if a stored grant exists.
+        ' Locate also keeps duplicate codes out of the list.
+        If rs.EOF OrElse Not glfAlmoxarife.Locate("cdAlmoxarifado", mskcdAlmoxarifado.Text) Then
             If chkUsuarioAlmoxarife.Value = 1 Then
                 locAlmoxarife = "Sim"
             Else
@@ -282,8 +281,9 @@ trata_erro:
                 supLimpaForm(Form)
 
             Case Else
-                Resume
                 supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+                supRollback()
+                Resume fim
         End Select
     End Sub
 
@@ -383,6 +383,7 @@ trata_erro:
         Else
             supSMsgBox("Almoxarifado não cadastrado.", vbExclamation)
             supVoltaCampo(mskcdAlmoxarifado)
+            rs.Close()
             Exit Sub
         End If
 
@@ -408,9 +409,11 @@ trata_erro:
 
         End If
 
-        ' With no linked unit the caption is left unchanged.
+        ' With no linked unit the caption is cleared.
         If Not rs.EOF Then
             lblnmUnidadeGestora.Caption = rs("cdUnidadeGestora").Value & " - " & rs("dsUnidadeGestora").Value
+        Else
+            lblnmUnidadeGestora.Caption = ""
         End If
 
         rs.Close()
@@ -482,8 +485,10 @@ trata_erro:
             glfAlmoxarife = New clsContainer
             glfAlmoxarife.AddField("CDUSUARIO", enuContainerDataType.ctvtString)
             glfAlmoxarife.AddField("CDALMOXARIFADO", enuContainerDataType.ctvtString)
-            glfAlmoxarife.AddField("INALMOXARIFE", enuContainerDataType.ctvtBoolean)
+            glfAlmoxarife.AddField("INALMOXARIFE", enuContainerDataType.ctvtString)
             glfAlmoxarife.AddField("DSALMOXARIFADO", enuContainerDataType.ctvtString)
+            trgAlmoxarife.Rows = glfAlmoxarife.Count
+            trgAlmoxarife.Refresh(0)
         End If
         rs1.Close()
         Exit Sub
