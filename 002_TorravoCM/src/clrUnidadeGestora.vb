@@ -283,6 +283,8 @@ Public Class clrUnidadeGestora
                         glbSQL = glbSQL & " ON ALMOXARIFADO.cdAlmoxarifado = MOVIMENTO.cdAlmoxarifado"
                         glbSQL = glbSQL & " WHERE cdUnidadeGestora = " & mskcdUG.Text & " and dtMovimento > " & supRetornaDataSQL(mskExercicio.Text)
 
+                        rsTmp.Close()
+
                         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Snapshot, glbPlataforma, rsTmp) Then
 
                             supVoltaCampo(mskExercicio)
@@ -352,6 +354,7 @@ Public Class clrUnidadeGestora
 
         Dim rsTmp As DAORecordset
         Dim dtULtimaVigenciaUG As Date
+        Dim blnTransacao As Boolean
 
         On Error GoTo vbError
 
@@ -420,7 +423,7 @@ Public Class clrUnidadeGestora
             dtULtimaVigenciaUG = funUltimaVigenciaUG(CShort(mskcdUG.Text))
 
             If CDate(mskExercicio.Text) > dtULtimaVigenciaUG And dtULtimaVigenciaUG > #12/30/1899# Then
-                If funSituacaoUnidadeGestora(CShort(mskcdUG.Text), dtULtimaVigenciaUG) <> 0 Then
+                If funSituacaoUnidadeGestora(CShort(mskcdUG.Text), dtULtimaVigenciaUG) = 0 Then
 
                     supSMsgBox("Já existe uma Unidade Gestora ativa com este código. Efetue a desativação da mesma para o cadastro de uma nova vigência.", MB_ICONEXCLAMATION)
                     Screen6.MousePointer = MousePointerConstants.vbDefault
@@ -432,6 +435,7 @@ Public Class clrUnidadeGestora
         End If
 
         supBeginTrans()
+        blnTransacao = True
 
         glbSQL = "SELECT * FROM UNIDADEGESTORA "
         glbSQL = glbSQL & " WHERE dtVigencia = " & supRetornaDataSQL(mskExercicio.Text)
@@ -449,6 +453,7 @@ Public Class clrUnidadeGestora
             If rsTmp("idSituacao").Value = 0 And cboSituacao.ListIndex = 1 Then
                 If funVerificaUtilizacaoUG() Then
 
+                    rsTmp.Close()
                     supRollback()
                     supSMsgBox("Desativação não permitida. Unidade Gestora está sendo utilizada. " & vbCr & "Efetue a transferência de localização dos itens vinculados à esta Unidade Gestora.", MB_ICONEXCLAMATION)
                     Screen6.MousePointer = MousePointerConstants.vbDefault
@@ -497,13 +502,16 @@ Public Class clrUnidadeGestora
         End If
 
         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Execute, glbPlataforma) Then
+            rsTmp.Close()
             supRollback()
+            Screen6.MousePointer = MousePointerConstants.vbDefault
             Exit Sub
         End If
 
         rsTmp.Close()
 
         supCommitTrans()
+        blnTransacao = False
 
         If locInclui = -1 Then
             supSMsgBox("Unidade Gestora cadastrada sob o código " & mskcdUG.Text & ".", MB_ICONINFORMATION)
@@ -518,6 +526,7 @@ Public Class clrUnidadeGestora
 vbError:
 
         Screen6.MousePointer = MousePointerConstants.vbDefault
+        If blnTransacao Then supRollback()
         supSMsgBox(supRetornaErroTraduzido(Err, True), MB_ICONSTOP)
         Exit Sub
 
@@ -701,6 +710,7 @@ vbError:
         If (Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Snapshot, glbPlataforma, rsTmp)) = 0 Then
 
             funIntegradoCP = Trim(rsTmp("XTYPE").Value) = "V"
+            rsTmp.Close()
 
         End If
 
@@ -730,8 +740,8 @@ vbError:
 
         If (Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Snapshot, glbPlataforma, rsTmp)) = 0 Then
 
-            If rsTmp.EOF Then Exit Function
-            Return rsTmp("Quantidade").Value > 0
+            If Not rsTmp.EOF Then funVerificaUtilizacaoUG = rsTmp("Quantidade").Value > 0
+            rsTmp.Close()
 
         End If
 
@@ -755,8 +765,9 @@ vbError:
         glbSQL = " SELECT MAX(dtVigencia) dtVigencia FROM UNIDADEGESTORA "
         glbSQL = glbSQL & " WHERE cdUnidadeGestora = " & parcdUG
         If (Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Snapshot, glbPlataforma, rsTmp)) = 0 Then
-            If IsNull(rsTmp("dtVigencia")) Then funUltimaVigenciaUG = #12/30/1899# : Exit Function
+            If IsNull(rsTmp("dtVigencia")) Then funUltimaVigenciaUG = #12/30/1899# : rsTmp.Close() : Exit Function
             funUltimaVigenciaUG = CDate(rsTmp("dtVigencia").Value)
+            rsTmp.Close()
         Else
             Exit Function
         End If
@@ -772,7 +783,7 @@ vbError:
 
         Dim rsTmp As DAORecordset
 
-        funSituacaoUnidadeGestora = 0
+        funSituacaoUnidadeGestora = 1
 
         On Error GoTo vbError
 
@@ -781,8 +792,8 @@ vbError:
         glbSQL = glbSQL & "   AND dtVigencia = " & supRetornaDataSQL(pardtVigencia)
         glbSQL = glbSQL & "   AND idSituacao = 0"
         If (Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Snapshot, glbPlataforma, rsTmp)) = 0 Then
-            If rsTmp.EOF Then Exit Function
-            Return rsTmp("idSituacao").Value
+            If Not rsTmp.EOF Then funSituacaoUnidadeGestora = rsTmp("idSituacao").Value
+            rsTmp.Close()
         End If
 
         Exit Function
@@ -807,8 +818,8 @@ vbError:
         glbSQL = glbSQL & "   AND cdUnidadeGestora <> 9999 "
         glbSQL = glbSQL & "   AND cdUnidadeGestora <> 9998 "
         If (Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Snapshot, glbPlataforma, rsTmp)) = 0 Then
-            If rsTmp.EOF Then Exit Function
-            Return rsTmp("cdUnidadeGestora").Value
+            If Not rsTmp.EOF Then funBuscaUGAdministracaoDireta = rsTmp("cdUnidadeGestora").Value
+            rsTmp.Close()
         End If
 
         Exit Function
