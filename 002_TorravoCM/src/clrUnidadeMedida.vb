@@ -205,6 +205,7 @@ TrataErro:
             Screen6.MousePointer = MousePointerConstants.vbDefault
             supLimpaForm(MyBase.Form)
         Else
+            Screen6.MousePointer = MousePointerConstants.vbDefault
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbOKOnly + vbCritical)
         End If
         Exit Sub
