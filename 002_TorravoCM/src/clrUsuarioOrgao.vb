@@ -91,10 +91,10 @@ Public Class clrUsuarioOrgao
         Try
             glbSQL = "SELECT cdLocalizacao, cdLocalReduzido, dsLocalizacao,"
             ' Produces -1 (True) when this user has a UsuarioOrgao row for the unit in the same
-            ' year, otherwise 0.
+            ' year (year 0 without year control), otherwise 0.
             glbSQL += " IIF(UsuarioOrgao.cdOrgao IS NULL, 0, -1) AS inLiberado FROM Localizacao LEFT JOIN UsuarioOrgao"
             glbSQL += " ON Localizacao.cdLocalizacao = UsuarioOrgao.cdOrgao"
-            glbSQL += " AND UsuarioOrgao.dtAno = Localizacao.dtAno"
+            glbSQL += " AND UsuarioOrgao.dtAno = " & If(mskExercicioFiscal.Visible, "Localizacao.dtAno", "0")
             glbSQL += " AND UsuarioOrgao.cdUsuario = " & parCdUsuario
             '
             If mskExercicioFiscal.Visible Then
@@ -117,7 +117,10 @@ Public Class clrUsuarioOrgao
                 If mskExercicioFiscal.Visible Then
                     glbSQL = glbSQL & " AND Localizacao.dtAno = " & Val(mskExercicioFiscal.Text)
                 End If
-                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, SULibrary.TipoRecordset.Snapshot, glbPlataforma, locRecLocalizacao) Then Exit Function
+                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, SULibrary.TipoRecordset.Snapshot, glbPlataforma, locRecLocalizacao) Then
+                    locRecUsuarioOrgao.Close()
+                    Exit Function
+                End If
                 ' A unit whose parent code has no Localizacao row gets parent 0 and is treated as
                 ' a root.
                 If Not locRecLocalizacao.EOF Then locUsuarioOrgao(UBound6(locUsuarioOrgao, 1)).cdOrgaoPai = locRecLocalizacao![cdLocalReduzido].Value Else locUsuarioOrgao(UBound6(locUsuarioOrgao, 1)).cdOrgaoPai = 0
@@ -129,6 +132,8 @@ Public Class clrUsuarioOrgao
 
                 locRecUsuarioOrgao.MoveNext()
             Loop
+
+            locRecUsuarioOrgao.Close()
 
             glbSQL = "SELECT * FROM UsuarioPermissao WHERE cdUsuario = " & parCdUsuario
 
@@ -186,12 +191,14 @@ Public Class clrUsuarioOrgao
             Dim locCdUsuario As Integer = Val(glbParametro)
             If locCdUsuario <> 0 Then
 
-                funCarregaDados(locCdUsuario)
+                If funCarregaDados(locCdUsuario) Then
 
-                ' This saves the grants just loaded from the source user under the code still in
-                ' mskcdUsuario, which is what makes the copy work. The year filter in effect also
-                ' applies to the copied rows.
-                sbbButtonBar_Grava()
+                    ' This saves the grants just loaded from the source user under the code still in
+                    ' mskcdUsuario, which is what makes the copy work. The year filter in effect also
+                    ' applies to the copied rows.
+                    sbbButtonBar_Grava()
+
+                End If
 
             End If
 
@@ -375,7 +382,10 @@ Public Class clrUsuarioOrgao
 
         Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
-        If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Grava") Then Exit Sub
+        If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Grava") Then
+            Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+            Exit Sub
+        End If
 
         On Error GoTo ERRO_TRANS
 
@@ -437,6 +447,10 @@ Public Class clrUsuarioOrgao
 
 ERRO_TRANS:
         Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+        If Err.Number = 0 Then
+            supRollback()
+            Exit Sub
+        End If
         Select Case supVerificaErro(Err)
             Case 1
                 ' Runs the failing statement again.
@@ -446,6 +460,7 @@ ERRO_TRANS:
                 supRollback()
                 Exit Sub
             Case Else
+                supRollback()
                 Exit Sub
         End Select
 
