@@ -144,7 +144,10 @@ Public Class clrCFOP
 			
 			Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 			
-			If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Grava") Then Exit Sub
+			If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Grava") Then
+				Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+				Exit Sub
+			End If
 			
 			Call supBeginTrans()
 			
@@ -154,7 +157,11 @@ Public Class clrCFOP
 				glbDataBaseODBC, _
 				dbOpenDynaset, _
 				glbPlataforma, _
-				rs) Then Exit Sub
+				rs) Then
+				Call supRollback()
+				Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+				Exit Sub
+			End If
 			
 			' An existing row means the description is updated. Otherwise a new row is inserted
 			' under the same key.
