@@ -380,7 +380,7 @@ Erro:
 					Call supSMsgBox("Não podem ser excluídas as classificações que possuem subníveis cadastrados.", vbExclamation)
 					Exit Function
 				Else
-					GoTo Saindo
+					Exit Function
 				End If
 			Else
 				GoTo Saindo
@@ -442,9 +442,11 @@ Erro:
 				If parMostraMensagem Then
 					Call supSMsgBox(String.Format("Esta classificação está sendo utilizada no {0} SP e não pode ser excluída.", "GOVBR"), vbExclamation)
 				End If
+				Call locRst.Close()
 				Exit Function
 				
 			End If
+			Call locRst.Close()
 			
 		End If
 		
