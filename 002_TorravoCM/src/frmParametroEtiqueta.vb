@@ -784,7 +784,7 @@ Partial Friend Class frmParametroEtiqueta
                         lbldsCampo(Index).Caption = VB6Methods.String6(glfPosicaoCampo(Index).vlTamanhoCampo, "X")
                     End If
                 Case "D"
-                    If glfPosicaoCampo(Index).vlTamanhoCampo = 8 Then
+                    If glfPosicaoCampo(Index).vlTamanhoCampo = 6 Then
                         'Data de 6 digitos mm/aaaa
                         lbldsCampo(Index).Caption = "MM/AAAA"
                     Else
