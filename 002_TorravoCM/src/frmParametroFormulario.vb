@@ -244,9 +244,9 @@ Friend Class frmParametroFormulario
         Try
 
             ' The guide and the ruler move by the same amount, so the ruler stays lined up with
-            ' the fields. Each scroll unit moves 530.
-            picGuia.Left = (-hsbScroll.Value) * 530
-            picEscalaH.Left = (-hsbScroll.Value) * 530
+            ' the fields. The scroll value is used directly as the offset.
+            picGuia.Left = -hsbScroll.Value
+            picEscalaH.Left = -hsbScroll.Value
 
         Catch Excecao As Exception
 
@@ -528,7 +528,7 @@ Friend Class frmParametroFormulario
                     picBordaGuia.Height = 225 * If(Val(msknrLinha.Text) > glfMaxLinhaVisivel, glfMaxLinhaVisivel, Val(msknrLinha.Text))
 
                     picGuia.Width = msknrColuna.Text * 120 + 40
-                    picGuia.Height = msknrLinha.Text * 226
+                    picGuia.Height = msknrLinha.Text * 225
 
                     picBordaEscalaH.ScaleMode = 1
                     picEscalaH.ScaleMode = 1
@@ -631,7 +631,7 @@ Friend Class frmParametroFormulario
 
             For I As Integer = 1 To UBound(glfPosicaoCampo)
 
-                If glfPosicaoCampo(I).nrCampoBoletim > 0 Then
+                If glfPosicaoCampo(I).nrCampoBoletim >= 0 Then
 
                     Try
 
@@ -668,8 +668,8 @@ Friend Class frmParametroFormulario
     Private Sub vsbScroll_Change() Handles vsbScroll.Change
 
         ' Shifts the guide and the vertical ruler together, as the horizontal scroll does.
-        picGuia.Top = (-vsbScroll.Value) * 530
-        picEscalaV.Top = (-vsbScroll.Value) * 530
+        picGuia.Top = -vsbScroll.Value
+        picEscalaV.Top = -vsbScroll.Value
 
     End Sub
     Private Sub zzzAjustaPictureBox(ByVal pPicture As VBLibrary.VB6PictureBox, ByVal pBorderStyle As VBLibrary.VB6BorderStyleConstants, ByVal pEnabled As Boolean, ByVal pFontName As String, ByVal pFontSize As Single)
@@ -929,7 +929,7 @@ Friend Class frmParametroFormulario
 
                     Next
 
-                    If bo_AchouCampoPosicao = False Then
+                    If bo_AchouCampoPosicao = False AndAlso (X <> 0 OrElse Y <> 0) Then
 
                         supSMsgBox("O campo multilinha ultrapassa a borda inferior do formulário." & vbNewLine & _
                                    "Será posicionado no topo do formulário.", vbExclamation)
@@ -1222,7 +1222,7 @@ Friend Class frmParametroFormulario
 
                         lbldsCampo.Unload(ix)
                         ' Setting -1 stops this slot from matching again. It also keeps the slot
-                        ' out of the > 0 tests in Grava and Limpa.
+                        ' out of the tests in Grava and Limpa.
                         glfPosicaoCampo(ix).nrCampoBoletim = -1
 
                     End If
