@@ -197,7 +197,7 @@ Partial Friend Class frmUsuarioOrgao
 		Me.trgOrgaos_L01C01.HelpContextID = 0
 		Me.trgOrgaos_L01C01.LeaveIfEmpty = True
 		Me.trgOrgaos_L01C01.LeaveIfZero = False
-		Me.trgOrgaos_L01C01.Length = 4
+		Me.trgOrgaos_L01C01.Length = 5
 		Me.trgOrgaos_L01C01.Mask = "&&&&&"
 		Me.trgOrgaos_L01C01.Required = False
 		Me.trgOrgaos_L01C01.ToolTipType = SUControls.SUGridToolTipType.Both
