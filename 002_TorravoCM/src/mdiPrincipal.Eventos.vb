@@ -566,7 +566,7 @@ TrataErro:
                 Else
                     ' Whole minutes between the stored time and now. For example, 10:00:40 to
                     ' 10:03:05 counts as 3, so a query is sent.
-                    If VB6VariantMethods.DateDiff6("n", loclngDataHoraConectaSQL, TimeOfDay, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) >= 3 Then
+                    If Math.Abs(VB6VariantMethods.DateDiff6("n", loclngDataHoraConectaSQL, TimeOfDay, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)) >= 3 Then
                         If glbPlataforma = 2 Then
                             ' Only the round trip matters. The result count is ignored.
                             If supCreateRecordset("SELECT @@VERSION", 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) <> 0 Then
@@ -625,10 +625,15 @@ TrataErro:
                     EncerraAplicacao()
                     Exit Sub
                 End If
-                objExclusao.ExcluiFornecedoresSemDocumentos()
-                objExclusao = Nothing
-                ' The AF database is closed only on the success path, after the deletion returns.
-                FechaBaseAF()
+                Try
+                    objExclusao.ExcluiFornecedoresSemDocumentos()
+                    objExclusao = Nothing
+                Catch ex As Exception
+                    supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+                Finally
+                    ' The AF database is closed after the deletion returns or fails.
+                    FechaBaseAF()
+                End Try
             End If
         End If
     End Sub
