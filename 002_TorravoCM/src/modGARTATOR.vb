@@ -78,7 +78,10 @@ Module modGARTATOR
 
             glbSQL = glbSQL & " WHERE idTipoInstituicao = 1"
 
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, CDRSAux2) Then Exit Function
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, CDRSAux2) Then
+                CDRSAux.Close()
+                Exit Function
+            End If
 
             If CDRSAux2.EOF = True Then
 
@@ -86,11 +89,17 @@ Module modGARTATOR
 
                 supSMsgBox("Para continuar a utilização do produto é necessário cadastrar uma Unidade Gestora do tipo Administração Direta. Essa manutenção pode ser realizada no próprio cadastro da Unidade Gestora.", 48)
 
+                CDRSAux2.Close()
+
+                CDRSAux.Close()
+
                 Exit Function
 
             Else
 
                 funVerificaUGxAlmoxarifado = 2
+
+                CDRSAux2.Close()
 
             End If
 
@@ -120,7 +129,7 @@ L0:
         strSql1 = "Select Max(cdTipoFormato) as MaxcdArquivoa from TipoArquivo"
 
         funProxCodArquivo = 1
-        If supCreateRecordset(strSql1, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma) > 0 Then
+        If Not supCreateRecordset(strSql1, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma) Then
             Err.Raise(32000)
         End If
 
@@ -217,7 +226,11 @@ L0:
             glbSQL = glbSQL & "     [Descricao] [varchar] (130) COLLATE Latin1_General_CI_AS NULL "
             glbSQL = glbSQL & " ) "
 
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 4, glbPlataforma) Then Exit Sub
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 4, glbPlataforma) Then
+                objProgresso.EscondeJanela()
+                Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+                Exit Sub
+            End If
 
             ' One batch does four things: it empties the work table, walks every operation-5
             ' movement of the current year, looks for the matching operation-6 entry in the
@@ -275,7 +288,11 @@ L0:
             glbSQL = glbSQL & " DEALLOCATE Cursor_P" & vbCrLf
             glbSQL = glbSQL & " SET NOCOUNT OFF" & vbCrLf
 
-            If Not supCreateRecordset(glbSQL, 512, glbDatabase, glbDataBaseODBC, 4, glbPlataforma) Then Exit Sub
+            If Not supCreateRecordset(glbSQL, 512, glbDatabase, glbDataBaseODBC, 4, glbPlataforma) Then
+                objProgresso.EscondeJanela()
+                Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+                Exit Sub
+            End If
 
             objProgresso.EscondeJanela()
 
@@ -410,7 +427,11 @@ L0:
             glbSQL = glbSQL & "                            WHERE CLASSIFICACAO_OBRAS.CDCLASSEREDUZIDO = P.CDCLASSEREDUZIDO"
             glbSQL = glbSQL & "                            AND INNATUREZA = 'S')"
 
-            If Not supCreateRecordset(glbSQL, 512, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, CDRSAux) Then Exit Sub
+            If Not supCreateRecordset(glbSQL, 512, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, CDRSAux) Then
+                objProgresso.EscondeJanela()
+                Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+                Exit Sub
+            End If
 
             ' The file is opened and the header written only when rows exist. With no
             ' inconsistencies no file is created, so this check runs again at every startup until
