@@ -108,6 +108,7 @@ Public Class srvLocalFisico
                 glbSQL &= "cdLocalFisico = '" & Replace(Trim(localNovoLocalFisico), "'", "''") & "'"
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.TipoRecordset_Executa, glbPlataforma) Then
                     supRollback()
+                    locSnpLocalFisico.Close()
                     GoTo Finaliza
                 End If
             End If
@@ -180,7 +181,10 @@ TrataErro:
         End If
 
         VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
-        If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Grava") Then Exit Sub
+        If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Grava") Then
+            locSnpLocalFisico.Close()
+            Exit Sub
+        End If
 
         On Error GoTo TrataErroTrans
 
@@ -348,7 +352,7 @@ TrataErro:
             FunProcuraProximoCodigo = 0
             Exit Function
         End If
-        If Not IsNull(snpLocalFisico.Item("Proximo")) Then
+        If Not IsNull(snpLocalFisico.Item("Proximo").Value) Then
             FunProcuraProximoCodigo = snpLocalFisico.Item("Proximo").Value + 1
         Else
             FunProcuraProximoCodigo = 1
