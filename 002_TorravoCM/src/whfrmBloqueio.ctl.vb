@@ -35,6 +35,7 @@ Public Class clrBloqueio
 
     Public Sub sbbButtonBar_Grava()
         Dim locDataBloqueio As String = ""
+        Dim locTransacao As Boolean = False
         On Error GoTo ErrorHandler
 
         If Not supPermiteGravacao(Me.Form, False, True) Then Exit Sub
@@ -65,7 +66,10 @@ Public Class clrBloqueio
 
         VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
 
-        If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Grava") Then Exit Sub
+        If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Grava") Then
+            VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
+            Exit Sub
+        End If
 
         Dim locSQL As String
 
@@ -91,6 +95,7 @@ Public Class clrBloqueio
         ' The UPDATE and the log INSERT share one transaction, so a failure in either one rolls
         ' back both.
         supBeginTrans()
+        locTransacao = True
 
         locSQL = "UPDATE Almoxarifado SET dtBloqueio = " & locDataBloqueio
         locSQL = locSQL & " WHERE cdAlmoxarifado = " & mskcdAlmoxarifado.Text
@@ -144,6 +149,7 @@ Public Class clrBloqueio
                 supCommitTrans()
             End If
         End If
+        locTransacao = False
 
         VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
 
@@ -153,6 +159,8 @@ Public Class clrBloqueio
         Exit Sub
 
 ErrorHandler:
+        If locTransacao Then supRollback()
+        VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
         supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
         Exit Sub
         Resume
@@ -239,7 +247,10 @@ ErrorHandler:
                 glbSQL = glbSQL & " Where cdAlmoxarifado = " & mskcdAlmoxarifado.Text
                 glbSQL = glbSQL & " ORDER BY CHMOVIMENTO DESC"
 
-                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.BeginEdit, glbPlataforma, rs_MovimentoBloqueio) Then Exit Sub
+                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.BeginEdit, glbPlataforma, rs_MovimentoBloqueio) Then
+                    rs.Close()
+                    Exit Sub
+                End If
 
                 If Not rs_MovimentoBloqueio.EOF Then
                     txtdsMotivo.Text = rs_MovimentoBloqueio("dsMotivo").Value
@@ -262,6 +273,7 @@ ErrorHandler:
         End If
 
         rs.Close()
+        rs = Nothing
 
         'Caso o almoxarifado seja de transferência não deixa usar
         If modPROCURA.funAlmoxarifadoTransferencia(mskcdAlmoxarifado.Text, True) Then
@@ -276,6 +288,7 @@ ErrorHandler:
         Exit Sub
 
 ErrorHandler:
+        If Not rs Is Nothing Then rs.Close()
         supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
         Exit Sub
         Resume
