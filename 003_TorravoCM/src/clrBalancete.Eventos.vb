@@ -175,7 +175,7 @@ Partial Public Class clrBalancete
             mskdtMovimento.Clear()
             chkListarTodosNiveis.Value = 0
             mskCdUnidadeGestora.Clear()
-            mskcdAlmoxarifado.Clear()
+            If glbcdAlmoxarifadoPadrao = 0 Then mskcdAlmoxarifado.Clear()
 
             optAlmoxarifadoNumerico.Value = True
             optAlmoxarifadoAlfabetico.Value = False
@@ -451,6 +451,7 @@ Partial Public Class clrBalancete
             ' An empty result means the reduced class code is not registered.
             If snpClassificacao.RecordCount = 0 Then
                 supSMsgBox("Classificação não cadastrada!", vbExclamation)
+                snpClassificacao.Close()
                 supVoltaCampo(mskcdClasseReduzido)
                 Exit Sub
             End If
