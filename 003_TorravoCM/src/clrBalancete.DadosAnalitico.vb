@@ -156,6 +156,8 @@ Partial Public Class clrBalancete
                 glbSQL = glbSQL & " AND dtMovimento <= #" & VB6Methods.Format6(VB6Methods.CDate6(locdtInicio.FormattedText), "mm/dd/yyyy") & "# "
                 glbSQL += " ORDER BY dtMovimento DESC, nrLancamento DESC "
 
+                snpSaldoMensal.Close()
+
                 If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpReadOnlySet, glbPlataforma, snpSaldoMensal) <> -1 Then
                     Exit Sub
                 End If
@@ -348,6 +350,9 @@ Partial Public Class clrBalancete
 
         Catch ex As Exception
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+            If snpMovimento IsNot Nothing Then
+                snpMovimento.Close()
+            End If
         End Try
 
     End Sub
