@@ -140,7 +140,7 @@ Partial Public Class clrBalancete
                 If locLike = False Then
                     glbSQL = glbSQL & " AND Classificacao.cdClasseReduzido = " & Val(mskcdClasseReduzido.Text)
                 Else
-                    glbSQL = glbSQL + " AND cdClassificacao LIKE '" & Replace(locClassificacao, "'", "''") & "*'"
+                    glbSQL = glbSQL + " AND cdClassificacao LIKE '" & Replace(locCdClassificacao, "'", "''") & "*'"
                 End If
             End If
 
@@ -243,7 +243,7 @@ Partial Public Class clrBalancete
 
         If Not supBloqueiaTabela(glbDataBaseODBC, "CTRLMULTIUSUARIO", glbPlataforma) Then
             Call supRollback()
-            Exit Sub
+            GoTo Label_Error
         End If
 
         Do While snpAlmoxarifado.EOF = False
@@ -862,7 +862,7 @@ LoopContinue:
             Call supMontaLinha(locLinha, VB6Methods.Format6(locValor(0), If(chkexibir_total_08_casas_decimais.Value = 1, "#,##0.00000000", "#,##0.00"), 0, 0), 24, "D", 3)
             Call supMontaLinha(locLinha, VB6Methods.Format6(locValor(1), If(chkexibir_total_08_casas_decimais.Value = 1, "#,##0.00000000", "#,##0.00"), 0, 0), 24, "D", 38)
             Call supMontaLinha(locLinha, VB6Methods.Format6(locValor(2), If(chkexibir_total_08_casas_decimais.Value = 1, "#,##0.00000000", "#,##0.00"), 0, 0), 24, "D", 71)
-            Call supMontaLinha(locLinha, VB6Methods.Format6(locValor(3), If(chkexibir_total_08_casas_decimais.Value = 1, "#,##0.00000000", "#,##0.00"), 0, 0), 24, "D", 105)
+            Call supMontaLinha(locLinha, VB6Methods.Format6(locValor(3), If(chkexibir_total_08_casas_decimais.Value = 1, "#,##0.00000000", "#,##0.00"), 0, 0), 24, "D", 106)
             Call supImprimeLinha(locLinha, "")
 
             ' The rounding note is printed only when values are shown with two decimals.
