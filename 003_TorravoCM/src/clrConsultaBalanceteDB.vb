@@ -130,9 +130,11 @@ Public Class clrConsultaBalanceteDB
         Try
             varTitulo = parTitulo
             bi.hwndOwner = parHwnd
-            bi.lpszTitle = lstrcat(varTitulo, "")
+            Dim ptrTitulo As IntPtr = Marshal.StringToHGlobalAnsi(varTitulo)
+            bi.lpszTitle = ptrTitulo.ToInt32()
             bi.ulFlags = BIF_RETURNONLYFSDIRS Or &H40
             intRet = SHBrowseForFolder(bi)
+            Marshal.FreeHGlobal(ptrTitulo)
             ' SHBrowseForFolder returns zero when the user cancels.
             If intRet <> 0 Then
                 strRetPath = Space(MAX_PATH)
@@ -303,7 +305,7 @@ Public Class clrConsultaBalanceteDB
                             ' The existing destination file is removed before unpacking so the
                             ' extracted entry can take its name.
                             Kill(varDirDestino & glfArrayArquivo(varCont).nmArquivo)
-                            On Error GoTo 0
+                            On Error GoTo error_Handler
                             ' The blob is always read to the same temp archive name, deleted just
                             ' above, so one export can never unpack a stale archive.
                             varBinarioArquivoCompactado = funArquivoBancoDadosLer(varSQL, "sbArquivo", glfDiretorioTEMP & "TEMPLC.zip")
@@ -319,8 +321,9 @@ Public Class clrConsultaBalanceteDB
                         'Leitura na forma compactada
                         On Error Resume Next
                         Kill(glfDiretorioTEMP & "TEMPLC.zip")
-                        On Error GoTo 0
+                        On Error GoTo error_Handler
                         varBinarioArquivoCompactado = funArquivoBancoDadosLer(varSQL, "sbArquivo", glfDiretorioTEMP & "TEMPLC.zip")
+                        varBinarioArquivo = varDirDestino & glfArrayArquivo(varCont).nmArquivo
                         subArquivoDescompacta(varBinarioArquivoCompactado, glfArrayArquivo(varCont).nmArquivo, varDirDestino & glfArrayArquivo(varCont).nmArquivo)
                     Else
                         varBinarioArquivo = funArquivoBancoDadosLer(varSQL, "sbArquivo", varDirDestino & glfArrayArquivo(varCont).nmArquivo)
@@ -528,7 +531,9 @@ error_Handler:
     Private Function funCarregaIcone(parArquivo As String, parPicture As VB6PictureBox) As Image
         'Carrega o icone associado ao arquivo
 
-        funCarregaIcone = Icon.ExtractAssociatedIcon(parArquivo).ToBitmap()
+        Using varIcone As Icon = Icon.ExtractAssociatedIcon(parArquivo)
+            funCarregaIcone = varIcone.ToBitmap()
+        End Using
 
     End Function
 
@@ -920,6 +925,7 @@ error_Handler:
                 Exit Sub
             End If
             If varRecordset.RecordCount = 0 Then
+                varRecordset.Close()
                 supSMsgBox("Classificação não cadastrada!", vbExclamation)
                 supVoltaCampo(mskcdClasseReduzido)
             Else
