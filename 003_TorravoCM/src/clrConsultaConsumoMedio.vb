@@ -172,6 +172,8 @@ Public Class clrConsultaConsumoMedio
                 GoTo Saida
             End If
 
+            rstSQL.Close()
+
             'Ativa o trgSaldoProduto e preenche-o com a nova consulta.
             trgSaldoProduto.Enabled = True
 
@@ -190,6 +192,7 @@ Public Class clrConsultaConsumoMedio
             Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical + vbOKOnly)
         End Try
 Saida:
+        VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
     End Sub
     Public Sub mskcdAlmoxarifado_ButtonClick()
         Try
@@ -377,6 +380,7 @@ Saida:
                 glbSQL = glbSQL & " cdMaterial, cdAlmoxarifado"
                 glbSQL = glbSQL & " ORDER BY cdAlmoxarifado, cdMaterial"
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, rtForwardOnly, glbPlataforma, rstTOTAL_DIV) Then
+                    rstSQL.Close()
                     Exit Sub
                 End If
                 If rstTOTAL_DIV.EOF Then
@@ -384,7 +388,11 @@ Saida:
                 Else
                 	' The query returns one row per month/year with movement, so the row count is
                 	' the number of months that had movement.
-                	lngDivisorAgrupamento = rstTOTAL_DIV.RecordCount
+                	lngDivisorAgrupamento = 0
+                	While Not rstTOTAL_DIV.EOF
+                	    lngDivisorAgrupamento = lngDivisorAgrupamento + 1
+                	    rstTOTAL_DIV.MoveNext()
+                	End While
                 End If
                 rstTOTAL_DIV.Close()
 
@@ -403,6 +411,7 @@ Saida:
                 glbSQL = glbSQL & " ORDER BY cdAlmoxarifado, cdMaterial"
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, rtForwardOnly, glbPlataforma, rstTotalEntrada) Then
+                    rstSQL.Close()
                     Exit Sub
                 End If
 
@@ -458,6 +467,7 @@ Saida:
                 End If
                 rstSQL.MoveNext()
             End While
+            rstSQL.Close()
             ' The row count comes from the array's upper bound, which equals the number of kept
             ' rows because index 0 is unused.
             trgSaldoProduto.Rows = VB6ArrayMethods.UBound6(glfConsumoMedio, 1)
