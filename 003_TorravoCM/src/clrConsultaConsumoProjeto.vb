@@ -88,9 +88,12 @@ Public Class clrConsultaConsumoProjeto
             End If
 
             ' Each type keeps its classification codes in its own table. So with two or more types
-            ' checked, the class field is disabled and the classification tab is skipped. -1 is VB
+            ' checked, the class field is cleared and disabled and the classification tab is skipped. -1 is VB
             ' True, read by the If tests in sbbButtonBar_Consulta.
             If locContadorOpcoes > 1 Then
+                mskcdClasseReduzido.Clear()
+                locCdClassificacao = ""
+                lbldsClassificacao.Caption = ""
                 mskcdClasseReduzido.Enabled = False
                 glbConsultaClasse = 0
             Else
@@ -351,6 +354,7 @@ Public Class clrConsultaConsumoProjeto
             glbSQL = glbSQL & " GROUP BY Requisicao.nrRequisicao"
 
             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, locRst) Then
+                VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
                 Exit Sub
             End If
 
@@ -424,6 +428,7 @@ Public Class clrConsultaConsumoProjeto
             VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
         Catch ex As Exception
+            VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
             supSMsgBox(supRetornaErroTraduzido(VB.Err, True), vbCritical)
 
         End Try
@@ -501,7 +506,7 @@ Public Class clrConsultaConsumoProjeto
             ' The class filter is appended only after a type clause exists. The forced default
             ' above guarantees one.
             If mskcdClasseReduzido.Text <> "" AndAlso sqlTipoProduto <> "" Then
-                sqlTipoProduto = sqlTipoProduto & " AND cdClasseReduzido = " & Val(mskcdClasseReduzido.Text)
+                sqlTipoProduto = "(" & sqlTipoProduto & ") AND cdClasseReduzido = " & Val(mskcdClasseReduzido.Text)
             End If
 
             glbSQL = glbSQL & sqlTipoProduto & ")"
