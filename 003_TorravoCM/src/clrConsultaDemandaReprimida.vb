@@ -557,12 +557,19 @@ Public Class clrConsultaDemandaReprimida
             ' delivered (qtdeEntregue). ConsultaMaterial uses the same aliases.
             glbSQL = glbSQL & "(SUM(Movimento.qtdeEntrada)/" & CStr(locqtMeses) & ")  AS qtdeDevolvida, "
             glbSQL = glbSQL & "(SUM(Movimento.qtdeSaida)/" & CStr(locqtMeses) & ")  AS qtdeEntregue, "
-            ' Value here is (entries minus exits) times the movement's own average cost, summed
+            ' Value here is (requested minus supplied) times the product's average cost, summed
             ' and divided by locqtMeses.
-            glbSQL = glbSQL & "(SUM((Movimento.qtdeEntrada * Movimento.vlCustoMedio) - "
-            glbSQL = glbSQL & "(Movimento.qtdeSaida * Movimento.vlCustoMedio))/" & CStr(locqtMeses) & ")  AS Valor "
+            glbSQL = glbSQL & "(SUM((Movimento.qtdeRequisitada * Produto.vlCustoMedio) - "
+            glbSQL = glbSQL & "(Movimento.qtdeFornecida * Produto.vlCustoMedio))/" & CStr(locqtMeses) & ")  AS Valor "
             glbSQL = glbSQL & ", Year(Movimento.dtMovimento) as dtAno "
-            glbSQL = glbSQL & "FROM Localizacao, Movimento, Produto, Classificacao, Classificacao_Obras, Classificacao_Bens"
+            glbSQL = glbSQL & "FROM Localizacao, Movimento, Produto, "
+            If chkTipoProduto0.Value = vbChecked Then
+                glbSQL = glbSQL & "Classificacao"
+            ElseIf chkTipoProduto1.Value = vbChecked Then
+                glbSQL = glbSQL & "Classificacao_Bens"
+            ElseIf chkTipoProduto2.Value = vbChecked Then
+                glbSQL = glbSQL & "Classificacao_Obras"
+            End If
             glbSQL = glbSQL & " WHERE Localizacao.cdLocalReduzido = Movimento.cdOrgaoReduzido"
             glbSQL = glbSQL & " AND Movimento.cdMaterial = Produto.cdMaterial"
 
@@ -643,6 +650,10 @@ Public Class clrConsultaDemandaReprimida
             End If
 
             glbSQL = glbSQL & " AND (" & criterioTipoMaterial & ")"
+            glbSQL = glbSQL & " AND (Movimento.cdAlmoxarifado IN "
+            glbSQL = glbSQL & " (SELECT cdAlmoxarifado FROM PermissaoAlmoxarifado "
+            glbSQL = glbSQL & " WHERE cdUsuario = " & glbCdUsuario & ")"
+            glbSQL = glbSQL & " OR Movimento.cdAlmoxarifado = 0)"
 
             'Lista por Local ou por Material
             If optOrdemMaterial0.Value Then
@@ -816,6 +827,10 @@ Public Class clrConsultaDemandaReprimida
             End If
 
             glbSQL = glbSQL & " AND (" & criterioTipoMaterial & ")"
+            glbSQL = glbSQL & " AND (Movimento.cdAlmoxarifado IN "
+            glbSQL = glbSQL & " (SELECT cdAlmoxarifado FROM PermissaoAlmoxarifado "
+            glbSQL = glbSQL & " WHERE cdUsuario = " & glbCdUsuario & ")"
+            glbSQL = glbSQL & " OR Movimento.cdAlmoxarifado = 0)"
 
             'Lista por Local ou por Material
             If optOrdemMaterial0.Value Then
