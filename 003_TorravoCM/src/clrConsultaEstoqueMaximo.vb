@@ -160,6 +160,7 @@ Erro:
             glbSQL = "CREATE VIEW PROCESSOLICITATORIO AS SELECT * FROM " + funRetornaNomeBanco(glbDataBaseODBCLC.Connect) + ".dbo.ProcessoLicitatorio"
 
             If Not supCreateRecordset(glbSQL) Then
+                VisualBasic6_Support.Screen6.MousePointer = MousePointerConstants.vbDefault
                 Exit Sub
             End If
 
@@ -172,6 +173,7 @@ Erro:
             glbSQL = "CREATE VIEW ITEMOBJETO AS SELECT * FROM " + funRetornaNomeBanco(glbDataBaseODBCLC.Connect) + ".dbo.ItemObjeto"
 
             If Not supCreateRecordset(glbSQL) Then
+                VisualBasic6_Support.Screen6.MousePointer = MousePointerConstants.vbDefault
                 Exit Sub
             End If
 
@@ -384,6 +386,7 @@ Erro:
 
         Exit Sub
 Erro:
+        VisualBasic6_Support.Screen6.MousePointer = MousePointerConstants.vbDefault
         supSMsgBox(supRetornaErroTraduzido(Err, True), MsgBoxStyle.Critical)
         Exit Sub
         Resume
@@ -423,6 +426,7 @@ Erro:
 
             If glbItemSelect <> "" Then
                 mskcdProduto.Text = glbItemSelect
+                glbItemSelect = VB6VariantMethods.Null6
                 SendKeys("{TAB}", False)
             End If
 
@@ -641,7 +645,7 @@ Erro:
 
                 If Val(trgEstoqueMaximo.ColumnText(6)) <= Val(trgEstoqueMaximo.ColumnText(9)) And optPontoControle0.Value Then
                     Value = "0"
-                ElseIf Val(trgEstoqueMaximo.ColumnText(6)) >= Val(trgEstoqueMaximo.ColumnText(12)) And optPontoControle1.Value Then
+                ElseIf Val(trgEstoqueMaximo.ColumnText(6)) >= Val(trgEstoqueMaximo.ColumnText(11)) And optPontoControle1.Value Then
                     Value = "1"
                 ElseIf Val(trgEstoqueMaximo.ColumnText(6)) < Val(trgEstoqueMaximo.ColumnText(10)) And _
                        Val(trgEstoqueMaximo.ColumnText(6)) > Val(trgEstoqueMaximo.ColumnText(8)) And optPontoControle2.Value Then
@@ -655,7 +659,7 @@ Erro:
             Else
                 If Val(trgEstoqueMaximo.ColumnText(6)) <= Val(trgEstoqueMaximo.ColumnText(9)) Then
                     Value = "0"
-                ElseIf Val(trgEstoqueMaximo.ColumnText(6)) >= Val(trgEstoqueMaximo.ColumnText(12)) Then
+                ElseIf Val(trgEstoqueMaximo.ColumnText(6)) >= Val(trgEstoqueMaximo.ColumnText(11)) Then
                     Value = "1"
                 ElseIf Val(trgEstoqueMaximo.ColumnText(6)) < Val(trgEstoqueMaximo.ColumnText(10)) And _
                        Val(trgEstoqueMaximo.ColumnText(6)) > Val(trgEstoqueMaximo.ColumnText(8)) Then
