@@ -346,7 +346,7 @@ Public Class clrConsultaFasesProcesso
 
             ' Phases are read from the LC database connection. Requests are listed from
             ' glbDataBaseODBC.
-            If Not supCreateRecordset(glbSQL, 0, modXLIB.glbDataBaseLC, modXLIB.glbDataBaseODBCLC, TipoRecordset.OpenRecordset, glbPlataforma, snpFaseProcesso) Then
+            If Not supCreateRecordset(glbSQL, 0, modXLIB.glbDataBaseLC, modXLIB.glbDataBaseODBCLC, TipoRecordset.OpenRecordset, glbPlataformaLC, snpFaseProcesso) Then
                 Exit Sub
             End If
 
@@ -376,6 +376,7 @@ Public Class clrConsultaFasesProcesso
                 End Select
 
             End If
+            snpFaseProcesso.Close()
         Catch Exc As Exception
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical + vbOKOnly)
         End Try
@@ -1164,6 +1165,7 @@ TrataErro:
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.OpenRecordset, glbPlataforma, rs) Then
                     supVoltaCampo(txtnrPedido)
+                    Exit Sub
                 End If
 
                 If rs.EOF Then
