@@ -105,6 +105,7 @@ Public Class clrConsultaFornecedor
             glbSQL = "SELECT * FROM Fornecedor WHERE cdFornecedor = " & CLng(mskcdFornecedor.Text)
 
             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.supTipoForwardNaoAtualizavel, glbPlataforma, locraFornecedor) Then
+                VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
                 Exit Sub
             End If
 
@@ -146,6 +147,7 @@ Public Class clrConsultaFornecedor
             glbSQL = glbSQL & " AND FORNECEDOR.CDFORNECEDOR = " & locraFornecedor("cdFornecedor").Value
 
             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.supTipoForwardNaoAtualizavel, glbPlataforma, locraContatosFornecedor) Then
+                locraFornecedor.Close()
                 Exit Sub
             End If
 
@@ -176,6 +178,7 @@ Public Class clrConsultaFornecedor
             glbSQL = "SELECT * FROM EnderecoFornecedor WHERE cdFornecedor = " & locraFornecedor("cdFornecedor").Value
 
             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.supTipoForwardNaoAtualizavel, glbPlataforma, locraEnderecoFornecedor) Then
+                locraFornecedor.Close()
                 Exit Sub
             End If
 
@@ -201,7 +204,7 @@ Public Class clrConsultaFornecedor
                     lbldsComplemento.Caption = locraEnderecoFornecedor("dsComplementoLogradouro").Value
                     ' The looked-up CEP is masked with a hyphen before the last three digits, for
                     ' example 12345678 becomes 12345-678.
-                    lblcdCEP.Caption = VB6Methods.Format6(funProcuracdCEP(locraEnderecoFornecedor("cdPais").Value, locraEnderecoFornecedor("cdUF").Value, locraEnderecoFornecedor("cdMunicipio").Value, locraEnderecoFornecedor("CDLOGRADOURO").Value, locraEnderecoFornecedor("nrSegmento").Value), "#####-###", 0, 0)
+                    lblcdCEP.Caption = VB6Methods.Format6(funProcuracdCEP(locraEnderecoFornecedor("cdPais").Value, locraEnderecoFornecedor("cdUF").Value, locraEnderecoFornecedor("cdMunicipio").Value, locraEnderecoFornecedor("CDLOGRADOURO").Value, locraEnderecoFornecedor("nrSegmento").Value), "00000-000", 0, 0)
                     lbldsBairro.Caption = funProcuraNmBairro(locraEnderecoFornecedor("cdPais").Value, locraEnderecoFornecedor("cdUF").Value, locraEnderecoFornecedor("cdMunicipio").Value, funProcuracdBairro(locraEnderecoFornecedor("cdPais").Value, locraEnderecoFornecedor("cdUF").Value, locraEnderecoFornecedor("cdMunicipio").Value, locraEnderecoFornecedor("CDLOGRADOURO").Value, locraEnderecoFornecedor("nrSegmento").Value))
                 Else
                     lbldsEndereco.Caption = locraEnderecoFornecedor("dsEndereco").Value
@@ -249,6 +252,12 @@ Public Class clrConsultaFornecedor
             VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
 
         Catch Ex As Exception
+            If locraFornecedor IsNot Nothing Then
+                Try
+                    locraFornecedor.Close()
+                Catch
+                End Try
+            End If
             supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
         End Try
     End Sub
