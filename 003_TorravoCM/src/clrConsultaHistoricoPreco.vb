@@ -76,26 +76,26 @@ Public Class clrConsultaHistoricoPreco
             glbSQL = glbSQL & " Movimento.qtdeComprada, Movimento.vlCustoItem, "
             glbSQL = glbSQL & " (Movimento.qtdeComprada * Movimento.vlCustoItem) as vlTotal "
             glbSQL = glbSQL & " FROM Movimento "
-            If chkBloqueado.Value = 1 Then  'item bloqueado
+            If chkBloqueado.Value = 0 Then  'item bloqueado
                 glbSQL = glbSQL & ", Produto"
             End If
             glbSQL = glbSQL & " WHERE Movimento.cdMaterial > 0 "
+            glbSQL = glbSQL & " AND Movimento.cdOperacao IN (7, 12, 13) "
 
-            ' In this existence check the boxes map to operation codes: box 0 to 7, box 1 to 12,
-            ' box 2 to 13. The grid query maps the same boxes to Produto.tpMaterial 1, 2 and 3
-            ' instead.
+            ' In this existence check the boxes map to material types 1, 2 and 3, as in the grid
+            ' query, with the operation codes fixed to 7, 12 and 13 above.
             vllSQLTipo = ""
             If chkTipoProduto0.Value = 1 Then
                 If vllSQLTipo <> "" Then vllSQLTipo = vllSQLTipo & " OR "
-                vllSQLTipo = vllSQLTipo & " Movimento.cdOperacao = 7 "
+                vllSQLTipo = vllSQLTipo & " Movimento.cdMaterial IN (SELECT cdMaterial FROM Produto WHERE tpMaterial = 1) "
             End If
             If chkTipoProduto1.Value = 1 Then
                 If vllSQLTipo <> "" Then vllSQLTipo = vllSQLTipo & " OR "
-                vllSQLTipo = vllSQLTipo & " Movimento.cdOperacao = 12 "
+                vllSQLTipo = vllSQLTipo & " Movimento.cdMaterial IN (SELECT cdMaterial FROM Produto WHERE tpMaterial = 2) "
             End If
             If chkTipoProduto2.Value = 1 Then
                 If vllSQLTipo <> "" Then vllSQLTipo = vllSQLTipo & " OR "
-                vllSQLTipo = vllSQLTipo & " Movimento.cdOperacao = 13 "
+                vllSQLTipo = vllSQLTipo & " Movimento.cdMaterial IN (SELECT cdMaterial FROM Produto WHERE tpMaterial = 3) "
             End If
             glbSQL = glbSQL & " AND (" & vllSQLTipo & ")"
 
@@ -106,7 +106,8 @@ Public Class clrConsultaHistoricoPreco
             glbSQL = glbSQL & " WHERE cdUsuario = " & CInt(glbCdUsuario) & ")"
             glbSQL = glbSQL & " OR Movimento.cdAlmoxarifado = 0)"
 
-            If chkBloqueado.Value = 1 Then  'item bloqueado
+            If chkBloqueado.Value = 0 Then  'item bloqueado
+                glbSQL = glbSQL & " AND Produto.cdMaterial = Movimento.cdMaterial"
                 glbSQL = glbSQL & " AND (Produto.inBloqueio = 0 OR Produto.inBloqueio IS NULL)"
             End If
 
@@ -161,6 +162,10 @@ Public Class clrConsultaHistoricoPreco
                 glbSQL = glbSQL & " (SELECT cdAlmoxarifado FROM PermissaoAlmoxarifado "
                 glbSQL = glbSQL & " WHERE cdUsuario = " & CInt(glbCdUsuario) & ")"
                 glbSQL = glbSQL & " OR Movimento.cdAlmoxarifado = 0)"
+
+                If chkBloqueado.Value = 0 Then  'item bloqueado
+                    glbSQL = glbSQL & " AND (Produto.inBloqueio = 0 OR Produto.inBloqueio IS NULL)"
+                End If
 
                 If mskcdMaterial.Text <> "" Then
                     glbSQL = glbSQL & " AND Movimento.cdMaterial = " & CLng(mskcdMaterial.Text)
