@@ -79,11 +79,15 @@ Public Class clrConsultaMaterial
 
             If Not supCreateRecordset(glbSQL, DBAConcurrency.LockTypeReadOnly, glbDatabase,
                                   glbDataBaseODBC, CursorType.UseClientSide,
-                                  glbPlataforma, rsDados) Then Exit Sub
+                                  glbPlataforma, rsDados) Then
+                rsDados = Nothing
+                Exit Sub
+            End If
 
             If rsDados.EOF Then
                 Call supSMsgBox("Produto não cadastrado !", 48)
                 rsDados.Close()
+                rsDados = Nothing
                 Exit Sub
             Else
                 ' A location code of zero or less skips the description lookup, so the label keeps
@@ -126,6 +130,7 @@ Public Class clrConsultaMaterial
                         rsDados.MoveNext()
                     End While
                     rsDados.Close()
+                    rsDados = Nothing
                     ' With slot 0 unused, the upper bound is the number of rows read.
                     trgAlmoxarifado.Rows = VB6ArrayMethods.UBound6(locAlmoxarifado, 1)
                     trgAlmoxarifado.Refresh(0)
@@ -141,6 +146,8 @@ Public Class clrConsultaMaterial
 
         Catch ex As Exception
             Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        Finally
+            If rsDados IsNot Nothing Then rsDados.Close()
         End Try
     End Sub
 
@@ -213,6 +220,7 @@ Public Class clrConsultaMaterial
         chkinIncideIPI.Value = 0
         chkinControleLocalFisico.Value = 0
         chkinEstocavel.Value = 0
+        chkBloqueio.Value = 0
         lbldsLocalFisico.Caption = ""
         ' Resetting to (0) keeps slot 0 as the unused base for the 1-based appends.
         ReDim locAlmoxarifado(0)
