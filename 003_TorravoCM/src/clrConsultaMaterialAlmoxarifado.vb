@@ -27,6 +27,8 @@ Public Class clrConsultaMaterialAlmoxarifado
     ''' </summary>
     Private locMaterialAlmoxarifado() As typMaterialAlmoxarifado
 
+    Private locFormPintado As Boolean
+
     Public Sub New(ByVal parForm As ISUForm)
 
         MyBase.New(parForm)
@@ -86,6 +88,7 @@ Public Class clrConsultaMaterialAlmoxarifado
             rstMaterialAlmoxarifado.Close()
             supSMsgBox("Não há saldo para os produtos selecionados!", vbExclamation)
             supLimpaForm(Form)
+            Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
             Exit Sub
         Else
             locContador = 0
@@ -191,6 +194,8 @@ Public Class clrConsultaMaterialAlmoxarifado
 
 Erro_Consulta:
 
+        Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+        If Not rstMaterialAlmoxarifado Is Nothing Then rstMaterialAlmoxarifado.Close()
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
@@ -248,6 +253,8 @@ Erro_Consulta:
 
     Public Sub Form_Paint()
         Try
+            If locFormPintado Then Exit Sub
+            locFormPintado = True
             sbbButtonBar_Limpa()
         Catch ex As Exception
             supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
