@@ -241,6 +241,7 @@ Trata_Erro:
             VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
         Catch ex As Exception
+            VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
             supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
         End Try
     End Sub
