@@ -16,8 +16,8 @@ Public Class clrConsultaMovimentoMaterial
     Private locdtFim As String = ""
     Private glfMovimentos As New SULibrary.clsContainer
     ''' <summary>
-    ''' Written when column 7 of a row is fetched and read by column 9, so the total cost is only
-    ''' right when column 7 of the same row is fetched first.
+    ''' Written when column 7 of a row is fetched and read by column 9, which fetches column 7 of
+    ''' its own row first.
     ''' </summary>
     Private locQuantidade As Decimal
     Private glfControle As Boolean
@@ -102,6 +102,7 @@ L0:
             ' Operation 14 is excluded here and in subConsulta; both must agree or the check and
             ' the grid can disagree.
             glbSQL = glbSQL & " AND cdOperacao <> 14"
+            glbSQL = glbSQL & " AND cdMaterial IN (SELECT PRODUTO.CDMATERIAL FROM PRODUTO INNER JOIN UNIDADEMEDIDA ON UNIDADEMEDIDA.CDUNIDADEMEDIDA = PRODUTO.CDUNIDADEMEDIDA WHERE PRODUTO.TPMATERIAL = 1)"
             ' Grouping returns at most one row per warehouse, and only EOF is tested, so the row
             ' count does not matter.
             glbSQL = glbSQL & " GROUP BY cdAlmoxarifado"
@@ -121,9 +122,10 @@ L0:
                 mskdtInicio.Enabled = False
                 mskdtFim.Enabled = False
             End If
-            VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
         Catch vErro As Exception
             Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+        Finally
+            VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
         End Try
     End Sub
     Sub mskcdMaterial_ButtonClick()
@@ -375,7 +377,11 @@ L0:
                     Value = ""
                 Else
                     ' Total cost is the column 7 quantity times the unit cost, e.g. 2.5 × 4.00 =
-                    ' 10.00. It uses whatever quantity was fetched last.
+                    ' 10.00. The quantity of this row is fetched first.
+                    Dim locTexto As String = ""
+                    Dim locColuna As Short = 7
+                    locQuantidade = 0
+                    Call trgMovimento_Fetch(Row, locColuna, locTexto)
                     Value = CStr(locQuantidade * glfMovimentos.FieldByName("vlCustoItem").AsCurrency)
                 End If
             Case 10
@@ -403,7 +409,7 @@ L0:
             Select Case col
                 Case 3
                     If glfMovimentos.FieldByName("cdOperacao").AsInteger = 7 Then
-                        Value = glfMovimentos.FieldByName("nrDocumento").AsString & Space(10 - VB6Methods.Len6(glfMovimentos.FieldByName("nrDocumento").AsString)) & _
+                        Value = glfMovimentos.FieldByName("nrDocumento").AsString & Space(15 - VB6Methods.Len6(glfMovimentos.FieldByName("nrDocumento").AsString)) & _
                             Left(glfMovimentos.FieldByName("nrSerie").AsString & Space(5), 5)
                     ElseIf glfMovimentos.FieldByName("cdOperacao").AsInteger = 15 Then
                         Value = glfMovimentos.FieldByName("nrBaixaInservivel").AsString
@@ -454,11 +460,15 @@ L0:
             Exit Sub
         End If
 
-        Do Until RecAlmoxarifado.EOF
-            cboAlmoxarifado.AddItem(VB6Methods.Str6(RecAlmoxarifado("cdAlmoxarifado").Value) & " - " & funProcuraDsAlmoxarifado(RecAlmoxarifado("cdAlmoxarifado").Value), -1)
-            cboAlmoxarifado.ItemData(cboAlmoxarifado.NewIndex) = RecAlmoxarifado("cdAlmoxarifado").Value
-            RecAlmoxarifado.MoveNext()
-        Loop
+        Try
+            Do Until RecAlmoxarifado.EOF
+                cboAlmoxarifado.AddItem(VB6Methods.Str6(RecAlmoxarifado("cdAlmoxarifado").Value) & " - " & funProcuraDsAlmoxarifado(RecAlmoxarifado("cdAlmoxarifado").Value), -1)
+                cboAlmoxarifado.ItemData(cboAlmoxarifado.NewIndex) = RecAlmoxarifado("cdAlmoxarifado").Value
+                RecAlmoxarifado.MoveNext()
+            Loop
+        Finally
+            RecAlmoxarifado.Close()
+        End Try
         cboAlmoxarifado.AddItem("Todos", -1)
         cboAlmoxarifado.ItemData(cboAlmoxarifado.NewIndex) = -1
         cboAlmoxarifado.ListIndex = cboAlmoxarifado.ListCount - 1
