@@ -259,7 +259,7 @@ Inherits SULibrary.SUControlador
                 glbSQL &= "NR_NFSE = " & Chr(34) & supDuplicaAspas(mskNrNFSe.Text) & Chr(34)
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TIPO_SNAPSHOT, glbPlataforma, rdoRecordset) Then
-                    supVoltaCampo(mskNrNFe)
+                    supVoltaCampo(mskNrNFSe)
                     Exit Sub
                 End If
 
@@ -682,7 +682,11 @@ Inherits SULibrary.SUControlador
         Try
 
             glbSQL = "SELECT ItemNotaEmpenho.nrEmpenho FROM ItemNotaEmpenho, NotaFiscal "
-            glbSQL &= " WHERE (ItemNotaEmpenho.cdAlmoxarifado IN "
+            glbSQL &= " WHERE NotaFiscal.cdAlmoxarifado = ItemNotaEmpenho.cdAlmoxarifado"
+            glbSQL &= " AND NotaFiscal.cdFornecedor = ItemNotaEmpenho.cdFornecedor"
+            glbSQL &= " AND NotaFiscal.nrNota = ItemNotaEmpenho.nrNota"
+            glbSQL &= " AND NotaFiscal.nrSerie = ItemNotaEmpenho.nrSerie"
+            glbSQL &= " AND (ItemNotaEmpenho.cdAlmoxarifado IN "
             glbSQL &= " (SELECT cdAlmoxarifado FROM PermissaoAlmoxarifado "
             glbSQL &= " WHERE cdUsuario = " & glbCdUsuario & ")"
             glbSQL &= " OR ItemNotaEmpenho.cdAlmoxarifado = 0)"
@@ -714,6 +718,7 @@ Inherits SULibrary.SUControlador
                 glfSQL = glfSQL & "NotaFiscal.inAplicacao = 'O'"
             End If
 
+            If glfSQL = "" Then glfSQL = "NotaFiscal.inAplicacao = 'C'"
             glbSQL = glbSQL & glfSQL & ")"
             glbSQL &= " GROUP BY ItemNotaEmpenho.nrEmpenho"
 
@@ -1061,6 +1066,8 @@ Inherits SULibrary.SUControlador
                 mskdtInicio.Text = "01" & Format6(Month(rdoRecordset("dtMovimento").Value), "00") & Year(rdoRecordset("dtMovimento").Value)
                 mskdtFim.Text = DateAdd6("d", -1, DateAdd6("m", 1, mskdtInicio.FormattedText))
             End If
+
+            rdoRecordset.Close()
 
         Catch ex As Exception
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
@@ -1519,6 +1526,7 @@ Inherits SULibrary.SUControlador
                 glfSQL = glfSQL & "NotaFiscal.inAplicacao = 'O'"
             End If
 
+            If glfSQL = "" Then glfSQL = "NotaFiscal.inAplicacao = 'C'"
             glbSQL = glbSQL & glfSQL & ")"
 
             glbSQL = glbSQL & " GROUP BY NotaFiscal.cdAlmoxarifado, NotaFiscal.cdFornecedor, "
