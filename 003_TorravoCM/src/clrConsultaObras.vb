@@ -119,7 +119,7 @@ Public Class clrConsultaObras
       lbldsClassificacao.Caption = funProcuraClasseRedObras(CType(locRecordset("cdClasseReduzido").Value, Integer))
       lbldsUnidadeMedida.Caption = funProcuraDsUnidadeMedida(CType(locRecordset("cdUnidadeMedida").Value, Short))
       ' A null inBloqueio counts as not blocked. Any non-zero value checks the box.
-      chkBloqueio.Value = If(CBool(If(IsNull(locRecordset("inBloqueio")), 0, locRecordset("inBloqueio").Value)), CheckBoxConstants.vbChecked, CheckBoxConstants.vbUnchecked)
+      chkBloqueio.Value = If(CBool(If(IsNull(locRecordset("inBloqueio").Value), 0, locRecordset("inBloqueio").Value)), CheckBoxConstants.vbChecked, CheckBoxConstants.vbUnchecked)
       '
       sbbButtonBar.Buttons.Item("Consulta").Enabled = False
       mskcdProduto.Enabled = False
@@ -130,6 +130,9 @@ Public Class clrConsultaObras
       '
     Catch ex As Exception
       supSMsgBox(supRetornaErroTraduzido(Err, True), MsgBoxStyle.Critical)
+      If locRecordset IsNot Nothing Then locRecordset.Close()
+    Finally
+      Screen6.MousePointer = MousePointerConstants.vbDefault
     End Try
   End Sub
   Sub mskcdProduto_ButtonClick()
