@@ -499,7 +499,7 @@ L0:
 
         ' For management units below 9990, the warehouse must belong to that unit. Otherwise only
         ' its existence and the user's permission are checked.
-        If mskUnidadeGestora.Text <> "" And CDbl(mskUnidadeGestora.Text) < 9990 Then
+        If mskUnidadeGestora.Text <> "" AndAlso CDbl(mskUnidadeGestora.Text) < 9990 Then
             If fugValidaAlmoxarifadoPorUGInformada(CInt(mskcdAlmoxarifado.Text), CInt(mskUnidadeGestora.Text), locMensagem) Then
                 lbldsAlmoxarifado.Caption = funProcuraDsAlmoxarifado(mskcdAlmoxarifado.Text)
             Else
@@ -673,6 +673,8 @@ L0:
             mskdtInicio.Text = "01/" & Format6(Month(funDataGridRefresh("dtMovimento").Value), "00", 0, 0) & "/" & CStr(Year(funDataGridRefresh("dtMovimento").Value))
             mskdtFim.Text = DateAdd6("d", -1, DateAdd6("m", 1, mskdtInicio.FormattedText))
         End If
+
+        funDataGridRefresh.Close()
 
         Exit Sub
 L0:
