@@ -288,7 +288,7 @@ Public Class clrConsultaPedidoMaterial
       glbSQL = glbSQL & " ORDER BY Pedido.cdAlmoxarifado, Pedido.inAplicacao, Pedido.nrPedido"
 
       ' On a failed refresh or an empty result, the whole form is cleared, not just the grids.
-      If Not funDataGridRefresh(glbSQL, glbDataBaseODBC, Me.trgPedido) Or
+      If Not funDataGridRefresh(glbSQL, glbDataBaseODBC, Me.trgPedido) OrElse
             Me.trgPedido.Recordset.RecordCount = 0 Then
 
         supSMsgBox("Não existem pedidos para a seleção!", vbExclamation + vbOKOnly)
@@ -359,6 +359,8 @@ Public Class clrConsultaPedidoMaterial
 
       If glbItemSelect <> "" Then
         Me.mskcdProduto.Text = glbItemSelect
+        ' The shared selection is reset so a later lookup cannot pick up this value.
+        glbItemSelect = VB6VariantMethods.Null6
         ' TAB moves focus out of the field so its Leave handler validates the chosen code.
         SendKeys("{TAB}", False)
       End If
