@@ -138,7 +138,7 @@ Public Class clrConsultaProdutoSemMovimento
 
             If locMsg <> "" Then
                 supSMsgBox(locMsg, 48)
-                GoTo Err_Trap
+                Exit Sub
             End If
         End If
 
@@ -366,9 +366,9 @@ Err_Trap:
 
             VB6Methods.DoEvents6()
 
-            ' DoEvents lets pending focus changes finish first. The date is only checked if the
-            ' start field is still the active control.
-            If Me.Form.ActiveControl6 IsNot mskdtInicio Then Exit Sub
+            ' DoEvents lets pending focus changes finish first. The date is only checked once
+            ' focus has moved away from the start field.
+            If Me.Form.ActiveControl6 Is mskdtInicio Then Exit Sub
 
             If Not supValidaCampo(mskdtInicio) Then
                 Exit Sub
