@@ -301,16 +301,16 @@ Public Class clrConsultaRequisicao
         glbSQL = glbSQL & " IIf(M.cdOperacao = 1 Or M.cdOperacao = 2, 1, IIf(M.cdOperacao = 10, 10, 11)) AS codOperacao"
         glbSQL = glbSQL & " FROM Movimento M"
         glbSQL = glbSQL & " LEFT JOIN Almoxarifado A ON A.cdAlmoxarifado = M.cdAlmoxarifado"
-        ' The parenthesis opened before M.cdOperacao is closed only by the end-date condition
-        ' further down, so that clause carries the closing bracket of the whole permission group.
+        ' The parenthesis opened before M.cdOperacao is closed right after the warehouse group,
+        ' so the filters that follow are plain AND conditions.
         glbSQL = glbSQL & " WHERE (M.cdOperacao IN " & locOrigem
         glbSQL = glbSQL & " AND (M.cdAlmoxarifado IN"
         glbSQL = glbSQL & " (SELECT PermissaoAlmoxarifado.cdAlmoxarifado FROM PermissaoAlmoxarifado"
         ' Limits warehouses to those granted to the user; warehouse 0 passes whatever the
         ' permissions are.
         glbSQL = glbSQL & " WHERE PermissaoAlmoxarifado.cdUsuario = " & glbCdUsuario & ")"
-        ' Closes only the warehouse group; the group opened before M.cdOperacao is still open.
-        glbSQL = glbSQL & " OR M.cdAlmoxarifado = 0)"
+        ' Closes the warehouse group and the group opened before M.cdOperacao.
+        glbSQL = glbSQL & " OR M.cdAlmoxarifado = 0))"
 
         If mskUnidadeGestora.Text <> "" Then
             If Convert.ToInt32(mskUnidadeGestora.Text) < 9990 Then
@@ -336,7 +336,7 @@ Public Class clrConsultaRequisicao
         End If
 
         If mskdtFim.Text <> "" Then
-            glbSQL = glbSQL & " AND M.dtMovimento <= " & Chr(35) & Format6(locdtFim, "mm/dd/yyyy", 0, 0) & Chr(35) & ")"
+            glbSQL = glbSQL & " AND M.dtMovimento <= " & Chr(35) & Format6(locdtFim, "mm/dd/yyyy", 0, 0) & Chr(35)
         End If
 
         If mskcdOrgao.Text <> "" Then
@@ -1130,6 +1130,8 @@ Trata_Erro:
                 mskdtFim.Text = DateAdd6("d", -1, DateAdd6("m", 1, mskdtInicio.FormattedText))
             End If
 
+            snpUltimoInventario.Close()
+
         Catch ex As Exception
             supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
         End Try
@@ -1307,7 +1309,7 @@ Trata_Erro:
             glbSQL = "SELECT * FROM MovimentoVencimento "
             glbSQL = glbSQL & " WHERE MovimentoVencimento.nrLancamento IN ("
             glbSQL = glbSQL & " SELECT nrLancamento FROM Movimento WHERE nrDocumento = '" _
-                            & Replace(CStr(trgItemRequisicao.Recordset("nrDocumento").Value), "'", "''") & " ')"
+                            & Replace(CStr(trgItemRequisicao.Recordset("nrDocumento").Value), "'", "''") & "')"
             glbSQL = glbSQL & " AND qtdeMovimentada > 0"
         Else
             glbSQL = "SELECT * FROM MovimentoVencimento WHERE cdMaterial = " _
