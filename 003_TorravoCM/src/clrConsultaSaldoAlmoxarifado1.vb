@@ -234,6 +234,7 @@ Dim rs As DAORecordset
             trgSaldoMaterial.Enabled = True
             trgSaldoClasse.Enabled = True
             trgDetalhesMaterial.Enabled = True
+            trgLocalFisico.Enabled = True
 
             ' The classification tab is filled only after the material query succeeds. An empty
             ' result or an error clears the whole form instead.
