@@ -119,6 +119,7 @@ Public Class clrConsultaSaldoLocalFisico
 
             If Not funConsultaClassificacao(strTipoConsulta) Then
 
+                VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
                 supSMsgBox("Não existe saldo para a seleção!", 48)
                 ' With no balance, every field is cleared, including the filters just typed.
                 supLimpaForm(Me.Form)
@@ -138,6 +139,7 @@ Public Class clrConsultaSaldoLocalFisico
             VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
 
         Catch
+            VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
             supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
         End Try
 
@@ -180,6 +182,8 @@ Public Class clrConsultaSaldoLocalFisico
 
                 ' The returned code is shown with the location mask applied.
                 txtcdLocalFisico.Text = supEditaMascara(glbItemSelect, Global.CM.Comum.modCMLIB.glbMascLocalFisico)
+
+                glbItemSelect = VBLibrary.VB6VariantMethods.Null6
 
                 modRotinas.SendKeys("{TAB}", False)
 
@@ -330,6 +334,7 @@ Public Class clrConsultaSaldoLocalFisico
             End If
             If rdoSaldoLocalFisico.EOF Then
 
+                rdoSaldoLocalFisico.Close()
                 funConsultaClassificacao = 0
 
                 Exit Function
@@ -355,7 +360,7 @@ Public Class clrConsultaSaldoLocalFisico
                     glbSQL = glbSQL & " FROM LocalFisico, SaldoLocalFisico"
                     glbSQL = glbSQL & " WHERE LocalFisico.cdLocalFisicoReduzido = SaldoLocalFisico.cdLocalFisicoReduzido(+)"
 
-                    glbSQL = glbSQL & " AND (LocalFisico.inNatureza = " & Chr(34) & "S" & Chr(34)
+                    glbSQL = glbSQL & " AND (LocalFisico.inNatureza = 'S'"
                 Else
                     glbSQL = glbSQL & " FROM LocalFisico LEFT JOIN SaldoLocalFisico ON"
                     glbSQL = glbSQL & " LocalFisico.cdLocalFisicoReduzido = SaldoLocalFisico.cdLocalFisicoReduzido "
@@ -363,7 +368,7 @@ Public Class clrConsultaSaldoLocalFisico
                 End If
 
                 glbSQL = glbSQL & " OR SaldoLocalFisico.cdAlmoxarifado = " & rdoSaldoLocalFisico("cdAlmoxarifado").Value & ")"
-                glbSQL = glbSQL & " AND LocalFisico.inNatureza = " & Chr(34) & "A" & Chr(34)
+                glbSQL = glbSQL & " AND LocalFisico.inNatureza = 'A'"
                 glbSQL = glbSQL & " AND LocalFisico.cdLocalFisicoReduzido = SaldoLocalFisico.cdLocalFisicoReduzido"
 
                 ' The material filter applies only when a material code was typed. This was
@@ -391,6 +396,7 @@ Public Class clrConsultaSaldoLocalFisico
 
                 Else
 
+                    rdoSaldoLocalFisico.Close()
                     funConsultaClassificacao = 0
                     Exit Function
                 End If
@@ -401,12 +407,6 @@ Public Class clrConsultaSaldoLocalFisico
                     ' Appends this almoxarifado's locations to locLocalFisico, which is shared
                     ' across loop iterations.
                     Global.CM.Comum.modCMLIB.subMontaTrueGridLocalFisico(rdoLocalFisico, locLocalFisico, rdoSaldoLocalFisico("cdAlmoxarifado").Value, shtLocalFisico, -1)
-                Else
-
-                    ' When one almoxarifado yields no rows, the whole query returns 0. Rows
-                    ' already appended for earlier almoxarifados are then not shown.
-                    funConsultaClassificacao = 0
-                    Exit Function
                 End If
 
                 rdoLocalFisico.Close()
@@ -415,6 +415,8 @@ Public Class clrConsultaSaldoLocalFisico
                 rdoSaldoLocalFisico.MoveNext()
 
             Loop
+
+            rdoSaldoLocalFisico.Close()
 
             ' Success needs UBound above 1. If the loop leaves the array at the size set by ReDim
             ' locLocalFisico(1), the result stays 0 and the caller reports that there is no
@@ -653,11 +655,13 @@ Public Class clrConsultaSaldoLocalFisico
             If rdoLocalFisico.EOF Then
                 supSMsgBox("Local Físico não cadastrado!", 48)
                 supVoltaCampo(txtcdLocalFisico)
+                rdoLocalFisico.Close()
                 Exit Sub
             End If
 
             ' Only the first matching row's description is used.
             lbldsLocalFisico.Caption = rdoLocalFisico("dsLocalFisico").Value
+            rdoLocalFisico.Close()
 
         Catch
             supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
