@@ -23,6 +23,7 @@ Public Class clrConsultaSaldoMaterial
     Private locDtConsulta As String = ""
     Private locDtEvento As String = ""
     Private locPrimeiraVez As Short
+    Private locErroConsulta As Boolean
     '************************************************************************************
     'Definição de Propriedades
     '************************************************************************************
@@ -172,10 +173,20 @@ Public Class clrConsultaSaldoMaterial
             End If
         End If
 
+        locRs.Close()
+
         trgSaldoMaterial.Enabled = True
         trgSaldoClasse.Enabled = True
 
+        locErroConsulta = False
         ConsultaMaterial(locCdConsulta, locdtHoje)
+        If locErroConsulta Then
+            ReDim locSaldoMaterial(0)
+            trgSaldoMaterial.Rows = 0
+            trgSaldoMaterial.Refresh(0)
+            Screen6.MousePointer = 0
+            Exit Sub
+        End If
         ' Class totals are built only for today, because the past-date path produces a single
         ' material row and no class balances.
         If locdtHoje <> False Then ConsultaClassificacao(locCdConsulta)
@@ -364,7 +375,10 @@ Trata_Erro:
                     locTmSQL = locTmSQL & " Produto.daMaterial"
                 End If
 
-                If Not SU.modSUSQL.supCreateRecordset(locTmSQL, 0, glbDatabase, SU.modSUSQL.glbDataBaseODBC, SU.TipoRecordset.SUDynaset, SU.modSUSQL.glbPlataforma, locRs) Then Exit Sub
+                If Not SU.modSUSQL.supCreateRecordset(locTmSQL, 0, glbDatabase, SU.modSUSQL.glbDataBaseODBC, SU.TipoRecordset.SUDynaset, SU.modSUSQL.glbPlataforma, locRs) Then
+                    locRs1.Close()
+                    Exit Sub
+                End If
 
                 If Not locRs.EOF Then
                     locTotalQt += locRs("sldQuantidade").Value
@@ -381,6 +395,7 @@ Trata_Erro:
                 locRs1.MoveNext()
 
             End While
+            locRs1.Close()
 
             locIndice = 1
             ' The past-date result is always two visible rows at fixed indices 1 and 3, with index
@@ -434,6 +449,7 @@ Trata_Erro:
         Exit Sub
 
 Trata_Erro:
+        locErroConsulta = True
         SU.modSULIB.supSMsgBox(SU.modSULIB.supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
