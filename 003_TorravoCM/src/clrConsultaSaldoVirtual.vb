@@ -66,6 +66,8 @@ Public Class clrConsultaSaldoVirtual
             If chkTipoProduto2.Value = 1 Then Cont = Cont + 1
 
             If Cont > 1 Then
+                txtcdClassificacao.Clear()
+                lbldsClassificacao.Caption = ""
                 txtcdClassificacao.Enabled = False
             Else
                 txtcdClassificacao.Enabled = True
@@ -111,7 +113,10 @@ Public Class clrConsultaSaldoVirtual
         glbSQL = clsSaldoVirtualRepository.RetornaSQLConsultaSaldoVirtual(saldo, True)
 
         ' A failed recordset leaves the screen as it was.
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, rsSnapShot, glbPlataforma, consulta) Then Exit Sub
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, rsSnapShot, glbPlataforma, consulta) Then
+            VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
+            Exit Sub
+        End If
 
         If consulta.EOF Then
             supSMsgBox("Não existe saldo para o produto selecionado!", vbExclamation)
@@ -125,6 +130,8 @@ Public Class clrConsultaSaldoVirtual
         trgSaldoProduto.Enabled = True
 
         ConsultaMaterial(consulta)
+        consulta.Close()
+        consulta = Nothing
 
         supVoltaCampo(sbbButtonBar)
 
@@ -144,7 +151,9 @@ Public Class clrConsultaSaldoVirtual
         Exit Sub
 
 TrataErro:
+        VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+        If Not consulta Is Nothing Then consulta.Close()
         Exit Sub
         Resume
 
@@ -171,7 +180,13 @@ TrataErro:
             End If
 
             If glbItemSelect <> "" Then
-                txtcdClassificacao.Text = supEditaMascara(glbItemSelect, glbMascClasse)
+                If chkTipoProduto0.Value = 1 Then
+                    txtcdClassificacao.Text = supEditaMascara(glbItemSelect, glbMascClasse)
+                ElseIf chkTipoProduto1.Value = 1 Then
+                    txtcdClassificacao.Text = supEditaMascara(glbItemSelect, glbMascClasseBens)
+                Else
+                    txtcdClassificacao.Text = supEditaMascara(glbItemSelect, glbMascClasseObras)
+                End If
                 ' The selection is cleared so a later lookup cannot pick up this value again.
                 glbItemSelect = VB6VariantMethods.Null6
                 ' TAB moves focus off the field, which runs its Leave validation on the chosen
