@@ -77,12 +77,12 @@ Trata_Erro:
         glbSQL = glbSQL & " (SELECT ParametroEstoque.qtdeEstoqueMinimo+(ParametroEstoque.qtdeEstoqueMinimo*ParametroEstoque.perReposicao/100)"
         glbSQL = glbSQL & " From ParametroEstoque"
         glbSQL = glbSQL & " Where ParametroEstoque.cdMaterial = Saldo.cdMaterial"
-        ' Uses the parameter row of the row's own warehouse when one exists, otherwise the row of
-        ' warehouse 0.
+        ' Uses the parameter row of the row's own warehouse when one exists with a minimum above
+        ' zero, otherwise the row of warehouse 0.
         glbSQL = glbSQL & " AND ParametroEstoque.cdAlmoxarifado =("
         glbSQL = glbSQL & " iif (EXISTS(SELECT cdAlmoxarifado"
         glbSQL = glbSQL & " FROM ParametroEstoque WHERE cdAlmoxarifado = Saldo.cdAlmoxarifado"
-        glbSQL = glbSQL & " AND Saldo.cdMaterial = ParametroEstoque.cdMaterial),"
+        glbSQL = glbSQL & " AND Saldo.cdMaterial = ParametroEstoque.cdMaterial AND ParametroEstoque.qtdeEstoqueMinimo > 0),"
         glbSQL = glbSQL & " (SELECT cdAlmoxarifado"
         glbSQL = glbSQL & " FROM ParametroEstoque WHERE cdAlmoxarifado = Saldo.cdAlmoxarifado"
         glbSQL = glbSQL & " AND Saldo.cdMaterial = ParametroEstoque.cdMaterial AND ParametroEstoque.qtdeEstoqueMinimo > 0), 0))) - Saldo.sldQuantidade as sugestao,"
@@ -90,7 +90,7 @@ Trata_Erro:
         glbSQL = glbSQL & " AND ParametroEstoque.cdAlmoxarifado ="
         glbSQL = glbSQL & " (iif(EXISTS(SELECT cdAlmoxarifado"
         glbSQL = glbSQL & " FROM ParametroEstoque WHERE cdAlmoxarifado = Saldo.cdAlmoxarifado"
-        glbSQL = glbSQL & " AND Saldo.cdMaterial = ParametroEstoque.cdMaterial),"
+        glbSQL = glbSQL & " AND Saldo.cdMaterial = ParametroEstoque.cdMaterial AND ParametroEstoque.qtdeEstoqueMinimo > 0),"
         glbSQL = glbSQL & " (SELECT cdAlmoxarifado FROM ParametroEstoque WHERE cdAlmoxarifado = Saldo.cdAlmoxarifado"
         glbSQL = glbSQL & " AND Saldo.cdMaterial = ParametroEstoque.cdMaterial AND ParametroEstoque.qtdeEstoqueMinimo > 0) , 0 ))) as qtdeEstoqueMinimo"
         glbSQL = glbSQL & " From Produto, Saldo"
@@ -116,7 +116,8 @@ Trata_Erro:
         End If
 
         If chkinEstoqueMinimo.Value <> 0 Then
-            glbSQL = glbSQL & " AND ParametroEstoque.qtdeEstoqueMinimo > 0 "
+            glbSQL = glbSQL & " AND EXISTS (SELECT cdAlmoxarifado FROM ParametroEstoque WHERE ParametroEstoque.cdMaterial = Saldo.cdMaterial"
+            glbSQL = glbSQL & " AND ParametroEstoque.cdAlmoxarifado IN (Saldo.cdAlmoxarifado, 0) AND ParametroEstoque.qtdeEstoqueMinimo > 0) "
         End If
 
         If chkBloqueado.Value = 0 Then
@@ -153,6 +154,7 @@ Trata_Erro:
         Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
         Exit Sub
 L0:
+        Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 
