@@ -771,6 +771,7 @@ Public Class clrConsultaTabelas
         Exit Sub
 
 ProcErro:
+        VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbSMsgBoxCritical)
         Exit Sub
         Resume
