@@ -599,10 +599,14 @@ Tratar_Erro:
         Call supImprimeLinha(locDescricao, "<N>")
 
         FileClose6(zzNumArq)
+        snpParametro.Close()
 
         Exit Sub
 Tratar_Erro:
         Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+        If zzNumArq <> 0 Then
+            FileClose6(zzNumArq)
+        End If
         Exit Sub
         Resume
     End Sub
