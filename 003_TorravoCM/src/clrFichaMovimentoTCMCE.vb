@@ -94,6 +94,7 @@ Trata_Erro:
         If locRS.EOF Then
             supSMsgBox("Almoxarifado não cadastrado.", vbExclamation + vbOKOnly)
             supVoltaCampo(mskCdAlmoxarifado)
+            locRS.Close()
             Exit Function
         Else
             funBuscaDsAlmoxarifado = locRS("dsAlmoxarifado").Value
@@ -137,8 +138,8 @@ Trata_Erro:
             If locRS.EOF Then
             Else
                 mskCdAlmoxarifado.Text = locRS("dsValor").Value
-                locRS.Close()
             End If
+            locRS.Close()
         End If
 
         Exit Sub
@@ -187,10 +188,12 @@ Trata_Erro:
             If locRS.EOF Then
                 supSMsgBox("Material não cadastrado.", vbExclamation + vbOKOnly)
                 supVoltaCampo(mskCdMaterial)
+                locRS.Close()
                 Exit Sub
             ElseIf locRS("inBloqueio").Value = -1 Then
                 supSMsgBox("O material está bloqueado.", vbExclamation + vbOKOnly)
                 supVoltaCampo(mskCdMaterial)
+                locRS.Close()
                 Exit Sub
             Else
                 lblDsMaterial.Caption = locRS("dsMaterial").Value
@@ -227,10 +230,12 @@ Trata_Erro:
         If locRS.EOF Then
             supSMsgBox("Material não cadastrado.", vbExclamation + vbOKOnly)
             supVoltaCampo(mskCdMaterial)
+            locRS.Close()
             Exit Function
         ElseIf locRS("inBloqueio").Value = -1 Then
             supSMsgBox("O material está bloqueado.", vbExclamation + vbOKOnly)
             supVoltaCampo(mskCdMaterial)
+            locRS.Close()
             Exit Function
         Else
             funBuscaDsMaterial = locRS("dsMaterial").Value
@@ -292,6 +297,7 @@ Trata_Erro:
         If locRS.EOF Then
             supSMsgBox("Classificação não cadastrada.", vbExclamation + vbOKOnly)
             supVoltaCampo(mskClassificacao)
+            locRS.Close()
             Exit Function
         Else
             funBuscaDsClassificacao = locRS("dsClassificacao").Value
@@ -447,7 +453,7 @@ Trata_Erro:
         Dim locRS As DAORecordset
         Dim locItemRelatorio As String = ""
         Dim locCdAlmoxarifado As Int16
-        Dim locCdMaterial As Int16
+        Dim locCdMaterial As Integer
         Dim locTextoCabec1 As String = ""
         Dim locTextoSQL2 As String = ""
         Dim locTextoSQL1 As String = ""
@@ -593,6 +599,7 @@ Trata_Erro:
         If Not supCreateRecordset(locTextoSQL2, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, locRS) Then Exit Sub
         If locRS.EOF Then
             supSMsgBox("Não existem movimentações a serem listadas.", vbExclamation + vbOKOnly)
+            locRS.Close()
             Exit Sub
         End If
 
@@ -608,6 +615,7 @@ Trata_Erro:
             ' The cancel flag is checked before each row. The report is finalized before leaving,
             ' so a partial print is closed properly.
             If glbRelatorioCancelado = True Then
+                locRS.Close()
                 supFinalizaRelatorio(Nothing)
                 '' Sai
                 Exit Sub
@@ -615,6 +623,7 @@ Trata_Erro:
 
             If locCdAlmoxarifado <> locRS("cdAlmoxarifado").Value Then
                 locCdAlmoxarifado = locRS("cdAlmoxarifado").Value
+                locCdMaterial = 0
                 locItemRelatorio = "Almoxarifado " & locRS("dsAlmoxarifado").Value
 
                 ' Imprime linha 
@@ -718,7 +727,7 @@ Trata_Erro:
             locRS.MoveNext()
 
             'Fim do material
-            If Not locRS.EOF And (locRS("cdMaterial").Value <> locCdMaterial Or locRS("cdAlmoxarifado").Value <> locCdAlmoxarifado) Then
+            If locRS.EOF OrElse (locRS("cdMaterial").Value <> locCdMaterial Or locRS("cdAlmoxarifado").Value <> locCdAlmoxarifado) Then
                 locTextoCabec1 = " "
                 ' Imprime uma linha 
                 supImprimeLinha(locTextoCabec1, 0)
@@ -733,13 +742,13 @@ Trata_Erro:
             End If
 
         Loop
+        locRS.Close()
 
         ' Finaliza relatório 
         supFinalizaRelatorio(Nothing)
 
         Exit Sub
 Trata_Erro:
-        Resume Next
         glbRelatorioCancelado = True
 
         ' Finaliza relatório 
