@@ -405,8 +405,8 @@ Public Class clrFolhaContagem
 
                     ' The value normally uses thousands separators, e.g. 1234567.5 gives
                     ' "1,234,567.50" (12 characters), padded with 5 spaces to 17. Only when that
-                    ' text exceeds 21 characters does it fall back to plain "0.00".
-                    If Len6(Format6(tabMaterial!sldValor.Value, "#,##0.00", 0, 0)) > 21 Then
+                    ' text exceeds 17 characters does it fall back to plain "0.00".
+                    If Len6(Format6(tabMaterial!sldValor.Value, "#,##0.00", 0, 0)) > 17 Then
                         strLinha = strLinha & String6(17 - Len6(Format6(tabMaterial!sldValor.Value, "0.00", 0, 0)), " ") & Format6(tabMaterial!sldValor.Value, "0.00", 0, 0)
                     Else
                         strLinha = strLinha & String6(17 - Len6(Format6(tabMaterial!sldValor.Value, "#,##0.00", 0, 0)), " ") & Format6(tabMaterial!sldValor.Value, "#,##0.00", 0, 0)
