@@ -150,6 +150,7 @@ Public Class clrInventarioMensal
         Dim intTotalFinal As Integer
         Dim intTotalParcial As Integer = 0
         Dim strdsClassificacao As String = ""
+        Dim blnRelatorioIniciado As Boolean = False
 
         On Error GoTo Err_Rotina
 
@@ -234,6 +235,7 @@ Public Class clrInventarioMensal
         Else
             VisualBasic6_Support.Screen6.MousePointer = MousePointerConstants.vbDefault
         End If
+        snpAlmoxarifado.Close()
 
         ' For the annual report, parameter set 52 is loaded and its title, header line and file
         ' name are overridden, and locParamCab stays 0. The monthly report passes 52 straight to
@@ -253,6 +255,7 @@ Public Class clrInventarioMensal
             locParamCab = 52
         End If
         If Not supInicializaRelatorio(locParamCab, Parametros_Cab(), Nothing) Then GoTo Fim_sbbButtonBar_Imprime
+        blnRelatorioIniciado = True
 
         VisualBasic6_Support.Screen6.MousePointer = MousePointerConstants.vbHourglass
 
@@ -314,7 +317,7 @@ Public Class clrInventarioMensal
             GoTo Fim_sbbButtonBar_Imprime
         End If
 
-        Do While Not snpAlmoxarifado.EOF()
+        Do While Not snpAlmoxarifado.EOF() AndAlso Not glbRelatorioCancelado
 
             ' Six-character "yyyymm" strings compare correctly as text because the year comes
             ' first and both parts have fixed width. If the warehouse has not moved past the
@@ -348,11 +351,12 @@ Public Class clrInventarioMensal
                 If TipoRelatorioInventario = enuTipoRelatorioInventario.Anual Then
                     ' For the annual report, takes each material's latest monthly row whose last
                     ' four characters, compared with the year, are not after the reference year.
-                    glbSQL = glbSQL + " AND SaldoMensal.mesanoSaldo = (SELECT MAX(SM.mesanoSaldo)"
+                    glbSQL = glbSQL + " AND SaldoMensal.mesanoSaldo = (SELECT TOP 1 SM.mesanoSaldo"
                     glbSQL = glbSQL + "                                  FROM SALDOMENSAL SM"
                     glbSQL = glbSQL + "                                 WHERE SM.cdAlmoxarifado = SaldoMensal.cdAlmoxarifado"
                     glbSQL = glbSQL + "                                   AND SM.cdMaterial = SaldoMensal.cdMaterial"
-                    glbSQL = glbSQL + "                                   AND RIGHT(SM.mesanoSaldo, 4) <= " & mskDataReferencia.FormattedText & ")"
+                    glbSQL = glbSQL + "                                   AND RIGHT(SM.mesanoSaldo, 4) <= " & mskDataReferencia.FormattedText
+                    glbSQL = glbSQL + "                                 ORDER BY RIGHT(SM.mesanoSaldo, 4) DESC, SM.mesanoSaldo DESC)"
                 Else
                     ' The unmasked reference text is compared with mesanoSaldo as it stands.
                     glbSQL = glbSQL + " AND SaldoMensal.mesanoSaldo = " & Me.mskDataReferencia.Text
@@ -446,6 +450,7 @@ Public Class clrInventarioMensal
             snpData.MoveLast(0)
             snpData.MoveFirst()
 
+            intTotalParcial = 0
             intTotalFinal = snpData.RecordCount()
             While Not snpData.EOF
 
@@ -589,6 +594,7 @@ Public Class clrInventarioMensal
             ldTotalAlmox = 0
 
 Proximo_Registro:
+            If Not glbRelatorioCancelado Then snpData.Close()
             snpAlmoxarifado.MoveNext()
         Loop
         ' The grand total is printed only if at least one material line was printed. Otherwise the
@@ -606,7 +612,15 @@ Proximo_Registro:
             supSMsgBox("Não existem dados para a geração do relatório!", vbExclamation)
         End If
 
+        blnRelatorioIniciado = False
         supFinalizaRelatorio(Nothing)
+
+Erro_sbbButtonBar_Imprime:
+        On Error Resume Next
+        If blnRelatorioIniciado Then
+            glbRelatorioCancelado = True
+            supFinalizaRelatorio(Nothing)
+        End If
 
 Fim_sbbButtonBar_Imprime:
         ' Either recordset may be Nothing or already closed, for example after a cancel closed
@@ -620,6 +634,7 @@ Fim_sbbButtonBar_Imprime:
 
 Err_Rotina:
         supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        Resume Erro_sbbButtonBar_Imprime
     End Sub
 
     ''' <summary>
@@ -646,11 +661,12 @@ Err_Rotina:
             glbSQL = glbSQL + " AND LocalFisico.cdLocalFisicoReduzido = MovimentoLoteLocal.cdLocalFisicoReduzido "
             glbSQL = glbSQL + " AND MovimentoLoteLocal.cdMaterial = " & parcdMaterial
             glbSQL = glbSQL + " AND Movimento.nrLancamento = MovimentoLoteLocal.nrLancamento"
-            ' Includes movements up to the end of the month in mskdtMovimento: an earlier year, or
-            ' the same year with a month not after it.
+            ' Includes movements up to the end of the month in mskdtMovimento, or up to the end of
+            ' the year for the annual report: an earlier year, or the same year with a month not
+            ' after it.
             glbSQL = glbSQL + " AND (Year(Movimento.dtMovimento) < " & Format6(CDate6(Me.mskdtMovimento.Text), "yyyy", 0, 0)
             glbSQL = glbSQL + " OR (Year(Movimento.dtMovimento) = " & Format6(CDate6(Me.mskdtMovimento.Text), "yyyy", 0, 0)
-            glbSQL = glbSQL + " AND Month(Movimento.dtMovimento) <= " & Format6(CDate6(Me.mskdtMovimento.Text), "mm", 0, 0) & "))"
+            glbSQL = glbSQL + " AND Month(Movimento.dtMovimento) <= " & If(TipoRelatorioInventario = enuTipoRelatorioInventario.Anual, "12", Format6(CDate6(Me.mskdtMovimento.Text), "mm", 0, 0)) & "))"
 
             ' Summing all movements per lot, location and expiry date gives the balance at the
             ' cut-off. HAVING drops lots whose balance is zero.
