@@ -537,6 +537,8 @@ Public Class clrLivroRazao
                 If rsClas.RecordCount = 0 Then
                     Call supSMsgBox("Classificação não cadastrada!", vbExclamation)
 
+                    rsClas.Close()
+
                     Call supVoltaCampo(mskClassificacao)
 
                     Exit Sub
@@ -787,12 +789,12 @@ Public Class clrLivroRazao
 
                     ' The ledger printer detects a new material only by comparing each row's
                     ' cdMaterial with the previous one. Both sort orders must therefore keep each
-                    ' material's rows together, with dtMovimento second so each block runs in date
+                    ' material's rows together, with dtMovimento last so each block runs in date
                     ' order.
                     If optPorCodigo.Value Then
                         glbSQL = glbSQL & " ORDER BY Movimento.cdMaterial, Movimento.dtMovimento"
                     Else
-                        glbSQL = glbSQL & " ORDER BY Produto.daMaterial, Movimento.dtMovimento"
+                        glbSQL = glbSQL & " ORDER BY Produto.daMaterial, Movimento.cdMaterial, Movimento.dtMovimento"
                     End If
 
                     If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Dynaset, glbPlataforma, rsLivroRazao) Then
@@ -904,6 +906,7 @@ Public Class clrLivroRazao
                                     End If
                                 End If
                             Else
+                                rsLivroRazao.Close()
                                 Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
                                 Exit Sub
                             End If
@@ -1117,6 +1120,7 @@ Public Class clrLivroRazao
                     Else
                         ' If the observation query fails, printing stops here. The rows already
                         ' sent stay in the report, and the caller still finalizes it.
+                        snpParametro.Close()
                         Exit Sub
                     End If
                 Else
