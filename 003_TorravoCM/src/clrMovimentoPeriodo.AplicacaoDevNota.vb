@@ -135,7 +135,7 @@ Erro_subAcertoLote:
 		locLinha = locLinha & Space(16 - Len6(Format6(snpMovimento("qtdeFornecida").Value, glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.Exibicao), 0, 0))) & Format6(snpMovimento("qtdeFornecida").Value, glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.Exibicao), 0, 0)
 		locLinha = locLinha & Space(1)
 		' Pads the unit abbreviation to 4 columns.
-		locLinha = locLinha & funProcuraSgUnidadeMedidaMaterial(snpMovimento("cdMaterial").Value) & String6(4 - Len6(funProcuraSgUnidadeMedidaMaterial(snpMovimento("cdMaterial").Value)), " ")
+		locLinha = locLinha & funProcuraSgUnidadeMedidaMaterial(snpMovimento("cdMaterial").Value) & String6(Math.Max(0, 4 - Len6(funProcuraSgUnidadeMedidaMaterial(snpMovimento("cdMaterial").Value))), " ")
 		' The cost uses 8 decimals, right-aligned in 18 columns. For example, 12.5 gives
 		' "12.50000000" (11 characters) after 7 spaces. Anything longer is cut to its first 18
 		' characters.
@@ -149,8 +149,8 @@ Erro_subAcertoLote:
 		
 Erro_subAplicacao: 
 		supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
-		' Resume runs the failing statement again after the message is shown.
-		Resume 
+		' After the message is shown the line being built is not printed.
+		Exit Sub
 	End Sub
 	
 	Private Sub subDevNota()
@@ -186,7 +186,7 @@ Erro_subAplicacao:
 		strNmFantasiaFornecedor.Value = funProcuranmFantasia(snpMovimento("cdFornecedor").Value)
 		locLinha = locLinha & Mid(strNmFantasiaFornecedor.Value, 1, 23)
 		locLinha = locLinha & String6(1, " ")
-		locLinha = locLinha & String6(7 - Len6(Trim(snpMovimento("nrnota").Value)), " ") & snpMovimento("nrnota").Value
+		locLinha = locLinha & String6(Math.Max(0, 7 - Len6(Trim(snpMovimento("nrnota").Value))), " ") & snpMovimento("nrnota").Value
 		locLinha = locLinha & String6(1, " ")
 		locLinha = locLinha & Left(snpMovimento("nrSerie").Value, 5)
 		locLinha = locLinha & String6(1, " ")
@@ -197,7 +197,7 @@ Erro_subAplicacao:
 		locLinha = locLinha & String6(1, " ")
 		locLinha = locLinha & String6(16 - Len6(Format6(snpMovimento("qtdeSaida").Value, glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.Exibicao), 0, 0)), " ") & Format6(snpMovimento("qtdeSaida").Value, glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.Exibicao), 0, 0)
 		locLinha = locLinha & String6(1, " ")
-		locLinha = locLinha & funProcuraSgUnidadeMedidaMaterial(snpMovimento("cdMaterial").Value) & String6(4 - Len6(funProcuraSgUnidadeMedidaMaterial(snpMovimento("cdMaterial").Value)), " ")
+		locLinha = locLinha & funProcuraSgUnidadeMedidaMaterial(snpMovimento("cdMaterial").Value) & String6(Math.Max(0, 4 - Len6(funProcuraSgUnidadeMedidaMaterial(snpMovimento("cdMaterial").Value))), " ")
 		' Same cost layout as in the direct application section, but in 13 columns.
 		If Len6(Format6(snpMovimento("vlCustoItem").Value, "0.00000000", 0, 0)) > 13 Then
 			locLinha = locLinha & Mid(Format6(snpMovimento("vlCustoItem").Value, "0.00000000", 0, 0), 1, 13)
