@@ -46,12 +46,14 @@ Public Class clrMdiInformacao
 	Private frmRelatorioVariavelReq As New clsFormGenerico(Of frmRelatorioVariavel)
 	Private frmRelatorioVariavelTrans As New clsFormGenerico(Of frmRelatorioVariavel)
 	Private frmRelatorioVariavelAcerto As New clsFormGenerico(Of frmRelatorioVariavel)
+	Private frmRelatorioVariavelReemissao As New clsFormGenerico(Of frmRelatorioVariavel)
 	''' <summary>
 	''' The annual and period balance sheets each have their own holder. The monthly one in
 	''' mnuRBalancete_Click uses frmBalancete directly instead.
 	''' </summary>
 	Private frmBalanceteAnual As New clsFormGenerico(Of frmBalancete)
 	Private frmBalancetePeriodo As New clsFormGenerico(Of frmBalancete)
+	Private frmInventarioAnual As New clsFormGenerico(Of frmInventarioMensal)
 
     Public Sub New(parForm As ISUForm)
         MyBase.New(parForm)
@@ -67,6 +69,8 @@ Public Class clrMdiInformacao
 #Region "Consultas"
     Public Sub mnuConsultaMovimento_Click()
 		Try
+
+            If Not supVerificaAutorizacao(mnuMenu) Then Exit Sub
 
             ' Permissions are read before logging and before opening, so the form opens with this
             ' item's permissions already loaded.
@@ -124,12 +128,11 @@ Public Class clrMdiInformacao
 
             supLePermissoesFuncao(mnuMenu)
             supLog(mnuMenu, "")
-            ' "O" is set before the form opens. mnuPedidoR_Click opens the same
-            ' frmRelatorioVariavelPedido holder with "P", so glbParametro is the only difference
-            ' between the two calls.
+            ' "O" is set before the form opens. mnuPedidoR_Click uses its own
+            ' frmRelatorioVariavelPedido holder with "P".
             glbParametro = "O"
             Call supAbreForm(mnuMenu, Sub()
-                                          frmRelatorioVariavelPedido.Show()
+                                          frmRelatorioVariavelReemissao.Show()
                                       End Sub)
         Catch '   : Trata o erro que ocorrer no bloco acima
             supSMsgBox(supRetornaErroTraduzido(Err))
@@ -144,11 +147,12 @@ Public Class clrMdiInformacao
             supLePermissoesFuncao(mnuMenu)
             supLog(mnuMenu, "")
             supAbreForm(mnuMenu, Sub()
-                                     Call frmInventarioMensal.Show()
+                                     ' This item's own holder is configured as Anual after Show, as
+                                     ' Form_Load sets Mensal. mnuRInventario_Click opens the default
+                                     ' form without this call.
+                                     Call frmInventarioAnual.Show()
+                                     frmInventarioAnual.Form.Controlador.subConfiguraRelatorio(enuTipoRelatorioInventario.Anual)
                                  End Sub)
-            ' Runs after supAbreForm returns, outside the lambda, and configures the inventory
-            ' form as Anual. mnuRInventario_Click opens the same form without this call.
-            frmInventarioMensal.Controlador.subConfiguraRelatorio(enuTipoRelatorioInventario.Anual)
 
         Catch '   : Trata o erro que ocorrer no bloco acima
             supSMsgBox(supRetornaErroTraduzido(Err))
@@ -176,14 +180,18 @@ Public Class clrMdiInformacao
 	Public Sub mnuTCEES_Configura_Click()
 		If Not supVerificaAutorizacao(mnuMenu) Then Exit Sub
 
-		' From here on, errors are ignored with no message. A failure while setting context,
-		' reading permissions, logging or calling subChamaConfiguraIAES goes unseen.
-		On Error Resume Next
+		' From here on, errors go to trata_Erro and are shown. A failure while setting context,
+		' reading permissions, logging or calling subChamaConfiguraIAES is reported.
+		On Error GoTo trata_Erro
 		' This sets glbContextID, not glbContextIDFuncao as the consultation handlers do.
 		[AS].Comum.glbContextID = mnuMenu.HelpContextID
 		supLePermissoesFuncao(mnuMenu)
 		supLog(mnuMenu, "")
 		subChamaConfiguraIAES()
+		Exit Sub
+
+trata_Erro:
+		supSMsgBox(supRetornaErroTraduzido(Err))
 	End Sub
 
 	Public Sub mnuTCEES_Geracao_Click()
@@ -192,7 +200,7 @@ Public Class clrMdiInformacao
 			If Not supVerificaAutorizacao(mnuMenu) Then Exit Sub
 
 			' Same glbContextID as the configuration item. Here errors are caught and shown
-			' instead of ignored.
+			' as well.
 			[AS].Comum.glbContextID = mnuMenu.HelpContextID
 			supLePermissoesFuncao(mnuMenu)
 			supLog(mnuMenu, "")
@@ -1204,7 +1212,7 @@ trata_Erro:
 
             supLePermissoesFuncao(mnuMenu)
             supLog(mnuMenu, "")
-            ' "P" goes with the order report holder. mnuReeNotaRecebimento_Click uses the same
+            ' "P" goes with the order report holder. mnuReeNotaRecebimento_Click uses its own
             ' holder with "O".
             glbParametro = "P"
             supAbreForm(mnuMenu, Sub()
@@ -2166,12 +2174,12 @@ trata_Erro:
 
 		If glbPlataforma <> enuPlataforma.SQL_SERVER Then
 			If dtmUltimaAtualizacaoUsuario = "" Then
-				dtmUltimaAtualizacaoUsuario = TimeOfDay
+				dtmUltimaAtualizacaoUsuario = Now
 			Else
                 ' "n" is minutes. Example: stamped at 10:00, a tick at 10:02 gives 2 and does
                 ' nothing, while a tick at 10:03 gives 3 and sends the query. The difference is
-                ' always taken from TimeOfDay values only.
-                If VB6VariantMethods.DateDiff6("n", dtmUltimaAtualizacaoUsuario, TimeOfDay) >= 3 Then
+                ' always taken from Now values, which include the date.
+                If VB6VariantMethods.DateDiff6("n", dtmUltimaAtualizacaoUsuario, Now) >= 3 Then
 					If glbPlataforma = enuPlataforma.OUTROS_BANCOS Then
 						' The recordset result is never read. The empty If body is there only to
 						' make the call, which touches the connection.
@@ -2187,7 +2195,7 @@ trata_Erro:
 					' This is reached only when the query did not raise an error. After a failure
 					' the stamp stays old, so every later tick tries the query again and shows the
 					' error again.
-					dtmUltimaAtualizacaoUsuario = TimeOfDay
+					dtmUltimaAtualizacaoUsuario = Now
                 End If
 			End If
 
