@@ -15,6 +15,7 @@ Partial Public Class clrMovimentoPeriodo
 
         Dim strControlechkDevCorrecao As String = ""
         Dim locNumSerie As String
+        Dim locRelatorioIniciado As Boolean = False
 
         ' Both dates must be filled and valid before their order is checked.
         If Not supCampoPreenchido(mskdtInicial) Then
@@ -330,6 +331,7 @@ Partial Public Class clrMovimentoPeriodo
         Else
             VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
             If supInicializaRelatorio(53, Parametros_Cab, Nothing) Then
+                locRelatorioIniciado = True
 
                 VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
                 locnrDocumentoAnt = ""
@@ -409,7 +411,7 @@ Partial Public Class clrMovimentoPeriodo
                     locLinha = locLinha & VB6Methods.String6(37, " ") & "( ) Transferência(Saída)"
                 End If
                 Call supImprimeLinha(locLinha, "<N>")
-                If chkImprimeNrNFe.Value = 1 Or chkTodas.Value = 1 Then
+                If chkImprimeNrNFe.Value = 1 Then
                     locLinha = VB6Methods.String6(13, " ") & "(X) Número da NF-e"
                 Else
                     locLinha = VB6Methods.String6(13, " ") & "( ) Número da NF-e"
@@ -661,7 +663,14 @@ Partial Public Class clrMovimentoPeriodo
         Exit Sub
 
 TrataErro:
+        VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
         Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+        On Error Resume Next
+        snpMovimento.Close()
+        If locRelatorioIniciado Then
+            supFinalizaRelatorio(Nothing)
+        End If
+        VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
     End Sub
 
 End Class
