@@ -36,8 +36,9 @@ Partial Public Class clrMovimentoPeriodo
             locLinha += Right(Space(15) & snpMovimento("nrDocumento").Value, 15)
             locLinha += Space(2)
             ' Mid from position 2 drops the first character of the lookup result.
-            locLinha += Mid(funProcuraLocalizacao_CM(snpMovimento("cdOrgaoReduzido").Value, Year(snpMovimento("dtMovimento").Value), "TODOS"), 2)
-            locLinha += Space(Len6(Mid(lcLocalizacao, 2))) + Space(5)
+            lcLocalizacao = funProcuraLocalizacao_CM(snpMovimento("cdOrgaoReduzido").Value, Year(snpMovimento("dtMovimento").Value), "TODOS")
+            locLinha += Mid(lcLocalizacao, 2)
+            locLinha += Space(Math.Max(0, 52 - Len6(Mid(lcLocalizacao, 2)))) + Space(5)
             locLinha &= snpMovimento("dtEmissao").Value
 
             supImprimeLinha(locLinha)
