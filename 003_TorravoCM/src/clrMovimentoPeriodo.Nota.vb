@@ -91,6 +91,7 @@ Partial Public Class clrMovimentoPeriodo
                 locLinha = locLinha & Space(12)
             End If
             snpSql.Close()
+            snpSql = Nothing
 
             locLinha = locLinha & Space(2)
             locLinha = locLinha & Format6(snpMovimento("cdFornecedor").Value, "000000", 0, 0) & "-"
@@ -163,6 +164,7 @@ Partial Public Class clrMovimentoPeriodo
         Exit Sub
 TrataErro:
         ' Errors are shown in a message box and the sub returns. Lines already printed remain.
+        If snpSql IsNot Nothing Then snpSql.Close()
         supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
         Exit Sub
         Resume
