@@ -772,7 +772,10 @@ Public Class clrRelatorioPedido
 
                 ' Report 24 is opened with the heading built above; nothing is printed if that
                 ' fails.
-                If Not supInicializaRelatorio(24, locCabecalho, Nothing) Then Exit Sub
+                If Not supInicializaRelatorio(24, locCabecalho, Nothing) Then
+                    snpPedido.Close()
+                    Exit Sub
+                End If
 
                 VisualBasic6_Support.Screen6.MousePointer = vbHourglass
                 Call subMontaRelatorioPedido(snpPedido)
@@ -923,16 +926,18 @@ Public Class clrRelatorioPedido
             End If
 
             ' Once a warehouse is accepted, including 0, managing unit and warehouse are locked.
-            ' The report is also forced to product type 0 only ('C' orders), and those boxes stay
-            ' disabled until sbbButtonBar_Limpa.
+            ' For a warehouse other than 0, the report is also forced to product type 0 only ('C'
+            ' orders), and those boxes stay disabled until sbbButtonBar_Limpa.
             Me.mskUnidadeGestora.Enabled = False
             Me.mskcdAlmoxarifado.Enabled = False
-            Me.chkTipoProduto0.Value = vbChecked
-            Me.chkTipoProduto1.Value = vbUnchecked
-            Me.chkTipoProduto2.Value = vbUnchecked
-            Me.chkTipoProduto0.Enabled = False
-            Me.chkTipoProduto1.Enabled = False
-            Me.chkTipoProduto2.Enabled = False
+            If Val(mskcdAlmoxarifado.Text) <> 0 Then
+                Me.chkTipoProduto0.Value = vbChecked
+                Me.chkTipoProduto1.Value = vbUnchecked
+                Me.chkTipoProduto2.Value = vbUnchecked
+                Me.chkTipoProduto0.Enabled = False
+                Me.chkTipoProduto1.Enabled = False
+                Me.chkTipoProduto2.Enabled = False
+            End If
 
             Call supVoltaCampo(mskdtInicial)
 
