@@ -368,6 +368,7 @@ Public Class clrRelConsumoCentroCusto
 
       If Me.mskCdCentroCusto.Text <> "" Then
         Me.mskCdCentroCusto.Text = supEditaMascara(Me.mskCdCentroCusto.Text, glfCentroCusto.Mascara)
+        Me.FK_CENTRO_CUSTO = 0
         ' If initialization fails, focus goes back to the field with no message.
         If glfCentroCusto.Inicializa(CDate(Me.mskdtFim.Text).Year, Me.mskCdCentroCusto.Text) Then
           If Not glfCentroCusto.EOF Then
