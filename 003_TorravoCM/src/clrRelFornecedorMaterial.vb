@@ -282,7 +282,7 @@ Public Class clrRelFornecedorMaterial
 
             Else
 
-                glbSQL = glbSQL & " ORDER BY Produto.daMaterial "
+                glbSQL = glbSQL & " ORDER BY Produto.daMaterial, MaterialFornecedor.cdMaterial "
             End If
 
             ' When the recordset cannot be created, the method leaves without printing and without
@@ -300,7 +300,10 @@ Public Class clrRelFornecedorMaterial
                 Exit Sub
             End If
 
-            If supInicializaRelatorio(27, locCabecalho, Nothing) = False Then Exit Sub
+            If supInicializaRelatorio(27, locCabecalho, Nothing) = False Then
+                snpMaterialFornecedor.Close()
+                Exit Sub
+            End If
 
             subMontaRelatorioMaterialFornecedor(snpMaterialFornecedor)
 
