@@ -218,6 +218,7 @@ Trata_Erro:
                 lsWhere = lsWhere & "Requisicao.inAplicacao = 'O' "
             End If
 
+            If lsWhere = "" Then lsWhere = "1 = 1"
             glbSQL = glbSQL & lsWhere & ")"
 
             If glbInControlaUsuarioOrgao And (funUsuarioXOrgaoInRelatorioTotal(-1) = False) Then
@@ -320,7 +321,7 @@ Trata_Erro:
         glbSQL = glbSQL & " FROM Movimento M LEFT JOIN ALMOXARIFADO A"
         glbSQL = glbSQL & " ON M.cdAlmoxarifado = A.cdAlmoxarifado"
         glbSQL = glbSQL & " AND A.idSituacao = -1"
-        glbSQL = glbSQL & " AND A.dtVigencia = (SELECT TOP 1 dtVigencia FROM ALMOXARIFADO AA"
+        glbSQL = glbSQL & " AND A.dtVigencia = (SELECT MAX(dtVigencia) FROM ALMOXARIFADO AA"
         glbSQL = glbSQL & "                                            WHERE AA.cdAlmoxarifado = A.cdAlmoxarifado"
         glbSQL = glbSQL & "                                              AND AA.idSituacao = -1)"
         glbSQL = glbSQL & " WHERE (cdOperacao IN (" & locWhereTipoProduto & "))"
@@ -414,7 +415,7 @@ Trata_Erro:
         'Desativa Ampulheta
         VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
-        If Not supInicializaRelatorio(26, locCabecalho, Nothing) Then Exit Sub
+        If Not supInicializaRelatorio(26, locCabecalho, Nothing) Then rs.Close() : Exit Sub
 
         ''Mensagem de aguardando processamento.
         VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
@@ -1024,6 +1025,7 @@ Trata_Erro:
 
 Trata_Erro:
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+        If Not rs Is Nothing Then rs.Close()
         Exit Sub
 
     End Sub
@@ -1221,6 +1223,7 @@ ProximoRecordset:
         supImprimeLinha(locXX, "<N>")
 
         snpParametro.Close()
+        snpParametro = Nothing
 
         locXX = ""
         supImprimeLinha(locXX, "")
@@ -1233,6 +1236,8 @@ ProximoRecordset:
         'Tratamento de erros.
 Trata_Erro:
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+        If Not snpParametro Is Nothing Then snpParametro.Close()
+        VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
         Exit Sub
         Resume
 
