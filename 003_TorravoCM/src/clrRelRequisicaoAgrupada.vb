@@ -302,6 +302,14 @@ Trata_Erro:
 
         End If
 
+        If mskdtInicial.Text <> "" Then
+            If Not supValidaData(mskdtInicial, locdtInicial) Then Exit Sub
+        End If
+
+        If mskdtFinal.Text <> "" Then
+            If Not supValidaData(mskdtFinal, locdtFinal) Then Exit Sub
+        End If
+
         Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
         glbSQL = "SELECT Requisicao.cdAlmoxarifado, Requisicao.nrRequisicao, Requisicao.cdLocalReduzido "
@@ -338,7 +346,7 @@ Trata_Erro:
             glbSQL = glbSQL & " AND Requisicao.cdLocalReduzido IN " & funUsuarioXOrgaoSQLF2("")
         End If
 
-        glbSQL = glbSQL & "ORDER BY Requisicao.cdAlmoxarifado, Requisicao.nrRequisicao"
+        glbSQL = glbSQL & " ORDER BY Requisicao.cdAlmoxarifado, Requisicao.nrRequisicao"
 
         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, locRst) Then
             Exit Sub
@@ -348,6 +356,7 @@ Trata_Erro:
 
             Call supSMsgBox("Não existem Requisições para a seleção!", vbExclamation)
             Call locRst.Close()
+            locRst = Nothing
 
             Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
@@ -373,6 +382,9 @@ Trata_Erro:
 
         Loop
 
+        Call locRst.Close()
+        locRst = Nothing
+
         'Habilita os botões necessarios
         fraAlmox.Enabled = False
         ' Criteria are frozen once the list is built; subImprimeItens reads mskcdMaterial.Text
@@ -386,6 +398,7 @@ Trata_Erro:
 
         Exit Sub
 Trata_Erro:
+        If Not locRst Is Nothing Then Call locRst.Close()
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
@@ -615,6 +628,8 @@ Trata_Erro:
                     Call locRst.MoveNext()
 
                 Loop
+
+                Call locRst.Close()
 
             End If
 
