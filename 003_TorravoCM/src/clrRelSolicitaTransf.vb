@@ -132,7 +132,7 @@ Public Class clrRelSolicitaTransf
                 supMontaLinha(locLinha, CStr(snpParametro("nrDocumento").Value), 10, "E", 38)
                 supMontaLinha(locLinha, Format6(snpParametro("dtMovimento").Value, "DD/MM/YYYY"), 10, "E", 49)
                 supMontaLinha(locLinha, Format6(snpParametro("cdMaterial").Value, "000000") & "-", 7, "D", 60)
-                supMontaLinha(locLinha, Left$(funProcuraDaProduto(CInt(snpParametro("cdMaterial").Value), 1, 0), 35), 35, "E", 59)
+                supMontaLinha(locLinha, Left$(funProcuraDaProduto(CInt(snpParametro("cdMaterial").Value), 1, 0), 27), 27, "E", 67)
                 supMontaLinha(locLinha, funProcuraSgUnidadeMedidaMaterial(CInt(snpParametro("cdMaterial").Value)), 3, "E", 94)
                 supMontaLinha(locLinha, Format6(snpParametro("qtdeRequisitada").Value, glbMascaraQtdeMaterial.Mascara), 16, "D", 104)
                 ' The requested warehouse (cdAlmoxarifadoDestino) goes in as origin and the
@@ -157,6 +157,7 @@ Public Class clrRelSolicitaTransf
 
         Catch
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+            snpParametro.Close()
 
         End Try
 
@@ -207,16 +208,19 @@ Public Class clrRelSolicitaTransf
                     scrSQL.AppendLine(" and cdMaterial = " & parcdMaterial)
 
                     If Not supCreateRecordset(scrSQL.ToString, 0, glbDatabase, glbDataBaseODBC, RecordsetTypeSnapshot, glbPlataforma, snpTransf) Then
+                        snpTemp.Close()
                         Return intRetorno
                     End If
 
                     If Not snpTransf.EOF Then
                         intTransf = intTransf + snpTransf("qtdeTransferida").Value
                     End If
+                    snpTransf.Close()
                     snpTemp.MoveNext()
 
                 Loop
             End If
+            snpTemp.Close()
 
             intRetorno = parQtde - intTransf
 
@@ -339,7 +343,7 @@ Public Class clrRelSolicitaTransf
                 Exit Sub
             End If
 
-            If Not supValidaData(mskdtInicial, locdtFinal) Then
+            If Not supValidaData(mskdtInicial, locdtInicial) Then
                 Exit Sub
             End If
 
@@ -456,8 +460,10 @@ Public Class clrRelSolicitaTransf
                     supSMsgBox("Solicitação inexistente!", vbExclamation)
                     mskNrSolicitacao.Clear()
                     supVoltaCampo(mskNrSolicitacao)
+                    snpTemp.Close()
                     Exit Sub
                 End If
+                snpTemp.Close()
 
             End If
 
@@ -745,7 +751,10 @@ Public Class clrRelSolicitaTransf
 
             locCabecalho = locCabecalho & " <@ Período de:  " & locdtInicial & " até " & locdtFinal & "@>"
 
-            If Not supInicializaRelatorio(CTEReport61, locCabecalho, Nothing) Then Exit Sub
+            If Not supInicializaRelatorio(CTEReport61, locCabecalho, Nothing) Then
+                snpTemp.Close()
+                Exit Sub
+            End If
 
             ' The hourglass is shown only while rows are printed. The form is cleared after
             ' printing.
