@@ -381,7 +381,10 @@ Public Class clrRelVencimentoPorLocal
 		'...inicializa formulário de impressão...
 		'-----------------------------------------------
 		Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
-		If Not supInicializaRelatorio(28, locCabecalho, Nothing) Then Exit Sub
+		If Not supInicializaRelatorio(28, locCabecalho, Nothing) Then
+			snpMovimentoLoteLocal.Close()
+			Exit Sub
+		End If
 
 		'---------------------------------------------------------------------------
 		'...emite relatório!!!
@@ -1022,7 +1025,14 @@ Erro:
 
 		Catch excecao As Exception
 
+			Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+
 			supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+
+			Try
+				snpParametro.Close()
+			Catch
+			End Try
 
 		End Try
 
