@@ -130,10 +130,14 @@ Public Class clrRelatorioBens
                                 glbDatabase, glbDataBaseODBC, _
                                 duOpenSnapshot, glbPlataforma, _
                                 snpProduto) Then
+            Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
             Exit Sub
         End If
         ' An empty result shows a message and clears the form without starting the report.
         If snpProduto.EOF Then
+            snpProduto.Close()
+            snpProduto = Nothing
+            Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
             supSMsgBox("Não existem dados para imprimir !", vbExclamation)
             Call supLimpaForm(Form)
             Exit Sub
@@ -226,8 +230,9 @@ Public Class clrRelatorioBens
                             Call supImprimeLinha(locLinha, "")
                             snpProdutoOrgao.MoveNext()
                         End While
-                        snpProdutoOrgao.Close()
                     End If
+                    snpProdutoOrgao.Close()
+                    snpProdutoOrgao = Nothing
                 End If
 
                 ' Each product counts once, however many location lines it prints.
@@ -249,6 +254,7 @@ Public Class clrRelatorioBens
         ' message.
         On Error Resume Next
         snpProduto.Close()
+        snpProduto = Nothing
         Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
         Exit Sub
@@ -350,6 +356,8 @@ TrataErro:
 
             ' An unknown class code keeps the focus on the field, and locLike stays 0.
             If snpClassificacao.RecordCount = 0 Then
+                snpClassificacao.Close()
+                snpClassificacao = Nothing
                 supSMsgBox("Classificação não cadastrada!", vbExclamation)
                 Call supVoltaCampo(mskcdClasseReduzido)
                 Exit Sub
@@ -363,6 +371,7 @@ TrataErro:
                 locLike = True
             End If
             snpClassificacao.Close()
+            snpClassificacao = Nothing
 
         Catch
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
