@@ -322,6 +322,7 @@ Public Class clrRelatorioCompRodape
             If locPrimeiraVez Then
                 locPrimeiraVez = False
                 supLimpaForm(Form)
+                mskData.Text = CStr(Today)
                 ' Initial focus is set only for Modelo21. For Modelo20, focus is left wherever
                 ' the form places it.
                 If glbTipoModeloTCERJ <> "Modelo20" Then
