@@ -202,12 +202,13 @@ Partial Public Class clrRelatorioConsumo
                             decTotReq(intNivel) = Nothing
                         Next intNivel
                         ' Walks up the previous code's ancestors. Where the new code's prefix at
-                        ' that level differs, that ancestor's subtotal is appended and reset.
+                        ' that level differs, or the warehouse changes, that ancestor's subtotal
+                        ' is appended and reset.
                         ' Appended after the leaf total, it prints above it.
                         For intNivel = If(impAlmoxAux = x, impAlmoxAux, x) - 1 To 1 Step -1
                             strCdMaterialAux = supRetornaNNiveisMascara(strCdMaterialAux, intNivel)
                             strCdAlmoxAuxDescricao = supRetornaNNiveisMascara(strCdAlmoxAuxDescricao, intNivel)
-                            If strCdMaterialAux <> strCdAlmoxAuxDescricao Then
+                            If strCdMaterialAux <> strCdAlmoxAuxDescricao OrElse shtAlmAuxTotalizador <> snpParametro("cdAlmoxarifado").Value Then
                                 strDesc.Value = strCdAlmoxAuxDescricao & " - " & funProcuradsLocalizacao(supTiraMascara(strCdAlmoxAuxDescricao, glbErro), y)
                                 decValor = decTotReq(intNivel)
                                 shtQtdeLinhas = shtQtdeLinhas + 1
