@@ -285,6 +285,7 @@ Partial Public Class clrRelatorioConsumo
         Dim locretorno As String = ""
         Try
             If Not supValidaCampo(mskcdClasseReduzido) Then Exit Sub
+            locCdClassificacao = ""
             If String.IsNullOrEmpty(mskcdClasseReduzido.Text) Then Exit Sub
 
             mskcdClasseReduzido.Description = ""
@@ -360,7 +361,7 @@ Partial Public Class clrRelatorioConsumo
             End If
 
 
-            mskcdLocalReduzido.Enabled = False
+            If mskcdLocalReduzido.Text <> "" Then mskcdLocalReduzido.Enabled = False
 
         Catch excecao As Exception
             supSMsgBox(supRetornaErroTraduzido(Err, True), MsgBoxStyle.Critical)
