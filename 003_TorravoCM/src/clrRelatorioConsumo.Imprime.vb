@@ -28,11 +28,10 @@ Partial Public Class clrRelatorioConsumo : Inherits SUControlador
 
             If Not supValidaData(.mskdtFinal, locdtFinal) Then Exit Sub
 
-            ' locTipoProd ends as the highest checked product type (1 to 3), or 0 when none is
-            ' checked.
-            If .chkTipoProduto0.Value Then locTipoProd = 1
-            If .chkTipoProduto1.Value Then locTipoProd = 2
-            If .chkTipoProduto2.Value Then locTipoProd = 3
+            ' locTipoProd ends as the number of checked product types (0 to 3).
+            If .chkTipoProduto0.Value Then locTipoProd = locTipoProd + 1
+            If .chkTipoProduto1.Value Then locTipoProd = locTipoProd + 1
+            If .chkTipoProduto2.Value Then locTipoProd = locTipoProd + 1
 
             If (locTipoProd > 1 And .optTipoRelatorio1.Value = True) Or _
             (locTipoProd > 1 And .optTipoRelatorio2.Value = True) Then
