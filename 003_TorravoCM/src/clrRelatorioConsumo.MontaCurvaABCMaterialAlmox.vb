@@ -45,6 +45,8 @@ Partial Public Class clrRelatorioConsumo
         Dim vintTotItem As Integer
         Dim vldblTotValor As Decimal
         Dim vstrPontos As String = ""
+        Dim vInfoFile As Short = 0
+        Dim vvarAnoAnterior As Object = Nothing
 
         Try
 
@@ -87,7 +89,7 @@ Partial Public Class clrRelatorioConsumo
             End If
 
             'Arquivo para montar o gráfico
-            Dim vInfoFile As Short = VBLibrary.VB6FileMethods.FreeFile6(0)
+            vInfoFile = VBLibrary.VB6FileMethods.FreeFile6(0)
             ' The file is opened in Append mode, so each run adds its own title and header after
             ' earlier runs' points.
             VBLibrary.VB6FileMethods.FileOpen6(vInfoFile, supCaminhoAplicacao() & "\Grafico.txt", OpenMode.Append, OpenAccess.Default, OpenShare.Default, -1)
@@ -106,7 +108,10 @@ Partial Public Class clrRelatorioConsumo
             While Not snpParametro.EOF
 
                 'Verifica se foi solicitado CANCELAR na impressão do relatório
-                If glbRelatorioCancelado Then Exit Sub
+                If glbRelatorioCancelado Then
+                    VBLibrary.VB6FileMethods.FileClose6(vInfoFile)
+                    Exit Sub
+                End If
 
                 If parAgrupa = "MATERIAL" Then
                     vstrCodigoAtual = VBLibrary.VB6Methods.Format6(snpParametro.Fields("cdMaterial").Value, "000000", 0, 0)
@@ -190,10 +195,13 @@ Partial Public Class clrRelatorioConsumo
                         Else
                             vstrDescLoc.Value = vstrCodigoAnterior & " - " & funProcuradsLocalizacao(supTiraMascara(vstrCodigoAnterior, modRotinas.glbErro), snpParametro.Fields("dtAno").Value)
                             supMontaLinha(vtpStr(vIntSaltoAtual1).Texto, vstrDescLoc.Value, 32, "E", 2)
+                            supMontaLinha(vtpStr(vIntSaltoAtual1).Texto, VBLibrary.VB6Methods.Format6(volValorLocal, "#,##0.00", 0, 0), 17, "D", 111)
                         End If
 
                         If parAgrupa = "REQUISITANTE" Then
-                            vldblValorMatTotal(vlngSaltoAtual1) = VBLibrary.VB6Methods.Format6(snpParametro.Fields("Valor").Value, "0.00", 0, 0)
+                            If supRetornaNNiveisMascara(vstrCodigoAtual, vlngSaltoAtual1) <> supRetornaNNiveisMascara(vstrCodigoAnterior, vlngSaltoAtual1) Then
+                                vldblValorMatTotal(vlngSaltoAtual1) = VBLibrary.VB6Methods.Format6(snpParametro.Fields("Valor").Value, "0.00", 0, 0)
+                            End If
                         Else
                             vldblValorMat = VBLibrary.VB6Methods.Format6(snpParametro.Fields("Valor").Value, "0.00", 0, 0)
                             locQtdeRequisitada = snpParametro.Fields("qtdeRequisitada").Value
@@ -209,8 +217,9 @@ Partial Public Class clrRelatorioConsumo
 
                             ' When the department changes, the previous code's level and
                             ' everything deeper are cleared, so the next department starts from
-                            ' zero at those levels.
-                            For vlngSaltoAtual2 = If(vlngSaltoAtual1 = vlngSaltoAnterior, vlngSaltoAtual1, vlngSaltoAnterior) To VBLibrary.VB6ArrayMethods.UBound6(vldblValorMatTotal, 1)
+                            ' zero at those levels. If the next department lies under the
+                            ' previous one, the previous code's own level is kept.
+                            For vlngSaltoAtual2 = If(supRetornaNNiveisMascara(vstrCdLocalAtual, vlngSaltoAnterior) = supRetornaNNiveisMascara(vstrCdLocalAnterior, vlngSaltoAnterior), vlngSaltoAnterior + 1, vlngSaltoAnterior) To VBLibrary.VB6ArrayMethods.UBound6(vldblValorMatTotal, 1)
                                 vldblValorMatTotal(vlngSaltoAtual2) = 0
                             Next
 
@@ -256,6 +265,7 @@ Partial Public Class clrRelatorioConsumo
                 Else
                     vstrCodMat.Value = VBLibrary.VB6Methods.Format6(snpParametro.Fields("cdMaterial").Value, "000000", 0, 0)
                     vstrDescMat.Value = snpParametro.Fields("daMaterial").Value
+                    vvarAnoAnterior = snpParametro.Fields("dtAno").Value
                     supMontaLinha(vtpStr(vIntSaltoAtual1).Texto, vstrCodMat.Value & "  " & Microsoft.VisualBasic.Left(vstrDescMat.Value, 32), 32, "E", 10)
                 End If
 
@@ -307,8 +317,9 @@ Partial Public Class clrRelatorioConsumo
                 vstrPontos = vstrPontos & ";" & VBLibrary.VB6Methods.Format6(((volValorAcum / vldblTotValor) * 100), "#,##0.00", 0, 0)
                 VBLibrary.VB6FileMethods.FilePrintLine6(vInfoFile, vstrPontos)
             Else
-                vstrDescLoc.Value = vstrCodigoAnterior & " - " & funProcuradsLocalizacao(supTiraMascara(vstrCodigoAnterior, modRotinas.glbErro), snpParametro.Fields("dtAno").Value)
+                vstrDescLoc.Value = vstrCodigoAnterior & " - " & funProcuradsLocalizacao(supTiraMascara(vstrCodigoAnterior, modRotinas.glbErro), vvarAnoAnterior)
                 supMontaLinha(vtpStr(vIntSaltoAtual1).Texto, vstrDescLoc.Value, 32, "E", 2)
+                supMontaLinha(vtpStr(vIntSaltoAtual1).Texto, VBLibrary.VB6Methods.Format6(volValorLocal, "#,##0.00", 0, 0), 17, "D", 111)
             End If
 
             If parAgrupa = "REQUISITANTE" Then
@@ -317,7 +328,7 @@ Partial Public Class clrRelatorioConsumo
                 ' deepest to root.
                 For vlngSaltoAtual2 = vlngSaltoAtual1 - 1 To 1 Step -1
                     vstrCodigoAnterior = supRetornaNNiveisMascara(vstrCodigoAnterior, vlngSaltoAtual2)
-                    vstrDescLoc.Value = vstrCodigoAnterior & " - " & funProcuradsLocalizacao(supTiraMascara(vstrCodigoAnterior, modRotinas.glbErro), snpParametro.Fields("dtAno").Value)
+                    vstrDescLoc.Value = vstrCodigoAnterior & " - " & funProcuradsLocalizacao(supTiraMascara(vstrCodigoAnterior, modRotinas.glbErro), vvarAnoAnterior)
                     volValorLocal = vldblValorMatTotal(vlngSaltoAtual2)
 
                     vIntSaltoAtual1 = vIntSaltoAtual1 + 1
@@ -340,7 +351,7 @@ Partial Public Class clrRelatorioConsumo
 
                 If parAgrupa = "REQUISITANTE" Then
                     vstrSeq = "AGRUPADO POR REQUISITANTE/MATERIAL"
-                    vstrSaltoAnterior2 = " REQUISITANTE/MATERIAL                  UNID       REQUISITADO        ENTREGUE       REPRIMIDO       DEVOLVIDO            VALOR"
+                    vstrSaltoAnterior = " REQUISITANTE/MATERIAL                  UNID       REQUISITADO        ENTREGUE       REPRIMIDO       DEVOLVIDO            VALOR"
 
                 Else
                     vstrSeq = "Análise de Consumo pela Curva ABC"
@@ -364,10 +375,14 @@ Partial Public Class clrRelatorioConsumo
 
                     Call supImprimeLinha(vstrSeq, "<N>")
                     Call supImprimeLinha("", "")
-                    vstrSaltoAnterior2 = " MATERIAL                                       Item                     CONSUMO                          ACUMULADO"
-                    Call supImprimeLinha(vstrSaltoAnterior2, "<N>")
-                    vstrSaltoAnterior2 = "                                                   %            Valor        % do Total            Valor       % do Total"
-                    Call supImprimeLinha(vstrSaltoAnterior2, "<N>")
+                    If parAgrupa = "REQUISITANTE" Then
+                        Call supImprimeLinha(vstrSaltoAnterior, "<N>")
+                    Else
+                        vstrSaltoAnterior2 = " MATERIAL                                       Item                     CONSUMO                          ACUMULADO"
+                        Call supImprimeLinha(vstrSaltoAnterior2, "<N>")
+                        vstrSaltoAnterior2 = "                                                   %            Valor        % do Total            Valor       % do Total"
+                        Call supImprimeLinha(vstrSaltoAnterior2, "<N>")
+                    End If
                     vstrSaltoAnterior2 = " ------------------------------------------------------------------------------------------------------------------------"
                     Call supImprimeLinha(vstrSaltoAnterior2, "<N>")
 
@@ -387,6 +402,7 @@ Partial Public Class clrRelatorioConsumo
         Catch e As Exception
 
             Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+            If vInfoFile <> 0 Then VBLibrary.VB6FileMethods.FileClose6(vInfoFile)
 
         End Try
 
