@@ -217,6 +217,7 @@ Partial Public Class clrRelatorioConsumo
             'caso só tenha um lote
             'imprime o ultimo lote do relatorio
             rs.Close()
+            rs = Nothing
 
             ' The loop only writes a batch when the next one starts, so the last batch, or the
             ' only one, is written here.
@@ -256,6 +257,8 @@ Partial Public Class clrRelatorioConsumo
             parTabLinhas(parLinhaAtual).Texto = locCabecalho
 
 
+        Else
+            rs.Close()
         End If
 
         Exit Sub
@@ -264,6 +267,7 @@ TrataErro:
         ' Any runtime error shows the translated message and leaves. Lines already appended stay
         ' in parTabLinhas.
         Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical + vbOKOnly)
+        If Not rs Is Nothing Then rs.Close()
         Exit Sub
         Resume
 
