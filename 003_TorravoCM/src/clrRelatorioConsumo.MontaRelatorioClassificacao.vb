@@ -239,6 +239,9 @@ Partial Public Class clrRelatorioConsumo
                 End If
             Else
 				glbSQL = glbSQL & " GROUP BY Localizacao.dsLocalizacao, Localizacao.cdLocalizacao, "
+				If optTipoRelatorio2.Value = True Then
+					glbSQL = glbSQL & " Produto.cdMaterial, Produto.daMaterial, "
+				End If
 				If chkTipoProduto0.Value = 1 Then 
                     glbSQL = glbSQL & " Classificacao.cdClassificacao, Classificacao.dsClassificacao, "
                 ElseIf chkTipoProduto1.Value = 1 Then
@@ -335,6 +338,9 @@ Partial Public Class clrRelatorioConsumo
                 End If
             Else
 				glbSQL = glbSQL & " GROUP BY Movimento.cdAlmoxarifado, Localizacao.cdLocalizacao, Localizacao.dsLocalizacao, "
+				If optTipoRelatorio2.Value = True Then
+					glbSQL = glbSQL & " Produto.cdMaterial, Produto.daMaterial, "
+				End If
 				If chkTipoProduto0.Value = 1 Then 
                     glbSQL = glbSQL & " Classificacao.cdClassificacao, Classificacao.dsClassificacao, "
                 ElseIf chkTipoProduto1.Value = 1 Then
