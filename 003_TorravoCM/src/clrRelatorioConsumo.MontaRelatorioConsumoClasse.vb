@@ -84,9 +84,9 @@ Partial Public Class clrRelatorioConsumo
                     ReDim Preserve rsCabec(VB6ArrayMethods.UBound6(rsCabec, 1) + 1)
                     rsCabec(iLinha).Texto = Space(136)
                     If parAgrupa = "MATERIAL" Then
-                        If snpParametro("tpMaterial").Value = 1 Then
+                        If chkTipoProduto0.Value = 1 Then
                             dstClass.Value = sPai & " - " & [AS].Comum.modPROCURA.funProcuradsClassificacao(supTiraMascara(sPai, glbErro))
-                        ElseIf snpParametro("tpMaterial").Value = 2 Then
+                        ElseIf chkTipoProduto1.Value = 1 Then
                             dstClass.Value = sPai & " - " & [AS].Comum.modPROCURA.funProcuradsClassificacaoBens(supTiraMascara(sPai, glbErro))
                         Else
                             dstClass.Value = sPai & " - " & [AS].Comum.modPROCURA.funProcuradsClassificacaoObras(supTiraMascara(sPai, glbErro))
