@@ -310,7 +310,7 @@ Partial Public Class clrRelatorioConsumo: Inherits SUControlador
                     supMontaLinha(vtypStringR(j).Texto, strLocalizacao.Value, 43, "E", 2)
                 End If
                 supMontaLinha(vtypStringR(j).Texto, VB6Methods.Format6(valcla, "#,##0.00"), 17, "D", 116)
-                coluna(i - 1) = coluna(i - 1) + coluna(i)
+                coluna(i) = 0
             Next i
 
             ' No form feed is added here. This warehouse is appended last, so it prints first and
