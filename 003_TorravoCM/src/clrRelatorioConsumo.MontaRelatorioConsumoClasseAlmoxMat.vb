@@ -257,7 +257,7 @@ Partial Public Class clrRelatorioConsumo
         ReDim Preserve vudtRelatorio(VB6ArrayMethods.UBound6(vudtRelatorio, 1) + 1)
         vudtRelatorio(vintContador).Texto = Space(136)
 
-        supMontaLinha(vudtRelatorio(vintContador).Texto, Mid(VB6Methods.Format6(vlngCodigoEXTATUAL, "000000", 0, 0) & " - " & funProcuraDaProduto(vlngCodigoEXTATUAL, 0, 0), 1, 32), 32, "E", 8)
+        supMontaLinha(vudtRelatorio(vintContador).Texto, Mid(VB6Methods.Format6(vlngCodigoEXTATUAL, "000000", 0, 0) & " - " & funProcuraDaProduto(vlngCodigoEXTATUAL, 0, 0), 1, 50), 50, "E", 8)
         supMontaLinha(vudtRelatorio(vintContador).Texto, VB6Methods.Format6(vlngTotal, "#,##0.00", 0, 0), 17, "D", 111)
         vlngTotal = vdblTotal(vintUltimoElemento)
         vintContador = vintContador + 1
