@@ -406,6 +406,7 @@ Partial Public Class clrRelatorioConsumo
 
             If glbItemSelect <> "" Then
                 mskcdAlmoxarifado.Text = glbItemSelect
+                glbItemSelect = VBLibrary.VB6VariantMethods.Null6
                 ' Moving focus with a Tab keystroke makes the field's leave handling run as if the
                 ' user had typed the code.
                 SendKeys("{TAB}")
@@ -515,7 +516,7 @@ Partial Public Class clrRelatorioConsumo
             ' on non-numeric class text, and the Catch below shows that error instead of opening
             ' the list.
             If mskcdClasseReduzido.Text <> "" AndAlso lcCondicao <> "" Then
-                lcCondicao = lcCondicao & " AND cdClasseReduzido = " & CLng(mskcdClasseReduzido.Text)
+                lcCondicao = "(" & lcCondicao & ") AND cdClasseReduzido = " & CLng(mskcdClasseReduzido.Text)
             End If
 
             glbSQL = glbSQL & lcCondicao & ")"
