@@ -404,13 +404,14 @@ Err_sbbButtonBar_Imprime:
                 Loop
                 locConsumo.Close()
 
-                ' locClaCodSQL is not reset on a department change, so the classification heading
-                ' is printed only if its code differs from the last one printed.
+                ' locClaCodSQL is reset on a department change, so the classification heading
+                ' is printed again under each new department.
                 If locGruAlmoxSQL <> snpParametro("cdLocalizacao").Value Then
                     supImprimeLinha(Chr6(12), "")
 
                     supImprimeLinha("REQUISITANTE: " & supEditaMascara(snpParametro("cdLocalizacao").Value, glbMascLocal) & "-" & snpParametro("dsLocalizacao").Value, "<N>")
                     locGruAlmoxSQL = snpParametro("cdLocalizacao").Value
+                    locClaCodSQL = ""
                     Call MontaRelatorioConsumoMaterial_ImprimeCabecalho(locLinha, locCaracteresTraco, locInicio, locCaracteresPreenchimento, locCaracteresTotal, locCaracteresAImprimir, locContar, locqtMesesExistentes, mtzMesesExistentes, locMaxMeses, locQtQuebras)
 
                 ElseIf locClaCodSQL <> snpParametro("cdClassificacao").Value Then
@@ -735,6 +736,13 @@ Err_sbbButtonBar_Imprime:
         If Val(mskcdAlmoxarifado.Text) > 0 Then
             glbSQL = glbSQL & " AND Movimento.cdAlmoxarifado = " & CStr(Val(mskcdAlmoxarifado.Text))
         End If
+        If mskUnidadeGestora.Text <> "" Then
+            If Convert.ToInt32(mskUnidadeGestora.Text) < 9990 Then
+                glbSQL = glbSQL & " AND Movimento.cdAlmoxarifado IN "
+                glbSQL = glbSQL & " ( SELECT CdAlmoxarifado FROM UnidadeGestoraXAlmoxarifado "
+                glbSQL = glbSQL & " WHERE cdUnidadeGestora = @p0 ) "
+            End If
+        End If
 
         glbSQL = glbSQL & " AND Movimento.cdAlmoxarifado IN "
         glbSQL = glbSQL & " ( SELECT cdAlmoxarifado FROM PermissaoAlmoxarifado "
@@ -757,7 +765,7 @@ Err_sbbButtonBar_Imprime:
         glbSQL = glbSQL & " Classificacao.cdClassificacao, Classificacao.dsClassificacao, "
         glbSQL = glbSQL & " Produto.daMaterial "
 
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, SULibrary.TipoRecordset.Dynaset, glbPlataforma, snpMaterial) Then Exit Sub
+        If Not supCreateRecordsetParametros(glbSQL, snpMaterial, CInt(Val(mskUnidadeGestora.Text))) Then Exit Sub
         If Not snpMaterial.eof Then
             Call MontaRelatorioConsumoMaterial(snpMaterial, locGrupo)
         Else
