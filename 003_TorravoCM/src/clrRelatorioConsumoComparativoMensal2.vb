@@ -462,8 +462,9 @@ Inherits SUControlador
                     glbSQL = glbSQL & " END)"
                     glbSQL = glbSQL & " + ';' +"
                     glbSQL = glbSQL & " CONVERT(CHAR(10),"
-                    glbSQL = glbSQL & " CASE WHEN Sum(convert(money,Movimento.qtdeSaida)) Is Null THEN 0"
-                    glbSQL = glbSQL & " ELSE Sum(convert(money,Movimento.qtdeSaida)) END) AS Consumo,"
+                    glbSQL = glbSQL & " ISNULL(Sum(CASE WHEN 1 = 1"
+                    Call funRetornaFiltroSaidas("MOVIMENTO")
+                    glbSQL = glbSQL & " THEN convert(money,Movimento.qtdeSaida) END), 0)) AS Consumo,"
                     ' Builds the "yyyy/mm" key, which must match the keys built in
                     ' MontaRelatorioMaterial. LEN drops the trailing blank of CHAR(2), so month 3
                     ' gives '03 ', then '03', then '03', and month 11 gives '011', from which
@@ -520,6 +521,7 @@ Inherits SUControlador
                     Call supImprimeLinha("UNIDADE GESTORA: " & VB6Methods.Format6(snpParametro("cdUnidadeGestora").Value, "0000", 0, 0) & " - " & FunRetornaDsUnidadeGestora(snpParametro("cdUnidadeGestora").Value), "<N>")
                     Call supImprimeLinha("ALMOXARIFADO: " & snpParametro("cdAlmoxarifado").Value & " - " & snpParametro("dsAlmoxarifado").Value, "<N>")
                     locCdAlmoxarifado = snpParametro("cdAlmoxarifado").Value
+                    locCdClassificacao = ""
                     MontaRelatorioConsumoMaterial_ImprimeCabecalho(locLinha, locContarTraco, locLinha2, locInicio, locCaracteresPreenchimento, locCaracteresTotal, locContar, glfQtMesesExistentes, mtzMesesExistentes, locMaxMeses, locQtQuebras)
                 ElseIf locCdClassificacao <> snpParametro("cdClassificacao").Value Then
                     Call supImprimeLinha("", "")
@@ -772,7 +774,7 @@ Inherits SUControlador
                         parInicio = parInicio + 26
                         parCaracteresPreenchimento = parCaracteresPreenchimento - 26
                     Next
-                    Call supMontaLinha(parLinha, VB6Methods.String6(parCaracteresPreenchimento, " ") & "|", parCaracteresPreenchimento + 1, "D", parInicio)
+                    Call supMontaLinha(parLinha2, VB6Methods.String6(parCaracteresPreenchimento, " ") & "|", parCaracteresPreenchimento + 1, "D", parInicio)
                     parInicio = parInicio + (parCaracteresPreenchimento + 1)
                 Else
                     For parContar = 1 To parMaxMeses
@@ -933,6 +935,7 @@ Inherits SUControlador
             locTipoRelatorio = "MATERIAL"
 
             Call MontaRelatorioConsumoMaterial(snpAlmoxarifado, locTipoRelatorio)
+            snpAlmoxarifado.Close()
 
         Catch Excecao As Exception
             supTrataErro(Err, Nothing)
