@@ -212,6 +212,7 @@ Public Class clrRelatorioConsumoMedio
                 Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
                 Exit Sub
             End If
+            locsdGeral.Close()
 
             '******************************************************************************
             'Dispara relatório
@@ -289,7 +290,7 @@ Public Class clrRelatorioConsumoMedio
         locSQL = locSQL & " FROM Produto LEFT JOIN ParametroEstoque ON Produto.cdmaterial = ParametroEstoque.cdmaterial"
         locSQL = locSQL & " LEFT JOIN Saldo on Produto.cdMaterial = Saldo.cdMaterial"
         If mskcdAlmoxarifado.Text <> "" Then
-            locSQL = locSQL & " LEFT JOIN ParametroEstoque P on Saldo.cdALmoxarifado = P.cdAlmoxarifado"
+            locSQL = locSQL & " LEFT JOIN ParametroEstoque P on Saldo.cdALmoxarifado = P.cdAlmoxarifado AND Saldo.cdMaterial = P.cdMaterial"
         End If
         locSQL = locSQL & " LEFT JOIN UnidadeMedida on Produto.cdUnidadeMedida = UnidadeMedida.cdUnidadeMedida"
         'Nova tabela Almoxarifado
@@ -598,7 +599,7 @@ TrataErro:
                                " WHERE cdOperacao IN (0, 1, 2, 3) " & _
                                "   AND cdMaterial = " & parcdMaterial & _
                                "   AND cdAlmoxarifado = " & parcdAlmoxarifado & _
-                               "   AND dtMovimento <= #" & VB6Methods.Format6(locdtInicio, "mm/dd/yyyy", 0, 0) & "# " & _
+                               "   AND dtMovimento < #" & VB6Methods.Format6(locdtInicio, "mm/dd/yyyy", 0, 0) & "# " & _
                                " ORDER BY dtMovimento DESC ", _
                                0, _
                                glbDatabase, _
