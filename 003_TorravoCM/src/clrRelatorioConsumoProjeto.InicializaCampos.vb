@@ -158,6 +158,8 @@ Partial Public Class clrRelatorioConsumoProjeto
             Me.mskcdProjeto.Clear()
             Me.lblDsAlmoxarifado.Caption = ""
             Me.chkTipoProduto0.Value = 1
+            Me.chkTipoProduto1.Value = 0
+            Me.chkTipoProduto2.Value = 0
             Me.lbldsProjeto.Caption = ""
 
             Me.mskcdClasseReduzido.Clear()
