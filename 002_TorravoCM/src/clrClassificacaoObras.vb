@@ -332,7 +332,7 @@ ErroInicio:
             Exit Sub
 
          Else
-            supCentralizaForm(sbbButtonBar)
+            supCentralizaForm(Me.Form)
 
             ' The mask is applied to the control only outside the desktop environment. KeyPress
             ' and Leave check against glbMascClasseObras in both cases.
