@@ -549,7 +549,7 @@ TrataErro:
             ' keep what was typed.
             If locPrimeiraVez = True Then
                 locPrimeiraVez = False
-                Call supCentralizaForm(sbbButtonBar)
+                Call supCentralizaForm(Form)
                 mskAno.Text = Year(Today)
                 locDtAno = mskAno.Text
             End If
