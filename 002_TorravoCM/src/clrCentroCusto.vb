@@ -108,6 +108,7 @@ trata:
         Call supBeginTrans()
         If Not glfCentroCusto.Grava(sbbButtonBar.Menu, locMsg) Then
             Call supRollback()
+            VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
             Call supSMsgBox(locMsg, vbExclamation)
             Exit Sub
         End If
