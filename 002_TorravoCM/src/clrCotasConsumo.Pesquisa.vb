@@ -35,7 +35,7 @@ Partial Public Class clrCotasConsumo
 					If locResumo(locContador).vlClasse > 0 Then
 						' The new quota may not go below what is already consumed. Equal is
 						' accepted.
-						If Val(txtQuantidade.Text) < locResumo(locContador).vlConsumido Then
+						If CDec(txtQuantidade.Text) < locResumo(locContador).vlConsumido Then
 							supSMsgBox("Atenção! A quantidade digitada é MENOR que a quantidade já consumida (" & VB6Methods.Format6(locResumo(locContador).vlConsumido, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.TipoMascara_Saída), 0, 0) & ").!", vbExclamation + vbOKOnly)
 							supVoltaCampo(txtQuantidade)
 							Exit Sub
