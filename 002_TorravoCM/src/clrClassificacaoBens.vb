@@ -163,6 +163,7 @@ L3:
         Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
         If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Grava") Then
+            snpClassificacaoVerifica.Close()
             Exit Sub
         End If
 
@@ -363,7 +364,7 @@ L2:
             If Not supCreateRecordset("Select cdClasseReduzido FROM Produto " _
                    & " WHERE cdClasseReduzido = " & codReduzido _
                    & " And tpMaterial = 2", 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Leitura, glbPlataforma, snpClasse) Then
-                Exit Function
+                Return True
             End If
 
             If snpClasse.EOF Then
@@ -371,7 +372,7 @@ L2:
                 If glbInIntegradoPP Then
                     snpClasse.Close()
                     If Not supCreateRecordset("Select cdClassificacao FROM Item WHERE cdClassificacao = " & codReduzido, 0, glbDataBasePP, glbDataBaseODBCPP, TipoRecordset.Leitura, glbPlataforma, snpClasse) Then
-                        Exit Function
+                        Return True
                     End If
                     If snpClasse.EOF Then
                         locAchou = False
@@ -388,6 +389,7 @@ L2:
             snpClasse.Close()
 
         Catch e As Exception
+            locAchou = True
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
@@ -405,7 +407,7 @@ L2:
             glbSQL &= " WHERE cdClassificacao Like '" & Replace(Trim(parClasse), "'", "''") & "*'"
 
             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Leitura, glbPlataforma, snpClasseBens) Then
-                Exit Function
+                Return True
             End If
 
             If snpClasseBens("nrFilhos").Value > 1 Then
@@ -417,6 +419,7 @@ L2:
             snpClasseBens.Close()
 
         Catch e As Exception
+            locFilhos = True
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
