@@ -392,6 +392,7 @@ ContinuaRotina:
     ' With neither kind of control, the method leaves before filling the grids or loading the
     ' history.
     If lblControleMaterial.Caption = "Não" And lblControleClasse.Caption = "Não" Then
+      lblMensagem.Caption = "Esse Órgão ainda não controla Cotas de Consumo"
       snpLocalizacao.Close()
       Exit Sub
     End If
