@@ -5,7 +5,7 @@ Imports Xunit
 ''' Parâmetros\Parâmetros de Controle do Estoque: for the material typed into FrmControleEstoque, a
 ''' line of the quantity grid (warehouse, maximum, average and minimum stock, replacement percentage)
 ''' is saved in ParametroEstoque and comes back when the material is typed again; an average above the
-''' maximum is refused with the screen's message.
+''' maximum is refused with the screen's message, and a save refused by its checks keeps the stored line.
 ''' </summary>
 Public Class ControleEstoqueTests
 
@@ -37,6 +37,15 @@ Public Class ControleEstoqueTests
                                                   Telas.Linhas("SELECT cdAlmoxarifado, qtdeEstoqueMaximo, qtdeEstoqueMedio, qtdeEstoqueMinimo, perReposicao FROM ParametroEstoque WHERE cdMaterial = @p0", locMaterial))
                                      Telas.Digita(locTela, "mskcdProduto", CStr(locMaterial), "trgMaterial")
                                      Assert.Equal({locAlmoxarifado & "|Teste Controle central|100|50|10|20"}, Telas.Celulas(Telas.Grade(locTela, "trgMaterial", False)))
+
+                                     ' A refused save (a new line with no quantity) keeps the stored line.
+                                     locGrade = Telas.Grade(locTela, "trgMaterial")
+                                     Telas.Tecla(locGrade, Keys.Insert)
+                                     Telas.DigitaCelula(locGrade, 2, 1, "0")
+                                     locMensagens.Textos.Clear()
+                                     Telas.Clica(locTela, "Grava")
+                                     Assert.Equal({"Valor inválido."}, locMensagens.Textos)
+                                     Assert.Equal({locAlmoxarifado & "|100.00000000"}, Telas.Linhas("SELECT cdAlmoxarifado, qtdeEstoqueMaximo FROM ParametroEstoque WHERE cdMaterial = @p0", locMaterial))
                                      locTela.Close()
                                  End Using
                              Finally
