@@ -5,7 +5,7 @@ Imports Xunit
 ''' Tabelas\Cotas de Consumo: for an órgão typed into frmCotasConsumo (with the órgão and classification masks set in
 ''' Parâmetros Gerais) the month's quotas of two materials typed in are saved in CotasConsumo, each
 ''' with its authorisation record, and read back; a material of another kind is refused with the
-''' screen's message.
+''' screen's message; an órgão's quota on a classification is listed below each level above it.
 ''' </summary>
 Public Class CotasConsumoTests
 
@@ -42,6 +42,34 @@ Public Class CotasConsumoTests
                                  Telas.Executa("DELETE FROM CotasConsumoAutorizacao WHERE cdLocal = '4' AND nrSequencia >= @p0", locSequencia)
                                  Telas.Executa("DELETE FROM CotasConsumo WHERE cdLocalReduzido = @p0", locReduzido)
                                  Telas.Executa("DELETE FROM Produto WHERE cdMaterial BETWEEN @p0 AND @p0 + 2", locMaterial)
+                                 Telas.Executa("DELETE FROM Localizacao WHERE cdLocalReduzido = @p0", locReduzido)
+                             End Try
+                         End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ListsEachLevelAboveAClassificationQuota()
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Dim locReduzido As Integer = Telas.Proximo("Localizacao", "cdLocalReduzido")
+                             Dim locClasse As Integer = Telas.Proximo("Classificacao", "cdClasseReduzido")
+                             Telas.Executa("INSERT INTO Localizacao (cdLocalReduzido, dtAno, cdLocalizacao, dsLocalizacao, dsResponsavel, sgLocalizacao, inNatureza, nrNivel) VALUES (@p0, 0, '4', 'Teste Cotas secretaria', ' ', ' ', 'A', 1)", locReduzido)
+                             Telas.Executa("INSERT INTO Classificacao (cdClasseReduzido, cdClassificacao, dsClassificacao, inNatureza, nrNivel) VALUES (@p0, '6', 'Teste Cotas grupo', 'S', 1), (@p0 + 1, '604', 'Teste Cotas subgrupo', 'S', 2), (@p0 + 2, '604002', 'Teste Cotas papelaria', 'A', 3)", locClasse)
+                             Telas.Executa("INSERT INTO CotasConsumo (cdLocalReduzido, cdLocalizacao, nrMes, nrAno, cdMaterial, qtCota, qtConsumido, cdClasseReduzido, cdClassificacao, vlCota, vlConsumido) VALUES (@p0, '4', @p1, 0, 0, 0, 0, @p2, '604002', 150, 0)", locReduzido, Today.Month, locClasse + 2)
+                             Try
+                                 Using Telas.Parametros("dsMascaraLocalizacao", "#.##", "dsMascaraClassificacao", "#.##.###", "inControlaOrgaoAno", "0")
+                                     Using locMensagens As New Mensagens()
+                                         Dim locTela = Telas.Abre("mnuCotasConsumo")
+                                         Telas.Digita(locTela, "txtcdLocalizacao", "4", "TxtCdClassificacao")
+                                         ' Each level above the quota is listed, with no quota of its own, before the quota's line.
+                                         Assert.Equal({"6|Teste Cotas grupo", "604|Teste Cotas subgrupo", "604002|Teste Cotas papelaria"},
+                                                      Telas.Celulas(Telas.Grade(locTela, "trgResumo", False)).Select(Function(l) String.Join("|", l.Split("|"c).Skip(3).Take(2))))
+                                         locTela.Close()
+                                     End Using
+                                 End Using
+                             Finally
+                                 Telas.Executa("DELETE FROM CotasConsumo WHERE cdLocalReduzido = @p0", locReduzido)
+                                 Telas.Executa("DELETE FROM Classificacao WHERE cdClasseReduzido BETWEEN @p0 AND @p0 + 2", locClasse)
                                  Telas.Executa("DELETE FROM Localizacao WHERE cdLocalReduzido = @p0", locReduzido)
                              End Try
                          End Sub)
