@@ -5,7 +5,8 @@ Imports Xunit
 ''' Tabelas\Cotas de Consumo: for an órgão typed into frmCotasConsumo (with the órgão and classification masks set in
 ''' Parâmetros Gerais) the month's quotas of two materials typed in are saved in CotasConsumo, each
 ''' with its authorisation record, and read back; a material of another kind is refused with the
-''' screen's message; an órgão's quota on a classification is listed below each level above it.
+''' screen's message; an órgão's quota on a classification is listed below each level above it,
+''' and a classification whose code only appears inside the quota's code is not taken for a level below.
 ''' </summary>
 Public Class CotasConsumoTests
 
@@ -48,13 +49,13 @@ Public Class CotasConsumoTests
     End Sub
 
     <Fact>
-    Public Sub ListsEachLevelAboveAClassificationQuota()
+    Public Sub ListsAndChecksTheLevelsAboveAClassificationQuota()
         Programa.IniciaSessao()
         Programa.Executa(Sub()
                              Dim locReduzido As Integer = Telas.Proximo("Localizacao", "cdLocalReduzido")
                              Dim locClasse As Integer = Telas.Proximo("Classificacao", "cdClasseReduzido")
                              Telas.Executa("INSERT INTO Localizacao (cdLocalReduzido, dtAno, cdLocalizacao, dsLocalizacao, dsResponsavel, sgLocalizacao, inNatureza, nrNivel) VALUES (@p0, 0, '4', 'Teste Cotas secretaria', ' ', ' ', 'A', 1)", locReduzido)
-                             Telas.Executa("INSERT INTO Classificacao (cdClasseReduzido, cdClassificacao, dsClassificacao, inNatureza, nrNivel) VALUES (@p0, '6', 'Teste Cotas grupo', 'S', 1), (@p0 + 1, '604', 'Teste Cotas subgrupo', 'S', 2), (@p0 + 2, '604002', 'Teste Cotas papelaria', 'A', 3)", locClasse)
+                             Telas.Executa("INSERT INTO Classificacao (cdClasseReduzido, cdClassificacao, dsClassificacao, inNatureza, nrNivel) VALUES (@p0, '6', 'Teste Cotas grupo', 'S', 1), (@p0 + 1, '604', 'Teste Cotas subgrupo', 'S', 2), (@p0 + 2, '604002', 'Teste Cotas papelaria', 'A', 3), (@p0 + 3, '4', 'Teste Cotas limpeza', 'A', 1)", locClasse)
                              Telas.Executa("INSERT INTO CotasConsumo (cdLocalReduzido, cdLocalizacao, nrMes, nrAno, cdMaterial, qtCota, qtConsumido, cdClasseReduzido, cdClassificacao, vlCota, vlConsumido) VALUES (@p0, '4', @p1, 0, 0, 0, 0, @p2, '604002', 150, 0)", locReduzido, Today.Month, locClasse + 2)
                              Try
                                  Using Telas.Parametros("dsMascaraLocalizacao", "#.##", "dsMascaraClassificacao", "#.##.###", "inControlaOrgaoAno", "0")
@@ -64,12 +65,16 @@ Public Class CotasConsumoTests
                                          ' Each level above the quota is listed, with no quota of its own, before the quota's line.
                                          Assert.Equal({"6|Teste Cotas grupo", "604|Teste Cotas subgrupo", "604002|Teste Cotas papelaria"},
                                                       Telas.Celulas(Telas.Grade(locTela, "trgResumo", False)).Select(Function(l) String.Join("|", l.Split("|"c).Skip(3).Take(2))))
+                                         ' A classification whose code only appears inside the quota's code is not a level below it.
+                                         Telas.Digita(locTela, "TxtCdClassificacao", "4", "txtValor")
+                                         Assert.Equal("Teste Cotas limpeza", Telas.Campo(locTela, "TxtDsClassificacao").Text)
+                                         Assert.Empty(locMensagens.Textos)
                                          locTela.Close()
                                      End Using
                                  End Using
                              Finally
                                  Telas.Executa("DELETE FROM CotasConsumo WHERE cdLocalReduzido = @p0", locReduzido)
-                                 Telas.Executa("DELETE FROM Classificacao WHERE cdClasseReduzido BETWEEN @p0 AND @p0 + 2", locClasse)
+                                 Telas.Executa("DELETE FROM Classificacao WHERE cdClasseReduzido BETWEEN @p0 AND @p0 + 3", locClasse)
                                  Telas.Executa("DELETE FROM Localizacao WHERE cdLocalReduzido = @p0", locReduzido)
                              End Try
                          End Sub)
