@@ -4,8 +4,8 @@ Imports Xunit
 ''' <summary>
 ''' Tabelas\Cotas de Consumo: for an órgão typed into frmCotasConsumo (with the órgão and classification masks set in
 ''' Parâmetros Gerais) the month's quotas of two materials typed in are saved in CotasConsumo, each
-''' with its authorisation record, and read back; a material of another kind is refused with the
-''' screen's message; an órgão's quota on a classification is listed below each level above it,
+''' with its authorisation record, and read back (a quota changed with all months ticked is saved
+''' too); a material of another kind is refused with the screen's message; an órgão's quota on a classification is listed below each level above it,
 ''' and a classification whose code only appears inside the quota's code is not taken for a level below.
 ''' </summary>
 Public Class CotasConsumoTests
@@ -39,6 +39,21 @@ Public Class CotasConsumoTests
                                  Assert.Equal({locMaterial & "|4|" & locMes & "|30.00000000", locMaterial + 1 & "|4|" & locMes & "|12.00000000"},
                                               Telas.Linhas("SELECT cdMaterial, cdLocalizacao, nrMes, qtCota FROM CotasConsumo WHERE cdLocalReduzido = @p0 ORDER BY cdMaterial", locReduzido))
                                  Assert.Equal({locMaterial & "|I", locMaterial + 1 & "|I"}, Telas.Linhas("SELECT cdMaterial, tpMovimento FROM CotasConsumoAutorizacao WHERE cdLocal = '4' AND nrSequencia >= @p0 ORDER BY cdMaterial", locSequencia))
+
+                                 ' With all months ticked before the órgão is typed, a change to a stored quota is still saved.
+                                 Using Telas.Parametros("dsMascaraLocalizacao", "#.##", "dsMascaraClassificacao", "#.##.###", "inControlaOrgaoAno", "0")
+                                     Using locMensagens As New Mensagens()
+                                         Dim locTela = Telas.Abre("mnuCotasConsumo")
+                                         DirectCast(Telas.Campo(locTela, "chkTodosMeses"), CheckBox).Checked = True
+                                         Telas.Digita(locTela, "txtcdLocalizacao", "4", "mskcdProduto")
+                                         Telas.Preenche(locTela, "mskcdProduto", CStr(locMaterial), "txtQuantidade", "40", "mskcdProduto")
+                                         Telas.Clica(locTela, "Grava")
+                                         Assert.Empty(locMensagens.Textos)
+                                         locTela.Close()
+                                     End Using
+                                 End Using
+                                 Assert.Equal({locMaterial & "|" & locMes & "|40.00000000", locMaterial + 1 & "|" & locMes & "|12.00000000"},
+                                              Telas.Linhas("SELECT cdMaterial, nrMes, qtCota FROM CotasConsumo WHERE cdLocalReduzido = @p0 ORDER BY cdMaterial, nrMes", locReduzido))
                              Finally
                                  Telas.Executa("DELETE FROM CotasConsumoAutorizacao WHERE cdLocal = '4' AND nrSequencia >= @p0", locSequencia)
                                  Telas.Executa("DELETE FROM CotasConsumo WHERE cdLocalReduzido = @p0", locReduzido)
