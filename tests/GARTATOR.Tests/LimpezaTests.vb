@@ -71,4 +71,20 @@ Public Class LimpezaTests
                          End Sub)
     End Sub
 
+    <Fact>
+    Public Sub RefusesTheCleaningWhileTheYearIsIntegratedWithTheCP()
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Dim locUG As Integer = Telas.Proximo("ParametrosIntegracaoCMCP", "cdUnidadeGestora", 9000)
+                             Telas.Executa("INSERT INTO ParametrosIntegracaoCMCP (dtExercicio, cdUnidadeGestora, dsCaminho, idIntegracao) VALUES (2024, @p0, '/tmp/cm-teste-cp', 2)", locUG)
+                             Try
+                                 Dim locTextos = Limpa("03/2024", Sub(parAlmoxarifado) Assert.Equal({"1|2024-02-10", "3|2024-04-20"}, Telas.Linhas("SELECT cdOperacao, to_char(dtMovimento, 'YYYY-MM-DD') FROM Movimento WHERE cdAlmoxarifado = @p0 ORDER BY dtMovimento", parAlmoxarifado)))
+                                 ' Once on leaving the month, once on Grava, which then stops.
+                                 Assert.Equal(Enumerable.Repeat("Integração com o CP ativa no exercício selecionado, Limpeza de Movimentação não permitida.", 2), locTextos)
+                             Finally
+                                 Telas.Executa("DELETE FROM ParametrosIntegracaoCMCP WHERE cdUnidadeGestora = @p0", locUG)
+                             End Try
+                         End Sub)
+    End Sub
+
 End Class
