@@ -87,4 +87,47 @@ Public Class LimpezaTests
                          End Sub)
     End Sub
 
+    ''' <summary>
+    ''' From the first day of a month on (optDe): the movements of every warehouse from that day are
+    ''' removed with their requisitions, also where two warehouses number a requisition alike; a
+    ''' second cleaning in the same session runs as well.
+    ''' </summary>
+    <Fact>
+    Public Sub RemovesTheRequisitionsOfEveryWarehouseFromTheMonthOn()
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Dim locAlmoxarifado As Integer = Telas.Proximo("Almoxarifado", "cdAlmoxarifado")
+                             Dim locMotivo As Integer = Telas.Proximo("Motivo", "cdMotivo")
+                             Dim locLancamento As Integer = Telas.Proximo("Movimento", "nrLancamento")
+                             For Each locCodigo In {locAlmoxarifado, locAlmoxarifado + 1}
+                                 Telas.Executa("INSERT INTO Almoxarifado (cdAlmoxarifado, dsAlmoxarifado, cdUnidadeGestora) VALUES (@p0, 'Teste Limpeza', 1)", locCodigo)
+                                 Telas.Executa("INSERT INTO DataMovimento (cdAlmoxarifado, dtMovimento) VALUES (@p0, '2024-06-15')", locCodigo)
+                                 Telas.Executa("INSERT INTO Saldo (cdAlmoxarifado, cdMaterial, sldQuantidade, sldValor, vlCustoMedio) VALUES (@p0, 1, 5, 50, 10)", locCodigo)
+                                 Telas.Executa("INSERT INTO Requisicao (cdAlmoxarifado, nrRequisicao, dtRequisicao) VALUES (@p0, 'TL9/2024', '2024-04-10')", locCodigo)
+                             Next
+                             Telas.Executa("INSERT INTO Movimento (nrLancamento, cdAlmoxarifado, cdMaterial, cdOperacao, nrDocumento, nrRequisicao, dtMovimento, qtdeEntrada, qtdeSaida, vlCustoItem) VALUES (@p0, @p1, 1, 1, 'TL9/2024', 'TL9/2024', '2024-04-10', 0, 2, 10), (@p0 + 1, @p1 + 1, 1, 1, 'TL9/2024', 'TL9/2024', '2024-04-11', 0, 3, 10)", locLancamento, locAlmoxarifado)
+                             Telas.Executa("INSERT INTO Motivo (cdMotivo, dsMotivo) VALUES (@p0, 'Teste Limpeza')", locMotivo)
+                             Try
+                                 Using locMensagens As New Mensagens(DialogResult.Yes)
+                                     For Each locMes In {"04/2024", "03/2024"}
+                                         Programa.NaTelaModal(Of Torravo.CM.frmLimpeza)(Sub() Telas.Menu("mnuLimpeza").PerformClick(),
+                                                                                       Sub(locTela)
+                                                                                           locTela.optDe.Checked = True
+                                                                                           Telas.Preenche(locTela, "mskDataReferencia", locMes, "mskcdMotivo", CStr(locMotivo))
+                                                                                           Telas.Clica(locTela, "Grava")
+                                                                                       End Sub)
+                                     Next
+                                     Assert.Equal({"Término da Limpeza do Banco de dados !", "Não há movimentações cadastradas até o período informado!"}, locMensagens.Textos)
+                                 End Using
+                                 Assert.Empty(Telas.Linhas("SELECT cdAlmoxarifado FROM Requisicao WHERE nrRequisicao = 'TL9/2024'"))
+                                 Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM Movimento WHERE cdAlmoxarifado IN (@p0, @p0 + 1)", locAlmoxarifado)))
+                             Finally
+                                 For Each locTabela In {"Requisicao", "Movimento", "Saldo", "DataMovimento", "Almoxarifado"}
+                                     Telas.Executa("DELETE FROM " & locTabela & " WHERE cdAlmoxarifado IN (@p0, @p0 + 1)", locAlmoxarifado)
+                                 Next
+                                 Telas.Executa("DELETE FROM Motivo WHERE cdMotivo = @p0", locMotivo)
+                             End Try
+                         End Sub)
+    End Sub
+
 End Class
