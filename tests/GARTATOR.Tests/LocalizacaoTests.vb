@@ -67,4 +67,31 @@ Public Class LocalizacaoRegrasTests
                          End Sub)
     End Sub
 
+    <Fact>
+    Public Sub TheLevelAboveTurnsAnalyticWhenItsLastOrgaoOfTheYearIsDeleted()
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             LocalizacaoTests.Apaga()
+                             Dim locReduzido As Integer = Telas.Proximo("Localizacao", "cdLocalReduzido")
+                             Dim locAno As Integer = CM.Comum.modCMLIB.glbdtAnoCorrente
+                             ' The same two órgãos in the year before and in the current year.
+                             Telas.Executa("INSERT INTO Localizacao (cdLocalReduzido, dtAno, cdLocalizacao, dsLocalizacao, dsResponsavel, sgLocalizacao, inNatureza, nrNivel) VALUES (@p0, @p1 - 1, '7', 'Teste Orgao grupo', ' ', ' ', 'S', 1), (@p0 + 1, @p1 - 1, '701', 'Teste Orgao setor', ' ', ' ', 'A', 2), (@p0 + 2, @p1, '7', 'Teste Orgao grupo', ' ', ' ', 'S', 1), (@p0 + 3, @p1, '701', 'Teste Orgao setor', ' ', ' ', 'A', 2)", locReduzido, locAno)
+                             Using Telas.Parametros("dsMascaraLocalizacao", "#.##.##", "inControlaOrgaoAno", "-1")
+                                 Try
+                                     Using locMensagens As New Mensagens(DialogResult.Yes)
+                                         Dim locTela = Telas.Abre("mnuLocalizacao")
+                                         Telas.Digita(locTela, "txtcdLocalizacao", "7.01", "txtdsLocalizacao")
+                                         Telas.Clica(locTela, "Exclui")
+                                         locTela.Close()
+                                         Assert.Equal("Confirma a exclusão do registro?", locMensagens.Textos.Last())
+                                     End Using
+                                     Assert.Equal({(locAno - 1) & "|7|S", (locAno - 1) & "|701|A", locAno & "|7|A"},
+                                                  Telas.Linhas("SELECT dtAno, cdLocalizacao, inNatureza FROM Localizacao WHERE dsLocalizacao LIKE 'Teste Orgao%' ORDER BY 1, 2"))
+                                 Finally
+                                     LocalizacaoTests.Apaga()
+                                 End Try
+                             End Using
+                         End Sub)
+    End Sub
+
 End Class
