@@ -39,9 +39,32 @@ End Class
 
 ''' <summary>
 ''' The rules of the management units: an invalid CNPJ is refused on leaving it; a second unit of
-''' direct administration is refused; a unit whose warehouses have movements is not deactivated.
+''' direct administration is refused; a unit whose warehouses have movements is not deactivated; a
+''' new start date is refused while the unit's latest one is active.
 ''' </summary>
 Public Class UnidadeGestoraRegrasTests
+
+    <Fact>
+    Public Sub RefusesANewStartDateWhileTheLatestOneIsActive()
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Dim locUG As Integer = Telas.Proximo("UnidadeGestoraCM", "cdUnidadeGestora", 9000)
+                             Telas.Executa("INSERT INTO UnidadeGestoraCM (cdUnidadeGestora, dtVigencia, dsUnidadeGestora, idTipoInstituicao, idSituacao, nrCNPJ) VALUES (@p0, '2024-01-01', 'Teste UG vigente', 7, 0, 0)", locUG)
+                             Try
+                                 Using locMensagens As New Mensagens()
+                                     Dim locTela = Telas.Abre("mnuUnidadeGestora")
+                                     Telas.Preenche(locTela, "mskcdUG", CStr(locUG), "mskExercicio", "01/01/2025", "txtdsUG", "Teste UG nova vigencia",
+                                                    "cboTipoInstituicao", "7 - Fundo", "cboSituacao", "Desativado")
+                                     Telas.Clica(locTela, "Grava")
+                                     Assert.Equal({"Já existe uma Unidade Gestora ativa com este código. Efetue a desativação da mesma para o cadastro de uma nova vigência."}, locMensagens.Textos)
+                                     locTela.Close()
+                                 End Using
+                                 Assert.Equal({"2024-01-01"}, Telas.Linhas("SELECT to_char(dtVigencia, 'YYYY-MM-DD') FROM UnidadeGestoraCM WHERE cdUnidadeGestora = @p0", locUG))
+                             Finally
+                                 Telas.Executa("DELETE FROM UnidadeGestoraCM WHERE cdUnidadeGestora = @p0", locUG)
+                             End Try
+                         End Sub)
+    End Sub
 
     <Fact>
     Public Sub RefusesABadCnpjASecondDirectAdministrationAndDeactivatingAUnitInUse()
