@@ -95,7 +95,10 @@ Public Class clrCFOP
 				glbDataBaseODBC, _
 				dbOpenDynaset, _
 				glbPlataforma, _
-				rs) Then Exit Sub
+				rs) Then
+				Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+				Exit Sub
+			End If
 			
 			If Not rs.EOF Then
 				' glbSQL is reused here to build the message, with one line per linked invoice.
@@ -122,6 +125,7 @@ Public Class clrCFOP
 				dbOpenSnapshot, _
 				glbPlataforma) Then
 				Call supRollback()
+				Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 				Exit Sub
 			End If
 			
@@ -190,6 +194,7 @@ Public Class clrCFOP
 				dbOpenSnapshot, _
 				glbPlataforma) Then
 				Call supRollback()
+				Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 				Exit Sub
 			End If
 			
