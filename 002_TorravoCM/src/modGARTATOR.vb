@@ -300,7 +300,10 @@ L0:
 
             glbSQL = "SELECT * FROM VERIFICATRANSFERENCIA"
 
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma) Then Exit Sub
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma) Then
+                Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+                Exit Sub
+            End If
 
             ' The relative file name resolves against the current directory. Main sets that to the
             ' application folder at startup, which is also where the existence check above looks.
