@@ -253,6 +253,7 @@ Public Class clrUnidadeGestora
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Snapshot, glbPlataforma, rsTmp) Then
 
+                    Screen6.MousePointer = MousePointerConstants.vbDefault
                     supVoltaCampo(mskcdUG)
                     Exit Sub
 
@@ -287,6 +288,7 @@ Public Class clrUnidadeGestora
 
                         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Snapshot, glbPlataforma, rsTmp) Then
 
+                            Screen6.MousePointer = MousePointerConstants.vbDefault
                             supVoltaCampo(mskExercicio)
                             Exit Sub
 
