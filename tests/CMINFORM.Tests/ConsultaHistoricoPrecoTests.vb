@@ -37,4 +37,34 @@ Public Class ConsultaHistoricoPrecoTests
         Assert.Equal(locEsperadas, locLinhas)
     End Sub
 
+    <Fact>
+    Public Sub DeixaDeForaOsMateriaisBloqueadosSemIncluirBloqueados()
+        Dim locLinhas As New List(Of String)
+        Dim locEsperadas As New List(Of String)
+        Dim locMensagens() As String = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
+                            Dim locPapelaria = locDados.Fornecedor("PAPELARIA DE TESTE")
+                            Cadastros.Executa("UPDATE Produto SET inBloqueio = -1 WHERE cdMaterial = @p0", locCaneta)
+                            locDados.Nota(locAlmox, locPapelaria, "101", Today, locPapel, 4, 3)
+                            ' The pen is blocked and "Incluir Bloqueados" stays unchecked: not listed.
+                            locDados.Nota(locAlmox, locPapelaria, "102", Today, locCaneta, 5, 2)
+                            locEsperadas.Add("PAPEL A4 DE TESTE|101")
+
+                            Sessao.NaTela(Of frmConsultaHistoricoPreco)(locMdi.mnuConsultaHistoricoPreco, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskcdFornecedor, CStr(locPapelaria), locForm.mskdtInicio)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicio, Today.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
+                                                    locForm.sbbButtonBar)
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgMovimento, 3, 6))
+                                End Sub)
+                        End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperadas, locLinhas)
+    End Sub
+
 End Class
