@@ -193,6 +193,10 @@ Partial Public Class clrRelatorioDemandaReprimida
             ' The parentheses keep the OR terms from binding with the earlier ANDs, since AND
             ' takes precedence over OR.
             glbSQL = glbSQL & " AND (" & locSQL & ")"
+            glbSQL = glbSQL & " AND (Movimento.cdAlmoxarifado IN "
+            glbSQL = glbSQL & " (SELECT cdAlmoxarifado FROM PermissaoAlmoxarifado "
+            glbSQL = glbSQL & " WHERE cdUsuario = " & CStr(glbCdUsuario) & ")"
+            glbSQL = glbSQL & " OR Movimento.cdAlmoxarifado = 0)"
 
             'Determina ordem de visualização (agrupamento e ordenação)
             If optSintetico.Value = True Then
