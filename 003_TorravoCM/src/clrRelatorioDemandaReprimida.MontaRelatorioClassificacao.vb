@@ -198,6 +198,10 @@ Partial Public Class clrRelatorioDemandaReprimida
 				locSQL = locSQL & " tpMaterial = 3 "
 			End If
 			glbSQL = glbSQL & " AND (" & locSQL & ")"
+			glbSQL = glbSQL & " AND (Movimento.cdAlmoxarifado IN "
+			glbSQL = glbSQL & " (SELECT cdAlmoxarifado FROM PermissaoAlmoxarifado "
+			glbSQL = glbSQL & " WHERE cdUsuario = " & CStr(glbCdUsuario) & ")"
+			glbSQL = glbSQL & " OR Movimento.cdAlmoxarifado = 0)"
 
 			' Every grouping branch ends with Year(Movimento.dtMovimento), because that column is
 			' selected without aggregation.
