@@ -76,7 +76,7 @@ Public Class clrRelatorioFornecedor
                 locDsComplemento.Value = snpEnderecoFornecedor("dsComplementoLogradouro").Value
                 ' A null or zero CEP prints blank. Otherwise the eight digits get a dash, so
                 ' 12345678 becomes "12345-678".
-                loccdCEP.Value = If(Val(If(Not IsNull(snpEnderecoFornecedor("cdCEP")), snpEnderecoFornecedor("cdCEP").Value, 0)) = 0, "", Format6(snpEnderecoFornecedor("cdCEP").Value, "#####-###", 0, 0))
+                loccdCEP.Value = If(Val(If(Not IsNull(snpEnderecoFornecedor("cdCEP")), snpEnderecoFornecedor("cdCEP").Value, 0)) = 0, "", Format6(snpEnderecoFornecedor("cdCEP").Value, "00000-000", 0, 0))
                 ' The district code is found from the street and segment, and that code is then
                 ' used to look up the district name.
                 locnmBairro.Value = funProcuranmBairro(snpEnderecoFornecedor("cdPais").Value, snpEnderecoFornecedor("cdUF").Value, snpEnderecoFornecedor("cdMunicipio").Value, funProcuracdBairro(CStr(snpEnderecoFornecedor("cdPais").Value), CStr(snpEnderecoFornecedor("cdUF").Value), CStr(snpEnderecoFornecedor("cdMunicipio").Value), snpEnderecoFornecedor("CDLOGRADOURO").Value, snpEnderecoFornecedor("nrSegmento").Value))
@@ -665,7 +665,7 @@ Trata_Erro:
 
                     '' MESMO O CAMPO SENDO FORMATADO AQUI DEVE SER TRABALHADO COMO STRING
                     '' POR ISSO TEM QUE SER CONVERTIDO PARA STRING E NAO COMO DOUBLE
-                    loccdCEP.Value = Format6(funProcuracdCEP(snpEnderecoFornecedor("cdPais").Value, snpEnderecoFornecedor("cdUF").Value, snpEnderecoFornecedor("cdMunicipio").Value, snpEnderecoFornecedor("CDLOGRADOURO").Value, snpEnderecoFornecedor("nrSegmento").Value), "#####-###", 0, 0)
+                    loccdCEP.Value = Format6(funProcuracdCEP(snpEnderecoFornecedor("cdPais").Value, snpEnderecoFornecedor("cdUF").Value, snpEnderecoFornecedor("cdMunicipio").Value, snpEnderecoFornecedor("CDLOGRADOURO").Value, snpEnderecoFornecedor("nrSegmento").Value), "00000-000", 0, 0)
                     locnmBairro.Value = funProcuranmBairro(snpEnderecoFornecedor("cdPais").Value, snpEnderecoFornecedor("cdUF").Value, snpEnderecoFornecedor("cdMunicipio").Value, funProcuracdBairro(CStr(snpEnderecoFornecedor("cdPais").Value), CStr(snpEnderecoFornecedor("cdUF").Value), CStr(snpEnderecoFornecedor("cdMunicipio").Value), snpEnderecoFornecedor("CDLOGRADOURO").Value, snpEnderecoFornecedor("nrSegmento").Value))
                     locnmMunicipio.Value = funProcuranmMunicipio(snpEnderecoFornecedor("cdPais").Value, snpEnderecoFornecedor("cdUF").Value, snpEnderecoFornecedor("cdMunicipio").Value)
                     locsgUF.Value = funProcurasgUF(snpEnderecoFornecedor("cdPais").Value, snpEnderecoFornecedor("cdUF").Value, False)
