@@ -45,4 +45,42 @@ Public Class ConsultaConsumoProjetoTests
         Assert.Equal(locEsperadas, locMateriais.Concat(locClasses))
     End Sub
 
+    <Fact>
+    Public Sub UmSegundoTipoMarcadoDescartaAClasseDigitada()
+        Dim locMateriais As New List(Of String)
+        Dim locEsperadas As New List(Of String)
+        Dim locMensagens() As String = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
+                            Dim locRequisitante = locDados.Requisitante("SECRETARIA DE TESTE")
+                            Dim locProjeto = locDados.Projeto("PROJETO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locMesa = locDados.Material("MESA DE TESTE", 2)
+                            Dim locDia = New Date(Today.Year, Today.Month, 1)
+                            locDados.Requisicao(locAlmox, locRequisitante, "7/" & Today.Year, locDia, locPapel, 3, 2.5D, locProjeto)
+                            ' A requisition of goods (operation 10) for the same project.
+                            Cadastros.Executa("INSERT INTO Requisicao (cdAlmoxarifado, nrRequisicao, cdLocalReduzido, cdProjeto, dtRequisicao, dtMovimento, inAplicacao) VALUES (@p0, @p1, @p2, @p3, @p4, @p4, 'B')",
+                                              locAlmox, "8/" & Today.Year, locRequisitante, locProjeto, locDia)
+                            locDados.Movimento(locAlmox, locMesa, 10, locDia, 1, 100D, "cdOrgaoReduzido", locRequisitante, "nrRequisicao", "8/" & Today.Year, "nrDocumento", "8/" & Today.Year,
+                                               "qtdeRequisitada", 1D, "qtdeFornecida", 1D, "vlFornecido", 100D)
+                            ' The class typed for consumption materials no longer applies once goods are checked too: both are listed.
+                            locEsperadas.Add(locPapel & "|PAPEL A4 DE TESTE")
+                            locEsperadas.Add(locMesa & "|MESA DE TESTE")
+
+                            Sessao.NaTela(Of frmConsultaConsumoProjeto)(locMdi.mnuConsumoPr, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicio, locDia.ToString("ddMMyyyy"), locForm.mskdtFim, Today.ToString("ddMMyyyy"),
+                                                    locForm.mskcdProjeto, CStr(locProjeto), locForm.mskcdClasseReduzido, CStr(locDados.Classe), locForm.mskcdMaterial)
+                                    locForm.chkTipoProduto1.Value = 1
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locForm.picConsulta.SelectedIndex = 1
+                                    System.Windows.Forms.Application.DoEvents()
+                                    locMateriais.AddRange(Sessao.Linhas(locForm.trgProjetoMaterial, 3, 4))
+                                End Sub)
+                        End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperadas, locMateriais)
+    End Sub
+
 End Class
