@@ -137,9 +137,12 @@ Public Class clrConsultaDemandaReprimida
             If chkTipoProduto2.Value Then qtItens = CShort(qtItens + 1)
 
             ' Classification lookups and ConsultaClassificacao pick their classification table
-            ' from the first checked type. With two or more types the class code is disabled and
+            ' from the first checked type. With two or more types the class code is cleared and disabled and
             ' glbConsultaClasse becomes 0, which skips the classification query and tab.
             If qtItens > 1 Then
+                mskcdClasseReduzido.Clear()
+                locCdClassificacao = ""
+                lbldsClassificacao.Caption = ""
                 mskcdClasseReduzido.Enabled = False
                 glbConsultaClasse = 0
             Else
