@@ -145,6 +145,9 @@ Public Class clrConsultaConsumoRequisitante
             'atribuindo a glbconsultaclasse quantos checks estao marcados
             If iLoop > 1 Then
                 'se mais de um estiver marcado nao permitira a digitacao do codigo da classe
+                mskcdClasseReduzido.Clear()
+                locCdClassificacao = ""
+                lbldsClassificacao.Caption = ""
                 mskcdClasseReduzido.Enabled = False
                 glbConsultaClasse = 0
             Else
