@@ -104,4 +104,30 @@ Public Class RelatorioInventarioTests
         Assert.Empty(locRelatorio)
     End Sub
 
+    ''' <summary>
+    ''' The annual report takes each material's last closed month of the reference year, June,
+    ''' and not December of the year before, whose month number is higher.
+    ''' </summary>
+    <Fact>
+    Public Sub AnualNaoTomaUmMesMaiorDeAnoAnterior()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            locDados.Saldo(locAlmox, locPapel, 7, 17.5D)
+                            locDados.SaldoMensal(locAlmox, locPapel, New Date(Today.Year - 2, 12, 1), 40, 100)
+                            locDados.SaldoMensal(locAlmox, locPapel, New Date(Today.Year - 1, 6, 1), 10, 25)
+
+                            locLinhas = Sessao.Imprime(Of frmInventarioMensal)(locMdi.mnuRInventarioAnual, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Digita(locForm, locForm.mskDataReferencia, CStr(Today.Year - 1), locForm.mskUnidadeGestora)
+                                    Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdClasseReduzido)
+                                End Sub)
+                        End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Contains("TOTAL FINANCEIRO DO ALMOXARIFADO: 25,00", locLinhas)
+    End Sub
+
 End Class
