@@ -73,4 +73,40 @@ Public Class RelatorioFichaMovimentacaoTCMCETests
         Assert.Empty(locRelatorio)
     End Sub
 
+    ''' <summary>
+    ''' A material moved in two warehouses is headed in each: its name, its opening balance and the
+    ''' column heading are printed again under the second warehouse.
+    ''' </summary>
+    <Fact>
+    Public Sub RepeteOMaterialNoSegundoAlmoxarifado()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locMensagens As String() = Nothing
+        Dim locEsperado As String() = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            Sessao.Entidade(locDados, "CE", locMdi.mnuFichaMovimentacaoTCMCE)
+                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locSegundo = locDados.Almoxarifado("SEGUNDO ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locFornecedor = locDados.Fornecedor("FORNECEDOR DE TESTE")
+                            Dim locMesPassado = New Date(Today.Year, Today.Month, 1).AddMonths(-1)
+                            locDados.Nota(locAlmox, locFornecedor, "501", locMesPassado, locPapel, 10, 2.5D)
+                            locDados.Nota(locSegundo, locFornecedor, "502", locMesPassado, locPapel, 4, 2.5D)
+                            Dim locMaterial = "Material - " & locPapel & " PAPEL A4 DE TESTE"
+                            Dim locInicial = "Saldo Inicial Quantidade: 0,00 Valor: 0,00"
+                            Dim locColunas = "Data E/S Quantidade Valor Operação Nr.Documento Requisitante/Fornecedor/Almoxarifado"
+                            locEsperado = {"Almoxarifado ALMOXARIFADO DE TESTE", locMaterial, locInicial, locColunas,
+                                           "Almoxarifado SEGUNDO ALMOXARIFADO DE TESTE", locMaterial, locInicial, locColunas}
+
+                            locLinhas = Sessao.Imprime(Of FrmFichaMovimentoTCMCE)(locMdi.mnuFichaMovimentacaoTCMCE, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskDtInicial, locMesPassado.ToString("ddMMyyyy"),
+                                                    locForm.mskDtFinal, Today.ToString("ddMMyyyy"), locForm.mskCdAlmoxarifado, "",
+                                                    locForm.mskClassificacao)
+                                End Sub)
+                        End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal(locEsperado, locLinhas.Where(Function(l) locEsperado.Contains(l)).ToArray())
+    End Sub
+
 End Class
