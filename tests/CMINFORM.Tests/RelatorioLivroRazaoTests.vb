@@ -62,4 +62,36 @@ Public Class RelatorioLivroRazaoTests
         Assert.Empty(locRelatorio)
     End Sub
 
+    ''' <summary>
+    ''' In description order, two materials of one description keep one block each: the movements of
+    ''' each stay under its own heading, whatever their dates.
+    ''' </summary>
+    <Fact>
+    Public Sub MateriaisDeMesmaDescricaoFicamCadaUmEmSeuBloco()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locMensagens As String() = Nothing
+        Dim locEsperado As String() = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locOutro = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locFornecedor = locDados.Fornecedor("FORNECEDOR DE TESTE")
+                            Dim locMesPassado = New Date(Today.Year, Today.Month, 1).AddMonths(-1)
+                            locDados.Nota(locAlmox, locFornecedor, "501", locMesPassado, locPapel, 10, 2.5D)
+                            locDados.Nota(locAlmox, locFornecedor, "502", locMesPassado.AddDays(1), locOutro, 4, 2.5D)
+                            locDados.Nota(locAlmox, locFornecedor, "503", locMesPassado.AddDays(2), locPapel, 5, 2.5D)
+                            locEsperado = {locPapel & " - PAPEL A4 DE TESTE", locOutro & " - PAPEL A4 DE TESTE"}
+
+                            locLinhas = Sessao.Imprime(Of frmLivroRazao)(locMdi.mnuLivroRazao, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskdtInicial, locMesPassado.ToString("ddMMyyyy"),
+                                                    locForm.mskdtFinal, Today.ToString("ddMMyyyy"), locForm.mskUnidadeGestora)
+                                    Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskClassificacao)
+                                    locForm.optPorDescricao.Value = True
+                                End Sub)
+                        End Sub)
+
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
+    End Sub
+
 End Class
