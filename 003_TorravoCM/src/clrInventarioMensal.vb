@@ -1039,11 +1039,12 @@ Err_subImprimeVencimentoPorLocal:
 
             ' Annual mode uses the same latest-month-in-year rule as the main balance query.
             If TipoRelatorioInventario = enuTipoRelatorioInventario.Anual Then
-                glbSQL = glbSQL + " AND SaldoLocalFisicoMensal.mesanoSaldo = (SELECT MAX(SM.mesanoSaldo)"
+                glbSQL = glbSQL + " AND SaldoLocalFisicoMensal.mesanoSaldo = (SELECT TOP 1 SM.mesanoSaldo"
                 glbSQL = glbSQL + "                                             FROM SaldoLocalFisicoMensal SM"
                 glbSQL = glbSQL + "                                            WHERE SM.cdAlmoxarifado = SaldoLocalFisicoMensal.cdAlmoxarifado"
                 glbSQL = glbSQL + "                                              AND SM.cdMaterial = SaldoLocalFisicoMensal.cdMaterial"
-                glbSQL = glbSQL + "                                              AND RIGHT(SM.mesanoSaldo, 4) <= " & mskDataReferencia.FormattedText & ")"
+                glbSQL = glbSQL + "                                              AND RIGHT(SM.mesanoSaldo, 4) <= " & mskDataReferencia.FormattedText
+                glbSQL = glbSQL + "                                            ORDER BY RIGHT(SM.mesanoSaldo, 4) DESC, SM.mesanoSaldo DESC)"
             Else
                 glbSQL = glbSQL + " AND SaldoLocalFisicoMensal.MesAnoSaldo = " & Me.mskDataReferencia.Text
             End If
