@@ -288,21 +288,23 @@ problema:
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, rdbLocFisico) Then
                     Exit Function
                 End If
-                ' If any single warehouse returns no rows, the whole report stops before printing.
-                ' The form is cleared and the function returns 0.
+                ' A warehouse that returns no rows adds nothing; the others are still listed.
                 If rdbLocFisico.RecordCount > 0 Then 'loop para verificar se o local físico já foi guardado em array
                     ' The unit code is taken from the first row of this warehouse's result.
                     Global.CM.Comum.modCMLIB.subMontaTrueGridLocalFisico(rdbLocFisico, locLocalFisico, rdbAlmoxarifado("cdAlmoxarifado").Value, locIndLista, rdbLocFisico("cdUnidadeGestora").Value)
-                Else
-                    supSMsgBox(("Não há saldo para este material!"), vbExclamation)
-                    supLimpaForm(MyBase.Form)
-                    Exit Function
                 End If
 
                 rdbLocFisico.Close()
 
                 rdbAlmoxarifado.MoveNext()
             End While
+            ' If no warehouse returned rows, nothing is printed. The form is cleared and the
+            ' function returns 0.
+            If VBLibrary.VB6ArrayMethods.UBound6(locLocalFisico, 1) <= 1 Then
+                supSMsgBox(("Não há saldo para este material!"), vbExclamation)
+                supLimpaForm(MyBase.Form)
+                Exit Function
+            End If
             ' The default cursor is shown while the report is being initialised. The hourglass
             ' comes back only if initialisation succeeds.
             VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
