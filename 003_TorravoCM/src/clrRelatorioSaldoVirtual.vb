@@ -76,7 +76,13 @@ Public Class clrRelatorioSaldoVirtual
             End If
 
             If glbItemSelect <> "" Then
-                Me.txtcdClassificacao.Text = supEditaMascara(glbItemSelect, glbMascClasse)
+                If chkTipoProduto0.Value = 1 Then
+                    Me.txtcdClassificacao.Text = supEditaMascara(glbItemSelect, glbMascClasse)
+                ElseIf chkTipoProduto1.Value = 1 Then
+                    Me.txtcdClassificacao.Text = supEditaMascara(glbItemSelect, glbMascClasseBens)
+                Else
+                    Me.txtcdClassificacao.Text = supEditaMascara(glbItemSelect, glbMascClasseObras)
+                End If
                 ' Tabbing out fires the Leave handler, which validates the chosen value and locks
                 ' the filters.
                 SendKeys("{TAB}", False)
