@@ -34,4 +34,33 @@ Public Class RelatorioConsumoTests
         Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
+    <Fact>
+    Public Sub ImprimeOsProdutosPorClassificacaoAgrupadosPorRequisitante()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            locDados.Parametro("dsMascaraLocalizacao", "99999")
+                            locDados.Parametro("dsMascaraClassificacao", "99999")
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locRequisitante = locDados.Requisitante("ORGAO DE TESTE")
+                            locDados.Requisicao(locAlmoxarifado, locRequisitante, "601", Today, locPapel, 3, 2.5D)
+                            ' Produto por Classificação, grouped by requester (the default): the
+                            ' query's GROUP BY must carry the material columns it selects.
+                            locEsperado = {Cadastros.Codigo(locDados.Classe) & " - CLASSE DE TESTE " & locDados.Classe & " 7,50",
+                                           locPapel.ToString("000000") & " - PAPEL A4 DE TESTE 3,0000 3,0000 0,0000 0,0000 7,50",
+                                           Cadastros.Codigo(locRequisitante) & " - ORGAO DE TESTE UT 3,0000 3,0000 0,0000 0,0000 7,50",
+                                           "TOTAL GERAL 7,50"}
+
+                            locLinhas = Sessao.Imprime(Of frmRelatorioConsumo)(locMdi.mnuRConsumo, locMensagens,
+                                Sub(locForm)
+                                    locForm.optTipoRelatorio2.Value = True
+                                    Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido)
+                                End Sub)
+                        End Sub)
+
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
+    End Sub
+
 End Class
