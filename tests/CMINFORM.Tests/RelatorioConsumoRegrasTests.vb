@@ -28,4 +28,23 @@ Public Class RelatorioConsumoRegrasTests
         Assert.Empty(locRelatorio)
     End Sub
 
+    <Fact>
+    Public Sub UmSoTipoQueNaoEOPrimeiroPorClassificacaoNaoERecusado()
+        Dim locMensagens As String() = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            ' Only Bens Patrimoniais checked: one type, so the classification report
+                            ' goes on to look for consumption.
+                            Sessao.Imprime(Of frmRelatorioConsumo)(locMdi.mnuRConsumo, locMensagens,
+                                Sub(locForm)
+                                    locForm.chkTipoProduto0.Value = 0
+                                    locForm.chkTipoProduto1.Value = 1
+                                    locForm.optTipoRelatorio1.Value = True
+                                    Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido)
+                                End Sub)
+                        End Sub)
+
+        Assert.Equal({"Não existe Consumo para a seleção!"}, locMensagens.ToArray())
+    End Sub
+
 End Class
