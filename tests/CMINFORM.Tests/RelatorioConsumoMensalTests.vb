@@ -54,4 +54,43 @@ Public Class RelatorioConsumoMensalTests
         Sessao.ConfereImpressao(locEsperadoAlmoxarifado, locAlmoxarifado, locMensagens)
     End Sub
 
+    <Fact>
+    Public Sub PorRequisitanteSoDaUnidadeGestoraComAClassificacaoDeCadaRequisitante()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            locDados.Parametro("dsMascaraLocalizacao", "99999")
+                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locOrgao = locDados.Requisitante("ORGAO DE TESTE")
+                            Dim locOrgao2 = locDados.Requisitante("SEGUNDO ORGAO DE TESTE")
+                            locDados.Requisicao(locAlmox, locOrgao, "601", Today, locPapel, 3, 2.5D)
+                            locDados.Requisicao(locAlmox, locOrgao2, "602", Today, locPapel, 1, 2.5D)
+                            Using locOutros As New Cadastros()
+                                ' The same delivery from a warehouse of another management unit.
+                                locDados.Requisicao(locOutros.Almoxarifado("ALMOXARIFADO DE OUTRA UNIDADE"), locOrgao, "603", Today, locPapel, 3, 2.5D)
+                                Dim locClasse = Cadastros.Codigo(locDados.Classe) & "-CLASSE DE TESTE " & locDados.Classe
+                                ' Each requester gets its classification heading; only the unit's warehouse counts.
+                                locEsperado = {"REQUISITANTE: " & Cadastros.Codigo(locOrgao) & "-ORGAO DE TESTE",
+                                               "Classificação: " & locClasse,
+                                               locPapel.ToString("00000000") & "-PAPEL A4 DE TESTE | UNIDADE | 3,0000 | | 3,00 | 3,00 |",
+                                               "REQUISITANTE: " & Cadastros.Codigo(locOrgao2) & "-SEGUNDO ORGAO DE TESTE",
+                                               "Classificação: " & locClasse,
+                                               locPapel.ToString("00000000") & "-PAPEL A4 DE TESTE | UNIDADE | 1,0000 | | 1,00 | 1,00 |"}
+
+                                Dim locInicio = Sessao.Mensagens.Count
+                                Dim locForm = Sessao.Abre(Of frmRelatorioConsumoComparativoMensal)(locMdi.mnuRConsumoMensal)
+                                Sessao.Preenche(locForm, locForm.mskdtInicial, Today.ToString("MM/yyyy"), locForm.mskdtFinal, Today.ToString("MM/yyyy"),
+                                                locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora), locForm.mskcdMaterial, CStr(locPapel), locForm.mskcdLocalReduzido)
+                                Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                                locLinhas = Sessao.Relatorio()
+                                locMensagens = Sessao.MensagensDesde(locInicio)
+                                locForm.Close()
+                            End Using
+                        End Sub)
+
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
+    End Sub
+
 End Class
