@@ -93,4 +93,35 @@ Public Class RelatorioConsumoMensalTests
         Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
+    <Fact>
+    Public Sub PorAlmoxarifadoContaSoAsSaidasMarcadas()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            ' This month: 3 delivered to a requester and 2 transferred out (balance 5).
+                            Cadastros.Executa("UPDATE Movimento SET sldQuantidade = 7 WHERE nrLancamento = @p0", locDados.Requisicao(locAlmox, locDados.Requisitante("ORGAO DE TESTE"), "601", Today, locPapel, 3, 2.5D))
+                            locDados.Transferencia(locAlmox, locDados.Almoxarifado("ALMOXARIFADO DE DESTINO"), locPapel, Today, 2, 2.5D)
+                            Cadastros.Executa("UPDATE Movimento SET sldQuantidade = 5 WHERE cdAlmoxarifado = @p0 AND cdOperacao = 5", locAlmox)
+                            ' Transfers out unchecked: only the delivery is an exit.
+                            locEsperado = {"ALMOXARIFADO: " & locAlmox & " - ALMOXARIFADO DE TESTE",
+                                           "| | INICIAL| ENTRADAS| SAÍDAS| | SALDO| MÉDIA|",
+                                           locPapel.ToString("000000") & "-PAPEL A4 DE TESTE |UT | 0,0000| 0,0000| 3,0000| | 5,0000| 3,0000|"}
+
+                            Dim locInicio = Sessao.Mensagens.Count
+                            Dim locForm = Sessao.Abre(Of frmRelatorioConsumoComparativoMensal2)(locMdi.mnuRConsumoMensalAlmox)
+                            locForm.chkTransferenciaSaida.Value = 0
+                            Sessao.Preenche(locForm, locForm.mskdtInicial, Today.ToString("MM/yyyy"), locForm.mskdtFinal, Today.ToString("MM/yyyy"),
+                                            locForm.mskcdAlmoxarifado, CStr(locAlmox), locForm.mskcdMaterial)
+                            Sessao.Aperta(locForm.sbbButtonBar, "Imprime")
+                            locLinhas = Sessao.Relatorio()
+                            locMensagens = Sessao.MensagensDesde(locInicio)
+                            locForm.Close()
+                        End Sub)
+
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
+    End Sub
+
 End Class
