@@ -63,4 +63,34 @@ Public Class RelatorioConsumoTests
         Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
+    <Fact>
+    Public Sub AnaliticoTotalizaOOrgaoSuperiorEmCadaAlmoxarifado()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            ' Requesters' codes of two levels: 9.nnnn under 9.
+                            locDados.Parametro("dsMascaraLocalizacao", "9.9999")
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locAlmoxarifado2 = locDados.Almoxarifado("SEGUNDO ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locRequisitante = locDados.Requisitante("ORGAO DE TESTE")
+                            locDados.Requisicao(locAlmoxarifado, locRequisitante, "601", Today, locPapel, 3, 2.5D)
+                            locDados.Requisicao(locAlmoxarifado2, locRequisitante, "602", Today, locPapel, 1, 2.5D)
+                            ' Each warehouse's section totals the upper level with its own deliveries only.
+                            locEsperado = {"Almoxarifado: " & locAlmoxarifado & " - ALMOXARIFADO DE TESTE",
+                                           "9 - 7,50",
+                                           "9." & locRequisitante.ToString("0000") & " - ORGAO DE TESTE 7,50",
+                                           "Almoxarifado: " & locAlmoxarifado2 & " - SEGUNDO ALMOXARIFADO DE TESTE",
+                                           "9 - 2,50",
+                                           "9." & locRequisitante.ToString("0000") & " - ORGAO DE TESTE 2,50",
+                                           "TOTAL GERAL 10,00"}
+
+                            locLinhas = Sessao.Imprime(Of frmRelatorioConsumo)(locMdi.mnuRConsumo, locMensagens,
+                                Sub(locForm) locForm.optAnalitico.Value = True)
+                        End Sub)
+
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
+    End Sub
+
 End Class
