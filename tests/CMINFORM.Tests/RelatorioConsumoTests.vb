@@ -93,4 +93,35 @@ Public Class RelatorioConsumoTests
         Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
+    <Fact>
+    Public Sub ClassificacaoAnaliticaTotalizaCadaNivelUmaVez()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            locDados.Parametro("dsMascaraLocalizacao", "99999")
+                            ' Classification codes of three levels: 9.n.nnn under 9.n under 9.
+                            locDados.Parametro("dsMascaraClassificacao", "9.9.999")
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locRequisitante = locDados.Requisitante("ORGAO DE TESTE")
+                            locDados.Requisicao(locAlmoxarifado, locRequisitante, "601", Today, locPapel, 3, 2.5D)
+                            Dim locClasse = locDados.Classe.ToString("0000")
+                            locEsperado = {"9 - 7,50",
+                                           "9." & locClasse.Substring(0, 1) & " - 7,50",
+                                           "9." & locClasse.Substring(0, 1) & "." & locClasse.Substring(1) & " - CLASSE DE TESTE " & locDados.Classe & " 7,50",
+                                           "TOTAL GERAL 7,50"}
+
+                            locLinhas = Sessao.Imprime(Of frmRelatorioConsumo)(locMdi.mnuRConsumo, locMensagens,
+                                Sub(locForm)
+                                    locForm.optTipoRelatorio1.Value = True
+                                    locForm.optAnalitico.Value = True
+                                    locForm.optAgrupaMaterial.Value = True
+                                    Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido)
+                                End Sub)
+                        End Sub)
+
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
+    End Sub
+
 End Class
