@@ -350,7 +350,7 @@ Partial Public Class clrRelatorioDemandaReprimida
             If mskcdClasseReduzido.Text <> "" AndAlso locParametro <> "" Then
                 ' Val turns non-numeric text into 0, so a bad code filters on class 0 and does not
                 ' raise an error.
-                locParametro = locParametro & " AND cdClasseReduzido = " & Val(mskcdClasseReduzido.Text)
+                locParametro = "(" & locParametro & ") AND cdClasseReduzido = " & Val(mskcdClasseReduzido.Text)
             End If
 
             glbSQL = glbSQL & locParametro & ")"
