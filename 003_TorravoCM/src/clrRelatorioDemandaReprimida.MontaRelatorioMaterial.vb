@@ -308,8 +308,8 @@ Partial Public Class clrRelatorioDemandaReprimida
             If Not supValidaCampo(mskcdClasseReduzido) Then
                 Exit Sub
             End If
-            ' An empty field leaves the previous description and classification code as they
-            ' were.
+            locCdClassificacao = ""
+            ' An empty field leaves the previous description as it was.
             If String.IsNullOrEmpty(mskcdClasseReduzido.Text) Then
                 Exit Sub
             End If
