@@ -247,15 +247,16 @@ Partial Public Class clrRelatorioDemandaReprimida
 
                             ' This walks up from the level above the previous key's depth to level
                             ' 1. At each level both keys are cut to j levels by
-                            ' supRetornaNNiveisMascara. Where they differ, the old group at that
-                            ' level is closed: its subtotal is printed and cleared. For example,
+                            ' supRetornaNNiveisMascara. Where they differ, or the warehouse changes,
+                            ' the old group at that level is closed: its subtotal is printed and
+                            ' cleared. For example,
                             ' old 01.02.03 and new 01.04.01 close 01.02 at level 2, while level 1
                             ' (01) keeps accumulating.
                             For j = If(mTamMascAux = mTamAuxMask1, mTamMascAux, mTamAuxMask1) - 1 To 1 Step -1
                                 mMaterAux = supRetornaNNiveisMascara(mMaterAux, j)
                                 mLocalAux1 = supRetornaNNiveisMascara(mLocalAux1, j)
 
-                                If Not mMaterAux = mLocalAux1 Then
+                                If Not mMaterAux = mLocalAux1 Or mCdAlmoxAtu <> snpParametro("cdAlmoxarifado").Value Then
 
                                     mLocalizacao.Value = mLocalAux1 & " - " & funProcuradsLocalizacao(supTiraMascara(mLocalAux1, modRotinas.glbErro), CShort(Val(snpParametro("dtAno").Value)))
                                     mTxColuna = VB6Methods.Format6(mMont(j), "#,##0.00", 0, 0)
