@@ -15,10 +15,10 @@ Namespace Global.CM.Comum
 
         ''' <summary>
         ''' Os órgãos (código reduzido) que o usuário em uso pode ver, como subconsulta para um IN do SQL
-        ''' (UsuarioOrgao guarda o código da estrutura do órgão e o ano); com parAno, só os desse ano.
+        ''' (UsuarioOrgao guarda o código da estrutura do órgão e o ano, 0 sem o controle por ano); com parAno, só os desse ano.
         ''' </summary>
         Public Function funUsuarioXOrgaoSQLF2(Optional ByVal parAno As String = "") As String
-            Dim vlSQL As String = "(SELECT L.cdLocalReduzido FROM Localizacao L JOIN UsuarioOrgao U ON U.cdOrgao = L.cdLocalizacao AND U.dtAno = L.dtAno" &
+            Dim vlSQL As String = "(SELECT L.cdLocalReduzido FROM Localizacao L JOIN UsuarioOrgao U ON U.cdOrgao = L.cdLocalizacao AND U.dtAno = " & If([AS].Comum.modXLIB.glbInControlaOrgaoAno, "L.dtAno", "0") &
                                   " WHERE U.cdUsuario = " & CLng(glbCdUsuario)
             If Val(parAno) <> 0 Then vlSQL &= " AND L.dtAno = " & CLng(Val(parAno))
             Return vlSQL & ")"
@@ -36,7 +36,7 @@ Namespace Global.CM.Comum
 
         ''' <summary>True quando o usuário tem acesso ao órgão (código reduzido) no ano.</summary>
         Public Function funUsuarioXOrgaoVerificaPermissao(ByVal parcdLocalReduzido As Object, ByVal parAno As Object) As Boolean
-            Return funValor("SELECT L.cdLocalReduzido FROM Localizacao L JOIN UsuarioOrgao U ON U.cdOrgao = L.cdLocalizacao AND U.dtAno = L.dtAno" &
+            Return funValor("SELECT L.cdLocalReduzido FROM Localizacao L JOIN UsuarioOrgao U ON U.cdOrgao = L.cdLocalizacao AND U.dtAno = " & If([AS].Comum.modXLIB.glbInControlaOrgaoAno, "L.dtAno", "0") &
                             " WHERE U.cdUsuario = @p0 AND L.cdLocalReduzido = @p1 AND L.dtAno IN (@p2, 0) LIMIT 1",
                             glbCdUsuario, CInt(Val(CStr(parcdLocalReduzido))), CInt(Val(CStr(parAno)))) IsNot Nothing
         End Function
