@@ -235,10 +235,10 @@ Public Class Cadastros
         Return locCodigo
     End Function
 
-    ''' <summary>The test user may use the requester (UsuarioOrgao, by its structured code, this year).</summary>
+    ''' <summary>The test user may use the requester (UsuarioOrgao, by its structured code, with year 0 as frmUsuarioOrgao saves it without the shipped year control).</summary>
     Public Sub PermiteOrgao(parRequisitante As Integer)
         Dim locCodigo As String = CStr(Valor("SELECT cdLocalizacao FROM Localizacao WHERE cdLocalReduzido = @p0", parRequisitante))
-        Executa("INSERT INTO UsuarioOrgao (cdUsuario, cdOrgao, dtAno) VALUES (@p0, @p1, @p2)", Sessao.UsuarioTeste, locCodigo, Today.Year)
+        Executa("INSERT INTO UsuarioOrgao (cdUsuario, cdOrgao, dtAno) VALUES (@p0, @p1, @p2)", Sessao.UsuarioTeste, locCodigo, 0)
         glfLimpezas.Add(Sub() Executa("DELETE FROM UsuarioOrgao WHERE cdUsuario = @p0 AND cdOrgao = @p1", Sessao.UsuarioTeste, locCodigo))
     End Sub
 

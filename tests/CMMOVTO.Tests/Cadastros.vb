@@ -157,10 +157,10 @@ Friend Class Cadastros
         Return Insere("Fornecedor", "cdFornecedor", "nmFornecedor, nmFantasia, NrCGCCPF", "'Fornecedor de teste', 'Fornecedor de teste', '11222333000181'")
     End Function
 
-    ''' <summary>An órgão requisitante (Localizacao) of the current year, open to the session's user (UsuarioOrgao).</summary>
+    ''' <summary>An órgão requisitante (Localizacao) of the current year, open to the session's user (UsuarioOrgao, year 0 as frmUsuarioOrgao saves it without the shipped year control).</summary>
     Friend Function Orgao() As Integer
         Dim locCodigo As Integer = Telas.Proximo("Localizacao", "cdLocalReduzido")
-        SULibrary.modSUSQL.supExecutaParametros("INSERT INTO UsuarioOrgao (cdUsuario, cdOrgao, dtAno) VALUES (@p0, @p1, @p2)", SULibrary.modSULIB.glbCdUsuario, "T" & locCodigo, Today.Year)
+        SULibrary.modSUSQL.supExecutaParametros("INSERT INTO UsuarioOrgao (cdUsuario, cdOrgao, dtAno) VALUES (@p0, @p1, @p2)", SULibrary.modSULIB.glbCdUsuario, "T" & locCodigo, 0)
         Return Insere("Localizacao", "cdLocalReduzido", "dtAno, cdLocalizacao, dsLocalizacao, inNatureza", "@p1, @p2, 'Órgão de teste', 'A'", Today.Year, "T" & locCodigo)
     End Function
 
