@@ -226,7 +226,7 @@ Public Class clrCFOP
 		
 		Try
 			' Centraliza o form
-			Call supCentralizaForm(sbbButtonBar)
+			Call supCentralizaForm(Form)
 			
 			' Inicializa Tag utilizada para limpeza do form
 			Form.Tag = "#LIMPAR#"
