@@ -50,9 +50,8 @@ Public Class RelatorioSolicitacaoTransferenciaTests
         Dim locLinhas = Imprime(Sub(f, s) f.Refresh(), locMensagens, locSolicitante, locSolicitado, locPapel)
 
         Assert.Empty(locMensagens)
-        ' The material's description is printed over its code (column 59 over 60).
         Dim locInicio = " " & locSolicitante & " " & locSolicitado & " "
-        Dim locMaterial = " " & Today.ToString("dd/MM/yyyy") & "PAPEL A4 DE TESTE UT "
+        Dim locMaterial = " " & Today.ToString("dd/MM/yyyy") & " " & locPapel.ToString("000000") & "-PAPEL A4 DE TESTE UT "
         Dim locEsperado = {locInicio & "701" & locMaterial & "10,0000 10,0000", locInicio & "702" & locMaterial & "8,0000 3,0000"}
         ' The report sorts by warehouses and material only, so the two requests may come in either order.
         Assert.Equal(locEsperado, locLinhas.Select(Function(l) locEsperado.FirstOrDefault(Function(e) l.EndsWith(e))).Where(Function(e) e IsNot Nothing).OrderBy(Function(e) e).ToArray())
