@@ -51,4 +51,28 @@ Public Class RelatorioRequisicaoAgrupadaTests
         Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
+    ''' <summary>The period left as the screen brings it (the current month, never typed): the material's requisitions are listed.</summary>
+    <Fact>
+    Public Sub ListaAsRequisicoesNoPeriodoQueATelaTraz()
+        Dim locLista As New List(Of String)
+        Dim locMensagens As String() = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Cadastros.Executa("UPDATE Movimento SET nrRequisicao = ' ' WHERE nrLancamento = @p0", locDados.Requisicao(locAlmoxarifado, locDados.Requisitante("ORGAO DE TESTE"), "601", Today, locPapel, 3, 2.5D))
+                            Sessao.NaTela(Of frmRelRequisicaoAgrupada)(locMdi.mnuRelRequisiAgrupada, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdMaterial, CStr(locPapel), locForm.cmdRequisicoes)
+                                    locForm.cmdRequisicoes.PerformClick()
+                                    Windows.Forms.Application.DoEvents()
+                                    For locItem As Integer = 0 To locForm.lstRequisicoes.Items.Count - 1
+                                        locLista.Add(Text.RegularExpressions.Regex.Replace(CStr(locForm.lstRequisicoes.Items(locItem)).Trim(), " {2,}", " "))
+                                    Next
+                                End Sub)
+                        End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal({"601 | ORGAO DE TESTE"}, locLista.Select(Function(l) l.Substring(l.IndexOf("| ") + 2)).ToArray())
+    End Sub
+
 End Class
