@@ -145,4 +145,20 @@ Public Class RelatorioVariavelTests
                       "", "1250,00".PadLeft(78)}, locDocumento.Skip(2).Take(6))
     End Sub
 
+    ''' <summary>Reemissão de Nota de Recebimento chosen while the Pedido screen is open: the nota's own screen opens.</summary>
+    <Fact>
+    Public Sub NotaDeRecebimentoAbreSuaTelaComOPedidoAberto()
+        Dim locTitulos As New List(Of String)
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            Dim locPedido = Sessao.Abre(Of FrmRelatorioVariavel)(locMdi.mnuPedidoR)
+                            Dim locNota = Sessao.Abre(Of FrmRelatorioVariavel)(locMdi.mnuReeNotaRecebimento)
+                            locTitulos.Add(locPedido.Text)
+                            locTitulos.Add(locNota.Text)
+                            locNota.Close()
+                            locPedido.Close()
+                        End Sub)
+
+        Assert.Equal({"Pedido de Compra", "Nota de Recebimento"}, locTitulos)
+    End Sub
+
 End Class
