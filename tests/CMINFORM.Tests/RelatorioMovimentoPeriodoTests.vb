@@ -48,4 +48,27 @@ Public Class RelatorioMovimentoPeriodoTests
         Next
     End Sub
 
+    ''' <summary>A devolução ao fornecedor of a material whose unit abbreviation is longer than its 4 columns (CAIXA): its line is printed.</summary>
+    <Fact>
+    Public Sub ImprimeADevolucaoDeMaterialComUnidadeLonga()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locMensagens As String() = Nothing
+        Dim locMaterial As Integer
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locFornecedor = locDados.Fornecedor("FORNECEDOR DE TESTE")
+                            Dim locCaixa = locDados.Novo("UnidadeMedida", "cdUnidadeMedida")
+                            Cadastros.Executa("INSERT INTO UnidadeMedida (cdUnidadeMedida, dsUnidadeMedida, sgUnidadeMedida) VALUES (@p0, 'CAIXA DE TESTE', 'CAIXA')", locCaixa)
+                            locMaterial = locDados.Material("PAPEL A4 DE TESTE")
+                            Cadastros.Executa("UPDATE Produto SET cdUnidadeMedida = @p0 WHERE cdMaterial = @p1", locCaixa, locMaterial)
+                            locDados.Movimento(locAlmoxarifado, locMaterial, 4, Today, 2, 2.5D, "nrDocumento", "74", "nrNota", "501", "cdFornecedor", locFornecedor)
+
+                            locLinhas = Sessao.Imprime(Of frmMovimentoPeriodo)(locMdi.mnuRPeriodo, locMensagens,
+                                Sub(locForm) Sessao.Digita(locForm, locForm.mskcdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido))
+                        End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Contains(locLinhas, Function(l) l.Contains(locMaterial.ToString("000000") & " PAPEL A4 DE TEST 2,0000 CAIXA 2,50000000"))
+    End Sub
+
 End Class
