@@ -78,7 +78,7 @@ Partial Public Class clrMovimentoPeriodo
             locLinha = locLinha & String6(16 - Len6(Format6(snpMovimento("qtdeEntrada").Value, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Exibicao), 0, 0)), " ") & Format6(snpMovimento("qtdeEntrada").Value, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Exibicao), 0, 0)
 
             locLinha = locLinha & String6(1, " ")
-            locLinha = locLinha & funProcuraSgUnidadeMedidaMaterial(snpMovimento("cdMaterial").Value) & String6(4 - Len6(funProcuraSgUnidadeMedidaMaterial(snpMovimento("cdMaterial").Value)), " ")
+            locLinha = locLinha & funProcuraSgUnidadeMedidaMaterial(snpMovimento("cdMaterial").Value) & String6(Math.Max(0, 4 - Len6(funProcuraSgUnidadeMedidaMaterial(snpMovimento("cdMaterial").Value))), " ")
 
             ' The cost is printed with 8 decimals and right-aligned in 18 columns, e.g. 1234.5
             ' becomes "1234.50000000", 13 characters, so 5 spaces come before it. Longer values
@@ -227,7 +227,7 @@ L0:
             locLinha = locLinha & String6(16 - Len6(Format6(snpMovimento("qtdeSaida").Value, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Exibicao), 0, 0)), " ") & Format6(snpMovimento("qtdeSaida").Value, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Exibicao), 0, 0)
 
             locLinha = locLinha & String6(1, " ")
-            locLinha = locLinha & funProcuraSgUnidadeMedidaMaterial(snpMovimento("cdMaterial").Value) & String6(4 - Len6(funProcuraSgUnidadeMedidaMaterial(snpMovimento("cdMaterial").Value)), " ")
+            locLinha = locLinha & funProcuraSgUnidadeMedidaMaterial(snpMovimento("cdMaterial").Value) & String6(Math.Max(0, 4 - Len6(funProcuraSgUnidadeMedidaMaterial(snpMovimento("cdMaterial").Value))), " ")
 
             If Len6(Format6(snpMovimento("vlCustoMedio").Value, "0.00000000", 0, 0)) > 18 Then
                 locLinha = locLinha & Mid(Format6(snpMovimento("vlCustoMedio").Value, "0.00000000", 0, 0), 1, 18)
