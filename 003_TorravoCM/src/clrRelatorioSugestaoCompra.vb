@@ -309,7 +309,7 @@ Public Class clrRelatorioSugestaoCompra
                 ' and suggestion right-aligned in width 16 at 81, 97 and 113. Each number is
                 ' padded with 16 minus its length in spaces, so a 5-character value gets 11.
                 supMontaLinha(strLinha, Format6(snpAlmoxarifado("cdMaterial").Value, "000000"), 6, "D", 2)
-                supMontaLinha(strLinha, funProcuraSgUnidadeMedida(snpAlmoxarifado("cdUnidadeMedida").Value) & String6(3 - Len6(funProcuraSgUnidadeMedida(snpAlmoxarifado("cdUnidadeMedida").Value)), " "), 3, "E", 78)
+                supMontaLinha(strLinha, funProcuraSgUnidadeMedida(snpAlmoxarifado("cdUnidadeMedida").Value) & String6(Math.Max(0, 3 - Len6(funProcuraSgUnidadeMedida(snpAlmoxarifado("cdUnidadeMedida").Value))), " "), 3, "E", 78)
                 supMontaLinha(strLinha, String6(16 - Len6(Format6(snpAlmoxarifado("sldQuantidade").Value, glbMascaraQtdeMaterial.Mascara)), " ") & Format6(snpAlmoxarifado("sldQuantidade").Value, glbMascaraQtdeMaterial.Mascara), 16, "D", 81)
                 supMontaLinha(strLinha, String6(16 - Len6(Format6(snpAlmoxarifado("QtdeEstoqueMinimo").Value, glbMascaraQtdeMaterial.Mascara)), " ") & Format6(snpAlmoxarifado("QtdeEstoqueMinimo").Value, glbMascaraQtdeMaterial.Mascara), 16, "D", 97)
                 supMontaLinha(strLinha, String6(16 - Len6(Format6(snpAlmoxarifado("Sugestao").Value, glbMascaraQtdeMaterial.Mascara)), " ") & Format6(snpAlmoxarifado("Sugestao").Value, glbMascaraQtdeMaterial.Mascara), 16, "D", 113)
