@@ -495,7 +495,7 @@ Public Class clrRelatorioProdutoSemMovimento
 
             ' The unit symbol is padded to three characters.
             lcLinha = lcLinha & "  " & funProcuraSgUnidadeMedidaMaterial(rstProduto!cdMaterial.Value) & _
-            String6(3 - Len(funProcuraSgUnidadeMedidaMaterial(rstProduto!cdMaterial.Value)), " ")
+            String6(Math.Max(0, 3 - Len(funProcuraSgUnidadeMedidaMaterial(rstProduto!cdMaterial.Value))), " ")
 
 
             lcLinha = lcLinha & String6(13 - Len(Format6(rstProduto!vlCustoMedio.Value, "#,#0.00", 0, 0)), " ") _
