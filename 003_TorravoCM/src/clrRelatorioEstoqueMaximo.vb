@@ -526,7 +526,7 @@ Public Class clrRelatorioEstoqueMaximo
                 strTexto = strTexto & Left(snpAlmoxarifado("daMaterial").Value, 30) & VB6Methods.String6(30 - VB6Methods.Len6(Left(snpAlmoxarifado("daMaterial").Value, 30)), " ")
 
                 strTexto = strTexto & VB6Methods.String6(1, " ")
-                strTexto = strTexto & funProcuraSgUnidadeMedida(snpAlmoxarifado("cdUnidadeMedida").Value) & VB6Methods.String6(3 - VB6Methods.Len6(funProcuraSgUnidadeMedida(snpAlmoxarifado("cdUnidadeMedida").Value)), " ")
+                strTexto = strTexto & funProcuraSgUnidadeMedida(snpAlmoxarifado("cdUnidadeMedida").Value) & VB6Methods.String6(Math.Max(0, 3 - VB6Methods.Len6(funProcuraSgUnidadeMedida(snpAlmoxarifado("cdUnidadeMedida").Value))), " ")
 
                 ' Each quantity is right-aligned in a 15-character column. A value formatted to 8
                 ' characters gets 7 leading spaces. These widths must match the column header
