@@ -313,12 +313,12 @@ Partial Class mdiPrincipal
         If InStr(Command(), "#DESENVOLVIMENTO") <= 0 Then
             If glbPlataforma <> 1 Then
                 If hi = "" Then
-                    hi = TimeOfDay
+                    hi = Now
                 Else
                     ' DateDiff with "n" counts minute boundaries crossed, not full minutes. From
                     ' 10:00:59 to 10:03:00 it gives 3, so a ping can fire after just over two
                     ' minutes.
-                    If VBLibrary.VB6VariantMethods.DateDiff6("n", hi, TimeOfDay, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) >= 3 Then
+                    If VBLibrary.VB6VariantMethods.DateDiff6("n", hi, Now, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) >= 3 Then
                         If glbPlataforma = 2 Then
                             ' Running the query is what keeps the connection in use; the result
                             ' gates nothing.
@@ -332,7 +332,7 @@ Partial Class mdiPrincipal
 
                         ' The clock restarts only after a ping, so pings stay at least three
                         ' counted minutes apart.
-                        hi = TimeOfDay
+                        hi = Now
                     End If
                 End If
             End If
