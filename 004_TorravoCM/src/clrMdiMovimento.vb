@@ -368,8 +368,8 @@ TrataErro:
             If glbPlataforma <> 1 Then
 
                 If timDataHoraTag = Nothing Then
-                    timDataHoraTag = TimeOfDay
-                ElseIf VBLibrary.VB6VariantMethods.DateDiff6("n", timDataHoraTag, TimeOfDay, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) >= 3 Then
+                    timDataHoraTag = Now
+                ElseIf VBLibrary.VB6VariantMethods.DateDiff6("n", timDataHoraTag, Now, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) >= 3 Then
                     If glbPlataforma = 2 Then
                         ' Only the round trip matters. The recordset result is not used.
                         If supCreateRecordset("SELECT @@VERSION", 0, glbDatabase, glbDataBaseODBC, SULibrary.TipoRecordset.tpUpDownSnapShot, glbPlataforma) Then
@@ -381,7 +381,7 @@ TrataErro:
                     End If
                     ' Reset only after the ping returns. If a ping throws, the tag keeps its old
                     ' value, so every later tick retries and shows the error again.
-                    timDataHoraTag = TimeOfDay
+                    timDataHoraTag = Now
                 End If
             End If
         Catch e As Exception
