@@ -354,7 +354,7 @@ Sub mskdtFinal_Leave()
 
     If Not supValidaData(mskdtFinal, locdtFinal) Then Exit Sub
 
-    If Not supValidaData(mskdtInicial, locdtFinal) Then Exit Sub
+    If Not supValidaData(mskdtInicial, locdtInicial) Then Exit Sub
 
 
     ' DateDiff from final to initial is positive when the initial date is later. For example, an
