@@ -130,4 +130,20 @@ Public Class RelatorioInventarioTests
         Assert.Contains("TOTAL FINANCEIRO DO ALMOXARIFADO: 25,00", locLinhas)
     End Sub
 
+    ''' <summary>Inventário Mensal chosen while the Anual screen is open: the monthly screen opens.</summary>
+    <Fact>
+    Public Sub MensalAbreSuaTelaComOAnualAberto()
+        Dim locTitulos As New List(Of String)
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            Dim locAnual = Sessao.Abre(Of frmInventarioMensal)(locMdi.mnuRInventarioAnual)
+                            Dim locMensal = Sessao.Abre(Of frmInventarioMensal)(locMdi.mnuRInventario)
+                            locTitulos.Add(locAnual.Text)
+                            locTitulos.Add(locMensal.Text)
+                            locMensal.Close()
+                            locAnual.Close()
+                        End Sub)
+
+        Assert.Equal({"Inventário Anual", "Inventário Mensal"}, locTitulos)
+    End Sub
+
 End Class
