@@ -575,7 +575,7 @@ Public Class clrLivroRazao
             If supValidaCampo(mskdtFinal) Then
                 If supCampoPreenchido(mskdtFinal) Then
                     If supValidaData(mskdtFinal, locdtFinal) Then
-                        If supValidaData(mskdtInicial, locdtFinal) Then
+                        If supValidaData(mskdtInicial, locdtInicial) Then
                             ' DateDiff("d", final, initial) is positive when the initial date is
                             ' after the final one. For example, a final date of 10/01 and an
                             ' initial date of 15/01 give 5 and are rejected. Equal dates give 0
