@@ -389,7 +389,7 @@ Public Class clrFolhaContagem
                 strLinha = strLinha & Space(3)
                 ' The unit abbreviation is padded to 3 characters; the layout only holds for
                 ' abbreviations of up to 3.
-                strLinha = strLinha & funProcuraSgUnidadeMedida(tabMaterial!cdUnidadeMedida.Value) & Space(3 - Len6(funProcuraSgUnidadeMedida(tabMaterial!cdUnidadeMedida.Value)))
+                strLinha = strLinha & funProcuraSgUnidadeMedida(tabMaterial!cdUnidadeMedida.Value) & Space(Math.Max(0, 3 - Len6(funProcuraSgUnidadeMedida(tabMaterial!cdUnidadeMedida.Value))))
                 strLinha = strLinha & Space(4)
                 strLinha = strLinha & Space(3)
                 strLinha = strLinha & "______________"
