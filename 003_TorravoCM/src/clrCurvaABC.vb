@@ -349,6 +349,7 @@ Tratar_Erro:
 
             ' Checked for each row, so a cancelled report stops building lines.
             If glbRelatorioCancelado = True Then
+                FileClose6(zzNumArq)
                 Exit Sub
             End If
 
