@@ -68,7 +68,16 @@ namespace CM.WebApi.Tests
             // Mono's HttpListener reads the https port's certificate from $XDG_CONFIG_HOME/.mono/httplistener.
             var certificados = Directory.CreateDirectory(Path.Combine(configuracao, ".mono", "httplistener")).FullName;
             var certificado = Path.Combine(certificados, portaHttps + ".cer");
-            Process.Start(new ProcessStartInfo("makecert", "-r -n CN=127.0.0.1 -sv " + Path.Combine(certificados, portaHttps + ".pvk") + " " + certificado) { UseShellExecute = false, RedirectStandardOutput = true }).WaitForExit();
+            var chavePrivada = Path.Combine(certificados, portaHttps + ".pvk");
+            // Mono's TLS drops the handshake when one of the key's private numbers begins with a zero
+            // byte (the last bytes of p, q, dp, dq, iq and d in the PVK file of a 1024-bit key): that key is made
+            // again (makecert would take the key of the file it finds).
+            do
+            {
+                File.Delete(chavePrivada);
+                Process.Start(new ProcessStartInfo("makecert", "-r -n CN=127.0.0.1 -sv " + chavePrivada + " " + certificado) { UseShellExecute = false, RedirectStandardOutput = true }).WaitForExit();
+            }
+            while (new[] { 235, 299, 363, 427, 491, 619 }.Any(o => File.ReadAllBytes(chavePrivada)[o] == 0));
             var inicio = new ProcessStartInfo("mono", "CM.WebApi.Host.exe " + porta + " " + portaHttps) { WorkingDirectory = pasta, UseShellExecute = false };
             inicio.EnvironmentVariables["MONO_IOMAP"] = "all";
             inicio.EnvironmentVariables["XDG_CONFIG_HOME"] = configuracao;
