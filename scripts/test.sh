@@ -31,10 +31,8 @@ for proj in tests/*/*.vbproj tests/*/*.csproj; do
 done
 # One closing line for all the test assemblies: "N passed, N failed" (and those that printed no
 # summary: their process ended before it, e.g. no display).
-grep -oE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' "$log" |
-  awk -F'[:,] *' -v u="$unfinished" '{t+=$2; e+=$4; f+=$6; s+=$8} END {printf "%d passed, %d failed, %d skipped%s\n", t-e-f-s, e+f, s, u == "" ? "" : ", did not finish:" u}'
 status=0
-grep -qE 'Total: [0-9]+, Errors: ([1-9]|0, Failed: [1-9])' "$log" && status=1
-[ -z "$unfinished" ] || status=1
+grep -oE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' "$log" |
+  awk -F'[:,] *' -v u="$unfinished" '{t+=$2; e+=$4; f+=$6; s+=$8} END {printf "%d passed, %d failed, %d skipped%s\n", t-e-f-s, e+f, s, u == "" ? "" : ", did not finish:" u; exit (e + f > 0 || u != "")}' || status=1
 rm -f "$log"
 exit $status
