@@ -40,10 +40,10 @@ Partial Public Class clrRelatorioConsumoProjeto
         locOrdem = ""
 
         If chkQuebraDia.Value = 1 Then
-            ' The count is the day difference, and passes use offsets 0 through count-1. Example:
-            ' 03/01 to 03/05 gives 4 passes, 03/01 through 03/04. Equal dates give 0 and no pass
-            ' runs.
-            locContador = DateDiff6("d", locdtInicial, locdtFinal, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
+            ' The count is the day difference plus one, and passes use offsets 0 through count-1.
+            ' Example: 03/01 to 03/05 gives 5 passes, 03/01 through 03/05. Equal dates give 1
+            ' pass.
+            locContador = DateDiff6("d", locdtInicial, locdtFinal, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) + 1
         Else
             ' Without the day break, a single pass covers the whole period.
             locContador = 1
@@ -260,7 +260,7 @@ Partial Public Class clrRelatorioConsumoProjeto
             If Me.mskCdAlmoxarifado.Text <> "" Then
                 If locSQL <> "" Then
                     'completa trecho SQL
-                    locSQL &= " AND "
+                    locSQL = "(" & locSQL & ") AND "
                 End If
 
                 'completa trecho SQL
@@ -287,12 +287,12 @@ Partial Public Class clrRelatorioConsumoProjeto
                         'prepara filtragem praprimeiro grupamento
                         glbSQL &= " GROUP BY  Requisicao.cdAlmoxarifado," &
                                     " Classificacao_Bens.cdClassificacao," &
-                                    " Classificacao_Bens.dsClassificacao, "
+                                    " Classificacao_Bens.dsClassificacao, UNIDADEGESTORAxALMOXARIFADO.cdUnidadeGestora,"
                     Else
                         'prepara filtragem praprimeiro grupamento
                         glbSQL &= " GROUP BY  Requisicao.cdAlmoxarifado," &
                                     " Classificacao_Obras.cdClassificacao," &
-                                    " Classificacao_Obras.dsClassificacao, "
+                                    " Classificacao_Obras.dsClassificacao, UNIDADEGESTORAxALMOXARIFADO.cdUnidadeGestora,"
                     End If
 
                     'se o tipo de relatório foi escolhido com Classificação e Material
