@@ -151,7 +151,7 @@ Partial Public Class clrRelatorioConsumoProjeto
                         supMontaLinha(typLinha(intContD).Texto, strValorTotal, 17, "D", 111)
                         'VERIFICA AS QUEBRAS INTERMEDIÁRIAS COM RELAÇÃO AO PROJETO
                         If parAgrupa = "MATERIAL" Then
-                            If strProjeto <> strProjetoD Then
+                            If strProjeto <> strProjetoD Or intAlmoxarifado <> snpParametro("cdAlmoxarifado").Value Then
                                 strProjetoF = strProjeto
                                 strProjetoI = strProjetoD
 
