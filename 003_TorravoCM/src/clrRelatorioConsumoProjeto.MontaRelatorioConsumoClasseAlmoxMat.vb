@@ -24,7 +24,7 @@ Partial Public Class clrRelatorioConsumoProjeto
     Public Sub MontaRelatorioConsumoClasseAlmoxMat(ByVal snpParametro As VBLibrary.DAORecordset, ByVal parAgrupa As String, ByVal parDia As String)
 
         Dim vbTamanhoMaxLinha As Short
-        Dim vbInd, vbIndLinha As Short
+        Dim vbInd, vbIndLinha As Integer
         Dim Tamanho As Short
         Dim vlParClasseAnt As String = ""
         Dim vlParClasse As String = ""
@@ -49,7 +49,7 @@ Partial Public Class clrRelatorioConsumoProjeto
         Dim vpNoTotal() As Decimal
         Dim vpTotalGeral As Decimal
         Dim vpCdAlmoxarifadoAnt As Short
-        Dim c2 As Short
+        Dim c2 As Integer
         Dim vpCdUndGestora As Integer
 
         Try
@@ -358,9 +358,9 @@ Partial Public Class clrRelatorioConsumoProjeto
 
                 Call supMontaLinha(vpVetorRel(vbIndLinha).Texto, vlTextoValor, 17, "D", 111)
 
-                ' The grand total adds the sign-inverted value without the two-decimal rounding
+                ' The grand total adds the sign-inverted value with the same two-decimal rounding
                 ' applied elsewhere.
-                vpTotalGeral = vpTotalGeral + (snpParametro("Valor").Value * (-1))
+                vpTotalGeral = vpTotalGeral + Format6(snpParametro("Valor").Value * (-1), "0.00", 0, 0)
 
                 ' Classification totals build up only in this mode. Otherwise every classification
                 ' total line prints zero.
