@@ -29,7 +29,7 @@ Partial Public Class clrRelatorioConsumoProjeto
         Dim vQtdeEntregue As Decimal
         Dim vQtdeDevolvida As Decimal
         Dim vTotais() As typString
-        Dim i As Short
+        Dim i As Integer
         Dim vValor As String
         Dim vPrimeiraLinha As String
         Dim vTotalGeral As Decimal
