@@ -25,10 +25,10 @@ Partial Public Class clrRelatorioConsumoProjeto : Inherits SUControlador
             VB6Methods.DoEvents6()
 
             If chkQuebraDia.Value = 1 Then
-                ' When split per day, the loop runs once per whole day counted by DateDiff. For
-                ' example, 01/03 to 05/03 gives 4 passes with day offsets 0 to 3. If both dates
-                ' are the same, the count is 0 and no query runs.
-                loc_qtdemeses = VB6VariantMethods.DateDiff6("d", locdtInicial, locdtFinal, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
+                ' When split per day, the loop runs once per day from the start to the end date,
+                ' both included. For example, 01/03 to 05/03 gives 5 passes with day offsets 0
+                ' to 4. If both dates are the same, a single pass runs for that day.
+                loc_qtdemeses = VB6VariantMethods.DateDiff6("d", locdtInicial, locdtFinal, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) + 1
             Else
                 ' Without the per-day split there is a single pass, which uses the start and end
                 ' date range filters.
