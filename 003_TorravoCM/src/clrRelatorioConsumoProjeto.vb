@@ -373,7 +373,7 @@ Partial Public Class clrRelatorioConsumoProjeto
             ' The classification filter needs at least one type term before it, or the SQL would
             ' start with AND.
             If mskcdClasseReduzido.Text <> "" AndAlso locSQLTMP <> "" Then
-                locSQLTMP = locSQLTMP & " AND cdClasseReduzido = " & CLng(mskcdClasseReduzido.Text)
+                locSQLTMP = "(" & locSQLTMP & ") AND cdClasseReduzido = " & CLng(mskcdClasseReduzido.Text)
             End If
             glbSQL = glbSQL & locSQLTMP & ")"
             glbSQL = glbSQL & " AND daMaterial @ ORDER BY tpMaterial, daMaterial"
@@ -552,7 +552,7 @@ Partial Public Class clrRelatorioConsumoProjeto
             glbSQL += " AND (" & locSQL & ")"
 
             ' If the recordset cannot be opened, the method exits without clearing the screen.
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.rsOpenSnapshot, glbPlataforma, locRS) Then Exit Sub
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.rsOpenSnapshot, glbPlataforma, locRS) Then Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault : Exit Sub
 
             If locRS.EOF = True Then
                 Call supSMsgBox("Não existe Consumo para a seleção!", MsgBoxStyle.Exclamation)
@@ -596,6 +596,7 @@ Partial Public Class clrRelatorioConsumoProjeto
             Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
         Catch e As Exception
+            Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
             supSMsgBox(supRetornaErroTraduzido(Err(), True), MsgBoxStyle.Critical)
         End Try
     End Sub
