@@ -266,6 +266,9 @@ Partial Public Class clrRelatorioDemandaReprimida
 					End If
 					glbSQL = glbSQL & " Produto.tpMaterial, Produto.cdUnidadeMedida "
 					glbSQL = glbSQL & " , Year(Movimento.dtMovimento) "
+					If optTipoRelatorio2.Value = True Then
+						glbSQL = glbSQL & " , Produto.cdMaterial, Produto.daMaterial "
+					End If
 					glbSQL = glbSQL & " ORDER BY Localizacao.cdLocalizacao DESC, "
 
 					If chkTipoProduto0.Value = 1 Then
@@ -344,6 +347,9 @@ Partial Public Class clrRelatorioDemandaReprimida
 					End If
 					glbSQL = glbSQL & " Produto.tpMaterial, Produto.cdUnidadeMedida "
 					glbSQL = glbSQL & " , Year(Movimento.dtMovimento) "
+					If optTipoRelatorio2.Value = True Then
+						glbSQL = glbSQL & " , Produto.cdMaterial, Produto.daMaterial "
+					End If
 					glbSQL = glbSQL & " ORDER BY Movimento.cdAlmoxarifado DESC, Localizacao.cdLocalizacao DESC, "
 					If chkTipoProduto0.Value = 1 Then
 						glbSQL = glbSQL & " Classificacao.cdClassificacao DESC "
