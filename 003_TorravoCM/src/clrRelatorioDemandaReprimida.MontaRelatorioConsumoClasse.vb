@@ -30,6 +30,7 @@ Partial Public Class clrRelatorioDemandaReprimida
 		Dim LinhaCDCLASSIFICACAO As String = ""
 		Dim SegueCDCLASSIFICACAO As String = ""
 		Dim TipoRelatorio As String = ""
+		Dim LastTpMaterial As Object = Nothing
 
         ' One running subtotal per mask level, indexed from 1 to the level count. Slot 0 is never
         ' added to.
@@ -105,9 +106,9 @@ Partial Public Class clrRelatorioDemandaReprimida
                         varAuxiliar(N2).Texto = Space(136)
                         If parAgrupa = "MATERIAL" Then
                             ' Se classificação tipo = 1 mascara material, tipo = 2 bens patrimoniais senão mascara de obras, serviços e diversos para o grupo
-                            If snpParametro("tpMaterial").Value = 1 Then
+                            If LastTpMaterial = 1 Then
                                 varDSCLASSIFICACAO.Value = LastCDCLASSIFICACAO & " - " & funProcuradsClassificacao(SULibrary.modSULIB.supTiraMascara(LastCDCLASSIFICACAO, modRotinas.glbErro))
-                            ElseIf snpParametro("tpMaterial").Value = 2 Then
+                            ElseIf LastTpMaterial = 2 Then
                                 varDSCLASSIFICACAO.Value = LastCDCLASSIFICACAO & " - " & funProcuradsClassificacaoBens(SULibrary.modSULIB.supTiraMascara(LastCDCLASSIFICACAO, modRotinas.glbErro))
                             Else
                                 varDSCLASSIFICACAO.Value = LastCDCLASSIFICACAO & " - " & funProcuradsClassificacaoObras(SULibrary.modSULIB.supTiraMascara(LastCDCLASSIFICACAO, modRotinas.glbErro))
@@ -172,6 +173,7 @@ Partial Public Class clrRelatorioDemandaReprimida
                         Next N1
                     End If
                     LastCDCLASSIFICACAO = varCDCLASSIFICACAO
+                    LastTpMaterial = snpParametro("tpMaterial").Value
                 End If
 
                 ' The amount is made positive and rounded to two decimals before display. The same
