@@ -362,7 +362,7 @@ Partial Public Class clrRelatorioDemandaReprimida
 
                 supMontaLinha(VetImprime(intControle).Texto, REGISTRO, 17, "D", 111)
 
-                VetorValor(I - 1) += VetorValor(I)
+                VetorValor(I) = 0
             Next I
 
             ' The last warehouse's header gets no form feed. It is the first one printed.
