@@ -200,6 +200,7 @@ Partial Public Class clrRelatorioDemandaReprimida
     Loop
     ' After the last row, closes the open material, classification levels and warehouse the same
     ' way a break does.
+    If sSoLeft = "N" Then
     sValor = Format6(nValorTotalMaterial, "#,##0.00", 0, 0)
     iFim = iFim + 1
     ReDim Preserve pRegRelat(UBound(pRegRelat) + 1)
@@ -247,6 +248,7 @@ Partial Public Class clrRelatorioDemandaReprimida
     pRegRelat(lPosAlmox).Texto = Space(136)
     supMontaLinha(pRegRelat(lPosAlmox).Texto, "TOTAL Almoxarifado " & CStr(iCdAlmoxAnterior) & " -  " & funProcuraDsAlmoxarifado(iCdAlmoxAnterior), 60, "E", 2)
     supMontaLinha(pRegRelat(lPosAlmox).Texto, sValor, 17, "D", 111)
+    End If
     ' Total Geral
     sValor = Format6(dValorTotCust, "#,##0.00", 0, 0)
     pRegRelat(1).Texto = Space(136)
