@@ -265,8 +265,9 @@ Partial Public Class clrRelatorioDemandaReprimida
       strValor = Format6(decValor, "#,##0.00", 0, 0)
     End If
 
-    ' The last group is closed here. If no row was listed, this line is still built, from an
-    ' empty code.
+    ' The last group is closed here. If no row was listed, there is no group to close and no
+    ' line is built.
+    If Not bytControladorLinha Then
     intTamanhoArray = intTamanhoArray + 1
     ReDim Preserve lin(UBound6(lin, 1) + 1)
     lin(intTamanhoArray).Texto = Space(136)
@@ -299,6 +300,7 @@ Partial Public Class clrRelatorioDemandaReprimida
         supMontaLinha(lin(intTamanhoArray).Texto, dsLocalizacao.Value, 32, "E", 2)
         supMontaLinha(lin(intTamanhoArray).Texto, strValor, 17, "D", 111)
       Next i
+    End If
     End If
 
     'MONTA LINHA MOSTRANDO TOTALIZADOR GERAL
