@@ -183,7 +183,7 @@ Partial Public Class clrRelatorioDemandaReprimida
                             mTxColuna = VB6Methods.Format6(mMontSub, "#,##0.00", 0, 0)
                         End If
                         If VB6Methods.Len6(mTxColuna) > 16 Then
-                            mTxColuna = VB6Methods.Format6(mMontSub, "0.00", 0, 0)
+                            mTxColuna = VB6Methods.Format6(If(parAgrupa = "REQUISITANTE", mMont(mTamMascAux), mMontSub), "0.00", 0, 0)
                         End If
 
                         i = i + 1
