@@ -379,7 +379,7 @@ Partial Public Class clrRelatorioDemandaReprimida
                 End If
             End If
             ' tratamento de botão
-            mskcdLocalReduzido.Enabled = False
+            If mskcdLocalReduzido.Text <> "" Then mskcdLocalReduzido.Enabled = False
 
         Catch ex As Exception
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
