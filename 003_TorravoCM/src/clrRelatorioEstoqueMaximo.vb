@@ -113,8 +113,8 @@ Public Class clrRelatorioEstoqueMaximo
                 mskUnidadeGestora.Description = FunRetornaDsUnidadeGestora(mskUnidadeGestora.Text)
             End If
 
-            ' Disabled even when left empty. Only sbbButtonBar_Limpa enables it again.
-            mskUnidadeGestora.Enabled = False
+            ' Disabled only once a unit is entered. Only sbbButtonBar_Limpa enables it again.
+            If Not String.IsNullOrEmpty(mskUnidadeGestora.Text) Then mskUnidadeGestora.Enabled = False
 
         Catch Exception As Exception
             ExibeErroTraduzido()
@@ -136,6 +136,7 @@ Public Class clrRelatorioEstoqueMaximo
         Dim materiais As clsContainer = New clsContainer()
         Dim filtros As clsContainer = New clsContainer()
         Dim relatorio As clsRelatorioStimulsoftCM
+        Dim rsMateriais As DAORecordset
 
         Try
             relatorio = New clsRelatorioStimulsoftCM("PontosControleEstoquePorConsumoMensal.mrt")
@@ -146,7 +147,6 @@ Public Class clrRelatorioEstoqueMaximo
 
             materiais.Name = "MATERIAIS"
 
-            Dim rsMateriais As DAORecordset
             ' This query applies no level filter. Each row is judged afterwards by the verifier
             ' and DefinirSituacaoMaterial.
             clsSQL.Consulta(MontarSQLConsultaMaterais(), rsMateriais, 0)
@@ -183,6 +183,7 @@ Public Class clrRelatorioEstoqueMaximo
             Loop
 
             rsMateriais.Close()
+            rsMateriais = Nothing
 
             ' No report is shown when no row qualified. The Finally block still restores the
             ' pointer after this Exit Sub.
@@ -208,6 +209,7 @@ Public Class clrRelatorioEstoqueMaximo
         Catch Exception As Exception
             ExibeErroTraduzido()
         Finally
+            If rsMateriais IsNot Nothing Then rsMateriais.Close()
             Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
         End Try
     End Sub
@@ -458,7 +460,10 @@ Public Class clrRelatorioEstoqueMaximo
             strSQL = strSQL & " Produto.daMaterial"
         End If
 
-        If Not clsSQL.ConsultaSqlPadrao(strSQL, snpAlmoxarifado, 0) Then Exit Sub
+        If Not clsSQL.ConsultaSqlPadrao(strSQL, snpAlmoxarifado, 0) Then
+            Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+            Exit Sub
+        End If
 
         'Checa se foram selecionados dados para imprimir.
         If snpAlmoxarifado.EOF Then
@@ -592,7 +597,7 @@ Public Class clrRelatorioEstoqueMaximo
         End If
 
 ' Reached after normal output, after an empty result and after failed initialization, and the form
-' is cleared each time. A runtime error goes to L1 instead and skips this block.
+' is cleared each time. A runtime error goes to L1 first, which reports it and then resumes here.
 L0:
         On Error Resume Next
         snpAlmoxarifado.Close()
@@ -603,6 +608,7 @@ L0:
 
 L1:
         ExibeErroTraduzido()
+        Resume L0
     End Sub
 
     ''' <summary>
