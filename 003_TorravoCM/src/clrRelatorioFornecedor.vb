@@ -228,6 +228,7 @@ Trata_Erro:
 
                 ' A False from supInicializaRelatorio ends the run before anything is printed or
                 ' counted.
+                snpFornecedor.Close()
                 Exit Sub
             End If
 
@@ -579,10 +580,14 @@ Trata_Erro:
             ' count and finalizes the report.
             If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpOpenDynaset, glbPlataforma, snpContatos) = False Then
 
+                snpParametro.Close()
                 Exit Sub
             End If
 
             locdsContatoTLX.Value = ""
+            locdsContatoTelefone.Value = ""
+            locdsContatoFAX.Value = ""
+            locdsContatoINT.Value = ""
 
             If snpContatos.EOF = False Then
 
@@ -619,6 +624,7 @@ Trata_Erro:
             ' Same as for contacts: the routine stops if the address query cannot be opened.
             If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpOpenDynaset, glbPlataforma, snpEnderecoFornecedor) = False Then
 
+                snpParametro.Close()
                 Exit Sub
             End If
 
@@ -644,6 +650,8 @@ Trata_Erro:
 
                     If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpOpenDynaset, glbPlataforma, snpAuxiliar) = False Then
 
+                        snpEnderecoFornecedor.Close()
+                        snpParametro.Close()
                         Exit Sub
                     End If
 
@@ -673,7 +681,16 @@ Trata_Erro:
 
                 End If
 
+            Else
+                locdsEndereco.Value = ""
+                locDsComplemento.Value = ""
+                loccdCEP.Value = ""
+                locnmBairro.Value = ""
+                locnmMunicipio.Value = ""
+                locsgUF.Value = ""
+                locnmPais.Value = ""
             End If
+            snpEnderecoFornecedor.Close()
 
             'Imprimindo a lina 1
             locEndereco = String6(2, " ") & loccdFornecedor.Value & String6(2, " ") & locnmFornecedor.Value & String6(2, " ") & locnmFantasia.Value & String6(2, " ") & locinPessoaFisicaJuridica.Value & String6(27 - Len6(locNrCGCCPF), " ") & locNrCGCCPF
