@@ -128,6 +128,7 @@ Public Class clrRelatorioHistoricoPreco
         Dim intSaltou As Short
         Dim dblTotMat As Double
         Dim strLinha As String
+        Dim blnRelatorioAberto As Boolean = False
 
         ' If either date is filled, both are validated. locdtInicial and locdtFinal are later put
         ' into the SQL filter and the report header.
@@ -183,7 +184,7 @@ Public Class clrRelatorioHistoricoPreco
         glbSQL = glbSQL & " WHERE cdUsuario = " & CStr(CInt(glbCdUsuario)) & ")"
         glbSQL = glbSQL & " OR Movimento.cdAlmoxarifado = 0) "
 
-        If Me.mskcdMaterial.Text <> "" Then
+        If Me.mskcdMaterial.Text <> "" AndAlso Val(Me.mskcdMaterial.Text) <> 0 Then
             glbSQL = glbSQL & " AND Movimento.cdMaterial = " & CStr(CInt(Me.mskcdMaterial.Text))
         End If
 
@@ -235,7 +236,7 @@ Public Class clrRelatorioHistoricoPreco
         If Me.optMaterialNumerico.Value Then
             glbSQL = glbSQL & " Produto.tpMaterial, Movimento.cdMaterial, "
         Else
-            glbSQL = glbSQL & " Produto.tpMaterial, Produto.daMaterial, "
+            glbSQL = glbSQL & " Produto.tpMaterial, Produto.daMaterial, Movimento.cdMaterial, "
         End If
 
         glbSQL = glbSQL & " Movimento.dtMovimento, "
@@ -249,7 +250,10 @@ Public Class clrRelatorioHistoricoPreco
         glbSQL = glbSQL & " Movimento.nrDocumento "
 
         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.tpSomenteLeitura, _
-             glbPlataforma, snpMovimento) Then Exit Sub
+             glbPlataforma, snpMovimento) Then
+            VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+            Exit Sub
+        End If
 
         ' If there are no rows, it jumps to the cleanup, which closes the recordset and resets the
         ' form.
@@ -264,6 +268,7 @@ Public Class clrRelatorioHistoricoPreco
             GoTo Final_Geral
         End If
 
+        blnRelatorioAberto = True
         VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
         ' -1 is never a product code, so the first row always opens a product block. intSaltou =
@@ -363,12 +368,15 @@ Public Class clrRelatorioHistoricoPreco
         strLinha = " Total de produtos listados: " & dblTotMat
         supImprimeLinha(strLinha, "<N>")
 
+        blnRelatorioAberto = False
         supFinalizaRelatorio(Nothing)
 
-' Reached after printing, when there is no data, or when the report fails to start. Resume Next
-' lets the rest of the cleanup run even if Close fails.
+' Reached after printing, when there is no data, when the report fails to start, or after an
+' error. Resume Next lets the rest of the cleanup run even if Close fails.
 Final_Geral:
         On Error Resume Next
+
+        If blnRelatorioAberto Then supFinalizaRelatorio(Nothing)
 
         snpMovimento.Close()
 
@@ -381,6 +389,7 @@ Final_Geral:
 
 Trata_Erro:
         supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        Resume Final_Geral
 
     End Sub
 
