@@ -265,7 +265,7 @@ Public Class clrRelatorioMaterial: Inherits SUControlador
         glbSQL = glbSQL & " ParametroEstoque.qtdeEstoqueMedio,"
         glbSQL = glbSQL & " ParametroEstoque.perReposicao,"
         glbSQL = glbSQL & " Classificacao.cdClassificacao, ParametroEstoque.cdAlmoxarifado,"
-        glbSQL = glbSQL & " Classificacao.nrNivel, Produto.inControleLocalFisico,"
+        glbSQL = glbSQL & " Classificacao.nrNivel, Produto.inControleLocalFisico, Produto.cdLocalFisico,"
         glbSQL = glbSQL & " RIGHT('0000' + CAST(UNIDADEGESTORAxALMOXARIFADO.cdUnidadeGestora as VARCHAR(4)),4) AS cdUnidadeGestora"
         glbSQL = glbSQL & " FROM Produto LEFT JOIN ParametroEstoque "
         glbSQL = glbSQL & " ON Produto.cdMaterial = ParametroEstoque.cdMaterial"
@@ -302,10 +302,10 @@ Public Class clrRelatorioMaterial: Inherits SUControlador
             glbSQL = glbSQL & " AND Produto.cdMaterial = " & Val(mskcdProduto.Text)
         End If
         If mskcdClasseReduzido.Text <> "" Then
-            ' When glfLike is False, classes are matched by prefix of the full classification
-            ' code, using "*" as the wildcard and doubled quotes. When it is True, only the exact
+            ' When glfLike is True, classes are matched by prefix of the full classification
+            ' code, using "*" as the wildcard and doubled quotes. When it is False, only the exact
             ' reduced class code matches.
-            If Not glfLike Then
+            If glfLike Then
                 glbSQL = glbSQL & " AND Classificacao.cdClassificacao LIKE '" & Replace(glfClassificacao, "'", "''") & "*'"
             Else
                 glbSQL = glbSQL & " AND Classificacao.cdClasseReduzido = " & Val(mskcdClasseReduzido.Text)
@@ -368,6 +368,8 @@ Public Class clrRelatorioMaterial: Inherits SUControlador
         If vlConsulta.EOF Then
             supSMsgBox("Não existem dados para imprimir !", vbExclamation)
             supLimpaForm(Form)
+            vlConsulta.Close()
+            VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
             Exit Sub
         End If
         VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
@@ -466,14 +468,14 @@ Public Class clrRelatorioMaterial: Inherits SUControlador
                     ' blanks of the same width (1 + 39). The full text is printed after the row.
                     If chkDsMaterial.Value = vbChecked Then
                         glfEspaco = " " & Left(vllstCodigo, 39) & Space(39 - (VB6Methods.Len6(Left(vllstCodigo, 39))))
-                        vlLinha = vlLinha & " " & VB6Methods.String6(VB6Methods.Len6(glfEspaco), " ")
+                        vlLinha = vlLinha & VB6Methods.String6(VB6Methods.Len6(glfEspaco), " ")
                     Else
                         vlLinha = vlLinha & " " & Left(vllstCodigo, 39) & Space(39 - (VB6Methods.Len6(Left(vllstCodigo, 39))))
                     End If
                     vlLinha = vlLinha & " " & vllstDtUltimoMovimento & Space(10 - VB6Methods.Len6(vllstDtUltimoMovimento))
                 Else
                     If chkDsMaterial.Value = vbChecked Then
-                        vlLinha = vlLinha & Space(50)
+                        vlLinha = vlLinha & Space(51)
                     Else
                         vlLinha = vlLinha & " " & Left(vllstCodigo, 50) & Space(50 - (VB6Methods.Len6(Left(vllstCodigo, 50))))
                     End If
@@ -535,6 +537,7 @@ Public Class clrRelatorioMaterial: Inherits SUControlador
 
                         Next
                     End If
+                    rsLocalFisico.Close()
                 End If
                 '**********************************************************************************
                 '**********************************************************************************
@@ -584,6 +587,7 @@ Public Class clrRelatorioMaterial: Inherits SUControlador
             ' it separately.
             sbbButtonBar_Limpa()
         End If
+Fecha:
         ' Errors while closing are ignored so they do not re-enter Trata_Erro.
         On Error Resume Next
         '- Fechando os objetos utilizados
@@ -594,8 +598,8 @@ Public Class clrRelatorioMaterial: Inherits SUControlador
 
 Trata_Erro:
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
-        ' Resume runs the failing statement again after the message is shown.
-        Resume
+        ' After the message is shown, execution continues at the closing step.
+        Resume Fecha
     End Sub
 
     ''' <summary>
@@ -699,7 +703,7 @@ Trata_Erro:
             mskcdClasseReduzido.Description = rsClass("dsClassificacao").Value
             glfClassificacao = rsClass("cdClassificacao").Value
 
-            ' Classes flagged "S" are filtered by exact reduced code instead of by prefix.
+            ' Classes flagged "S" are filtered by prefix instead of by exact reduced code.
             If rsClass("inNatureza").Value = "S" Then
                 glfLike = True
             End If
