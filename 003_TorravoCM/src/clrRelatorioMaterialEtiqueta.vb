@@ -128,6 +128,8 @@ Partial Public Class clrRelatorioMaterialEtiqueta
         ' caller's font, not from the barcode font.
         locTamanho = Impressora.TextWidth("H")
         Impressora.CurrentX = PosX * locTamanho
+        locTamanho = Impressora.TextHeight("R")
+        Impressora.CurrentY = PosY * locTamanho
 
         Impressora.FontName = "CódigoBarras"
         Impressora.FontSize = PTamFonte
@@ -641,6 +643,7 @@ mskUnidadeGestora2_Leave_Err:
             ' example, when all its products are blocked and the box is unchecked.
             If snaSelecao.EOF Then
                 supSMsgBox("Produto da Nota não encontrado!", vbExclamation + vbOKOnly)
+                snaSelecao.Close()
                 Call supLimpaForm(Form)
                 Exit Sub
             End If
@@ -657,6 +660,7 @@ mskUnidadeGestora2_Leave_Err:
                 snaSelecao.MoveNext()
 
             Loop
+            snaSelecao.Close()
             ' Rows equals the item count because slot 0 is not shown. Three records give UBound 3
             ' and three grid rows.
             trgMaterial.Rows = VB6ArrayMethods.UBound6(locMaterialEtiqueta, 1)
@@ -741,6 +745,7 @@ mskUnidadeGestora2_Leave_Err:
             'Trecho criado para tratar o RecordCount com valor zero.
             If snaSelecao.EOF = True Then
                 supSMsgBox("Dentro dos parâmetros não existem materiais com movimento!", vbExclamation + vbOKOnly)
+                snaSelecao.Close()
                 Call supLimpaForm(Form)
                 Exit Sub
             End If
@@ -1401,6 +1406,7 @@ mskcdClasseReduzido_Enter_Err:
         ' is an empty check even before MoveLast.
         If snaClassificacao.RecordCount = 0 Then
             supSMsgBox("Classificação não cadastrada!", vbExclamation + vbOKOnly)
+            snaClassificacao.Close()
             supVoltaCampo(mskcdClasseReduzido)
             Exit Sub
         End If
