@@ -267,7 +267,10 @@ Public Class clrRelatorioMaterialFornecedor
             ' again only once it returns True.
             Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
-            If Not supInicializaRelatorio(30, locCabecalho, Nothing) Then Exit Sub
+            If Not supInicializaRelatorio(30, locCabecalho, Nothing) Then
+                lnpmaterialFornecedor.Close()
+                Exit Sub
+            End If
             Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
             ' Checked prints every qualifying movement with product, supplier and overall
@@ -381,7 +384,7 @@ Public Class clrRelatorioMaterialFornecedor
             If supValidaData(mskDtFinal, locdtFinal) Then
                 ' The order of the period is checked only when leaving the final date; leaving
                 ' the initial date only validates the date itself.
-                If CDate6(mskDtFinal.FormattedText) < CDate6(mskdtInicial.FormattedText) Then
+                If mskdtInicial.Text <> "" AndAlso CDate6(mskDtFinal.FormattedText) < CDate6(mskdtInicial.FormattedText) Then
                     supSMsgBox("O período final deve ser maior que o inicial!", 48)
                     supVoltaCampo(mskDtFinal)
                 End If
@@ -545,6 +548,7 @@ Public Class clrRelatorioMaterialFornecedor
         Exit Sub
 
 ErrorHandler:
+        snpParametro.Close()
         supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
         Exit Sub
 
@@ -664,6 +668,7 @@ ErrorHandler:
                             supImprimeLinha(lnsFornecedor, "")
                         Else
                             lnpFornecedor = -1
+                            supImprimeLinha(lnsFornecedor, "")
                         End If
                     End If
 
@@ -672,7 +677,7 @@ ErrorHandler:
                     locTotalGeral = locTotalGeral + locTotalFornecedor
                     locTotalFornecedor = 0
 
-                    If Len(Trim(locCliente)) > 0 Then
+                    If Len(Trim(locCliente)) > 0 AndAlso locCodigoFornecedor <> 0 Then
                         supImprimeLinha("", "")
                         supImprimeLinha(locCliente, "")
                         supImprimeLinha("", "")
@@ -724,6 +729,7 @@ ErrorHandler:
                 locCodigoFornecedor = snpParametro("cdFornecedor").Value
 
             Loop
+            locRecordset.Close()
 
             If lnpProduto <> 0 Then
                 locCliente = Space(2) & "Total por Produto: " & Format6(locTotalProduto, "#,##0.00")
@@ -754,6 +760,7 @@ ErrorHandler:
         Exit Sub
 
 ErrorHandler:
+        snpParametro.Close()
         supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
         Exit Sub
 
