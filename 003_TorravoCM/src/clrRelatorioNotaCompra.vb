@@ -158,6 +158,7 @@ Partial Public Class clrRelatorioNotaCompra
 
 TrataErro:
 
+        Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
         supSMsgBox(supRetornaErroTraduzido(VB.Err, True), vbCritical)
 
     End Sub
