@@ -145,7 +145,7 @@ Public Class clrRelatorioObras
         If snpProduto.EOF Then
             supSMsgBox("Não existem dados para imprimir !", vbExclamation)
             supLimpaForm(MyBase.Form)
-            Exit Sub
+            GoTo Finaliza_Relatorio
         End If
         VisualBasic6_Support.Screen6.MousePointer = MousePointerConstants.vbDefault
 
@@ -219,8 +219,8 @@ Public Class clrRelatorioObras
 
                         snpProdutoOrgao.MoveNext()
                     End While
-                    snpProdutoOrgao.Close()
                 End If
+                snpProdutoOrgao.Close()
             End If
 
             ' Counts products, not printed lines, so headings and location lines are not included.
@@ -333,6 +333,7 @@ Trata_Erro:
             If snpClassificacao.RecordCount = 0 Then
                 supSMsgBox("Classificação não cadastrada!", vbExclamation)
                 Call supVoltaCampo(mskcdClasseReduzido)
+                snpClassificacao.Close()
                 Exit Sub
             Else
                 lbldsClassificacao.Caption = snpClassificacao("dsclassificacao").Value
