@@ -338,7 +338,10 @@ Public Class clrRelatorioPedidoMaterial
             Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
             'INICIALIZA RELATÓRIO
-            If Not supInicializaRelatorio(25, locCabecalho, Nothing) Then Exit Sub
+            If Not supInicializaRelatorio(25, locCabecalho, Nothing) Then
+                snpRelatorio.Close()
+                Exit Sub
+            End If
 
             Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
             Call subMontaRelatorioPedido(snpRelatorio)
