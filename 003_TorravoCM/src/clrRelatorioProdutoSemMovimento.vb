@@ -390,10 +390,12 @@ Public Class clrRelatorioProdutoSemMovimento
         ' Inclui os materiais que não foram informados
         ' em nenhum movimento no período selecionado
         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, rstProduto) Then
+            Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
             Exit Sub
         End If
         ' An empty result clears the form and restores the cursor before leaving.
         If rstProduto.RecordCount = 0 Then
+            rstProduto.Close()
             supSMsgBox("Não existem Produtos sem movimentação no período selecionado !", vbOKOnly + vbExclamation)
             supLimpaForm(Form)
             Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
@@ -408,6 +410,7 @@ Public Class clrRelatorioProdutoSemMovimento
         ' Report layout 40. If it cannot start, the cancel flag is set so no printing follows.
         If Not supInicializaRelatorio(40, Parametros_Cab(), Nothing) Then
             glbRelatorioCancelado = True
+            rstProduto.Close()
             Exit Sub
         End If
 
@@ -542,7 +545,9 @@ Public Class clrRelatorioProdutoSemMovimento
 
 ' Any runtime error while building or printing shows the translated message and ends the print.
 Trata_Erro:
+        Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
         supSMsgBox(supRetornaErroTraduzido(Err, True), MsgBoxStyle.OkOnly + MsgBoxStyle.Critical)
+        If Not rstProduto Is Nothing Then rstProduto.Close()
         Exit Sub
         Resume
 
@@ -651,7 +656,7 @@ Trata_Erro:
                     Exit Sub
                 End If
 
-                If rstProduto.RecordCount = 0 Then
+                If UBound(lacdMaterial) = 0 Then
                     supSMsgBox("Não existem Produtos sem movimentação no período selecionado !", vbOKOnly + vbExclamation)
                     supLimpaForm(Form)
                     Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
@@ -935,6 +940,7 @@ Trata_Erro:
             mskcdAlmoxarifado.Enabled = True
             mskcdClasseReduzido.Enabled = True
             mskcdClasseReduzido.Clear()
+            locCdClassificacao = ""
             chkTipoProduto0.Enabled = True
             chkTipoProduto1.Enabled = True
             chkTipoProduto2.Enabled = True
