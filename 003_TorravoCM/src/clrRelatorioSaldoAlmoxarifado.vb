@@ -336,6 +336,7 @@ Public Class clrRelatorioSaldoAlmoxarifado
 				
 				'Inicializa o relatório
 				If Not supInicializaRelatorio(22, locCabecalho, Nothing) Then
+					snpSaldoAtual.Close()
 					Exit Sub
 				End If
 				
@@ -410,6 +411,7 @@ Public Class clrRelatorioSaldoAlmoxarifado
 					
 					Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 					If Not supInicializaRelatorio(22, locCabecalho, Nothing) Then
+						snpClasseMaterial.Close()
 						Exit Sub
 					End If
 					
@@ -461,6 +463,10 @@ Public Class clrRelatorioSaldoAlmoxarifado
 					locSQL = locSQL & " AND (Produto.inBloqueio = 0 OR Produto.inBloqueio IS NULL)"
 				End If
 				
+				If mskUnidadeGestora.Text <> "" And mskUnidadeGestora.Text < CStr(9990) Then
+					locSQL = locSQL & " AND Saldo.cdAlmoxarifado IN (SELECT cdAlmoxarifado FROM Almoxarifado WHERE cdUnidadeGestora = " & mskUnidadeGestora.Text & ")"
+				End If
+				
 				locSQL = locSQL & " GROUP BY Saldo.cdAlmoxarifado, Classificacao.cdClassificacao, "
 				locSQL = locSQL & "Produto.cdUnidadeMedida, Saldo.cdMaterial, Saldo.vlCustoMedio, Produto.daMaterial "
 				' strNormal captures the query before any ORDER BY. That way it can take the
@@ -496,6 +502,7 @@ Public Class clrRelatorioSaldoAlmoxarifado
 					
 					Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 					If Not supInicializaRelatorio(22, locCabecalho, Nothing) Then
+						snpClasseMaterial.Close()
 						Exit Sub
 					End If
 					
@@ -1419,6 +1426,7 @@ PROC_ERR:
 				If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.tpTabela, glbPlataforma, snpLocalFisico) Then Exit Sub
 				
 				If snpLocalFisico.EOF Then
+					snpLocalFisico.Close()
 					Exit Sub
 				End If
 				
@@ -1479,7 +1487,10 @@ PROC_ERR:
 				glbSQL = glbSQL & " ORDER BY dtValidade"
 				
 				If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.tpTabela, glbPlataforma, snpVencimento) Then Exit Sub
-				If snpVencimento.EOF Then Exit Sub
+				If snpVencimento.EOF Then
+					snpVencimento.Close()
+					Exit Sub
+				End If
 				
 				'  ''IMPRIMIR SUB TITULO DA TABELA DE VENCIMENTO MATERIAL
 				supImprimeLinha(strCabec, "<N>")
