@@ -210,10 +210,12 @@ Public Class clrRelatorioSaldoMaterial
                 If optMaterialNumerico.Value Then
                     glbSQL &= " ORDER BY produto.cdMaterial"
                 Else
-                    glbSQL &= " ORDER BY produto.daMaterial"
+                    glbSQL &= " ORDER BY cast(Produto.daMaterial as varchar(100))"
                 End If
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Snapshot, glbPlataforma, snpMaterial) Then
+                    Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+                    sbbButtonBar_Limpa()
                     Exit Sub
                 End If
 
@@ -231,6 +233,8 @@ Public Class clrRelatorioSaldoMaterial
                         Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
                         subMontaRelacaoMaterial(snpMaterial)
                         supFinalizaRelatorio(Nothing)
+                    Else
+                        snpMaterial.Close()
                     End If
                 End If
 
@@ -284,6 +288,8 @@ Public Class clrRelatorioSaldoMaterial
                 glbSQL &= "ORDER BY Classificacao.cdClassificacao DESC"
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Snapshot, glbPlataforma, snpClasse) Then
+                    Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+                    sbbButtonBar_Limpa()
                     Exit Sub
                 End If
 
@@ -297,6 +303,8 @@ Public Class clrRelatorioSaldoMaterial
                         Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
                         subMontaRelacaoClasse(snpClasse)
                         supFinalizaRelatorio(Nothing)
+                    Else
+                        snpClasse.Close()
                     End If
                 End If
 
@@ -351,6 +359,8 @@ Public Class clrRelatorioSaldoMaterial
                 End If
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Snapshot, glbPlataforma, snpClasse) Then
+                    Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+                    sbbButtonBar_Limpa()
                     Exit Sub
                 End If
 
@@ -364,6 +374,8 @@ Public Class clrRelatorioSaldoMaterial
                         Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
                         subMontaRelacaoClasseMaterial(snpClasse)
                         supFinalizaRelatorio(Nothing)
+                    Else
+                        snpClasse.Close()
                     End If
                 End If
 
@@ -705,6 +717,8 @@ Public Class clrRelatorioSaldoMaterial
 
                         vlsQtde = ""
 
+                        vlsUltimaCompra = ""
+
                         vlsValor = VB6.Format6(locTotNiveisValor(snpParametro("nrNivel").Value), "#,##0.00", 0, 0)
 
                         idnPointer = idnPointer + 1
@@ -773,6 +787,9 @@ Public Class clrRelatorioSaldoMaterial
             Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
         Catch exError As Exception
+
+            snpParametro.Close()
+            Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical + vbOKOnly)
 
@@ -925,7 +942,7 @@ Public Class clrRelatorioSaldoMaterial
             supMontaLinha(pRelNodeTexto(idnPointer).Texto,
                           VB6.Format6(vllQtdeNivel1,
                                       glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Quantidade_Saldo_Estoque), 0, 0),
-                          20, "D", 75)
+                          20, "D", 53)
             supMontaLinha(pRelNodeTexto(idnPointer).Texto, VB6.Format6(vldValorNivel1, "#,##0.00", 0, 0), 20, "D", 97)
             ' At EOF the outer loop ends after the class line is appended and before the level
             ' totals are updated.
@@ -1007,6 +1024,9 @@ Public Class clrRelatorioSaldoMaterial
         Exit Sub
 
 TrataErro:
+
+        snpParametro.Close()
+        Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical + vbOKOnly)
 
