@@ -192,6 +192,8 @@ Public Class clrRelatorioSaldoVirtual
                     Call subMontaRelacaoMaterial(snpDados)
 
                     Call supFinalizaRelatorio(Nothing)
+                Else
+                    snpDados.Close()
                 End If
             End If
 
@@ -199,6 +201,8 @@ Public Class clrRelatorioSaldoVirtual
             Call sbbButtonBar_Limpa()
         Catch ex As Exception
             Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical + vbOKOnly)
+        Finally
+            VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
         End Try
     End Sub
 
@@ -386,11 +390,11 @@ Public Class clrRelatorioSaldoVirtual
 
             End While
 
-            snpParametro.Close()
-
             VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
         Catch ex As Exception
             Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical + vbOKOnly)
+        Finally
+            snpParametro.Close()
         End Try
     End Sub
 
