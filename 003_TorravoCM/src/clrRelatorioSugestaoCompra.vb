@@ -165,7 +165,7 @@ Public Class clrRelatorioSugestaoCompra
 
                 Else
 
-                    glbSQL = glbSQL & " AND Classificacao.cdClassificacao LIKE '" & Replace(glfClassificacao, "'", "''") & "*'"
+                    glbSQL = glbSQL & " AND Classificacao.cdClassificacao LIKE '" & Replace(glfClassificacao, "'", "''") & "%'"
                 End If
 
             End If
@@ -535,6 +535,7 @@ Public Class clrRelatorioSugestaoCompra
 
             If snpClassificacao.RecordCount = 0 Then
 
+                snpClassificacao.Close()
                 supSMsgBox("Classificação não cadastrada!", vbExclamation)
                 supVoltaCampo(mskcdClasseReduzido)
                 Exit Sub
