@@ -445,6 +445,7 @@ Trata_Erro:
             Exit Sub
         End If
         If snpClassificacao.RecordCount = 0 Then
+            snpClassificacao.Close()
             Call supSMsgBox("Classificação não cadastrada!", vbExclamation)
             Call supVoltaCampo(mskcdClasseReduzido)
             Exit Sub
@@ -695,7 +696,7 @@ Trata_Erro:
                 ' UG codes of 9990 or more add no UG restriction.
                 If mskUnidadeGestora.Text < 9990 Then
                     glbSQL = glbSQL & " AND Saldo.cdAlmoxarifado IN"
-                    glbSQL = glbSQL & " (SELECT Almoxarifado.cdAlmoxarifado FROM UNIDADEGESTORAxALMOXARIFADO"
+                    glbSQL = glbSQL & " (SELECT UNIDADEGESTORAxALMOXARIFADO.cdAlmoxarifado FROM UNIDADEGESTORAxALMOXARIFADO"
                     glbSQL = glbSQL & " WHERE UNIDADEGESTORAxALMOXARIFADO.cdUnidadeGestora = " & CLng(mskUnidadeGestora.Text) & ")"
                 End If
             End If
@@ -747,7 +748,7 @@ Trata_Erro:
             ' Filtering NF.cdUG in the WHERE clause drops the rows whose note has no UG link.
             If Me.OptMatPermanente.Value And Me.mskUnidadeGestora.Text <> "" Then
                 If CInt(mskUnidadeGestora.Text) < 9990 Then
-                    glbSQL = glbSQL & "     AND NF.cdUG = " & Val(Me.mskUnidadeGestora)
+                    glbSQL = glbSQL & "     AND NF.cdUG = " & Val(Me.mskUnidadeGestora.Text)
                 End If
             End If
             glbSQL = glbSQL & "   AND MOVIMENTO.CDOPERACAO = 12  "
@@ -763,7 +764,7 @@ Trata_Erro:
                 With oUnidadeGestora
                     .Insert()
                     If Me.mskUnidadeGestora.Text <> "" Then
-                        .FieldByName("cdUnidadeGestora").AsInteger = Val(Me.mskUnidadeGestora)
+                        .FieldByName("cdUnidadeGestora").AsInteger = Val(Me.mskUnidadeGestora.Text)
                     Else
                         .FieldByName("cdUnidadeGestora").AsInteger = funRetornaUGAdministracaoDireta
                     End If
@@ -1024,6 +1025,8 @@ AcheiReg:
                         glbSQL = glbSQL & "   WHERE Saldo.cdMaterial = " & snpMaterial.Fields("cdMaterial").Value
                     End If
 
+                    If Not (snpMovimentoEntradaSaida Is Nothing) Then snpMovimentoEntradaSaida.Close()
+                    snpMovimentoEntradaSaida = Nothing
                     If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, eTipoSelect, glbPlataforma, snpMovimentoEntradaSaida) Then Exit Do
                     Dim locExistem As Boolean = False
                     If Not snpMovimentoEntradaSaida.EOF Then
@@ -1254,6 +1257,7 @@ Continue_Laco:
                 Call Gosub_subImprimeRelatorio_ImprimeRodape(locTotalAlmox, locValorPagina, locFinalRel)
             End If
             locTotalAlmox = 0
+            locFinalRel = 0
             supNovaPagina()
 Continue_Almoxarifado:
             oUnidadeGestora.MoveNext()
@@ -1271,12 +1275,14 @@ Finaliza:
         snpMaterial.Close()
         oUnidadeGestora = Nothing
         snpMovimentoEntradaSaida.Close()
+        snpMovimentoEntradaSaida = Nothing
         Screen6.MousePointer = MousePointerConstants.vbDefault
         Exit Sub
 Trata_Erro:
         oUnidadeGestora = Nothing
         Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
-        Exit Sub
+        If Err.Number = 0 Then GoTo Finaliza
+        Resume Finaliza
         Resume
     End Sub
 
