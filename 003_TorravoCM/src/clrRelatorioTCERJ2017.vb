@@ -24,6 +24,10 @@ Public Class clrRelatorioTCERJ2017
     ''' Set in Form_Load and cleared on the first paint, so the form is cleared only once.
     ''' </summary>
     Private glfPrimeiraVez As Boolean
+    ''' <summary>
+    ''' Set by the validation and save steps of a print when they succeed.
+    ''' </summary>
+    Private glfLeiauteValido As Boolean
 
     ''' <summary>
     ''' The report layout name, loaded together with the embedded resource of the same name in
@@ -243,8 +247,8 @@ Public Class clrRelatorioTCERJ2017
     End Sub
 
     ''' <summary>
-    ''' Runs before every print. The checks warn and return focus but report no result to the
-    ''' caller.
+    ''' Runs before every print. The checks warn and return focus, and glfLeiauteValido is set
+    ''' only when they all pass.
     ''' </summary>
     Private Sub validaCamposObrigatoriosLeiaute()
         Try
@@ -294,6 +298,8 @@ Public Class clrRelatorioTCERJ2017
             If Not fugValidaPermissaoUG(glbCdUsuario, mskModelo21UnidadeGestora.Text, True) Then
                 mskModelo21UnidadeGestora.Clear()
                 supVoltaCampo(mskModelo21UnidadeGestora)
+            Else
+                glfLeiauteValido = True
             End If
 
         Catch Exc As Exception
@@ -329,6 +335,8 @@ Public Class clrRelatorioTCERJ2017
             If Not fugValidaPermissaoUG(glbCdUsuario, mskModelo24UnidadeGestora.Text, True) Then
                 mskModelo24UnidadeGestora.Clear()
                 supVoltaCampo(mskModelo24UnidadeGestora)
+            Else
+                glfLeiauteValido = True
             End If
 
         Catch Exc As Exception
@@ -347,9 +355,14 @@ Public Class clrRelatorioTCERJ2017
                         If CDate(mskModelo30FiltroDataInicial.Text) > CDate(mskModelo30FiltroDataFinal.Text) Then
                             supSMsgBox("Data Inicial não pode ser maior que a Data Final.", VB.vbExclamation)
                             supVoltaCampo(mskModelo30FiltroDataInicial)
+                            Exit Sub
                         End If
                     End If
+                Else
+                    Exit Sub
                 End If
+            Else
+                Exit Sub
             End If
 
             If supCampoPreenchido(mskModelo30FiltroDataFinal) Then
@@ -358,9 +371,14 @@ Public Class clrRelatorioTCERJ2017
                         If CDate(mskModelo30FiltroDataFinal.Text) < CDate(mskModelo30FiltroDataInicial.Text) Then
                             supSMsgBox("Data Final não pode ser menor que a Data Inicial.", VB.vbExclamation)
                             supVoltaCampo(mskModelo30FiltroDataFinal)
+                            Exit Sub
                         End If
                     End If
+                Else
+                    Exit Sub
                 End If
+            Else
+                Exit Sub
             End If
 
             If (Len(Trim$(mskModelo30FiltroUnidadeGestora.Text)) = 0) Then
@@ -372,6 +390,8 @@ Public Class clrRelatorioTCERJ2017
             If Not fugValidaPermissaoUG(glbCdUsuario, mskModelo30FiltroUnidadeGestora.Text, True) Then
                 mskModelo30FiltroUnidadeGestora.Clear()
                 supVoltaCampo(mskModelo30FiltroUnidadeGestora)
+            Else
+                glfLeiauteValido = True
             End If
         Catch Exc As Exception
             supSMsgBox(supRetornaErroTraduzido(VB.Err, True), VB.vbCritical)
@@ -398,6 +418,7 @@ Public Class clrRelatorioTCERJ2017
     End Sub
 
     Private Sub gravaLeiauteModelo21()
+        Dim bTransacaoAberta As Boolean = False
         Try
             Dim fcRodapeRelatorio As New clsRodapeRelatorioModelo21TCERJ
 
@@ -416,20 +437,25 @@ Public Class clrRelatorioTCERJ2017
             ' The footer is committed only when Grava reports success. Otherwise the transaction
             ' is rolled back and the previous footer stays.
             supBeginTrans()
+            bTransacaoAberta = True
             If fcRodapeRelatorio.Grava(sbbButtonBar.Menu) Then
                 supCommitTrans()
+                glfLeiauteValido = True
             Else
                 supRollback()
             End If
+            bTransacaoAberta = False
 
             fcRodapeRelatorio = Nothing
 
         Catch Exc As Exception
+            If bTransacaoAberta Then supRollback()
             supSMsgBox(supRetornaErroTraduzido(VB.Err, True), VB.vbCritical)
         End Try
     End Sub
 
     Private Sub gravaLeiauteModelo24()
+        Dim bTransacaoAberta As Boolean = False
         Try
             Dim fcRodapeRelatorio As New clsRodapeRelatorioModelo24TCERJ
 
@@ -463,20 +489,25 @@ Public Class clrRelatorioTCERJ2017
             fcRodapeRelatorio.DS_DECLARACAO = fcRodapeRelatorio.retornaDescricaoDeclaracao(optModelo24PossuiParidade.Checked)
 
             supBeginTrans()
+            bTransacaoAberta = True
             If fcRodapeRelatorio.Grava(sbbButtonBar.Menu) Then
                 supCommitTrans()
+                glfLeiauteValido = True
             Else
                 supRollback()
             End If
+            bTransacaoAberta = False
 
             fcRodapeRelatorio = Nothing
 
         Catch Exc As Exception
+            If bTransacaoAberta Then supRollback()
             supSMsgBox(supRetornaErroTraduzido(VB.Err, True), VB.vbCritical)
         End Try
     End Sub
 
     Private Sub gravaLeiauteModelo30()
+        Dim bTransacaoAberta As Boolean = False
         Try
             Dim fcRodapeRelatorio As New clsRodapeRelatorioModelo30TCERJ
 
@@ -500,15 +531,19 @@ Public Class clrRelatorioTCERJ2017
             fcRodapeRelatorio.FL_POSSUI_PARIDADE = optModelo30PossuiParidade.Checked
 
             supBeginTrans()
+            bTransacaoAberta = True
             If fcRodapeRelatorio.Grava(sbbButtonBar.Menu) Then
                 supCommitTrans()
+                glfLeiauteValido = True
             Else
                 supRollback()
             End If
+            bTransacaoAberta = False
 
             fcRodapeRelatorio = Nothing
 
         Catch Exc As Exception
+            If bTransacaoAberta Then supRollback()
             supSMsgBox(supRetornaErroTraduzido(VB.Err, True), VB.vbCritical)
         End Try
     End Sub
@@ -730,8 +765,12 @@ Public Class clrRelatorioTCERJ2017
     ''' </summary>
     Public Sub sbbButtonBar_Imprime()
         Try
+            glfLeiauteValido = False
             validaCamposObrigatoriosLeiaute()
+            If Not glfLeiauteValido Then Exit Sub
+            glfLeiauteValido = False
             gravaLeiaute()
+            If Not glfLeiauteValido Then Exit Sub
             imprimeLeiaute()
 
         Catch Exc As Exception
