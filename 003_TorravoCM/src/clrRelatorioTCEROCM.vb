@@ -312,10 +312,9 @@ Public Class clrRelatorioTCEROCM
                     glbSQL = glbSQL & ", @optAlfabetica = 0"
                     glbSQL = glbSQL & ", @parPorAno = 0"
 
-                    ' If the procedure call fails, the loop stops and the report is built from the
-                    ' warehouses already added.
+                    ' If the procedure call fails, the report is not printed.
                     If Not supCreateRecordset(glbSQL, 512, _
-                               glbDatabase, glbDataBaseODBC, 4, glbPlataforma) Then Exit Do
+                               glbDatabase, glbDataBaseODBC, 4, glbPlataforma) Then Exit Sub
 
                     ' Build a global temp table name from the prefix, the warehouse code padded to
                     ' four digits and the user code padded to four digits. For example, warehouse
@@ -444,6 +443,8 @@ Public Class clrRelatorioTCEROCM
             End If
         Catch ex As Exception
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+            Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+        Finally
             Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
         End Try
     End Sub
