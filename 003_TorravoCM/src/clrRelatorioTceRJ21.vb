@@ -276,6 +276,7 @@ Public Class clrRelatorioTceRJ21
         If snpMaterial.EOF Then
             supSMsgBox("Não existe material cadastrado.", vbExclamation + vbOK)
             snpMaterial.Close()
+            snpAlmoxarifado.Close()
             supLimpaForm((Form))
             supVoltaCampo(mskdtInicial)
             Exit Sub
@@ -1008,7 +1009,7 @@ Trata_Erro:
 
         ' The message table is created only if absent, since the error and statistics reads below
         ' query it.
-        glbSQL &= "IF NOT EXISTS (SELECT NAME FROM SYSOBJECTS WHERE NAME = 'MENSAGEMERRO' AND TYPE = 'U')"
+        glbSQL = "IF NOT EXISTS (SELECT NAME FROM SYSOBJECTS WHERE NAME = 'MENSAGEMERRO' AND TYPE = 'U')"
         glbSQL &= " CREATE TABLE [DBO].[MENSAGEMERRO] (DSFUNCAO  CHAR(20) NOT NULL, TPMENSAGEM CHAR(10) NOT NULL, DSMENSAGEM VARCHAR(1000) NULL)"
         If Not supCreateRecordset(glbSQL, 512, glbDatabase, glbDataBaseODBC, TipoRecordset.Dynaset, glbPlataforma) Then Exit Sub
 
