@@ -285,12 +285,15 @@ Public Class clrRelatorioVariavel
             End While
 
             rst.Close()
+            rst = Nothing
 
             supFinalizaImpressaoFormatacao(True)
 
         Catch ex As Exception
 
             glbRelatorioCancelado = True
+
+            If rst IsNot Nothing Then rst.Close()
 
             supFinalizaImpressaoFormatacao(True)
 
