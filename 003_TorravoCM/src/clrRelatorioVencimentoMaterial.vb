@@ -282,7 +282,10 @@ Public Class clrRelatorioVencimentoMaterial
             End If
 
             ' Inicializa relatorio
-            If supInicializaRelatorio(eRel.RelatorioVencimentoMaterial, locCabecalho, Nothing) = False Then Exit Sub
+            If supInicializaRelatorio(eRel.RelatorioVencimentoMaterial, locCabecalho, Nothing) = False Then
+                Rst.Close()
+                Exit Sub
+            End If
 
             Call subMontaRelatorioVencimento(Rst)
 
@@ -686,6 +689,8 @@ Public Class clrRelatorioVencimentoMaterial
         Catch ex As Exception
 
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+
+            snpParametro.Close()
 
         End Try
 
