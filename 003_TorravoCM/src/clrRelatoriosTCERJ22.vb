@@ -166,9 +166,12 @@ Public Class clrRelatoriosTCERJ22
                 ' one supplies the name.
                 vlDsSQL = vlDsSQL & " ORDER BY dtVigencia desc"
 
-                ' If the snapshot cannot be created, the routine leaves without processing or
-                ' finalizing the print.
-                If Not supCreateRecordsetMatrizSnapshot(vlDsSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Snapshot, glbPlataforma, UBoundGlbMatrizSnapShot) Then Exit Sub
+                ' If the snapshot cannot be created, the routine finalizes the print and leaves
+                ' without processing it.
+                If Not supCreateRecordsetMatrizSnapshot(vlDsSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Snapshot, glbPlataforma, UBoundGlbMatrizSnapShot) Then
+                    Call supFinalizaImpressaoFormatacao(False)
+                    Exit Sub
+                End If
 
             End If
 
