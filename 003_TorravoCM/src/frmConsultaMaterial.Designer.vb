@@ -144,7 +144,7 @@ Partial Class frmConsultaMaterial
         UserDesignedButtonInfo_B01.Text = "Consulta"
         UserDesignedButtonInfo_B02.AccessKey = "L"
         UserDesignedButtonInfo_B02.CausesValidation = False
-        UserDesignedButtonInfo_B02.Default = True
+        UserDesignedButtonInfo_B02.Default = False
         UserDesignedButtonInfo_B02.Text = "Limpa"
         Me.sbbButtonBar.Buttons.Add(UserDesignedButtonInfo_B01)
         Me.sbbButtonBar.Buttons.Add(UserDesignedButtonInfo_B02)
