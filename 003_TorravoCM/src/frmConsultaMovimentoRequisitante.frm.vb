@@ -221,6 +221,10 @@ Public Class clrConsultaMovimentoRequisitante
 
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
+        Finally
+
+            Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+
         End Try
 
     End Sub
