@@ -118,7 +118,7 @@ Partial Friend Class frmRelConsumoCentroCusto
         Controlador.mskCdCentroCusto_KeyDown(keyCode, shift)
     End Sub
 
-    Private Sub Form_Paint() Handles Me.Load
+    Private Sub Form_Paint() Handles Me.Paint
         Controlador.Form_Paint()
     End Sub
 End Class
