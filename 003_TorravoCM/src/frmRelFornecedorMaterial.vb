@@ -45,11 +45,11 @@ Friend Class frmRelFornecedorMaterial
         Controlador.chkTipoProduto0_Click()
     End Sub
 
-    Private Sub chkTipoProduto1_Click() Handles chkTipoProduto0.Click
+    Private Sub chkTipoProduto1_Click() Handles chkTipoProduto1.Click
         Controlador.chkTipoProduto1_Click()
     End Sub
 
-    Private Sub chkTipoProduto2_Click() Handles chkTipoProduto0.Click
+    Private Sub chkTipoProduto2_Click() Handles chkTipoProduto2.Click
         Controlador.chkTipoProduto2_Click()
     End Sub
 
