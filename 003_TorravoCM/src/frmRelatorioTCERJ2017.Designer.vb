@@ -895,6 +895,7 @@ Partial Class frmRelatorioTCERJ2017
     DirectCast(Me.mskModelo30FiltroUnidadeGestora, System.ComponentModel.ISupportInitialize).EndInit()
     DirectCast(Me.mskModelo30FiltroDataFinal, System.ComponentModel.ISupportInitialize).EndInit()
     DirectCast(Me.mskModelo30FiltroDataInicial, System.ComponentModel.ISupportInitialize).EndInit()
+    Me.fraModelo30Declaracao.ResumeLayout(False)
     Me.fraModelo21.ResumeLayout(False)
     Me.fraModelo21Exercicio.ResumeLayout(False)
     DirectCast(Me.mskModelo21Exercicio, System.ComponentModel.ISupportInitialize).EndInit()
@@ -921,6 +922,7 @@ Partial Class frmRelatorioTCERJ2017
     Me.fraModelo24Exercicio.ResumeLayout(False)
     DirectCast(Me.mskModelo24Exercicio, System.ComponentModel.ISupportInitialize).EndInit()
     DirectCast(Me.mskModelo24UnidadeGestora, System.ComponentModel.ISupportInitialize).EndInit()
+    Me.fraModelo24Declaracao.ResumeLayout(False)
     Me.ResumeLayout(False)
 
 End Sub
