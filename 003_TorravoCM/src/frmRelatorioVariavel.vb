@@ -57,7 +57,7 @@ Partial Friend Class frmRelatorioVariavel
     End Sub
 
     '@VBPG_DISABLE
-    Private Sub mskPeriodo_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles mskPeriodo0.Enter, mskPeriodo1.Leave
+    Private Sub mskPeriodo_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles mskPeriodo0.Enter, mskPeriodo1.Enter
         Controlador.mskPeriodo_Enter(sender, e)
     End Sub
 
