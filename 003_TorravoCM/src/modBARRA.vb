@@ -49,9 +49,10 @@ Module modBARRA
         Dim locCurrentY As Double
         Dim locCarCur As Double
         Dim locAltCur As Double
+        Dim locGuardado As Boolean
 
-        ' Any error below shows the translated message and leaves the sub. The restore steps after
-        ' the failing line do not run, so the printer keeps the changed settings.
+        ' Any error below shows the translated message and leaves the sub. The handler puts back
+        ' the saved settings before leaving.
         On Error GoTo Erro_Trata
 
         locFontName = ""
@@ -62,6 +63,7 @@ Module modBARRA
         locFontSize = Impressora.FontSize
         locCurrentX = Impressora.CurrentX
         locCurrentY = Impressora.CurrentY
+        locGuardado = True
 
         Impressora.ScaleMode = 6
         ' Cell sizes are measured in the caller's font, because the barcode font is set only
@@ -81,9 +83,11 @@ Module modBARRA
         Impressora.CurrentY = locCurrentY
 
         Impressora.ScaleMode = 6
-        ' CurrentX is computed again because the settings were restored just above.
+        ' CurrentX and CurrentY are computed again because the settings were restored just above.
         locCarCur = Impressora.TextWidth("H")
         Impressora.CurrentX = PosX * locCarCur
+        locAltCur = Impressora.TextHeight("R")
+        Impressora.CurrentY = PosY * locAltCur
         Impressora.FontName = "CódigoBarras"
         Impressora.FontSize = PTamFonte
         Impressora.Imprime(supRetornaStringCodigoBarras(pNumero), True)
@@ -99,6 +103,13 @@ Module modBARRA
         Exit Sub
 
 Erro_Trata:
+        If locGuardado Then
+            Impressora.ScaleMode = locScaleMode
+            Impressora.FontName = locFontName
+            Impressora.FontSize = locFontSize
+            Impressora.CurrentX = locCurrentX
+            Impressora.CurrentY = locCurrentY
+        End If
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
