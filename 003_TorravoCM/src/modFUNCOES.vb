@@ -116,6 +116,7 @@ Friend Module modFUNCOES
         End If
 
         If rstDados(parCampo).FieldSize = 0 Then
+            rstDados.Close()
             Exit Function
         End If
 
@@ -165,6 +166,13 @@ Err_funArquivoBancoDadosLer:
 
         supSMsgBox(supRetornaErroTraduzido(Err), vbCritical + vbOKOnly)
 
+        If lngArq <> 0 Then
+            VB6FileMethods.FileClose6(lngArq)
+        End If
+        If rstDados IsNot Nothing Then
+            rstDados.Close()
+        End If
+
     End Function
     Public Sub subArquivoDescompacta(ByVal parArquivoZip As String, _
                                      ByVal parOrigem As String, _
@@ -178,10 +186,13 @@ Err_funArquivoBancoDadosLer:
 
                 .Abre(parArquivoZip, enuModoAberturaZip.Leitura)
 
-                'le todo o arquivo 
-                .Extrai(parOrigem, parDestino)
+                Try
+                    'le todo o arquivo 
+                    .Extrai(parOrigem, parDestino)
 
-                .Fecha()
+                Finally
+                    .Fecha()
+                End Try
 
             End With
 
