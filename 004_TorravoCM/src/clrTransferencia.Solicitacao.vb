@@ -246,6 +246,7 @@ Partial Public Class clrTransferencia
                 End If
 
                 rs.Close()
+                rs = Nothing
 
             Else
                 ' With the request number empty, the code column becomes editable again.
@@ -254,6 +255,10 @@ Partial Public Class clrTransferencia
 
         Catch exc As Exception
             supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        Finally
+            If rs IsNot Nothing Then
+                rs.Close()
+            End If
         End Try
 
     End Sub
