@@ -83,6 +83,7 @@ Partial Public Class clrAcertoVenc
 
                     resErro = supCreateRecordset(locSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, resMov)
                     If resErro <> -1 Then
+                        resSQL.Close()
                         GoTo canc_prog
                     End If
 
@@ -103,6 +104,7 @@ Partial Public Class clrAcertoVenc
                         Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
                         resMov.Close()
+                        resSQL.Close()
                         GoTo canc_prog
                     End If
 
@@ -138,6 +140,7 @@ Partial Public Class clrAcertoVenc
                                         ' A failure in the physical-location check also clears the
                                         ' form before leaving.
                                         Call supLimpaForm(Me.Form)
+                                        resSQL.Close()
                                         Exit Sub
                                     End If
                                 End If
@@ -211,10 +214,12 @@ Partial Public Class clrAcertoVenc
                     locSQL = locSQL & " AND NRDOCUMENTO = " & _
                                         Chr(34) & supDuplicaAspas(msknrAcerto.Text) & Chr(34)
                     locSQL = locSQL & " AND CDOPERACAO IN (8, 9)"
+                    locSQL = locSQL & " AND CDMATERIAL = " & mskcdMaterial.Text
 
                     resErro = supCreateRecordset(locSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, resSQL)
                     If resErro <> -1 Then
-                        Exit Sub
+                        supRollback()
+                        GoTo sair
                     End If
 
                     'Inicializa as Configurações da Nova Contabilidade
