@@ -257,9 +257,9 @@ TrataErro:
       Exit Sub
     End If
 
-    ' A True result returns focus to mskcdAlmoxarifado.
-    If modPROCURA.funAlmoxarifadoTransferencia(CShort(mskcdAlmoxarifado.Text), True) Then
-      modSULIB.supVoltaCampo(mskcdAlmoxarifado)
+    ' A True result returns focus to mskcdAlmox.
+    If modPROCURA.funAlmoxarifadoTransferencia(CShort(mskcdAlmox.Text), True) Then
+      modSULIB.supVoltaCampo(mskcdAlmox)
       Exit Sub
     End If
 
