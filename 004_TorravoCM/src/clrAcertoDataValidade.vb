@@ -240,6 +240,7 @@ Trata_Erro:
                 supVoltaCampo(mskLote)
                 Exit Sub
             End If
+            rstRecordLote.Close()
 
 
             'Montando Instrução Select
@@ -259,6 +260,7 @@ Trata_Erro:
                 supVoltaCampo(mskLote)
                 Exit Sub
             End If
+            rstRecordLote.Close()
 
             'Montando Instrução Select
             glbSQL = "select M.dtValidade, m.DATA_FABRICACAO"
@@ -443,6 +445,7 @@ Trata_Erro:
         Dim dataColumn, sqlupdate, msgConfirmacao As String
         Dim clsAcerto As New clsMaterialVencimento
         Dim dataColumnMovVenc As String = String.Empty
+        Dim transacaoAberta As Boolean = False
 
         If (String.IsNullOrWhiteSpace(mskNovoLote.Text) And String.IsNullOrWhiteSpace(mskdtValidade.Text) And String.IsNullOrWhiteSpace(mskDataFabricacaoNova.Text)) Then
             supSMsgBox("É obrigatório o preenchimento de ao menos um dos seguintes campos: 'Renonear Lote', 'Alterar Data de Validade' e 'Alterar Data de Fabricação'.", icoAlerta)
@@ -497,10 +500,12 @@ Trata_Erro:
 
             'Iniciando uma transação
             supBeginTrans()
+            transacaoAberta = True
 
             'Bloqueio com with para fazer o acerto de data de validade
             If Not funBloqueioWith(0, mskcdMaterial.Text, True) Then
                 supRollback()
+                Screen6.MousePointer = MousePointerConstants.vbDefault
                 Exit Sub
             End If
 
@@ -509,6 +514,7 @@ Trata_Erro:
             If Trim(mskNovoLote.Text) <> "" Then
                 If Not fugVerificaLote() Then
                     supRollback()
+                    Screen6.MousePointer = MousePointerConstants.vbDefault
                     Exit Sub
                 End If
             End If
@@ -519,6 +525,7 @@ Trata_Erro:
                 'Acerto na MaterialVencimento (Atualizando data de validade)
                 If Not clsAcerto.AtualizaDataValidade(mskLote.Text, mskcdMaterial.Text, mskdtValidade.Text) Then
                     supRollback()
+                    Screen6.MousePointer = MousePointerConstants.vbDefault
                     Exit Sub
                 End If
 
@@ -530,6 +537,7 @@ Trata_Erro:
                 'Acerto na MaterialVencimento (Atualizando data de fabricação)
                 If Not clsAcerto.AtualizaDataFabricacao(mskLote.Text, mskcdMaterial.Text, mskDataFabricacaoNova.Text) Then
                     supRollback()
+                    Screen6.MousePointer = MousePointerConstants.vbDefault
                     Exit Sub
                 End If
 
@@ -540,6 +548,7 @@ Trata_Erro:
 
                 If Not supCreateRecordset(sqlupdate, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma) Then
                     supRollback()
+                    Screen6.MousePointer = MousePointerConstants.vbDefault
                     Exit Sub
                 End If
             End If
@@ -550,6 +559,7 @@ Trata_Erro:
                 'Alterar descrição do lote
                 If Not clsAcerto.AtualizaLote(mskLote.Text, mskcdMaterial.Text, mskNovoLote.Text) Then
                     supRollback()
+                    Screen6.MousePointer = MousePointerConstants.vbDefault
                     Exit Sub
                 End If
             End If
@@ -565,6 +575,7 @@ Trata_Erro:
 
                 If Not supCreateRecordset(sqlupdate, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma) Then
                     supRollback()
+                    Screen6.MousePointer = MousePointerConstants.vbDefault
                     Exit Sub
                 End If
 
@@ -575,6 +586,7 @@ Trata_Erro:
 
                 If Not supCreateRecordset(sqlupdate, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma) Then
                     supRollback()
+                    Screen6.MousePointer = MousePointerConstants.vbDefault
                     Exit Sub
                 End If
 
@@ -585,6 +597,7 @@ Trata_Erro:
 
                 If Not supCreateRecordset(sqlupdate, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma) Then
                     supRollback()
+                    Screen6.MousePointer = MousePointerConstants.vbDefault
                     Exit Sub
                 End If
 
@@ -598,6 +611,7 @@ Trata_Erro:
 
                     If Not supCreateRecordset(sqlupdate, 0, glbDataBaseSP, glbDataBaseODBCSP, TipoRecordset.dbOpenDynaset, glbPlataformaSP) Then
                         supRollback()
+                        Screen6.MousePointer = MousePointerConstants.vbDefault
                         Exit Sub
                     End If
 
@@ -609,6 +623,7 @@ Trata_Erro:
 
                     If Not supCreateRecordset(sqlupdate, 0, glbDataBaseSP, glbDataBaseODBCSP, TipoRecordset.dbOpenDynaset, glbPlataformaSP) Then
                         supRollback()
+                        Screen6.MousePointer = MousePointerConstants.vbDefault
                         Exit Sub
                     End If
 
@@ -621,6 +636,7 @@ Trata_Erro:
 
                     If Not supCreateRecordset(sqlupdate, 0, glbDataBaseSP, glbDataBaseODBCSP, TipoRecordset.dbOpenDynaset, glbPlataformaSP) Then
                         supRollback()
+                        Screen6.MousePointer = MousePointerConstants.vbDefault
                         Exit Sub
                     End If
 
@@ -632,6 +648,7 @@ Trata_Erro:
 
                     If Not supCreateRecordset(sqlupdate, 0, glbDataBaseSP, glbDataBaseODBCSP, TipoRecordset.dbOpenDynaset, glbPlataformaSP) Then
                         supRollback()
+                        Screen6.MousePointer = MousePointerConstants.vbDefault
                         Exit Sub
                     End If
 
@@ -644,6 +661,7 @@ Trata_Erro:
 
                     If Not supCreateRecordset(sqlupdate, 0, glbDataBaseSP, glbDataBaseODBCSP, TipoRecordset.dbOpenDynaset, glbPlataformaSP) Then
                         supRollback()
+                        Screen6.MousePointer = MousePointerConstants.vbDefault
                         Exit Sub
                     End If
 
@@ -655,6 +673,7 @@ Trata_Erro:
 
                     If Not supCreateRecordset(sqlupdate, 0, glbDataBaseSP, glbDataBaseODBCSP, TipoRecordset.dbOpenDynaset, glbPlataformaSP) Then
                         supRollback()
+                        Screen6.MousePointer = MousePointerConstants.vbDefault
                         Exit Sub
                     End If
 
@@ -684,6 +703,7 @@ Trata_Erro:
 
             If Not supLogAtualizacao(mdiPrincipal.mnuAcerto.Tag, sqlupdate) Then
                 supRollback()
+                Screen6.MousePointer = MousePointerConstants.vbDefault
                 Exit Sub
             End If
 
@@ -692,6 +712,7 @@ Trata_Erro:
 
             'Finalizando a transação
             supCommitTrans()
+            transacaoAberta = False
 
         Else
             supVoltaCampo(mskdtValidade)
@@ -704,6 +725,8 @@ Trata_Erro:
 
 Trata_Erro:
 
+        If transacaoAberta Then supRollback()
+        Screen6.MousePointer = MousePointerConstants.vbDefault
         supSMsgBox(supRetornaErroTraduzido(Err, True), icoCritico)
         Exit Sub
 
