@@ -424,6 +424,7 @@ trgMaterial_RowInsert_Error:
                             ' date, the result is -5 and the lot is rejected.
                             If DateDiff6("d", rdcMovimento("dtMovimento").Value, mskdtMovimento.Text, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) < 0 Then
                                 supSMsgBox("O Lote informado não poderá ser movimentado na data de movimento " & mskdtMovimento.Text & ".", vbInformation)
+                                rdcMovimento.Close()
                                 Cancel = True
                                 Exit Sub
                             End If
@@ -437,7 +438,7 @@ trgMaterial_RowInsert_Error:
                         ' stay unlocked for typing.
                         If locLoteLocal(Row).dtValidade = "" Then
                             ' Pega as datas de validade disponíveis para este lote
-                            glbSQL = "select distinct dtValidade"
+                            glbSQL = "select distinct dtValidade, DATA_FABRICACAO"
                             glbSQL = glbSQL & " from MaterialVencimento"
                             glbSQL = glbSQL & " where cdMaterial = " & mskcdMaterial.Text
                             glbSQL = glbSQL & "   and nrLote = '" & VB.Replace(Value, "'", "''") & "'"
@@ -528,7 +529,7 @@ trgMaterial_RowInsert_Error:
                         Cancel = True
                         Exit Sub
 
-                    ElseIf CDate6(Value) > CDate(locLoteLocal(Row).dtValidade) Then
+                    ElseIf locLoteLocal(Row).dtValidade <> "" AndAlso CDate6(Value) > CDate(locLoteLocal(Row).dtValidade) Then
                         supSMsgBox("Data Fabricação não pode ser maior que a data de validade.", vbExclamation)
                         Call modRotinas.SendKeys("{HOME}", False)
                         Cancel = True
