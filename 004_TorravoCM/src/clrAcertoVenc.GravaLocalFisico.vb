@@ -191,6 +191,7 @@ Partial Public Class clrAcertoVenc
                         End If
                         glbSQL = glbSQL & ")"
                         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpLeituraEGravacao, glbPlataforma) Then
+                            rsLocFisico.Close()
                             Exit Function
                         End If
                         glbSQL = "SELECT cdalmoxarifado FROM SALDOLOCALFISICO"
@@ -198,6 +199,7 @@ Partial Public Class clrAcertoVenc
                         glbSQL = glbSQL & " AND CDMATERIAL = " & CInt(mskcdMaterial.Text)
                         glbSQL = glbSQL & " AND CDLOCALFISICOREDUZIDO = " & CInt(locLoteLocal(intContLocal).cdLocalFisico)
                         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpSomenteLeitura, glbPlataforma, rsSldLocal) Then
+                            rsLocFisico.Close()
                             Exit Function
                         End If
                         ' Whether a balance row already exists decides between updating it and
@@ -220,6 +222,8 @@ Partial Public Class clrAcertoVenc
                             glbSQL = glbSQL & ")"
                         End If
                         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpLeituraEGravacao, glbPlataforma) Then
+                            rsSldLocal.Close()
+                            rsLocFisico.Close()
                             Exit Function
                         End If
                         rsSldLocal.Close()
