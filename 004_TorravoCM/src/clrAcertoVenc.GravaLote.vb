@@ -115,7 +115,9 @@ Partial Public Class clrAcertoVenc
                     glbSQL = glbSQL & " AND NRLANCAMENTO = " & CStr(parNrLancamento)
                     glbSQL = glbSQL & " AND NRLOTE = '" & Replace(locLoteLocal(intI).lote, "'", "''") & "'"
                     If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.tpLEITURA, glbPlataforma, rs) Then Exit Function
-                    If rs.EOF Then
+                    Dim blnLoteNovo As Boolean = rs.EOF
+                    rs.Close()
+                    If blnLoteNovo Then
 
                         ' Totals the typed quantities of every entry with this batch. Example:
                         ' entries of 10 and 5 give 15.
@@ -208,7 +210,7 @@ funGravaLote_Error:
 
             ' Sums the past movements of this batch; the filter narrows the sum to one location
             ' only when the entry names one.
-            glbSQL = "SELECT CDALMOXARIFADO, CDMATERIAL, NRLOTE, CDLOCALFISICOREDUZIDO, SUM(QTDEMOVIMENTADA) as QtdeLOTE  "
+            glbSQL = "SELECT CDALMOXARIFADO, CDMATERIAL, NRLOTE, SUM(QTDEMOVIMENTADA) as QtdeLOTE  "
             glbSQL = glbSQL & " FROM MOVIMENTOLOTELOCAL"
 
             glbSQL = glbSQL & " WHERE CDALMOXARIFADO = " & CStr(CShort(mskcdAlmoxarifado.Text))
@@ -217,7 +219,7 @@ funGravaLote_Error:
             If locLoteLocal(X).cdLocalFisico <> "" Then
                 glbSQL = glbSQL & " AND CDLOCALFISICOREDUZIDO = '" & Replace(locLoteLocal(X).cdLocalFisico, "'", "''") & "'"
             End If
-            glbSQL = glbSQL & " GROUP BY CDALMOXARIFADO, CDMATERIAL,NRLOTE, CDLOCALFISICOREDUZIDO"
+            glbSQL = glbSQL & " GROUP BY CDALMOXARIFADO, CDMATERIAL,NRLOTE"
 
             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.tpLEITURA, glbPlataforma, rs) Then Exit Function
 
