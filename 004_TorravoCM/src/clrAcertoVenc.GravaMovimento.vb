@@ -241,6 +241,7 @@ L_Erro:
 
         ' The flags add up, so the result is 1, 3, 5 or 7: +2 for physical location, +4 for
         ' expiry.
+        snpMovimento.Close()
         funIdentificaMaterial = glfControle
 
         Exit Function
