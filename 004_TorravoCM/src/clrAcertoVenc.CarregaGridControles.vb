@@ -258,10 +258,10 @@ Partial Public Class clrAcertoVenc
         End If
         locHistoricoContabil = locHistoricoContabil & glbJustificativaEstorno
 
-        ' The posted value is the new quantity times the average cost, not the difference. For
-        ' example, 10 × 2.5 gives 25. A zero value rolls back and returns without posting any
+        ' The posted value is the size of the quantity difference times the average cost. For
+        ' example, 20 × 2.5 gives 50. A zero value rolls back and returns without posting any
         ' entry.
-        locvlMovimento = mskAlterarSaldo.Text * glfCustoMedio
+        locvlMovimento = Abs(glfQtdeMaterial) * glfCustoMedio
         If locvlMovimento = 0 Then
             supSMsgBox("Valor do movimento inválido para contabilização", MB_ICONEXCLAMATION)
             supRollback()
