@@ -82,14 +82,15 @@ Partial Public Class clrAcertoVenc
             End With
 
             ' The recalculation start is the warehouse's dtBloqueio when one is set (COALESCE
-            ' turns NULL into 0). Otherwise it is the dtMovimento of the first row returned
-            ' for that warehouse.
+            ' turns NULL into 0). Otherwise it is the earliest dtMovimento for that
+            ' warehouse.
             glbSQL = "select top 1 M.cdAlmoxarifado, " &
                      "(CASE COALESCE(a.dtbloqueio,0) WHEN 0 THEN m.dtMovimento " &
                      " ELSE a.dtBloqueio END) as dtRecalculo "
             glbSQL = glbSQL & " from Movimento M"
             glbSQL = glbSQL & " inner join Almoxarifado A on (A.cdAlmoxarifado = M.cdAlmoxarifado)"
             glbSQL = glbSQL & " where M.cdAlmoxarifado = " & Val(mskcdAlmoxarifado.Text)
+            glbSQL = glbSQL & " order by M.dtMovimento"
             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.tpDAO, glbPlataforma, rstAlmoxarifado) Then
                 supVoltaCampo(mskcdMaterial)
                 Exit Sub
@@ -137,6 +138,8 @@ Partial Public Class clrAcertoVenc
                 End If
 
                 If Not funVerificaMaterial(CInt(mskcdMaterial.Text)) Then
+                    .Close()
+                    Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
                     supVoltaCampo(mskcdMaterial)
                     Exit Sub
                 End If
