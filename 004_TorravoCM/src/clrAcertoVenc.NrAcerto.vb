@@ -161,6 +161,7 @@ Partial Public Class clrAcertoVenc
 
                             ' Leaving here skips the remaining rows and keeps Imprime
                             ' disabled.
+                            rsMovimentoVen.Close()
                             Exit Sub
                         Else
                             Do While Not rsLoteLocal.EOF
@@ -225,6 +226,7 @@ Partial Public Class clrAcertoVenc
                             'volta para o campo
                             supVoltaCampo(mskcdMaterial)
 
+                            rsMovimentoVen.Close()
                             Exit Sub
                         Else
                             Do While Not rsLoteLocal.EOF
@@ -239,6 +241,8 @@ Partial Public Class clrAcertoVenc
                                 glbSQL = "SELECT TOP 1 cdLocalFisicoReduzido FROM LOCALFISICO"
                                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.firehoseRecordset, glbPlataforma, rsMovimentoLocal) Then
                                     supVoltaCampo(mskcdMaterial)
+                                    rsLoteLocal.Close()
+                                    rsMovimentoVen.Close()
                                     Exit Sub
                                 Else
                                     If Not rsMovimentoLocal.EOF() Then
@@ -295,6 +299,7 @@ Partial Public Class clrAcertoVenc
                             'volta para o campo
                             supVoltaCampo(mskcdMaterial)
 
+                            rsMovimentoVen.Close()
                             Exit Sub
                         Else
                             Do While Not rsLoteLocal.EOF
@@ -335,6 +340,8 @@ Partial Public Class clrAcertoVenc
                                     'volta para o campo
                                     supVoltaCampo(mskcdMaterial)
 
+                                    rsLoteLocal.Close()
+                                    rsMovimentoVen.Close()
                                     Exit Sub
                                 Else
 
@@ -390,7 +397,16 @@ Partial Public Class clrAcertoVenc
 ' filled on screen.
 Trata_Erro:
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+        subFechaRecordset(rsLoteLocal)
+        subFechaRecordset(rsMovimentoVen)
         Exit Sub
         Resume
+    End Sub
+
+    Private Sub subFechaRecordset(ByVal rs As DAORecordset)
+        Try
+            If rs IsNot Nothing Then rs.Close()
+        Catch
+        End Try
     End Sub
 End Class
