@@ -29,6 +29,7 @@ Partial Public Class clrAcertoVenc
         Dim intProximoLanc As Integer
         Dim locMsg As String = ""
         Dim strMensagem As New StringBuilder
+        Dim blnGravado As Boolean = False
 
         ' When glfControle is greater than 1, the grid rows must add up to the real balance typed
         ' in the header. For example, rows of 4 and 6 require 10.
@@ -158,6 +159,7 @@ Partial Public Class clrAcertoVenc
                         If glfMensagem <> "" Then
                             supSMsgBox(glfMensagem, vbExclamation)
                         End If
+                        dycSaldo.Close()
                         GoTo RollBack
                     End If
                 End If
@@ -183,6 +185,8 @@ Partial Public Class clrAcertoVenc
 
                     'TABELA DE DADOS
                     If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, vbSQLConsulta, glbPlataforma, dycSaldoLote) Then
+                        dycSaldo.Close()
+                        Screen6.MousePointer = vbDefault
                         Exit Sub
                     Else
                         'TRATAMENTO DE DADOS RETORNADOS
@@ -218,6 +222,7 @@ Partial Public Class clrAcertoVenc
                             If glfQtdeMaterial < 0 Then
                                 For intLinhas = 1 To UBound6(locLoteLocal, 1)
                                     If Not funConsisteSaldoLocalFisicoMaterial(mskcdAlmoxarifado.Text, mskcdMaterial.Text, locLoteLocal(intLinhas).cdLocalFisico, mskdtMovimento.Text, 0, "o Acerto de Inventário", locLoteLocal(intLinhas).qtdeMovimentada) Then
+                                        dycSaldo.Close()
                                         Screen6.MousePointer = vbDefault
                                         supLimpaForm(Me.Form)
 
@@ -255,6 +260,8 @@ Partial Public Class clrAcertoVenc
 
                     'TABELA DE DADOS
                     If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, vbSQLConsulta, glbPlataforma, dycSaldoLote) Then
+                        dycSaldo.Close()
+                        Screen6.MousePointer = vbDefault
                         Exit Sub
                     Else
                         'TRATAMENTO DE DADOS RETORNADOS
@@ -322,6 +329,8 @@ Partial Public Class clrAcertoVenc
 
                     'TABELA DE DADOS
                     If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, vbSQLConsulta, glbPlataforma, dycSaldoLote) Then
+                        dycSaldo.Close()
+                        Screen6.MousePointer = vbDefault
                         Exit Sub
                     Else
                         'TRATAMENTO DE DADOS RETORNADOS
@@ -547,6 +556,7 @@ Partial Public Class clrAcertoVenc
                         End If
 
                         supCommitTrans()
+                        blnGravado = True
 
                         supSMsgBox("Acerto de Inventário gravado sob o número " & msknrAcerto.Text & ".", vbInformation)
                     End If
@@ -554,7 +564,7 @@ Partial Public Class clrAcertoVenc
             End If
         End If
 ' Reached both by falling through after a successful commit and by the GoTo paths after a failure,
-' so the print question is asked in either case.
+' but the print question is asked only after a successful commit.
 RollBack:
 
         'Atualizar modo de Transação
@@ -562,7 +572,7 @@ RollBack:
 
         Screen6.MousePointer = vbDefault
 
-        If glbinImprimeAcerto = vbTipoExportacao_Avisa Or glbinImprimeAcerto = vbTipoExportacao_Imprime Then 'Se parametro esta com opção vbAvisa
+        If blnGravado And (glbinImprimeAcerto = vbTipoExportacao_Avisa Or glbinImprimeAcerto = vbTipoExportacao_Imprime) Then 'Se parametro esta com opção vbAvisa
 
             'Enviar a Impressão do Acerto sempre que efetivar o acerto?
             If supFMsgBox("Deseja imprimir o acerto de inventário? ", vbQuestion + vbYesNo, 0) = vbYes Then
@@ -580,6 +590,7 @@ RollBack:
 ' After showing the translated error, control falls into Sair, so the form is always cleared.
 TrataErro:
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+        supRollback()
 
 Sair:
         DoEvents6()
