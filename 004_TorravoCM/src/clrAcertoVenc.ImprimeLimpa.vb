@@ -25,7 +25,7 @@ Partial Public Class clrAcertoVenc
                 ' throws, the error is shown, and the form is left uncleared.
                 Call subImprimeVariavel("A", glbcdAcerto, mskcdAlmoxarifado.Text, msknrAcerto.Text, msknrAcerto.Text, " ", String.Empty, String.Empty, CShort(Year(CDate(mskdtMovimento.FormattedText))), True, "")
             ElseIf glbinImprimeAcerto = TipoImpressaoMovimento.tipoFormularioDeDuasVias Then
-                Call funFDImprimeAcertoInventario(msknrAcerto.Text, CShort(mskcdAlmoxarifado.Text), mskAlterarSaldo.Text > msksldQuantidade.Text, False)
+                Call funFDImprimeAcertoInventario(msknrAcerto.Text, CShort(mskcdAlmoxarifado.Text), CDec(mskAlterarSaldo.Text) > CDec(msksldQuantidade.Text), False)
             End If
 
             ' Clearing runs only after a print attempt, because both print calls read the voucher
