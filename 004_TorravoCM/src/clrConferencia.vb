@@ -238,6 +238,7 @@ Public Class clrConferencia
                 Exit Sub
             End If
         End If
+        Exit Sub
 TrataErro:
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
@@ -400,6 +401,7 @@ TrataErro:
         Do While Not glfNotasCompra.EOF
             If glfNotasCompra.FieldByName("Liquidar").AsString = "Sim" Then
                 glfItensNota.MoveFirst()
+                locNrLancamento = ""
                 Dim ValorTotalNotaFiscal As Decimal = 0
                 Do While Not glfItensNota.EOF
                     If glfItensNota.FieldByName("CdAlmoxarifado").AsInteger = glfNotasCompra.FieldByName("cdAlmoxarifado").AsInteger And _
@@ -407,8 +409,8 @@ TrataErro:
                         glfItensNota.FieldByName("nrNota").AsString = glfNotasCompra.FieldByName("nrNota").AsString And _
                         glfItensNota.FieldByName("NrSerie").AsString = glfNotasCompra.FieldByName("NrSerie").AsString Then
                         ValorTotalNotaFiscal += glfItensNota.FieldByName("vlPrecoUnitario").AsCurrency * glfItensNota.FieldByName("qtdeEmpenho").AsCurrency
+                        locNrLancamento &= CStr(glfItensNota.FieldByName("NrLancamento").AsInteger) & ","
                     End If
-                    locNrLancamento &= CStr(glfItensNota.FieldByName("NrLancamento").AsInteger) & ","
                     glfItensNota.MoveNext()
                 Loop
 
@@ -477,6 +479,7 @@ TrataErro:
         supCommitTrans()
 TrataErroGrava:
         supLimpaForm(Form)
+        Screen6.MousePointer = VBRUN.MousePointerConstants.vbArrow
         Exit Sub
 TrataErro:
         Select Case supVerificaErro(Err)
@@ -486,8 +489,10 @@ TrataErro:
                 supLimpaForm(Form)
                 Exit Sub
             Case Else
+                supRollback()
                 Screen6.MousePointer = VBRUN.MousePointerConstants.vbArrow
-                Resume
+                supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+                Exit Sub
         End Select
 TrataErroGeral:
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
@@ -729,7 +734,7 @@ TrataErroGeral:
     Public Sub trgNotaFiscal_RowChange()
         If trgNotaFiscal.RowIndex > 0 Then
             glfNotasCompra.Index = trgNotaFiscal.RowIndex
-            If CDbl(glfNotasCompra.FieldByName("NrNota").AsString) <> 0 Then
+            If Not IsNumeric(glfNotasCompra.FieldByName("NrNota").AsString) OrElse CDbl(glfNotasCompra.FieldByName("NrNota").AsString) <> 0 Then
                 subFiltraItens(glfNotasCompra)
                 trgItemsNota.Rows = glfItensNotaAtual.Count
                 trgItemsNota.RowIndex = 0
