@@ -248,6 +248,7 @@ Public Class clrConfirmaTransferencia
                                 glbLoteMaterial(intI).qtdeMaterial = Format6(CDec(locRec("qtdeMovimentada").Value) - CDec(funQtdePendente(locTransferencias(trgTransferencias.RowIndex).cdAlmoxarifadoOrigem, locTransferencias(trgTransferencias.RowIndex).nrTransferencia, Val(locMaterialVencimento(intI).cdMaterial), locMaterialVencimento(intI).lote)), glbMascaraQtdeMaterial.Mascara, 0, 0)
                             End If
                         End If
+                        locRec.Close()
                     End If
 
                 Next
@@ -272,8 +273,8 @@ Public Class clrConfirmaTransferencia
                     For intJ = 1 To UBound6(glbLoteLocal, 1)
                         If locTranLocalFisico(intI).cdMaterial = glbLoteLocal(intJ).cdMaterial And locTranLocalFisico(intI).lote = glbLoteLocal(intJ).lote Then
                             locQtde = locQtde + CDec(glbLoteLocal(intJ).qtdeMaterial)
+                            locTranLocalFisico(intI).cdLocalFisicoDestino = glbLoteLocal(intJ).cdLocalFisico
                         End If
-                        locTranLocalFisico(intI).cdLocalFisicoDestino = glbLoteLocal(intJ).cdLocalFisico
                     Next
                     locTranLocalFisico(intI).cdAlmoxarifadoDestino = mskcdAlmoxarifado.Text
                     locTranLocalFisico(intI).qtdeMaterial = Format6(locQtde, glbMascaraQtdeMaterial.Mascara, 0, 0)
@@ -708,6 +709,7 @@ Public Class clrConfirmaTransferencia
                 If Not locRec.EOF Then
                     supRollback()
                     supSMsgBox("Não é possível a gravação, pois o saldo do material " & vbCr & locMaterial(intI).cdMaterial & " - " & locMaterial(intI).nmMaterial & vbCr & "ficaria negativo em " & Format6(locRec("dtMovimento").Value, "dd/mm/yyyy", 0, 0) & ".", 48)
+                    locRec.Close()
                     GoTo Err_Rollback
                 End If
                 locRec.Close()
@@ -721,9 +723,11 @@ Public Class clrConfirmaTransferencia
                     If locRec("sldQuantidade").Value < CDec(locMaterial(intI).qtdeReceber) Then
                         supRollback()
                         supSMsgBox("Não é possível a gravação, pois o saldo do Produto " & vbCr & locMaterial(intI).cdMaterial & " - " & locMaterial(intI).nmMaterial & vbCr & "ficaria negativo em " & Format6(locRec("dtMovimento").Value, "dd/mm/yyyy", 0, 0) & ".", 48)
+                        locRec.Close()
                         GoTo Err_Rollback
                     End If
                 End If
+                locRec.Close()
             Next
         End If
         'Verifica se a data de Movimento de Recebimento é maior que a de envio
@@ -736,9 +740,11 @@ Public Class clrConfirmaTransferencia
             If DateDiff6("d", Format6(locRec("dtMovimento").Value, "dd/mm/yyyy", 0, 0), mskdtMovimento.Text, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) < 0 Then
                 supRollback()
                 supSMsgBox("A data de movimento de Recebimento da Transferência é menor que a data de movimento da Transferência de Envio.", 48)
+                locRec.Close()
                 GoTo Err_Rollback
             End If
         End If
+        locRec.Close()
 
         'Validação do plano de contas
         If supVerificaAutorizacao(sbbButtonBar.Menu, "Grava") AndAlso funValidaContasLancamentoContabilTransferencia(glfEngrenagemCM, CDate(mskdtMovimento.Text), CodigoAlmoxarifadoTransferencia, mskcdAlmoxarifado.Text, txtnrAutorizacao.Text, locMaterial, False, False) Then
@@ -752,7 +758,9 @@ Public Class clrConfirmaTransferencia
             If locRec.EOF Then
                 supRollback()
                 txtJustificativaEstorno = "Não foi possivel localizar a Transferência de Origem! Recebimento não gravado!"
+                locRec.Close()
             ElseIf Not funGravaTransferencia(CodigoAlmoxarifadoTransferencia, mskcdAlmoxarifado.Text, mskdtMovimento.FormattedText, mskdtEmissao.FormattedText, txtnrDocumento, locMaterial, locMaterialVencimento, locMaterialLocalFisicoSaida, locMaterialLocalFisicoEntrada, locTranLocalFisico, sbbButtonBar.Buttons.Item("Estorna").Enabled, 9999, locIntCont2, "Recebimento da Transferência Futura", locTransferencias(trgTransferencias.RowIndex).cdAlmoxarifadoOrigem, txtJustificativaEstorno, "", glfEngrenagemCM, 0) Then
+                locRec.Close()
                 If txtJustificativaEstorno <> "" Then
                     supRollback()
                     supSMsgBox(txtJustificativaEstorno, 48)
@@ -765,8 +773,9 @@ Public Class clrConfirmaTransferencia
                 glbSQL = glbSQL & ", " & locRec("cdAlmoxarifadoDestino").Value
                 glbSQL = glbSQL & ", '" & locRec("NRTRANSFENVIO").Value & "'"
                 glbSQL = glbSQL & ", '" & txtnrDocumento & "')"
-                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, enuTipoRecordSet.Gravacao, glbPlataforma) Then GoTo Err_Estoque
+                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, enuTipoRecordSet.Gravacao, glbPlataforma) Then locRec.Close() : GoTo Err_Estoque
                 If supLogAtualizacao(mdiPrincipal.mnuTransfere, "INC MOVIMENTO TRANSFERENCIAFUTURARECEBIMENTO-cdAlmoxarifadoOrigem:" & locRec("cdAlmoxarifadoOrigem").Value & ";cdAlmoxarifadoDestino:" & locRec("cdAlmoxarifadoDestino").Value & ";nrTransfEnvio:" & locRec("NRTRANSFENVIO").Value & ";nrTransfRecebimento:" & txtnrDocumento & ";nrVersao:" & clsVersaoSistema.CompletaFormatada & ";Integrado-CP:" & If(glfIntegradoCP, "SIM", "NAO")) Then
+                    locRec.Close()
                     'Verifica se todo o conteúdo foi recebido
                     Dim locRecebido As Boolean
                     Dim locpendente As Decimal
@@ -824,6 +833,8 @@ Public Class clrConfirmaTransferencia
                         VerificaChamaCancelamento()
 
                     End If
+                Else
+                    locRec.Close()
                 End If
             End If
         End If
@@ -1100,6 +1111,7 @@ Err_Integridade:
                         Else
                             If Not funExcluiTransferencia(locMaterial, locTranLocalFisico, mskcdAlmoxarifado.Text, CodigoAlmoxarifadoTransferencia, mskdtMovimento.Text, txtnrAutorizacao.Text) Then
                                 supRollback()
+                                GoTo Err_Exit
                             End If
                             'Exclui da tabela de TransferenciaFuturaRecebimento
                             glbSQL = "DELETE TransferenciaFuturaRecebimento"
@@ -1457,6 +1469,7 @@ Err_Integridade:
                     locMaterialVencimento(UBound6(locMaterialVencimento, 1)).sldMaterial = Format6(locrec2("sldQuantidade").Value, glbMascaraQtdeMaterial.Mascara, 0, 0)
                     locrec2.MoveNext()
                 Loop
+                locrec2.Close()
                 Screen6.MousePointer = MousePointerConstants.vbDefault
 
                 If Trim(txtnrAutorizacao.Text) <> "" Then
