@@ -134,6 +134,7 @@ Public Class clrConsultaAutorizacao
 
 trata:
 
+        Screen6.MousePointer = MousePointerConstants.vbDefault
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         Exit Sub
@@ -154,7 +155,7 @@ trata:
             glfAutotizacao.Index = parLinha
 
             glfItens.DeleteAll()
-            ' glfvlTotal is only added to in trgItens_Fetch, so it must be zeroed here before the
+            ' glfvlTotal is also added to in trgItens_Fetch, so it is zeroed here before the
             ' item grid is refilled.
             glfvlTotal = 0
 
@@ -189,7 +190,13 @@ trata:
             trgItens.Rows = glfItens.Count
             trgItens.Refresh(0)
 
-            ' The label shows whatever total the item fetches have accumulated by this point.
+            glfvlTotal = 0
+            For locLinha As Integer = 1 To glfItens.Count
+                glfItens.Index = locLinha
+                glfvlTotal += CDbl(glfItens.FieldByName("vlTotalUnitario").AsString)
+            Next
+
+            ' The label shows the sum of the totals of all items.
             lblTotalAutorizacao.Caption = VB6Methods.Format6(glfvlTotal, "###,###,##0.00", 0, 0)
 
             Screen6.MousePointer = MousePointerConstants.vbDefault
@@ -313,9 +320,9 @@ trata:
             ' On desktop the invoice screen is filled directly. Focus goes to its year field and
             ' two TAB keystrokes move on from there as a user would. Otherwise the values go
             ' through module globals for the invoice screen to read.
+            glfAutotizacao.Index = trgAutorizacao.RowIndex
             If supAmbienteDesktop() Then
-                ' Reads the record at the container's current Index, which fetch and tooltip
-                ' handlers also move.
+                ' Reads the record of the row selected in the grid.
                 frmNota.Controlador.glfAnoAutorizacao = glfAutotizacao.FieldByName("dtAnoInstrumentoContratual").AsInteger
                 frmNota.Controlador.glfnrAutorizacao = glfAutotizacao.FieldByName("nrInstrumentoContratual").AsInteger
                 frmNota.mskAnoAutorizacao.SetFocus()
@@ -369,10 +376,11 @@ trata:
         ' same column sorts descending, and a third click ascends again because "n desc" no longer
         ' equals "n".
         If Row = 0 Then
-            If glfOrderByColum = CStr(col) Then
-                glfOrderByColum = col & " desc"
+            Dim locColuna As String = CStr(Choose(col, 9, 1, 2, 4, 5, 10, 8))
+            If glfOrderByColum = locColuna Then
+                glfOrderByColum = locColuna & " desc"
             Else
-                glfOrderByColum = CStr(col)
+                glfOrderByColum = locColuna
             End If
 
             FunSugereAutorizacaoOrdem(glfcdForncedor, glfTipo, glfAno, glfValor)
