@@ -212,7 +212,7 @@ TrataErro:
                 Case 4
                     locOrderBy = " M.nrDocumento "
                 Case 5
-                    locOrderBy = " MAX ( M.dtMovimento ) "
+                    locOrderBy = " MAX ( R.dtMovimento ) "
                 Case 6
                     locOrderBy = " cast ( R.DsObservacao as VARCHAR ( 600 ) ) "
                 Case 7
@@ -242,6 +242,7 @@ TrataErro:
             ' The grid's row count comes from the list, because the grid pulls each cell through
             ' its Fetch handler.
             Call subCarregaVariaveisRequisicao(snpRequisicao)
+            snpRequisicao.Close()
 
             trgRequisicoes.Rows = glfListaRequisicao.Count
             trgRequisicoes.Refresh(0)
@@ -435,6 +436,10 @@ TrataErro:
 
             ' The recordset is kept in snpConsultaItem. This must run before
             ' subCarregaVariaveisItensRequisicao reads it.
+            If snpConsultaItem IsNot Nothing Then
+                snpConsultaItem.Close()
+                snpConsultaItem = Nothing
+            End If
             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, supOpenRecordset, glbPlataforma, snpConsultaItem) Then Exit Sub
 
         Catch ex As System.Exception
