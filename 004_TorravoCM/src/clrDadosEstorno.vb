@@ -126,7 +126,7 @@ Public Class clrDadosEstorno
 #Region " Justisficativa "
 
     Public Sub mskJustificativa_Enter()
-        sbbButtonBar.Buttons.Item("Estorna").Enabled = True
+        sbbButtonBar.Buttons.Item("Estorna").Enabled = IsDate(mskdtEstorno.FormattedText) AndAlso funValidaDataEstorno(False)
     End Sub
 
     Public Sub mskJustificativa_Leave()
