@@ -454,6 +454,7 @@ Partial Public Class clrDevolucaoNota
         ' success.
         If snpQtdePedida.EOF Then
             funIntLicitacaoExcluiNota = True
+            snpQtdePedida.Close()
             Exit Function
         End If
 
@@ -480,7 +481,10 @@ Partial Public Class clrDevolucaoNota
                 glbSQL &= " AND cdFornecedor = " & snpQtdePedida("cdFornecedor").Value
                 glbSQL &= " AND cdMaterial = " & snpQtdePedida("cdMaterial").Value
 
-                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then Exit Function
+                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then
+                    snpQtdePedida.Close()
+                    Exit Function
+                End If
             Else
                 Dim locresultado As Decimal
                 locresultado = snpQtdePedida("qtdeRecebida").Value - locQtdeItem
@@ -500,8 +504,15 @@ Partial Public Class clrDevolucaoNota
                     glbSQL &= " AND cdFornecedor = " & snpQtdePedida("cdFornecedor").Value
                     glbSQL &= " AND cdMaterial = " & snpQtdePedida("cdMaterial").Value
 
-                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then Exit Function
+                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then
+                        snpQtdePedida.Close()
+                        Exit Function
+                    End If
                 Else
+                    supExecutaParametros("UPDATE IntegraInstrumentoPedido SET qtdeRecebida = @p0 WHERE dtAnoProcesso = @p1 AND cdTipoProcesso = @p2 AND nrProcesso = @p3" &
+                                         " AND dtAnoInstrumentoContratual = @p4 AND nrInstrumentoContratual = @p5 AND cdFornecedor = @p6 AND cdMaterial = @p7",
+                                         locresultado, snpQtdePedida("dtAnoProcesso").Value, snpQtdePedida("cdTipoProcesso").Value, snpQtdePedida("nrProcesso").Value,
+                                         snpQtdePedida("dtAnoInstrumentoContratual").Value, snpQtdePedida("nrInstrumentoContratual").Value, snpQtdePedida("cdFornecedor").Value, snpQtdePedida("cdMaterial").Value)
                     locQtdeItem = 0
                 End If
             End If
@@ -597,7 +608,7 @@ Err_Renamed:
                 If snpQtdePedida("qtdePedida").Value > snpQtdePedida("qtdeRecebida").Value Then
                     'Caso a Qtde Pedida seja MENOR que a Recebida na primeira sequencia do Empenho relacionado
                     'Eh necessario diminuir toda a qtde Recebida e passar para a proxima sequencia cadastrada
-                    If snpQtdePedida("qtdePedida").Value < locQtdeItem Then
+                    If (snpQtdePedida("qtdePedida").Value - snpQtdePedida("qtdeRecebida").Value) < locQtdeItem Then
                         ' The pending quantity spills across contract sequences in query order.
                         ' For example, returning 10 against sequences (ordered 6, received 0) and
                         ' (ordered 8, received 1): the first is set to 6, leaving 4, and the
@@ -613,7 +624,7 @@ Err_Renamed:
 
                         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then Exit Function
 
-                        locQtdeItem = locQtdeItem - snpQtdePedida("qtdePedida").Value
+                        locQtdeItem = locQtdeItem - (snpQtdePedida("qtdePedida").Value - snpQtdePedida("qtdeRecebida").Value)
                     Else
                         ' The remainder fits in this sequence, so it is added to what was already
                         ' received and nothing is left for later rows.
@@ -681,6 +692,7 @@ Err_dbLicit:
 Fim_Exclui:
 
         On Error Resume Next
+        snpQtdePedida.Close()
         supRollback()
 
         Exit Function
@@ -1624,6 +1636,8 @@ Err_Renamed:
 
             End If
 
+            snpDevolucaoRequisicao.Close()
+
         Catch
             Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
         End Try
@@ -1776,15 +1790,18 @@ Err_Renamed:
 
                 If locAplicacao Then
 
-                    ' An immediate-application invoice is accepted only as the first item. It
-                    ' locks invoice and series, so every item comes from it, and enables the
-                    ' requisition return number.
+                    ' An immediate-application invoice is accepted as the first item, or again for
+                    ' items of that same invoice. The first item locks invoice and series, so every
+                    ' item comes from it, and enables the requisition return number.
                     If UBound(locMaterial) = 0 Then
                         txtnrDevolucaoEntrega.Enabled = True
                         msknrNota.Enabled = False
                         txtnrSerie.Enabled = False
                         'Libera a Nota de Devolução para as Aplicações Imediatas.
                         supVoltaCampo(txtnrDevolucaoEntrega)
+                        ValidaNrSerie = True
+                        Exit Function
+                    ElseIf locMaterial(1).inAplicacao <> 0 And locMaterial(1).nrDocumento = msknrNota.Text And Trim(locMaterial(1).nrSerie) = Trim(txtnrSerie.Text) Then
                         ValidaNrSerie = True
                         Exit Function
                     Else
@@ -1909,6 +1926,7 @@ Err_Renamed:
 
                 ' Limpar o Array
                 ReDim glbLoteMaterial(0)
+                Dim locLotesAnteriores As New List(Of String())
                 ' This material's pending lots move into glbLoteMaterial so the lot window opens
                 ' with them. The originals are blanked rather than removed, and the window's
                 ' result is appended again below. Editing an item twice therefore leaves blank
@@ -1923,6 +1941,7 @@ Err_Renamed:
                         glbLoteMaterial(UBound(glbLoteMaterial)).dtValidade = locMaterialVencimento(locIndice).dtValidade
                         'Preenche o Array Geral de Lotes com a Quantidade 
                         glbLoteMaterial(UBound(glbLoteMaterial)).qtdeMaterial = locMaterialVencimento(locIndice).qtdeMaterial
+                        locLotesAnteriores.Add(New String() {CStr(locIndice), locMaterialVencimento(locIndice).lote, locMaterialVencimento(locIndice).dtValidade, locMaterialVencimento(locIndice).qtdeMaterial})
                         'Zera o Array 
                         locMaterialVencimento(locIndice).cdMaterial = 0
                         locMaterialVencimento(locIndice).lote = ""
@@ -2002,6 +2021,13 @@ Err_Renamed:
                 ' screen.
                 glbdtMovimento = Nothing
                 If Not funChamaJanelaVencimento("DEVOLUCAO NOTA", "SAIDA", mskdtMovimento.FormattedText, txtqtdeMaterial.Text, cdLocalFisicoReduzido, False) Then
+                    For Each locLoteAnterior As String() In locLotesAnteriores
+                        locMaterialVencimento(CInt(locLoteAnterior(0))).cdMaterial = mskcdMaterial.Text
+                        locMaterialVencimento(CInt(locLoteAnterior(0))).lote = locLoteAnterior(1)
+                        locMaterialVencimento(CInt(locLoteAnterior(0))).dtValidade = locLoteAnterior(2)
+                        locMaterialVencimento(CInt(locLoteAnterior(0))).qtdeMaterial = locLoteAnterior(3)
+                    Next
+                    Call funOperacaoMatrizLoteLocal(0, CInt(mskcdMaterial.Text), locLoteLocal)
                     supVoltaCampo(txtqtdeMaterial)
                     Exit Sub
                 End If
@@ -2167,6 +2193,16 @@ Err_Renamed:
                         If snpItem.EOF = False Then
                             supSMsgBox("Não é possível a gravação, pois o saldo do Produto " & vbCr & mskcdMaterial.Text & " - " & funProcuraDaProduto(CInt(mskcdMaterial.Text), 1, 0) & vbCr & "no local físico " & snpItem("cdLocalFisicoReduzido").Value & " - " & funProcuraDsLocalFisico(snpItem("cdLocalFisicoReduzido").Value) & vbCr & "ficaria negativo em " & Format6(snpItem("dtMovimento").Value, "dd/mm/yyyy", 0, 0), vbExclamation + vbOKOnly)
                             snpItem.Close()
+                            For locPendente As Integer = locIndice To UBound(glbLocalFisico)
+                                ReDim Preserve locMaterialLocalFisico(UBound(locMaterialLocalFisico) + 1)
+                                locMaterialLocalFisico(UBound(locMaterialLocalFisico)).cdAlmoxarifado = mskcdAlmoxarifado.Text
+                                locMaterialLocalFisico(UBound(locMaterialLocalFisico)).cdMaterial = mskcdMaterial.Text
+                                locMaterialLocalFisico(UBound(locMaterialLocalFisico)).cdLocalFisicoReduzido = glbLocalFisico(locPendente).cdLocalFisicoReduzido
+                                locMaterialLocalFisico(UBound(locMaterialLocalFisico)).dsLocalFisico = glbLocalFisico(locPendente).dsLocalFisico
+                                locMaterialLocalFisico(UBound(locMaterialLocalFisico)).qtdeMaterial = glbLocalFisico(locPendente).qtdeMaterial
+                                locMaterialLocalFisico(UBound(locMaterialLocalFisico)).qtdeMaterialAnterior = glbLocalFisico(locPendente).qtdeMaterialAnterior
+                                locMaterialLocalFisico(UBound(locMaterialLocalFisico)).sldQuantidade = glbLocalFisico(locPendente).sldQuantidade
+                            Next locPendente
                             supVoltaCampo(txtqtdeMaterial)
                             Exit Sub
                         Else
