@@ -279,7 +279,7 @@ Public Class clrDigitacaoLocalFisico
         Try
             ' 13 is the Enter key, which loads the current row into the edit fields like a
             ' double click.
-            If KeyCode = 13 Then
+            If KeyCode = 13 And trgLocalFisico.RowIndex <> 0 Then
                 mskcdLocalFisico.Text = tabLocalFisico(trgLocalFisico.RowIndex).cdLocalFisicoReduzido
                 mskcdLocalFisico.Description = tabLocalFisico(trgLocalFisico.RowIndex).dsLocalFisico
                 txtqtdeMaterial.Text = tabLocalFisico(trgLocalFisico.RowIndex).qtdeMaterial
@@ -339,6 +339,7 @@ Public Class clrDigitacaoLocalFisico
                     End If
 
                     If locrsLocalFisico.EOF Then
+                        locrsLocalFisico.Close()
                         Call supSMsgBox("Local Físico não cadastrado.", vbCritical)
                         Call supVoltaCampo(mskcdLocalFisico)
                         Exit Sub
@@ -374,6 +375,7 @@ Public Class clrDigitacaoLocalFisico
             tabLocalFisico(UBound(tabLocalFisico)).cdLocalFisicoReduzido = mskcdLocalFisico.Text
             tabLocalFisico(UBound(tabLocalFisico)).dsLocalFisico = mskcdLocalFisico.Description
             tabLocalFisico(UBound(tabLocalFisico)).qtdeMaterial = txtqtdeMaterial.Text
+            locSaldoQuantidade = CDec(funProcuraQtdeSaldoLocalFisico(loccdAlmoxarifado, loccdMaterial, mskcdLocalFisico.Text))
             tabLocalFisico(UBound(tabLocalFisico)).sldQuantidade = locSaldoQuantidade
             trgLocalFisico.Rows = UBound(tabLocalFisico)
             trgLocalFisico.Refresh(0)
