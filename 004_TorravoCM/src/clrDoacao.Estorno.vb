@@ -201,6 +201,7 @@ Partial Public Class clrDoacao
                 supSMsgBox(glfEngrenagemCM.MsgRetorno, MB_ICONEXCLAMATION)
                 GoTo Saida
             End If
+            glfEngrenagemCM.Desconectar()
         End If
 
         VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
@@ -427,6 +428,7 @@ Partial Public Class clrDoacao
                 glbSQL = glbSQL & " AND nrNota = " & ChrW(34) & supDuplicaAspas(msknrNota.Text) & ChrW(34)
                 glbSQL = glbSQL & " AND nrSerie = " & ChrW(34) & supDuplicaAspas(If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text)) & ChrW(34)
                 glbSQL = glbSQL & " AND cdMaterial = " & CStr(CInt(locMaterial(locIndice).cdMaterial))
+                glbSQL = glbSQL & " AND dtEstorno IS NULL"
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, supRecordsetTypeConstants.rsOpenDynamic, glbPlataforma) Then
                     supRollback()
                     GoTo Saida
@@ -786,6 +788,7 @@ Partial Public Class clrDoacao
 
                     subPreencheNumeroLancamentoMaterial(locMaterial, locMaterial(locIndice).cdMaterial, snpMovimentoRequisicao("nrLancamento").Value)
                 End If
+                snpMovimentoRequisicao.Close()
                 snpMovimento.MoveNext()
             Loop
 
@@ -816,9 +819,9 @@ Partial Public Class clrDoacao
             If Not funRecalculaMovimento(mskcdAlmoxarifado.Text, locMaterial(locIndice).cdMaterial, CDate6(mskdtMovimento.FormattedText), locMensagem, glfIntegradoCP, "Entrada por Doação") Then
                 ' Both failure paths roll back. This one also shows the returned message, while an
                 ' empty message goes straight to TrataErroFatal.
+                supProgresso.EscondeJanela()
                 If locMensagem <> "" Then
                     supRollback()
-                    supProgresso.EscondeJanela()
                     supSMsgBox(locMensagem, MB_ICONEXCLAMATION)
                 End If
                 GoTo TrataErroFatal
