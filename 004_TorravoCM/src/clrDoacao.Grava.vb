@@ -275,9 +275,13 @@ Partial Public Class clrDoacao
                 supSMsgBox(glfEngrenagemCM.MsgRetorno, vbExclamation + vbOKOnly)
                 GoTo TerminaExecucao
             End If
+            Call glfEngrenagemCM.Desconectar()
         End If
 
-        If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Grava") Then Exit Sub
+        If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Grava") Then
+            VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
+            Exit Sub
+        End If
 
         locControle = 0
 
@@ -315,6 +319,7 @@ Partial Public Class clrDoacao
 
         If supBloqueiaTabela(glbDataBaseODBC, "CTRLMULTIUSUARIO" & mskcdAlmoxarifado.Text, glbPlataforma) = False Then
             supRollback()
+            VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
             Exit Sub
         End If
 
@@ -351,11 +356,11 @@ Partial Public Class clrDoacao
 
         If Not snpNotaFiscal.EOF Then
             If Not modRotinas.IsNull(snpNotaFiscal("cdAlmoxarifado")) Then
-                snpNotaFiscal.Close()
                 supRollback()
                 supSMsgBox("Esta nota já está cadastrada no almoxarifado " & _
                          Format6(snpNotaFiscal("cdAlmoxarifado").Value, "0000", 0, 0) & _
                          "-" & funProcuraDsAlmoxarifado(snpNotaFiscal("cdAlmoxarifado").Value) & "!", vbExclamation)
+                snpNotaFiscal.Close()
                 GoTo TerminaExecucao
             End If
         End If
@@ -1154,7 +1159,7 @@ Partial Public Class clrDoacao
                                 Else
                                     glbSQL = "UPDATE SaldoLocalFisico SET "
                                     glbSQL = glbSQL & "sldQuantidade = " & supConverteNumeroFormatoAmericano(Format6(snpSaldoLocalFisico("sldQuantidade").Value + CDec(locMaterialLocalFisico(locIndiceLocal).qtdeMaterial), glbMascaraQtdeMaterial.Mascara, 0, 0))
-                                    glbSQL = glbSQL & ", sldValor = " & supConverteNumeroFormatoAmericano(Format6(snpSaldoLocalFisico("sldQuantidade").Value * locCusto, "0.00", 0, 0))
+                                    glbSQL = glbSQL & ", sldValor = " & supConverteNumeroFormatoAmericano(Format6((snpSaldoLocalFisico("sldQuantidade").Value + CDec(locMaterialLocalFisico(locIndiceLocal).qtdeMaterial)) * locCusto, "0.00", 0, 0))
                                     glbSQL = glbSQL & " WHERE cdMaterial = " & CStr(locMaterialLocalFisico(locIndiceLocal).cdMaterial)
                                     glbSQL = glbSQL & " AND cdAlmoxarifado = " & CStr(locMaterialLocalFisico(locIndiceLocal).cdAlmoxarifado)
                                     glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & CStr(CInt(locMaterialLocalFisico(locIndiceLocal).cdLocalFisicoReduzido))
@@ -1486,6 +1491,7 @@ Salta:
         End If
 TerminaExecucao:
         On Error GoTo 0
+        VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
         DoEvents6()
 
         supLimpaForm(Me.Form)
