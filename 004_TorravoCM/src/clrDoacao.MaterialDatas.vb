@@ -464,11 +464,13 @@ Partial Public Class clrDoacao
 
                 'Documento já foi usado?
                 If Not snpReciboConsulta.EOF Then
+                    snpReciboConsulta.Close()
                     supSMsgBox("Recibo de Entrega já cadastrado.", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation)
                     supVoltaCampo(txtnrRecibo)
                     Exit Function
 
                 End If
+                snpReciboConsulta.Close()
 
             End If
 
