@@ -53,7 +53,6 @@ Partial Public Class clrDoacao
 						If rsEventoMov("idOrigem").Value = 1 Then
 							
 							supSMsgBox("Alteração não permitida." & vbCr & String.Format("Esta requisição é de responsabilidade do {0} SP.", "GARMETIX"), vbExclamation)
-							rsEventoMov.Close()
 							Exit Function
 						End If
 						
