@@ -63,6 +63,7 @@ Partial Public Class clrDoacao
                 excluirLinha = False
                 ' 36 is vbYesNo plus vbQuestion. Any answer other than Yes clears the whole form.
                 If supFMsgBox("Nota já digitada para este fornecedor. Deseja Visualizar?", 36, 0) <> vbYes Then
+                    snpVerificaNota.Close()
                     supLimpaForm(Me.Form)
                     Exit Sub
                 Else
@@ -224,6 +225,8 @@ Partial Public Class clrDoacao
                     ' mode.
                     chkAplicacaoImediata.Enabled = False
                 End If
+            Else
+                snpVerificaNota.Close()
             End If
 
             ' When Estorna is on, an existing invoice was loaded, so Grava is turned off even
