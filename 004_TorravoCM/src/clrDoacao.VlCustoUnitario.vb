@@ -30,6 +30,8 @@ Partial Public Class clrDoacao
 
 				ReDim glbLoteMaterial(0)
 
+				Dim locVencimentoAnterior As Array = If(locMaterialVencimento Is Nothing, Nothing, DirectCast(locMaterialVencimento.Clone(), Array))
+
 				For locIndice = 1 To UBound6(locMaterialVencimento, 1)
 					If locMaterialVencimento(locIndice).cdMaterial = mskcdMaterial.Text Then
 
@@ -116,7 +118,11 @@ Partial Public Class clrDoacao
 				' These globals are reset so values from a previous item are not carried into the
 				' window.
 				glbInControleVenc = 0
-				If Not funChamaJanelaVencimento("", "ENTRADA", mskdtMovimento.FormattedText, txtqtdeMaterial.Text, locInLocalFisico, False) Then GoTo errSaida
+				If Not funChamaJanelaVencimento("", "ENTRADA", mskdtMovimento.FormattedText, txtqtdeMaterial.Text, locInLocalFisico, False) Then
+					' The window did not complete, so the lots held before it opened are put back.
+					If locVencimentoAnterior IsNot Nothing Then Array.Copy(locVencimentoAnterior, locMaterialVencimento, locVencimentoAnterior.Length)
+					GoTo errSaida
+				End If
 
 				If Not funOperacaoMatrizLoteLocal(0, mskcdMaterial.Text, locLoteLocal) Then GoTo errSaida
 
@@ -310,7 +316,7 @@ SaiLocal:
 			For locIndice = 1 To UBound6(locMaterial, 1)
 				If locMaterial(locIndice).cdMaterial = mskcdMaterial.Text Then
 					If sbbButtonBar.Buttons("Estorna").Enabled Then
-						If CDec(txtvlCustoUnitario.Text) <> CDec(locMaterial(locIndice).qtdeMaterial) Then
+						If CDec(txtvlCustoUnitario.Text) <> CDec(locMaterial(locIndice).vlPrecoUnitario) Then
 							locMaterial(locIndice).Refazer = True
 						End If
 					End If
