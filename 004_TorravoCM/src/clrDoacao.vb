@@ -89,8 +89,6 @@ Partial Public Class clrDoacao
             End If
             Me.txtnrRequisicao.Enabled = True
             Me.txtnrRequisicao.Visible = True
-            Me.txtnrRecibo.Enabled = True
-            Me.txtnrRecibo.Visible = True
             Me.mskcdLocalReduzido.Enabled = True
             Me.mskcdLocalReduzido.Visible = True
             Me.lbldsLocal.Visible = True
