@@ -336,7 +336,7 @@ Public Class clrEmpenhoMaterial : Inherits SUControlador
             supCentralizaForm(Me.Form)
 
             'Formata o qtde Empenhada 
-            trgEmpenhosMaterial.Column(3).Mask = glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tmDesconto)
+            trgEmpenhosMaterial.Column(3).Mask = glbMascaraQtdeMaterial.Mascara(enuTipoMascara.tmQuantidade)
 
         Catch ex As Exception
             supSMsgBox(supRetornaErroTraduzido(Err), MsgBoxStyle.Critical)
