@@ -446,13 +446,15 @@ ErrLowSemRollback:
         Call sbbButtonBar_Limpa()
         Exit Sub
 
-' vbOK retries the failing statement. vbCancel clears the form without a rollback. Any other
+' vbOK retries the failing statement. vbCancel rolls back and clears the form. Any other
 ' answer falls through to ErrLow, which rolls back.
 errlow2:
         Select Case supVerificaErro(Err())
             Case vbOK
                 Resume
             Case vbCancel
+                On Error Resume Next
+                Call supRollback()
                 Call DoEvents6()
                 Call supLimpaForm(MyBase.Form)
                 Exit Sub
