@@ -146,7 +146,11 @@ Partial Public Class clrEntregaMaterial
                         If Not snpxRef.EOF Then
                             For locContador = 1 To UBound6(locMaterialLocalFisico)
                                 If CInt(locMaterial(locIndice).cdMaterial) = locMaterialLocalFisico(locContador).cdMaterial Then
-                                    If snpxRef("cdLocalFisicoReduzido").Value = CInt(locMaterialLocalFisico(locContador).cdLocalFisicoReduzido) Then
+                                    snpxRef.MoveFirst()
+                                    While Not snpxRef.EOF AndAlso snpxRef("cdLocalFisicoReduzido").Value <> CInt(locMaterialLocalFisico(locContador).cdLocalFisicoReduzido)
+                                        snpxRef.MoveNext()
+                                    End While
+                                    If Not snpxRef.EOF Then
                                         If snpxRef("sldQuantidade").Value < CDec(locMaterialLocalFisico(locContador).qtdeMaterial) Then
                                             ' glbSQL is reused here as message text. It is rebuilt
                                             ' before the next query.
@@ -278,6 +282,7 @@ Partial Public Class clrEntregaMaterial
                 supSMsgBox(glfEngrenagemCM.MsgRetorno, vbExclamation)
                 GoTo L6
             End If
+            glfEngrenagemCM.Desconectar()
         End If
 
         '*****Início da Transação*****
@@ -648,7 +653,7 @@ Partial Public Class clrEntregaMaterial
                                 locSldValor = 0
                                 'atualiza saldo de material com Local Físico.
                                 locsldQuantidade = Format6(snpSaldoLocalFisico("sldQuantidade").Value + snpMovimentoLocalFisico("qtdeSaida").Value, glbMascaraQtdeMaterial.Mascara)
-                                locSldValor = Format6(snpSaldoLocalFisico("sldQuantidade").Value * snpMovimentoLocalFisico("vlCusto").Value, "0.00")
+                                locSldValor = Format6(locsldQuantidade * snpMovimentoLocalFisico("vlCusto").Value, "0.00")
 
                                 'atualiza o saldo do Material Local Fisico.
                                 glbSQL = "UPDATE SaldoLocalFisico SET "
@@ -806,8 +811,8 @@ Partial Public Class clrEntregaMaterial
             'Script para o Reajuste do Saldo Pendente e Valor Financeiro Pendente
             locsldQuantidade = 0
             locSldValor = 0
-            locQtdeRequisicaoPendente = 0
-            locqtdePedida = 0
+            locQtdeRequisicaoPendente = snpSaldo("qtdeRequisicaoPendente").Value
+            locqtdePedida = snpSaldo("qtdePedida").Value
             If snpMovimento.EOF Then
                 ' For a new delivery, the balance is the current balance minus the quantity
                 ' delivered. For example, 50 - 8 = 42, and the value is 42 times the average cost.
@@ -831,8 +836,8 @@ Partial Public Class clrEntregaMaterial
                     locqtdePedida = Format6(snpSaldo("qtdePedida").Value - (snpMovimento("qtdeRequisitada").Value - snpMovimento("qtdeFornecida").Value), glbMascaraQtdeMaterial.Mascara)
                 End If 'qtdeRequisitada>qtdeEntregue
                 If CDec(locMaterial(locIndice).qtdePedida) > CDec(locMaterial(locIndice).qtdeFornecida) Then
-                    locQtdeRequisicaoPendente = Format6(snpSaldo("qtdeRequisicaoPendente").Value + 1, glbMascaraQtdeMaterial.Mascara)
-                    locqtdePedida = Format6(snpSaldo("qtdePedida").Value + CDec(locMaterial(locIndice).qtdePedida) - CDec(locMaterial(locIndice).qtdeFornecida), glbMascaraQtdeMaterial.Mascara)
+                    locQtdeRequisicaoPendente = Format6(locQtdeRequisicaoPendente + 1, glbMascaraQtdeMaterial.Mascara)
+                    locqtdePedida = Format6(locqtdePedida + CDec(locMaterial(locIndice).qtdePedida) - CDec(locMaterial(locIndice).qtdeFornecida), glbMascaraQtdeMaterial.Mascara)
                 End If
             End If
             'atualiza saldo do material
@@ -842,7 +847,7 @@ Partial Public Class clrEntregaMaterial
                 GoTo L6
             End If
             glbSQL = "UPDATE Saldo SET "
-            glbSQL = glbSQL & "qtdeRequisicaoPendente = " & supConverteNumeroFormatoAmericano(Format6(locQtdeRequisicaoPendente + 1, glbMascaraQtdeMaterial.Mascara))
+            glbSQL = glbSQL & "qtdeRequisicaoPendente = " & supConverteNumeroFormatoAmericano(Format6(locQtdeRequisicaoPendente, glbMascaraQtdeMaterial.Mascara))
             glbSQL = glbSQL & ", qtdePedida = " & supConverteNumeroFormatoAmericano(Format6(locqtdePedida, glbMascaraQtdeMaterial.Mascara))
             glbSQL = glbSQL & ", sldQuantidade = " & supConverteNumeroFormatoAmericano(Format6(locsldQuantidade, glbMascaraQtdeMaterial.Mascara))
             glbSQL = glbSQL & ", sldValor = " & supConverteNumeroFormatoAmericano(Format6(locSldValor, "0.00"))
@@ -1435,6 +1440,8 @@ L7:
             Case 1         'a rotina de tratamento de erro pode tentar corrigir e reenviar o comando que causou o erro
                 Resume
             Case 2         'a rotina não conseguiu tratar o erro, deve ser abortada
+                On Error Resume Next
+                supRollback()
                 DoEvents6()
                 supLimpaForm(Me.Form)
                 Exit Sub
