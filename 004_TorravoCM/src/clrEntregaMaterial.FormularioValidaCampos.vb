@@ -445,10 +445,9 @@ Partial Public Class clrEntregaMaterial
 		Try
 			If KeyAscii = 13 Then
 				modRotinas.SendKeys("{TAB}", False)
-			End If
 
 			' Reaching 14 characters moves on to the next field without pressing Enter.
-			If VB6Methods.Len6(mskcdMaterial.Text) = 14 Then
+			ElseIf VB6Methods.Len6(mskcdMaterial.Text) = 14 Then
 				modRotinas.SendKeys("{TAB}", False)
 			End If
 
