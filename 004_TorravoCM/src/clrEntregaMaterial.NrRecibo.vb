@@ -96,6 +96,7 @@ Partial Public Class clrEntregaMaterial
                         supSMsgBox("O Recibo de Entrega se destina a Aplicação Imediata." & vbCr & "A alteração ou exclusão não são permitidas.", vbExclamation)
                         locAplicacao = True
                     End If
+                    snpMovimento.Close()
                     '  Verifica se há devolução cadastrada com esse recibo.
                     '  Caso haja devolução o recibo não pode ser alterado.
                     glbSQL = "SELECT * FROM Movimento WHERE cdAlmoxarifado = " & mskcdAlmoxarifado.Text
@@ -247,6 +248,7 @@ Partial Public Class clrEntregaMaterial
                         snpMovimentoVencimento.Close()
                         snpMovimento.MoveNext()
                     Loop
+                    snpMovimento.Close()
                     trgMaterial.Rows = UBound6(locMaterial)
                     trgMaterial.Refresh(0)
                     trgMaterial.RowIndex = UBound6(locMaterial)
@@ -315,6 +317,8 @@ Partial Public Class clrEntregaMaterial
 
                             resMovimento.MoveNext()
                         Loop
+                        resMovimento.Close()
+                        resMovimento = Nothing
                         trgMaterial.Rows = UBound6(locMaterial)
                         trgMaterial.Refresh(0)
                         sbbButtonBar.Buttons("Grava").Enabled = True
@@ -347,6 +351,7 @@ Partial Public Class clrEntregaMaterial
             End If
         Catch ex As Exception
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+            If resMovimento IsNot Nothing Then resMovimento.Close()
         End Try
 
     End Sub
