@@ -146,6 +146,7 @@ Partial Public Class clrEntregaMaterial
                 End If
             Else
                 supSMsgBox("Requisição não cadastrada.", vbExclamation)
+                SnpRequisicao.Close()
                 supVoltaCampo(txtnrRequisicao)
                 Exit Sub
             End If
