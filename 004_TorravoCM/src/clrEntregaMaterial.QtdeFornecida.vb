@@ -391,7 +391,7 @@ Partial Public Class clrEntregaMaterial
                     For locIndice = 1 To UBound6(locMaterialLocalFisico, 1)
                         If locMaterialLocalFisico(locIndice).cdMaterial = mskcdMaterial.Text Then
                             locMaterialLocalFisico(locIndice).qtdeMaterial = txtqtdeFornecida.Text
-                            locMaterialLocalFisico(locIndice).sldQuantidade = Format6([AS].Comum.modPROCURA.funProcuraQtdeSaldoLocalFisico(mskcdAlmoxarifado.Text, mskcdMaterial.Text, locMaterialLocalFisico(UBound6(locMaterialLocalFisico, 1)).cdLocalFisicoReduzido), [AS].Comum.modXLIB.glbMascaraQtdeMaterial.Mascara, 0, 0)
+                            locMaterialLocalFisico(locIndice).sldQuantidade = Format6([AS].Comum.modPROCURA.funProcuraQtdeSaldoLocalFisico(mskcdAlmoxarifado.Text, mskcdMaterial.Text, locMaterialLocalFisico(locIndice).cdLocalFisicoReduzido), [AS].Comum.modXLIB.glbMascaraQtdeMaterial.Mascara, 0, 0)
                             locMaterialLocalFisico(locIndice).qtdeMaterialAnterior = txtqtdeFornecida.Text
 
                             GoTo ProxMaterial
