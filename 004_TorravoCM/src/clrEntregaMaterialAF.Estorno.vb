@@ -128,6 +128,7 @@ Partial Public Class clrEntregaMaterialAF
         glbSQL = glbSQL & " WHERE cdAlmoxarifado = " & CShort(mskcdAlmoxarifado.Text)
         glbSQL = glbSQL & " AND cdOperacao = 1"
         glbSQL = glbSQL & " AND nrDocumento = """ & supDuplicaAspas(txtnrRequisicao.Text) & """"
+        glbSQL = glbSQL & " AND nrRecibo = """ & supDuplicaAspas(txtnrRecibo.Text) & """"
 
         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.DYNASET_CONSISTENTE, glbPlataforma) Then
             Call supRollback()
