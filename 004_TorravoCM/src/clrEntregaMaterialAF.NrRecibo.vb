@@ -15,6 +15,7 @@ Partial Public Class clrEntregaMaterialAF
     Private Function ValidaNrRecibo(ByVal parSaidaCampo As Boolean) As Boolean
 
         Dim stbSql As New StringBuilder
+        Dim blnReciboValido As Boolean = False
 
         ValidaNrRecibo = False
 
@@ -118,6 +119,8 @@ Partial Public Class clrEntregaMaterialAF
 
                             If (Not glbDtAnterior) = 0 OrElse funVerificaDtMovimento(CType(.mskcdAlmoxarifado.Text, Short), CDate6(snpRecibo("dtMovimento").Value)) Then
 
+                                blnReciboValido = True
+
                                 Exit Try
 
                             End If
@@ -165,6 +168,8 @@ Partial Public Class clrEntregaMaterialAF
 
                             End If
 
+                            blnReciboValido = True
+
                             If Not parSaidaCampo Then
 
                                 snpxRef.Close()
@@ -174,7 +179,7 @@ Partial Public Class clrEntregaMaterialAF
                         End If
                     Finally
 
-                        If Not parSaidaCampo Then
+                        If Not parSaidaCampo OrElse Not blnReciboValido Then
 
                             snpRecibo.Close()
 
@@ -241,6 +246,14 @@ Partial Public Class clrEntregaMaterialAF
 
                 End If
 
+                If Not glbinReciboGeral Then
+                    If Val(.txtnrRecibo.Text) > 0 Then
+                        If InStr(.txtnrRecibo.Text, "/") = 0 Then
+                            .txtnrRecibo.Text = .txtnrRecibo.Text + "/" + Format6(.mskdtMovimento.FormattedText, "yyyy", 0, 0)
+                        End If
+                    End If
+                End If
+
                 If Not ValidaNrRecibo(True) Then
 
                     Exit Sub
@@ -254,13 +267,6 @@ Partial Public Class clrEntregaMaterialAF
 
                 .txtqtdeEntregar.Enabled = False
 
-                If Not glbinReciboGeral Then
-                    If Val(.txtnrRecibo.Text) > 0 Then
-                        If InStr(.txtnrRecibo.Text, "/") = 0 Then
-                            .txtnrRecibo.Text = .txtnrRecibo.Text + "/" + Format6(.mskdtMovimento.FormattedText, "yyyy", 0, 0)
-                        End If
-                    End If
-                End If
                 If Not snpRecibo.EOF Then
 
                     blnReciboCadastrado = True
@@ -408,6 +414,8 @@ Partial Public Class clrEntregaMaterialAF
                                 End If
                                 rsMovimentoAux.MoveNext()
                             Loop
+
+                            rsMovimentoAux.Close()
 
                             .trgMaterial.Rows = UBound6(locMaterial, 1)
                             .trgMaterial.Refresh(0)
