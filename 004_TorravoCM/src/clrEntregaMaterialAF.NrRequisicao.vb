@@ -64,6 +64,7 @@ Partial Public Class clrEntregaMaterialAF
 
                     Else
 
+                        SnpRequisicao.Close()
                         supSMsgBox("Requisição não cadastrada.", vbExclamation)
                         supVoltaCampo(txtnrRequisicao)
                         Exit Try
@@ -91,6 +92,10 @@ Partial Public Class clrEntregaMaterialAF
         Catch ex As Exception
 
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+            Try
+                SnpRequisicao.Close()
+            Catch
+            End Try
 
         End Try
 
