@@ -37,6 +37,9 @@ Partial Public Class clrEntregaMaterialAF
                 ' These flags are Short values, where nonzero means the control applies.
                 If liInControleVencimento Then
 
+                    Dim loMaterialVencimentoAnterior As Array = funCopiaMatriz(locMaterialVencimento)
+                    Dim loLoteLocalAnterior As Array = funCopiaMatriz(locLoteLocal)
+
                     If Not funOperacaoMatrizLoteLocal(1, mskcdMaterial.Text, locLoteLocal) Then Exit Sub
 
                     ' Element 0 is never filled, so UBound6 equals the number of lots. An upper
@@ -114,6 +117,8 @@ Partial Public Class clrEntregaMaterialAF
                     ' If the lot window returns False, focus goes back to the quantity and nothing
                     ' is stored for this material.
                     If Not funChamaJanelaVencimento("", "SAIDA", mskdtMovimento.FormattedText, txtqtdeFornecida.Text, liInControleLocalFisico, True) Then
+                        locMaterialVencimento = loMaterialVencimentoAnterior
+                        locLoteLocal = loLoteLocalAnterior
                         supVoltaCampo(txtqtdeFornecida)
                         Exit Sub
                     End If
@@ -137,6 +142,8 @@ Partial Public Class clrEntregaMaterialAF
                 If liInControleLocalFisico Then
 
                     ReDim glbLocalFisico(0)
+
+                    Dim loMaterialLocalFisicoAnterior As Array = funCopiaMatriz(locMaterialLocalFisico)
 
                     For locIndice = 1 To UBound6(locMaterialLocalFisico, 1)
                         If locMaterialLocalFisico(locIndice).cdMaterial = mskcdMaterial.Text Then
@@ -240,10 +247,10 @@ Partial Public Class clrEntregaMaterialAF
                         ' #mm/dd/yyyy# date literal.
                         glbSQL = glbSQL & " AND dtMovimento >=#" & Format6(mskdtMovimento.FormattedText, "mm/dd/yyyy", 0, 0) & "#"
                         glbSQL = glbSQL & " AND (qtdeEntrada  > 0 OR qtdeSaida > 0)"
-                        ' An empty previous or new quantity counts as 0. Example: previous 10 and
-                        ' new 4 give "sldQuantidade - (6) < 0", so any later row at this location
+                        ' An empty previous or new quantity counts as 0. Example: previous 4 and
+                        ' new 10 give "sldQuantidade - (6) < 0", so any later row at this location
                         ' with a balance below 6 blocks the entry.
-                        glbSQL = glbSQL & " AND (sldQuantidade - (" & funConvNumAmericano(CDec(If(glbLocalFisico(locIndice).qtdeMaterialAnterior = "", 0, glbLocalFisico(locIndice).qtdeMaterialAnterior)) - CDec(If(glbLocalFisico(locIndice).qtdeMaterial = "", 0, glbLocalFisico(locIndice).qtdeMaterial))) & ")) < 0"
+                        glbSQL = glbSQL & " AND (sldQuantidade - (" & funConvNumAmericano(CDec(If(glbLocalFisico(locIndice).qtdeMaterial = "", 0, glbLocalFisico(locIndice).qtdeMaterial)) - CDec(If(glbLocalFisico(locIndice).qtdeMaterialAnterior = "", 0, glbLocalFisico(locIndice).qtdeMaterialAnterior))) & ")) < 0"
 
                         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Dynaset, glbPlataforma, snpxRef) Then Exit Sub
 
@@ -254,6 +261,7 @@ Partial Public Class clrEntregaMaterialAF
                             ' The recordset is closed before leaving so the next query can reuse
                             ' snpxRef.
                             snpxRef.Close()
+                            locMaterialLocalFisico = loMaterialLocalFisicoAnterior
                             supVoltaCampo(txtqtdeFornecida)
                             Exit Sub
                         End If
@@ -368,6 +376,11 @@ LimpaCampos:
         End Try
 
     End Sub
+
+    Private Function funCopiaMatriz(ByVal poMatriz As Array) As Array
+        If poMatriz Is Nothing Then Return Nothing
+        Return CType(poMatriz.Clone(), Array)
+    End Function
 
 
 End Class
