@@ -241,6 +241,8 @@ Partial Public Class clrEntregaMaterialAF : Inherits SUControlador
 
                 End If 'Tamanho do RECORD é maior que ZERO
 
+                rs.Close()
+
             End If 'Erro 0. SELECT executado com SUCESSO
 
         End If 'Verifica o valor do cód. da requisição.
