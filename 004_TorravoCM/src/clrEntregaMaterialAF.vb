@@ -192,10 +192,9 @@ Partial Public Class clrEntregaMaterialAF
         Try
             If KeyAscii = 13 Then
                 SendKeys("{TAB}", False)
-            End If
-            ' This check does not depend on the Enter check. Enter on a 14-character code
-            ' sends two tabs.
-            If VB6Methods.Len6(mskcdMaterial.Text) = 14 Then
+                ' The text is read before this key is added, so a printable key on 13
+                ' characters completes the 14-character code.
+            ElseIf KeyAscii >= 32 AndAlso VB6Methods.Len6(mskcdMaterial.Text) = 13 Then
                 SendKeys("{TAB}", False)
             End If
         Catch pErro As Exception
