@@ -604,8 +604,8 @@ trata:
                 xSQL = xSQL & " AND DT_EMISSAO <= " & supRetornaDataSQL(mskDtEmissao1.Text)
             End If
 
-            If Val(mskNrProtocolo.Text) > 0 Then
-                xSQL = xSQL & " AND CD_NFSE_VERIFICACAO = " & CStr(Val(mskNrProtocolo.Text))
+            If Trim(mskNrProtocolo.Text) <> "" Then
+                xSQL = xSQL & " AND CD_NFSE_VERIFICACAO = '" & Replace(Trim(mskNrProtocolo.Text), "'", "''") & "'"
             End If
         End If
 
