@@ -309,7 +309,7 @@ Partial Public Class clrGerenciaNFE
         If strMensagem <> "" Then
             supSMsgBox(strMensagem, vbExclamation + vbOKOnly)
         End If
-        funVerificaAcaoSobreItensSelecionados = blnAcaoPermitida
+        funVerificaAcaoSobreItensSelecionados = blnAcaoPermitida And blnExisteItemSelecionado
     End Function
 
     Public Sub sbbButtonBar_Imprime()
