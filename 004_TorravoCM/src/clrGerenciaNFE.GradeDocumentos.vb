@@ -110,6 +110,7 @@ Partial Public Class clrGerenciaNFE
 
 TrataErro:
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+        If Not rst Is Nothing Then rst.Close()
         Exit Sub
         Resume
 
@@ -177,6 +178,7 @@ TrataErro:
 
 TrataErro:
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+        If Not rst Is Nothing Then rst.Close()
         Exit Sub
         Resume
 
@@ -185,7 +187,7 @@ TrataErro:
     ''' <summary>
     ''' A null value becomes an empty string so the grid text cells stay blank.
     ''' </summary>
-    Private Function funTrataNullStr(parCampo As String) As String
+    Private Function funTrataNullStr(parCampo As Object) As String
         'trata o campo que esteja com valor NULL e retorna vazio, senao retorna o proprio valor
         If IsNull(parCampo) Then
             funTrataNullStr = ""
@@ -198,7 +200,7 @@ TrataErro:
     ''' <summary>
     ''' A null value becomes 0; for user codes that 0 is then passed to the name lookup.
     ''' </summary>
-    Private Function funTrataNullInt(parCampo As Short) As Short
+    Private Function funTrataNullInt(parCampo As Object) As Short
         'trata o campo que esteja com valor NULL e retorna zero, senao retorna o proprio valor
         If IsNull(parCampo) Then
             funTrataNullInt = 0
@@ -266,6 +268,7 @@ TrataErro:
 
     Private Sub subApagaCriticasRazaoSocial()
         'apaga a critica de razao social divergente quando o usuario decide remover a critica no formulario de visualizacao
+        Dim flTransacao As Boolean
         On Error GoTo TrataErro
 
         ' The selection check runs before the transaction starts, so a rejected action has nothing
@@ -274,6 +277,7 @@ TrataErro:
 
         'inicia transacao
         supBeginTrans()
+        flTransacao = True
 
         'trata somente os itens que foram selecionados
         For glfContador = 1 To UBound6(glfMtzNFes, 1)
@@ -298,6 +302,7 @@ TrataErro:
 
         'fecha transacao
         supCommitTrans()
+        flTransacao = False
 
         ' Query again after the commit so the grid reflects the removed error.
         subConsulta()
@@ -305,6 +310,7 @@ TrataErro:
         Exit Sub
 
 TrataErro:
+        If flTransacao Then supRollback()
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
