@@ -58,6 +58,8 @@ Partial Public Class clrGerenciaNFE
             rdoMotivo.MoveNext()
         Loop
 
+        rdoMotivo.Close()
+
         pnlMovDescarte.Visible = True
         supVoltaCampo(cboMotivoDescarte)
 
@@ -101,7 +103,7 @@ Partial Public Class clrGerenciaNFE
         For glfContador = 1 To UBound6(glfMtzNFes, 1)
             If glfMtzNFes(glfContador).flCheckado = True Then
 
-                If funVeriricaAcaoPermitida(enumAcao.exportar, glfMtzNFes(glfContador).cdSituacao) Then
+                If funVeriricaAcaoPermitida(enumAcao.excluir, glfMtzNFes(glfContador).cdSituacao) Then
 
                     If glfTpDocumentoSelecionado = enumTipoDocumento.tpNFe Then
                         If Not modNFeNFSE.fugExcluiNFe(glfMtzNFes(glfContador).nrPkidNfeNfse, glfMtzNFes(glfContador).cdTipoNfeNfse) Then
@@ -522,6 +524,7 @@ Trata_Erro:
             rdoTabela.MoveNext()
         End While
 Sai:
+        rdoTabela.Close()
     End Sub
 
     Public Sub txtLocalNFE_NFSE_Leave()
@@ -541,6 +544,7 @@ Sai:
         Dim colecao As X509CertificateCollection = X509Certificate2UI.SelectFromCollection(store.Certificates, "Certificados Digitais", _
         "Selecione um certificado digital", _
         X509SelectionFlag.SingleSelection)
+        store.Close()
 
         funSelecionaCertificado = String.Empty
 
@@ -589,11 +593,11 @@ Sai:
 
                 ' Fecha a tag de NF-e
                 glbXmlParametroValidador = glbXmlParametroValidador & "</NFE>"
+                rdoNfe.Close()
             End If
         Next
 
         glbXmlParametroValidador = glbXmlParametroValidador & "</NFES>"
-        rdoNfe.Close()
 
         ' Any file left by an earlier run is replaced, and the validator is handed only this path.
         nmArquivo = System.IO.Path.Combine(supCaminhoAplicacao(), "ParametroValidadorSefaz.xml")
