@@ -92,6 +92,7 @@ Partial Public Class clrInventario
                 End If
 
                 rs.Close()
+                rs = Nothing
 
                 ' LEFT JOIN, so DATA_FABRICACAO is Null for a movement with no matching
                 ' MaterialVencimento row.
@@ -127,6 +128,7 @@ Partial Public Class clrInventario
                 End If
 
                 rs.Close()
+                rs = Nothing
 
                 glbParametro = mskcdAlmox.Text & "@" & mskcdMaterial.Text & "@0@0@0@0@0"
                 glbInControleVenc = 0
@@ -172,6 +174,7 @@ Partial Public Class clrInventario
         Exit Sub
 
 L0:
+        If rs IsNot Nothing Then rs.Close()
         supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
     End Sub
 
