@@ -295,6 +295,7 @@ Partial Public Class clrInventario
         If rsSaldoLocal.EOF Then
             supRollback()
             supSMsgBox("Erro de Leitura na tabela Saldo Local Físico.", vbExclamation)
+            rsSaldoLocal.Close()
             Exit Function
         End If
 
@@ -315,6 +316,7 @@ Partial Public Class clrInventario
         glbSQL = glbSQL & " And cdAlmoxarifado = " & pcdAlmoxarifado
         glbSQL = glbSQL & " And cdLocalFisicoReduzido = " & pcdLocalFisicoOrigem
         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, SULibrary.TipoRecordset.Execute, glbPlataforma) Then
+            rsSaldoLocal.Close()
             Exit Function
         End If
 
@@ -384,7 +386,7 @@ Partial Public Class clrInventario
             glbSQL = glbSQL & ", " & pcdMaterial
             glbSQL = glbSQL & ", " & pcdLocalFisicoDestino
             glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(CDec(pQtdeOperacao), glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
-            glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(CDec(pQtdeOperacao) * pvlCustoMedio, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
+            glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(CDec(pQtdeOperacao) * pvlCustoMedio, "0.00", 0, 0))
             glbSQL = glbSQL & ")"
 
         Else
