@@ -131,9 +131,9 @@ Partial Public Class clrInventario
 
             glbSQL = "UPDATE Saldo SET "
             glbSQL = glbSQL & "sldQuantidade = " & supConverteNumeroFormatoAmericano(Format6(locsldQuantidade, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
-            ' The destination average cost is replaced by the origin cost only when the resulting
-            ' quantity is exactly zero. Otherwise the destination keeps its own vlCustoMedio.
-            If locsldQuantidade = 0 Then
+            ' The destination average cost is replaced by the origin cost only when the existing
+            ' destination quantity is exactly zero. Otherwise the destination keeps its own vlCustoMedio.
+            If objDest("sldQuantidade").Value = 0 Then
                 glbSQL = glbSQL & ", vlCustoMedio = " & supConverteNumeroFormatoAmericano(locVlCustoItem)
             End If
             glbSQL = glbSQL & ", dtUltimoMovimento = #" & Format6(mskdtFinal.FormattedText, "mm/dd/yyyy", 0, 0) & "#"
@@ -198,8 +198,7 @@ Partial Public Class clrInventario
         glbSQL = glbSQL & "qtdeSaida, "
         glbSQL = glbSQL & "cdTqCombustivel, "
         glbSQL = glbSQL & "inIncideIPI, "
-        glbSQL = glbSQL & "perIPI, "
-        glbSQL = glbSQL & "vlFornecido) "
+        glbSQL = glbSQL & "perIPI) "
 
 
         glbSQL = glbSQL & "VALUES ("
@@ -242,7 +241,6 @@ Partial Public Class clrInventario
         glbSQL = glbSQL & ", " & CStr(0)
         glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(pQtdeOperacao, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
 
-        glbSQL = glbSQL & ", " & CStr(0)
         glbSQL = glbSQL & ", " & CStr(0)
         glbSQL = glbSQL & ", " & CStr(0)
         glbSQL = glbSQL & ", " & CStr(0)
@@ -347,6 +345,7 @@ Partial Public Class clrInventario
         If objOrig.EOF Then
             Call supRollback()
             Call supSMsgBox("Erro de Leitura na tabela Saldo Local Físico.", vbExclamation)
+            objOrig.Close()
             Exit Function
         End If
 
@@ -370,9 +369,9 @@ Partial Public Class clrInventario
         objOrig.Close()
 
         'Atualiza a tabela Movimento Local Físico
-        glbSQL = "SELECT * FROM MovimentoLocalFisico WHERE cdAlmoxarifado = " & objOrig("cdAlmoxarifado").Value
-        glbSQL = glbSQL & " AND cdMaterial = " & objOrig("cdMaterial").Value
-        glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & objOrig("cdLocalFisicoReduzido").Value
+        glbSQL = "SELECT * FROM MovimentoLocalFisico WHERE cdAlmoxarifado = " & CStr(pcdAlmoxarifadoOrigem)
+        glbSQL = glbSQL & " AND cdMaterial = " & CStr(pcdMaterial)
+        glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & CStr(pcdLocalFisico)
 
         ' The location movement is matched on lancamento number and date as well as on warehouse,
         ' material and location. A row already present for that key is updated instead of
@@ -423,9 +422,9 @@ Partial Public Class clrInventario
             glbSQL = glbSQL & ", sldQuantidade = " & supConverteNumeroFormatoAmericano(Format6(objMovimentoLocalFisico("sldQuantidade").Value - CDec(pQtdeOperacao), glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
 
             glbSQL = glbSQL & " WHERE "
-            glbSQL = glbSQL & " cdAlmoxarifado = " & objOrig("cdAlmoxarifado").Value
-            glbSQL = glbSQL & " AND cdMaterial = " & objOrig("cdMaterial").Value
-            glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & objOrig("cdLocalFisicoReduzido").Value
+            glbSQL = glbSQL & " cdAlmoxarifado = " & CStr(pcdAlmoxarifadoOrigem)
+            glbSQL = glbSQL & " AND cdMaterial = " & CStr(pcdMaterial)
+            glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & CStr(pcdLocalFisico)
 
             glbSQL = glbSQL & " AND nrLancamento = " & CStr(pNrLancamentoGera)
             glbSQL = glbSQL & " AND dtMovimento = #" & Format6(CStr(mskdtFinal.FormattedText), "mm/dd/yyyy", 0, 0) & "#"
@@ -650,9 +649,9 @@ Partial Public Class clrInventario
         objOrig.Close()
 
         'Atualiza a tabela Movimento Local Físico
-        glbSQL = "SELECT * FROM MovimentoLocalFisico WHERE cdAlmoxarifado = " & objOrig("cdAlmoxarifado").Value
-        glbSQL = glbSQL & " AND cdMaterial = " & objOrig("cdMaterial").Value
-        glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & objOrig("cdLocalFisicoReduzido").Value
+        glbSQL = "SELECT * FROM MovimentoLocalFisico WHERE cdAlmoxarifado = " & CStr(pcdAlmoxarifadoDestino)
+        glbSQL = glbSQL & " AND cdMaterial = " & CStr(pcdMaterial)
+        glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & CStr(pcdLocalFisico)
 
         glbSQL = glbSQL & " AND nrLancamento = " & CStr(pNrLancamentoGera)
         glbSQL = glbSQL & " AND dtMovimento = #" & Format6(CStr(mskdtFinal.FormattedText), "mm/dd/yyyy", 0, 0) & "#"
@@ -697,9 +696,9 @@ Partial Public Class clrInventario
             glbSQL = glbSQL & ", sldQuantidade = " & supConverteNumeroFormatoAmericano(Format6(objMovimentoLocalFisico("sldQuantidade").Value + CDec(pQtdeOperacao), glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
 
             glbSQL = glbSQL & " WHERE "
-            glbSQL = glbSQL & " cdAlmoxarifado = " & objOrig("cdAlmoxarifado").Value
-            glbSQL = glbSQL & " AND cdMaterial = " & objOrig("cdMaterial").Value
-            glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & objOrig("cdLocalFisicoReduzido").Value
+            glbSQL = glbSQL & " cdAlmoxarifado = " & CStr(pcdAlmoxarifadoDestino)
+            glbSQL = glbSQL & " AND cdMaterial = " & CStr(pcdMaterial)
+            glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & CStr(pcdLocalFisico)
 
             glbSQL = glbSQL & " AND nrLancamento = " & CStr(pNrLancamentoGera)
             glbSQL = glbSQL & " AND dtMovimento = #" & Format6(CStr(mskdtFinal.FormattedText), "mm/dd/yyyy", 0, 0) & "#"
