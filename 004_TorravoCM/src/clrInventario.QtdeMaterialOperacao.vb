@@ -197,8 +197,9 @@ Partial Public Class clrInventario
                 'TRANSFERÊNCIA EXTERNA
             Case 6
 
-                ' An empty or zero target warehouse means the typed quantity is treated as the
-                ' counted stock rather than as a transfer. The text is compared as a number, so a
+                ' The general inventory (an empty or zero warehouse) offers the transfer at this
+                ' place in the list; a single warehouse offers Alterar Saldo, where the typed
+                ' quantity is the counted stock. The text is compared as a number, so a
                 ' non-numeric code raises an error that is handled at L1.
                 If (If(String.IsNullOrEmpty(mskcdAlmoxarifado.Text), 0, mskcdAlmoxarifado.Text) = 0) Then
                     'Loop para buscar pelo registro a ser baixado
@@ -222,7 +223,7 @@ Partial Public Class clrInventario
                         'Verifica se o material+almoxarifado já esta incluido
                         If locInventarioMaterial(locContador).cdAlmoxarifado = mskcdAlmoxNovo.Text And _
                            locInventarioMaterial(locContador).cdMaterial = mskcdMaterial.Text And _
-                           locInventarioMaterial(locContador).cdLocalFisico = mskcdLocalFisicoNovo.Text Then
+                           locInventarioMaterial(locContador).cdLocalFisico = mskcdLocalFisicoAtual.Text Then
                             'Atualiza o estoque
                             locInventarioMaterial(locContador).qtdeMaterial = Val(locInventarioMaterial(locContador).qtdeMaterial) + CDec(txtqtdeMaterialOperacao.Text)
 
