@@ -382,7 +382,7 @@ Partial Public Class clrInventario
                     End If
                 Case 2, 6
                     If txtvlCustoMedio.Visible Then
-                        If CDec(txtvlCustoMedio.Text) = 0 Then
+                        If Trim(txtvlCustoMedio.Text) = "" OrElse CDec(txtvlCustoMedio.Text) = 0 Then
                             txtvlCustoMedio.Enabled = True
                             supVoltaCampo(txtvlCustoMedio)
                         End If
@@ -433,6 +433,7 @@ Partial Public Class clrInventario
         glbSQL = "SELECT cdInventario FROM Inventario WHERE cdInventario = " & CLng(Val(mskcdInventario.Text))
         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.enuRSODBC, glbPlataforma, rs) Then
             Call supVoltaCampo(cmdConfiguraTermo)
+            supRollback()
             Exit Sub
         End If
 
@@ -444,6 +445,8 @@ Partial Public Class clrInventario
             glbSQL = glbSQL & ", nrPaginaInicial = " & CLng(Val(msknrPaginaInicial.Text))
             glbSQL = glbSQL & " WHERE cdInventario = " & CLng(Val(mskcdInventario.Text))
             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.enuRSExecute, glbPlataforma) Then
+                rs.Close()
+                supRollback()
                 Exit Sub
             End If
         End If
