@@ -541,6 +541,7 @@ Trata_Erro:
             End If
             If snpImplantacao.EOF = False Then
                 funProcuraImplantacao = True
+                snpImplantacao.Close()
                 Exit Function
             End If
             snpImplantacao.Close()
