@@ -46,6 +46,7 @@ Partial Public Class clrInventario
 
             If rsTemp.EOF = False Then
                 funProcuraOutroInventario = True
+                rsTemp.Close()
                 Exit Function
             End If
 
