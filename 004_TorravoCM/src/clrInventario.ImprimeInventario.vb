@@ -175,9 +175,7 @@ Partial Public Class clrInventario
 
                     glbSQL &= " ORDER BY dtValidade"
 
-                    If Not supCreateRecordset(glbSQL, tpSQLSomenteLeitura, glbDatabase, glbDataBaseODBC, tpSnapShot, glbPlataforma, snpSaldo) Then
-                        Exit Do
-                    End If
+                    If supCreateRecordset(glbSQL, tpSQLSomenteLeitura, glbDatabase, glbDataBaseODBC, tpSnapShot, glbPlataforma, snpSaldo) Then
 
                     Do While (snpSaldo.EOF = False)
                         ' The first lot shares the line with the material code and name. The
@@ -194,6 +192,7 @@ Partial Public Class clrInventario
                     Loop
 
                     Call snpSaldo.Close()
+                    End If
                 End If
 
                 If (snpRelatorio!cdOperacao.Value = 6) Then
@@ -213,6 +212,8 @@ Partial Public Class clrInventario
                 ' ends on its own EOF test.
                 If snpRelatorio.EOF Then Exit Do
             Loop
+
+            If (glbRelatorioCancelado = True) Then Exit Do
         Loop
         'Imprime o resumo das movimentacoes de inventario.
         Call supNovaPagina()
