@@ -160,6 +160,7 @@ Partial Public Class clrInventario
             End While
 
             recInventario.Close()
+            recInventario = Nothing
             trgInventarioMaterial.Rows = UBound(locInventarioMaterial)
             trgInventarioMaterial.Refresh(0)
             If mskdtInicio.Enabled = True Then
@@ -168,6 +169,8 @@ Partial Public Class clrInventario
 
         Catch ex As Exception
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+        Finally
+            If recInventario IsNot Nothing Then recInventario.Close()
         End Try
 
     End Sub
@@ -396,7 +399,7 @@ TrataErro:
 
                 ' A null reason code is shown as 0.
                 mskcdMotivo.Text = If(modRotinas.IsNull(dynInventario("cdMotivo")), 0, dynInventario("cdMotivo").Value)
-                mskcdMotivo.Description = funProcuraDsMotivo(CInt(dynInventario("cdMotivo").Value))
+                mskcdMotivo.Description = If(modRotinas.IsNull(dynInventario("cdMotivo")), "", funProcuraDsMotivo(CInt(dynInventario("cdMotivo").Value)))
 
                 txtobsAcerto.Text = dynInventario("dsObservacaoAcerto").Value
 
