@@ -221,6 +221,7 @@ Partial Public Class clrInventario
 
             'Chekando existencia do material
             If rdoTemp.EOF() Then
+                rdoTemp.Close()
                 Call supSMsgBox("Material não cadastrado ou não é Material de Consumo.", vbExclamation)
                 Call supVoltaCampo(mskcdMaterial)
                 Exit Sub
