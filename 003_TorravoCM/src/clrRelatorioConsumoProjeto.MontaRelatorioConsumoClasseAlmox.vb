@@ -294,7 +294,7 @@ Partial Public Class clrRelatorioConsumoProjeto
                 supMontaLinha(typLinha(intContD).Texto, VB6Methods.Format6(snpParametro("qtdeRequisitada").Value - snpParametro("qtdeEntregue").Value, glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.Quant), 0, 0), 16, "D", 79)
                 supMontaLinha(typLinha(intContD).Texto, VB6Methods.Format6(snpParametro("qtdeDevolvida").Value, glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.Quant), 0, 0), 16, "D", 95)
                 supMontaLinha(typLinha(intContD).Texto, strValorTotal, 17, "D", 111)
-                dblTotalDia = dblTotalDia + (snpParametro("Valor").Value * -1)
+                dblTotalDia = dblTotalDia + VB6Methods.Format6((snpParametro("Valor").Value * -1), "0.00", 0, 0)
                 ' Every level of the current code, from 1 to its level count, accumulates this
                 ' record. A higher level's subtotal therefore includes all codes beneath it.
                 glbSQL = supTiraMascara(strProjetoD, intNiveis)
