@@ -216,7 +216,7 @@ Partial Public Class clrRelatorioConsumoProjeto
 
                 ' The value is negated here and everywhere else it is read, so totals and printed
                 ' amounts carry the opposite sign of the stored Valor.
-                wValorTotal = wValorTotal + snpParametro("Valor").Value * -1
+                wValorTotal = wValorTotal + Format6(snpParametro("Valor").Value * -1, "0.00")
 
                 If parAgrupa = "MATERIAL" Then
 
@@ -226,9 +226,7 @@ Partial Public Class clrRelatorioConsumoProjeto
                     'Gera valor total da classificacao sintetica caso mascara da classificacao deste projeto seja diferente da 
                     'mascara do projeto das classes sinteticas do material. Isto é devido a forma como a classificação foi cadastrada.
                     For i = 1 To wMascClassifProjeto
-                        ' The subtotals add values rounded to two decimals. wValorTotal adds the
-                        ' unrounded value, so the grand total can differ slightly from the sum of
-                        ' the subtotals.
+                        ' The subtotals add values rounded to two decimals, as wValorTotal does.
                         wValorTotProjeto(i) = CDec(wValorTotProjeto(i)) + Format6(snpParametro("Valor").Value * -1, "0.00")
                     Next i
 
