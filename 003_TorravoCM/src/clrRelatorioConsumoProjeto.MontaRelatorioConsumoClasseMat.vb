@@ -210,7 +210,7 @@ Partial Public Class clrRelatorioConsumoProjeto
             Call supMontaLinha(vLinha(cont).Texto, Format6(snpParametro("qtdeDevolvida").Value, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Exibicao)), 16, "D", 95)
             Call supMontaLinha(vLinha(cont).Texto, w_Valor, 17, "D", 111)
             '
-            totalgeral = totalgeral + snpParametro("Valor").Value * -1
+            totalgeral = totalgeral + Format6(snpParametro("Valor").Value * -1, "0.00")
             '
             glbSQL = supTiraMascara(auxCdClassificacao1, par_nivelFinal1)
             '
