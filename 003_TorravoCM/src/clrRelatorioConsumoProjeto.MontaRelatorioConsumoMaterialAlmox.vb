@@ -85,8 +85,7 @@ Partial Public Class clrRelatorioConsumoProjeto
                 ' same key in another warehouse starts a new group.
                 If vlAuxProjeto = vlAuxPrj And vlVERedefinidoAlmoxa = snpParametro("cdAlmoxarifado").Value Then
                     ' Valor is negated wherever it is shown or summed, so -12.50 prints as 12.50.
-                    ' Group and warehouse sums add each value rounded to 2 decimals. The grand
-                    ' total adds it unrounded.
+                    ' Group, warehouse and grand total sums add each value rounded to 2 decimals.
                     vlValor = vlValor + Format6(snpParametro("Valor").Value * -1, "0.00")
                     vlQtdeRqt = vlQtdeRqt + CDec(snpParametro("qtdeRequisitada").Value)
                     vlQtdeEnt = vlQtdeEnt + CDec(snpParametro("qtdeEntregue").Value)
@@ -214,7 +213,7 @@ Partial Public Class clrRelatorioConsumoProjeto
                 supMontaLinha(vlArrayRel(vlLinha).Texto, Format6(snpParametro("qtdeDevolvida").Value, glbMascaraQtdeMaterial.Mascara()), 16, "D", 95)
                 supMontaLinha(vlArrayRel(vlLinha).Texto, vlAux, 17, "D", 111)
                 ' The grand total sums every row read, across all warehouses.
-                vlValorTotal = vlValorTotal + snpParametro("Valor").Value * -1
+                vlValorTotal = vlValorTotal + Format6(snpParametro("Valor").Value * -1, "0.00")
                 snpParametro.MoveNext()
             Loop
             ' This runs even when the loop ends early on cancel. It stores the summary of the last
