@@ -226,8 +226,9 @@ Partial Public Class clrRelatorioDemandaReprimida
         Loop
 
         ' After the last row every open group closes. The deepest subtotal comes first, then each
-        ' parent level without any prefix test. If no row qualified, these lines are still built,
-        ' from an empty code and zero totals.
+        ' parent level without any prefix test. If no row qualified, no group is open and no line
+        ' is built.
+        If TipoRelatorio = "N" Then
         textoAUXILIAR = Format6(varSubTotal(varSubTotalFinal), "#,##0.00")
         N2 = N2 + 1
         ReDim Preserve varAuxiliar(VBLibrary.VB6ArrayMethods.UBound6(varAuxiliar, 1) + 1)
@@ -277,6 +278,7 @@ Partial Public Class clrRelatorioDemandaReprimida
 
             Call supMontaLinha(varAuxiliar(N2).Texto, textoAUXILIAR, (17), "D", 111)
         Next
+        End If
 
         textoAUXILIAR = Format6(varValorTotalMedio, "#,##0.00")
         varAuxiliar(1).Texto = Space(136)
