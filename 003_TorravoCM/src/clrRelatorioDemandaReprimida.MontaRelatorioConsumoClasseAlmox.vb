@@ -297,6 +297,7 @@ Partial Public Class clrRelatorioDemandaReprimida
 
             ' Closes the last group, which the loop never closes because no further row follows
             ' it.
+            If clsAUX = "N" Then
             REGISTRO = Format6(VetorValor(intMascaraClasse), "#,##0.00", 0, 0)
             If Len6(REGISTRO) > 16 Then REGISTRO = Format6(VetorValor(intMascaraClasse), "0.00", 0, 0)
 
@@ -382,6 +383,7 @@ Partial Public Class clrRelatorioDemandaReprimida
             supMontaLinha(VetImprime(Contador).Texto, "TOTAL Almoxarifado " & alm & " -  " & _
                           funProcuraDsAlmoxarifado(alm), 60, "E", 2)
             supMontaLinha(VetImprime(Contador).Texto, REGISTRO, 17, "D", 111)
+            End If
 
             REGISTRO = Format6(VALORX, "#,##0.00", 0, 0)
 
