@@ -217,6 +217,7 @@ Partial Public Class clrRelatorioDemandaReprimida
 
       ' After the last row, the last material and the last classification are still open and are
       ' closed here.
+      If logPrimeiroProduto = "N" Then
       strSubTotal = VB6Methods.Format6(dblValorTotalMat, "#,##0.00", 0, 0)
       intLinha = intLinha + 1
 
@@ -270,6 +271,7 @@ Partial Public Class clrRelatorioDemandaReprimida
         supMontaLinha(lTot(intLinha).Texto, sChave.Value, 32, "E", 2)
         supMontaLinha(lTot(intLinha).Texto, strSubTotal, 17, "D", 111)
       Next i
+      End If
 
       strTotal = VB6Methods.Format6(vlrTotalGeral, "#,##0.00", 0, 0)
       lTot(1).Texto = Space(136)
