@@ -377,6 +377,7 @@ Partial Public Class clrRelatorioDemandaReprimida
 
 
         ' Encerra o loop vamos montar o grid com totais
+        If mAddTotal = "N" Then
         If parAgrupa = "REQUISITANTE" Then
             mTxColuna = VB6Methods.Format6(mMont(mTamMascAux), "#,##0.00", 0, 0)
 
@@ -442,6 +443,7 @@ Partial Public Class clrRelatorioDemandaReprimida
         mLin(mLinTotAlmoxarifado).Texto = Space(136)
         supMontaLinha(mLin(mLinTotAlmoxarifado).Texto, "TOTAL Almoxarifado " & mCdAlmoxAtu & " -  " & funProcuraDsAlmoxarifado(mCdAlmoxAtu), 60, "E", 2)
         supMontaLinha(mLin(mLinTotAlmoxarifado).Texto, mTxColuna, 17, "D", 111)
+        End If
 
         mTxColuna = VB6Methods.Format6(mMontTot, "#,##0.00", 0, 0)
 
