@@ -138,7 +138,7 @@ Partial Public Class clrRelatorioDemandaReprimida
                 '  Faz o controle de alterações de níveis
                 '  Caso o requisitante/material atual seja igual ao anterior, faz a soma 
                 '--------------------------------------------------------------------------------------
-                If mMaterAtu = mLocalAux Then
+                If mMaterAtu = mLocalAux And mCdAlmoxAtu = snpParametro("cdAlmoxarifado").Value Then
 
                     If parAgrupa = "REQUISITANTE" Then
 
@@ -270,9 +270,8 @@ Partial Public Class clrRelatorioDemandaReprimida
                             Next
                         End If
 
-                        ' The warehouse is only compared when the group key changes. A warehouse
-                        ' change with an unchanged key is summed into the old warehouse, so the
-                        ' recordset must be ordered by warehouse before the group key.
+                        ' The warehouse change is checked after the previous group's line is
+                        ' stored, so that line stays in the old warehouse's block.
                         If mCdAlmoxAtu <> snpParametro("cdAlmoxarifado").Value Then
                             '-----------------------------------------------------------------------
                             ' Caso tenha quebra de almoxarifado , imprime a linha de totalização
