@@ -520,9 +520,12 @@ Partial Public Class clrRelatorioDemandaReprimida
             ' Grouped by location to get a small result. Only whether it is empty matters, and the
             ' recordset is closed on both paths.
             glbSQL = glbSQL & " GROUP BY Localizacao.cdLocalizacao"
-            ' On failure this returns without restoring the mouse pointer or clearing the
+            ' On failure this restores the mouse pointer and returns without clearing the
             ' controls.
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.TIPORECORDSETFORWARD, glbPlataforma, locrsRecordsetLotes) Then Exit Sub
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.TIPORECORDSETFORWARD, glbPlataforma, locrsRecordsetLotes) Then
+                Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
+                Exit Sub
+            End If
 
             If locrsRecordsetLotes.EOF = True Then
                 supSMsgBox("Não existe Consumo para a seleção!", vbExclamation)
