@@ -29,4 +29,62 @@ Public Class RelatorioConsumoProjetoTests
         Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
+    <Fact>
+    Public Sub QuebraPorDiaImprimeODiaDoPeriodo()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locRequisitante = locDados.Requisitante("ORGAO DE TESTE")
+                            Dim locProjeto = locDados.Projeto("PROJETO DE TESTE")
+                            locDados.Requisicao(locAlmoxarifado, locRequisitante, "601", Today, locPapel, 3, 2.5D, locProjeto)
+                            ' A period of one day, split per day: that day gets its section.
+                            locEsperado = {locProjeto & " - PROJETO DE TESTE 7,50",
+                                           locPapel.ToString("000000") & " PAPEL A4 DE TESTE UT 3,0000 3,0000 0,0000 0,0000 7,50",
+                                           "TOTAL GERAL DO DIA " & Today.ToString("dd/MM/yyyy") & " 7,50"}
+
+                            locLinhas = Sessao.Imprime(Of frmRelatorioConsumoProjeto)(locMdi.mnuConsumoPrR, locMensagens,
+                                Sub(locForm)
+                                    locForm.chkQuebraDia.Value = 1
+                                    Sessao.Preenche(locForm, locForm.mskdtInicial, Today.ToString("ddMMyyyy"), locForm.mskdtFinal, Today.ToString("ddMMyyyy"),
+                                                    locForm.mskCdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido)
+                                End Sub)
+                        End Sub)
+
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
+    End Sub
+
+    <Fact>
+    Public Sub ClassificacaoDeBensResumidaPorMaterial()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            locDados.Parametro("dsMascaraClassificacao", "99999")
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locMesa = locDados.Material("MESA DE TESTE", 2)
+                            Dim locRequisitante = locDados.Requisitante("ORGAO DE TESTE")
+                            Dim locProjeto = locDados.Projeto("PROJETO DE TESTE")
+                            locDados.Requisicao(locAlmoxarifado, locRequisitante, "601", Today, locMesa, 2, 100D, locProjeto)
+                            ' Bens by classification, grouped by classification: the query's GROUP BY
+                            ' must carry the management unit it selects.
+                            Dim locClasse = locDados.ClasseDoTipo(2)
+                            locEsperado = {Cadastros.Codigo(locClasse) & " - CLASSE DE TESTE " & locClasse & " 200,00",
+                                           "TOTAL GERAL 200,00"}
+
+                            locLinhas = Sessao.Imprime(Of frmRelatorioConsumoProjeto)(locMdi.mnuConsumoPrR, locMensagens,
+                                Sub(locForm)
+                                    locForm.chkTipoProduto0.Value = 0
+                                    locForm.chkTipoProduto1.Value = 1
+                                    locForm.optTipoRelatorio1.Value = True
+                                    locForm.optAgrupaMaterial.Value = True
+                                    Sessao.Digita(locForm, locForm.mskCdAlmoxarifado, CStr(locAlmoxarifado), locForm.mskcdClasseReduzido)
+                                End Sub)
+                        End Sub)
+
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
+    End Sub
+
 End Class
