@@ -32,4 +32,57 @@ Public Class RelatorioDemandaReprimidaTests
         Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
+    <Fact>
+    Public Sub ClassificacaoAnaliticaTotalizaCadaNivelUmaVez()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            locDados.Parametro("dsMascaraLocalizacao", "99999")
+                            ' Classification codes of three levels: 9.n.nnn under 9.n under 9.
+                            locDados.Parametro("dsMascaraClassificacao", "9.9.999")
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locRequisitante = locDados.Requisitante("ORGAO DE TESTE")
+                            Cadastros.Executa("UPDATE Produto SET vlCustoMedio = 2.5 WHERE cdMaterial = @p0", locPapel)
+                            Dim locLancamento = locDados.Requisicao(locAlmoxarifado, locRequisitante, "601", Today, locPapel, 3, 2.5D)
+                            Cadastros.Executa("UPDATE Movimento SET qtdeRequisitada = 5 WHERE nrLancamento = @p0", locLancamento)
+                            Dim locClasse = locDados.Classe.ToString("0000")
+                            locEsperado = {"9 - 5,00",
+                                           "9." & locClasse.Substring(0, 1) & " - 5,00",
+                                           "9." & locClasse.Substring(0, 1) & "." & locClasse.Substring(1) & " - CLASSE DE TESTE " & locDados.Classe & " 5,00",
+                                           "TOTAL GERAL 5,00"}
+
+                            locLinhas = Sessao.Imprime(Of frmRelatorioDemandaReprimida)(locMdi.mnuRDemandaReprimida, locMensagens,
+                                Sub(locForm)
+                                    locForm.optTipoRelatorio1.Value = True
+                                    locForm.optAnalitico.Value = True
+                                    locForm.optAgrupaMaterial.Value = True
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskcdLocalReduzido)
+                                End Sub)
+                        End Sub)
+
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
+    End Sub
+
+    <Fact>
+    Public Sub EntregueEmTudoSoTotalizaZero()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            locDados.Parametro("dsMascaraLocalizacao", "99999")
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locRequisitante = locDados.Requisitante("ORGAO DE TESTE")
+                            ' 3 requested, 3 delivered: nothing held back, so no requester is listed.
+                            locDados.Requisicao(locAlmoxarifado, locRequisitante, "601", Today, locPapel, 3, 2.5D)
+
+                            locLinhas = Sessao.Imprime(Of frmRelatorioDemandaReprimida)(locMdi.mnuRDemandaReprimida, locMensagens,
+                                Sub(locForm) Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskcdLocalReduzido))
+                        End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal({"TOTAL GERAL 0,00"}, locLinhas.Where(Function(l) l.EndsWith(",00")).ToArray())
+    End Sub
+
 End Class
