@@ -87,4 +87,44 @@ Public Class RelatorioConsumoProjetoTests
         Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
+    <Fact>
+    Public Sub ClassificacaoAnaliticaTotalizaCadaAlmoxarifado()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            ' Classification codes of three levels: 9.n.nnn under 9.n under 9.
+                            locDados.Parametro("dsMascaraClassificacao", "9.9.999")
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locAlmoxarifado2 = locDados.Almoxarifado("SEGUNDO ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locRequisitante = locDados.Requisitante("ORGAO DE TESTE")
+                            Dim locProjeto = locDados.Projeto("PROJETO DE TESTE")
+                            locDados.Requisicao(locAlmoxarifado, locRequisitante, "601", Today, locPapel, 3, 2.5D, locProjeto)
+                            locDados.Requisicao(locAlmoxarifado2, locRequisitante, "602", Today, locPapel, 1, 2.5D, locProjeto)
+                            Dim locClasse = locDados.Classe.ToString("0000")
+                            Dim locNivel2 = "9." & locClasse.Substring(0, 1)
+                            Dim locNivel3 = locNivel2 & "." & locClasse.Substring(1) & " - CLASSE DE TESTE " & locDados.Classe
+                            ' Each warehouse's section totals every level of the class with its own deliveries only.
+                            locEsperado = {"Almoxarifado: " & locAlmoxarifado & " - ALMOXARIFADO DE TESTE",
+                                           "9 - 7,50",
+                                           locNivel2 & " - 7,50",
+                                           locNivel3 & " 7,50",
+                                           "Almoxarifado: " & locAlmoxarifado2 & " - SEGUNDO ALMOXARIFADO DE TESTE",
+                                           "9 - 2,50",
+                                           locNivel2 & " - 2,50",
+                                           locNivel3 & " 2,50",
+                                           "TOTAL GERAL 10,00"}
+
+                            locLinhas = Sessao.Imprime(Of frmRelatorioConsumoProjeto)(locMdi.mnuConsumoPrR, locMensagens,
+                                Sub(locForm)
+                                    locForm.optTipoRelatorio1.Value = True
+                                    locForm.optAnalitico.Value = True
+                                    locForm.optAgrupaMaterial.Value = True
+                                End Sub)
+                        End Sub)
+
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
+    End Sub
+
 End Class
