@@ -85,4 +85,40 @@ Public Class RelatorioDemandaReprimidaTests
         Assert.Equal({"TOTAL GERAL 0,00"}, locLinhas.Where(Function(l) l.EndsWith(",00")).ToArray())
     End Sub
 
+    <Fact>
+    Public Sub AnaliticoPorMaterialSeparaOsAlmoxarifados()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            locDados.Parametro("dsMascaraLocalizacao", "99999")
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locAlmoxarifado2 = locDados.Almoxarifado("SEGUNDO ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locRequisitante = locDados.Requisitante("ORGAO DE TESTE")
+                            Cadastros.Executa("UPDATE Produto SET vlCustoMedio = 2.5 WHERE cdMaterial = @p0", locPapel)
+                            Dim locLancamento = locDados.Requisicao(locAlmoxarifado, locRequisitante, "601", Today, locPapel, 3, 2.5D)
+                            Cadastros.Executa("UPDATE Movimento SET qtdeRequisitada = 5 WHERE nrLancamento = @p0", locLancamento)
+                            locLancamento = locDados.Requisicao(locAlmoxarifado2, locRequisitante, "602", Today, locPapel, 1, 2.5D)
+                            Cadastros.Executa("UPDATE Movimento SET qtdeRequisitada = 2 WHERE nrLancamento = @p0", locLancamento)
+                            ' The same material in two warehouses: each warehouse's section holds its own.
+                            locEsperado = {"Almoxarifado: " & locAlmoxarifado & " - ALMOXARIFADO DE TESTE",
+                                           locPapel.ToString("000000") & " PAPEL A4 DE TESTE 5,00 3,00 2,00 0,00 5,00",
+                                           "TOTAL Almoxarifado " & locAlmoxarifado & " - ALMOXARIFADO DE TESTE 5,00",
+                                           "Almoxarifado: " & locAlmoxarifado2 & " - SEGUNDO ALMOXARIFADO DE TESTE",
+                                           locPapel.ToString("000000") & " PAPEL A4 DE TESTE 2,00 1,00 1,00 0,00 2,50",
+                                           "TOTAL Almoxarifado " & locAlmoxarifado2 & " - SEGUNDO ALMOXARIFADO DE TESTE 2,50",
+                                           "TOTAL GERAL 7,50"}
+
+                            locLinhas = Sessao.Imprime(Of frmRelatorioDemandaReprimida)(locMdi.mnuRDemandaReprimida, locMensagens,
+                                Sub(locForm)
+                                    locForm.optAnalitico.Value = True
+                                    locForm.optAgrupaMaterial.Value = True
+                                    Sessao.Digita(locForm, locForm.mskcdMaterial, CStr(locPapel), locForm.mskcdLocalReduzido)
+                                End Sub)
+                        End Sub)
+
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
+    End Sub
+
 End Class
