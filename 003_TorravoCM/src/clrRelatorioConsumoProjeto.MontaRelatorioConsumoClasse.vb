@@ -22,7 +22,7 @@ Partial Public Class clrRelatorioConsumoProjeto
         '   parDia          -> Indica dia de Consumo
 
         Dim i As Short
-        Dim k As Short
+        Dim k As Integer
         Dim wMascClassifProjeto As Short
         Dim wCurrMascClassifProjeto As Short
         Dim wProjeto As String = ""
