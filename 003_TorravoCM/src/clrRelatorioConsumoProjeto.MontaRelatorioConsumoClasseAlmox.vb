@@ -22,7 +22,7 @@ Partial Public Class clrRelatorioConsumoProjeto
 
         Dim intNiveis As Short
         Dim intCont As Short
-        Dim intContD As Short
+        Dim intContD As Integer
         Dim intNivelFimT As Short
         Dim strProjeto As String = ""
         Dim strProjetoD As String = ""
@@ -35,7 +35,7 @@ Partial Public Class clrRelatorioConsumoProjeto
         Dim strCabecalho As String = ""
         Dim strPresencaTotal As String = ""
         Dim dblTotalDia As Decimal
-        Dim intTotalLinhas As Short
+        Dim intTotalLinhas As Integer
         Dim strValorTotal As String = ""
         Dim strDsProjeto As New VB6FixedString(30)
         Dim strDsClassificacao As New VB6FixedString(30)
