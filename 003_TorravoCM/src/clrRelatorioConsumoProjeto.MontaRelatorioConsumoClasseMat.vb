@@ -14,7 +14,7 @@ Partial Public Class clrRelatorioConsumoProjeto
    ''' </summary>
    Public Sub MontaRelatorioConsumoClasseMat(ByVal snpParametro As VBLibrary.DAORecordset, ByVal parAgrupa As String, ByVal parDia As String)
       Dim linha As Short
-      Dim cont As Short
+      Dim cont As Integer
       Dim par_nivelFinal1 As Short
       Dim par_nivelFinal2 As Short
       Dim auxCdClassificacao1 As String = ""
