@@ -15,7 +15,7 @@ Partial Public Class clrRelatorioConsumoProjeto
         Dim vlAuxPrj As String = ""
         Dim vlAuxProjeto As String = ""
         Dim vlAuxPrimeiro As String = ""
-        Dim vlLinha As Short
+        Dim vlLinha As Integer
         Dim vlArrayRel() As typString
         Dim vlValor As Decimal
         Dim vlAlmoxa As Short
@@ -30,8 +30,8 @@ Partial Public Class clrRelatorioConsumoProjeto
         Dim vlDaMaterial As New VB6FixedString(23)
         Dim vlCdMaterial As New VB6FixedString(6)
         Dim vlVlItemStr As String = ""
-        Dim vlTamanhoArray As Short
-        Dim vlLinhaTotalAlmox As Short
+        Dim vlTamanhoArray As Integer
+        Dim vlLinhaTotalAlmox As Integer
         Dim vlQtdeRqt As Decimal
         Dim vlQtdeEnt As Decimal
         Dim vlQtdeDev As Decimal
