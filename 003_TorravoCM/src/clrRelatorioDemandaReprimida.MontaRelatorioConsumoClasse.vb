@@ -42,7 +42,7 @@ Partial Public Class clrRelatorioDemandaReprimida
         Dim varDSCLASSIFICACAO As New VB6FixedString(30)
         Dim textoAUXILIAR As String = ""
         Dim N1 As Short
-        Dim N2 As Short
+        Dim N2 As Integer
         Dim varSubTotalFinal As Short
         Dim varNumeroTracos As Short
 
