@@ -22,8 +22,8 @@ Partial Public Class clrRelatorioDemandaReprimida
     Public Sub MontaRelatorioConsumoClasseAlmox(ByVal snpParametro As VBLibrary.DAORecordset, _
                                                ByVal parAgrupa As String)
 
-        Dim intControle As Short
-        Dim Contador As Short
+        Dim intControle As Integer
+        Dim Contador As Integer
         Dim I As Short
         Dim Z As Short
         Dim intMascaraClasse As Short = Nothing
