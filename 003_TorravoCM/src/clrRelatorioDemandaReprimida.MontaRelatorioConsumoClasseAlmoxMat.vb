@@ -27,13 +27,13 @@ Partial Public Class clrRelatorioDemandaReprimida
     ' Holds the report lines. Index 1 is the grand total, and index 0 prints last.
     Dim pRegRelat() As typString
 
-    Dim iFim As Short, iInd As Short, s As String = "", sCab As String = ""
+    Dim iFim As Integer, iInd As Short, s As String = "", sCab As String = ""
     Dim sValor As String = ""
     Dim sDsLocalizacao As New VBLibrary.VB6FixedString(30)
     Dim sDsClassificacao As New VBLibrary.VB6FixedString(30)
     Dim sSoLeft As String = ""
     Dim iCdMaterial As Integer, nValorTotalMaterial As Decimal
-    Dim iCdAlmoxAnterior As Short, lPosAlmox As Short, nValorTotalAlmoxarifado As Decimal
+    Dim iCdAlmoxAnterior As Short, lPosAlmox As Integer, nValorTotalAlmoxarifado As Decimal
     glbSQL = supTiraMascara(glbMascClasse, iTamMascClas)
     ' nValor holds one running total per classification level, indexed 1 to iTamMascClas.
     ReDim nValor(iTamMascClas)
