@@ -20,7 +20,7 @@ Partial Public Class clrRelatorioDemandaReprimida
   ''' printed only at the end, so a cancel during the build prints nothing.
   ''' </summary>
   Public Sub MontaRelatorioConsumoClasseMat(snpParametro As DAORecordset, parAgrupa As String)
-    Dim intLinha As Short
+    Dim intLinha As Integer
     Dim intQtd As Short
     Dim i As Short, j As Short
     Dim strClass As String = "", strMat As String = ""
