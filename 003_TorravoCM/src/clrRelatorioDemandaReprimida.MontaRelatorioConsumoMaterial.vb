@@ -21,7 +21,7 @@ Partial Public Class clrRelatorioDemandaReprimida
 
     On Error GoTo TrataErro
 
-    Dim intTamanhoArray As Short
+    Dim intTamanhoArray As Integer
 
     Dim Código As String
     Dim CódigoAnterior As String
