@@ -26,7 +26,7 @@ Partial Public Class clrRelatorioDemandaReprimida
 
         On Error GoTo PROC_ERR
 
-        Dim i, j As Short
+        Dim i, j As Integer
         Dim mMaterAtu As String = ""
         Dim mLocalAux As String = ""
         Dim mMaterAux As String = ""
@@ -44,7 +44,7 @@ Partial Public Class clrRelatorioDemandaReprimida
 
         Dim mCdAlmoxAtu As Short
         Dim mMontSubAlmox As Decimal
-        Dim mLinTotAlmoxarifado As Short
+        Dim mLinTotAlmoxarifado As Integer
         Dim mAno_Reprimida As Integer
 
         If parAgrupa = "REQUISITANTE" Then
