@@ -111,7 +111,7 @@ Public Class clrConsultaHistoricoPreco
                 glbSQL = glbSQL & " AND (Produto.inBloqueio = 0 OR Produto.inBloqueio IS NULL)"
             End If
 
-            If mskcdMaterial.Text <> "" Then
+            If mskcdMaterial.Text <> "" AndAlso Val(mskcdMaterial.Text) <> 0 Then
                 glbSQL = glbSQL & " AND Movimento.cdMaterial = " & CLng(mskcdMaterial.Text)
             End If
 
@@ -167,7 +167,7 @@ Public Class clrConsultaHistoricoPreco
                     glbSQL = glbSQL & " AND (Produto.inBloqueio = 0 OR Produto.inBloqueio IS NULL)"
                 End If
 
-                If mskcdMaterial.Text <> "" Then
+                If mskcdMaterial.Text <> "" AndAlso Val(mskcdMaterial.Text) <> 0 Then
                     glbSQL = glbSQL & " AND Movimento.cdMaterial = " & CLng(mskcdMaterial.Text)
                 End If
 
