@@ -26,4 +26,37 @@ Public Class RelatorioFornecedorTests
         Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
+    <Fact>
+    Public Sub AnaliticoNaoRepeteContatoEEnderecoDoFornecedorAnterior()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            Dim locPrimeiro = locDados.Fornecedor("PAPELARIA DE TESTE")
+                            Dim locSegundo = locDados.Fornecedor("DISTRIBUIDORA DE TESTE")
+                            Dim locPais = locDados.Endereco()
+                            Cadastros.Executa("INSERT INTO EnderecoFornecedor (cdFornecedor, cdPais, cdUF, cdMunicipio, cdLogradouro, nrSegmento, nrImovel, dsComplementoLogradouro) VALUES (@p0, @p1, 1, 1, 1, 1, '100', 'SALA 2')", locPrimeiro, locPais)
+                            For Each locTipo In {1, 2}
+                                If Cadastros.Valor("SELECT 1 FROM TipoContato WHERE cdTipoContato = @p0", locTipo) Is Nothing Then
+                                    locDados.Lembra("cdTipoContato", locTipo)
+                                    Cadastros.Executa("INSERT INTO TipoContato (cdTipoContato, inPadrao) VALUES (@p0, 'N')", locTipo)
+                                End If
+                            Next
+                            Cadastros.Executa("INSERT INTO ContatosFornecedor (cdFornecedor, cdTipoContato, dsNumDescContato, nmPessoaContato) VALUES (@p0, 1, '2133334444', 'MARIA DE TESTE')", locPrimeiro)
+                            Cadastros.Executa("INSERT INTO ContatosFornecedor (cdFornecedor, cdTipoContato, dsNumDescContato, nmPessoaContato) VALUES (@p0, 2, '2133335555', 'MARIA DE TESTE')", locPrimeiro)
+
+                            locLinhas = Sessao.Imprime(Of frmRelatorioFornecedor)(locMdi.mnuRFornecedor, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskcdFornecedorInicial, CStr(locPrimeiro), locForm.mskcdFornecedorFinal, CStr(locSegundo),
+                                                    locForm.optFornecedorNumerico)
+                                    locForm.optNivelAnalitico.Checked = True
+                                End Sub)
+                        End Sub)
+
+        Sessao.ConfereImpressao({"NÃO 2133334444 2133335555 MARIA DE TESTE",
+                                 "R. LOGRADOURO DE TESTE SALA 2 20000-000 BAIRRO DE TESTE",
+                                 "MUNICIPIO DE TESTE ET PAIS DE TESTE",
+                                 "NÃO",
+                                 "Quantidade Listada: 2"}, locLinhas, locMensagens)
+    End Sub
+
 End Class
