@@ -46,4 +46,34 @@ Public Class RelatorioMaterialFornecedorTests
         Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
     End Sub
 
+    <Fact>
+    Public Sub ImprimeOTotalDeCadaFornecedor()
+        Dim locLinhas As List(Of String) = Nothing
+        Dim locEsperado As String() = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            Dim locAlmoxarifado = locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locPapelaria = locDados.Fornecedor("PAPELARIA DE TESTE")
+                            locDados.Fornece(locPapelaria, locPapel)
+                            locDados.Nota(locAlmoxarifado, locPapelaria, "501", Today, locPapel, 10, 2.5D)
+                            Dim locDistribuidora = locDados.Fornecedor("DISTRIBUIDORA DE TESTE")
+                            locDados.Fornece(locDistribuidora, locPapel)
+                            locDados.Nota(locAlmoxarifado, locDistribuidora, "503", Today, locPapel, 2, 3D)
+                            locEsperado = {"Fornecedor: " & locPapelaria & " - PAPELARIA DE TESTE",
+                                           "Total por Fornecedor: 25,00",
+                                           "Fornecedor: " & locDistribuidora & " - DISTRIBUIDORA DE TESTE",
+                                           "Total por Fornecedor: 6,00",
+                                           "Total Geral: 31,00"}
+
+                            locLinhas = Sessao.Imprime(Of frmRelatorioMaterialFornecedor)(locMdi.mnuRMaterialF, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskcdFornecedorInicial, CStr(locPapelaria),
+                                                    locForm.mskcdFornecedorFinal, CStr(locDistribuidora), locForm.mskcdProduto)
+                                End Sub)
+                        End Sub)
+
+        Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
+    End Sub
+
 End Class
