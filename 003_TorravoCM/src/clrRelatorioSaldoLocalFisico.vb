@@ -286,6 +286,7 @@ problema:
                 glbSQL = glbSQL & "ORDER BY LocalFisico.cdLocalFisico DESC, SaldoLocalFisico.cdMaterial DESC"
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, rdbLocFisico) Then
+                    rdbAlmoxarifado.Close()
                     Exit Function
                 End If
                 ' A warehouse that returns no rows adds nothing; the others are still listed.
@@ -303,6 +304,7 @@ problema:
             If VBLibrary.VB6ArrayMethods.UBound6(locLocalFisico, 1) <= 1 Then
                 supSMsgBox(("Não há saldo para este material!"), vbExclamation)
                 supLimpaForm(MyBase.Form)
+                rdbAlmoxarifado.Close()
                 Exit Function
             End If
             ' The default cursor is shown while the report is being initialised. The hourglass
@@ -526,11 +528,13 @@ problema:
 
                 If rdbLocFisico.EOF Then
                     supSMsgBox("Local Físico não cadastrado!", vbExclamation)
+                    rdbLocFisico.Close()
                     supVoltaCampo(txtcdLocalFisico)
                     Exit Sub
                 End If
 
                 lbldsLocalFisico.Caption = rdbLocFisico("dsLocalFisico").Value
+                rdbLocFisico.Close()
             End If
         Catch
             supSMsgBox(supRetornaErroTraduzido([Err], True), vbCritical)
