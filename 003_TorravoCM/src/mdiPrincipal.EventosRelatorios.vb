@@ -342,9 +342,9 @@ Partial Class mdiPrincipal
 
 Tratar_Erro:
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
-        ' Resume runs the failing statement again, not the one after it, so the message is shown
-        ' each time that statement fails.
-        Resume
+        ' Resume Next continues with the statement after the failing one, so the message is shown
+        ' once for each failing statement.
+        Resume Next
 
     End Sub
 
