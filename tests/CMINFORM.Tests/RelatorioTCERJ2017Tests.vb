@@ -109,4 +109,26 @@ Public Class RelatorioTCERJ2017Tests
         Assert.Equal("CICRANO DE TAL", locNome)
     End Sub
 
+    ''' <summary>An exercise after this year: Imprime refuses it again and prints no document.</summary>
+    <Fact>
+    Public Sub NaoImprimeModelo17DeExercicioFuturo()
+        Dim locRelatorio As List(Of String) = Nothing
+        Dim locMensagens As String() = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            ComRodapes(Sub()
+                                           Sessao.Entidade(locDados, "RJ", locMdi.mnuTCERJ_2017)
+                                           locDados.Almoxarifado("ALMOXARIFADO DE TESTE")
+                                           locRelatorio = Sessao.Imprime(Of frmRelatorioTCERJ2017)(locMdi.mnuTCERJ_2017, locMensagens,
+                                               Sub(locForm)
+                                                   Sessao.Preenche(locForm, locForm.mskModelo21Exercicio, CStr(Today.Year + 1),
+                                                                   locForm.mskModelo21UnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                                   locForm.mskModelo21AutenticacaoNome)
+                                               End Sub)
+                                       End Sub)
+                        End Sub)
+
+        Assert.Equal({"Ano do Exercício inválido."}, locMensagens.Distinct())
+        Assert.Empty(locRelatorio)
+    End Sub
+
 End Class
