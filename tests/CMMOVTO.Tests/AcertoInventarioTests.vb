@@ -1,3 +1,4 @@
+Imports System.Windows.Forms
 Imports Xunit
 
 ''' <summary>
@@ -80,6 +81,36 @@ Public Class AcertoInventarioTests
                                       locTela.Close()
                                       Assert.Equal({locMaterial & "|10|25|2.5"}, Cadastros.Saldos(locAlmox))
                                       Assert.Equal({"9|3|2.5"}, Cadastros.Linhas("SELECT cdOperacao, qtdeSaida, vlCustoItem FROM MovimentoEstorno WHERE cdAlmoxarifado = @p0", locAlmox))
+                                  End Using
+                              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub GivesALotTypedInTheGridTheDatesItHasInAnotherStoreroom()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens()
+                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                      Dim locOutro As Integer = locCadastros.Almoxarifado()
+                                      Dim locMaterial As Integer = locCadastros.Material(locCadastros.Unidade())
+                                      locCadastros.Saldo(locOutro, locMaterial, 10, 2.5D)
+                                      locCadastros.Saldo(locAlmox, locMaterial, 4, 2.5D)
+                                      locCadastros.Lote(locOutro, locMaterial, "L1", Today.AddYears(1), 10)
+                                      Dim locMotivo As Integer = locCadastros.Motivo()
+                                      Dim locTela = Abre()
+                                      ' 6 counted where 4 were, all of them of lot L1, known in the other storeroom.
+                                      Acerto(locTela, locAlmox, "", locMotivo, locMaterial)
+                                      Cadastros.Digita(locTela, locTela.mskAlterarSaldo, "6", locTela.trgMaterial)
+                                      Dim locGrade = Telas.Grade(locTela, "trgMaterial")
+                                      Telas.Tecla(locGrade, Keys.Insert)
+                                      Telas.DigitaCelula(locGrade, 1, 1, "L1")
+                                      Telas.DigitaCelula(locGrade, 1, 6, "6")
+                                      Telas.Clica(locTela, "Grava")
+                                      Assert.Equal({"Acerto de Inventário gravado sob o número 1/" & Today.Year & "."}, locMensagens.Textos)
+                                      locTela.Close()
+
+                                      Assert.Equal({"L1|" & Today.AddYears(1).ToString("dd/MM/yyyy") & "|" & Today.AddYears(1).AddYears(-1).ToString("dd/MM/yyyy") & "|6"},
+                                                   Cadastros.Linhas("SELECT nrLote, dtValidade, DATA_FABRICACAO, sldQuantidade FROM MaterialVencimento WHERE cdAlmoxarifado = @p0", locAlmox))
+                                      Assert.Equal({locMaterial & "|6|15|2.5"}, Cadastros.Saldos(locAlmox))
                                   End Using
                               End Sub)
     End Sub
