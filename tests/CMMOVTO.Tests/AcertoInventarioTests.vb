@@ -115,4 +115,24 @@ Public Class AcertoInventarioTests
                               End Sub)
     End Sub
 
+    <Fact>
+    Public Sub PrintsACountAboveTheBalanceAsAnEntry()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens(DialogResult.Yes)
+                                      ' Acertos print on the two-copy form.
+                                      locCadastros.Parametro("inImprimeAcerto", 2)
+                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                      Dim locMaterial As Integer = locCadastros.Materiais(locAlmox, {9, 2.5D})(0)
+                                      Dim locMotivo As Integer = locCadastros.Motivo()
+                                      Dim locTela = Abre()
+                                      ' 10 counted where 9 were: an entry of 1, printed with its line.
+                                      Acerto(locTela, locAlmox, "", locMotivo, locMaterial)
+                                      Cadastros.Digita(locTela, locTela.mskAlterarSaldo, "10", locTela.trgMaterial)
+                                      Telas.Clica(locTela, "Grava")
+                                      Assert.Equal({"Acerto de Inventário gravado sob o número 1/" & Today.Year & ".", "Deseja imprimir o acerto de inventário? "}, locMensagens.Textos)
+                                      locTela.Close()
+                                  End Using
+                              End Sub)
+    End Sub
+
 End Class
