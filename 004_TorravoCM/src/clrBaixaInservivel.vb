@@ -505,6 +505,7 @@ Saida:
                 locQuery.Append(" FROM Movimento M")
                 locQuery.Append(" INNER JOIN Almoxarifado A ON (A.cdAlmoxarifado = M.cdAlmoxarifado)")
                 locQuery.Append(" WHERE M.cdAlmoxarifado = {0}", mskcdAlmoxarifado.Text)
+                locQuery.Append(" ORDER BY M.dtMovimento")
                 locQuery.Open("", -1)
 
                 If locQuery.HasRecords Then
