@@ -519,10 +519,12 @@ trata_erro:
             Case 1
                 Resume
             Case 2
+                supRollback()
                 VB6Methods.DoEvents6()
                 Call supLimpaForm(Me.Form)
                 Exit Sub
             Case Else
+                supRollback()
                 GoTo canc_prog
         End Select
 
