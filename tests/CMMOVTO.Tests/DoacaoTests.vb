@@ -36,6 +36,17 @@ Public Class DoacaoTests
         End Using
     End Function
 
+    ''' <summary>Types the donation's nota again (the screen shows it) and reverses it, giving parJustificativa.</summary>
+    Private Shared Sub Estorna(parAlmox As Integer, parFornecedor As Integer, parCFOP As Integer, parJustificativa As String)
+        Using New Mensagens()
+            Dim locTela = AbreDoacao(parAlmox, parFornecedor, parCFOP)
+            Using New DadosEstorno(parJustificativa)
+                Telas.Clica(locTela, "Estorna")
+            End Using
+            locTela.Close()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub RecordsTheDonationOfTwoMaterials()
         Programa.ComCadastros(Sub(locCadastros)
@@ -90,6 +101,25 @@ Public Class DoacaoTests
                                       locTela.Close()
                                       Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM NotaFiscal WHERE cdAlmoxarifado = @p0", locAlmox)))
                                   End Using
+                              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EachReversalOfANotaGivenAgainKeepsItsOwnReason()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locMateriais = locCadastros.Materiais(locAlmox, {10, 2.5D}, {})
+                                  Dim locCFOP As Integer = locCadastros.CFOP()
+                                  Dim locDoador As Integer = locCadastros.Fornecedor()
+                                  ' The nota is given, reversed, given again as before and reversed again.
+                                  Doa(locAlmox, locDoador, locCFOP, locMateriais(0), locMateriais(1))
+                                  Estorna(locAlmox, locDoador, locCFOP, "Primeiro estorno")
+                                  Doa(locAlmox, locDoador, locCFOP, locMateriais(0), locMateriais(1))
+                                  Estorna(locAlmox, locDoador, locCFOP, "Segundo estorno")
+
+                                  Assert.Equal({locMateriais(0) & "|Primeiro estorno", locMateriais(1) & "|Primeiro estorno", locMateriais(0) & "|Segundo estorno", locMateriais(1) & "|Segundo estorno"},
+                                               Cadastros.Linhas("SELECT cdMaterial, dsJustificativaEstorno FROM MovimentoEstorno WHERE cdAlmoxarifado = @p0 AND cdOperacao = 7 ORDER BY dsJustificativaEstorno, cdMaterial", locAlmox))
+                                  Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM NotaFiscal WHERE cdAlmoxarifado = @p0", locAlmox)))
                               End Sub)
     End Sub
 
