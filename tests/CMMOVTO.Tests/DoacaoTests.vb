@@ -123,4 +123,16 @@ Public Class DoacaoTests
                               End Sub)
     End Sub
 
+    <Fact>
+    Public Sub ValuesEachMaterialsPlaceAtItsNewBalance()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locMateriais = locCadastros.Materiais(locAlmox, {10, 2.5D}, {})
+                                  ' The first already has 10 (25,00) at its place: 14 at the new average cost 2,6429; the second's place starts with what comes.
+                                  Assert.Empty(Doa(locAlmox, locCadastros.Fornecedor(), locCadastros.CFOP(), locMateriais(0), locMateriais(1)))
+                                  Assert.Equal({locMateriais(0) & "|14|37", locMateriais(1) & "|2|10"},
+                                               Cadastros.Linhas("SELECT cdMaterial, sldQuantidade, sldValor FROM SaldoLocalFisico WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox))
+                              End Sub)
+    End Sub
+
 End Class
