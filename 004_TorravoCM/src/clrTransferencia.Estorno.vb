@@ -443,6 +443,7 @@ Partial Public Class clrTransferencia
         ' or the future-transfer stockroom when optFutura is set.
         If Not funExcluiTransferencia(locMaterial, locTranLocalFisico, locParAlmox, CShort(mskcdAlmoxarifado.Text), mskdtMovimento.Text, txtnrDocumento.Text) Then
             supRollback()
+            GoTo Fim
         End If
         ' Single quotes in the document number are doubled so it fits the quoted SQL literal.
         glbSQL = "DELETE FROM SolicitacaoTransferencia where nrTransfenvio = '" & Replace(txtnrDocumento.Text, "'", "''") & "'"
