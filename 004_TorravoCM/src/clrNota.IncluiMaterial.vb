@@ -49,6 +49,7 @@ Partial Public Class clrNota
                 If Not funOperacaoMatrizLoteLocal(1, mskcdMaterial.Text, locLoteLocal) Then Exit Sub
 
                 ReDim glbLoteMaterial(0)
+                Dim locVencimentoAnterior As Array = If(locMaterialVencimento Is Nothing, Nothing, DirectCast(locMaterialVencimento.Clone(), Array))
                 For locIndice = 1 To UBound6(locMaterialVencimento, 1)
                     If locMaterialVencimento(locIndice).cdMaterial = mskcdMaterial.Text Then
 
@@ -129,7 +130,10 @@ Partial Public Class clrNota
 
                 glbdtMovimento = Nothing
 
-                If Not funChamaJanelaVencimento("", "ENTRADA", mskdtMovimento.FormattedText, txtqtdeMaterial.Text, inLocalFisico, False) Then Exit Sub
+                If Not funChamaJanelaVencimento("", "ENTRADA", mskdtMovimento.FormattedText, txtqtdeMaterial.Text, inLocalFisico, False) Then
+                    If locVencimentoAnterior IsNot Nothing Then Array.Copy(locVencimentoAnterior, locMaterialVencimento, locVencimentoAnterior.Length)
+                    Exit Sub
+                End If
 
                 'MONTA A MATRIZ COM OS LOTES E LOCAIS FÍSICOS DO MATERIAL NA DATA DO MOVIMENTO
                 If Not funOperacaoMatrizLoteLocal(0, mskcdMaterial.Text, locLoteLocal) Then Exit Sub
