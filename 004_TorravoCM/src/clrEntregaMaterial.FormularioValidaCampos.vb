@@ -446,8 +446,9 @@ Partial Public Class clrEntregaMaterial
 			If KeyAscii = 13 Then
 				modRotinas.SendKeys("{TAB}", False)
 
-			' Reaching 14 characters moves on to the next field without pressing Enter.
-			ElseIf VB6Methods.Len6(mskcdMaterial.Text) = 14 Then
+			' The text is read before this key is added, so a printable key on 13 characters
+			' completes the 14-character code and moves on to the next field without pressing Enter.
+			ElseIf KeyAscii >= 32 AndAlso VB6Methods.Len6(mskcdMaterial.Text) = 13 Then
 				modRotinas.SendKeys("{TAB}", False)
 			End If
 
