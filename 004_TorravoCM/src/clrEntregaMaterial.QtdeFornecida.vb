@@ -70,6 +70,9 @@ Partial Public Class clrEntregaMaterial
                 '===================================================================================
                 If lincVencimento Then
 
+                    Dim locMaterialVencimentoAnterior() As [AS].Comum.glbTabMaterial = locMaterialVencimento.Clone()
+                    Dim locLoteLocalAnterior() As [AS].Comum.glbTabMaterial = locLoteLocal.Clone()
+
                     '====================================================================================
                     '== Recupera os vencimentos ja cadastrados na matriz global                        ==
                     '====================================================================================
@@ -182,6 +185,8 @@ Partial Public Class clrEntregaMaterial
                     [AS].Comum.modXLIB.glbInControleVenc = False
 
                     If Not modCMVENLOC.funChamaJanelaVencimento("", "SAIDA", mskdtMovimento.FormattedText, txtqtdeFornecida.Text, lincLocalFisico, True) Then
+                        locMaterialVencimento = locMaterialVencimentoAnterior
+                        locLoteLocal = locLoteLocalAnterior
                         SULibrary.supVoltaCampo(txtqtdeFornecida)
                         Exit Sub
                     End If
@@ -217,6 +222,8 @@ Partial Public Class clrEntregaMaterial
                     '== Limpa array de localização do material                                          ==
                     '====================================================================================
                     ReDim glbLocalFisico(0)
+
+                    Dim locMaterialLocalFisicoAnterior() As typMaterialLocalFisico = locMaterialLocalFisico.Clone()
 
                     For locIndice = 1 To UBound6(locMaterialLocalFisico, 1)
                         If locMaterialLocalFisico(locIndice).cdMaterial = mskcdMaterial.Text Then
@@ -352,7 +359,7 @@ Partial Public Class clrEntregaMaterial
                         glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & glbLocalFisico(locIndice).cdLocalFisicoReduzido
                         glbSQL = glbSQL & " AND dtMovimento >=#" & Format6(mskdtMovimento.FormattedText, "mm/dd/yyyy", 0, 0) & "#"
                         glbSQL = glbSQL & " AND (qtdeEntrada  > 0 OR qtdeSaida > 0)"
-                        glbSQL = glbSQL & " AND (sldQuantidade - (" & funConvNumAmericano(CDec(If(glbLocalFisico(locIndice).qtdeMaterialAnterior = "", 0, glbLocalFisico(locIndice).qtdeMaterialAnterior)) - CDec(If(glbLocalFisico(locIndice).qtdeMaterial = "", 0, glbLocalFisico(locIndice).qtdeMaterial))) & ")) < 0"
+                        glbSQL = glbSQL & " AND (sldQuantidade - (" & funConvNumAmericano(CDec(If(glbLocalFisico(locIndice).qtdeMaterial = "", 0, glbLocalFisico(locIndice).qtdeMaterial)) - CDec(If(glbLocalFisico(locIndice).qtdeMaterialAnterior = "", 0, glbLocalFisico(locIndice).qtdeMaterialAnterior))) & ")) < 0"
 
                         If Not SULibrary.supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpTable, glbPlataforma, snpxRef) Then
                             SULibrary.supVoltaCampo(txtqtdeFornecida)
@@ -367,6 +374,7 @@ Partial Public Class clrEntregaMaterial
                                             & "ficaria negativo em " & Format6(snpxRef("dtMovimento").Value, "dd/mm/yyyy", 0, 0), vbExclamation)
 
                             snpxRef.Close()
+                            locMaterialLocalFisico = locMaterialLocalFisicoAnterior
                             SULibrary.supVoltaCampo(txtqtdeFornecida)
 
                             Exit Sub
