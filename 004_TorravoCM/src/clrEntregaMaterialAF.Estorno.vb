@@ -544,12 +544,14 @@ Err_Cancela:
 
 Err_Handler:
 
-        ' A result of 1 retries the failing statement. A result of 2 clears the form and leaves.
-        ' Any other value falls through into Err_Critico, which rolls back.
+        ' A result of 1 retries the failing statement. A result of 2 rolls back, clears the form
+        ' and leaves. Any other value falls through into Err_Critico, which rolls back.
         Select Case supVerificaErro(Err)
             Case 1
                 Resume
             Case 2
+                On Error Resume Next
+                Call supRollback()
                 DoEvents6()
                 Call supLimpaForm(Form)
                 Exit Sub
