@@ -13,13 +13,14 @@ Public Class EntregaMaterialTests
     ''' <summary>
     ''' Types the delivery of the quantities given for the requisition's materials and records it;
     ''' returns the screen's messages (and adds the item grid's lines, as shown before recording, to parGrade).
+    ''' The receipt number is the one typed (parRecibo), or none.
     ''' </summary>
     Friend Shared Function Entrega(parAF As Boolean, parAlmox As Integer, parRequisicao As String, parMateriais As Integer(), parQuantidades As Integer(),
-                                   Optional parGrade As List(Of String) = Nothing) As List(Of String)
+                                   Optional parGrade As List(Of String) = Nothing, Optional parRecibo As String = "") As List(Of String)
         Using locMensagens As New Mensagens(DialogResult.No)
             Dim locTela As Object = Telas.Abre(If(parAF, "mnuEntregaAFcetil", "mnuEntrega"))
             Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(parAlmox), locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
-                               locTela.txtnrRequisicao, parRequisicao, locTela.txtnrRecibo, "", locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"),
+                               locTela.txtnrRequisicao, parRequisicao, locTela.txtnrRecibo, parRecibo, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"),
                                locTela.mskcdMaterial)
             For i As Integer = 0 To parMateriais.Length - 1
                 Cadastros.Preenche(locTela, locTela.mskcdMaterial, CStr(parMateriais(i)), locTela.txtqtdeFornecida, CStr(parQuantidades(i)),
@@ -75,6 +76,52 @@ Public Class EntregaMaterialTests
                                      Assert.Equal({locMateriais(0) & "|2|8", locMateriais(1) & "|4|6"},
                                                   Cadastros.Linhas("SELECT cdMaterial, qtdeFornecida, sldQuantidade FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1 AND nrRecibo = @p1 ORDER BY cdMaterial", locAlmox, locRecibo))
                                      Assert.Equal({locMateriais(0) & "|8|20|2.5", locMateriais(1) & "|6|15|2.5"}, Cadastros.Saldos(locAlmox))
+                                 End Using
+                             Finally
+                                 RequisicaoTests.SemIntegracaoAF()
+                             End Try
+                         End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A short delivery counts its requisition once as pending for the material left short
+    ''' (Saldo.qtdeRequisicaoPendente), and none for a material delivered in full; a later delivery
+    ''' in full of another requisition leaves the count as it was.
+    ''' </summary>
+    <Fact>
+    Public Sub CountsAShortDeliveryOnceAsPending()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locMateriais = locCadastros.Materiais(locAlmox, {10D, 2.5D}, {10D, 2.5D})
+                                  locCadastros.Parametro("inRequisicaoPendente", -1)
+                                  Dim locRequisicao As String = RequisicaoTests.DigitaRequisicao(False, locAlmox, locCadastros.Orgao(), locCadastros.Projeto(), locMateriais, {3, 4})
+                                  Dim locPendentes As Func(Of List(Of String)) = Function() Cadastros.Linhas("SELECT cdMaterial, qtdeRequisicaoPendente FROM Saldo WHERE cdAlmoxarifado = @p0 ORDER BY cdMaterial", locAlmox)
+
+                                  Assert.StartsWith("Recibo de Entrega gravado sob número ", Entrega(False, locAlmox, locRequisicao, locMateriais, {2, 4}).Single())
+                                  Assert.Equal({locMateriais(0) & "|1", locMateriais(1) & "|0"}, locPendentes())
+                                  locRequisicao = RequisicaoTests.DigitaRequisicao(False, locAlmox, locCadastros.Orgao(), locCadastros.Projeto(), locMateriais, {1, 1})
+                                  Assert.StartsWith("Recibo de Entrega gravado sob número ", Entrega(False, locAlmox, locRequisicao, locMateriais, {1, 1}).Single())
+                                  Assert.Equal({locMateriais(0) & "|1", locMateriais(1) & "|0"}, locPendentes())
+                              End Sub)
+    End Sub
+
+    ''' <summary>The AF delivery screen takes a receipt number typed without its year (numbering by year) as that number of the movement's year.</summary>
+    <Fact>
+    Public Sub AFDeliveryTakesAReceiptNumberTypedWithoutItsYear()
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Try
+                                 Using locCadastros As New Cadastros()
+                                     Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                     Dim locMateriais = locCadastros.Materiais(locAlmox, {10D, 2.5D}, {10D, 2.5D})
+                                     RequisicaoTests.IntegracaoAF(locCadastros, locMateriais)
+                                     locCadastros.Parametro("inRequisicaoPendente", -1)
+                                     Dim locRequisicao As String = RequisicaoTests.DigitaRequisicao(True, locAlmox, locCadastros.Orgao(), locCadastros.Projeto(), locMateriais, {3, 4})
+
+                                     Dim locRecibo As String = "7/" & Today.Year
+                                     Assert.Contains("Recibo número " & locRecibo & " gravado.", Entrega(True, locAlmox, locRequisicao, locMateriais, {2, 4}, Nothing, "7"))
+                                     Assert.Equal({locMateriais(0) & "|2", locMateriais(1) & "|4"},
+                                                  Cadastros.Linhas("SELECT cdMaterial, qtdeFornecida FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1 AND nrRecibo = @p1 ORDER BY cdMaterial", locAlmox, locRecibo))
                                  End Using
                              Finally
                                  RequisicaoTests.SemIntegracaoAF()
