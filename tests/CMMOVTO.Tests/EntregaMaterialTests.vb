@@ -129,4 +129,39 @@ Public Class EntregaMaterialTests
                          End Sub)
     End Sub
 
+    ''' <summary>Reversing an AF receipt stamps its justification on its own archived movements (MovimentoEstorno), not on those of the requisition's receipt reversed before.</summary>
+    <Fact>
+    Public Sub AFReversalOfASecondReceiptKeepsTheFirstReversalsJustification()
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Try
+                                 Using locCadastros As New Cadastros()
+                                     Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                     Dim locMateriais = locCadastros.Materiais(locAlmox, {10D, 2.5D}, {10D, 2.5D})
+                                     RequisicaoTests.IntegracaoAF(locCadastros, locMateriais)
+                                     locCadastros.Parametro("inRequisicaoPendente", -1)
+                                     Dim locRequisicao As String = RequisicaoTests.DigitaRequisicao(True, locAlmox, locCadastros.Orgao(), locCadastros.Projeto(), locMateriais, {3, 4})
+                                     Entrega(True, locAlmox, locRequisicao, locMateriais, {1, 1}, Nothing, "1")
+                                     Entrega(True, locAlmox, locRequisicao, locMateriais, {1, 1}, Nothing, "2")
+
+                                     For Each locRecibo In {"1", "2"}
+                                         Using locMensagens As New Mensagens(DialogResult.Yes)
+                                             Dim locTela As Object = Telas.Abre("mnuEntregaAFcetil")
+                                             Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox), locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
+                                                                locTela.txtnrRequisicao, locRequisicao, locTela.txtnrRecibo, locRecibo & "/" & Today.Year, locTela.mskdtEmissao)
+                                             Using New DadosEstorno("Estorno do recibo " & locRecibo)
+                                                 Telas.Clica(locTela, "Estorna")
+                                             End Using
+                                             locTela.Close()
+                                         End Using
+                                     Next
+                                     Assert.Equal({"1/" & Today.Year & "|Estorno do recibo 1", "2/" & Today.Year & "|Estorno do recibo 2"},
+                                                  Cadastros.Linhas("SELECT DISTINCT nrRecibo, dsJustificativaEstorno FROM MovimentoEstorno WHERE cdAlmoxarifado = @p0 ORDER BY nrRecibo", locAlmox))
+                                 End Using
+                             Finally
+                                 RequisicaoTests.SemIntegracaoAF()
+                             End Try
+                         End Sub)
+    End Sub
+
 End Class
