@@ -87,8 +87,8 @@ Partial Public Class clrGerenciaNFE
             glbSQL = glbSQL & " AND NOTA_ELETRONICA.DT_EMISSAO <= " & supRetornaDataSQL(mskDtEmissao1.Text)
         End If
 
-        If Val(mskNrProtocolo.Text) > 0 Then
-            glbSQL = glbSQL & " AND NOTA_ELETRONICA.NR_PROTOCOLO = " & Val(mskNrProtocolo.Text)
+        If Trim(mskNrProtocolo.Text) <> "" Then
+            glbSQL = glbSQL & " AND NOTA_ELETRONICA.CD_NFSE_VERIFICACAO = '" & Replace(Trim(mskNrProtocolo.Text), "'", "''") & "'"
         End If
 
         If mskDtImportacao0.Text <> "" Then
