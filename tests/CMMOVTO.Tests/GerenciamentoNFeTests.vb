@@ -33,6 +33,23 @@ Public Class GerenciamentoNFeTests
         Programa.ProcessaEventos()
     End Sub
 
+    ''' <summary>Writes an NFS-e received and imported with critiques (situation 10) with its verification code, as the import leaves it.</summary>
+    Private Shared Sub NFSe(parFornecedor As Integer, parNumero As String, parVerificacao As String)
+        SULibrary.modSUSQL.supExecutaParametros("INSERT INTO NFSE (NR_NFSE, CD_NFSE_VERIFICACAO, NR_CPF_CNPJ_PRESTADOR, DS_RAZAO_SOCIAL_PRESTADOR, DT_EMISSAO, VL_SERVICOS, NR_RPS, SERIE_RPS," &
+                                                " FK_NFSE_TIPO, FK_NFE_NFSE_SITUACAO, CD_FORNECEDOR, DT_RECEBIMENTO, DT_IMPORTACAO) VALUES (@p0, @p1, '11222333000181', 'Prestador de teste', @p2, 10, @p0, '1', 1, 10, @p3, @p2, @p2)",
+                                                parNumero, parVerificacao, Today, parFornecedor)
+    End Sub
+
+    ''' <summary>The lines of the report last shown (the printing stand-in's window), trimmed, runs of blanks made one; the window is closed. Empty when none is shown.</summary>
+    Private Shared Function Relatorio() As List(Of String)
+        Programa.ProcessaEventos()
+        Dim locJanela = System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().LastOrDefault(Function(f) f.Text.StartsWith("RELATORIO_"))
+        If locJanela Is Nothing Then Return New List(Of String)
+        Dim locTexto As String = locJanela.Controls.OfType(Of System.Windows.Forms.TextBox)().First().Text
+        locJanela.Close()
+        Return locTexto.Split({vbCrLf}, StringSplitOptions.None).Select(Function(l) Text.RegularExpressions.Regex.Replace(l.Trim(), " {2,}", " ")).ToList()
+    End Function
+
     <Fact>
     Public Sub DiscardsTwoNFeWithTheirReason()
         Programa.ComCadastros(Sub(locCadastros)
@@ -73,6 +90,60 @@ Public Class GerenciamentoNFeTests
                                           Descarta(locTela, "Motivo de teste")
                                           locTela.Close()
                                           Assert.Equal({"O documento está vinculado a uma nota de compra e não pode ser descartado."}, locMensagens.Textos)
+                                          Assert.Equal({"10|"}, Cadastros.Linhas("SELECT FK_NFE_NFSE_SITUACAO, DT_DESCARTE FROM NFE WHERE PKID = @p0", locPkid))
+                                      Finally
+                                          SULibrary.modSUSQL.supExecutaParametros("DELETE FROM NFE WHERE CD_FORNECEDOR = @p0", locFornecedor)
+                                      End Try
+                                  End Using
+                              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ListsAndPrintsTheNFSeOfAnAlphanumericVerificationCode()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens()
+                                      Dim locFornecedor As Integer = locCadastros.Fornecedor()
+                                      Try
+                                          NFSe(locFornecedor, "601", "AB12CD")
+                                          NFSe(locFornecedor, "602", "XY34ZW")
+                                          Dim locTela = DirectCast(Telas.Abre("mnuGerNF"), Torravo.CM.frmGerenciaNFE)
+                                          locTela.optTpDocumento1.Checked = True
+                                          Programa.ProcessaEventos()
+                                          locTela.cboTpNFE_NFSE.SelectedIndex = locTela.cboTpNFE_NFSE.FindStringExact("Todos")
+                                          Programa.ProcessaEventos()
+                                          Telas.Digita(locTela, "mskNrProtocolo", "AB12CD")
+                                          Telas.Clica(locTela, "Consulta")
+                                          Dim locListadas = Telas.Celulas(Telas.Grade(locTela, "trgDocumentos")).Select(Function(l) l.Split("|"c)(3)).ToList()
+                                          Telas.Clica(locTela, "Imprime")
+                                          Dim locLinhas = Relatorio()
+                                          locTela.Close()
+                                          Assert.Empty(locMensagens.Textos)
+                                          Assert.Equal({"601"}, locListadas)
+                                          Assert.Contains("Código de Verificação...: AB12CD", locLinhas)
+                                          ' The provider, date, code, RPS, series and value of the NFS-e of that code alone.
+                                          Assert.Equal({"Prestador de teste " & Today.ToString("dd/MM/yyyy") & " AB12CD 601 1 10,00"}, locLinhas.Where(Function(l) l.StartsWith("Prestador de teste")))
+                                      Finally
+                                          SULibrary.modSUSQL.supExecutaParametros("DELETE FROM NFSE WHERE CD_FORNECEDOR = @p0", locFornecedor)
+                                      End Try
+                                  End Using
+                              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub OpensNoReasonWhenNoNFeIsChecked()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens()
+                                      Dim locFornecedor As Integer = locCadastros.Fornecedor()
+                                      locCadastros.Motivo()
+                                      Try
+                                          Dim locPkid As Integer = NFe(locFornecedor, "506")
+                                          Dim locTela = Consulta()
+                                          Telas.DigitaCelula(Telas.Grade(locTela, "trgDocumentos"), 1, 1, "0")
+                                          Telas.Clica(locTela, "Descarta")
+                                          Dim locMotivoAberto As Boolean = locTela.pnlMovDescarte.Visible
+                                          locTela.Close()
+                                          Assert.False(locMotivoAberto)
+                                          Assert.Equal({"Nenhum item selecionado."}, locMensagens.Textos)
                                           Assert.Equal({"10|"}, Cadastros.Linhas("SELECT FK_NFE_NFSE_SITUACAO, DT_DESCARTE FROM NFE WHERE PKID = @p0", locPkid))
                                       Finally
                                           SULibrary.modSUSQL.supExecutaParametros("DELETE FROM NFE WHERE CD_FORNECEDOR = @p0", locFornecedor)
