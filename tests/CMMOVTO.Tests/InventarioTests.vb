@@ -65,6 +65,51 @@ Public Class InventarioTests
     End Sub
 
     <Fact>
+    Public Sub ClosingAGeneralInventoryTransfersBetweenStorerooms()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locOrigem As Integer = locCadastros.Almoxarifado()
+                                  Dim locDestino As Integer = locCadastros.Almoxarifado()
+                                  Dim locMaterial As Integer = locCadastros.Materiais(locOrigem, {10, 2.5D})(0)
+                                  ' The destination holds none of the material, at an old cost.
+                                  locCadastros.Saldo(locDestino, locMaterial, 0, 1D)
+                                  Dim locMotivo As Integer = locCadastros.Motivo()
+                                  Dim locInventario As Integer = Telas.Proximo("Inventario", "cdInventario")
+                                  ' The user may take the general inventory (storeroom 0).
+                                  SULibrary.modSUSQL.supExecutaParametros("INSERT INTO PermissaoAlmoxarifado (cdUsuario, cdAlmoxarifado) VALUES (@p0, 0)", SULibrary.modSULIB.glbCdUsuario)
+                                  Try
+                                      Using locMensagens As New Mensagens()
+                                          ' The general inventory (storeroom 0) moves three to the other storeroom; closed today.
+                                          Dim locTela = AbreInventario(locInventario, 0)
+                                          Cadastros.Preenche(locTela, locTela.mskcdAlmox, CStr(locOrigem), locTela.mskcdMaterial, CStr(locMaterial), locTela.cboOperacao)
+                                          locTela.cboOperacao.SelectedIndex = 5
+                                          Programa.ProcessaEventos()
+                                          Cadastros.Preenche(locTela, locTela.mskcdAlmoxNovo, CStr(locDestino), locTela.txtqtdeMaterialOperacao, "3", locTela.trgInventarioMaterial)
+                                          locTela.SSTab.SelectedIndex = 2
+                                          Programa.ProcessaEventos()
+                                          Cadastros.Preenche(locTela, locTela.mskdtFinal, Today.ToString("dd/MM/yyyy"),
+                                                             locTela.mskcdMotivo, CStr(locMotivo), locTela.txtobsAcerto)
+                                          locMensagens.Textos.Clear()
+                                          Telas.Clica(locTela, "Grava")
+                                          Assert.Empty(locMensagens.Textos)
+                                          locTela.Close()
+                                      End Using
+
+                                      ' The count keeps one row a storeroom: the destination's own row takes the three.
+                                      Assert.Equal({locOrigem & "|0|7|0", locOrigem & "|6|0|3", locDestino & "|0|3|0"},
+                                                   Cadastros.Linhas("SELECT cdAlmoxarifado, cdOperacao, qtdeMaterial, qtdeOperacao FROM InventarioMaterial WHERE cdInventario = @p0 ORDER BY cdAlmoxarifado, cdOperacao", locInventario))
+                                      ' Out of the origin (5) and into the destination (6) at the origin's cost, which the empty destination takes.
+                                      Assert.Equal({locOrigem & "|5|0|3|3|2.5", locDestino & "|6|3|0|3|2.5"},
+                                                   Cadastros.Linhas("SELECT cdAlmoxarifado, cdOperacao, qtdeEntrada, qtdeSaida, qtdeTransferida, vlCustoItem FROM Movimento WHERE cdMaterial = @p0 AND cdOperacao <> 0 ORDER BY nrLancamento", locMaterial))
+                                      Assert.Equal({locOrigem & "|7|2.5", locDestino & "|3|2.5"},
+                                                   Cadastros.Linhas("SELECT cdAlmoxarifado, sldQuantidade, vlCustoMedio FROM Saldo WHERE cdMaterial = @p0 ORDER BY cdAlmoxarifado", locMaterial))
+                                  Finally
+                                      SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Inventario WHERE cdInventario = @p0", locInventario)
+                                      SULibrary.modSUSQL.supExecutaParametros("DELETE FROM PermissaoAlmoxarifado WHERE cdUsuario = @p0 AND cdAlmoxarifado = 0", SULibrary.modSULIB.glbCdUsuario)
+                                  End Try
+                              End Sub)
+    End Sub
+
+    <Fact>
     Public Sub RefusesAnUnknownMaterialAZeroQuantityAndMoreThanTheBalance()
         Programa.ComCadastros(Sub(locCadastros)
                                   Dim locAlmox As Integer = locCadastros.Almoxarifado()
