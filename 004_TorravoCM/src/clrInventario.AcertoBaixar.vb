@@ -212,7 +212,7 @@ Partial Public Class clrInventario
         If glbDtAnterior Then
             ' This is logged only for back-dated movements (glbDtAnterior). Here sldQuantidade is
             ' the new warehouse balance held in locCM.
-            locLogMovtoRetroativo.cdAlmoxarifado = mskcdAlmoxarifado.Text
+            locLogMovtoRetroativo.cdAlmoxarifado = pcdAlmoxarifado
             locLogMovtoRetroativo.nrLacamento = locNrLancamento
             locLogMovtoRetroativo.nrDocumento = locNrAutorizacao
             locLogMovtoRetroativo.nrSerie = ""
@@ -231,7 +231,7 @@ Partial Public Class clrInventario
 
         ' inAlteracao follows whether the "Exclui" button is enabled.
         dados.inAlteracao = (sbbButtonBar.Buttons("Exclui").Enabled)
-        dados.cdAlmoxarifado = mskcdAlmoxarifado.Text
+        dados.cdAlmoxarifado = pcdAlmoxarifado
         dados.cdMaterial = pcdMaterial
         dados.nrLancamento = locNrLancamento
         dados.dtMovimento = mskdtFinal.FormattedText
@@ -349,14 +349,14 @@ Partial Public Class clrInventario
                         If locVencimento.ID > 0 Then
                         'Op = 6 - Gera movimentomativo de exclusão
                         If loctpOperacaoMaterial = 6 Then
-                                If Not funGravaMovimentoLote(CShort(mskcdAlmoxarifado.Text), _
+                                If Not funGravaMovimentoLote(CShort(pcdAlmoxarifado), _
                                                             pcdMaterial, _
                                                             locNrLancamento, _
                                                             locMaterialVencimento(glfContador).lote, _
                                                             locMaterialVencimento(glfContador).dtValidade, _
                                                             CStr(CDec(locCM) - CDec(locMaterialVencimento(glfContador).qtdeMaterial)), False) Then Exit Function
                             Else
-                                If Not funGravaMovimentoLote(CShort(mskcdAlmoxarifado.Text), _
+                                If Not funGravaMovimentoLote(CShort(pcdAlmoxarifado), _
                                                             pcdMaterial, _
                                                             locNrLancamento, _
                                                             locMaterialVencimento(glfContador).lote, _
@@ -365,7 +365,7 @@ Partial Public Class clrInventario
                                                             False) Then Exit Function
                         End If
                         Else
-                            If Not funGravaMovimentoLote(CShort(mskcdAlmoxarifado.Text), _
+                            If Not funGravaMovimentoLote(CShort(pcdAlmoxarifado), _
                                                         pcdMaterial, _
                                                         locNrLancamento, _
                                                         locMaterialVencimento(glfContador).lote, _
