@@ -519,7 +519,7 @@ TrataErro:
                             locInventarioMaterial(locIndice).qtdeOperacao = "0"
                             locInventarioMaterial(locIndice).cdOperacao = ""
 
-                            locInventarioMaterial(locIndice).vlCustoMedio = funConverteDecimal(Convert.ToDouble(funProcuravlCustoMedioSaldo(CInt(mskcdAlmoxarifado.Text), CInt(mskcdMaterial.Text))))
+                            locInventarioMaterial(locIndice).vlCustoMedio = funConverteDecimal(Convert.ToDouble(funProcuravlCustoMedioSaldo(CInt(mskcdAlmox.Text), CInt(mskcdMaterial.Text))))
                         End If
 
                         Call cmdLimpa_Click()
