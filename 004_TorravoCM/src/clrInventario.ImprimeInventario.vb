@@ -199,7 +199,7 @@ Partial Public Class clrInventario
                     glfLinha = Space(132)
                     Call supMontaLinha(glfLinha, VB6Methods.Format6(snpRelatorio!cdMaterial.Value, "000000", 0, 0), 6, "D", 1)
                     Call supMontaLinha(glfLinha, funProcuraDaProduto(snpRelatorio!cdMaterial.Value, 1, 0), 50, "E", 9)
-                    Call supMontaLinha(glfLinha, snpRelatorio!cdAlmoxarifadoNovo.Value & " - " & Me.lbldsAlmoxarifado.Caption, 42, "E", 61)
+                    Call supMontaLinha(glfLinha, snpRelatorio!cdAlmoxarifadoNovo.Value & " - " & funProcuraDsAlmoxarifado(snpRelatorio!cdAlmoxarifadoNovo.Value), 42, "E", 61)
                     Call supMontaLinha(glfLinha, VB6Methods.Format6(snpRelatorio!qtdeOperacao.Value, "#,##0.00", 0, 0), 14, "D", 105)
                     Call supImprimeLinha(glfLinha, "")
                 End If
