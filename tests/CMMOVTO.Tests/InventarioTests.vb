@@ -1,3 +1,4 @@
+Imports System.Windows.Forms
 Imports Xunit
 
 ''' <summary>
@@ -102,6 +103,23 @@ Public Class InventarioTests
                                                    Cadastros.Linhas("SELECT cdAlmoxarifado, cdOperacao, qtdeEntrada, qtdeSaida, qtdeTransferida, vlCustoItem FROM Movimento WHERE cdMaterial = @p0 AND cdOperacao <> 0 ORDER BY nrLancamento", locMaterial))
                                       Assert.Equal({locOrigem & "|7|2.5", locDestino & "|3|2.5"},
                                                    Cadastros.Linhas("SELECT cdAlmoxarifado, sldQuantidade, vlCustoMedio FROM Saldo WHERE cdMaterial = @p0 ORDER BY cdAlmoxarifado", locMaterial))
+
+                                      ' Its report names the transfer's destination storeroom (not the general inventory's GERAL).
+                                      Using locMensagens As New Mensagens()
+                                          Dim locTela = DirectCast(Telas.Abre("mnuInventarioAlmoxarifado"), Torravo.CM.frmInventario)
+                                          Cadastros.Digita(locTela, locTela.mskcdInventario, CStr(locInventario), locTela.mskcdAlmoxarifado)
+                                          Telas.Clica(locTela, "Imprime")
+                                          locTela.chkListar6.Value = 1
+                                          locTela.msknrLivro.Text = "1"
+                                          locTela.msknrPaginaInicial.Text = "1"
+                                          locTela.cmdImprimeOK.PerformClick()
+                                          Programa.ProcessaEventos()
+                                          Dim locJanela As Form = Application.OpenForms.Cast(Of Form)().Last(Function(f) f.Text.StartsWith("RELATORIO_"))
+                                          Dim locTexto As String = locJanela.Controls.OfType(Of TextBox)().First().Text
+                                          locJanela.Close()
+                                          locTela.Close()
+                                          Assert.Contains(locDestino & " - Almoxarifado de teste", locTexto)
+                                      End Using
                                   Finally
                                       SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Inventario WHERE cdInventario = @p0", locInventario)
                                       SULibrary.modSUSQL.supExecutaParametros("DELETE FROM PermissaoAlmoxarifado WHERE cdUsuario = @p0 AND cdAlmoxarifado = 0", SULibrary.modSULIB.glbCdUsuario)
