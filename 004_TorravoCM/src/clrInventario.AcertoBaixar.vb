@@ -9,7 +9,7 @@ Partial Public Class clrInventario
     Inherits SUControlador
 
     ''' <summary>
-    ''' Returns -1 only when every step succeeds. Each earlier Exit Function leaves the initial 0,
+    ''' Returns -1 only when every step succeeds. Each earlier exit leaves the initial 0,
     ''' possibly after some tables have already been changed.
     ''' </summary>
     Private Function subAcertoBaixar _
@@ -69,17 +69,17 @@ Partial Public Class clrInventario
         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, locrecMovimento) Then Exit Function
         If locrecMovimento.EOF Then
             supSMsgBox("Tabela de Saldos não encontrada.", vbExclamation)
-            Exit Function
+            GoTo Sair
         End If
 
         'Acesso a tabela de Materiais
         glbSQL = "SELECT cdMaterial FROM Produto WHERE cdMaterial = " & pcdMaterial
         ' Only materials with tpMaterial = 1 are accepted.
         glbSQL = glbSQL & " AND tpMaterial = 1"
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, locRecProduto) Then Exit Function
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, locRecProduto) Then GoTo Sair
         If locRecProduto.EOF Then
             supSMsgBox("Tabela de Materiais não encontrada.", vbExclamation)
-            Exit Function
+            GoTo Sair
         End If
 
         'Procura o próximo número de acerto baseado no mês/ano do documento.
@@ -123,7 +123,7 @@ Partial Public Class clrInventario
         glbSQL = glbSQL & " WHERE "
         glbSQL = glbSQL & "cdAlmoxarifado = " & pcdAlmoxarifado
         glbSQL = glbSQL & " AND cdMaterial = " & pcdMaterial
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then Exit Function
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then GoTo Sair
 
         'Procura o próximo número de lançamento
         locNrLancamento = funProcuraProximoLancamento()
@@ -205,7 +205,7 @@ Partial Public Class clrInventario
         glbSQL = glbSQL & ", " & 0
         glbSQL = glbSQL & ", " & 0
         glbSQL = glbSQL & ")"
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then Exit Function
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then GoTo Sair
 
         'Grava o movimento no log do acerto retroativo para ser posteriormente obtida a 
         'verdadeira posição de estoque
@@ -237,7 +237,7 @@ Partial Public Class clrInventario
         dados.dtMovimento = mskdtFinal.FormattedText
         dados.cdOperacao = loctpOperacaoMaterial
 
-        If Not funGravaMovimentoLoteLocal(dados, locLoteLocal) Then Exit Function
+        If Not funGravaMovimentoLoteLocal(dados, locLoteLocal) Then GoTo Sair
 
         'Exclui o Material, Lote e Data de Validade da Tabela de Vencimento
         'Grava o Material, Lote e Data de Validade na Tabela de Vencimento Após a Movimentação
@@ -249,7 +249,7 @@ Partial Public Class clrInventario
 
                     ' This loads the stored balance of this lot. The code below treats ID <= 0 as
                     ' a lot with no stored record.
-                    If Not locVencimento.Inicializa(CShort(pcdAlmoxarifado), pcdMaterial, locMaterialVencimento(glfContador).lote) Then Exit Function 'Retorno Saldo do Lote
+                    If Not locVencimento.Inicializa(CShort(pcdAlmoxarifado), pcdMaterial, locMaterialVencimento(glfContador).lote) Then GoTo Sair 'Retorno Saldo do Lote
 
                     locVencimento.dtValidade = VB6Methods.CDate6(locMaterialVencimento(glfContador).dtValidade)
                     'Preenchimento dos Dados que serão gravados na Tabela MaterialVencimento e/ou MovimentoVencimento
@@ -269,7 +269,7 @@ Partial Public Class clrInventario
                         locVencimento.sldQuantidade -= CDec(locMaterialVencimento(glfContador).qtdeMaterial)
                     End If
 
-                    If Not locVencimento.Grava Then Exit Function
+                    If Not locVencimento.Grava Then GoTo Sair
 
                     'Inserção na Tabela de Movimento de Vencimento
                     glbSQL = "INSERT INTO MovimentoVencimento ("
@@ -340,7 +340,7 @@ Partial Public Class clrInventario
                     Else
                         glbSQL = glbSQL & ", " & CStr(8) & ")"
                     End If
-                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then Exit Function
+                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then GoTo Sair
                     ' Lot movements are written only when funProcurainLocalFisico returns 0. The
                     ' last argument is True for a new lot and False for an existing one. For
                     ' operation 6 the quantity passed is the previous balance minus the informed
@@ -354,7 +354,7 @@ Partial Public Class clrInventario
                                                             locNrLancamento, _
                                                             locMaterialVencimento(glfContador).lote, _
                                                             locMaterialVencimento(glfContador).dtValidade, _
-                                                            CStr(CDec(locCM) - CDec(locMaterialVencimento(glfContador).qtdeMaterial)), False) Then Exit Function
+                                                            CStr(CDec(locCM) - CDec(locMaterialVencimento(glfContador).qtdeMaterial)), False) Then GoTo Sair
                             Else
                                 If Not funGravaMovimentoLote(CShort(pcdAlmoxarifado), _
                                                             pcdMaterial, _
@@ -362,7 +362,7 @@ Partial Public Class clrInventario
                                                             locMaterialVencimento(glfContador).lote, _
                                                             locMaterialVencimento(glfContador).dtValidade, _
                                                             locMaterialVencimento(glfContador).qtdeMaterial, _
-                                                            False) Then Exit Function
+                                                            False) Then GoTo Sair
                         End If
                         Else
                             If Not funGravaMovimentoLote(CShort(pcdAlmoxarifado), _
@@ -371,7 +371,7 @@ Partial Public Class clrInventario
                                                         locMaterialVencimento(glfContador).lote, _
                                                         locMaterialVencimento(glfContador).dtValidade, _
                                                         locMaterialVencimento(glfContador).qtdeMaterial, _
-                                                        True) Then Exit Function
+                                                        True) Then GoTo Sair
                         End If
                     End If
 
@@ -384,14 +384,14 @@ Partial Public Class clrInventario
         glbSQL = glbSQL & " WHERE cdMaterial = " & pcdMaterial
         glbSQL = glbSQL & " AND cdAlmoxarifado = " & pcdAlmoxarifado
         glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & pcdLocalFisico
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, locrecSaldoLocal) Then Exit Function
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, locrecSaldoLocal) Then GoTo Sair
 
         ' This exit calls supRollback before returning, unlike the earlier failure exits. By this
         ' point Saldo, Movimento and the lot rows have already been written.
         If locrecSaldoLocal.EOF Then
             supRollback()
             supSMsgBox("Erro de Leitura na tabela Saldo Local Físico.", vbExclamation)
-            Exit Function
+            GoTo Sair
         End If
 
         ' locCM is reused once more, now for the location balance. It is valued with the average
@@ -410,8 +410,8 @@ Partial Public Class clrInventario
         glbSQL = glbSQL & " cdMaterial = " & pcdMaterial
         glbSQL = glbSQL & " AND cdAlmoxarifado = " & pcdAlmoxarifado
         glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & pcdLocalFisico
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then Exit Function
-        locrecSaldoLocal.Close()
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then GoTo Sair
+        subFechaRecordset(locrecSaldoLocal)
 
         glbSQL = "INSERT INTO MovimentoLocalFisico ("
         glbSQL = glbSQL & "cdAlmoxarifado, "
@@ -436,7 +436,7 @@ Partial Public Class clrInventario
         glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(pQtdeOperacao, glbMascaraQtdeMaterial.Mascara, 0, 0))
         glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(locCM, glbMascaraQtdeMaterial.Mascara, 0, 0))
         glbSQL = glbSQL & ")"
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then Exit Function
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then GoTo Sair
 
         ' This builds the previous month's key as the month followed by the four-digit year, read
         ' by position from dd/mm/yyyy text. Because lococtpLancamento is an Integer, a leading
@@ -448,7 +448,7 @@ Partial Public Class clrInventario
         glbSQL = glbSQL & " AND cdMaterial = " & pcdMaterial
         glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & pcdLocalFisico
         glbSQL = glbSQL & " AND mesanoSaldo = " & lococtpLancamento
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, locrecSaldoLocalMensal) Then Exit Function
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, locrecSaldoLocalMensal) Then GoTo Sair
         ' This only makes sure the monthly row exists, with zero quantity and value. An existing
         ' row is left unchanged.
         If locrecSaldoLocalMensal.EOF Then
@@ -468,7 +468,7 @@ Partial Public Class clrInventario
             glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(0, glbMascaraQtdeMaterial.Mascara, 0, 0))
             glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(0, glbMascaraQtdeMaterial.Mascara, 0, 0))
             glbSQL = glbSQL & ")"
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then Exit Function
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then GoTo Sair
         End If
         locrecSaldoLocalMensal.Close()
 
@@ -476,6 +476,13 @@ Partial Public Class clrInventario
         locRecProduto.Close()
 
         subAcertoBaixar = -1
+        Exit Function
+
+Sair:
+        subFechaRecordset(locrecSaldoLocalMensal)
+        subFechaRecordset(locrecSaldoLocal)
+        subFechaRecordset(locRecProduto)
+        subFechaRecordset(locrecMovimento)
         Exit Function
 
 Erro:
@@ -496,5 +503,11 @@ ErroMensagem:
         Exit Function
         Resume
     End Function
+
+    Private Sub subFechaRecordset(ByRef pRecordset As DAORecordset)
+        If pRecordset Is Nothing Then Exit Sub
+        pRecordset.Close()
+        pRecordset = Nothing
+    End Sub
 
 End Class
