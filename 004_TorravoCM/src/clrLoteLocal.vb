@@ -690,6 +690,7 @@ Sub mskdtValidade_Leave()
                     supSMsgBox("Esse Lote foi implantado por uma Nota de Compra. Não pode ser alterado ou criado.", VBLibrary.Constants.vbOKOnly + VBLibrary.Constants.vbExclamation)
                     supVoltaCampo(mskLote)
                     snpMaterialVencimento.Close()
+                    snpMaterialVencimento = Nothing
                     supLimpaForm(Me.Form)
                     Exit Sub
                 End If
@@ -839,6 +840,7 @@ Sub mskLote_Leave()
                 If txtTipo.Text = "SAIDA" Then
                     supSMsgBox("Lote não cadastrado para este material.", VBLibrary.Constants.vbOKOnly + VBLibrary.Constants.vbExclamation)
                     supVoltaCampo(mskLote)
+                    snpLote.Close()
                     Exit Sub
                 End If
                 mskdtValidade.Enabled = True
@@ -1009,7 +1011,7 @@ Sub trgLocalFisico_KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
             Case VBLibrary.Constants.vbKeyReturn
                 mskcdLocalFisico.Text = tabLocalFisico(locIndiceLocal).cdLocalFisicoReduzido
                 lbldsLocalFisico.Caption = tabLocalFisico(locIndiceLocal).dsLocalFisico
-                txtqtdeMaterial.Text = tabLocalFisico(locIndiceLocal).qtdeMaterial
+                txtqtdeMaterialL.Text = tabLocalFisico(locIndiceLocal).qtdeMaterial
                 'Altera o item selecionado
                 supVoltaCampo(mskcdLocalFisico)
         End Select
@@ -1114,15 +1116,9 @@ Sub trgMaterial_KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
                 snpMovimentoVencimento.Close()
             Else
                 snpMovimentoVencimento.Close()
-                tabMaterial(trgMaterial.RowIndex).lote = ""
-                tabMaterial(trgMaterial.RowIndex).dtValidade = ""
-                tabMaterial(trgMaterial.RowIndex).dtFabricacao = ""
-                tabMaterial(trgMaterial.RowIndex).qtdeMaterial = ""
-                tabMaterial(trgMaterial.RowIndex).sldMaterial = ""
                 For glbInd = 1 To UBound6(tabMaterial, 1)
                     For locIndice = 1 To UBound6(tabLocalFisico, 1)
-                        If tabLocalFisico(locIndice).cdLocalFisicoReduzido = mskcdLocalFisico.Text And _
-                           tabLocalFisico(locIndice).lote = tabMaterial(trgMaterial.RowIndex).lote And _
+                        If tabLocalFisico(locIndice).lote = tabMaterial(trgMaterial.RowIndex).lote And _
                            tabLocalFisico(locIndice).dtValidade = tabMaterial(trgMaterial.RowIndex).dtValidade Then
                             tabLocalFisico(locIndice).cdLocalFisicoReduzido = ""
                             tabLocalFisico(locIndice).dsLocalFisico = ""
@@ -1132,6 +1128,22 @@ Sub trgMaterial_KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
                         End If
                     Next
                 Next
+                tabMaterial(trgMaterial.RowIndex).lote = ""
+                tabMaterial(trgMaterial.RowIndex).dtValidade = ""
+                tabMaterial(trgMaterial.RowIndex).dtFabricacao = ""
+                tabMaterial(trgMaterial.RowIndex).qtdeMaterial = ""
+                tabMaterial(trgMaterial.RowIndex).sldMaterial = ""
+
+                glbInd = 0
+                For locIndice = 1 To UBound6(tabLocalFisico, 1)
+                    If tabLocalFisico(locIndice).cdLocalFisicoReduzido <> "" Then
+                        glbInd = glbInd + 1
+                        tabLocalFisico(glbInd) = tabLocalFisico(locIndice)
+                    End If
+                Next
+                ReDim Preserve tabLocalFisico(glbInd)
+                trgLocalFisico.Rows = UBound6(tabLocalFisico, 1)
+                trgLocalFisico.Refresh()
 
                 ' Later rows move up one slot and the array shrinks, which keeps rows contiguous
                 ' from index 1.
@@ -1222,6 +1234,8 @@ Sub txtqtdeMaterial_Leave()
             glbSQL = glbSQL & " AND cdAlmoxarifado = " & loccdAlmoxarifado
             glbSQL = glbSQL & " AND nrLote = '" & Replace(mskLote.Text, "'", "''") & "' "
             glbSQL = glbSQL & " AND dtValidade = #" & VBLibrary.VB6Methods.Format6(mskdtValidade.FormattedText, "mm/dd/yyyy") & "#"
+            If Not snpMaterialVencimento Is Nothing Then snpMaterialVencimento.Close()
+            snpMaterialVencimento = Nothing
             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, VBLibrary.Constants.dbOpenSnapshot, glbPlataforma, snpMaterialVencimento) Then
                 supVoltaCampo(txtqtdeMaterial)
                 Exit Sub
@@ -1261,9 +1275,11 @@ Sub txtqtdeMaterial_Leave()
             If snpMovLocal("qtdeMovimentada").Value < CDec(txtqtdeMaterial.Text) Then
                 supSMsgBox("Valor digitado para este lote não corresponde com o valor digitado na entrada.", VBLibrary.Constants.vbOKOnly + VBLibrary.Constants.vbExclamation)
                 supVoltaCampo(txtqtdeMaterial)
+                snpMovLocal.Close()
                 Exit Sub
             End If
         End If
+        snpMovLocal.Close()
     End If
 
     For locIndice = 1 To UBound6(tabMaterial, 1)
