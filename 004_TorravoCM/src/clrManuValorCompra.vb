@@ -74,7 +74,7 @@ Public Class clrManuValorCompra
             ElseIf String.IsNullOrEmpty(mskCodigo.Text) And Not String.IsNullOrEmpty(mskAte.Text) Then
                 glbSQL = glbSQL & " where cdMaterial = " & NumeroSQL(mskAte.Text)
             ElseIf Not String.IsNullOrEmpty(mskCodigo.Text) And Not String.IsNullOrEmpty(mskAte.Text) Then
-                glbSQL = glbSQL & " where cdMaterial between #" & NumeroSQL(mskCodigo.Text) & "# And #" & NumeroSQL(mskAte.Text) & "#"
+                glbSQL = glbSQL & " where cdMaterial between " & NumeroSQL(mskCodigo.Text) & " And " & NumeroSQL(mskAte.Text)
             End If
             If Not String.IsNullOrEmpty(mskClassificacao.Text) Then
                 If String.IsNullOrEmpty(mskCodigo.Text) And String.IsNullOrEmpty(mskAte.Text) Then
@@ -149,6 +149,7 @@ Public Class clrManuValorCompra
             FileOpen6(locNumeroAquivo, mskImportacao.Text, OpenMode.Input, OpenAccess.Default, OpenShare.Default, -1)
             If Err.Number <> 0 Then
                 supSMsgBox("Erro na abertura do arquivo de Importação. Verifique se o caminho informado está correto!", MB_ICONEXCLAMATION)
+                FileClose6(1)
                 Screen6.MousePointer = 0
                 supVoltaCampo(mskImportacao)
                 Exit Sub
@@ -171,9 +172,9 @@ Public Class clrManuValorCompra
             End If
 
             While Not EOF6(locNumeroAquivo)
+                glbSQL = FileLineInput6(locNumeroAquivo)
+                glbSQL = Trim(glbSQL)
                 If glbSQL <> "" Then
-                    glbSQL = FileLineInput6(locNumeroAquivo)
-                    glbSQL = Trim(glbSQL)
                     ' Import lines are fixed-width: columns 1-6 hold the code, 7-256 the
                     ' description, 257-266 the purchase date and 267-276 the value. Only the code
                     ' is parsed with Val, so leading zeros drop out of the lookup.
@@ -340,6 +341,7 @@ TrataErro:
                     lblClassificacao.Caption = ""
                     supVoltaCampo(mskClassificacao)
                 End If
+                locRstClassificacao.Close()
             Else
                 lblClassificacao.Caption = ""
             End If
@@ -465,7 +467,7 @@ TrataErro:
                     ' A failed audit log stops the loop. Rows before it have already been updated.
                     If supLogAtualizacao(mdiPrincipal.mnuManutValor, "Manutenção de Valor - Material=" & locMaterial(locRowControl).Codigo & "-" & _
                                          locMaterial(locRowControl).Desc & "; Valor de Compra=" & clsSQL.ValorToSQL(locMaterial(locRowControl).VlUltCompra) & _
-                                         "; DtUltimaCompra=" & clsSQL.DataToSQL(CDate(locMaterial(locRowControl).DtUltCompra))) = False Then Exit Sub
+                                         "; DtUltimaCompra=" & clsSQL.DataToSQL(CDate(locMaterial(locRowControl).DtUltCompra))) = False Then FileClose6(1) : Exit Sub
                     FilePrintLine6(1, locMaterial(locRowControl).Codigo, TAB(), locDSMaterial.Value, TAB(), locMaterial(locRowControl).DtUltCompra, TAB(), Format6(locMaterial(locRowControl).VlUltCompra, "0.###0", 0, 0))
                     locQtRegistroAtualizado = locQtRegistroAtualizado + 1
                 End If
@@ -484,6 +486,7 @@ TrataErro:
             End If
 
         Catch ex As Exception
+            FileClose6(1)
             supSMsgBox(supRetornaErroTraduzido(Err, True), MB_ICONSTOP)
         End Try
 
