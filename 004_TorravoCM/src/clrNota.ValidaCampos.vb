@@ -382,6 +382,7 @@ ValidaCdMaterial:
             sql.AppendLine("   AND tpMaterial = {0}", CInt(TipoMaterial.Consumo))
 
             If Not supCreateRecordset(sql.ToString, 0, glbDatabase, glbDataBaseODBC, dbOpenDynaset, glbPlataforma, rst) Then
+                rst = Nothing
                 Call supVoltaCampoComSSTab(SSTabNota, mskcdMaterial, 1) : GoTo ValidaCdMaterialExit
             End If
 
@@ -515,9 +516,12 @@ ValidaCdMaterial:
                     Call supSMsgBox("Data do movimento do Material " & mskcdMaterial.Text & "-" & funProcuraDaProduto(mskcdMaterial.Text, 0, 0) & vbCr & "não pode ser inferior à implantação de seu saldo.", vbExclamation)
                     ' Resets the mouse pointer before the message returns focus.
                     VisualBasic6_Support.Screen6.MousePointer = 0
+                    Me.snpxRef.Close()
                     Call supVoltaCampoComSSTab(SSTabNota, mskcdMaterial, 1) : GoTo ValidaCdMaterialExit
                 End If
             End If
+
+            Me.snpxRef.Close()
 
             Me.lbldaMaterial.Caption = rst("daMaterial").Value
             txtsgUnidade.Caption = funProcuraSgUnidadeMedidaMaterial(CInt(Me.mskcdMaterial.Text))
@@ -526,6 +530,7 @@ ValidaCdMaterial:
             Me.txtPerIPI.Enabled = rst("inIncideIPI").Value = True
 
             rst.Close()
+            rst = Nothing
 
             ' An empty list means the supplier has no registered materials. That is accepted, and
             ' the flag is set so later items skip this check.
@@ -572,6 +577,8 @@ ValidaCdMaterial:
         Catch ex As Exception
             Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
             GoTo ValidaCdMaterialExit
+        Finally
+            If rst IsNot Nothing Then rst.Close()
         End Try
 
         ' Reached only when no step jumped to ValidaCdMaterialExit.
