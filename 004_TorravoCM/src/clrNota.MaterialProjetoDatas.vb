@@ -602,8 +602,9 @@ Partial Public Class clrNota
             Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
             supVoltaCampoComSSTab(SSTabNota, txtnrPedido, 0)
 
-        Catch
-            Call ExibeException(Nothing)
+        Catch ex As Exception
+            Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
+            Call ExibeException(ex)
 
         End Try
 
