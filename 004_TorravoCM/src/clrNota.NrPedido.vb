@@ -22,12 +22,12 @@ Partial Public Class clrNota
 
 
     Public Sub txtnrPedido_Leave()
+        Dim tmpscmdRecordsetAC As VBLibrary.DAORecordset = Nothing
+        Dim prgrsRecordset As VBLibrary.DAORecordset = Nothing
         Try
-            Dim tmpscmdRecordsetAC As VBLibrary.DAORecordset
             Dim tmpdbQtdeAC, tmpdbQtdeComplementACancelado As Double
             Dim tmpstNrPedido As String = ""
             Dim prgSQL As New Text.StringBuilder
-            Dim prgrsRecordset As VBLibrary.DAORecordset
 
             ' An empty order number is allowed once orders are loaded. Focus moves to tab 1,
             ' unless it is already heading to the order grid.
@@ -101,7 +101,7 @@ Partial Public Class clrNota
             ' requisition was not formalised, and the order is refused.
             If glbinIntegradoLC Then
                 If Not prgrsRecordset.EOF Then
-                    If IsNull(prgrsRecordset("nrProcesso")) Or prgrsRecordset("nrProcesso").Value = 0 Then
+                    If IsNull(prgrsRecordset("nrProcesso")) OrElse prgrsRecordset("nrProcesso").Value = 0 Then
                         SULibrary.modSULIB.supSMsgBox("Requisição de Compra " & prgrsRecordset("nrpesquisa").Value & "/" & prgrsRecordset("dtAnoPesquisa").Value & " referente ao Pedido de Compras não foi formalizada.", MsgBoxStyle.Exclamation)
                         SULibrary.modSULIB.supVoltaCampoComSSTab(SSTabNota, txtnrPedido, 0)
                         prgrsRecordset.Close()
@@ -127,6 +127,7 @@ Partial Public Class clrNota
                 ' above still run every time.
                 Dim tmpPedido = locPedido.Exists(Function(x) x.nrPedido = Me.txtnrPedido.Text)
                 If Not tmpPedido Then
+                    Dim tmpQtdePedidoAnterior As Integer = locPedido.Count
                     While Not prgrsRecordset.EOF
 
                         tmpdbQtdeAC = 0
@@ -154,6 +155,8 @@ Partial Public Class clrNota
                                            SULibrary.TipoRecordset.trOpenForwardOnly, _
                                            SULibrary.modSUSQL.glbPlataforma, tmpscmdRecordsetAC) Then
 
+                                prgrsRecordset.Close()
+                                Screen6.MousePointer = 0
                                 Exit Sub
                             End If
 
@@ -194,6 +197,8 @@ Partial Public Class clrNota
                                        SULibrary.TipoRecordset.trOpenForwardOnly, _
                                        modXLIB.glbPlataformaLC, tmpscmdRecordsetAC) Then
 
+                                prgrsRecordset.Close()
+                                Screen6.MousePointer = 0
                                 Exit Sub
 
                             End If
@@ -255,11 +260,12 @@ Partial Public Class clrNota
                     trgPedido.RowIndex = locPedido.Count
                     trgPedido.Refresh(0)
 
-                    ' The list is empty here only if no item was added in this load or in any
-                    ' earlier one. That happens when every item of the order was already fully
+                    ' The list gains no item here only if no item of this order was added in this
+                    ' load. That happens when every item of the order was already fully
                     ' received.
-                    If locPedido.Count = 0 Then
+                    If locPedido.Count = tmpQtdePedidoAnterior Then
                         supSMsgBox("Pedido já atendido. Não pode ser reutilizado.", vbExclamation)
+                        prgrsRecordset.Close()
                         Screen6.MousePointer = 0
                         SULibrary.modSULIB.supVoltaCampoComSSTab(SSTabNota, txtnrPedido, 0)
                         Exit Sub
@@ -292,7 +298,8 @@ Partial Public Class clrNota
                 prgSQL.AppendLine("   AND P.NRPEDIDO = {0}", fugAjustaCampoSQL(txtnrPedido.Text, SULibrary.enuContainerDataType.ntCaracter, False))
                 prgSQL.AppendLine("   AND A.cdUnidadeGestora = {0}", modCMUG.funProcuraUGAlmoxarifado(CShort(mskcdAlmoxarifado.Text), tmpstNrPedido))
 
-                If Not SULibrary.modSUSQL.supCreateRecordset(prgSQL.ToString(), 0, SULibrary.modSULIB.glbDatabase, SULibrary.modSUSQL.glbDataBaseODBC, SULibrary.TipoRecordset.trOpenForwardOnly, modXLIB.glbPlataformaLC, tmpscmdRecordsetAC) Then
+                If Not SULibrary.modSUSQL.supCreateRecordset(prgSQL.ToString(), 0, SULibrary.modSULIB.glbDatabase, SULibrary.modSUSQL.glbDataBaseODBC, SULibrary.TipoRecordset.trOpenForwardOnly, SULibrary.modSUSQL.glbPlataforma, tmpscmdRecordsetAC) Then
+                    prgrsRecordset.Close()
                     Screen6.MousePointer = 0
                     Exit Sub
                 Else
@@ -306,6 +313,7 @@ Partial Public Class clrNota
                                     supSMsgBox("Data do movimento da nota de compra anterior a data da Autorização de Compra (" & locDataInstrumentoContratual & ").", MsgBoxStyle.Exclamation)
                                     Screen6.MousePointer = 0
                                     tmpscmdRecordsetAC.Close()
+                                    prgrsRecordset.Close()
                                     SULibrary.modSULIB.supVoltaCampoComSSTab(SSTabNota, mskNrAutorizacao, 0)
                                     Exit Sub
                                 End If
@@ -328,9 +336,19 @@ Partial Public Class clrNota
             Screen6.MousePointer = 0
 
         Catch ex As Exception
+            Screen6.MousePointer = 0
             SULibrary.modSULIB.supSMsgBox(SULibrary.modSULIB.supRetornaErroTraduzido(Err, True), MsgBoxStyle.Critical)
+            supFechaRecordsetPedido(prgrsRecordset)
+            supFechaRecordsetPedido(tmpscmdRecordsetAC)
         End Try
 
+    End Sub
+
+    Private Sub supFechaRecordsetPedido(ByVal prmRecordset As VBLibrary.DAORecordset)
+        Try
+            If prmRecordset IsNot Nothing Then prmRecordset.Close()
+        Catch
+        End Try
     End Sub
 
     ''' <summary>
