@@ -58,6 +58,8 @@ Start:
                 Long.TryParse(msknrNota.Text, Nota)
                 If Nota.ToString <> msknrNota.Text Then
                     msknrNota.Text = Nota.ToString
+                    snpMovNota.Close()
+                    snpMovNota = Nothing
                     GoTo Start
                 End If
             End If
@@ -348,6 +350,7 @@ FimLoopLocal:
                 ' locEmpenhoMaterial to describe each item.
                 subEmpCarregaMatriz(locEmpenhoMaterial, mskcdAlmoxarifado.Text, mskcdFornecedor.Text, msknrNota.Text, txtnrSerie.Text)
 
+                snpItemNota.Close()
                 glbSQL = "SELECT * FROM ItemNota WHERE cdAlmoxarifado = " & mskcdAlmoxarifado.Text
                 glbSQL = glbSQL & " AND cdFornecedor = " & mskcdFornecedor.Text
                 glbSQL = glbSQL & " AND nrNota = " & "'" & Replace(msknrNota.Text, "'", "''") & "'"
@@ -395,6 +398,7 @@ FimLoopLocal:
                 Else
                     locIndice = 0
                     Indice1 = 0
+                    If Not snpMovimento.BOF Then snpMovimento.MoveFirst()
                     Do While Not snpMovimento.EOF
                         locIndice = locIndice + 1
                         RedimPreserve6(locMaterial, 0, UBound6(locMaterial, 1) + 1)
@@ -402,7 +406,7 @@ FimLoopLocal:
                         locMaterial(locIndice).cdMaterial = snpMovimento.Item("cdMaterial").Value
                         locMaterial(locIndice).nmMaterial = funProcuraDsProduto(snpMovimento.Item("cdMaterial").Value, 1)
                         locMaterial(locIndice).NmUnidade = funProcuraSgUnidadeMedidaMaterial(snpMovimento.Item("cdMaterial").Value)
-                        If Not modRotinas.IsNull(snpItemNota.Item("cdfabricante")) Then
+                        If Not snpItemNota.EOF AndAlso Not modRotinas.IsNull(snpItemNota.Item("cdfabricante")) Then
                             locMaterial(locIndice).cdfabricante = snpItemNota.Item("cdfabricante").Value
                             locMaterial(locIndice).nmFabricante = funProcuraNmFabricante(snpItemNota.Item("cdfabricante").Value)
                         End If
@@ -507,6 +511,7 @@ FimLoopLocal:
                     End If
                 End If
                 snpMovNota.Close()
+                snpMovNota = Nothing
             End If
 
             ' Reached for both new and loaded invoices; the series is locked from here on.
@@ -533,6 +538,7 @@ FimLoopLocal:
             ' Any error is shown translated; the Finally block still restores the cursor.
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Finally
+            If snpMovNota IsNot Nothing Then snpMovNota.Close()
             Screen6.MousePointer = vbNormal
         End Try
     End Sub
