@@ -97,6 +97,7 @@ Partial Public Class clrNota
                     sSQL.AppendLine("   AND cdMaterial = {0}", CInt(mskcdMaterial.Text))
                     If supCreateRecordset(sSQL.ToString, DAOUseODBC.dbUseDefaultType, glbDatabase, glbDataBaseODBC, TipoRecordset.dbRecordSetTypeSnapshot, glbPlataforma, snpMovimento) Then
                     Else
+                        snp.Close()
                         supVoltaCampo(txtqtdeMaterial)
                         Exit Function
                     End If
@@ -104,6 +105,7 @@ Partial Public Class clrNota
                     ' material, the function returns False with no message.
                     If snpMovimento.EOF Then
                         snpMovimento.Close()
+                        snp.Close()
                         Exit Function
                     Else
                         ' Only a lowered quantity can take stock away, so raising it or leaving it
@@ -114,6 +116,8 @@ Partial Public Class clrNota
                             lvlSaldo = snpMovimento("sldQuantidade").Value - TryParseDecimal(txtqtdeMaterial.Text, 0D)
                             If (snp("sldQuantidade").Value - lvlSaldo) < 0 Then
                                 supSMsgBox("Quantidade não aceita. Saldo do Material ficaria negativo.", vbExclamation + vbOKOnly)
+                                snp.Close()
+                                snpMovimento.Close()
                                 supVoltaCampo(txtqtdeMaterial)
                                 Exit Function
                             End If
