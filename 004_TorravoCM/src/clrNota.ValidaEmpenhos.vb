@@ -202,6 +202,7 @@ Partial Public Class clrNota
         Dim lngLinhas As Integer
         Dim strCaminho As String = ""
         Dim clsIntegracao As clsIntegrador
+        Dim blnConectado As Boolean = False
         Dim rReq As clsContainer = New clsContainer
         Dim rRet As clsContainer = New clsContainer
 
@@ -232,6 +233,8 @@ Partial Public Class clrNota
                         clsIntegracao = Nothing
                         Exit Function
                     End If
+
+                    blnConectado = True
 
                     rReq.AddField("Comando", enuContainerDataType.String)
                     rReq.AddField("cdUnidadeGestora", enuContainerDataType.Integer)
@@ -320,6 +323,10 @@ Partial Public Class clrNota
             End If
         Catch
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+            If blnConectado AndAlso clsIntegracao IsNot Nothing Then
+                clsIntegracao.Desconecta()
+                clsIntegracao = Nothing
+            End If
         End Try
     End Function
 
