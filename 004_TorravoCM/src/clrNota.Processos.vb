@@ -104,6 +104,7 @@ Partial Public Class clrNota
                      Return result
                   End If
 
+                  Try
                   'pedido recebido
                   If locPedido.qtdeRecebida > 0 Then
                      locProcessos = New clsProcesso
@@ -126,7 +127,9 @@ Partial Public Class clrNota
                      locProcesso.Add(locProcessos)
                   End If
 
+                  Finally
                   RsProcesso.Close()
+                  End Try
                End If
 
             Else
