@@ -131,7 +131,7 @@ Partial Public Class clrNota
                         glbSQL = "Select * from MovimentoLiquidacaoEmp Where "
                         glbSQL = glbSQL & "NrLancamento = " & snpxProcuraMovimento("nrLancamento").Value
 
-                        If Not supCreateRecordset(glbSQL, supForwardOnly, glbDatabase, glbDataBaseODBC, supOpenStatic, glbPlataforma, snpxProcuraLiquidacaoEmp) Then Exit Sub
+                        If Not supCreateRecordset(glbSQL, supForwardOnly, glbDatabase, glbDataBaseODBC, supOpenStatic, glbPlataforma, snpxProcuraLiquidacaoEmp) Then snpxProcuraMovimento.Close() : Exit Sub
 
                         ' A posted entry with no settlement row is logged on its own. The user
                         ' still gets one warning after the loop, however many entries failed.
@@ -143,7 +143,7 @@ Partial Public Class clrNota
 
                             ' If writing to the log fails, the routine ends before the warning is
                             ' shown.
-                            If Not supLogAtualizacao(mdiPrincipal.mnuDigNota, String.Format("Erro Integração {0} x {1} - Informações: nrNota:", clsSetup.supMSG_GOVBR_CM, clsSetup.supMSG_GOVBR_CP) & (snpxProcuraMovimento("nrnota").Value) & ";nrSerie:" & (snpxProcuraMovimento("nrSerie").Value) & ";cdAlmoxarifado:" & (mskcdAlmoxarifado.Text) & ";cdMaterial:" & (snpxProcuraMovimento("cdMaterial").Value) & ";nrLancamento:" & (snpxProcuraMovimento("nrLancamento").Value) & ";nrVersao:" & clsVersaoSistema.CompletaFormatada) Then Exit Sub
+                            If Not supLogAtualizacao(mdiPrincipal.mnuDigNota, String.Format("Erro Integração {0} x {1} - Informações: nrNota:", clsSetup.supMSG_GOVBR_CM, clsSetup.supMSG_GOVBR_CP) & (snpxProcuraMovimento("nrnota").Value) & ";nrSerie:" & (snpxProcuraMovimento("nrSerie").Value) & ";cdAlmoxarifado:" & (mskcdAlmoxarifado.Text) & ";cdMaterial:" & (snpxProcuraMovimento("cdMaterial").Value) & ";nrLancamento:" & (snpxProcuraMovimento("nrLancamento").Value) & ";nrVersao:" & clsVersaoSistema.CompletaFormatada) Then snpxProcuraLiquidacaoEmp.Close() : snpxProcuraMovimento.Close() : Exit Sub
 
                         End If
 
@@ -218,9 +218,9 @@ Partial Public Class clrNota
 
                             glbSQL = "SELECT cdLocalReduzido, cdProjeto, dtMovimento FROM Requisicao "
                             glbSQL = glbSQL & " WHERE cdAlmoxarifado = " & Val(mskcdAlmoxarifado.Text)
-                            ' The requisition number goes in a double-quoted literal, with any
-                            ' embedded double quote doubled.
-                            glbSQL = glbSQL & " AND nrRequisicao = " & Chr(34) & Replace(ePedido.nrRequisicao, Chr(34), Chr(34) & Chr(34)) & Chr(34)
+                            ' The requisition number goes in a single-quoted literal, with any
+                            ' embedded quote doubled.
+                            glbSQL = glbSQL & " AND nrRequisicao = '" & Replace(ePedido.nrRequisicao, "'", "''") & "'"
 
                             ' A failed query sends focus back to the order field and leaves the
                             ' routine. Entries added so far stay in the array, and the grid is not
