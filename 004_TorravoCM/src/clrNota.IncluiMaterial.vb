@@ -111,9 +111,9 @@ Partial Public Class clrNota
                                 snpMovimentoVencimento.MoveNext()
 
                             Loop
-                            snpMovimentoVencimento.Close()
 
                         End If
+                        snpMovimentoVencimento.Close()
 
                     End If
 
@@ -256,11 +256,12 @@ Partial Public Class clrNota
                                     snpMovimentoLocalFisico.MoveNext()
 
                                 Loop
-                                snpMovimentoLocalFisico.Close()
 
                             End If
+                            snpMovimentoLocalFisico.Close()
 
                         End If
+                        snpMovimento.Close()
                     End If
 
                     Call supAbreFormModal(clr2, "", True)
@@ -293,6 +294,16 @@ Partial Public Class clrNota
                             Format6(snpxRef("dtMovimento").Value, "dd/mm/yyyy", 0, 0), vbExclamation)
 
                         snpxRef.Close()
+                        For locIndiceRestante As Integer = locIndice To UBound6(glbLocalFisico, 1)
+                            ReDim Preserve locMaterialLocalFisico(UBound6(locMaterialLocalFisico, 1) + 1)
+                            locMaterialLocalFisico(UBound6(locMaterialLocalFisico, 1)).cdAlmoxarifado = mskcdAlmoxarifado.Text
+                            locMaterialLocalFisico(UBound6(locMaterialLocalFisico, 1)).cdMaterial = mskcdMaterial.Text
+                            locMaterialLocalFisico(UBound6(locMaterialLocalFisico, 1)).cdLocalFisicoReduzido = glbLocalFisico(locIndiceRestante).cdLocalFisicoReduzido
+                            locMaterialLocalFisico(UBound6(locMaterialLocalFisico, 1)).dsLocalFisico = glbLocalFisico(locIndiceRestante).dsLocalFisico
+                            locMaterialLocalFisico(UBound6(locMaterialLocalFisico, 1)).qtdeMaterial = glbLocalFisico(locIndiceRestante).qtdeMaterial
+                            locMaterialLocalFisico(UBound6(locMaterialLocalFisico, 1)).sldQuantidade = glbLocalFisico(locIndiceRestante).sldQuantidade
+                            locMaterialLocalFisico(UBound6(locMaterialLocalFisico, 1)).qtdeMaterialAnterior = glbLocalFisico(locIndiceRestante).qtdeMaterialAnterior
+                        Next
                         supVoltaCampo(txtqtdeMaterial)
                         Exit Sub
 
