@@ -197,7 +197,10 @@ Partial Public Class clrNota
                         Exit Sub
                     End If
 
-                    If rsMatFab.EOF Then
+                    Dim blnSemVinculo As Boolean = rsMatFab.EOF
+                    rsMatFab.Close()
+
+                    If blnSemVinculo Then
                         ' 36 is question icon (32) plus Yes/No buttons (4). MSGBOX_DEFBUTTON2
                         ' makes No the default, so pressing Enter does not create a link.
                         If supFMsgBox("Este Fabricante não está vinculado a este material. Deseja vincular?", 36 + MSGBOX_DEFBUTTON2) = vbYes Then
@@ -222,6 +225,8 @@ Partial Public Class clrNota
 
                     If Not supCreateRecordset(glbSQL, Nothing, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, rsFabricante) Then
                         supVoltaCampo(mskcdFabricante)
+                    Else
+                        rsFabricante.Close()
                     End If
 
                 End If
