@@ -135,6 +135,7 @@ Partial Public Class clrNota
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, SULibrary.TipoRecordset), glbPlataforma, snpxRef) Then
                     VisualBasic6_Support.Screen6.MousePointer = 0
+                    snpNFe.Close()
                     Exit Sub
                 End If
 
@@ -144,6 +145,7 @@ Partial Public Class clrNota
 
                     '->Carrega Nota de Compra
                     ' Na análise da rejeição por validação foi aprovada e a crítica sanada
+                    snpxRef.Close()
                     RepassaDadosNFE(snpNFe)
 
                 Else
@@ -156,6 +158,7 @@ Partial Public Class clrNota
                         locMsg &= snpxRef("DS_CRITICA").Value & "." & vbNewLine
                         snpxRef.MoveNext()
                     End While
+                    snpxRef.Close()
 
                     locMsg &= vbNewLine
                     locMsg &= "Não será possível sua vinculação."
@@ -179,6 +182,7 @@ Partial Public Class clrNota
                 glbSQL &= " Where NFE.NR_NFE =""" & Replace(mskNrNFe.Text, """", """""") & """"
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, SULibrary.TipoRecordset), glbPlataforma, snpAuxiliar) Then
+                    snpNFe.Close()
                     supVoltaCampo(mskNrNFe)
                     Exit Sub
                 End If
