@@ -25,8 +25,8 @@ Partial Public Class clrNota
                 glbSQL = glbSQL & " AND Movimento.cdAlmoxarifado = " & mskcdAlmoxarifado.Text
                 glbSQL = glbSQL & " AND Movimento.cdMaterial = " & CInt(locMaterial(trgMaterial.RowIndex).cdMaterial)
                 glbSQL = glbSQL & " AND Movimento.nrDocumento = """ & supDuplicaAspas(msknrNota.Text) & """ "
-                glbSQL = glbSQL & " AND Movimento.nrSerie = """ & supDuplicaAspas(If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text)) & """)"
-                glbSQL = glbSQL & " AND Movimento.cdFornecedor = " & mskcdFornecedor.Text
+                glbSQL = glbSQL & " AND Movimento.nrSerie = """ & supDuplicaAspas(If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text)) & """"
+                glbSQL = glbSQL & " AND Movimento.cdFornecedor = " & mskcdFornecedor.Text & ")"
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, snpMovimentoVencimento) Then
                     Exit Sub
                 End If
@@ -47,8 +47,8 @@ Partial Public Class clrNota
             End If
 
             If snpSaldo.EOF Then
-                Call snpSaldo.Close()
                 If sbbButtonBar.Buttons.Item("Estorna").Enabled Then
+                    Call snpSaldo.Close()
                     Exit Sub
                 End If
             End If
@@ -65,9 +65,12 @@ Partial Public Class clrNota
 
             If snpMovimento.EOF = True Then
                 Call snpMovimento.Close()
+                Call snpSaldo.Close()
             Else
-                If snpSaldo("sldQuantidade").Value - CInt(locMaterial(trgMaterial.RowIndex).qtdeMaterial) < 0 Then
+                If Not snpSaldo.EOF AndAlso snpSaldo("sldQuantidade").Value - locMaterial(trgMaterial.RowIndex).qtdeMaterial.TryParseDecimal(0) < 0 Then
                     supSMsgBox("Material não pode ser eliminado. Saldo do Material ficaria negativo.", 48)
+                    Call snpSaldo.Close()
+                    Call snpMovimento.Close()
                     Exit Sub
                 End If
                 Call snpSaldo.Close()
@@ -363,6 +366,7 @@ Avanca:
                     strWhere = strWhere & ", "
                 End If
             Next
+            If strWhere = "" Then Exit Sub
 
             glbSQL = "SELECT cdAlmoxarifado, nrPedido, dtPedido, nrPesquisa, dtAnoPesquisa"
             glbSQL = glbSQL & " FROM Pedido"
