@@ -42,9 +42,8 @@ Partial Public Class clrNota
 
             End If
 
-            ' glbItemSelect is read even when no lookup ran above, so it holds whatever was last
-            ' stored in it.
-            If glbItemSelect <> "" Then
+            ' glbItemSelect is read only when the lookup above ran.
+            If locTemPedidoComRequisicao AndAlso glbItemSelect <> "" Then
                 txtnrRequisicao.Text = glbItemSelect
                 ' Moves focus onward as if the user had pressed Tab, so the next field's handling
                 ' runs on the chosen number.
