@@ -114,6 +114,7 @@ Partial Public Class clrNota
                 ' The discount may not exceed the value of the discounted items; e.g. marked items
                 ' worth 20.00 reject a discount of 20.01.
                 If TryParseDecimal(locDiferenca) < TryParseDecimal(txtvlDesconto.Text) Then
+                    supSMsgBox("O desconto não pode ser maior que o total de Materiais com desconto.", vbExclamation)
                     supVoltaCampoComSSTab(SSTabNota, txtvlDesconto, 3)
                     Screen6.MousePointer = vbDefault
                     Exit Function
@@ -224,9 +225,8 @@ Partial Public Class clrNota
                         Exit Function
                     ElseIf Trim(mskcdProjeto.Text) = "" Then
                         supSMsgBox("Projeto não informado!", vbExclamation)
-                        trgAplicacaoImediata.RowIndex = locIndice
                         Screen6.MousePointer = vbDefault
-                        supVoltaCampoComSSTab(SSTabNota, trgAplicacaoImediata, 4)
+                        supVoltaCampoComSSTab(SSTabNota, mskcdProjeto, 4)
                         Exit Function
                     End If
                 End If
@@ -293,6 +293,7 @@ Partial Public Class clrNota
             For locIndice = 1 To UBound6(locMaterial)
                 If BuscaMaterialLista(CInt(locMaterial(locIndice).cdMaterial)).inControleLocalFisico = -1 Then
                     Dim tmpQtde As Decimal = 0
+                    tmplocTemLocalFisico = False
                     For locContador = 1 To UBound6(locMaterialLocalFisico)
                         If CInt(locMaterial(locIndice).cdMaterial) = locMaterialLocalFisico(locContador).cdMaterial Then
                             tmplocTemLocalFisico = True
@@ -489,11 +490,13 @@ Partial Public Class clrNota
                             glbSQL &= " AND (sldQuantidade  - " & funConvNumAmericano(locMaterial(locIndice).qtdeMaterial) & ") < 0"
                             'Executa instrução SQL
                             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, rddbOpenDynamic, glbPlataforma, snpxRef) Then
+                                snpMovimento.Close()
                                 Exit Function
                             End If
                             If Not snpxRef.EOF Then
                                 supSMsgBox("Não é possível a gravação, pois o saldo do Material " & vbCr & CInt(locMaterial(locIndice).cdMaterial) & " - " & funProcuraDaProduto(locMaterial(locIndice).cdMaterial) & vbCr & "ficaria negativo em " & Format6(snpxRef("dtMovimento").Value, "dd/mm/yyyy"), 48)
                                 snpxRef.Close()
+                                snpMovimento.Close()
                                 Screen6.MousePointer = vbDefault
                                 Exit Function
                             End If
@@ -505,12 +508,14 @@ Partial Public Class clrNota
                             glbSQL &= " ORDER BY nrLancamento DESC "
                             'Executa instrução SQL
                             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, rddbOpenDynamic, glbPlataforma, snpxRef) Then
+                                snpMovimento.Close()
                                 Exit Function
                             End If
                             If Not snpxRef.EOF Then
                                 If snpxRef("sldQuantidade").Value < TryParseDecimal(locMaterial(locIndice).qtdeMaterial) Then
                                     supSMsgBox("Não é possível a gravação, pois o saldo do Material " & vbCr & CInt(locMaterial(locIndice).cdMaterial) & " - " & funProcuraDaProduto(locMaterial(locIndice).cdMaterial) & vbCr & "ficaria negativo em " & Format6(snpxRef("dtMovimento").Value, "dd/mm/yyyy"), 48)
                                     snpxRef.Close()
+                                    snpMovimento.Close()
                                     Screen6.MousePointer = vbDefault
                                     Exit Function
                                 End If
