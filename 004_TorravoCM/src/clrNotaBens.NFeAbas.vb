@@ -169,7 +169,10 @@ Partial Public Class clrNotaBens
 
                If Not supCreateRecordset(glbSQL, 0, _
                                      glbDatabase, glbDataBaseODBC, TipoRecordset.Somente_Leitura, glbPlataforma, _
-                                     Me.snpxRef) Then Exit Sub
+                                     Me.snpxRef) Then
+                  RegistroNFe.Close()
+                  Exit Sub
+               End If
 
                If snpxRef.EOF Then
                   Call Me.mskNrNFe_Leave_RepassaDadosNota(RegistroNFe, glfPkNFe)
@@ -204,6 +207,7 @@ Partial Public Class clrNotaBens
                glbSQL = glbSQL & " Where NFE.NR_NFE =""" & Replace(Me.mskNrNFe.Text, """", """""") & """"
 
                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Somente_Leitura, glbPlataforma, RegistroUsuarioDescarte) Then
+                  RegistroNFe.Close()
                   supVoltaCampo(Me.mskNrNFe)
                   Exit Sub
                End If
