@@ -58,7 +58,7 @@ Partial Public Class clrNotaBens
         If glbInIntegradoPP Then
             glbSQL = "SELECT Count(cdItem) as qtdeItens FROM ItemCm " &
                      "WHERE nrNotaFiscal = '" & funDuplicaAspasSimples(msknrNota.Text) & "'" &
-                        " AND nrSerie = '" & funDuplicaAspasSimples(txtnrSerie.Text) & "'" &
+                        " AND nrSerie = '" & funDuplicaAspasSimples(If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text)) & "'" &
                             " AND cdfornecedor = " & mskcdFornecedor.Text &
                             " AND cditem <> 0"
 
@@ -355,6 +355,7 @@ Partial Public Class clrNotaBens
 
         ' The CTRLMULTIUSUARIO lock is taken before any write. If it fails, the rollback leaves
         ' nothing written.
+Inicio_Transacao:
         supBeginTrans()
 
         If supBloqueiaTabela(glbDataBaseODBC, "CTRLMULTIUSUARIO", glbPlataforma) = False Then
@@ -616,7 +617,7 @@ Partial Public Class clrNotaBens
             glbSQL = "DELETE FROM ITEMCM "
             glbSQL = glbSQL & " WHERE cdFornecedor = " & mskcdFornecedor.Text
             glbSQL = glbSQL & " AND nrNotaFiscal = '" & funDuplicaAspasSimples(msknrNota.Text) & "'"
-            glbSQL = glbSQL & " AND nrSerie = '" & funDuplicaAspasSimples(txtnrSerie.Text) & "'"
+            glbSQL = glbSQL & " AND nrSerie = '" & funDuplicaAspasSimples(If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text)) & "'"
             glbSQL = glbSQL & " AND cdItem = 0"
 
             If Not supCreateRecordset(glbSQL, enAbreTabela.enAbreTabelaSomenteLeitura, glbDataBasePP, glbDataBaseODBCPP,
@@ -681,7 +682,7 @@ Partial Public Class clrNotaBens
                         ' rows subtract one after another instead of overwriting each other.
                         Do Until snpItemEntregue.EOF
 
-                            If Trim(ItemP.nrRequisicao) <> "" Then
+                            If Trim(ItemP.nrRequisicao) <> "" And ItemP.cdMaterial = CInt(locMaterial(locIndice).cdMaterial) Then
 
                                 glbSQL = "SELECT * FROM Movimento WHERE cdAlmoxarifado = 0"
                                 glbSQL = glbSQL & " AND cdOperacao = 10 "
@@ -1205,7 +1206,6 @@ Partial Public Class clrNotaBens
                 glbSQL = glbSQL & "    AND cdFornecedor = " & fugAjustaCampoSQL(ByVal6(mskcdFornecedor.Text), enuContainerDataType.tpTextoObrigatorio, False)
                 glbSQL = glbSQL & "    AND nrNota = " & fugAjustaCampoSQL(ByVal6(msknrNota.Text), enuContainerDataType.tpTextoNaoObrigatorio, False)
                 glbSQL = glbSQL & "    AND nrSerie = " & fugAjustaCampoSQL(ByVal6(txtnrSerie.Text), enuContainerDataType.tpTextoNaoObrigatorio, False)
-                glbSQL = glbSQL & "    AND cdUG = " & fugAjustaCampoSQL(ByVal6(mskcdUnidadeGestora.Text), enuContainerDataType.tpTextoObrigatorio, False)
             Else
                 glbSQL = glbSQL & " INSERT INTO NotaFiscalBens_UG_TCE  "
                 glbSQL = glbSQL & "  (cdAlmoxarifado "
@@ -1251,13 +1251,13 @@ Fim:
 
         Exit Sub
 
-' On deadlock, Resume runs the failing statement again. On a foreign key error the form is
+' On deadlock, the whole transaction is run again from its start. On a foreign key error the form is
 ' cleared. Any other error falls through to the message below.
 Err_Grava:
         If glbInTransacao Then supRollback() : VisualBasic6_Support.Screen6.MousePointer = MousePointerConstants.vbDefault
         Select Case supVerificaErro(Err)
             Case enStsErro.DeadLock
-                Resume
+                Resume Inicio_Transacao
             Case enStsErro.Foreign_Key
                 supLimpaForm(Form)
 
