@@ -427,7 +427,7 @@ Partial Public Class clrNotaBens
         Dim QtdeRestante As Decimal
 
         Try
-            If col = 6 And Value <> "" Then
+            If col = 7 And Value <> "" Then
                 ' Same one-based to zero-based mapping as in trgPedido_Fetch.
                 TMP = locPedido(Row - 1)
                 '->Verifica se a quantidade do item a ser recebido (no momento do cadastro da nota) não ultrapassa a quantidade pedida
@@ -439,9 +439,11 @@ Partial Public Class clrNotaBens
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.tpPadrao, glbPlataforma, rs) Then Exit Sub
 
-                QtdeRestante = rs("qtdeRestante").Value
-
-                rs.Close()
+                Try
+                    QtdeRestante = rs("qtdeRestante").Value
+                Finally
+                    rs.Close()
+                End Try
 
                 ' The limit is the pending quantity in ItemPedido plus qtdeRecebidaGravada, the
                 ' amount already recorded for this row. For example, with qtdePedida 10,
