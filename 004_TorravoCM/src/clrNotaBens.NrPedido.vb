@@ -121,7 +121,7 @@ Partial Public Class clrNotaBens
 
 					' For integrated systems the order must come from a formalised process. A null
 					' or zero process number is refused.
-					If IsNull(locrecPedido("nrProcesso")) Or locrecPedido("nrProcesso").Value = 0 Then
+					If IsNull(locrecPedido("nrProcesso")) OrElse locrecPedido("nrProcesso").Value = 0 Then
 
 						Call supSMsgBox("Pesquisa de Preço " & locrecPedido("nrpesquisa").Value & "/" & locrecPedido("dtAnoPesquisa").Value & " referente ao Pedido de Compras não foi formalizada.", MsgBoxStyle.Exclamation)
 						Call supVoltaCampoComSSTab(Me.tabAbas, Me.txtnrPedido, 0)
@@ -267,7 +267,7 @@ Partial Public Class clrNotaBens
 				Me.trgPedido.Refresh(0)
 
 				' No pending items means every item of this order has already been received.
-				If Me.locPedido.Count = 0 Then
+				If Me.locPedido.Exists(Function(x) x.nrPedido.Equals(Me.txtnrPedido.Text)) = False Then
 
 					Call supSMsgBox("Pedido já atendido. Não pode ser reutilizado.", MsgBoxStyle.Exclamation)
 					Call supVoltaCampoComSSTab(Me.tabAbas, Me.txtnrPedido, 0)
@@ -294,6 +294,10 @@ Partial Public Class clrNotaBens
 		Catch locException As Exception
 
 			Call supSMsgBox(supRetornaErroTraduzido(Err, True), MsgBoxStyle.Critical)
+
+		Finally
+
+			If locrecPedido IsNot Nothing Then Call locrecPedido.Close()
 
 		End Try
 
@@ -366,6 +370,7 @@ Partial Public Class clrNotaBens
 					If Not supCreateRecordset(locQuery.ToString, enuFonteDados.Microsoft_SQLServer, glbDatabase,
 										  glbDataBaseODBC, TipoRecordset.CursorRO, glbPlataforma, Me.snpxRef) Then
 
+						Call parRecordSet.Close()
 						Call supVoltaCampo(Me.txtnrSerie)
 
 						Exit Function
@@ -376,6 +381,7 @@ Partial Public Class clrNotaBens
 
 							Call supSMsgBox("Existe devolução para esta nota. A alteração e exclusão não são permitidas.", MsgBoxStyle.Exclamation)
 							Call Me.snpxRef.Close()
+							Call parRecordSet.Close()
 							Call supLimpaForm(Me.Form)
 
 							Exit Function
