@@ -70,8 +70,8 @@ Partial Public Class clrNotaBens
 
             If Not supNumericoPreenchido(txtvlDesconto, True) Then Exit Sub
 
-            ' This checks against the product total only. The tighter limit, the discount base, is
-            ' applied in subRecalculaTotalProduto.
+            ' This checks against the product total first. The tighter limit, the discount base, is
+            ' checked below and also applied in subRecalculaTotalProduto.
             If CDec(txtvlDesconto.Text) > CDec(txtvlTotalProduto.Text) Then
                 supSMsgBox("O desconto não pode ser maior que o total de produtos.", 48)
                 supVoltaCampo(txtvlDesconto)
@@ -94,6 +94,12 @@ Partial Public Class clrNotaBens
                     supVoltaCampo(txtvlDesconto)
                     Exit Sub
                 End If
+            End If
+
+            If CDec(txtvlDesconto.Text) > TryParseDecimal(txtvlBaseDesconto.Text, 0) Then
+                supSMsgBox("O desconto não pode ser maior que a base do desconto.", 48)
+                supVoltaCampo(txtvlDesconto)
+                Exit Sub
             End If
 
             subRecalculaTotalNota()
@@ -149,7 +155,7 @@ Partial Public Class clrNotaBens
 
             locDiferenca = 0
             For locIndice = 1 To UBound6(locMaterial, 1)
-                locDiferenca += CDec(locMaterial(locIndice).vlPrecoUnitario) * CDec(locMaterial(locIndice).qtdeMaterial) * CDec(locMaterial(locIndice).perIPI) / 100
+                locDiferenca += CDec(locMaterial(locIndice).vlPrecoUnitario) * CDec(locMaterial(locIndice).qtdeMaterial) * TryParseDecimal(locMaterial(locIndice).perIPI, 0) / 100
             Next
 
             ' This rounds to three places and then to two, the same double step that
@@ -324,11 +330,12 @@ Partial Public Class clrNotaBens
                     Exit Sub
                 End If
 
-                txtVlArredondamentoNota.Text = Format6(CDec(txtvlTotalProduto.Text) - locDiferenca, "0.00", 0, 0)
+                subRecalculaTotalNota()
+                txtVlArredondamentoNota.Text = Format6(CDec(txtvlTotalProduto.Text) - Format6(locDiferenca, "0.00", 0, 0), "0.00", 0, 0)
 
+            Else
+                subRecalculaTotalNota()
             End If
-
-            subRecalculaTotalNota()
         Catch ex As Exception
             supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
         End Try
@@ -366,6 +373,8 @@ Partial Public Class clrNotaBens
 
         Catch ex As Exception
             supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        Finally
+            If rst IsNot Nothing Then rst.Close()
         End Try
 
     End Function
@@ -402,7 +411,7 @@ deletaMat:
         trgMaterial.Rows = UBound6(locMaterial, 1)
         trgMaterial.Refresh(0)
         subRecalculaTotalProduto()
-        trgMaterial.RowIndex = locIndice
+        trgMaterial.RowIndex = UBound6(locMaterial, 1)
         txtnrEmpenho.Clear()
         mskcdMaterial.Clear()
         mskcdMaterial.Description = ""
