@@ -73,6 +73,7 @@ Partial Public Class clrNotaBens
         Me.trgPedido.Column(1).Visible = True
 
         Me.trgPedido.Column(2).Header = "Data"
+        Me.trgPedido.Column(2).Alignment = SUControls.SUGridAlignment.SUAlignLeft
         Me.trgPedido.Column(3).Header = "Requisição"
         Me.trgPedido.Column(5).Header = "Qtde.Pedida"
         Me.trgPedido.Column(7).Header = "Pendente"
