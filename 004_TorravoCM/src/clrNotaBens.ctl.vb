@@ -220,7 +220,7 @@ L1:
                 Case "ITEMCOMODATOSITUACAO"
                     glbSQL = "SELECT MAX(sqSituacao) AS PROXIMO FROM ItemComodatoSituacao"
                 Case "ITEMALUGADOSITUACAO"
-                    glbSQL = "SELECT MAX(sqSituacao) AS PROXIMO FROM ItemComodatoSituacao"
+                    glbSQL = "SELECT MAX(sqSituacao) AS PROXIMO FROM ItemAlugadoSituacao"
             End Select
 
             If Not supCreateRecordset(glbSQL, SUConstantesCompat.snpPesquisa, glbDataBasePP, glbDataBaseODBCPP, SULibrary.enuTipoCursor.clrClientCursor, glbPlataformaPP, Snp) Then Exit Function
@@ -520,6 +520,8 @@ L1:
 
         Catch ex As Exception
             Call supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
+        Finally
+            If Snp IsNot Nothing Then Snp.Close()
         End Try
     End Function
 
@@ -552,6 +554,8 @@ L1:
                 End If
                 Exit Sub
             End If
+
+            If String.IsNullOrEmpty(mskcdMaterial.Text) Then Exit Sub
 
             If Not ValidaCdMaterial(True) Then Exit Sub
 
