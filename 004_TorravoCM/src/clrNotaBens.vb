@@ -379,6 +379,7 @@ RecalculaTotal:
 
             If glbItemSelect <> "" Then
                 Me.mskcdMaterial.Text = glbItemSelect
+                glbItemSelect = VB6VariantMethods.Null6
                 modRotinas.SendKeys("{TAB}", False)
             End If
 
