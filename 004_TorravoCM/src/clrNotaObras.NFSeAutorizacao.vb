@@ -357,6 +357,7 @@ Partial Public Class clrNotaObras
                             glbSQL = glbSQL & " inner join Usuario on Usuario.CdUsuario = NFSE.CD_USUARIO_DESCARTE"
                             glbSQL = glbSQL & " Where NFSE.NR_NFSE =""" & Replace(mskNrNFSe.Text, """", """""") & """"
                             If Not supCreateRecordset(glbsql, 0, glbdatabase, glbDataBaseODBC, TipoRecordset.ForwardOnly, glbplataforma, snpDescarte) Then
+                                snpNFSe.Close()
                                 supVoltaCampo(mskNrNFSe)
                                 Exit Sub
                             End If
