@@ -145,6 +145,7 @@ txtnrPedido_ButtonClick_Error:
             VisualBasic6_Support.Screen6.MousePointer = 11
 
             If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Exclui") Then
+                VisualBasic6_Support.Screen6.MousePointer = 0
                 Exit Sub
             End If
 
@@ -154,6 +155,7 @@ txtnrPedido_ButtonClick_Error:
 
             If Not supBloqueiaTabela(glbDataBaseODBC, "CTRLMULTIUSUARIO", glbPlataforma) Then
                 supRollBack()
+                VisualBasic6_Support.Screen6.MousePointer = 0
                 Exit Sub
             End If
 
@@ -165,8 +167,8 @@ txtnrPedido_ButtonClick_Error:
             End If
 
             glbSQL = "DELETE FROM NotaFiscal "
-            glbSQL = glbSQL & " WHERE NrNota = """ & msknrNota.Text & """"
-            glbSQL = glbSQL & " AND nrSerie = """ & If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text) & """"
+            glbSQL = glbSQL & " WHERE NrNota = """ & msknrNota.Text.Replace("""", """""") & """"
+            glbSQL = glbSQL & " AND nrSerie = """ & If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text.Replace("""", """""")) & """"
             glbSQL = glbSQL & " AND cdFornecedor = " & mskcdFornecedor.Text
             glbSQL = glbSQL & " AND cdAlmoxarifado = " & 0
 
@@ -177,8 +179,8 @@ txtnrPedido_ButtonClick_Error:
 
             glbSQL = "SELECT cdAlmoxarifado FROM ItemNota WHERE cdAlmoxarifado = 0"
             glbSQL = glbSQL & " AND cdFornecedor = " & mskcdFornecedor.Text
-            glbSQL = glbSQL & " AND nrNota = '" & msknrNota.Text & "'"
-            glbSQL = glbSQL & " AND nrSerie = '" & If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text) & "'"
+            glbSQL = glbSQL & " AND nrNota = '" & msknrNota.Text.Replace("'", "''") & "'"
+            glbSQL = glbSQL & " AND nrSerie = '" & If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text.Replace("'", "''")) & "'"
 
             Dim snpItemNota As DAORecordset
             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, snpItemNota) Then
@@ -190,8 +192,8 @@ txtnrPedido_ButtonClick_Error:
 
             glbSQL = "DELETE FROM ItemNota WHERE cdAlmoxarifado = 0"
             glbSQL = glbSQL & " AND cdFornecedor = " & mskcdFornecedor.Text
-            glbSQL = glbSQL & " AND nrNota = '" & msknrNota.Text & "'"
-            glbSQL = glbSQL & " AND nrSerie = '" & If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text) & "'"
+            glbSQL = glbSQL & " AND nrNota = '" & msknrNota.Text.Replace("'", "''") & "'"
+            glbSQL = glbSQL & " AND nrSerie = '" & If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text.Replace("'", "''")) & "'"
 
 
             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 4, glbPlataforma) Then
@@ -210,8 +212,8 @@ txtnrPedido_ButtonClick_Error:
 
                 glbSQL = "SELECT * FROM Movimento WHERE cdAlmoxarifado = 0"
                 glbSQL &= " AND cdOperacao = 13 "
-                glbSQL = glbSQL & " AND nrDocumento = """ & msknrNota.Text & """"
-                glbSQL = glbSQL & " AND nrSerie = """ & If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text) & """"
+                glbSQL = glbSQL & " AND nrDocumento = """ & msknrNota.Text.Replace("""", """""") & """"
+                glbSQL = glbSQL & " AND nrSerie = """ & If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text.Replace("""", """""")) & """"
                 glbSQL = glbSQL & " AND cdMaterial = " & CInt(locMaterial(locIndice).cdMaterial)
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, snpMovimento) Then
@@ -229,6 +231,7 @@ txtnrPedido_ButtonClick_Error:
                                         "nrLancamento:" & snpMovimento("nrLancamento").Value & ";" &
                                         "nrDocumento:" & snpMovimento("nrDocumento").Value) Then
                         supRollBack()
+                        snpMovimento.Close()
                         GoTo sbbButtonBar_ExcluiFim
 
                     End If
@@ -240,8 +243,8 @@ txtnrPedido_ButtonClick_Error:
 
                 glbSQL = "DELETE FROM Movimento WHERE cdAlmoxarifado = 0"
                 glbSQL &= " AND cdOperacao = 13 "
-                glbSQL = glbSQL & " AND nrDocumento = """ & msknrNota.Text & """"
-                glbSQL = glbSQL & " AND nrSerie = """ & If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text) & """"
+                glbSQL = glbSQL & " AND nrDocumento = """ & msknrNota.Text.Replace("""", """""") & """"
+                glbSQL = glbSQL & " AND nrSerie = """ & If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text.Replace("""", """""")) & """"
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 4, glbPlataforma) Then
                     supRollBack()
@@ -249,13 +252,14 @@ txtnrPedido_ButtonClick_Error:
                 End If
 
                 For Each oPedido As clsPedido In locPedido
+                    If locIndice > 1 Then Exit For
 
                     glbSQL = "SELECT * FROM ItemEntregue WHERE cdAlmoxarifado = 0"
                     glbSQL = glbSQL & " AND nrPedido = '" & oPedido.nrPedido & "'"
                     glbSQL = glbSQL & " AND cdMaterial = " & oPedido.cdMaterial
                     glbSQL = glbSQL & " AND cdFornecedor = " & mskcdFornecedor.Text
-                    glbSQL = glbSQL & " AND nrNota = '" & msknrNota.Text & "'"
-                    glbSQL = glbSQL & " AND nrSerie = '" & If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text) & "'"
+                    glbSQL = glbSQL & " AND nrNota = '" & msknrNota.Text.Replace("'", "''") & "'"
+                    glbSQL = glbSQL & " AND nrSerie = '" & If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text.Replace("'", "''")) & "'"
                     glbSQL = glbSQL & " AND nrRequisicao = '" & oPedido.nrRequisicao & "'"
 
                     If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, snpItemEntregue) Then
@@ -274,12 +278,14 @@ txtnrPedido_ButtonClick_Error:
                             Dim snpMovimentoRequisicao As DAORecordset
                             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, snpMovimentoRequisicao) Then
                                 supRollBack()
+                                snpItemEntregue.Close()
                                 GoTo sbbButtonBar_ExcluiFim
                             End If
                             If snpMovimentoRequisicao.EOF Then
                                 supRollBack()
                                 supSMsgBox("Requisição não localizada.", vbExclamation)
                                 snpMovimentoRequisicao.Close()
+                                snpItemEntregue.Close()
                                 GoTo sbbButtonBar_ExcluiFim
                             End If
 
@@ -293,6 +299,8 @@ txtnrPedido_ButtonClick_Error:
 
                             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 4, glbPlataforma) Then
                                 supRollBack()
+                                snpMovimentoRequisicao.Close()
+                                snpItemEntregue.Close()
                                 GoTo sbbButtonBar_ExcluiFim
                             End If
 
@@ -372,6 +380,7 @@ sbbButtonBar_Exclui_Error:
             VisualBasic6_Support.Screen6.MousePointer = 0
 
         Catch ex As Exception
+            VisualBasic6_Support.Screen6.MousePointer = 0
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical + vbOKOnly)
         End Try
 
