@@ -14,6 +14,7 @@ Partial Public Class clrNotaObras
       Dim snpDescontaAlmoxarifado As DAORecordset
       Dim snpMaterialFornecedor As DAORecordset
       Dim snpProduto As DAORecordset
+      Dim locRefazTransacao As Boolean
 
       On Error GoTo MostraErro
 
@@ -146,7 +147,7 @@ Partial Public Class clrNotaObras
       locDiferenca = 0
 
       For locIndice = 1 To UBound6(locMaterial, 1)
-         locDiferenca = locDiferenca + (CDec(locMaterial(locIndice).vlPrecoUnitario) * CDec(locMaterial(locIndice).qtdeMaterial)) * Val(locMaterial(locIndice).perIPI) / 100
+         locDiferenca = locDiferenca + (CDec(locMaterial(locIndice).vlPrecoUnitario) * CDec(locMaterial(locIndice).qtdeMaterial)) * TryParseDecimal(locMaterial(locIndice).perIPI, 0) / 100
       Next
 
       ' Unlike the totals, the IPI check has no tolerance. The sum is rounded to 3 and then 2
@@ -260,6 +261,7 @@ Partial Public Class clrNotaObras
       ' From here on, errors go to TrataErro, which rolls back any open transaction. Errors before
       ' this point only show a message.
       On Error GoTo TrataErro
+RefazTransacao:
       supBeginTrans()
 
       ' CTRLMULTIUSUARIO is locked inside the transaction. If the lock fails, the save is
@@ -563,7 +565,7 @@ Partial Public Class clrNotaObras
          glbSQL = glbSQL & ", " & CInt(locMaterial(locIndice).cdMaterial)
          ' An IPI percentage of zero marks the item as not subject to IPI. A blank percentage is
          ' written as 0.
-         glbSQL = glbSQL & ", " & CBool(If(CDec(locMaterial(locIndice).perIPI) = 0, 0, 1))
+         glbSQL = glbSQL & ", " & CBool(If(TryParseDecimal(locMaterial(locIndice).perIPI, 0) = 0, 0, 1))
          glbSQL = glbSQL & ", " & CBool(If(locMaterial(locIndice).inDesconto.Value <> "S", 0, 1))
          glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(If(locMaterial(locIndice).perIPI = "", 0, locMaterial(locIndice).perIPI))
          glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(locMaterial(locIndice).qtdeMaterial)
@@ -620,7 +622,7 @@ Partial Public Class clrNotaObras
          End If
 
          'SE TIPO DE MATERIAL NÃO PERMITIR IPI
-         If Val(locMaterial(locIndice).perIPI) = 0 Then
+         If TryParseDecimal(locMaterial(locIndice).perIPI, 0) = 0 Then
             locvlIPI = Nothing
          End If
 
@@ -912,16 +914,22 @@ Exit_sbbButtonBar_Grava:
       Exit Sub
 
 TrataErro:
+      locRefazTransacao = glbInTransacao
       If glbInTransacao Then
          supRollback()
          VisualBasic6_Support.Screen6.MousePointer = 0
       End If
 
-      ' A result of 1 retries the failing statement. A result of 2 leaves through the form clear.
+      ' A result of 1 retries the failing statement, or the whole transaction when one was rolled
+      ' back. A result of 2 leaves through the form clear.
       ' Any other value falls through to the error message.
       Select Case supVerificaErro(Err)
          Case 1
-            Resume
+            If locRefazTransacao Then
+               Resume RefazTransacao
+            Else
+               Resume
+            End If
          Case 2
             GoTo Exit_sbbButtonBar_Grava
       End Select
