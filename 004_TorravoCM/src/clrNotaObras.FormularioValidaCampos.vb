@@ -273,12 +273,14 @@ trata_erro1:
             If snpMsg.EOF Then
                 supSMsgBox("Produto não cadastrado ou não é Obras e Serviços.", vbExclamation)
                 supVoltaCampoComSSTab(tabAbas, mskcdMaterial, 1)
+                snpMsg.Close()
                 Exit Function
             End If
 
             'Verifica dados do material
             If Not funVerificaMaterial(mskcdMaterial.Text) Then
                 supVoltaCampoComSSTab(tabAbas, mskcdMaterial, 1)
+                snpMsg.Close()
                 Exit Function
             End If
 
@@ -290,6 +292,8 @@ trata_erro1:
                                                          clsNotaCompraService.RetornaTipoEntradaNotaCompra(glfEntradaNota)) Then
 
                 supVoltaCampo(mskcdMaterial)
+
+                snpMsg.Close()
 
                 Exit Function
             End If
