@@ -143,7 +143,7 @@ trgPedido_Enter_Error:
 
         Dim QtdeRestante As Decimal
         Dim snpPedidoICF As DAORecordset
-        If col = 6 Then
+        If col = 7 Then
             If Not Value = "" Then
                 With locPedido(Row - 1)
                     glbSQL = "SELECT (qtdePedida - qtdeRecebida) as qtdeRestante FROM ItemPedido WHERE cdAlmoxarifado= 0"
