@@ -295,7 +295,7 @@ Partial Public Class clrNotaObras
                 'UPGRADE_WARNING: Arrays em estrutura locMaterial podem precisar de inicialização adicional. Clique aqui para obter mais informações: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="8E1D21CD-2B79-45CC-A762-E0D89690B91A"'
                 'UPGRADE_WARNING: Arrays em estrutura locMaterial podem precisar de inicialização adicional. Clique aqui para obter mais informações: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="8E1D21CD-2B79-45CC-A762-E0D89690B91A"'
                 'UPGRADE_WARNING: Arrays em estrutura locMaterial podem precisar de inicialização adicional. Clique aqui para obter mais informações: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="8E1D21CD-2B79-45CC-A762-E0D89690B91A"'
-                locDiferenca = locDiferenca + (((CDec(locMaterial(locIndice).vlPrecoUnitario) * CDec(locMaterial(locIndice).qtdeMaterial)) * Val(locMaterial(locIndice).perIPI)) / 100)
+                locDiferenca = locDiferenca + (((CDec(locMaterial(locIndice).vlPrecoUnitario) * CDec(locMaterial(locIndice).qtdeMaterial)) * TryParseDecimal(locMaterial(locIndice).perIPI, 0)) / 100)
             Next
 
             ' The value is rounded to three decimals and then to two, the same way
@@ -589,7 +589,9 @@ Partial Public Class clrNotaObras
                 Else
 
 
+                    subRecalculaTotalNota()
                     txtVlArredondamentoNota.Text = Format6(CDec(txtvlTotalProduto.Text) - locDiferenca, "0.00", 0, 0)
+                    Exit Sub
                 End If
 
             End If
