@@ -52,7 +52,7 @@ Public Class clrParametrosUsuario
             objAlmoxarifado = Nothing
 
             mskcdLocalReduzido.Text = CStr(glbcdOrgaoPadrao)
-            mskcdLocalReduzido.Description = funProcuraLocalizacao_CM(glbcdOrgaoPadrao, 0, "TODOS")
+            mskcdLocalReduzido.Description = Mid(funProcuraLocalizacao_CM(glbcdOrgaoPadrao, 0, "TODOS"), 2)
 
             If mskcdLocalReduzido.Description = "" Then
                 mskcdLocalReduzido.Description = "Não parametrizado"
