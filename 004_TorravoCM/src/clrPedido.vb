@@ -437,6 +437,7 @@ Public Class clrPedido
         ' verifica se todos os itens das requisições, vinculadas a este pedido inserido por orgão, 
         ' pertencem aos orgãos (requisitantes) da permissão do usuário
         If glbinControlaUsuarioOrgao Then
+            snpxRef.Close()
             glbSQL = "SELECT * FROM ItemPedido, Requisicao WHERE "
             glbSQL &= " ItemPedido.cdAlmoxarifado = Requisicao.cdAlmoxarifado"
             glbSQL &= " AND ItemPedido.nrRequisicao = Requisicao.nrRequisicao"
@@ -468,6 +469,7 @@ Public Class clrPedido
         If snpxRef("nrProcesso").Value <> 0 Then
             supSMsgBox("Para este pedido de compra foi formalizado o Processo de Compra número " & snpxRef("nrProcesso").Value & ", do ano de " & snpxRef("dtAnoProcesso").Value & " no sistema de Licitações e Contratos. Exclusão não permitida.", 48)
             supLimpaForm(Me.Form)
+            snpxRef.Close()
             Exit Sub
         End If
         snpxRef.Close()
@@ -863,7 +865,7 @@ TrataErroGeral:
             If snpxRef.EOF Then
                 supSMsgBox("Erro de Leitura da tabela Pedido." & Chr(13) & "A alteração não é permitida.", 48)
                 snpxRef.Close()
-                locRecordSetPesquisa.Close()
+                If Not locRecordSetPesquisa Is Nothing Then locRecordSetPesquisa.Close()
                 GoTo Sair
             End If
             glbSQL = "select dtAnoProcesso, nrProcesso"
@@ -1743,6 +1745,7 @@ TrataErroGeral:
                 glbSQL = glbSQL & " AND nrPedido = " & fugAjustaCampoSQL(txtnrPedido.Text, enuContainerDataType.ctdTexto, False)
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpSomenteLeitura, glbPlataforma, snpxNotaFiscal) Then
                     supVoltaCampo(txtnrPedido)
+                    snpxPedido.Close()
                     Exit Sub
                 End If
 
@@ -1760,10 +1763,12 @@ TrataErroGeral:
                         Case "B"
                             supSMsgBox("Pedido é de Bens Patrimoniais." & Chr(13) & "Não pode ser alterado por esta funcionalidade.", 48)
                             supLimpaForm(Me.Form)
+                            snpxPedido.Close()
                             Exit Sub
                         Case "O"
                             supSMsgBox("Pedido é de Obras e Serviços." & Chr(13) & "Não pode ser alterado por esta funcionalidade.", 48)
                             supLimpaForm(Me.Form)
+                            snpxPedido.Close()
                             Exit Sub
                     End Select
 
@@ -1772,6 +1777,7 @@ TrataErroGeral:
                         'Se não, limpa form."
                         If supFMsgBox("Pedido já cadastrado! Deseja Alterar? ", vbYesNo + vbQuestion, 0) <> vbYes Then
                             supLimpaForm(Me.Form)
+                            snpxPedido.Close()
                             Exit Sub
                         End If
                     End If
@@ -1806,6 +1812,7 @@ TrataErroGeral:
                 glbSQL = glbSQL & " AND nrPedido = " & fugAjustaCampoSQL(txtnrPedido.Text, enuContainerDataType.ctdTexto, False)
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpSomenteLeitura, glbPlataforma, snpxItemPedido) Then
                     supVoltaCampo(txtnrPedido)
+                    snpxPedido.Close()
                     Exit Sub
                 End If
                 'se algum dos itens está sem localização reduzida, o pedido é de almoxarifado geral
@@ -1823,6 +1830,8 @@ TrataErroGeral:
                                                                             End Sub)
                     supVoltaCampo(Me.mskcdOrgao)
 
+                    snpxItemPedido.Close()
+                    snpxPedido.Close()
                     Exit Sub
                 Else
                     locIndice = 0
@@ -1835,6 +1844,7 @@ TrataErroGeral:
                                 supSMsgBox("Usuário " & funRetornoDescricao(glbCdUsuario, "Usuario", "cdUsuario", "nmUsuario") & " sem permissão para acesso a este Pedido.", vbExclamation)
                                 snpxItemPedido.Close()
                                 supVoltaCampo(txtnrPedido)
+                                snpxPedido.Close()
                                 Exit Sub
                             End If
                             ' pedido veio do requisitante, o orgao veio da requisicao 
@@ -1846,6 +1856,7 @@ TrataErroGeral:
                                 supSMsgBox("Usuário " & funRetornoDescricao(glbCdUsuario, "Usuario", "cdUsuario", "nmUsuario") & " sem permissão para acesso a este Pedido.", vbExclamation)
                                 snpxItemPedido.Close()
                                 supVoltaCampo(txtnrPedido)
+                                snpxPedido.Close()
                                 Exit Sub
                             End If
                         End If
@@ -1866,6 +1877,8 @@ TrataErroGeral:
                             glbSQL &= " AND nrRequisicao = '" & snpxItemPedido("nrRequisicao").Value & "'"
                             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpSomenteLeitura, glbPlataforma, snpxMovimento) Then
                                 supVoltaCampo(txtnrPedido)
+                                snpxItemPedido.Close()
+                                snpxPedido.Close()
                                 Exit Sub
                             End If
                             If Not snpxMovimento.EOF Then
@@ -1909,6 +1922,7 @@ TrataErroGeral:
                         ElseIf Right(txtnrPedido.Text, 4) <> VB6Methods.Format6(mskdtEmissao.FormattedText, "yyyy", 0, 0) Then
                             supSMsgBox("Ano do campo Número do Pedido deve ser igual ao ano da Data da Emissão.", vbExclamation)
                             supVoltaCampo(txtnrPedido)
+                            snpxPedido.Close()
                             Exit Sub
                         End If
                     End If
@@ -1916,6 +1930,7 @@ TrataErroGeral:
 
                 If Not funConsisteCampoNumeracaoAno(txtnrPedido.Text, glbinPedidoGeral) Then
                     supVoltaCampo(txtnrPedido)
+                    snpxPedido.Close()
                     Exit Sub
                 End If
 
@@ -2126,7 +2141,10 @@ TrataErroGeral:
                 Exit Sub
             End If
             'Efeito Cascata.
-            If Not ValidaNrRequisicao(True, snpxMovimento) Then Exit Sub
+            If Not ValidaNrRequisicao(True, snpxMovimento) Then
+                If Not snpxMovimento Is Nothing Then snpxMovimento.Close()
+                Exit Sub
+            End If
 
             snpxMovimento.MoveFirst()
             Dim isParital As Boolean = False
@@ -2148,6 +2166,7 @@ TrataErroGeral:
                 ' A requisition already in the grid is not added again. The jump still locks
                 ' manual entry and clears the fields.
                 If locMaterial(locIndice).nrDocumento = txtnrRequisicao.Text Then
+                    snpxMovimento.Close()
                     GoTo Bloqueia
                 End If
             Next
