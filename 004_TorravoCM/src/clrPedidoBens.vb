@@ -541,7 +541,7 @@ MyErrorHandler:
         If Not supPermiteGravacao(Me.Form, False, True) Then Exit Sub
 
         If sbbButtonBar.Buttons("Exclui").Enabled = False Then
-            If Not funConsisteCampoNumeracaoAno(Me.txtnrRequisicao.Text, glbinPedidoGeral) Then Exit Sub
+            If Not funConsisteCampoNumeracaoAno(Me.txtnrPedido.Text, glbinPedidoGeral) Then Exit Sub
         End If
 
         If Not ValidaCampos() Then Exit Sub
@@ -584,7 +584,7 @@ MyErrorHandler:
         ' takes the form n/yyyy.
         If String.IsNullOrEmpty(Me.txtnrPedido.Text) Then
             locNovo = True
-            If Not funBloqueiaQualquerBanco(Nothing, "CtrlMultiUsuario") Then Screen6.MousePointer = MousePointerConstants.vbDefault : Exit Sub
+            If Not funBloqueiaQualquerBanco(Nothing, "CtrlMultiUsuario") Then supRollback() : Screen6.MousePointer = MousePointerConstants.vbDefault : Exit Sub
             Me.txtnrPedido.Text = CStr(funProximoPedido2(0, Format6(Me.mskdtEmissao.FormattedText, "dd/mm/yyyy", 0, 0)))
 
             If glbinPedidoGeral = 0 Then
@@ -1988,7 +1988,10 @@ End Sub
             End If
 
             ' Passes True so snpMovimento stays open for the loops below.
-            If Not ValidaNrRequisicao(True, snpMovimento) Then Exit Sub
+            If Not ValidaNrRequisicao(True, snpMovimento) Then
+                If snpMovimento IsNot Nothing Then snpMovimento.Close()
+                Exit Sub
+            End If
 
             snpMovimento.MoveFirst()
             Dim locContemAteAtentidoParcial As Boolean = False
@@ -2034,6 +2037,7 @@ End Sub
             Me.trgMaterial.Refresh(0)
 
 QuadroSai:
+            snpMovimento.Close()
             Me.mskcdMaterial.Enabled = False
             Me.mskcdLocalReduzido.Enabled = False
             Me.txtqtdePedida.Enabled = False
