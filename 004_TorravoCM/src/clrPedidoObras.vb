@@ -634,6 +634,7 @@ TrataErro:
             novoPedido = True
             If Not funBloqueiaQualquerBanco(Nothing, "CtrlMultiUsuario") Then
                 VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
+                Call supRollback()
                 Exit Sub
             End If
             ' The emission date is passed as dd/mm/yyyy text. When glbinPedidoGeral is 0, the
@@ -2228,6 +2229,10 @@ Desabilita:
 
         Catch ex As Exception
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+        Finally
+            If Not snpMovimento Is Nothing Then
+                snpMovimento.Close()
+            End If
         End Try
     End Sub
 
