@@ -80,6 +80,7 @@ Partial Public Class clrRequisicao
         Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
 
         If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Estorna") Then
+            Screen6.MousePointer = vbNormal
             Exit Sub
         End If
 
@@ -207,7 +208,7 @@ Partial Public Class clrRequisicao
 
                 If Not funControleCotas(pCota, tmpControle) Then
                     supRollback()
-                    Exit Sub
+                    GoTo FimEstorno
                 End If
             Next
         End If
@@ -521,13 +522,14 @@ FimEstorno:
         Exit Sub
 
 ErroRecordSet:
-        ' Case 1 retries the failed statement with Resume and Case 2 leaves without rolling back.
+        ' Case 1 retries the failed statement with Resume and Case 2 rolls back and leaves.
         ' Any other result has no Case and falls through into ErroRollBack, which rolls back and
         ' clears the form.
         Select Case supVerificaErro(Err)
             Case 1
                 Resume
             Case 2
+                supRollback()
                 supLimpaForm(Me.Form)
                 Screen6.MousePointer = vbNormal
                 Exit Sub
