@@ -26,6 +26,7 @@ Partial Public Class clrRequisicao
         Dim TotalLotes As Decimal
         Dim strMotivo As String = ""
         Dim lngNrMovimentosEntrada As Integer
+        Dim lngNrLancamentoMaterial As Integer
         Dim cdAlmoxarifado As Short
         Dim strNrDocumento As String = ""
         Dim intAnoMovimento As Short
@@ -303,7 +304,7 @@ Partial Public Class clrRequisicao
                                 For locContador = 1 To VB6ArrayMethods.UBound6(locMaterialLocalFisico, 1)
                                     If CInt(locMaterial(locIndice).cdMaterial) = locMaterialLocalFisico(locContador).cdMaterial Then
                                         If snpxRef("cdLocalFisicoReduzido").Value = CInt(locMaterialLocalFisico(locContador).cdLocalFisicoReduzido) Then
-                                            If (snpxRef("sldQuantidade").Value + CDec(locMaterialLocalFisico(locContador).qtdeMaterial)) < CDec(locMaterialLocalFisico(locContador).qtdeMaterial) Then
+                                            If snpxRef("sldQuantidade").Value < CDec(locMaterialLocalFisico(locContador).qtdeMaterial) Then
                                                 glbSQL = "Não é possível a gravação, pois o saldo do Material " & Chr(13)
                                                 glbSQL = glbSQL & locMaterial(locIndice).cdMaterial
                                                 glbSQL = glbSQL & " - " & locMaterial(locIndice).nmMaterial & Chr(13)
@@ -444,6 +445,8 @@ Partial Public Class clrRequisicao
         snpMaterialVencimento.Close()
         snpMovimentoVencimento.Close()
         snpMovimentoLocalFisico.Close()
+
+        On Error GoTo Trata_Erro
 
         If Not sbbButtonBar.Buttons.Item("Estorna").Enabled Then
 
@@ -870,6 +873,7 @@ Partial Public Class clrRequisicao
             ' se inexistir o movimento entrada, INSERT entrada
             If snpMovimento.EOF Then
                 locnrLancamento = locnrLancamento + 1
+                lngNrLancamentoMaterial = locnrLancamento
                 glbSQL = "INSERT INTO Movimento ("
                 glbSQL = glbSQL & "cdAlmoxarifado, "
                 glbSQL = glbSQL & "cdOperacao, "
@@ -968,6 +972,7 @@ Partial Public Class clrRequisicao
                 glbSQL = glbSQL & ")"
             Else
 
+                lngNrLancamentoMaterial = snpMovimento("nrLancamento").Value
                 glbSQL = "UPDATE Movimento SET "
                 glbSQL = glbSQL & "vlCustoMedio = " & supConverteNumeroFormatoAmericano(CDbl(vlCustoMedio))
                 glbSQL = glbSQL & ", vlCustoItem = " & supConverteNumeroFormatoAmericano(CDbl(vlCustoMedio))
@@ -1007,6 +1012,7 @@ Partial Public Class clrRequisicao
 
             If chkEntregaImediata.Value = System.Windows.Forms.CheckState.Checked Then
                 locnrLancamento = locnrLancamento + 1
+                lngNrLancamentoMaterial = locnrLancamento
                 glbSQL = "INSERT INTO Movimento ("
                 glbSQL = glbSQL & "cdAlmoxarifado, "
                 glbSQL = glbSQL & "cdOperacao, "
@@ -1122,7 +1128,7 @@ Partial Public Class clrRequisicao
                 .inAlteracao = Not glfIntegradoCP And sbbButtonBar.Buttons.Item("Estorna").Enabled
                 .cdAlmoxarifado = mskcdAlmoxarifado.Text
                 .cdMaterial = locMaterial(locIndice).cdMaterial
-                .nrLancamento = locnrLancamento
+                .nrLancamento = lngNrLancamentoMaterial
                 .dtMovimento = mskdtMovimento.FormattedText
             End With
 
@@ -1133,14 +1139,16 @@ Partial Public Class clrRequisicao
             End If
 
             Call snpMovimento.Close()
+            On Error Resume Next
             Call snpMaterial.Close()
+            On Error GoTo Trata_Erro
             '------------------------------------------------------------------------------------------
 
             If glbinRequisicaoPendente = 0 And Not glfIntegradoCP And sbbButtonBar.Buttons.Item("Estorna").Enabled Or (chkEntregaImediata.Value = System.Windows.Forms.CheckState.Checked And Not glfIntegradoCP And sbbButtonBar.Buttons.Item("Estorna").Enabled) Then
                 ' Movimento Vencimento Saida
                 glbSQL = "SELECT * FROM MovimentoVencimento WHERE cdMaterial = " & CInt(locMaterial(locIndice).cdMaterial)
                 glbSQL = glbSQL & " AND cdAlmoxarifado = " & mskcdAlmoxarifado.Text
-                glbSQL = glbSQL & " AND nrLancamento = " & locnrLancamento
+                glbSQL = glbSQL & " AND nrLancamento = " & lngNrLancamentoMaterial
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpSomenteLeitura, glbPlataforma, snpMovimentoVencimento) Then
                     supRollback()
                     GoTo ROLLBACK
@@ -1166,7 +1174,7 @@ Partial Public Class clrRequisicao
 
                 glbSQL = "DELETE FROM MovimentoVencimento WHERE cdMaterial = " & CInt(locMaterial(locIndice).cdMaterial)
                 glbSQL = glbSQL & " AND cdAlmoxarifado = " & mskcdAlmoxarifado.Text
-                glbSQL = glbSQL & " AND nrLancamento = " & locnrLancamento
+                glbSQL = glbSQL & " AND nrLancamento = " & lngNrLancamentoMaterial
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpExecutaSQL, glbPlataforma) Then
                     supRollback()
                     GoTo ROLLBACK
@@ -1176,7 +1184,7 @@ Partial Public Class clrRequisicao
                 ' Movimento Local Fisico
                 glbSQL = "SELECT * FROM MovimentoLocalFisico WHERE cdMaterial = " & CInt(locMaterial(locIndice).cdMaterial)
                 glbSQL = glbSQL & " AND cdAlmoxarifado = " & mskcdAlmoxarifado.Text
-                glbSQL = glbSQL & " AND nrLancamento = " & locnrLancamento
+                glbSQL = glbSQL & " AND nrLancamento = " & lngNrLancamentoMaterial
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpSomenteLeitura, glbPlataforma, snpMovimentoLocalFisico) Then
                     supRollback()
                     GoTo ROLLBACK
@@ -1229,7 +1237,7 @@ Partial Public Class clrRequisicao
                 snpMovimentoLocalFisico.Close()
                 glbSQL = "DELETE FROM MovimentoLocalFisico WHERE cdMaterial = " & CInt(locMaterial(locIndice).cdMaterial)
                 glbSQL = glbSQL & " AND cdAlmoxarifado = " & mskcdAlmoxarifado.Text
-                glbSQL = glbSQL & " AND nrLancamento = " & locnrLancamento
+                glbSQL = glbSQL & " AND nrLancamento = " & lngNrLancamentoMaterial
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpExecutaSQL, glbPlataforma) Then
                     supRollback()
                     GoTo ROLLBACK
@@ -1285,7 +1293,7 @@ Partial Public Class clrRequisicao
                                 glbSQL = glbSQL & ", " & Chr(34) & modSULIB.supDuplicaAspas(locMaterialVencimento(locContador).lote) & Chr(34)
                                 glbSQL = glbSQL & ", " & funRetornaDataValidadeLote(locMaterialVencimento(locContador).cdMaterial, locMaterialVencimento(locContador).lote, VB6Methods.CDate6(locMaterialVencimento(locContador).dtValidade), False)
                                 glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(locsldQuantidade, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
-                                glbSQL = glbSQL & ", " & locnrLancamento
+                                glbSQL = glbSQL & ", " & lngNrLancamentoMaterial
                                 glbSQL = glbSQL & ", #" & VB6Methods.Format6(mskdtMovimento.FormattedText, "mm/dd/yyyy", 0, 0) & "#"
                                 glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(CDec(locMaterialVencimento(locContador).qtdeMaterial), glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
                                 glbSQL = glbSQL & ", " & 1
@@ -1297,7 +1305,7 @@ Partial Public Class clrRequisicao
 
                                 If funProcurainLocalFisico(locMaterialVencimento(locContador).cdMaterial) = 0 Then
                                     ' Grava o Movimento por Lote
-                                    If funGravaMovimentoLote(locMaterialVencimento(locContador).cdAlmoxarifado, locMaterialVencimento(locContador).cdMaterial, locnrLancamento, locMaterialVencimento(locContador).lote, locMaterialVencimento(locContador).dtValidade, locMaterialVencimento(locContador).qtdeMaterial, False) = False Then
+                                    If funGravaMovimentoLote(locMaterialVencimento(locContador).cdAlmoxarifado, locMaterialVencimento(locContador).cdMaterial, lngNrLancamentoMaterial, locMaterialVencimento(locContador).lote, locMaterialVencimento(locContador).dtValidade, locMaterialVencimento(locContador).qtdeMaterial, False) = False Then
                                         supRollback()
                                         GoTo ROLLBACK
                                     End If
@@ -1366,7 +1374,7 @@ Partial Public Class clrRequisicao
                                         glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(0, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
                                         glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(locMaterialLocalFisico(locContador).qtdeMaterial, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
                                         glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(locsldQuantidade, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
-                                        glbSQL = glbSQL & ", " & locnrLancamento
+                                        glbSQL = glbSQL & ", " & lngNrLancamentoMaterial
                                         glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(vlCustoMedio, "0.0000", 0, 0))
                                         glbSQL = glbSQL & ")"
                                         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpExecutaSQL, glbPlataforma) Then
@@ -1447,6 +1455,7 @@ Partial Public Class clrRequisicao
             For locIndice = 1 To VB6ArrayMethods.UBound6(locMaterialDeletado, 1)
                 If Not funRecalculaMovimento(mskcdAlmoxarifado.Text, CInt(locMaterialDeletado(locIndice).cdMaterial), VB6Methods.CDate6(mskdtMovimento.FormattedText), glfStrMensagem, glfIntegradoCP, "Requisição") Then
                     supRollback()
+                    objProgress.EscondeJanela()
                     If glfStrMensagem <> "" Then
                         modSULIB.supSMsgBox(glfStrMensagem, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly)
                         GoTo ROLLBACK
@@ -1594,6 +1603,7 @@ Trata_Erro:
 
 			Case 2
 
+                supRollback()
                 VB6Methods.DoEvents6()
                 modSULIB.supLimpaForm(Form)
                 Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
