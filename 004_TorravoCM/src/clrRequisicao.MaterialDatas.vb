@@ -394,6 +394,10 @@ Partial Public Class clrRequisicao
       Try
          ' Enter loads the current row into the fields, the same way a double click does.
          If KeyCode = 13 Then 'ENTER
+            ' Same conditions as a double click.
+            If sbbButtonBar.Buttons("Grava").Enabled = False Then Exit Try
+            If Me.trgMaterial.RowIndex = 0 Then Exit Try
+
             ' Preenche os campos com as informações do material selecionado
             mskcdMaterial.Text = locMaterial(Me.trgMaterial.RowIndex).cdMaterial
             lbldaMaterial.Caption = locMaterial(Me.trgMaterial.RowIndex).nmMaterial
