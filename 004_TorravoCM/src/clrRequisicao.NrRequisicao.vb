@@ -105,6 +105,7 @@ ConsisteRequisicao:
                         If Not funSistemaDestinoReciboEntrega("CM", txtnrRequisicao.Text, CInt(mskcdAlmoxarifado.Text)) Then
                             supSMsgBox(String.Format("Esta requisição se destina ao Sistema {0}.", "GOVBR AF") & VB.vbCrLf & _
                                        String.Format("Utilize a opção {0}\Digitação da Requisição.", "GOVBR AF"), vbExclamation)
+                            SnpRequisicao.Close()
                             supLimpaForm(MyBase.Form)
                             Exit Sub
                         End If
@@ -116,6 +117,7 @@ ConsisteRequisicao:
                     If locNaoGrava = 0 Then
                         If Not glfIntegradoCP And glbinRequisicaoPendente Then
                             If supFMsgBox("Requisição já cadastrada. Deseja Alterar?", vbYesNo + vbQuestion, 0) <> vbYes Then
+                                SnpRequisicao.Close()
                                 supLimpaForm(MyBase.Form)
                                 Exit Sub
                             End If
@@ -262,6 +264,7 @@ ConsisteRequisicao:
                             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpMovimentoVencimento) Then
                                 ' A failure here returns focus to the quantity on tab 0, not to
                                 ' the requisition number.
+                                snpMovimento.Close() : SnpRequisicao.Close()
                                 supVoltaCampoComSSTab(ocxTab, txtqtdePedida, 0) : Exit Sub
                             End If
 
@@ -313,6 +316,7 @@ ConsisteRequisicao:
                             chkEntregaImediata.Value = 1
                             chkEntregaImediata.Enabled = False
                         End If
+                        SnpRequisicao.Close()
                         Exit Sub
                     End If
                 Else
@@ -330,9 +334,11 @@ ConsisteRequisicao:
                             ' e.g. 12 with a 2024 movement date becomes 12/2024.
                             If InStr(txtnrRequisicao.Text, "/") = 0 Then
                                 txtnrRequisicao.Text = txtnrRequisicao.Text & "/" & VB6Methods.Format6(mskdtMovimento.FormattedText, "yyyy", 0, 0)
+                                SnpRequisicao.Close()
                                 GoTo ConsisteRequisicao
                             ElseIf InStr(txtnrRequisicao.Text, "0") = 1 Then
                                 txtnrRequisicao.Text = Val(txtnrRequisicao.Text) & "/" & VB.Right(txtnrRequisicao.Text, 4)
+                                SnpRequisicao.Close()
                                 GoTo ConsisteRequisicao
                             End If
                         End If
