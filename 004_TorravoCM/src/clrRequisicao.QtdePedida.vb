@@ -171,6 +171,7 @@ Partial Public Class clrRequisicao
                         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, _
                                         TipoRecordset.RsOpenForwardOnly, glbPlataforma, _
                                         snpMovimentoVencimento) Then
+                            snpMovimento.Close()
                             Call supVoltaCampoComSSTab(ocxTab, txtqtdePedida)
                             Exit Sub
                         End If
@@ -188,8 +189,8 @@ Partial Public Class clrRequisicao
                                 glbLoteMaterial(locIndice).sldMaterial = snpMovimentoVencimento("sldQuantidade").Value
                                 snpMovimentoVencimento.MoveNext()
                             Loop
-                            snpMovimentoVencimento.Close()
                         End If
+                        snpMovimentoVencimento.Close()
 
                         ' The grid line is flagged with Refazer = -1 only when a saved movement
                         ' was found.
@@ -199,8 +200,8 @@ Partial Public Class clrRequisicao
                             End If
                         Next locIndice
                     End If
-                    ' snpMovimento is closed here whether or not a row was found, while the batch
-                    ' recordset is closed only inside its EOF branch.
+                    ' snpMovimento is closed here whether or not a row was found, and the batch
+                    ' recordset is closed after its EOF check.
                     snpMovimento.Close()
                     If Not funOperacaoMatrizLoteLocal(0, CLng(mskcdMaterial.Text), locLoteLocal) Then Exit Sub
                 End If
@@ -313,6 +314,7 @@ Partial Public Class clrRequisicao
                                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, _
                                                 TipoRecordset.RsOpenForwardOnly, glbPlataforma, _
                                                 snpMovimentoLocalFisico) Then
+                                    snpMovimento.Close()
                                     Call supVoltaCampoComSSTab(ocxTab, txtqtdePedida)
                                     Exit Sub
                                 End If
@@ -333,9 +335,9 @@ Partial Public Class clrRequisicao
                                         glbLocalFisico(locIndice).qtdeMaterialAnterior = snpMovimentoLocalFisico("qtdeSaida").Value
                                         snpMovimentoLocalFisico.MoveNext()
                                     Loop
-                                    snpMovimentoLocalFisico.Close()
                                     objMatriz = Nothing
                                 End If
+                                snpMovimentoLocalFisico.Close()
                             End If
                             snpMovimento.Close()
                         End If
