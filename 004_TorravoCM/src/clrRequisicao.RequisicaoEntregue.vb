@@ -60,6 +60,7 @@ Partial Public Class clrRequisicao
         Catch
 
             Dim objErr As ErrObject = Err
+            If reg IsNot Nothing Then reg.Close()
             supSMsgBox(supRetornaErroTraduzido(objErr, True), vbCritical)
 
         End Try
