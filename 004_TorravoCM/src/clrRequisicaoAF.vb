@@ -207,7 +207,7 @@ Partial Public Class clrRequisicaoAF
 			' funCodigoNumerico throws when no warehouse is chosen, so the lookup opens only after
 			' a valid warehouse code; the Catch reports the error.
 			glbSQL = "SELECT * FROM Requisicao WHERE cdAlmoxarifado = " & funCodigoNumerico(mskcdAlmoxarifado.Text)
-			glbSQL &= "AND idOrigem = 0"
+			glbSQL &= " AND idOrigem = 0"
 
 			funConsultaTabela(20, "", False)
 
@@ -700,7 +700,7 @@ Saida:  '*** Rotina de Saida ***
 				GoTo Saida
 			End If
 
-			If snpProxChave.EOF Then
+			If snpProxChave.EOF OrElse snpProxChave("Proximo").Value Is Nothing OrElse IsDBNull(snpProxChave("Proximo").Value) Then
 				If Not supCreateRecordset("INSERT INTO ContadorRegistro (nrContador) VALUES (1)", Nothing, glbDatabase, glbDataBaseODBC, TipoRecordset.Execute, glbPlataforma) Then
 					GoTo Saida
 				End If
@@ -1130,7 +1130,10 @@ Saida:  '*** Rotina de Saida ***
 					Exit Sub
 				End If
 
-				' Individual control and fuel flags are read only for materials released for AF.
+				' Individual control and fuel flags are read only for materials released for AF;
+				' for other materials both flags are cleared.
+				glfControleIndividual = False
+				glfCombustivel = 0
 				If Not snpAlimentaAF.EOF AndAlso snpAlimentaAF("InLiberaAF").Value Then
 					glfControleIndividual = funControleIndividual(mskcdMaterial.Text)
 
@@ -1591,8 +1594,9 @@ RecalculaGrid:
 				End If
 
 
-				' 0 means no blocking condition was found. The user must confirm, and every edit
-				' field is then locked so only printing and Estorna remain.
+				' 0 means no blocking condition was found. The user must confirm and Estorna is
+				' offered; in every case each edit field is then locked so only printing and, when
+				' allowed, Estorna remain.
 				If resultrecebimento = 0 Then
 					If supFMsgBox("Requisição já cadastrada, não sendo permitida sua alteração. " & vbCr & "Deseja continuar?", vbQuestion + vbYesNo) <> vbYes Then
 						supLimpaForm(Me.Form)
@@ -1601,24 +1605,24 @@ RecalculaGrid:
 					sbbButtonBar.Buttons("Grava").Enabled = False
 					sbbButtonBar.Buttons("Estorna").Enabled = True
 					supVoltaCampo(sbbButtonBar)
-					sbbButtonBar.Buttons("Imprime").Enabled = True
-					mskcdProjeto.Enabled = False
-					lbldsProjeto.Enabled = False
-					mskcdLocalReduzido.Enabled = False
-					lbldsLocal.Enabled = False
-					mskdtMovimento.Enabled = False
-					mskcdMaterial.Enabled = False
-					lbldaMaterial.Enabled = False
-					mskCdTanqueCombustivel.Enabled = False
-					lblDsTanqueCombustivel.Enabled = False
-					txtqtdePedida.Enabled = False
-					trgMaterial.Enabled = False
-					txtnrRequisicao.Enabled = False
-					mskdtEmissao.Enabled = False
 				End If
+				sbbButtonBar.Buttons("Imprime").Enabled = True
+				mskcdProjeto.Enabled = False
+				lbldsProjeto.Enabled = False
+				mskcdLocalReduzido.Enabled = False
+				lbldsLocal.Enabled = False
+				mskdtMovimento.Enabled = False
+				mskcdMaterial.Enabled = False
+				lbldaMaterial.Enabled = False
+				mskCdTanqueCombustivel.Enabled = False
+				lblDsTanqueCombustivel.Enabled = False
+				txtqtdePedida.Enabled = False
+				trgMaterial.Enabled = False
+				txtnrRequisicao.Enabled = False
+				mskdtEmissao.Enabled = False
 
 				sbbButtonBar.Buttons("Grava").Enabled = False
-				sbbButtonBar.Buttons("Estorna").Enabled = True
+				sbbButtonBar.Buttons("Estorna").Enabled = (resultrecebimento = 0)
 				sbbButtonBar.Buttons("Imprime").Enabled = True
 
 				'Requisição cadastrada, atribuir as variaveis
@@ -1657,6 +1661,7 @@ RecalculaGrid:
 				' number was entered, as Limpa leaves them.
 				locIndice = 0
 				J = 0
+				ReDim locMaterialVencimento(0)
 				Do While Not snpMovimento.EOF
 					locIndice += 1
 					VB6ArrayMethods.RedimPreserve6(locMaterial, 0, VB6ArrayMethods.UBound6(locMaterial, 1) + 1)
@@ -1711,8 +1716,7 @@ RecalculaGrid:
 
 						Dim locCont As Short
 						If Not snpMovimentoVencimento.EOF Then
-							ReDim locMaterialVencimento(0)
-							locCont = 0
+							locCont = VB6ArrayMethods.UBound6(locMaterialVencimento, 1)
 							Do While Not snpMovimentoVencimento.EOF
 								locCont = locCont + 1
 								ReDim Preserve locMaterialVencimento(VB6ArrayMethods.UBound6(locMaterialVencimento, 1) + 1)
@@ -1723,8 +1727,8 @@ RecalculaGrid:
 								locMaterialVencimento(locCont).cdAlmoxarifado = snpMovimentoVencimento("cdAlmoxarifado").Value
 								snpMovimentoVencimento.MoveNext()
 							Loop
-							snpMovimentoVencimento.Close()
 						End If
+						snpMovimentoVencimento.Close()
 
 					End If
 
@@ -1743,7 +1747,7 @@ RecalculaGrid:
 					' verificação de entrada para requisição pendente
 					locEntrega = 0
 					Do While Not snpMovimento.EOF
-						If snpMovimento("qtdeFornecida").Value > 0 Then
+						If snpMovimento("qtdeFornecida").Value > 0 Or locEntrega = True Then
 							locEntrega = True
 						Else
 							locEntrega = False
@@ -1916,7 +1920,7 @@ RecalculaGrid:
 							' line to reload its saved lots.
 							snpMovimento.FindFirst(" cdMaterial = " & funCodigoNumerico(mskcdMaterial.Text))
 
-							If Not snpMovimento.BOF Then
+							If Not snpMovimento.NoMatch Then
 								locnrLancamento = snpMovimento("nrLancamento").Value
 
 								glbSQL = "SELECT * FROM MovimentoVencimento WHERE cdAlmoxarifado = " & funCodigoNumerico(mskcdAlmoxarifado.Text)
@@ -2030,7 +2034,7 @@ RecalculaGrid:
 								' saved locations can be reloaded when none are in memory.
 								snpMovimento.FindFirst(" cdMaterial = " & funCodigoNumerico(mskcdMaterial.Text))
 
-								If Not snpMovimento.BOF Then
+								If Not snpMovimento.NoMatch Then
 									locnrLancamento = snpMovimento("nrLancamento").Value
 
 									glbSQL = "SELECT * FROM MovimentoLocalFisico WHERE cdAlmoxarifado = " & funCodigoNumerico(mskcdAlmoxarifado.Text)
@@ -2139,10 +2143,9 @@ ValidaCombustivel:
 			If Not glfCombustivel = 0 Then
 				' Refused when the request alone exceeds the capacity, or when the request plus
 				' the tank's current balance does. Example: capacity 1000, balance 700. A request
-				' of 400 gives 1100 and is refused; 300 gives exactly 1000 and is accepted. Val
-				' reads only '.' as a decimal point and stops at the first character it cannot
-				' parse.
-				If Val(txtqtdePedida.Text) > glfCapacidadeTanque Or (Val(txtqtdePedida.Text)) + (glfSaldoTanque) > glfCapacidadeTanque Then
+				' of 400 gives 1100 and is refused; 300 gives exactly 1000 and is accepted. The
+				' quantity is read with TryParseDecimal, as in ValidaQtdePedida.
+				If TryParseDecimal(txtqtdePedida.Text, 0) > glfCapacidadeTanque Or (TryParseDecimal(txtqtdePedida.Text, 0)) + (glfSaldoTanque) > glfCapacidadeTanque Then
 					glbSQL = "A quantidade de Combustível solicitada excede a capacidade do tanque!" & vbCr & vbCr
 					glbSQL &= "Tanque: " & mskCdTanqueCombustivel.Text & "-" & lblDsTanqueCombustivel.Caption & vbCr
 					glbSQL &= "Capacidade: " & VB6Methods.Format6(glfCapacidadeTanque, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Exibicao), 0, 0) & "    "

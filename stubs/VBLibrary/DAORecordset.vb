@@ -108,10 +108,15 @@ Namespace Global.VBLibrary
                 Next
                 If locAchou Then
                     glfPosicao = i
+                    NoMatch = False
                     Exit Sub
                 End If
             Next
+            NoMatch = True
         End Sub
+
+        ''' <summary>True when the last FindFirst found no row.</summary>
+        Public Property NoMatch As Boolean
 
         ''' <summary>A copy with its own cursor over the same rows (DAO Clone).</summary>
         Public Function Clone() As DAORecordset
