@@ -112,7 +112,7 @@ Public Class clrRequisicaoBens
 
         Try
 
-            supInputNumerico(txtqtdePedida, KeyAscii)
+            supInputNumerico(mskcdProduto, KeyAscii)
 
             ' A 14-character code is treated as complete and focus moves on by itself.
             If Len6(Trim(mskcdProduto.Text)) = 14 Then
@@ -1027,12 +1027,14 @@ MostraErro:
                     ' rejected.
                     If snpRequisicao("inAplicacao").Value = "O" Then
                         supSMsgBox("Requisição é de Obras e Serviços.", vbExclamation)
+                        snpRequisicao.Close()
                         supLimpaForm(Me.Form)
                         Exit Sub
                     End If
 
                     If snpRequisicao("inAplicacao").Value = "E" Or snpRequisicao("inAplicacao").Value = "I" Then
                         supSMsgBox("Requisição é de Material de Consumo.", vbExclamation)
+                        snpRequisicao.Close()
                         supLimpaForm(Me.Form)
                         Exit Sub
                     End If
@@ -1048,6 +1050,7 @@ MostraErro:
                     glbSQL = CStr(glbSQL & " AND nrRequisicao = '" & Replace(txtnrRequisicao.Text, "'", "''") & "'")
 
                     If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.rsOpenDynamic, glbPlataforma, snpItemPedido) Then
+                        snpRequisicao.Close()
                         supLimpaForm(Me.Form)
                         Exit Sub
                     End If
@@ -1064,6 +1067,7 @@ MostraErro:
                     If stfFlag = False Then
 
                         If supFMsgBox("Requisição já cadastrada. Deseja Alterar?", vbYesNo + vbQuestion, 0) <> MsgBoxResult.Yes Then
+                            snpRequisicao.Close()
                             supLimpaForm(Me.Form)
                             Exit Sub
                         End If
@@ -1086,6 +1090,7 @@ MostraErro:
                     mskdtMovimento.Text = snpRequisicao("dtMovimento").Value
                     mskdtEmissao.Text = snpRequisicao("dtRequisicao").Value
                     txtObservacao.Text = snpRequisicao("dsObservacao").Value
+                    snpRequisicao.Close()
 
                     glbSQL = "SELECT * FROM Movimento WHERE cdAlmoxarifado = 0 "
                     glbSQL = CStr(glbSQL & " AND (cdOperacao = 10)")
@@ -1189,6 +1194,7 @@ MostraErro:
 
                 ' No requisition matched. The number is normalised and the search is retried. Each
                 ' retry either adds the slash or removes leading zeros, so the loop ends.
+                snpRequisicao.Close()
                 If Not glbinRequisicaoGeral Then
 
                     If Val(txtnrRequisicao.Text) > 0 Then
