@@ -1236,7 +1236,7 @@ Delete:
                     End If
 
                     locEntrega = 0
-                    While Not snpMovimento.EOF
+                    While Not snpMovimento.EOF AndAlso locEntrega = 0
                         ' A positive qtdeFornecida marks the requisition as supplied. In pending
                         ' mode that makes it print-only below.
                         If snpMovimento("qtdeFornecida").Value > 0 Then
