@@ -121,8 +121,8 @@ Desfaz:
 
     ''' <summary>
     ''' The quantity by physical location: glbLocalFisico as the location screen left it, or the
-    ''' material's own location when it has no location control (txtqtdeMaterial_Leave adds that
-    ''' line on every visit, so the last line of a location counts).
+    ''' material's own location when it has no location control (the one line txtqtdeMaterial_Leave
+    ''' writes).
     ''' </summary>
     Private Function funGravaLocaisFisicos(parAlmoxarifado As Short, parMaterial As Integer, parDtMovimento As Date, parNrLancamento As Integer, parCusto As Decimal) As Boolean
         Dim locQtdePorLocal As New Dictionary(Of Integer, Decimal)

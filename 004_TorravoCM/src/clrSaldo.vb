@@ -266,8 +266,8 @@ Public Class clrSaldo
                                 glbLocalFisico(locIndice).qtdeMaterialAnterior = snpLocalFisico("qtdeEntrada").Value
                                 snpLocalFisico.MoveNext()
                             Loop
-                            snpLocalFisico.Close()
                         End If
+                        snpLocalFisico.Close()
                     End If
                     supAbreFormModal(frmEvento, "", True)
                     glbParametro = ""
@@ -288,7 +288,7 @@ Public Class clrSaldo
                     glbSQL = "SELECT * FROM MovimentoVencimento WHERE cdAlmoxarifado = " & mskcdAlmoxarifado.Text
                     glbSQL = glbSQL & " AND cdMaterial = " & mskcdMaterial.Text
                     glbSQL = glbSQL & " AND nrLancamento = " & locnrLancamento
-                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpForwardSomenteLeitura, glbPlataforma, snpMovimentoVencimento) Then Exit Sub
+                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpForwardSomenteLeitura, glbPlataforma, snpMovimentoVencimento) Then locFocoVencimento = 0 : Exit Sub
                     locIndice = 0
                     While Not snpMovimentoVencimento.EOF
                         locIndice += 1
@@ -299,12 +299,12 @@ Public Class clrSaldo
                         snpMovimentoVencimento.MoveNext()
                     End While
                     snpMovimentoVencimento.Close()
-                    If Not funCarregaMovimentoLoteLocal(mskcdAlmoxarifado.Text, locnrLancamento, glbLoteLocal) Then Exit Sub
+                    If Not funCarregaMovimentoLoteLocal(mskcdAlmoxarifado.Text, locnrLancamento, glbLoteLocal) Then locFocoVencimento = 0 : Exit Sub
                 End If
                 glbParametro = mskcdAlmoxarifado.Text & "@" & mskcdMaterial.Text & "@" & 0 & "@" & 0 & "@" & 0 & "@" & 0 & "@" & 0
                 glbdtMovimento = Nothing
                 glbInControleVenc = 0
-                If Not funChamaJanelaVencimento("Implantação", "ENTRADA", mskdtMovimento.FormattedText, txtqtdeMaterial.Text, locControleLocalFisico, False) Then Exit Sub
+                If Not funChamaJanelaVencimento("Implantação", "ENTRADA", mskdtMovimento.FormattedText, txtqtdeMaterial.Text, locControleLocalFisico, False) Then locFocoVencimento = 0 : Exit Sub
                 DoEvents6()
                 locFocoVencimento = 0
             End If
@@ -458,6 +458,7 @@ Public Class clrSaldo
             strComandoSQL.AppendLine("  FROM Produto")
             strComandoSQL.AppendLine(" WHERE cdMaterial = {0}", mskcdMaterial.Text)
 
+            If Not snpMaterial Is Nothing Then snpMaterial.Close()
             If Not supCreateRecordset(strComandoSQL.ToString, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpForwardSomenteLeitura, glbPlataforma, snpMaterial) Then Exit Function
 
             If snpMaterial.EOF Then
@@ -513,6 +514,7 @@ Public Class clrSaldo
             strComandoSQL.AppendLine(" WHERE cdAlmoxarifado = {0}", mskcdAlmoxarifado.Text)
             strComandoSQL.AppendLine("   AND cdOperacao = 0")
             strComandoSQL.AppendLine("   AND cdMaterial = {0}", mskcdMaterial.Text)
+            If Not snpMovimento Is Nothing Then snpMovimento.Close()
             If Not supCreateRecordset(strComandoSQL.ToString, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpForwardSomenteLeitura, glbPlataforma, snpMovimento) Then Exit Function
 
             If Not snpMovimento.EOF Then
@@ -584,10 +586,12 @@ Public Class clrSaldo
             'então não foi preciso acrescentar comprometido
             glbSQL = "SELECT * FROM Saldo WHERE cdAlmoxarifado = " & mskcdAlmoxarifado.Text
             glbSQL = glbSQL & " AND cdMaterial = " & mskcdMaterial.Text
+            If Not snpSaldo Is Nothing Then snpSaldo.Close()
             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpForwardSomenteLeitura, glbPlataforma, snpSaldo) Then Exit Sub
 
             glbSQL = "SELECT * FROM SaldoLocalFisico WHERE cdAlmoxarifado = " & mskcdAlmoxarifado.Text
             glbSQL = glbSQL & " AND cdMaterial = " & mskcdMaterial.Text
+            If Not snpSaldoLocalFisico Is Nothing Then snpSaldoLocalFisico.Close()
             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpForwardSomenteLeitura, glbPlataforma, snpSaldoLocalFisico) Then Exit Sub
 
             'Tabela movimentoVencimento e a tabela material vencimento
@@ -757,7 +761,7 @@ Public Class clrSaldo
                 End If
                 snpAux.Close()
                 VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbHourglass
-                If Not funCarregaTelaDadosEstorno(CDate(mskdtMovimento.Text)) Then Exit Sub
+                If Not funCarregaTelaDadosEstorno(CDate(mskdtMovimento.Text)) Then VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault : Exit Sub
                 locAjustePorFechamento = False
                 If Year(CDate(mskdtMovimento.Text)) < Year(CDate(glbDtEstorno)) Then
                     locAjustePorFechamento = True
@@ -1104,6 +1108,7 @@ Public Class clrSaldo
         End Select
         supCommitTrans()
 L6:
+        VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
         DoEvents6()
         sbbButtonBar_Limpa()
         Exit Sub
@@ -1153,8 +1158,8 @@ L8:
                             glbLocalFisico(locIndice).qtdeMaterialAnterior = snpLocalFisico("qtdeEntrada").Value
                             snpLocalFisico.MoveNext()
                         Loop
-                        snpLocalFisico.Close()
                     End If
+                    snpLocalFisico.Close()
                 End If
                 supAbreFormModal(frmEvento, "", True)
                 glbParametro = ""
@@ -1196,7 +1201,7 @@ L8:
             If locControleLocalFisico Then
                 DigitaLocalFisico()
             Else
-                ReDim Preserve glbLocalFisico(UBound6(glbLocalFisico, 1) + 1)
+                ReDim glbLocalFisico(1)
                 glbLocalFisico(UBound6(glbLocalFisico, 1)).cdLocalFisicoReduzido = snpMaterial("cdLocalFisico").Value
                 glbLocalFisico(UBound6(glbLocalFisico, 1)).dsLocalFisico = funProcuraDsLocalFisico(snpMaterial("cdLocalFisico").Value)
                 glbLocalFisico(UBound6(glbLocalFisico, 1)).qtdeMaterial = Format6(CDec(txtqtdeMaterial.Text), glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Inteiro), 0, 0)
@@ -1217,7 +1222,7 @@ L8:
                     glbSQL = "SELECT * FROM MovimentoVencimento WHERE cdAlmoxarifado = " & mskcdAlmoxarifado.Text
                     glbSQL = glbSQL & " AND cdMaterial = " & mskcdMaterial.Text
                     glbSQL = glbSQL & " AND nrLancamento = " & locnrLancamento
-                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpForwardSomenteLeitura, glbPlataforma, snpMovimentoVencimento) Then Exit Sub
+                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpForwardSomenteLeitura, glbPlataforma, snpMovimentoVencimento) Then locFocoVencimento = 0 : Exit Sub
                     If Not snpMovimentoVencimento.EOF Then
                         ReDim glbLoteMaterial(0)
                         locIndice = 0
@@ -1236,7 +1241,7 @@ L8:
                 glbParametro = mskcdAlmoxarifado.Text & "@" & mskcdMaterial.Text & "@" & 0 & "@" & 0 & "@" & 0 & "@" & 0 & "@" & 0
                 glbdtMovimento = Nothing
 
-                If Not funChamaJanelaVencimento("", "ENTRADA", mskdtMovimento.FormattedText, txtqtdeMaterial.Text, locControleLocalFisico, False) Then Exit Sub
+                If Not funChamaJanelaVencimento("", "ENTRADA", mskdtMovimento.FormattedText, txtqtdeMaterial.Text, locControleLocalFisico, False) Then locFocoVencimento = 0 : Exit Sub
                 DoEvents6()
                 locFocoVencimento = 0
             End If
