@@ -612,6 +612,7 @@ Public Class clrSolicitaTransferencia
                 ' Authorization is checked after the hourglass is set and before any transaction
                 ' is opened, so leaving here needs no rollback.
                 If Not supVerificaAutorizacao(.Menu, "Grava") Then
+                    Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
                     Exit Sub
                 End If
 
@@ -1214,16 +1215,18 @@ Public Class clrSolicitaTransferencia
                     If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.ForwardOnly, glbPlataforma, rstMov) Then Exit Sub
 
                     If rstMov.EOF Then
+                        rstMov.Close()
                         supSMsgBox("Material não encontrado!", vbExclamation)
                         SendKeys("{SCROLLLOCK}")
                         Cancel = True
                         Exit Sub
                     Else
+                        rstMov.Close()
                         ' A material can appear only once per request. The row being edited is
                         ' skipped so that confirming the same code again is accepted.
                         For I = 1 To UBound(locTransferencia)
                             If I <> Row Then
-                                If Trim(locTransferencia(I).cdMaterial) = Value Then
+                                If Trim(locTransferencia(I).cdMaterial) = funCodigoNumerico(Value) Then
                                     supSMsgBox("Este item já foi solicitado acima!", vbExclamation)
                                     SendKeys("{HOME}")
                                     Cancel = True
@@ -1242,6 +1245,7 @@ Public Class clrSolicitaTransferencia
                         locTransferencia(Row).dsMaterial = rst.Item("dsMaterial").Value
                         locTransferencia(Row).Unidade = rst.Item("sgUnidadeMedida").Value
                     End If
+                    rst.Close()
                     Call Me.trgMaterial.Refresh()
 
                 Case enuColuna.UnidadeMedida
