@@ -55,10 +55,12 @@ TrataErro: 'DO NOT REMOVE
 
             ' With no parameter row for this inventory, the fields stay as supLimpaForm left them.
             If Not snpTermo.EOF Then
-                txtTermoAbertura.Text = snpTermo("dsTermoAbertura").Value
-                txtTermoEncerramento.Text = snpTermo("dsTermoEncerramento").Value
-                mskNrPagina.Text = snpTermo("nrPagina").Value
+                txtTermoAbertura.Text = snpTermo("dsTermoAbertura").Value & ""
+                txtTermoEncerramento.Text = snpTermo("dsTermoEncerramento").Value & ""
+                mskNrPagina.Text = snpTermo("nrPagina").Value & ""
             End If
+
+            snpTermo.Close()
 
             ' A storeroom code of zero selects every storeroom, so the label reads plural.
             If CDbl(mskcdAlmoxarifado.Text) = 0 Then
@@ -66,8 +68,6 @@ TrataErro: 'DO NOT REMOVE
             Else
                 Label8.Caption = "@5 - Almoxarifado do Inventário"
             End If
-
-            snpTermo.Close()
         End If
 
         Exit Sub 'DO NOT REMOVE
@@ -101,7 +101,7 @@ TrataErro:  'DO NOT REMOVE THIS LINE
 
         ' Enters one to fifteen pass; when the count reaches 16 the key is dropped by zeroing
         ' KeyAscii.
-        If locNrEnters > 15 Then
+        If KeyAscii = 13 AndAlso locNrEnters > 15 Then
             supSMsgBox("Termo Não pode ter mais do que 15 linhas.", 48)
             KeyAscii = 0
         End If
@@ -137,7 +137,7 @@ TrataErro:  'DO NOT REMOVE THIS LINE
 
         If KeyAscii = 13 Then locNrEnters += 1
 
-        If locNrEnters > 15 Then
+        If KeyAscii = 13 AndAlso locNrEnters > 15 Then
             supSMsgBox("Termo Não pode ter mais do que 15 linhas.", 16)
             KeyAscii = 0
         End If
