@@ -460,7 +460,7 @@ sbbButtonBar_Grava_Begin:
         If Not supCreateRecordset(glbSQL, 0, glbDatabase, _
                 glbDataBaseODBC, TipoRecordset.enuLeitura2, _
                 glbPlataforma, locRecordset) Then
-            Exit Sub
+            GoTo sbbButtonBar_Grava_Fim
         End If
 
         If locRecordset.EOF Then
@@ -468,9 +468,10 @@ sbbButtonBar_Grava_Begin:
                                     " do Almoxarifado de Origem: " & locAlmSaida & _
                                  "." & vbLf & vbCr & "Entre em contato com o suporte técnico.", vbCritical)
             If Not supLogAtualizacao(sbbButtonBar.Menu, "Ocorreu um erro ao gravar a Transferência de Nº " & locNumTransferencia & _
-                                    " do Almoxarifado de Origem: " & mskcdAlmoxarifado.Text & _
+                                    " do Almoxarifado de Origem: " & locAlmSaida & _
                                  ".") Then
-                Exit Sub
+                locRecordset.Close()
+                GoTo sbbButtonBar_Grava_Fim
             End If
         End If
 
