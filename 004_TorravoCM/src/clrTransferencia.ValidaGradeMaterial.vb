@@ -71,6 +71,7 @@ Partial Public Class clrTransferencia
                             locMaterial(Row).vlCustoMedio = 0
                         End If
                         rstSaldo.Close()
+                        rstSaldo = Nothing
 
                         'Verifica se a data digitada é menor a Data Atual (Funprocura em outro programa)
                         If glbDtAnterior Then
@@ -288,6 +289,8 @@ Partial Public Class clrTransferencia
             ' Any failure in the steps above, including text-to-number conversions, ends here as a
             ' critical message.
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical + vbOKOnly)
+            If rstSaldo IsNot Nothing Then rstSaldo.Close()
+            Cancel = True
         End Try
     End Sub
 End Class
