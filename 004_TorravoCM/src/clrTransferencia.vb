@@ -59,7 +59,9 @@ Partial Public Class clrTransferencia
         End If
 
         glbSQL = "Select NRTRANSFENVIO from SolicitacaoTransferencia where nrSolicitacao = " & """" & funTextoSQL(mskSolicitacao.Text) & """"
-        glbSQL = glbSQL & " and cdAlmoxarifadoSolicitante = " & mskcdAlmoxarifadoDestino.Text
+        If mskcdAlmoxarifadoDestino.Text <> "" Then
+            glbSQL = glbSQL & " and cdAlmoxarifadoSolicitante = " & mskcdAlmoxarifadoDestino.Text
+        End If
         glbSQL = glbSQL & " and cdAlmoxarifadoSolicitado = " & mskcdAlmoxarifado.Text
         If supCreateRecordset(glbSQL, False, glbDatabase, glbDataBaseODBC, supForwardOnly, glbPlataforma, glbTransferencia) = 0 Then
             GoTo funCalcPendente_Fim
@@ -86,6 +88,8 @@ Partial Public Class clrTransferencia
             dblQtdePend = glbSolicitacao.Fields("qtdeRequisitada").Value - dblQtdeTransferida
 
         End If
+        glbTransferencia.Close()
+        glbSolicitacao.Close()
 
         funCalcPendente = dblQtdePend
 
