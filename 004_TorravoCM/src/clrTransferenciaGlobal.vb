@@ -250,6 +250,9 @@ Public Class clrTransferenciaGlobal
             glbSQL = glbSQL & " SET dsJustificativaEstorno = " & Chr(34) & supDuplicaAspas(glbJustificativaEstorno) & Chr(34)
             glbSQL = glbSQL & ", dtEstorno = " & supRetornaDataSQL(glbDtEstorno)
             glbSQL = glbSQL & " WHERE cdAlmoxarifado = " & inCdAlmoxarifado
+            If inTpOperacao = 6 Then
+                glbSQL = glbSQL & " AND cdAlmoxarifadoOrigem = " & mskcdAlmoxarifado.Text
+            End If
             glbSQL = glbSQL & " AND cdOperacao = " & inTpOperacao
             glbSQL = glbSQL & " AND nrDocumento = " & Chr(34) & supDuplicaAspas(txtnrDocumento.Text) & Chr(34)
             If Not supCreateRecordset(glbSQL, TABELA_DINAMICA, glbDatabase, glbDataBaseODBC, TIPO_RECORDSET_EXECUTA, glbPlataforma) Then
@@ -335,7 +338,7 @@ Public Class clrTransferenciaGlobal
 
                 glfEngrenagemCM.Desconectar()
 
-                supSMsgBox(glfEngrenagemCM.MsgRetorno, vbExclamation) : GoTo PROC_EXIT
+                supRollback() : supSMsgBox(glfEngrenagemCM.MsgRetorno, vbExclamation) : GoTo PROC_EXIT
 
             End If
 
@@ -476,6 +479,7 @@ Public Class clrTransferenciaGlobal
             If RecSaldo.EOF Then
                 Screen6.MousePointer = MousePointerConstants.vbDefault
                 supRollback() : supSMsgBox("Inconsistência na leitura do saldo do material. Efetue o Recálculo.", vbExclamation)
+                RecSaldo.Close() : RecMovimento.Close()
                 Exit Sub
             Else
                 dblSaldoMaterial = 0
@@ -532,7 +536,7 @@ Public Class clrTransferenciaGlobal
 
         Do While RecMovimento.EOF = False
             'Buscando lote e validade do material para excluir
-            glbSQL = "SELECT cdMaterial, nrLote, dtValidade, sldQuantidade FROM MovimentoVencimento WHERE cdMaterial = " & RecMovimento("cdMaterial").Value
+            glbSQL = "SELECT cdMaterial, nrLote, dtValidade, qtdeMovimentada FROM MovimentoVencimento WHERE cdMaterial = " & RecMovimento("cdMaterial").Value
             glbSQL = glbSQL & " AND cdAlmoxarifado = " & mskcdAlmoxarifadoDestino.Text
             glbSQL = glbSQL & " AND nrLancamento = " & RecMovimento("nrLancamento").Value
             If Not supCreateRecordset(glbSQL, TABELA_DINAMICA, glbDatabase, glbDataBaseODBC, TIPO_RECORDSET_CONSULTA, glbPlataforma, recMovimentoVencimento) Then supRollback() : GoTo PROC_EXIT
@@ -544,7 +548,7 @@ Public Class clrTransferenciaGlobal
                     GoTo PROC_EXIT
                 End If
                 If objMaterialVencimento.ID > 0 Then
-                    objMaterialVencimento.sldQuantidade = objMaterialVencimento.sldQuantidade - recMovimentoVencimento("sldQuantidade").Value
+                    objMaterialVencimento.sldQuantidade = objMaterialVencimento.sldQuantidade - recMovimentoVencimento("qtdeMovimentada").Value
                     If objMaterialVencimento.Grava = False Then
                         supRollback()
                         GoTo PROC_EXIT
@@ -639,6 +643,7 @@ Public Class clrTransferenciaGlobal
             If RecSaldo.EOF Then
                 Screen6.MousePointer = MousePointerConstants.vbDefault
                 supRollback() : supSMsgBox("Inconsistência na leitura do saldo do material. Efetue o Recálculo.", vbExclamation)
+                RecSaldo.Close() : RecMovimento.Close()
                 Exit Sub
             Else
                 dblSaldoMaterial = 0
@@ -1065,6 +1070,7 @@ PROC_ERR:
             strSQL.AppendLine("   AND Classificacao.cdClassificacao Like '{0}*'", rsClassificacao("cdClassificacao").Value)
             strSQL.AppendLine("   AND (Saldo.sldQuantidade > 0 OR Saldo.sldValor > 0)")
             strSQL.AppendLine("   AND tpMaterial = 1")
+            rsClassificacao.Close()
 
             If Not supCreateRecordset(strSQL.ToString, TABELA_DINAMICA, glbDatabase, glbDataBaseODBC, TIPO_RECORDSET_CONSULTA, glbPlataforma, parRecordSetProduto) Then
                 supVoltaCampo(txtnrDocumento) : Exit Function
@@ -1142,13 +1148,13 @@ PROC_ERR:
                             glbSQL = glbSQL & "   and M1.sldQuantidade > 0"
                             glbSQL = glbSQL & " order by M1.dtValidade, M1.nrLote"
                             If Not supCreateRecordset(glbSQL, TABELA_DINAMICA, glbDatabase, glbDataBaseODBC, TIPO_RECORDSET_CONSULTA, glbPlataforma, RecMovimentoVencimento) Then
-                                Exit Sub
+                                Screen6.MousePointer = MousePointerConstants.vbDefault : RecProduto.Close() : Exit Sub
                             End If
                         Else
                             glbSQL = "SELECT * FROM MaterialVencimento"
                             glbSQL = glbSQL & " WHERE cdAlmoxarifado = " & mskcdAlmoxarifado.Text
                             glbSQL = glbSQL & " AND cdMaterial = " & strMaterial
-                            If Not supCreateRecordset(glbSQL, TABELA_DINAMICA, glbDatabase, glbDataBaseODBC, TIPO_RECORDSET_CONSULTA, glbPlataforma, RecMovimentoVencimento) Then Exit Sub
+                            If Not supCreateRecordset(glbSQL, TABELA_DINAMICA, glbDatabase, glbDataBaseODBC, TIPO_RECORDSET_CONSULTA, glbPlataforma, RecMovimentoVencimento) Then Screen6.MousePointer = MousePointerConstants.vbDefault : RecProduto.Close() : Exit Sub
                         End If
 
                         Do While RecMovimentoVencimento.EOF = False
@@ -1175,7 +1181,7 @@ PROC_ERR:
                         glbSQL = glbSQL & " group by cdAlmoxarifado, cdMaterial, cdLocalFisicoReduzido, nrLote, dtValidade "
                         glbSQL = glbSQL & " Having Sum(qtdeMovimentada) > 0 "
                         If Not supCreateRecordset(glbSQL, TABELA_DINAMICA, glbDatabase, glbDataBaseODBC, TIPO_RECORDSET_CONSULTA, glbPlataforma, RecMovimentoLocal) Then
-                            Exit Sub
+                            Screen6.MousePointer = MousePointerConstants.vbDefault : RecProduto.Close() : Exit Sub
                         End If
                         Do While RecMovimentoLocal.EOF = False
                             '--> Verificando se o próprio item não faz parte de um determinado local fisico
@@ -1200,7 +1206,7 @@ PROC_ERR:
                     glbSQL = glbSQL & " WHERE cdAlmoxarifado = " & mskcdAlmoxarifado.Text
                     glbSQL = glbSQL & " AND cdMaterial = " & strMaterial
                     If Not supCreateRecordset(glbSQL, TABELA_DINAMICA, glbDatabase, glbDataBaseODBC, TIPO_RECORDSET_CONSULTA, glbPlataforma, RecMovimentoLocal) Then
-                        Exit Sub
+                        Screen6.MousePointer = MousePointerConstants.vbDefault : RecProduto.Close() : Exit Sub
                     End If
 
                     Do While RecMovimentoLocal.EOF = False
