@@ -745,6 +745,8 @@ ErrorHandler:
 ErrorHandlerRollback:
 
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical + vbOKOnly)
+        On Error Resume Next
+        supRollback()
 
     End Sub
 
