@@ -59,7 +59,7 @@ Public Class clrVinculaFabricante
 
         ' Double quotes inside the barcode are doubled so the value stays a single quoted literal.
         ' For example, 12"3 becomes "12""3".
-        glbSQL = "SELECT * FROM FabricanteMaterial WHERE cdCodigoBarra = " & Chr(34) & Replace(mskcdBarra.Text, Chr(34), Chr(34) & Chr(34)) & Chr(34)
+        glbSQL = "SELECT * FROM FabricanteMaterial WHERE cdCodigoBarra = " & Chr(34) & Replace(Trim(mskcdBarra.Text), Chr(34), Chr(34) & Chr(34)) & Chr(34)
         If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, glbTipoCURSOR_P_FWD_ONLY, glbPlataforma, objRec) = SUCesso Then
             ' Only the first row with this barcode is compared.
             If Not objRec.EOF Then
@@ -105,6 +105,7 @@ Public Class clrVinculaFabricante
         ' If the insert fails, the transaction is rolled back and the form stays open.
         If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, glbTipoCURSOR_DML, glbPlataforma) <> SUCesso Then
             supRollBack()
+            VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
             Exit Sub
         End If
 
