@@ -191,7 +191,10 @@ Public Class clrVisualizadorNFe
 
         ' When nothing matches, the sub returns silently and the value labels keep whatever a
         ' previous load put there.
-        If rstNFe.EOF Then Exit Sub
+        If rstNFe.EOF Then
+            rstNFe.Close()
+            Exit Sub
+        End If
 
         lblNrNFe.Caption = funTrataNull(rstNFe("NR_NFE"))
         lblDtEmissao.Caption = funTrataNull(rstNFe("DT_EMISSAO"))
@@ -203,10 +206,9 @@ Public Class clrVisualizadorNFe
         ' The series is zero-padded to three digits, so 7 becomes 007.
         lblSerie.Caption = Format6(funTrataNull(rstNFe("NR_SERIE_NOTA_FISCAL")), "000", 0, 0)
         lblNomeArquivo.Caption = funTrataNull(rstNFe("NM_ARQUIVO"))
-        ' These two columns are converted without the null check that funRetornaDataHora applies
+        ' These two columns go through the same null check that funRetornaDataHora applies
         ' to the other dates.
-        lblDtArquivo.Caption = CStr(DateValue(CStr(rstNFe("DT_RECEBIMENTO").Value)))
-        lblDtArquivo.Caption += " " & CStr(TimeValue(CStr(rstNFe("HR_RECEBIMENTO").Value)))
+        lblDtArquivo.Caption = funRetornaDataHora(rstNFe("DT_RECEBIMENTO"), rstNFe("HR_RECEBIMENTO"))
         lblSituacaoArquivo.Caption = funTrataNull(rstNFe("DS_SITUACAO"))
         lblEmitente.Caption = funTrataNull(rstNFe("NM_RAZAO_SOCIAL_EMIT"))
         lblEmitentelInscricaoEstadual.Caption = funTrataNull(rstNFe("NR_INSC_EST_EMIT"))
@@ -233,19 +235,28 @@ Public Class clrVisualizadorNFe
         lblImpostoNFeBaseCalcICMSST.Caption = Format6(funTrataNull(rstNFe("VL_BASE_ICMS_SUBST")), MASCARA_REAL, 0, 0)
         lblImpostoNFeValorTotalNota.Caption = Format6(funTrataNull(rstNFe("VL_TOTAL_NOTA")), MASCARA_REAL, 0, 0)
 
-        ' When no user code is stored, the caption is not set and keeps any earlier text.
-        If Not IsNull(rstNFe("CD_USUARIO_IMPORTACAO")) Then _
+        ' When no user code is stored, the caption is cleared.
+        If Not IsNull(rstNFe("CD_USUARIO_IMPORTACAO")) Then
             lblUsuarioImportacao.Caption = funRetornoDescricao(CStr(rstNFe("CD_USUARIO_IMPORTACAO").Value), "USUARIO", "cdUsuario", "nmUsuario")
+        Else
+            lblUsuarioImportacao.Caption = ""
+        End If
 
         lblDtImportacao.Caption = funRetornaDataHora(rstNFe("DT_IMPORTACAO"), rstNFe("HR_IMPORTACAO"))
 
-        If Not IsNull(rstNFe("CD_USUARIO_PROCESSAMENTO")) Then _
+        If Not IsNull(rstNFe("CD_USUARIO_PROCESSAMENTO")) Then
             lblUsuarioProcessamento.Caption = funRetornoDescricao(CStr(rstNFe("CD_USUARIO_PROCESSAMENTO").Value), "USUARIO", "cdUsuario", "nmUsuario")
+        Else
+            lblUsuarioProcessamento.Caption = ""
+        End If
 
         lblDtProcessamento.Caption = funRetornaDataHora(rstNFe("DT_PROCESSAMENTO"), rstNFe("HR_PROCESSAMENTO"))
 
-        If Not IsNull(rstNFe("CD_USUARIO_DESCARTE")) Then _
+        If Not IsNull(rstNFe("CD_USUARIO_DESCARTE")) Then
             lblUsuarioDescarte.Caption = funRetornoDescricao(CStr(rstNFe("CD_USUARIO_DESCARTE").Value), "USUARIO", "cdUsuario", "nmUsuario")
+        Else
+            lblUsuarioDescarte.Caption = ""
+        End If
 
         lblDtDescarte.Caption = funRetornaDataHora(rstNFe("DT_DESCARTE"), rstNFe("HR_DESCARTE"))
         lblMotivoDescarte.Caption = funTrataNull(rstNFe("dsMotivo"))
@@ -264,6 +275,7 @@ Public Class clrVisualizadorNFe
 TrataErro:
 
         supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        If Not rstNFe Is Nothing Then rstNFe.Close()
         Exit Sub
         Resume
 
@@ -329,6 +341,8 @@ TrataErro:
             glfMtzNFeOcorrencias(UBound6(glfMtzNFeOcorrencias, 1)) = "Esta " & TpNFe & " possui a " & rstConsulta("DS_TIPO").Value & " número " & rstConsulta("NR_NFE").Value
             rstConsulta.MoveNext()
         Loop
+
+        rstConsulta.Close()
 
         'verifica se importou NFe nota anterior novamente
         strSQL = "          SELECT "
@@ -418,6 +432,8 @@ TrataErro:
             End If
             rstConsulta.MoveNext()
         Loop
+
+        rstConsulta.Close()
 
         'verifica se substitiu NFSe nota anterior novamente
         strSQL = "          SELECT NFSE_TIPO.DS_TIPO, NFSE.NR_NFSE FROM NFSE"
@@ -638,7 +654,10 @@ TrataErro:
                                   rstNFSe) Then Exit Sub
 
         ' When nothing matches, the sub returns silently and the labels keep their earlier values.
-        If rstNFSe.EOF Then Exit Sub
+        If rstNFSe.EOF Then
+            rstNFSe.Close()
+            Exit Sub
+        End If
 
         lblNrNFe.Caption = funTrataNull(rstNFSe("NR_NFSE"))
         lblDtEmissao.Caption = funRetornaDataHora(rstNFSe("DT_EMISSAO"), rstNFSe("HR_EMISSAO"))
@@ -662,8 +681,8 @@ TrataErro:
         lblEmitenteNumero.Caption = funTrataNull(rstNFSe("NR_ENDERECO_PRESTADOR"))
         lblEmitenteUF.Caption = funTrataNull(rstNFSe("SG_UF_PRESTADOR"))
 
-        strDescricaoServicos = CStr(rstNFSe("DS_SERVICOS").Value)
-        txtDescricaoServicos.Text = If(IsNull(strDescricaoServicos), "", strDescricaoServicos)
+        strDescricaoServicos = funTrataNull(rstNFSe("DS_SERVICOS"))
+        txtDescricaoServicos.Text = strDescricaoServicos
 
         lblImpostoNFSeBaseCalc.Caption = Format6(funTrataNull(rstNFSe("VL_BASE_CALCULO")), MASCARA_REAL, 0, 0)
         lblImpostoNFSeValorISS.Caption = Format6(funTrataNull(rstNFSe("VL_ISS")), MASCARA_REAL, 0, 0)
@@ -695,8 +714,7 @@ TrataErro:
         lblImpostoNFSeValorLiquido.Caption = Format6(funTrataNull(rstNFSe("VL_LIQUIDO_NFSE")), MASCARA_REAL, 0, 0)
         lblNFSeValorTotalServicos.Caption = Format6(funTrataNull(rstNFSe("VL_SERVICOS")), MASCARA_REAL, 0, 0)
 
-        ' Here a null user code clears the caption. The discard user below is only set when
-        ' present.
+        ' Here a null user code clears the caption, as it does for the discard user below.
         If Not IsNull(rstNFSe("CD_USUARIO_IMPORTACAO")) Then
             lblUsuarioImportacao.Caption = CStr(funRetornoDescricao(CStr(rstNFSe("CD_USUARIO_IMPORTACAO").Value), "USUARIO", "cdUsuario", "nmUsuario"))
         Else
@@ -727,8 +745,11 @@ TrataErro:
             lblDtProcessamento.Caption = funTrataNull(rstNFSe("DT_PROCESSAMENTO"))
         End If
 
-        If Not IsNull(rstNFSe("CD_USUARIO_DESCARTE")) Then _
+        If Not IsNull(rstNFSe("CD_USUARIO_DESCARTE")) Then
             lblUsuarioDescarte.Caption = CStr(funRetornoDescricao(CStr(rstNFSe("CD_USUARIO_DESCARTE").Value), "USUARIO", "cdUsuario", "nmUsuario"))
+        Else
+            lblUsuarioDescarte.Caption = ""
+        End If
 
         lblDtDescarte.Caption = funRetornaDataHora(rstNFSe("DT_DESCARTE"), rstNFSe("HR_DESCARTE"))
         lblMotivoDescarte.Caption = funTrataNull(rstNFSe("dsMotivo"))
@@ -737,12 +758,14 @@ TrataErro:
         subCarregaNFeNFSeCriticas(CInt(rstNFSe("PKID").Value), parNmTabelaNFSeCriticas, enumTipoDocumento.NFSe)
 
         subCarregaNFSeOcorrencias(CInt(rstNFSe("PKID").Value), parTpNFSe)
+        rstNFSe.Close()
 
         Exit Sub
 
 TrataErro:
 
         supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        If Not rstNFSe Is Nothing Then rstNFSe.Close()
         Exit Sub
         Resume
 
