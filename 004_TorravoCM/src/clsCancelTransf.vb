@@ -389,7 +389,7 @@ Public Class clsCancelTransf
 
             If transfAverificar.Status <> clsCancelTransfObject.enuStatusCancelTransf.Ok Then
                 LancaMsgInterrupcao(String.Format("Transferência {0} não pode ser cancelada devido à seguinte situação: {1}.", _
-                                                    transf.NumeroTransferencia, transf.DescricaoStatus), Nothing)
+                                                    transf.NumeroTransferencia, transfAverificar.DescricaoStatus), Nothing)
             End If
 
             For Each materialAVerificar In transf.ListaMateriais
