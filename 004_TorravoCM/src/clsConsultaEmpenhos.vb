@@ -209,6 +209,10 @@ L0:
             If locEmpenhos.LocateWhere(String.Format("nrEmpenho = {0} And dtAnoEmissao = {1}", lociItemChave, lociItemValor), True) Then
                 locSaldoaPagar = locEmpenhos.FieldByName("VlAPagar").AsCurrency
                 lociTotalEmLiquidacao = locEmpenhos.FieldByName("vlEmLiquidacao").AsCurrency
+            Else
+                locSaldoEstornar = 0
+                locMsgRetorno = "Empenho não encontrado (" & parnrEmpenho & ")."
+                Exit Function
             End If
             ' Both SELIC values are always 0 here, so the result is VlALiquidar minus
             ' vlALiquidarNaoEfetivado, e.g. 1000 - 200 = 800.
@@ -275,7 +279,7 @@ L0:
 
             lociItemChave = VBLibrary.VB6Methods.String6(6 - (InStr(1, parnrEmpenho, "/") - 1), "0") & Mid$(parnrEmpenho, 1, (InStr(1, parnrEmpenho, "/") - 1))
 
-            If locEmpenhos.Locate("nrEmpenho", lociItemChave) Then
+            If locEmpenhos.LocateWhere(String.Format("nrEmpenho = {0} And dtAnoEmissao = {1}", lociItemChave, Right(parnrEmpenho, 4)), True) Then
                 ' The comparison is strict, so a movement on the issue date itself passes.
                 If pardtMovimento < locEmpenhos.FieldByName("dtEmissaoEmpenho").AsDate Then
 
