@@ -175,13 +175,15 @@ Public Class clsImpressaoConsultaRequisicao
         lcSQL &= " inner Join produto on Produto.cdmaterial = movimento.cdmaterial "
         lcSQL &= " inner Join unidademedida on unidademedida.cdUnidadeMedida = produto.cdUnidadeMedida "
         lcSQL &= "  WHERE "
-        ' When items are not loaded, (1=2) keeps the statement valid while matching no rows.
-        If parCarregaItens Then
-            ' The storage codes and the document numbers are filtered separately, each against the
-            ' values taken from the selected requisitions.
+        ' When items are not loaded, or there are no requisitions, (1=2) keeps the statement valid
+        ' while matching no rows.
+        If parCarregaItens And glfListaRequisicao.Count > 0 Then
+            ' The storage codes and the document numbers are filtered against the values taken from
+            ' the selected requisitions, and also as pairs, so each document matches its own storage code.
             lcSQL &= "           cdoperacao IN ( 1, 2)"
             lcSQL &= "       AND cdAlmoxarifado IN " & funRetornaAlmoxarifadoRequisicoes()
             lcSQL &= "       AND nrdocumento IN " & funRetornaNrDocumentoRequisicoes()
+            lcSQL &= "       AND " & funRetornaParesRequisicoes()
         Else
             lcSQL &= " (1=2) "
         End If
@@ -216,6 +218,16 @@ Public Class clsImpressaoConsultaRequisicao
             lcSeparador = ","
         Next
         Return "(" & lcNrDocumento & ")"
+    End Function
+
+    Private Function funRetornaParesRequisicoes() As String
+        Dim lcPares As String = ""
+        Dim lcSeparador As String = ""
+        For i As Integer = 0 To Me.glfListaRequisicao.Count - 1
+            lcPares &= lcSeparador & "(cdAlmoxarifado = " & CStr(glfListaRequisicao(i).cdAlmoxarifado) & " AND nrdocumento = " & fugAjustaCampoSQL(glfListaRequisicao(i).nrRequisicao, enuContainerDataType.cdtSTRING, True) & ")"
+            lcSeparador = " OR "
+        Next
+        Return "(" & lcPares & ")"
     End Function
 
     Public Structure typConRequisicao
