@@ -596,7 +596,7 @@ Public Class clsItemEntregueService
         sql += "                                            AND nrRequisicao = {5}" & vbNewLine
         sql += "                                            AND cdMaterial = {6}"
 
-        sql = String.Format(sql, codigoAlmoxarifado, codigoFornecedor, clsSQL.StringToSQL(numeroNotaFiscal, False), clsSQL.StringToSQL(serieNotaFiscal, False), clsSQL.StringToSQL(numeroPedido, False), clsSQL.StringToSQL(numeroRequisicao, False), codigoMaterial)
+        sql = String.Format(sql, codigoAlmoxarifado, codigoFornecedor, clsSQL.StringToSQL(numeroNotaFiscal, False), clsSQL.StringToSQL(clsNotaCompraService.RetornaFormatacaoCampoNumeroSerie(serieNotaFiscal), False), clsSQL.StringToSQL(numeroPedido, False), clsSQL.StringToSQL(numeroRequisicao, False), codigoMaterial)
 
         RetornaQuantidadeRecebida = clsSQL.LerValorAsDecimal(sql)
 
