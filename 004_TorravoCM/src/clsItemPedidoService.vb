@@ -18,16 +18,16 @@ Public Class clsItemPedidoService
                               codigoMaterial As Integer,
                               quantidadeEntregue As Decimal,
                               dataCompra As DateTime)
-        ' The new total is read by a separate query and written as a literal. This differs
-        ' from Estornar, which subtracts inside the UPDATE.
+        ' The delivered quantity is added inside the UPDATE, in the same way that Estornar
+        ' subtracts it.
         Dim texto = String.Format("UPDATE ItemPedido SET
-                         qtdeRecebida = {0},
+                         qtdeRecebida = qtdeRecebida + {0},
                          dtCompra = {1}
                          WHERE cdAlmoxarifado = {2}
                            AND nrPedido = {3}
                            AND nrRequisicao = {4}
                            AND cdMaterial = {5}",
-                     clsSQL.ValorToSQL(RetornaQuantidadeRecebida(codigoAlmoxarifado, numeroPedido, numeroRequisicao, codigoMaterial) + quantidadeEntregue),
+                     clsSQL.ValorToSQL(quantidadeEntregue),
                      clsSQL.DataToSQL(dataCompra),
                      codigoAlmoxarifado,
                      clsSQL.StringToSQL(numeroPedido, False),
