@@ -500,11 +500,11 @@ Public Class clsNotaCompraService
                 End If
             End If
             If pedidoCompra.qtdeRecebida > 0 Then
-                ' Runs for each row with something left, using the last entry of the array.
-                subEmpTrataAlteracao(materialRequisicao(UBound(materialRequisicao)).cdMaterial,
-                                     materialRequisicao(UBound(materialRequisicao)).nmMaterial,
-                                     materialRequisicao(UBound(materialRequisicao)).qtdeMaterial,
-                                     materialRequisicao(UBound(materialRequisicao)).nrEmpenho,
+                ' Runs for each row with something left, using the entry matched or added for it.
+                subEmpTrataAlteracao(materialRequisicao(indiceMaterial).cdMaterial,
+                                     materialRequisicao(indiceMaterial).nmMaterial,
+                                     materialRequisicao(indiceMaterial).qtdeMaterial,
+                                     materialRequisicao(indiceMaterial).nrEmpenho,
                                      empenhoMaterial)
             End If
             ' Exit For leaves achou True, so it is reset for the next row.
