@@ -223,13 +223,13 @@ Friend Class clsTransferenciaAlmoxarifado
             ' The database row goes first; the loaded row is removed only if the DELETE succeeded.
             If Not supExecutaSQL(wstrSQL, 0, Nothing) Then Exit Function
 
-            glfDados.Delete()
-
             wstrLog = vbNullString
             wstrLog = wstrLog & "Exc TRANSFERENCIA_ALMOXARIFADO"
             wstrLog = wstrLog & " - ID = " & ID
             wstrLog = wstrLog & ", CODIGO_ALMOXARIFADO_ORIGEM = " & CODIGO_ALMOXARIFADO_ORIGEM & " - " & funProcuraDsAlmoxarifado(CODIGO_ALMOXARIFADO_ORIGEM)
             wstrLog = wstrLog & ", CODIGO_ALMOXARIFADO_DESTINO = " & CODIGO_ALMOXARIFADO_DESTINO & " - " & funProcuraDsAlmoxarifado(CODIGO_ALMOXARIFADO_DESTINO)
+
+            glfDados.Delete()
 
             If Not supLogAtualizacao(parMenu, wstrLog) Then Exit Function
 
