@@ -81,14 +81,14 @@ Implements ISUFormControlado(Of clrDoacao)
     ' department and project fields, which the designer places at y 352–404, below the 344-high
     ' client area.
     If chkAplicacaoImediata.Value Then
-        Me.Height = 7000
+        Me.Height = 467
            ' This handler only turns the tab stop off, never back on, so switching to the short
            ' height leaves it off.
            If Not [AS].Comum.modXLIB.glbinRequisicaoPendente Then
                  txtrecebefoco.TabStop = False
            End If
     Else
-        Me.Height = 5700
+        Me.Height = 380
     End If
     End Sub
 
