@@ -413,7 +413,7 @@ Partial Class mdiPrincipal
         'mnuRecepcaoBens
         '
         Me.mnuRecepcaoBens.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.mnuRecepcaoBens.HelpContextID = 202010200
+        Me.mnuRecepcaoBens.HelpContextID = 203010200
         Me.mnuRecepcaoBens.Name = "mnuRecepcaoBens"
         Me.mnuRecepcaoBens.Size = New System.Drawing.Size(178, 22)
         Me.mnuRecepcaoBens.Tag = "mnuRecepcaoBens"
