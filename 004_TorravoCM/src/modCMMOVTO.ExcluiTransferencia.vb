@@ -231,6 +231,8 @@ Partial Public Module modCMMOVTO
                 Exit Function
             End If
 
+            rsSaldo.Close()
+
             ' The log is part of the unit of work. If writing it fails, all balance changes are
             ' rolled back. The logged quantity is qtdeSaida, while the balance above moved by
             ' qtdeTransferida.
@@ -447,6 +449,8 @@ Partial Public Module modCMMOVTO
                 supRollback()
                 Exit Function
             End If
+
+            rsSaldo.Close()
 
             ' On the destination side the logged quantity is qtdeEntrada, one entry per material
             ' and launch.
