@@ -193,7 +193,7 @@ Module modCMVENLOC
         ' adding a second one.
         glbSQL = glbSQL & " AND nrLote = " & Chr(34) & supDuplicaAspas(UCase(pnrLote)) & Chr(34)
 
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.DataBase, glbPlataforma) Then supRollback()
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.DataBase, glbPlataforma) Then supRollback() : Exit Function
 
         glbSQL = "INSERT INTO MOVIMENTOLOTELOCAL(cdAlmoxarifado,"
         glbSQL = glbSQL & " cdMaterial,"
@@ -228,7 +228,7 @@ Module modCMVENLOC
 
         glbSQL = glbSQL & ")"
 
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.DataBase, glbPlataforma) Then supRollback()
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.DataBase, glbPlataforma) Then supRollback() : Exit Function
 
         Return True
 
@@ -354,7 +354,7 @@ Erro:
 
                 Next
 
-                If Not vInAchei Then
+                If Not vInAchei AndAlso parLoteLocal(i).cdMaterial <> 0 AndAlso parLoteLocal(i).cdMaterial = parcdMaterial Then
 
                     ReDim Preserve parLocalFisico(VB6ArrayMethods.UBound6(parLocalFisico, 1) + 1)
 
