@@ -184,7 +184,7 @@ Partial Module modCPLIBINT
                             'é negatico
                             glbRetorno = "Mês: " & DbGrupoContaCaixa & Chr(13) &
                             "A conta " & parcdConta & " pertence ao Grupo 2.03.01 e não permite inversão de saldo!" & Chr(13) &
-                            "Saldo da conta..: " & Format6(SaldoMovimentoCredito - SaldoMovimentoDebito, "##,###,##0.00", 0, 0) & Chr(13) &
+                            "Saldo da conta..: " & Format6(SaldoMovimentoDebito - SaldoMovimentoCredito, "##,###,##0.00", 0, 0) & Chr(13) &
                             "Valor Movimento: " & Format6(parVlMovimento, "##,###,##0.00", 0, 0)
 
                             glbSnapShot.Close()
