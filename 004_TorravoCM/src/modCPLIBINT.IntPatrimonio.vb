@@ -27,6 +27,7 @@ Partial Module modCPLIBINT
         Dim rdsSaldoContaContabilCredito As DAORecordset
 
         Dim IdIntegracao As Short
+        Dim blnEmTransacao As Boolean
 
         '-------------------------------------------------------------------------
         ' VERIFICA SE É CONTABILIZAÇÃO CETIL (2)
@@ -246,6 +247,7 @@ Partial Module modCPLIBINT
         ' The transaction starts only after all reads are done. Exits above this line have nothing
         ' to roll back, and exits below it call supRollback before the database is closed.
         supBeginTrans()
+        blnEmTransacao = True
 
 
         '--------------------------------------------------------------------
@@ -263,6 +265,7 @@ Partial Module modCPLIBINT
             If Not supCreateRecordset(glbSQL, 0, glbDatabaseMvto, glbDatabaseMvtoODBC, TipoRecordset.dbOpenDynaset, locPlataformaCP) Then
                 snpEvento.Close()
                 snpLancamentoEvento.Close()
+                supRollback()
                 If funFechaBanco(True, True) Then
                     Exit Function
                 End If
@@ -276,6 +279,8 @@ Partial Module modCPLIBINT
                 snpEvento.Close()
                 snpLancamentoEvento.Close()
                 snpParametrosNumeracao.Close()
+
+                supRollback()
 
                 If funFechaBanco(True, True) Then
                     Exit Function
@@ -339,6 +344,7 @@ Partial Module modCPLIBINT
                     glbSQL = glbSQL & ", " & 0                          'nrEmpenho
                     glbSQL = glbSQL & ", " & 0                          'idEmpenho
                     glbSQL = glbSQL & ", " & 0                          'nrSequenciaSubempenho
+                    glbSQL = glbSQL & ", " & 0                          'cdFornecedor
                     ' The other side's account is recorded as the counterpart. It is 0 when that
                     ' side is not posted.
                     glbSQL = glbSQL & ", " & nrContaCredito             'cdContrapartida
@@ -491,6 +497,7 @@ Partial Module modCPLIBINT
                     glbSQL = glbSQL & ", " & 0                          'nrEmpenho
                     glbSQL = glbSQL & ", " & 0                          'idEmpenho
                     glbSQL = glbSQL & ", " & 0                          'nrSequenciaSubempenho
+                    glbSQL = glbSQL & ", " & 0                          'cdFornecedor
                     glbSQL = glbSQL & ", " & nrContaDebito              'cdContrapartida
                     glbSQL = glbSQL & ", " & If(intEventoCancelamento = 0, 465, 467)  'cdTipoMovimento
                     glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(parVlMovimento)    'vlMovimento
@@ -850,16 +857,18 @@ Partial Module modCPLIBINT
 L0:
         Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
-        ' supVerificaErro decides the action, and 1 retries the statement that failed. For 2 the
-        ' database is closed, and the function exits only if that close fails. Otherwise, as with
-        ' any other value, control reaches the Resume below and the statement is retried.
+        ' supVerificaErro decides the action, and 1 retries the statement that failed. For 2 any
+        ' open transaction is rolled back, the database is closed and the function exits. Any
+        ' other value reaches the Resume below and the statement is retried.
         Select Case supVerificaErro(Err)
             Case 1 ' 1- Acao de Resume
                 Resume
             Case 2 ' 2- Acao de Exit Function / Sub
-                If funFechaBanco(True, True) = False Then
-                    Exit Function
+                If blnEmTransacao Then
+                    supRollback()
                 End If
+                funFechaBanco(True, True)
+                Exit Function
         End Select
 
         Resume
