@@ -380,8 +380,8 @@ funIntVerMesFechado_err:
         If Not supCreateRecordset(glbSQL, SnpForwardOnly, glbDatabaseMvto, glbDatabaseMvtoODBC, TipoRecordset.snpSnapShot, locPlataformaCP) Then
             If Not funFechaBanco(-1, -1) Then
                 Call supSMsgBox(String.Format("Erro no fechamento do banco {0}", "GOVBR CP"), MsgBoxStyle.Information)
-                Exit Function
             End If
+            Exit Function
         End If
         Dim snpSaldoDespesa As DAORecordset
 
@@ -413,9 +413,11 @@ funIntVerSaldoDespesa_Erro:
                 If Not funFechaBanco(-1, -1) Then
                     Exit Function
                 End If
+            Case Else
+                Call funFechaBanco(-1, -1)
         End Select
 
-        Resume
+        Exit Function
 funIntVerSaldoDespesa_err:
 
         Call supSMsgBox(supRetornaErroTraduzido(Err, True), MsgBoxStyle.Information)
@@ -473,7 +475,7 @@ funIntVerSaldoDespesa_err:
                 Case "CDCATEGORIANIVEL7"
                     locTexto = locTexto & "##" & "-"
                 Case "CDDESPESA"
-                    locTexto = locTexto & "######"
+                    locTexto = locTexto & "######" & "-"
                     GlbCotaPorDespesa = True
             End Select
         End While
