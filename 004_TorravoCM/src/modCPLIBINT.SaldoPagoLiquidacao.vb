@@ -66,7 +66,7 @@ Partial Module modCPLIBINT
             ' A reversal points at the payment it undoes: its nrSequenciaSistema equals the
             ' payment's nrSequencia. The history exclusion keeps history-512 rows out of this sum,
             ' so they are only subtracted once, in the loop further down.
-            glbSQL = glbSQL & " WHERE cdTipoMovimento IN (446,454)"
+            glbSQL = glbSQL & " WHERE cdTipoMovimento IN (446,454,473)"
             glbSQL = glbSQL & " AND dtAnoEmissao = " & parDtAnoEmissao
             glbSQL = glbSQL & " AND nrEmpenho =  '" & Replace(parnrEmpenho, "'", "''") & "'"
             glbSQL = glbSQL & " AND nrSequenciaSubempenho = 0"
@@ -136,6 +136,7 @@ Partial Module modCPLIBINT
                 glbSQL = glbSQL & " AND cdHistoricoSistema = 456"
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabaseMvto, glbDatabaseMvtoODBC, TYPE_SNAPSHOT, glbPlataforma) Then
+                    rsTmp.Close()
                     rsSql.Close()
                     Exit Function
                 End If
@@ -199,6 +200,7 @@ Partial Module modCPLIBINT
                 glbSQL = glbSQL & " AND cdHistoricoSistema = 513"
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabaseMvto, glbDatabaseMvtoODBC, TYPE_SNAPSHOT, glbPlataforma) Then
+                    rsTmp1.Close()
                     rsSql.Close()
                     Exit Function
                 End If
@@ -241,9 +243,9 @@ Partial Module modCPLIBINT
         glbSQL = "SELECT cdUnidadeGestora FROM MovimentoIntegracaoAR"
         If supCreateRecordset(glbSQL, 128, glbDatabaseMvto, glbDatabaseMvtoODBC, TYPE_SNAPSHOT, glbPlataforma) Then
             If glbPlataforma = 1 Then
-                glbSQL = "ALTER TABLE MovimentoIntegracaoAR DELETE COLUMN cdUnidadeGestora "
+                glbSQL = "ALTER TABLE MovimentoIntegracaoAR DROP COLUMN cdUnidadeGestora "
             Else
-                glbSQL = "ALTER TABLE MovimentoIntegracaoAR DELETE cdUnidadeGestora "
+                glbSQL = "ALTER TABLE MovimentoIntegracaoAR DROP COLUMN cdUnidadeGestora "
             End If
             If Not supCreateRecordset(glbSQL, 0, glbDatabaseMvto, glbDatabaseMvtoODBC, TYPE_SQLPASSTHROUGH, glbPlataforma) Then
                 supRollback()
