@@ -515,6 +515,7 @@ Partial Module modCPLIBINT
                 ' under the PR rule from 2004 on and outside the RPPS base, the debit equals
                 ' paridArgumento and the type is not 406 to 408.
                 If Not supCreateRecordset(glbSQL, 0, glbDatabaseMvto, glbDatabaseMvtoODBC, dbUseClientBatchCursor + dbReadOnly, locPlataformaCP) Then
+                    locEvento.Close()
                     Exit Function
                 End If
                 locRegMovimento = glbSnapShot.Clone
@@ -627,6 +628,7 @@ Partial Module modCPLIBINT
                         End If
                     Else
                         locRegMovimento.Close()
+                        locEvento.Close()
                         Exit Function
                     End If
                 End If
@@ -700,6 +702,7 @@ Partial Module modCPLIBINT
                 ' paridArgumento exemption.
                 glbSQL = "Select * from ParametrosNumeracao"
                 If Not supCreateRecordset(glbSQL, 0, glbDatabaseMvto, glbDatabaseMvtoODBC, dbUseClientBatchCursor + dbReadOnly, locPlataformaCP) Then
+                    locEvento.Close()
                     Exit Function
                 End If
                 locRegMovimento = glbSnapShot.Clone
@@ -801,6 +804,7 @@ Partial Module modCPLIBINT
                         End If
                     Else
                         locRegMovimento.Close()
+                        locEvento.Close()
                         Exit Function
                     End If
                 End If
@@ -852,15 +856,14 @@ Partial Module modCPLIBINT
             End If
 
 
-            If ((parTipoMovimento = 474 Or parTipoMovimento = 475) And Mid(parcdCategoria, 1, 1) = "1") And locInverte Then
-                ' Puts back the leading 9 changed before the loop. Once restored the category
-                ' starts with 9 again, so this runs on the first event row only. Because
-                ' parcdCategoria is ByRef, the caller gets the original category back.
-                parcdCategoria = 9 & Mid(parcdCategoria, 2, Len6(Str6(parcdCategoria) - 1) - 1)
-            End If
-
             locEvento.MoveNext()
         Loop
+
+        If ((parTipoMovimento = 474 Or parTipoMovimento = 475) And Mid(parcdCategoria, 1, 1) = "1") And locInverte Then
+            ' Puts back the leading 9 changed before the loop, once every event row has been
+            ' processed. Because parcdCategoria is ByRef, the caller gets the original category back.
+            parcdCategoria = 9 & Mid(parcdCategoria, 2, Len6(Str6(parcdCategoria) - 1) - 1)
+        End If
 
         locEvento.Close()
 
