@@ -63,6 +63,7 @@ Partial Module modCPLIBINT
     ''' </summary>
     Public Function funAbreBancoDadosCP(parSistema As String, parAnoMovimento As Short) As Short
         On Error GoTo TrataErro
+        locSalvaCaminho = VB6VariantMethods.CurDir6("")
 
         Dim locSQL As String
         Dim AcName As String = ""
@@ -229,6 +230,7 @@ Partial Module modCPLIBINT
                         glbdsCaminhoCP = snpIntegracaoCMCP("dsCaminho").Value
 
                         If Not supAbreBancoDadosODBC(glbdsCaminhoCP & If(Right(glbdsCaminhoCP, 1) = "\", "", "\") & "CPODBC.INI", "ODBC32", glbDataBaseCPODBC) Then
+                            snpIntegracaoCMCP.Close()
                             Exit Function
                         End If
 
@@ -367,7 +369,7 @@ Partial Module modCPLIBINT
                 locSelect = locSelect & "PWD=;"
             End If
 
-            If modXLIB.glbPlataformaCP = 2 Then
+            If modXLIB.glbPlataformaCP <> 1 Then
                 glbDatabaseMvtoODBC = glbWorkSpace.OpenDatabase("", False, False, locSelect)
             End If
 
@@ -397,7 +399,7 @@ Passou:
             ElseIf locPlataformaCP = 3 Then
                 ' Configurando o ambiente de trabalho...
                 glbSQL = "ALTER SESSION SET NLS_DATE_FORMAT = 'DD/MM/YYYY' NLS_NUMERIC_CHARACTERS='.,' NLS_LANGUAGE='BRAZILIAN PORTUGUESE' NLS_TERRITORY='BRAZIL'"
-                If Not supCreateRecordset(glbSQL, 0, glbDatabaseCP, glbDataBaseCPODBC, TipoRecordset.DBSql, modXLIB.glbPlataformaCP) Then Exit Function
+                If Not supCreateRecordset(glbSQL, 0, glbDatabaseMvto, glbDatabaseMvtoODBC, TipoRecordset.DBSql, modXLIB.glbPlataformaCP) Then Exit Function
             End If
         End If
 
@@ -413,6 +415,7 @@ Passou:
         If Not supCreateRecordset(glbSQL, 0, glbDatabaseMvto, glbDatabaseMvtoODBC, TipoRecordset.Dynaset, locPlataformaCP, locMovimentoBloqueado) Then
             ' If the query fails, the databases are closed through funFechaBanco.
             If Not funFechaBanco(-1, -1) Then Exit Function
+            Exit Function
         End If
 
         If Not locMovimentoBloqueado.EOF Then
