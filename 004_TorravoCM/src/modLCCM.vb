@@ -200,7 +200,7 @@ Module modLCCM
             glbSQL = "SELECT dtAnoInstrumentoContratual, nrInstrumentoContratual, nmFornecedor"
             glbSQL = glbSQL & " FROM IntegraInstrumentoPedido, Fornecedor"
             glbSQL = glbSQL & " WHERE IntegraInstrumentoPedido.cdFornecedor = Fornecedor.cdFornecedor"
-            glbSQL = glbSQL & " AND IntegraInstrumentoPedido.dtAnoProcesso = " & rs("dtAnoProcesso").Value
+            glbSQL = glbSQL & " AND IntegraInstrumentoPedido.dtAnoProcesso = " & If(IsNull(rs("dtAnoProcesso")), "0", rs("dtAnoProcesso").Value)
             glbSQL = glbSQL & " AND IntegraInstrumentoPedido.cdTipoProcesso = " & rs("cdTipoProcesso").Value
             glbSQL = glbSQL & " AND IntegraInstrumentoPedido.nrProcesso = " & rs("nrProcesso").Value
             glbSQL = glbSQL & " AND IntegraInstrumentoPedido.cdFornecedor =" & parcdFornecedor
@@ -297,8 +297,9 @@ L2:
 
                 ' This compares the row's ordered quantity with the full note quantity
                 ' parqtdeMaterial, not with what is still left. When the ordered quantity is
-                ' smaller, the row is zeroed and its received amount comes off the remainder.
-                If rs("qtdePedida").Value < parqtdeMaterial Then
+                ' smaller and the received amount fits in the remainder, the row is zeroed and
+                ' its received amount comes off the remainder.
+                If rs("qtdePedida").Value < parqtdeMaterial AndAlso rs("qtdeRecebida").Value <= parQuantidadeAjuste Then
 
                     parQuantidadeAjuste = parQuantidadeAjuste - rs("qtdeRecebida").Value
 
@@ -320,7 +321,8 @@ L2:
 
                     If Not supCreateRecordset(glbSQL, 0, _
                                           glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then
-                        Return 0
+                        rs.Close()
+                        GoTo L2
                     End If
                 Else
                     ' This is what stays received after taking the remainder off this row.
@@ -347,7 +349,8 @@ L2:
 
                         If Not supCreateRecordset(glbSQL, 0, _
                                               glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then
-                            Return 0
+                            rs.Close()
+                            GoTo L2
                         End If
 
                     Else
@@ -372,7 +375,8 @@ L2:
 
                         If Not supCreateRecordset(glbSQL, 0, _
                                               glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then
-                            Return 0
+                            rs.Close()
+                            GoTo L2
                         End If
                     End If
                 End If
@@ -497,12 +501,13 @@ L3:
                         glbSQL = glbSQL & " AND cdFornecedor = " & rs("cdFornecedor").Value
                         glbSQL = glbSQL & " AND cdMaterial = " & rs("cdMaterial").Value
                         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then
-                            Return 0
+                            rs.Close()
+                            GoTo L3
                         End If
-                        ' The remainder is reduced by this row's whole qtdePedida. Example:
+                        ' The remainder is reduced by the amount added to this row. Example:
                         ' remainder 10 on a row ordered 6 and received 2 gives a row of 6 and a
-                        ' remainder of 4.
-                        parAjusteQuantidade = parAjusteQuantidade - rs("qtdePedida").Value
+                        ' remainder of 6.
+                        parAjusteQuantidade = parAjusteQuantidade - (rs("qtdePedida").Value - rs("qtdeRecebida").Value)
                     Else
                         ' This branch runs when qtdePedida is not below the remainder. All of the
                         ' remainder is added to this row and the distribution ends. Example:
@@ -520,7 +525,8 @@ L3:
                         glbSQL = glbSQL & " AND cdFornecedor = " & rs("cdFornecedor").Value
                         glbSQL = glbSQL & " AND cdMaterial = " & rs("cdMaterial").Value
                         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then
-                            Return 0
+                            rs.Close()
+                            GoTo L3
                         End If
                         parAjusteQuantidade = 0
                     End If
@@ -670,16 +676,18 @@ L4:
                         sql.Clear()
                         sql.AppendLine("SELECT SUM(VLITEM) AS VLITEM")
                         sql.AppendLine("  FROM AUTORIZACAOCOMPRA")
-                        sql.AppendLine(" WHERE DTANOINSTRUMENTOCONTRATUAL = {0}", rsAutorizacao("dtAnoInstrumentoContratual").Value)
+                        sql.AppendLine(" WHERE DTANOINSTRUMENTOCONTRATUAL = {0}", parAnoAutorizacao)
                         sql.AppendLine("   AND NRINSTRUMENTOCONTRATUAL = {0}", parnrAutorizacao)
                         sql.AppendLine("   AND CDFORNECEDOR = {0}", parcdFornecedor)
 
+                        rs1 = rsAutorizacao
                         If Not supCreateRecordset(sql.ToString(), 512, _
                                               glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, rsAutorizacao) Then Exit Function
+                        rs1.Close()
 
                         ' A positive total vlItem marks a by-value authorization. NULL, meaning no
                         ' rows, or 0 means by quantity.
-                        If Not IsNull(rsAutorizacao("vlItem")) And rsAutorizacao("vlItem").Value > 0 Then
+                        If Not IsNull(rsAutorizacao("vlItem")) AndAlso rsAutorizacao("vlItem").Value > 0 Then
 
 
                             If parPedido.Count > 0 Then
