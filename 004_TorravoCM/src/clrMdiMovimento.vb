@@ -45,8 +45,6 @@ Public Class clrMdiMovimento
 
         Try
             If funTrataMenu(mnuMenu) = False Then Exit Sub
-            ' funTrataMenu has already logged this item, so this call writes a second log entry.
-            supLog(mnuMenu, "")
             supAbreForm(mnuMenu, Sub() frmAlteraReqPendente.Show(0, Nothing))
         Catch e As Exception
             supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
