@@ -54,4 +54,30 @@ Public Class ParametrosUsuarioTests
                          End Sub)
     End Sub
 
+    ''' <summary>The screen opens showing the user's default órgão as its code and name, without the órgão's kind.</summary>
+    <Fact>
+    Public Sub ShowsTheDefaultOrgaoByItsCodeAndName()
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
+                             Dim locPadrao = CM.Comum.modCMLIB.glbcdOrgaoPadrao
+                             Using locCadastros As New Cadastros()
+                                 Dim locOrgao As Integer = locCadastros.Orgao()
+                                 CM.Comum.modCMLIB.glbcdOrgaoPadrao = locOrgao
+                                 Try
+                                     Using New Mensagens()
+                                         GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                                             Invoke(locMdi.stbMDI, {New ToolStripItemClickedEventArgs(locMdi.stbMDI.Items("Almox"))})
+                                         Programa.ProcessaEventos()
+                                         Dim locTela = Torravo.CM.My.MyProject.Forms.FrmParametrosUsuario
+                                         Assert.Equal("T" & locOrgao & " Órgão de teste", locTela.mskcdLocalReduzido.Description)
+                                         locTela.Close()
+                                     End Using
+                                 Finally
+                                     CM.Comum.modCMLIB.glbcdOrgaoPadrao = locPadrao
+                                 End Try
+                             End Using
+                         End Sub)
+    End Sub
+
 End Class
