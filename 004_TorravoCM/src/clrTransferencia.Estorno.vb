@@ -147,7 +147,7 @@ Partial Public Class clrTransferencia
         If Not funCarregaTelaDadosEstorno(mskdtMovimento.Text) Then Exit Sub
 
 
-        locDataValida = True
+        locDataValida = False
 
 
         ' Se a data de movimento estiver num exercicio diferente de glbdtestorno
@@ -243,7 +243,10 @@ Partial Public Class clrTransferencia
                     ' Futura ou Normal.
                     If optFutura.Value Then
                         glbSQL = "SELECT * FROM Almoxarifado WHERE inTransferencia = -1"
-                        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, locRS) Then Exit Sub
+                        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, locRS) Then
+                            supRollback()
+                            GoTo Fim
+                        End If
                         If Not locRS.EOF Then locParAlmox = CShort(locRS("cdAlmoxarifado").Value)
                         locRS.Close()
                     Else
@@ -416,6 +419,7 @@ Partial Public Class clrTransferencia
             If Not glfEngrenagemCM.GravaLancamentos("Estorno de Transferência de Almoxarifado", True, glbJustificativaEstorno, glbDtEstorno) Then
                 glfEngrenagemCM.Desconectar()
                 supSMsgBox(glfEngrenagemCM.MsgRetorno, vbExclamation)
+                supRollback()
                 GoTo Fim
             Else
                 glfEngrenagemCM.Desconectar()
