@@ -34,7 +34,7 @@ Partial Public Class clrTransferencia
                         'Verifica se já existe o material digitado abaixo.
                         For colIndice = 1 To VB6ArrayMethods.UBound6(locMaterial, 1)
                             If colIndice <> Row Then
-                                If Trim(locMaterial(colIndice).cdMaterial) = Value Then
+                                If Val(locMaterial(colIndice).cdMaterial) = Val(Value) Then
                                     supSMsgBox("Este item já foi solicitado acima.", vbExclamation + vbOKOnly)
                                     SendKeys("{HOME}", False)
                                     Cancel = True
