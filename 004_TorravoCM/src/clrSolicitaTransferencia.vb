@@ -1270,6 +1270,7 @@ Public Class clrSolicitaTransferencia
             Catch error_Renamed As System.Exception
 
                 supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+                Cancel = True
 
             End Try
         End With
