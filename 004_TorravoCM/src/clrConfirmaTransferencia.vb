@@ -1319,6 +1319,7 @@ Err_Integridade:
         Catch Err_Renamed As Exception
 
             supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            Cancel = True
 
         End Try
 
