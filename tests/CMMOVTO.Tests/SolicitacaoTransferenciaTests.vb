@@ -37,4 +37,29 @@ Public Class SolicitacaoTransferenciaTests
                               End Sub)
     End Sub
 
+    ''' <summary>A material already on the request, typed again with a leading zero, is refused.</summary>
+    <Fact>
+    Public Sub RefusesAMaterialTypedAgainWithALeadingZero()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locSolicitante As Integer = locCadastros.Almoxarifado()
+                                  Dim locSolicitado As Integer = locCadastros.Almoxarifado()
+                                  Dim locMateriais = locCadastros.Materiais(locSolicitado, {10D, 2.5D})
+
+                                  Using locMensagens As New Mensagens(DialogResult.No)
+                                      Dim locTela = DirectCast(Telas.Abre("mnuSolicitaTransf"), Torravo.CM.frmSolicitaTransferencia)
+                                      Cadastros.Preenche(locTela, locTela.mskSolicitante, CStr(locSolicitante),
+                                                         locTela.mskDtSolicitacao, Today.ToString("dd/MM/yyyy"), locTela.mskNrSolicitacao, "",
+                                                         locTela.mskSolicitado, CStr(locSolicitado), locTela.trgMaterial)
+                                      Dim locGrade = Telas.Grade(locTela, "trgMaterial")
+                                      Telas.Tecla(locGrade, Keys.Insert)
+                                      Telas.DigitaCelula(locGrade, 1, 1, CStr(locMateriais(0)))
+                                      Telas.DigitaCelula(locGrade, 1, 4, "3")
+                                      Telas.Tecla(locGrade, Keys.Insert)
+                                      Telas.DigitaCelula(locGrade, 2, 1, "0" & locMateriais(0))
+                                      Assert.Equal({"Este item já foi solicitado acima!"}, locMensagens.Textos)
+                                      locTela.Close()
+                                  End Using
+                              End Sub)
+    End Sub
+
 End Class

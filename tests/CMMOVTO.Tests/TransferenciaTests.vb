@@ -55,6 +55,10 @@ Public Class TransferenciaTests
     ''' transfers' own rows (not a storeroom's table) are removed after the test.
     ''' </summary>
     Private Shared Sub Executa(parTeste As Action(Of Integer, Integer, Integer, Integer()))
+        Executa(Sub(locCadastros, locOrigem, locDestino, locTransito, locMateriais) parTeste(locOrigem, locDestino, locTransito, locMateriais))
+    End Sub
+
+    Private Shared Sub Executa(parTeste As Action(Of Cadastros, Integer, Integer, Integer, Integer()))
         Programa.ComCadastros(Sub(locCadastros)
                                   Dim locOrigem As Integer = locCadastros.Almoxarifado()
                                   Dim locDestino As Integer = locCadastros.Almoxarifado()
@@ -62,7 +66,7 @@ Public Class TransferenciaTests
                                   SULibrary.modSUSQL.supExecutaParametros("UPDATE Almoxarifado SET inTransferencia = -1 WHERE cdAlmoxarifado = @p0", locTransito)
                                   Dim locMateriais = locCadastros.Materiais(locOrigem, {10D, 2.5D}, {10D, 2.5D})
                                   Try
-                                      parTeste(locOrigem, locDestino, locTransito, locMateriais)
+                                      parTeste(locCadastros, locOrigem, locDestino, locTransito, locMateriais)
                                   Finally
                                       For Each locSQL In {"DELETE FROM CANCELAMENTO_TRANSF_MOVIMENTO WHERE ID_CANCELAMENTO_TRANSFERENCIA IN (SELECT C.ID FROM CANCELAMENTO_TRANSFERENCIA C JOIN TransferenciaFuturaEnvio T ON T.ID = C.ID_TRANSFERENCIAFUTURAENVIO WHERE T.cdAlmoxarifadoOrigem = @p0)",
                                                           "DELETE FROM CANCELAMENTO_TRANSFERENCIA WHERE ID_TRANSFERENCIAFUTURAENVIO IN (SELECT ID FROM TransferenciaFuturaEnvio WHERE cdAlmoxarifadoOrigem = @p0)",
@@ -79,6 +83,45 @@ Public Class TransferenciaTests
         Return Cadastros.Linhas("SELECT cdAlmoxarifado, cdMaterial, sldQuantidade FROM Saldo WHERE cdAlmoxarifado IN (@p0, @p1, @p2) AND sldQuantidade <> 0 ORDER BY 1, 2",
                                 parAlmoxarifados(0), parAlmoxarifados(1), parAlmoxarifados(2))
     End Function
+
+    ''' <summary>Puts the two materials in a new class and transfers the whole balance of the class (frmTransferenciaGlobal); returns the class.</summary>
+    Private Shared Function TransfereClasse(parOrigem As Integer, parDestino As Integer, parMateriais As Integer()) As Integer
+        Dim locClasse As Integer = Telas.Proximo("Classificacao", "cdClasseReduzido")
+        SULibrary.modSUSQL.supExecutaParametros("INSERT INTO Classificacao (cdClasseReduzido, cdClassificacao, dsClassificacao) VALUES (@p0, @p1, 'Classe de teste')", locClasse, "9" & locClasse)
+        SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET cdClasseReduzido = @p0 WHERE cdMaterial IN (@p1, @p2)", locClasse, parMateriais(0), parMateriais(1))
+        Using locMensagens As New Mensagens(DialogResult.No)
+            Dim locTela = DirectCast(Telas.Abre("mnuTransfereGlobal"), Torravo.CM.frmTransferenciaGlobal)
+            Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(parOrigem),
+                               locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrDocumento, "",
+                               locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdAlmoxarifadoDestino, CStr(parDestino),
+                               locTela.mskcdClasseReduzido, CStr(locClasse), locTela.trgMaterial)
+            Telas.Clica(locTela, "Grava")
+            locTela.Close()
+            Assert.Equal({"Transferência gravada sob número 1/" & Today.Year & "."}, locMensagens.Textos)
+        End Using
+        Return locClasse
+    End Function
+
+    ''' <summary>Types the origin's global transfer 1/year again and reverses it, giving parJustificativa.</summary>
+    Private Shared Sub EstornaClasse(parOrigem As Integer, parJustificativa As String)
+        Using New Mensagens(DialogResult.Yes)
+            Dim locTela = DirectCast(Telas.Abre("mnuTransfereGlobal"), Torravo.CM.frmTransferenciaGlobal)
+            Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(parOrigem),
+                               locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrDocumento, "1/" & Today.Year, locTela.trgMaterial)
+            Using New DadosEstorno(parJustificativa)
+                Telas.Clica(locTela, "Estorna")
+            End Using
+            locTela.Close()
+        End Using
+    End Sub
+
+    ''' <summary>Removes the classes TransfereClasse made.</summary>
+    Private Shared Sub RemoveClasses(ParamArray parClasses() As Integer)
+        For Each locClasse In parClasses
+            SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET cdClasseReduzido = NULL WHERE cdClasseReduzido = @p0", locClasse)
+            SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Classificacao WHERE cdClasseReduzido = @p0", locClasse)
+        Next
+    End Sub
 
     <Fact>
     Public Sub TransfersTwoMaterialsAtOnce()
@@ -136,6 +179,52 @@ Public Class TransferenciaTests
                     Assert.Equal(1L, CLng(Telas.Valor("SELECT COUNT(*) FROM CANCELAMENTO_TRANSFERENCIA C JOIN TransferenciaFuturaEnvio T ON T.ID = C.ID_TRANSFERENCIAFUTURAENVIO WHERE T.cdAlmoxarifadoOrigem = @p0", locOrigem)))
                     Assert.Equal({locOrigem & "|" & locMateriais(0) & "|8", locOrigem & "|" & locMateriais(1) & "|8",
                                   locDestino & "|" & locMateriais(0) & "|2", locDestino & "|" & locMateriais(1) & "|2"}, Saldos(locOrigem, locDestino, locTransito))
+                End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The reversal of a global transfer gives back to the origin's lot what left it, and takes from the
+    ''' destination's lot what the transfer brought, not the lot's balance after it.
+    ''' </summary>
+    <Fact>
+    Public Sub ReversesAGlobalTransferOfALotTheDestinationAlreadyHad()
+        Executa(Sub(locCadastros, locOrigem, locDestino, locTransito, locMateriais)
+                    Dim locValidade As Date = Today.AddYears(1)
+                    locCadastros.Lote(locOrigem, locMateriais(0), "L1", locValidade, 10)
+                    locCadastros.Saldo(locDestino, locMateriais(0), 5, 2.5D)
+                    locCadastros.Lote(locDestino, locMateriais(0), "L1", locValidade, 5)
+                    Dim locClasse As Integer = TransfereClasse(locOrigem, locDestino, locMateriais)
+                    Try
+                        Dim locLotes = Function() Cadastros.Linhas("SELECT cdAlmoxarifado, sldQuantidade FROM MaterialVencimento WHERE cdMaterial = @p0 AND nrLote = 'L1' ORDER BY 1", locMateriais(0))
+                        Assert.Equal({locOrigem & "|0", locDestino & "|15"}, locLotes())
+                        EstornaClasse(locOrigem, "Estorno de teste")
+                        Assert.Equal({locOrigem & "|10", locDestino & "|5"}, locLotes())
+                    Finally
+                        RemoveClasses(locClasse)
+                    End Try
+                End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Two origins send their global transfer 1/year to the same destination; reversing the second
+    ''' leaves the first reversal's justification in its archived rows.
+    ''' </summary>
+    <Fact>
+    Public Sub KeepsTheJustificationOfAnotherOriginsReversal()
+        Executa(Sub(locCadastros, locOrigem, locDestino, locTransito, locMateriais)
+                    Dim locOutraOrigem As Integer = locCadastros.Almoxarifado()
+                    Dim locOutrosMateriais = locCadastros.Materiais(locOutraOrigem, {10D, 2.5D}, {10D, 2.5D})
+                    Dim locClasses As New List(Of Integer)
+                    Try
+                        locClasses.Add(TransfereClasse(locOrigem, locDestino, locMateriais))
+                        locClasses.Add(TransfereClasse(locOutraOrigem, locDestino, locOutrosMateriais))
+                        EstornaClasse(locOrigem, "Estorno da primeira")
+                        EstornaClasse(locOutraOrigem, "Estorno da segunda")
+                        Assert.Equal({locOrigem & "|Estorno da primeira", locOrigem & "|Estorno da primeira", locOutraOrigem & "|Estorno da segunda", locOutraOrigem & "|Estorno da segunda"},
+                                     Cadastros.Linhas("SELECT cdAlmoxarifadoOrigem, dsJustificativaEstorno FROM MovimentoEstorno WHERE cdAlmoxarifado = @p0 AND cdOperacao = 6 ORDER BY 1, cdMaterial", locDestino))
+                    Finally
+                        RemoveClasses(locClasses.ToArray())
+                    End Try
                 End Sub)
     End Sub
 
