@@ -137,6 +137,26 @@ Public Class TransferenciaTests
                 End Sub)
     End Sub
 
+    ''' <summary>A material already on the transfer, typed again with a leading zero, is refused.</summary>
+    <Fact>
+    Public Sub RefusesAMaterialTypedAgainWithALeadingZero()
+        Executa(Sub(locOrigem, locDestino, locTransito, locMateriais)
+                    Using locMensagens As New Mensagens(DialogResult.No)
+                        Dim locTela = DirectCast(Telas.Abre("mnuTransfere"), Torravo.CM.frmTransferencia)
+                        Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(locOrigem), locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
+                                           locTela.txtnrDocumento, "", locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"),
+                                           locTela.mskcdAlmoxarifadoDestino, CStr(locDestino), locTela.trgMaterial)
+                        Dim locGrade = Telas.Grade(locTela, "trgMaterial")
+                        Telas.Tecla(locGrade, Keys.Insert)
+                        Telas.DigitaCelula(locGrade, 1, 1, CStr(locMateriais(0)))
+                        Telas.Tecla(locGrade, Keys.Insert)
+                        Telas.DigitaCelula(locGrade, 2, 1, "0" & locMateriais(0))
+                        Assert.Equal({"Este item já foi solicitado acima."}, locMensagens.Textos)
+                        locTela.Close()
+                    End Using
+                End Sub)
+    End Sub
+
     ''' <summary>A future transfer typed in the transfer screen waits in the transfer storeroom; its destination receives part of it.</summary>
     <Fact>
     Public Sub ReceivesPartOfAFutureTransfer()
