@@ -565,7 +565,7 @@ TrataErro:
 
         If Not Me.sbbButtonBar.Buttons("Exclui").Enabled Then
 
-            If funConsisteCampoNumeracaoAno(Me.txtnrRequisicao.Text, glbinPedidoGeral) = False Then
+            If funConsisteCampoNumeracaoAno(Me.txtnrPedido.Text, glbinPedidoGeral) = False Then
                 Exit Sub
             End If
 
