@@ -480,8 +480,8 @@ ValidaCdMaterial:
                 sql.AppendLine("           AND Movimento.cdMaterial = {0}", Val(mskcdMaterial.Text))
                 sql.AppendLine("           AND Movimento.nrDocumento = {0}", fugAjustaCampoSQL(msknrNota.Text, enuContainerDataType.AlfaNumerico, False))
                 ' A blank series is compared as a single space.
-                sql.AppendLine("           AND Movimento.nrSerie = {0})", fugAjustaCampoSQL(If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text), enuContainerDataType.AlfaNumerico, False))
-                sql.AppendLine("   AND Movimento.cdFornecedor = {0}", Val(mskcdFornecedor.Text))
+                sql.AppendLine("           AND Movimento.nrSerie = {0}", fugAjustaCampoSQL(If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text), enuContainerDataType.AlfaNumerico, False))
+                sql.AppendLine("           AND Movimento.cdFornecedor = {0})", Val(mskcdFornecedor.Text))
 
                 If Not supCreateRecordset(sql.ToString, 0, glbDatabase, glbDataBaseODBC, dbOpenDynaset, glbPlataforma, Me.snpMovimentoVencimento) Then
                     Call supVoltaCampoComSSTab(SSTabNota, mskcdMaterial, 1) : GoTo ValidaCdMaterialExit
