@@ -369,8 +369,8 @@ Partial Public Class clrNota
                     glbSQL &= " AND Movimento.nrDocumento = '" & supDuplicaAspas(msknrNota.Text) & "'"
                     ' An empty series is compared as a single space, the same substitution used in
                     ' the reversal query.
-                    glbSQL &= " AND Movimento.nrSerie = '" & supDuplicaAspas(If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text)) & "')"
-                    glbSQL &= " AND Movimento.cdFornecedor = " & mskcdFornecedor.Text
+                    glbSQL &= " AND Movimento.nrSerie = '" & supDuplicaAspas(If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text)) & "'"
+                    glbSQL &= " AND Movimento.cdFornecedor = " & mskcdFornecedor.Text & ")"
                     'Executa instrução SQL
                     If Not supCreateRecordset(glbSQL, 512, glbDatabase, glbDataBaseODBC, rddbOpenDynamic, glbPlataforma, snpMovimentoVencimento) Then
                         Exit Function
