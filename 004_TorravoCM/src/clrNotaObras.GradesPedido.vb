@@ -462,8 +462,8 @@ Erro:
             trgPedido.RowIndex = locPedido.Count
             trgPedido.Refresh(0)
 
-            ' An empty list here means every item of the order was already received.
-            If locPedido.Count = 0 Then
+            ' No item of this order in the list means every item of it was already received.
+            If Not locPedido.Exists(AddressOf funPedidoCarregado) Then
                 supSMsgBox("Pedido já atendido. Não pode ser reutilizado.", vbExclamation + vbOKOnly)
                 supVoltaCampoComSSTab(tabAbas, txtnrPedido, 0)
                 Exit Sub
