@@ -629,6 +629,7 @@ RecalculaTotal:
             supVoltaCampo(Me.txtnrPedido)
 
         Catch ex As Exception
+            Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
             ExibeException(Nothing)
         End Try
     End Sub
