@@ -228,6 +228,7 @@ Partial Public Class clrNotaObras
 
 
         Catch
+            Screen6.MousePointer = MousePointerConstants.vbDefault
             ExibeException(Nothing)
         End Try
     End Sub
