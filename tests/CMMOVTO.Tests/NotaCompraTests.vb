@@ -105,4 +105,28 @@ Public Class NotaCompraTests
                               End Sub)
     End Sub
 
+    <Fact>
+    Public Sub RefusesAnOrderAlreadyReceivedWholeAfterAnotherOrder()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locMaterial As Integer = locCadastros.Materiais(locAlmox, {10, 2.5D})(0)
+                                  Dim locFornecedor As Integer = locCadastros.Fornecedor()
+                                  ' Order 901 still has its 4 units to receive; order 902 was received whole.
+                                  For Each locPedido In {New Object() {"901", 0}, New Object() {"902", 4}}
+                                      SULibrary.modSUSQL.supExecutaParametros("INSERT INTO Pedido (cdAlmoxarifado, nrPedido, dtPedido, inAplicacao) VALUES (@p0, @p1, @p2, 'C')", locAlmox, locPedido(0), Today)
+                                      SULibrary.modSUSQL.supExecutaParametros("INSERT INTO ItemPedido (cdAlmoxarifado, nrPedido, cdMaterial, qtdePedida, qtdeRecebida) VALUES (@p0, @p1, @p2, 4, @p3)", locAlmox, locPedido(0), locMaterial, locPedido(1))
+                                  Next
+
+                                  Using locMensagens As New Mensagens()
+                                      Dim locTela = AbreNota(locAlmox, locFornecedor, "124")
+                                      Cadastros.Digita(locTela, locTela.txtnrPedido, "901", locTela.chkCarregaItens)
+                                      Cadastros.Digita(locTela, locTela.txtnrPedido, "902", locTela.chkCarregaItens)
+                                      Dim locLinhas As Integer = locTela.trgPedido.Rows
+                                      locTela.Close()
+                                      Assert.Equal({"Pedido já atendido. Não pode ser reutilizado."}, locMensagens.Textos)
+                                      Assert.Equal(1, locLinhas)
+                                  End Using
+                              End Sub)
+    End Sub
+
 End Class
