@@ -129,4 +129,30 @@ Public Class NotaCompraTests
                               End Sub)
     End Sub
 
+    <Fact>
+    Public Sub RefusesToChangeAnItemWhoseLotARequisitionTookOut()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locMateriais = locCadastros.Materiais(locAlmox, {10, 2.5D}, {})
+                                  Dim locFornecedor As Integer = locCadastros.Fornecedor()
+                                  GravaNota(locCadastros, locAlmox, locFornecedor, "123", locMateriais(0), locMateriais(1))
+
+                                  ' The first material comes under lot control: the lot L1 it brought in with the
+                                  ' nota went out in part by a requisition (operation 1, which names no supplier).
+                                  SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET inControleVencimento = -1 WHERE cdMaterial = @p0", locMateriais(0))
+                                  SULibrary.modSUSQL.supExecutaParametros("INSERT INTO Movimento (nrLancamento, cdAlmoxarifado, cdMaterial, cdOperacao, nrDocumento, cdFornecedor, dtMovimento, qtdeSaida, sldQuantidade)" &
+                                                                          " VALUES (@p0, @p1, @p2, 1, 'R1', 0, @p3, 1, 0)", Telas.Proximo("Movimento", "nrLancamento"), locAlmox, locMateriais(0), Today)
+                                  SULibrary.modSUSQL.supExecutaParametros("INSERT INTO MovimentoVencimento (cdAlmoxarifado, cdMaterial, nrLote, dtValidade, sldQuantidade, nrLancamento, dtMovimento, qtdeMovimentada, cdOperacao)" &
+                                                                          " SELECT cdAlmoxarifado, cdMaterial, 'L1', @p2, 1, nrLancamento, dtMovimento, 1, cdOperacao FROM Movimento" &
+                                                                          " WHERE cdAlmoxarifado = @p0 AND cdMaterial = @p1 AND cdOperacao IN (1, 7)", locAlmox, locMateriais(0), Today.AddYears(1))
+
+                                  Using locMensagens As New Mensagens()
+                                      Dim locTela = AbreNota(locAlmox, locFornecedor, "123")
+                                      Cadastros.Digita(locTela, locTela.mskcdMaterial, CStr(locMateriais(0)), locTela.mskcdFabricante)
+                                      locTela.Close()
+                                      Assert.Equal({"Nota já digitada para este fornecedor. Deseja Visualizar?", "Material controla vencimento, não pode ser Alterado."}, locMensagens.Textos)
+                                  End Using
+                              End Sub)
+    End Sub
+
 End Class
