@@ -195,7 +195,7 @@ Partial Public Class clrNotaBens
         ' 6.25. The sum is rounded to three and then two decimals and must match exactly, with no
         ' rounding tolerance.
         For locIndice = 1 To UBound6(locMaterial)
-            locDiferenca = locDiferenca + (CDec(locMaterial(locIndice).vlPrecoUnitario) * CDec(locMaterial(locIndice).qtdeMaterial) * CDec(locMaterial(locIndice).perIPI) / 100)
+            locDiferenca = locDiferenca + (CDec(locMaterial(locIndice).vlPrecoUnitario) * CDec(locMaterial(locIndice).qtdeMaterial) * TryParseDecimal(locMaterial(locIndice).perIPI, 0) / 100)
         Next
 
         If Format6(Format6(locDiferenca, "0.000"), "0.00") <> CDec(txtvlIPI.Text) Then
@@ -750,7 +750,7 @@ Inicio_Transacao:
             glbSQL = glbSQL & ", """ & supDuplicaAspas(If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text)) & """"
             glbSQL = glbSQL & ", " & mskcdFornecedor.Text
             glbSQL = glbSQL & ", " & CInt(locMaterial(locIndice).cdMaterial)
-            glbSQL = glbSQL & ", " & If(CDec(locMaterial(locIndice).perIPI) = 0, False, True)
+            glbSQL = glbSQL & ", " & If(TryParseDecimal(locMaterial(locIndice).perIPI, 0) = 0, False, True)
             glbSQL = glbSQL & ", " & If(locMaterial(locIndice).inDesconto.Value = "S", True, False)
             glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(If(locMaterial(locIndice).perIPI = "", 0, locMaterial(locIndice).perIPI))
             glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(locMaterial(locIndice).qtdeMaterial)
@@ -812,9 +812,9 @@ Inicio_Transacao:
                 locvlDesconto = 0
             End If
 
-            ' Val gives 0 for an empty or non-numeric perIPI, so such items also take no IPI
+            ' An empty or non-numeric perIPI counts as 0, so such items also take no IPI
             ' share.
-            If Val(locMaterial(locIndice).perIPI) = 0 Then
+            If TryParseDecimal(locMaterial(locIndice).perIPI, 0) = 0 Then
                 locvlIPI = 0
             End If
 
