@@ -68,7 +68,7 @@ Partial Public Class clrNotaBens
             End If
             If glbInIntegradoPP Then
                 glbSQL = "DELETE FROM ITEMCM WHERE cdFornecedor = " & locFornecedor & " AND nrNotaFiscal = '" & funDuplicaAspasSimples(msknrNota.Text) & "'" &
-                         " AND nrSerie = '" & funDuplicaAspasSimples(txtnrSerie.Text) & "' AND cdItem = 0"
+                         " AND nrSerie = '" & funDuplicaAspasSimples(locSerie) & "' AND cdItem = 0"
                 If Not supCreateRecordset(glbSQL, enAbreTabela.enAbreTabelaSomenteLeitura, glbDataBasePP, glbDataBaseODBCPP, enLockTypeRecordset.enLockEscrita, glbPlataformaPP) Then GoTo Desfaz
             End If
 
