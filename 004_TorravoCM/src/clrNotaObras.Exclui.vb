@@ -129,6 +129,7 @@ txtnrPedido_ButtonClick_Error:
         End If
 
         Dim oANeXocontroller As Global.CM.Comum.clsAnexoController
+        Dim locRefazTransacao As Boolean
         oANeXocontroller = New Global.CM.Comum.clsAnexoController
 
         For locIndice = 1 To VB6ArrayMethods.UBound6(locMaterial, 1)
@@ -150,7 +151,7 @@ txtnrPedido_ButtonClick_Error:
             End If
 
             On Error GoTo sbbButtonBar_ExcluitrataErro
-
+sbbButtonBar_ExcluiTransacao:
             supBeginTrans() '' inicia transação
 
             If Not supBloqueiaTabela(glbDataBaseODBC, "CTRLMULTIUSUARIO", glbPlataforma) Then
@@ -345,6 +346,7 @@ sbbButtonBar_ExcluiFim:
 
 sbbButtonBar_ExcluitrataErro:
 
+        locRefazTransacao = glbInTransacao
         If glbInTransacao Then
             supRollBack()
             VisualBasic6_Support.Screen6.MousePointer = 0
@@ -352,7 +354,11 @@ sbbButtonBar_ExcluitrataErro:
 
         Select Case supVerificaErro(Err)
             Case 1
-                Resume
+                If locRefazTransacao Then
+                    Resume sbbButtonBar_ExcluiTransacao
+                Else
+                    Resume
+                End If
             Case 2
                 supLimpaForm(Me.Form)
                 Exit Sub
