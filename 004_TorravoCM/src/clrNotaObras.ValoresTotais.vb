@@ -158,8 +158,8 @@ Partial Public Class clrNotaObras
                 Exit Sub
             End If
 
-            ' The limit is the product total, not the discount base. subRecalculaTotalProduto
-            ' applies the tighter cap to the base.
+            ' The product total is checked first. The tighter limit, the discount base, is checked
+            ' below and also applied in subRecalculaTotalProduto.
             If CDec(txtvlDesconto.Text) > CDec(txtvlTotalProduto.Text) Then
                 supSMsgBox("O desconto não pode ser maior que o total de produtos.", vbOKOnly + vbExclamation)
                 supVoltaCampoComSSTab(tabAbas, txtvlDesconto, 2)
@@ -184,6 +184,12 @@ Partial Public Class clrNotaObras
                     supVoltaCampoComSSTab(tabAbas, txtvlDesconto, 2)
                     Exit Sub
                 End If
+            End If
+
+            If CDec(txtvlDesconto.Text) > TryParseDecimal(txtvlBaseDesconto.Text, 0) Then
+                supSMsgBox("O desconto não pode ser maior que a base do desconto.", vbOKOnly + vbExclamation)
+                supVoltaCampoComSSTab(tabAbas, txtvlDesconto, 2)
+                Exit Sub
             End If
 
             ' The note total is recalculated only after every check passes, so a rejected value
@@ -590,7 +596,7 @@ Partial Public Class clrNotaObras
 
 
                     subRecalculaTotalNota()
-                    txtVlArredondamentoNota.Text = Format6(CDec(txtvlTotalProduto.Text) - locDiferenca, "0.00", 0, 0)
+                    txtVlArredondamentoNota.Text = Format6(CDec(txtvlTotalProduto.Text) - Format6(locDiferenca, "0.00", 0, 0), "0.00", 0, 0)
                     Exit Sub
                 End If
 
