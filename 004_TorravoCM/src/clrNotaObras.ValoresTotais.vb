@@ -715,8 +715,10 @@ Partial Public Class clrNotaObras
         trgPedido.Column(1).Visible = True
 
         trgPedido.Column(2).Header = "Data"
+        trgPedido.Column(2).Alignment = SUGridAlignment.AlignLeft
 
         trgPedido.Column(3).Header = "Requisição"
+        trgPedido.Column(3).Alignment = SUGridAlignment.Right
 
         trgPedido.Column(5).Header = "Qtde.Pedida"
 
