@@ -402,6 +402,7 @@ Partial Public Class clrNota
     Private Sub ConfiguraGridPedidoCompra()
         trgPedido.Column(1).Visible = True
         trgPedido.Column(2).Header = "Data"
+        trgPedido.Column(2).Alignment = SUGridAlignment.Left
         trgPedido.Column(3).Header = "Requisição"
         trgPedido.Column(5).Header = "Qtde.Pedida"
         trgPedido.Column(7).Header = "Pendente"
