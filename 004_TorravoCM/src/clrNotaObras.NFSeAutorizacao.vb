@@ -100,6 +100,7 @@ Partial Public Class clrNotaObras
 
             If glbItemSelect <> "" Then
                 mskcdMaterial.Text = glbItemSelect
+                glbItemSelect = VB6VariantMethods.Null6
                 SendKeys("{TAB}", False)
             End If
 
