@@ -323,6 +323,7 @@ Partial Public Class clrNota
 
             If glbItemSelect <> "" Then
                 mskcdMaterial.Text = glbItemSelect
+                glbItemSelect = Null6
                 SendKeys("{TAB}", False)
             End If
         Catch
