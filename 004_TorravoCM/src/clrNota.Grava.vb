@@ -91,7 +91,7 @@ Partial Public Class clrNota
                     ' Unit cost with its share of discount, IPI, freight and expenses.
                     locCusto = locUnitario
                     If .inDesconto.Value = "S" AndAlso TryParseDecimal(txtvlDesconto.Text) > 0 Then locCusto -= locUnitario / TryParseDecimal(txtvlBaseDesconto.Text) * TryParseDecimal(txtvlDesconto.Text)
-                    If Val(.perIPI & "") <> 0 AndAlso TryParseDecimal(txtvlIPI.Text) > 0 Then locCusto += locUnitario / TryParseDecimal(txtvlBaseIPI.Text) * TryParseDecimal(txtvlIPI.Text)
+                    If TryParseDecimal(.perIPI) <> 0 AndAlso TryParseDecimal(txtvlIPI.Text) > 0 Then locCusto += locUnitario / TryParseDecimal(txtvlBaseIPI.Text) * TryParseDecimal(txtvlIPI.Text)
                     If TryParseDecimal(txtvlFrete.Text) > 0 Then locCusto += locUnitario / TryParseDecimal(txtvlTotalProduto.Text) * TryParseDecimal(txtvlFrete.Text)
                     If TryParseDecimal(txtvlDespesa.Text) > 0 Then locCusto += locUnitario / TryParseDecimal(txtvlTotalProduto.Text) * TryParseDecimal(txtvlDespesa.Text)
                     If locCusto <= 0 Then
@@ -105,14 +105,14 @@ Partial Public Class clrNota
                     If Not funRegravaDtMovimento(locAlmoxarifado, .cdMaterial, mskdtMovimento.Text, Form.Name) Then GoTo Desfaz
                     supExecutaParametros("INSERT INTO ItemNota (cdAlmoxarifado, nrNota, nrSerie, cdFornecedor, cdMaterial, inIncideIPI, inIncideDesconto, perIPI, qtdeMaterial, vlPrecoUnitario," &
                                          " cdFabricante, InNecessitaConferencia) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11)",
-                                         locAlmoxarifado, msknrNota.Text, locSerie, locFornecedor, CInt(.cdMaterial), If(Val(.perIPI & "") <> 0, -1, 0), If(.inDesconto.Value = "S", -1, 0),
-                                         CDec(Val(.perIPI & "")), locQtde, locUnitario, If(Val(.cdfabricante & "") = 0, CObj(DBNull.Value), CObj(CInt(Val(.cdfabricante & "")))),
+                                         locAlmoxarifado, msknrNota.Text, locSerie, locFornecedor, CInt(.cdMaterial), If(TryParseDecimal(.perIPI) <> 0, -1, 0), If(.inDesconto.Value = "S", -1, 0),
+                                         TryParseDecimal(.perIPI), locQtde, locUnitario, If(Val(.cdfabricante & "") = 0, CObj(DBNull.Value), CObj(CInt(Val(.cdfabricante & "")))),
                                          If(chkConferenciaNota.Value = 1, -1, 0))
                     locNrLanc = funInsereMovimento(locAlmoxarifado, Enum_TipoOperacao.NotaFiscal, msknrNota.Text, CInt(.cdMaterial), locDtMovimento, Math.Round(locCusto, 4), Math.Round(locCusto, 8),
                                                    locQtde, 0D, cdFornecedor:=locFornecedor, qtdeComprada:=locQtde, vlPrecoUnitario:=locUnitario, nrNota:=msknrNota.Text,
                                                    nrSerie:=locSerie, dtEmissao:=locDtEmissao, inAplicacaoImediata:=If(locAplicacaoNota, -1, 0))
                     supExecutaParametros("UPDATE Movimento SET inIncideDesconto = @p0, inIncideIPI = @p1, perIPI = @p2 WHERE nrLancamento = @p3",
-                                         If(.inDesconto.Value = "S", -1, 0), If(Val(.perIPI & "") <> 0, -1, 0), CDec(Val(.perIPI & "")), locNrLanc)
+                                         If(.inDesconto.Value = "S", -1, 0), If(TryParseDecimal(.perIPI) <> 0, -1, 0), TryParseDecimal(.perIPI), locNrLanc)
                     .nrLancamento = locNrLanc
 
                     ' What entered goes to its physical locations and lots (none when it is applied at once).
