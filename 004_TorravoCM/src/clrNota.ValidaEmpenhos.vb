@@ -64,7 +64,7 @@ Partial Public Class clrNota
                         If locMaterial(locIndice).inDesconto.Value <> "S" Then
                             locvlDesconto = 0
                         End If
-                        If VB.Val(locMaterial(locIndice).perIPI) = 0.0 Then
+                        If [AS].Comum.modXLIB.TryParseDecimal(locMaterial(locIndice).perIPI, Decimal.Zero) = 0 Then
                             locvlIPI = 0
                         End If
                         ' Calcula o custo do item (preco unitário - desconto(s) + ipi + frete + outras despesas)
