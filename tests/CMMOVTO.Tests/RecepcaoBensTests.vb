@@ -16,11 +16,16 @@ Public Class RecepcaoBensTests
         Return locTela
     End Function
 
-    ''' <summary>Types an item (material, quantity, unit price) into a receipt screen of goods or works and leaves its last field, which adds it to the grid.</summary>
-    Private Shared Sub Item(parTela As Object, parMaterial As Integer, parQtde As String, parPreco As String)
+    ''' <summary>
+    ''' Types an item (material, quantity, unit price, and the IPI percentage and discount mark when
+    ''' given) into a receipt screen of goods or works and leaves its last field, which adds it to the grid.
+    ''' </summary>
+    Private Shared Sub Item(parTela As Object, parMaterial As Integer, parQtde As String, parPreco As String, Optional parIPI As String = Nothing, Optional parDesconto As Boolean = False)
         Cadastros.Digita(parTela, parTela.mskcdMaterial, CStr(parMaterial), parTela.txtsgUnidade)
         Cadastros.Preenche(parTela, parTela.txtqtdeMaterial, parQtde, parTela.txtvlPrecoUnitario, parPreco, parTela.txtPerIPI)
+        If parIPI IsNot Nothing Then Cadastros.Digita(parTela, parTela.txtPerIPI, parIPI, parTela.chkinDesconto)
         parTela.ActiveControl = parTela.chkinDesconto
+        If parDesconto Then parTela.chkinDesconto.Value = 1
         Programa.ProcessaEventos()
         parTela.ActiveControl = parTela.trgMaterial
         Programa.ProcessaEventos()
@@ -80,6 +85,101 @@ Public Class RecepcaoBensTests
         Assert.Equal("O campo ""Quantidade:"" deve ser preenchido com um valor numérico diferente de zero.", parMensagens.Textos.First())
         locTela.Close()
         Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM NotaFiscal WHERE cdFornecedor = @p0", locFornecedor)))
+    End Sub
+
+    ''' <summary>
+    ''' A receipt screen of goods or works (parAbre, for the supplier given) with two materials of
+    ''' parTipo (4 × 300,00 at 0,5% IPI and 2 × 500,00): the IPI the screen computes (6,00) is accepted
+    ''' without a message, and the first item's cost takes its IPI share (300 + 300 / 1200 × 6).
+    ''' </summary>
+    Friend Shared Sub RecebeComIPI(parCadastros As Cadastros, parMensagens As Mensagens, parTipo As Integer, parOperacao As Integer, parAbre As Func(Of Integer, Object))
+        Dim locUnidade As Integer = parCadastros.Unidade()
+        Dim locMaterial1 As Integer = parCadastros.Material(locUnidade, parTipo)
+        Dim locMaterial2 As Integer = parCadastros.Material(locUnidade, parTipo)
+        Dim locFornecedor As Integer = parCadastros.Fornecedor()
+        Dim locTela = parAbre(locFornecedor)
+        Try
+            Item(locTela, locMaterial1, "4", "300,00", "0,5")
+            Item(locTela, locMaterial2, "2", "500,00")
+            Assert.Equal("6,00", locTela.txtvlIPI.Text)
+            For Each locCampo In {locTela.txtvlDesconto, locTela.txtvlIPI, locTela.txtvlFrete, locTela.txtvlDespesa}
+                Cadastros.Digita(locTela, locCampo, locCampo.Text, locTela.txtvlTotalNota)
+            Next
+            Assert.Equal("2206,00", locTela.txtvlTotalNota.Text)
+            Telas.Clica(locTela, "Grava")
+            Assert.Empty(parMensagens.Textos)
+        Finally
+            locTela.Close()
+        End Try
+
+        Assert.Equal({locMaterial1 & "|" & parOperacao & "|301.5", locMaterial2 & "|" & parOperacao & "|500"},
+                     Cadastros.Linhas("SELECT cdMaterial, cdOperacao, vlCustoItem FROM Movimento WHERE cdFornecedor = @p0 ORDER BY cdMaterial", locFornecedor))
+    End Sub
+
+    ''' <summary>
+    ''' The totals of a receipt screen of goods or works (parAbre, for the supplier given) with two
+    ''' materials of parTipo (4 × 300,00 marked for discount and 2 × 500,00: a discount base of
+    ''' 1200,00): a typed product total within the rounding tolerance keeps its rounding, and a
+    ''' discount above the base but below the product total is refused.
+    ''' </summary>
+    Friend Shared Sub Totais(parCadastros As Cadastros, parMensagens As Mensagens, parTipo As Integer, parAbre As Func(Of Integer, Object))
+        parCadastros.Parametro("vlArredondamentoNota", "0,05")
+        Dim locUnidade As Integer = parCadastros.Unidade()
+        Dim locMaterial1 As Integer = parCadastros.Material(locUnidade, parTipo)
+        Dim locMaterial2 As Integer = parCadastros.Material(locUnidade, parTipo)
+        Dim locTela = parAbre(parCadastros.Fornecedor())
+        Try
+            Item(locTela, locMaterial1, "4", "300,00", parDesconto:=True)
+            Item(locTela, locMaterial2, "2", "500,00")
+            Assert.Equal("1200,00", locTela.txtvlBaseDesconto.Text)
+            Cadastros.Digita(locTela, locTela.txtvlTotalProduto, "2200,02", locTela.txtvlDesconto)
+            Assert.Empty(parMensagens.Textos)
+            Assert.Equal("2200,02", locTela.txtvlTotalNota.Text)
+            Assert.Equal("0,02", locTela.txtVlArredondamentoNota.Text)
+            Cadastros.Digita(locTela, locTela.txtvlDesconto, "1500,00", locTela.txtvlIPI)
+            Assert.Equal({"O desconto não pode ser maior que a base do desconto."}, parMensagens.Textos)
+        Finally
+            locTela.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AcceptsAFractionalIPIWithItsShareOfTheCost()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens()
+                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                      Dim locUG As Integer = CInt(Telas.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmox))
+                                      RecebeComIPI(locCadastros, locMensagens, 2, 12, Function(f) Abre(locUG, f))
+                                  End Using
+                              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RefusesADiscountAboveItsBaseAndKeepsTheRoundingOfTheProductTotal()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens()
+                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                      Dim locUG As Integer = CInt(Telas.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmox))
+                                      Totais(locCadastros, locMensagens, 2, Function(f) Abre(locUG, f))
+                                  End Using
+                              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LeavesAnEmptyMaterialCodeWithoutAnError()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens()
+                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                      Dim locUG As Integer = CInt(Telas.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmox))
+                                      Dim locTela = Abre(locUG, locCadastros.Fornecedor())
+                                      Try
+                                          Cadastros.Digita(locTela, locTela.mskcdMaterial, "", locTela.txtsgUnidade)
+                                          Assert.Empty(locMensagens.Textos)
+                                      Finally
+                                          locTela.Close()
+                                      End Try
+                                  End Using
+                              End Sub)
     End Sub
 
     <Fact>

@@ -26,6 +26,24 @@ Public Class RecepcaoObrasTests
     End Sub
 
     <Fact>
+    Public Sub AcceptsAFractionalIPIWithItsShareOfTheCost()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens()
+                                      RecepcaoBensTests.RecebeComIPI(locCadastros, locMensagens, 3, 13, AddressOf Abre)
+                                  End Using
+                              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RefusesADiscountAboveItsBaseAndKeepsTheRoundingOfTheProductTotal()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens()
+                                      RecepcaoBensTests.Totais(locCadastros, locMensagens, 3, AddressOf Abre)
+                                  End Using
+                              End Sub)
+    End Sub
+
+    <Fact>
     Public Sub RefusesAnUnknownSupplierAConsumptionMaterialAndAZeroQuantity()
         Programa.ComCadastros(Sub(locCadastros)
                                   Using locMensagens As New Mensagens()
