@@ -182,6 +182,48 @@ Public Class RecepcaoBensTests
                               End Sub)
     End Sub
 
+    ''' <summary>
+    ''' On a receipt screen of goods or works (parAbre, for the supplier given), an order of parTipo
+    ''' (application parAplicacao) with an item still pending is listed in the order grid; a second one
+    ''' whose items were all received is refused as already served.
+    ''' </summary>
+    Friend Shared Sub RecusaPedidoAtendido(parCadastros As Cadastros, parMensagens As Mensagens, parTipo As Integer, parAplicacao As String, parAbre As Func(Of Integer, Object))
+        Dim locUnidade As Integer = parCadastros.Unidade()
+        Dim locFornecedor As Integer = parCadastros.Fornecedor()
+        Dim locPedidos = {locFornecedor & "1/" & Today.Year, locFornecedor & "2/" & Today.Year}
+        Try
+            For i As Integer = 0 To 1
+                SULibrary.modSUSQL.supExecutaParametros("INSERT INTO Pedido (cdAlmoxarifado, nrPedido, dtPedido, inAplicacao) VALUES (0, @p0, @p1, @p2)", locPedidos(i), Today, parAplicacao)
+                SULibrary.modSUSQL.supExecutaParametros("INSERT INTO ItemPedido (cdAlmoxarifado, nrPedido, cdMaterial, qtdePedida, qtdeRecebida, nrRequisicao) VALUES (0, @p0, @p1, 5, @p2, '')",
+                                                        locPedidos(i), parCadastros.Material(locUnidade, parTipo), 5 * i)
+            Next
+            Dim locTela = parAbre(locFornecedor)
+            Try
+                Cadastros.Digita(locTela, locTela.txtnrPedido, locPedidos(0), locTela.mskdtEmissao)
+                Assert.Empty(parMensagens.Textos)
+                Assert.Equal(1, locTela.trgPedido.Rows)
+                Cadastros.Digita(locTela, locTela.txtnrPedido, locPedidos(1), locTela.mskdtEmissao)
+                Assert.Equal({"Pedido já atendido. Não pode ser reutilizado."}, parMensagens.Textos)
+            Finally
+                locTela.Close()
+            End Try
+        Finally
+            ' These orders are not a storeroom's: they go by their number.
+            SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Pedido WHERE cdAlmoxarifado = 0 AND nrPedido IN (@p0, @p1)", locPedidos(0), locPedidos(1))
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RefusesAnOrderAlreadyServedAfterAnotherOrder()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens()
+                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                      Dim locUG As Integer = CInt(Telas.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmox))
+                                      RecusaPedidoAtendido(locCadastros, locMensagens, 2, "B", Function(f) Abre(locUG, f))
+                                  End Using
+                              End Sub)
+    End Sub
+
     <Fact>
     Public Sub RecordsTheReceiptOfTwoGoods()
         Programa.ComCadastros(Sub(locCadastros)

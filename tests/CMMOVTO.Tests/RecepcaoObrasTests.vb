@@ -44,6 +44,15 @@ Public Class RecepcaoObrasTests
     End Sub
 
     <Fact>
+    Public Sub RefusesAnOrderAlreadyServedAfterAnotherOrder()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Using locMensagens As New Mensagens()
+                                      RecepcaoBensTests.RecusaPedidoAtendido(locCadastros, locMensagens, 3, "O", AddressOf Abre)
+                                  End Using
+                              End Sub)
+    End Sub
+
+    <Fact>
     Public Sub RefusesAnUnknownSupplierAConsumptionMaterialAndAZeroQuantity()
         Programa.ComCadastros(Sub(locCadastros)
                                   Using locMensagens As New Mensagens()
