@@ -74,7 +74,7 @@ Partial Public Class clrEntregaMaterialAF
 
                         snpMovimento.FindFirst(" cdMaterial = " & CInt(mskcdMaterial.Text))
 
-                        If Not snpMovimento.BOF Then
+                        If Not snpMovimento.NoMatch Then
 
                             locnrLancamento = snpMovimento("nrLancamento").Value
 
@@ -192,7 +192,7 @@ Partial Public Class clrEntregaMaterialAF
 
                             snpMovimento.FindFirst(" cdMaterial = " & CInt(mskcdMaterial.Text))
 
-                            If Not snpMovimento.BOF Then
+                            If Not snpMovimento.NoMatch Then
 
                                 locnrLancamento = snpMovimento("nrLancamento").Value
 
