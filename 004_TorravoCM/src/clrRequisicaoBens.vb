@@ -344,12 +344,13 @@ LimpaTela:
 
 TrataErro:
 
-        ' Result 1 re-runs the failing statement. Result 2 clears the form. Any other result falls
-        ' through to the message below.
+        ' Result 1 re-runs the failing statement. Result 2 rolls back and clears the form. Any other
+        ' result falls through to the message below.
         Select Case supVerificaErro(Err)
             Case 1
                 Resume
             Case 2
+                supRollback()
                 supLimpaForm(Me.Form)
                 Exit Sub
         End Select
