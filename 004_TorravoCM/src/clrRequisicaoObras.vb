@@ -226,6 +226,7 @@ Excluir:
             Case SULibrary.TipoErro.ERRO_RESUME
                 Resume
             Case SULibrary.TipoErro.ERRO_SAIR
+                supRollback()
                 supLimpaForm(Form)
                 Exit Sub
         End Select
@@ -593,6 +594,7 @@ Gravar:
             Case SULibrary.TipoErro.ERRO_RESUME
                 Resume
             Case SULibrary.TipoErro.ERRO_SAIR
+                supRollback()
                 supLimpaForm(Form)
                 Exit Sub
         End Select
