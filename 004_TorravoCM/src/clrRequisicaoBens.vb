@@ -974,7 +974,8 @@ MostraErro:
         Try
             If KeyCode = 13 Then
                 ' Enter loads the current row into the entry fields for editing; leaving the
-                ' quantity then updates that row in place.
+                ' quantity then updates that row in place. Row 0 has no item, as for a double click.
+                If trgProduto.RowIndex = 0 Then Exit Try
                 mskcdProduto.Text = glfProduto(trgProduto.RowIndex).cdMaterial
                 lbldaProduto.Caption = glfProduto(trgProduto.RowIndex).nmMaterial
                 lblDsUnidade.Caption = glfProduto(trgProduto.RowIndex).NmUnidade
