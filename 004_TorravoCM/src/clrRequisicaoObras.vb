@@ -1166,12 +1166,14 @@ Delete:
                     ' rejected, each with its own message.
                     If SnpRequisicao("inAplicacao").Value = "B" Then
                         supSMsgBox("Requisição é de Bens Patrimoniais.", vbExclamation)
+                        SnpRequisicao.Close()
                         supLimpaForm(Form)
                         Exit Sub
                     End If
 
                     If SnpRequisicao("inAplicacao").Value = "E" Or SnpRequisicao("inAplicacao").Value = "I" Then
                         supSMsgBox("Requisição é de Material de Consumo.", vbExclamation)
+                        SnpRequisicao.Close()
                         supLimpaForm(Form)
                         Exit Sub
                     End If
@@ -1201,6 +1203,7 @@ Delete:
 
                     If Sp = False Then
                         If supFMsgBox("Requisição já cadastrada. Deseja Alterar?", vbYesNo + vbQuestion, 0) <> vbYes Then
+                            SnpRequisicao.Close()
                             supLimpaForm(Form)
                             Exit Sub
                         End If
@@ -1226,6 +1229,7 @@ Delete:
                     mskdtMovimento.Text = SnpRequisicao("dtMovimento").Value
                     mskdtEmissao.Text = SnpRequisicao("dtRequisicao").Value
                     txtObservacao.Text = SnpRequisicao("dsObservacao").Value
+                    SnpRequisicao.Close()
 
 
                     'ACRESCENTEI ESTE CÓDIGO PARA RECOLHER OS ITENS E LEVÁ-LOS PARA GRID
@@ -1293,6 +1297,7 @@ Delete:
                     ' to new numbers.
                     GoTo ItemRequisicao
                 Else
+                    SnpRequisicao.Close()
                     If Not glbinRequisicaoGeral Then
                         If Val(txtnrRequisicao.Text) > 0 Then
                             ' Without general numbering, a bare number gets "/" plus the
