@@ -1588,6 +1588,7 @@ RecalculaGrid:
 					'Verifica se a requisição pertence ao Sistema AF
 					If Not funSistemaDestinoReciboEntrega("AF", txtnrRequisicao.Text, mskcdAlmoxarifado.Text) Then
 						supSMsgBox(String.Format("Esta requisição se destina ao Sistema {0}.", "GARMETIX CM") & vbCrLf & "Utilize a opção Digitação de Requisições\Requisição de Material de Consumo.", vbExclamation + vbOKOnly)
+						SnpRequisicao.Close()
 						supLimpaForm(Me.Form)
 						Exit Sub
 					End If
@@ -1599,6 +1600,7 @@ RecalculaGrid:
 				' allowed, Estorna remain.
 				If resultrecebimento = 0 Then
 					If supFMsgBox("Requisição já cadastrada, não sendo permitida sua alteração. " & vbCr & "Deseja continuar?", vbQuestion + vbYesNo) <> vbYes Then
+						SnpRequisicao.Close()
 						supLimpaForm(Me.Form)
 						Exit Sub
 					End If
@@ -1643,6 +1645,7 @@ RecalculaGrid:
 
 
 				mskdtEmissao.Text = SnpRequisicao("dtRequisicao").Value
+				SnpRequisicao.Close()
 
 				'Requisição cadastrada, Movimento
 
