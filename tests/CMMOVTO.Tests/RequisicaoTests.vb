@@ -159,4 +159,48 @@ Public Class RequisicaoTests
                          End Sub)
     End Sub
 
+    ''' <summary>
+    ''' GOVBR AF\Digitação da Requisição: a recorded requisition that has a purchase order, or that is
+    ''' pending and was supplied in part (its first item supplied, its last not), is typed in again:
+    ''' the screen says it can't be changed and Estorna stays disabled.
+    ''' </summary>
+    <Theory>
+    <InlineData(False, "Existe pedido de compra para esta requisição. A alteração ou exclusão não são permitidas.")>
+    <InlineData(True, "Requisição já foi atendida no todo ou em parte." & vbCr & "Só pode ser impressa.")>
+    Public Sub AnAFRequisitionWithAPurchaseOrderOrSuppliedInPartCannotBeReversed(parPendente As Boolean, parMensagem As String)
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Try
+                                 Using locCadastros As New Cadastros()
+                                     Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                     Dim locMateriais = locCadastros.Materiais(locAlmox, {10D, 2.5D}, {10D, 2.5D})
+                                     IntegracaoAF(locCadastros, locMateriais)
+                                     If parPendente Then locCadastros.Parametro("inRequisicaoPendente", -1)
+                                     Dim locNumero As String = DigitaRequisicao(True, locAlmox, locCadastros.Orgao(), locCadastros.Projeto(), locMateriais, {3, 4})
+                                     If parPendente Then
+                                         ' The first item supplied in part. The second row is then rewritten as
+                                         ' it is, so that it is read last again (PostgreSQL reads a rewritten
+                                         ' row after the others).
+                                         Dim locSQL As String = " WHERE cdAlmoxarifado = @p0 AND nrDocumento = @p1 AND cdMaterial = @p2"
+                                         SULibrary.modSUSQL.supExecutaParametros("UPDATE Movimento SET qtdeFornecida = 1" & locSQL, locAlmox, locNumero, locMateriais(0))
+                                         SULibrary.modSUSQL.supExecutaParametros("UPDATE Movimento SET qtdeFornecida = qtdeFornecida" & locSQL, locAlmox, locNumero, locMateriais(1))
+                                     Else
+                                         SULibrary.modSUSQL.supExecutaParametros("INSERT INTO ItemPedido (cdAlmoxarifado, nrPedido, cdMaterial, nrRequisicao) VALUES (@p0, '1/2000', @p1, @p2)", locAlmox, locMateriais(0), locNumero)
+                                     End If
+
+                                     Using locMensagens As New Mensagens(DialogResult.Yes)
+                                         Dim locTela As Object = Telas.Abre("mnuDReqAFcetil")
+                                         Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox), locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
+                                                            locTela.txtnrRequisicao, locNumero, locTela.mskdtEmissao)
+                                         Assert.Contains(parMensagem, locMensagens.Textos)
+                                         Assert.False(locTela.sbbButtonBar.Buttons("Estorna").Enabled)
+                                         locTela.Close()
+                                     End Using
+                                 End Using
+                             Finally
+                                 SemIntegracaoAF()
+                             End Try
+                         End Sub)
+    End Sub
+
 End Class
