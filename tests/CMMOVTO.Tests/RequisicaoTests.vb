@@ -203,4 +203,52 @@ Public Class RequisicaoTests
                          End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Requisição de Obras e Serviços with pending requisitions: a requisition whose first item was
+    ''' supplied in part and its last not is typed in again: it can only be printed.
+    ''' </summary>
+    <Fact>
+    Public Sub AWorksRequisitionSuppliedInPartCanOnlyBePrinted()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locUnidade As Integer = locCadastros.Unidade()
+                                  Dim locMateriais = {locCadastros.Material(locUnidade, 3), locCadastros.Material(locUnidade, 3)}
+                                  Dim locOrgao As Integer = locCadastros.Orgao()
+                                  Dim locProjeto As Integer = locCadastros.Projeto()
+                                  locCadastros.Parametro("inRequisicaoPendente", -1)
+                                  Dim locNumero As String = Nothing
+                                  Try
+                                      Using locMensagens As New Mensagens(DialogResult.No)
+                                          Dim locTela As Object = Telas.Abre("mnuDReqObras")
+                                          Cadastros.Preenche(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrRequisicao, "",
+                                                             locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"),
+                                                             locTela.mskcdLocalReduzido, CStr(locOrgao), locTela.mskcdProjeto, CStr(locProjeto),
+                                                             locTela.mskcdProduto)
+                                          For i As Integer = 0 To 1
+                                              Cadastros.Preenche(locTela, locTela.mskcdProduto, CStr(locMateriais(i)),
+                                                                 locTela.txtqtdePedida, CStr(3 + i), locTela.mskcdProduto)
+                                          Next
+                                          Telas.Clica(locTela, "Grava")
+                                          locNumero = locMensagens.Textos.Single().Substring("Requisição gravada sob número ".Length).TrimEnd("."c)
+                                          locTela.Close()
+                                      End Using
+                                      ' The first item supplied in part. The second row is then rewritten as it
+                                      ' is, so that it is read last again (PostgreSQL reads a rewritten row after
+                                      ' the others).
+                                      Dim locSQL As String = " WHERE cdAlmoxarifado = 0 AND nrDocumento = @p0 AND cdMaterial = @p1"
+                                      SULibrary.modSUSQL.supExecutaParametros("UPDATE Movimento SET qtdeFornecida = 1" & locSQL, locNumero, locMateriais(0))
+                                      SULibrary.modSUSQL.supExecutaParametros("UPDATE Movimento SET qtdeFornecida = qtdeFornecida" & locSQL, locNumero, locMateriais(1))
+
+                                      Using locMensagens As New Mensagens(DialogResult.Yes)
+                                          Dim locTela As Object = Telas.Abre("mnuDReqObras")
+                                          Cadastros.Preenche(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrRequisicao, locNumero, locTela.mskdtEmissao)
+                                          Assert.Contains("Requisição já foi atendida no todo ou em parte." & vbCr & "só pode ser impressa.", locMensagens.Textos)
+                                          Assert.False(locTela.sbbButtonBar.Buttons("Exclui").Enabled)
+                                          locTela.Close()
+                                      End Using
+                                  Finally
+                                      If locNumero IsNot Nothing Then SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Requisicao WHERE nrRequisicao = @p0 AND inAplicacao = 'O'", locNumero)
+                                  End Try
+                              End Sub)
+    End Sub
+
 End Class
