@@ -664,12 +664,8 @@ ErrorHandler:
                 If snpParametro("cdFornecedor").Value <> locCodigoFornecedor Then
 
                     If Len(Trim(lnsFornecedor)) > 0 Then
-                        If lnpFornecedor = -1 Then
-                            supImprimeLinha(lnsFornecedor, "")
-                        Else
-                            lnpFornecedor = -1
-                            supImprimeLinha(lnsFornecedor, "")
-                        End If
+                        lnpFornecedor = -1
+                        supImprimeLinha(lnsFornecedor, "")
                     End If
 
                     ' The grand total takes the finished supplier total at each supplier

@@ -418,7 +418,6 @@ Public Class clrRelatorioTCERJ2017
     End Sub
 
     Private Sub gravaLeiauteModelo21()
-        Dim bTransacaoAberta As Boolean = False
         Try
             Dim fcRodapeRelatorio As New clsRodapeRelatorioModelo21TCERJ
 
@@ -437,25 +436,22 @@ Public Class clrRelatorioTCERJ2017
             ' The footer is committed only when Grava reports success. Otherwise the transaction
             ' is rolled back and the previous footer stays.
             supBeginTrans()
-            bTransacaoAberta = True
             If fcRodapeRelatorio.Grava(sbbButtonBar.Menu) Then
                 supCommitTrans()
                 glfLeiauteValido = True
             Else
                 supRollback()
             End If
-            bTransacaoAberta = False
 
             fcRodapeRelatorio = Nothing
 
         Catch Exc As Exception
-            If bTransacaoAberta Then supRollback()
+            If glbInTransacao Then supRollback()
             supSMsgBox(supRetornaErroTraduzido(VB.Err, True), VB.vbCritical)
         End Try
     End Sub
 
     Private Sub gravaLeiauteModelo24()
-        Dim bTransacaoAberta As Boolean = False
         Try
             Dim fcRodapeRelatorio As New clsRodapeRelatorioModelo24TCERJ
 
@@ -489,25 +485,22 @@ Public Class clrRelatorioTCERJ2017
             fcRodapeRelatorio.DS_DECLARACAO = fcRodapeRelatorio.retornaDescricaoDeclaracao(optModelo24PossuiParidade.Checked)
 
             supBeginTrans()
-            bTransacaoAberta = True
             If fcRodapeRelatorio.Grava(sbbButtonBar.Menu) Then
                 supCommitTrans()
                 glfLeiauteValido = True
             Else
                 supRollback()
             End If
-            bTransacaoAberta = False
 
             fcRodapeRelatorio = Nothing
 
         Catch Exc As Exception
-            If bTransacaoAberta Then supRollback()
+            If glbInTransacao Then supRollback()
             supSMsgBox(supRetornaErroTraduzido(VB.Err, True), VB.vbCritical)
         End Try
     End Sub
 
     Private Sub gravaLeiauteModelo30()
-        Dim bTransacaoAberta As Boolean = False
         Try
             Dim fcRodapeRelatorio As New clsRodapeRelatorioModelo30TCERJ
 
@@ -531,19 +524,17 @@ Public Class clrRelatorioTCERJ2017
             fcRodapeRelatorio.FL_POSSUI_PARIDADE = optModelo30PossuiParidade.Checked
 
             supBeginTrans()
-            bTransacaoAberta = True
             If fcRodapeRelatorio.Grava(sbbButtonBar.Menu) Then
                 supCommitTrans()
                 glfLeiauteValido = True
             Else
                 supRollback()
             End If
-            bTransacaoAberta = False
 
             fcRodapeRelatorio = Nothing
 
         Catch Exc As Exception
-            If bTransacaoAberta Then supRollback()
+            If glbInTransacao Then supRollback()
             supSMsgBox(supRetornaErroTraduzido(VB.Err, True), VB.vbCritical)
         End Try
     End Sub

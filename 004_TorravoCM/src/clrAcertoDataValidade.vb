@@ -445,7 +445,6 @@ Trata_Erro:
         Dim dataColumn, sqlupdate, msgConfirmacao As String
         Dim clsAcerto As New clsMaterialVencimento
         Dim dataColumnMovVenc As String = String.Empty
-        Dim transacaoAberta As Boolean = False
 
         If (String.IsNullOrWhiteSpace(mskNovoLote.Text) And String.IsNullOrWhiteSpace(mskdtValidade.Text) And String.IsNullOrWhiteSpace(mskDataFabricacaoNova.Text)) Then
             supSMsgBox("É obrigatório o preenchimento de ao menos um dos seguintes campos: 'Renonear Lote', 'Alterar Data de Validade' e 'Alterar Data de Fabricação'.", icoAlerta)
@@ -500,7 +499,6 @@ Trata_Erro:
 
             'Iniciando uma transação
             supBeginTrans()
-            transacaoAberta = True
 
             'Bloqueio com with para fazer o acerto de data de validade
             If Not funBloqueioWith(0, mskcdMaterial.Text, True) Then
@@ -712,7 +710,6 @@ Trata_Erro:
 
             'Finalizando a transação
             supCommitTrans()
-            transacaoAberta = False
 
         Else
             supVoltaCampo(mskdtValidade)
@@ -725,7 +722,7 @@ Trata_Erro:
 
 Trata_Erro:
 
-        If transacaoAberta Then supRollback()
+        If glbInTransacao Then supRollback()
         Screen6.MousePointer = MousePointerConstants.vbDefault
         supSMsgBox(supRetornaErroTraduzido(Err, True), icoCritico)
         Exit Sub

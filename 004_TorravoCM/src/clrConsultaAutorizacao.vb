@@ -155,9 +155,6 @@ trata:
             glfAutotizacao.Index = parLinha
 
             glfItens.DeleteAll()
-            ' glfvlTotal is also added to in trgItens_Fetch, so it is zeroed here before the
-            ' item grid is refilled.
-            glfvlTotal = 0
 
             ' Unit value is vlItem when positive, otherwise the quoted price, and 0 when null.
             ' Example: quoted 2.50, quantity 4 gives vlTotalUnitario 10.00.
@@ -486,9 +483,6 @@ trata:
 
             Case 6
                 Value = VB6Methods.Format6(glfItens.FieldByName("vlTotalUnitario").AsString, "0.00", 0, 0)
-                ' Every fetch of column 6 adds that row's total to glfvlTotal. The total is reset
-                ' only in subCarregaItens.
-                glfvlTotal += CDbl(glfItens.FieldByName("vlTotalUnitario").AsString)
 
         End Select
 

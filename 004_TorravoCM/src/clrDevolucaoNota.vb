@@ -1926,7 +1926,7 @@ Err_Renamed:
 
                 ' Limpar o Array
                 ReDim glbLoteMaterial(0)
-                Dim locLotesAnteriores As New List(Of String())
+                Dim locLotesAnteriores() As glbTabMaterial = VB6Support.CloneArray6(locMaterialVencimento)
                 ' This material's pending lots move into glbLoteMaterial so the lot window opens
                 ' with them. The originals are blanked rather than removed, and the window's
                 ' result is appended again below. Editing an item twice therefore leaves blank
@@ -1941,7 +1941,6 @@ Err_Renamed:
                         glbLoteMaterial(UBound(glbLoteMaterial)).dtValidade = locMaterialVencimento(locIndice).dtValidade
                         'Preenche o Array Geral de Lotes com a Quantidade 
                         glbLoteMaterial(UBound(glbLoteMaterial)).qtdeMaterial = locMaterialVencimento(locIndice).qtdeMaterial
-                        locLotesAnteriores.Add(New String() {CStr(locIndice), locMaterialVencimento(locIndice).lote, locMaterialVencimento(locIndice).dtValidade, locMaterialVencimento(locIndice).qtdeMaterial})
                         'Zera o Array 
                         locMaterialVencimento(locIndice).cdMaterial = 0
                         locMaterialVencimento(locIndice).lote = ""
@@ -2021,12 +2020,7 @@ Err_Renamed:
                 ' screen.
                 glbdtMovimento = Nothing
                 If Not funChamaJanelaVencimento("DEVOLUCAO NOTA", "SAIDA", mskdtMovimento.FormattedText, txtqtdeMaterial.Text, cdLocalFisicoReduzido, False) Then
-                    For Each locLoteAnterior As String() In locLotesAnteriores
-                        locMaterialVencimento(CInt(locLoteAnterior(0))).cdMaterial = mskcdMaterial.Text
-                        locMaterialVencimento(CInt(locLoteAnterior(0))).lote = locLoteAnterior(1)
-                        locMaterialVencimento(CInt(locLoteAnterior(0))).dtValidade = locLoteAnterior(2)
-                        locMaterialVencimento(CInt(locLoteAnterior(0))).qtdeMaterial = locLoteAnterior(3)
-                    Next
+                    locMaterialVencimento = locLotesAnteriores
                     Call funOperacaoMatrizLoteLocal(0, CInt(mskcdMaterial.Text), locLoteLocal)
                     supVoltaCampo(txtqtdeMaterial)
                     Exit Sub

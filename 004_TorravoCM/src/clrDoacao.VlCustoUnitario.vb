@@ -30,7 +30,7 @@ Partial Public Class clrDoacao
 
 				ReDim glbLoteMaterial(0)
 
-				Dim locVencimentoAnterior As Array = If(locMaterialVencimento Is Nothing, Nothing, DirectCast(locMaterialVencimento.Clone(), Array))
+				Dim locVencimentoAnterior() As glbTabMaterial = VB6Support.CloneArray6(locMaterialVencimento)
 
 				For locIndice = 1 To UBound6(locMaterialVencimento, 1)
 					If locMaterialVencimento(locIndice).cdMaterial = mskcdMaterial.Text Then
@@ -120,7 +120,7 @@ Partial Public Class clrDoacao
 				glbInControleVenc = 0
 				If Not funChamaJanelaVencimento("", "ENTRADA", mskdtMovimento.FormattedText, txtqtdeMaterial.Text, locInLocalFisico, False) Then
 					' The window did not complete, so the lots held before it opened are put back.
-					If locVencimentoAnterior IsNot Nothing Then Array.Copy(locVencimentoAnterior, locMaterialVencimento, locVencimentoAnterior.Length)
+					locMaterialVencimento = locVencimentoAnterior
 					GoTo errSaida
 				End If
 

@@ -146,11 +146,8 @@ Partial Public Class clrEntregaMaterial
                         If Not snpxRef.EOF Then
                             For locContador = 1 To UBound6(locMaterialLocalFisico)
                                 If CInt(locMaterial(locIndice).cdMaterial) = locMaterialLocalFisico(locContador).cdMaterial Then
-                                    snpxRef.MoveFirst()
-                                    While Not snpxRef.EOF AndAlso snpxRef("cdLocalFisicoReduzido").Value <> CInt(locMaterialLocalFisico(locContador).cdLocalFisicoReduzido)
-                                        snpxRef.MoveNext()
-                                    End While
-                                    If Not snpxRef.EOF Then
+                                    snpxRef.FindFirst("cdLocalFisicoReduzido = " & CInt(locMaterialLocalFisico(locContador).cdLocalFisicoReduzido))
+                                    If Not snpxRef.NoMatch Then
                                         If snpxRef("sldQuantidade").Value < CDec(locMaterialLocalFisico(locContador).qtdeMaterial) Then
                                             ' glbSQL is reused here as message text. It is rebuilt
                                             ' before the next query.

@@ -70,8 +70,8 @@ Partial Public Class clrEntregaMaterial
                 '===================================================================================
                 If lincVencimento Then
 
-                    Dim locMaterialVencimentoAnterior() As [AS].Comum.glbTabMaterial = locMaterialVencimento.Clone()
-                    Dim locLoteLocalAnterior() As [AS].Comum.glbTabMaterial = locLoteLocal.Clone()
+                    Dim locMaterialVencimentoAnterior() As [AS].Comum.glbTabMaterial = VB6Support.CloneArray6(locMaterialVencimento)
+                    Dim locLoteLocalAnterior() As [AS].Comum.glbTabMaterial = VB6Support.CloneArray6(locLoteLocal)
 
                     '====================================================================================
                     '== Recupera os vencimentos ja cadastrados na matriz global                        ==
@@ -223,7 +223,7 @@ Partial Public Class clrEntregaMaterial
                     '====================================================================================
                     ReDim glbLocalFisico(0)
 
-                    Dim locMaterialLocalFisicoAnterior() As typMaterialLocalFisico = locMaterialLocalFisico.Clone()
+                    Dim locMaterialLocalFisicoAnterior() As typMaterialLocalFisico = VB6Support.CloneArray6(locMaterialLocalFisico)
 
                     For locIndice = 1 To UBound6(locMaterialLocalFisico, 1)
                         If locMaterialLocalFisico(locIndice).cdMaterial = mskcdMaterial.Text Then

@@ -37,8 +37,8 @@ Partial Public Class clrEntregaMaterialAF
                 ' These flags are Short values, where nonzero means the control applies.
                 If liInControleVencimento Then
 
-                    Dim loMaterialVencimentoAnterior As Array = funCopiaMatriz(locMaterialVencimento)
-                    Dim loLoteLocalAnterior As Array = funCopiaMatriz(locLoteLocal)
+                    Dim loMaterialVencimentoAnterior As Array = VB6Support.CloneArray6(locMaterialVencimento)
+                    Dim loLoteLocalAnterior As Array = VB6Support.CloneArray6(locLoteLocal)
 
                     If Not funOperacaoMatrizLoteLocal(1, mskcdMaterial.Text, locLoteLocal) Then Exit Sub
 
@@ -143,7 +143,7 @@ Partial Public Class clrEntregaMaterialAF
 
                     ReDim glbLocalFisico(0)
 
-                    Dim loMaterialLocalFisicoAnterior As Array = funCopiaMatriz(locMaterialLocalFisico)
+                    Dim loMaterialLocalFisicoAnterior As Array = VB6Support.CloneArray6(locMaterialLocalFisico)
 
                     For locIndice = 1 To UBound6(locMaterialLocalFisico, 1)
                         If locMaterialLocalFisico(locIndice).cdMaterial = mskcdMaterial.Text Then
@@ -376,11 +376,6 @@ LimpaCampos:
         End Try
 
     End Sub
-
-    Private Function funCopiaMatriz(ByVal poMatriz As Array) As Array
-        If poMatriz Is Nothing Then Return Nothing
-        Return CType(poMatriz.Clone(), Array)
-    End Function
 
 
 End Class

@@ -268,7 +268,6 @@ TrataErro:
 
     Private Sub subApagaCriticasRazaoSocial()
         'apaga a critica de razao social divergente quando o usuario decide remover a critica no formulario de visualizacao
-        Dim flTransacao As Boolean
         On Error GoTo TrataErro
 
         ' The selection check runs before the transaction starts, so a rejected action has nothing
@@ -277,7 +276,6 @@ TrataErro:
 
         'inicia transacao
         supBeginTrans()
-        flTransacao = True
 
         'trata somente os itens que foram selecionados
         For glfContador = 1 To UBound6(glfMtzNFes, 1)
@@ -302,7 +300,6 @@ TrataErro:
 
         'fecha transacao
         supCommitTrans()
-        flTransacao = False
 
         ' Query again after the commit so the grid reflects the removed error.
         subConsulta()
@@ -310,7 +307,7 @@ TrataErro:
         Exit Sub
 
 TrataErro:
-        If flTransacao Then supRollback()
+        If glbInTransacao Then supRollback()
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume

@@ -116,7 +116,7 @@ TrataErro:
             Case 4 : If locInventarioMaterial(Row).cdLocalFisico = "" Then Value = "" Else Value = Format6((locInventarioMaterial(Row).cdLocalFisico), "0", 0, 0) & " - " & funProcuraDsLocalFisico(CInt(locInventarioMaterial(Row).cdLocalFisico))
             ' A zero quantity on an operation row shows the Som02 mask text itself rather than a
             ' formatted number.
-            Case 5 : If CDec(If(locInventarioMaterial(Row).qtdeMaterial = "", 0, locInventarioMaterial(Row).qtdeMaterial)) = 0 And Val(locInventarioMaterial(Row).cdOperacao) <> 0 Then Value = glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Som02) Else Value = Format6((locInventarioMaterial(Row).qtdeMaterial), glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Som04), 0, 0)
+            Case 5 : If TryParseDecimal(locInventarioMaterial(Row).qtdeMaterial) = 0 And Val(locInventarioMaterial(Row).cdOperacao) <> 0 Then Value = glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Som02) Else Value = Format6((locInventarioMaterial(Row).qtdeMaterial), glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Som04), 0, 0)
             Case 6
                 Select Case Val(locInventarioMaterial(Row).cdOperacao)
                     Case 1 : Value = "Inclusão de Material"

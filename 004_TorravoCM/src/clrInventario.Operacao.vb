@@ -382,7 +382,7 @@ Partial Public Class clrInventario
                     End If
                 Case 2, 6
                     If txtvlCustoMedio.Visible Then
-                        If Trim(txtvlCustoMedio.Text) = "" OrElse CDec(txtvlCustoMedio.Text) = 0 Then
+                        If TryParseDecimal(txtvlCustoMedio.Text) = 0 Then
                             txtvlCustoMedio.Enabled = True
                             supVoltaCampo(txtvlCustoMedio)
                         End If

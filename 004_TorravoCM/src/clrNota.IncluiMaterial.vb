@@ -49,7 +49,7 @@ Partial Public Class clrNota
                 If Not funOperacaoMatrizLoteLocal(1, mskcdMaterial.Text, locLoteLocal) Then Exit Sub
 
                 ReDim glbLoteMaterial(0)
-                Dim locVencimentoAnterior As Array = If(locMaterialVencimento Is Nothing, Nothing, DirectCast(locMaterialVencimento.Clone(), Array))
+                Dim locVencimentoAnterior() As glbTabMaterial = VB6Support.CloneArray6(locMaterialVencimento)
                 For locIndice = 1 To UBound6(locMaterialVencimento, 1)
                     If locMaterialVencimento(locIndice).cdMaterial = mskcdMaterial.Text Then
 
@@ -131,7 +131,7 @@ Partial Public Class clrNota
                 glbdtMovimento = Nothing
 
                 If Not funChamaJanelaVencimento("", "ENTRADA", mskdtMovimento.FormattedText, txtqtdeMaterial.Text, inLocalFisico, False) Then
-                    If locVencimentoAnterior IsNot Nothing Then Array.Copy(locVencimentoAnterior, locMaterialVencimento, locVencimentoAnterior.Length)
+                    locMaterialVencimento = locVencimentoAnterior
                     Exit Sub
                 End If
 

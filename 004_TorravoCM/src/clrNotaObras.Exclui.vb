@@ -168,8 +168,8 @@ sbbButtonBar_ExcluiTransacao:
             End If
 
             glbSQL = "DELETE FROM NotaFiscal "
-            glbSQL = glbSQL & " WHERE NrNota = """ & msknrNota.Text.Replace("""", """""") & """"
-            glbSQL = glbSQL & " AND nrSerie = """ & If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text.Replace("""", """""")) & """"
+            glbSQL = glbSQL & " WHERE NrNota = """ & supDuplicaAspas(msknrNota.Text) & """"
+            glbSQL = glbSQL & " AND nrSerie = """ & supDuplicaAspas(If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text)) & """"
             glbSQL = glbSQL & " AND cdFornecedor = " & mskcdFornecedor.Text
             glbSQL = glbSQL & " AND cdAlmoxarifado = " & 0
 
@@ -213,8 +213,8 @@ sbbButtonBar_ExcluiTransacao:
 
                 glbSQL = "SELECT * FROM Movimento WHERE cdAlmoxarifado = 0"
                 glbSQL &= " AND cdOperacao = 13 "
-                glbSQL = glbSQL & " AND nrDocumento = """ & msknrNota.Text.Replace("""", """""") & """"
-                glbSQL = glbSQL & " AND nrSerie = """ & If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text.Replace("""", """""")) & """"
+                glbSQL = glbSQL & " AND nrDocumento = """ & supDuplicaAspas(msknrNota.Text) & """"
+                glbSQL = glbSQL & " AND nrSerie = """ & supDuplicaAspas(If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text)) & """"
                 glbSQL = glbSQL & " AND cdMaterial = " & CInt(locMaterial(locIndice).cdMaterial)
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, snpMovimento) Then
@@ -244,8 +244,8 @@ sbbButtonBar_ExcluiTransacao:
 
                 glbSQL = "DELETE FROM Movimento WHERE cdAlmoxarifado = 0"
                 glbSQL &= " AND cdOperacao = 13 "
-                glbSQL = glbSQL & " AND nrDocumento = """ & msknrNota.Text.Replace("""", """""") & """"
-                glbSQL = glbSQL & " AND nrSerie = """ & If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text.Replace("""", """""")) & """"
+                glbSQL = glbSQL & " AND nrDocumento = """ & supDuplicaAspas(msknrNota.Text) & """"
+                glbSQL = glbSQL & " AND nrSerie = """ & supDuplicaAspas(If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text)) & """"
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 4, glbPlataforma) Then
                     supRollBack()

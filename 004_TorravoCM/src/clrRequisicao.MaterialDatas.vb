@@ -393,19 +393,7 @@ Partial Public Class clrRequisicao
    Public Sub trgMaterial_KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
       Try
          ' Enter loads the current row into the fields, the same way a double click does.
-         If KeyCode = 13 Then 'ENTER
-            ' Same conditions as a double click.
-            If sbbButtonBar.Buttons("Grava").Enabled = False Then Exit Try
-            If Me.trgMaterial.RowIndex = 0 Then Exit Try
-
-            ' Preenche os campos com as informações do material selecionado
-            mskcdMaterial.Text = locMaterial(Me.trgMaterial.RowIndex).cdMaterial
-            lbldaMaterial.Caption = locMaterial(Me.trgMaterial.RowIndex).nmMaterial
-            lblDsUnidade.Caption = locMaterial(Me.trgMaterial.RowIndex).NmUnidade
-            txtqtdePedida.Text = locMaterial(Me.trgMaterial.RowIndex).qtdePedida
-
-            supVoltaCampoComSSTab(ocxTab, mskcdMaterial, 0)
-         End If
+         If KeyCode = 13 Then trgMaterial_DblClick() 'ENTER
       Catch ex As Exception
          supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
       End Try

@@ -700,7 +700,7 @@ Saida:  '*** Rotina de Saida ***
 				GoTo Saida
 			End If
 
-			If snpProxChave.EOF OrElse snpProxChave("Proximo").Value Is Nothing OrElse IsDBNull(snpProxChave("Proximo").Value) Then
+			If snpProxChave.EOF OrElse IsNull(snpProxChave("Proximo")) Then
 				If Not supCreateRecordset("INSERT INTO ContadorRegistro (nrContador) VALUES (1)", Nothing, glbDatabase, glbDataBaseODBC, TipoRecordset.Execute, glbPlataforma) Then
 					GoTo Saida
 				End If

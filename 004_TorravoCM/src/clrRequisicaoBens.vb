@@ -972,17 +972,9 @@ MostraErro:
     Public Sub trgProduto_KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
 
         Try
-            If KeyCode = 13 Then
-                ' Enter loads the current row into the entry fields for editing; leaving the
-                ' quantity then updates that row in place. Row 0 has no item, as for a double click.
-                If trgProduto.RowIndex = 0 Then Exit Try
-                mskcdProduto.Text = glfProduto(trgProduto.RowIndex).cdMaterial
-                lbldaProduto.Caption = glfProduto(trgProduto.RowIndex).nmMaterial
-                lblDsUnidade.Caption = glfProduto(trgProduto.RowIndex).NmUnidade
-                txtqtdePedida.Text = glfProduto(trgProduto.RowIndex).qtdePedida
-
-                supVoltaCampo(mskcdProduto)
-            End If
+            ' Enter loads the current row into the entry fields for editing, as a double click
+            ' does; leaving the quantity then updates that row in place.
+            If KeyCode = 13 Then trgProduto_DblClick()
 
         Catch ex As Exception
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)

@@ -27,7 +27,6 @@ Partial Module modCPLIBINT
         Dim rdsSaldoContaContabilCredito As DAORecordset
 
         Dim IdIntegracao As Short
-        Dim blnEmTransacao As Boolean
 
         '-------------------------------------------------------------------------
         ' VERIFICA SE É CONTABILIZAÇÃO CETIL (2)
@@ -247,7 +246,6 @@ Partial Module modCPLIBINT
         ' The transaction starts only after all reads are done. Exits above this line have nothing
         ' to roll back, and exits below it call supRollback before the database is closed.
         supBeginTrans()
-        blnEmTransacao = True
 
 
         '--------------------------------------------------------------------
@@ -864,7 +862,7 @@ L0:
             Case 1 ' 1- Acao de Resume
                 Resume
             Case 2 ' 2- Acao de Exit Function / Sub
-                If blnEmTransacao Then
+                If glbInTransacao Then
                     supRollback()
                 End If
                 funFechaBanco(True, True)
