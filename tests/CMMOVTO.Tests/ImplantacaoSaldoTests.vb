@@ -57,51 +57,34 @@ Public Class ImplantacaoSaldoTests
                                   Dim locLocal As Integer = locCadastros.LocalFisico
                                   SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET inControleLocalFisico = -1, inControleVencimento = -1 WHERE cdMaterial = @p0", locMaterial)
                                   Dim locValidade As String = Today.AddYears(1).ToString("dd/MM/yyyy")
-                                  Dim locErro As Exception = Nothing
-                                  Dim locTimer As New Timer() With {.Interval = 100}
-                                  AddHandler locTimer.Tick, Sub()
-                                                                Dim locDialogo = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.GetType().Name = "frmLoteLocal")
-                                                                If locDialogo Is Nothing Then Return
-                                                                locTimer.Stop()
-                                                                Try
-                                                                    locDialogo.Refresh()
-                                                                    Programa.ProcessaEventos()
-                                                                    Dim locAbas = DirectCast(Telas.Campo(locDialogo, "picTabs"), TabControl)
-                                                                    For Each locLote In {New String() {"A", "10"}, New String() {"B", "5"}}
-                                                                        Telas.Preenche(locDialogo, "mskLote", locLote(0), "mskdtValidade", locValidade, "txtqtdeMaterial", locLote(1), "mskLote")
-                                                                    Next
-                                                                    ' Each lot (its row chosen on the first tab) put at the place, on the second.
-                                                                    For i As Integer = 0 To 1
-                                                                        locAbas.SelectedIndex = 0
-                                                                        Programa.ProcessaEventos()
-                                                                        Dim locLotes = Telas.Grade(locDialogo, "trgMaterial")
-                                                                        locLotes.CurrentCell = locLotes.Rows(i).Cells(0)
-                                                                        Programa.ProcessaEventos()
-                                                                        Telas.Preenche(locDialogo, "mskcdLocalFisico", CStr(locLocal), "txtqtdeMaterialL", {"10", "5"}(i), "sbbButtonBar")
-                                                                    Next
-                                                                    ' The second lot deleted, then the dialog confirmed.
-                                                                    locAbas.SelectedIndex = 0
-                                                                    Programa.ProcessaEventos()
-                                                                    Dim locGrade = Telas.Grade(locDialogo, "trgMaterial")
-                                                                    locGrade.CurrentCell = locGrade.Rows(1).Cells(0)
-                                                                    Telas.Tecla(locGrade, Keys.Delete)
-                                                                    Telas.Clica(locDialogo, "Grava")
-                                                                Catch ex As Exception
-                                                                    locErro = ex
-                                                                Finally
-                                                                    If locDialogo.Visible Then locDialogo.Close()
-                                                                End Try
-                                                            End Sub
                                   Using locMensagens As New Mensagens()
                                       Dim locTela = DirectCast(Telas.Abre("mnuImplantaSaldo"), Torravo.CM.frmSaldo)
-                                      locTimer.Start()
-                                      Try
-                                          Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox), locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
-                                                             locTela.mskcdMaterial, CStr(locMaterial), locTela.txtqtdeMaterial, "10", locTela.txtvlCustoMedio)
-                                      Finally
-                                          locTimer.Dispose()
-                                      End Try
-                                      If locErro IsNot Nothing Then Throw New Exception(locErro.Message, locErro)
+                                      ' Leaving the value field opens the lots' dialog.
+                                      Programa.NaTelaModal(Of Torravo.CM.frmLoteLocal)(
+                                          Sub() Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox), locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
+                                                                   locTela.mskcdMaterial, CStr(locMaterial), locTela.txtqtdeMaterial, "10", locTela.txtvlCustoMedio),
+                                          Sub(locDialogo)
+                                              Dim locAbas = DirectCast(Telas.Campo(locDialogo, "picTabs"), TabControl)
+                                              For Each locLote In {New String() {"A", "10"}, New String() {"B", "5"}}
+                                                  Telas.Preenche(locDialogo, "mskLote", locLote(0), "mskdtValidade", locValidade, "txtqtdeMaterial", locLote(1), "mskLote")
+                                              Next
+                                              ' Each lot (its row chosen on the first tab) put at the place, on the second.
+                                              For i As Integer = 0 To 1
+                                                  locAbas.SelectedIndex = 0
+                                                  Programa.ProcessaEventos()
+                                                  Dim locLotes = Telas.Grade(locDialogo, "trgMaterial")
+                                                  locLotes.CurrentCell = locLotes.Rows(i).Cells(0)
+                                                  Programa.ProcessaEventos()
+                                                  Telas.Preenche(locDialogo, "mskcdLocalFisico", CStr(locLocal), "txtqtdeMaterialL", {"10", "5"}(i), "sbbButtonBar")
+                                              Next
+                                              ' The second lot deleted, then the dialog confirmed.
+                                              locAbas.SelectedIndex = 0
+                                              Programa.ProcessaEventos()
+                                              Dim locGrade = Telas.Grade(locDialogo, "trgMaterial")
+                                              locGrade.CurrentCell = locGrade.Rows(1).Cells(0)
+                                              Telas.Tecla(locGrade, Keys.Delete)
+                                              Telas.Clica(locDialogo, "Grava")
+                                          End Sub)
                                       Cadastros.Preenche(locTela, locTela.txtvlCustoMedio, "2,50", locTela.mskcdMotivo, CStr(locMotivo), locTela.mskcdAlmoxarifado)
                                       Telas.Clica(locTela, "Grava")
                                       Assert.Empty(locMensagens.Textos)
