@@ -184,6 +184,20 @@ Public Class Cadastros
         Next
     End Sub
 
+    ''' <summary>The supplier's address: number 100, SALA 2, on the street of a new country (Endereco).</summary>
+    Public Sub EnderecoFornecedor(parFornecedor As Integer)
+        Executa("INSERT INTO EnderecoFornecedor (cdFornecedor, cdPais, cdUF, cdMunicipio, cdLogradouro, nrSegmento, nrImovel, dsComplementoLogradouro) VALUES (@p0, @p1, 1, 1, 1, 1, '100', 'SALA 2')", parFornecedor, Endereco())
+    End Sub
+
+    ''' <summary>A contact of the supplier, MARIA DE TESTE at parNumero, of the contact kind parTipo (written, and removed after, where there is none).</summary>
+    Public Sub ContatoFornecedor(parFornecedor As Integer, parTipo As Integer, parNumero As String)
+        If Valor("SELECT 1 FROM TipoContato WHERE cdTipoContato = @p0", parTipo) Is Nothing Then
+            Lembra("cdTipoContato", parTipo)
+            Executa("INSERT INTO TipoContato (cdTipoContato, inPadrao) VALUES (@p0, 'N')", parTipo)
+        End If
+        Executa("INSERT INTO ContatosFornecedor (cdFornecedor, cdTipoContato, dsNumDescContato, nmPessoaContato) VALUES (@p0, @p1, @p2, 'MARIA DE TESTE')", parFornecedor, parTipo, parNumero)
+    End Sub
+
     ''' <summary>A manufacturer of the given materials.</summary>
     Public Function Fabricante(parNome As String, ParamArray parMateriais() As Integer) As Integer
         Dim locCodigo As Integer = Novo("Fabricante", "cdFabricante")

@@ -12,13 +12,8 @@ Public Class ConsultaFornecedorTests
         Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locFornecedor = locDados.Fornecedor("PAPELARIA DE TESTE LTDA")
                             Cadastros.Executa("UPDATE Fornecedor SET nmFantasia = 'PAPELARIA DE TESTE', NrCGCCPF = '12345678000190', inPessoaFisicaJuridica = 2, nrInscricaoEstadual = '11222333', nrInscricaoMunicipal = '4455' WHERE cdFornecedor = @p0", locFornecedor)
-                            Dim locPais = locDados.Endereco()
-                            Cadastros.Executa("INSERT INTO EnderecoFornecedor (cdFornecedor, cdPais, cdUF, cdMunicipio, cdLogradouro, nrSegmento, nrImovel, dsComplementoLogradouro) VALUES (@p0, @p1, 1, 1, 1, 1, '100', 'SALA 2')", locFornecedor, locPais)
-                            If Cadastros.Valor("SELECT 1 FROM TipoContato WHERE cdTipoContato = 1") Is Nothing Then
-                                locDados.Lembra("cdTipoContato", 1)
-                                Cadastros.Executa("INSERT INTO TipoContato (cdTipoContato, inPadrao) VALUES (1, 'N')")
-                            End If
-                            Cadastros.Executa("INSERT INTO ContatosFornecedor (cdFornecedor, cdTipoContato, dsNumDescContato, nmPessoaContato) VALUES (@p0, 1, '2133334444', 'MARIA DE TESTE')", locFornecedor)
+                            locDados.EnderecoFornecedor(locFornecedor)
+                            locDados.ContatoFornecedor(locFornecedor, 1, "2133334444")
                             Dim locCategoria = locDados.Tabela("Categoria", "cdCategoria", "dsCategoria", "PAPELARIA")
                             Cadastros.Executa("INSERT INTO CategoriaFornecedor (cdFornecedor, cdCategoria) VALUES (@p0, @p1)", locFornecedor, locCategoria)
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")

@@ -33,16 +33,9 @@ Public Class RelatorioFornecedorTests
         Sessao.ComDados(Sub(locMdi, locDados)
                             Dim locPrimeiro = locDados.Fornecedor("PAPELARIA DE TESTE")
                             Dim locSegundo = locDados.Fornecedor("DISTRIBUIDORA DE TESTE")
-                            Dim locPais = locDados.Endereco()
-                            Cadastros.Executa("INSERT INTO EnderecoFornecedor (cdFornecedor, cdPais, cdUF, cdMunicipio, cdLogradouro, nrSegmento, nrImovel, dsComplementoLogradouro) VALUES (@p0, @p1, 1, 1, 1, 1, '100', 'SALA 2')", locPrimeiro, locPais)
-                            For Each locTipo In {1, 2}
-                                If Cadastros.Valor("SELECT 1 FROM TipoContato WHERE cdTipoContato = @p0", locTipo) Is Nothing Then
-                                    locDados.Lembra("cdTipoContato", locTipo)
-                                    Cadastros.Executa("INSERT INTO TipoContato (cdTipoContato, inPadrao) VALUES (@p0, 'N')", locTipo)
-                                End If
-                            Next
-                            Cadastros.Executa("INSERT INTO ContatosFornecedor (cdFornecedor, cdTipoContato, dsNumDescContato, nmPessoaContato) VALUES (@p0, 1, '2133334444', 'MARIA DE TESTE')", locPrimeiro)
-                            Cadastros.Executa("INSERT INTO ContatosFornecedor (cdFornecedor, cdTipoContato, dsNumDescContato, nmPessoaContato) VALUES (@p0, 2, '2133335555', 'MARIA DE TESTE')", locPrimeiro)
+                            locDados.EnderecoFornecedor(locPrimeiro)
+                            locDados.ContatoFornecedor(locPrimeiro, 1, "2133334444")
+                            locDados.ContatoFornecedor(locPrimeiro, 2, "2133335555")
 
                             locLinhas = Sessao.Imprime(Of frmRelatorioFornecedor)(locMdi.mnuRFornecedor, locMensagens,
                                 Sub(locForm)
