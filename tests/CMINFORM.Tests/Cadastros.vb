@@ -308,16 +308,17 @@ Public Class Cadastros
     End Function
 
     ''' <summary>
-    ''' A requisition of one material by a requester, delivered in full: Requisicao and its delivery
-    ''' (operation 1), under the delivery's receipt number parRecibo. Returns the movement's nrLancamento.
+    ''' A requisition of one material by a requester, delivered in full (or in part, of parRequisitada
+    ''' requested): Requisicao and its delivery (operation 1), under the delivery's receipt number
+    ''' parRecibo. Returns the movement's nrLancamento.
     ''' </summary>
-    Public Function Requisicao(parAlmoxarifado As Integer, parRequisitante As Integer, parNumero As String, parData As Date, parMaterial As Integer, parQuantidade As Decimal, parCustoUnitario As Decimal, Optional parProjeto As Integer = 0, Optional parRecibo As String = " ") As Integer
+    Public Function Requisicao(parAlmoxarifado As Integer, parRequisitante As Integer, parNumero As String, parData As Date, parMaterial As Integer, parQuantidade As Decimal, parCustoUnitario As Decimal, Optional parProjeto As Integer = 0, Optional parRecibo As String = " ", Optional parRequisitada As Decimal = 0) As Integer
         If Valor("SELECT 1 FROM Requisicao WHERE cdAlmoxarifado = @p0 AND nrRequisicao = @p1", parAlmoxarifado, parNumero) Is Nothing Then
             Executa("INSERT INTO Requisicao (cdAlmoxarifado, nrRequisicao, cdLocalReduzido, cdProjeto, dtRequisicao, dtMovimento, inAplicacao) VALUES (@p0, @p1, @p2, @p3, @p4, @p4, 'C')",
                     parAlmoxarifado, parNumero, parRequisitante, parProjeto, parData)
         End If
         Return Movimento(parAlmoxarifado, parMaterial, 1, parData, parQuantidade, parCustoUnitario, "cdOrgaoReduzido", parRequisitante, "nrRequisicao", parNumero, "nrDocumento", parNumero,
-                         "qtdeRequisitada", parQuantidade, "qtdeFornecida", parQuantidade, "vlFornecido", Math.Round(parQuantidade * parCustoUnitario, 2), "nrRecibo", parRecibo)
+                         "qtdeRequisitada", If(parRequisitada = 0, parQuantidade, parRequisitada), "qtdeFornecida", parQuantidade, "vlFornecido", Math.Round(parQuantidade * parCustoUnitario, 2), "nrRecibo", parRecibo)
     End Function
 
     ''' <summary>A purchase order (Pedido, of consumption materials) with an item of a material for a requester: the quantity ordered and the quantity received so far.</summary>

@@ -19,8 +19,7 @@ Public Class RelatorioDemandaReprimidaTests
                             Dim locRequisitante = locDados.Requisitante("ORGAO DE TESTE")
                             ' 5 requested, 3 delivered: 2 held back, worth 2 × 2,50 at the material's average cost.
                             Cadastros.Executa("UPDATE Produto SET vlCustoMedio = 2.5 WHERE cdMaterial = @p0", locPapel)
-                            Dim locLancamento = locDados.Requisicao(locAlmoxarifado, locRequisitante, "601", Today, locPapel, 3, 2.5D)
-                            Cadastros.Executa("UPDATE Movimento SET qtdeRequisitada = 5 WHERE nrLancamento = @p0", locLancamento)
+                            locDados.Requisicao(locAlmoxarifado, locRequisitante, "601", Today, locPapel, 3, 2.5D, parRequisitada:=5)
                             locEsperado = {Cadastros.Codigo(locRequisitante) & " - ORGAO DE TESTE 5,00",
                                            locPapel.ToString("000000") & " PAPEL A4 DE TESTE UT 5,00 3,00 2,00 0,00 5,00",
                                            "TOTAL GERAL 5,00"}
@@ -45,8 +44,7 @@ Public Class RelatorioDemandaReprimidaTests
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locRequisitante = locDados.Requisitante("ORGAO DE TESTE")
                             Cadastros.Executa("UPDATE Produto SET vlCustoMedio = 2.5 WHERE cdMaterial = @p0", locPapel)
-                            Dim locLancamento = locDados.Requisicao(locAlmoxarifado, locRequisitante, "601", Today, locPapel, 3, 2.5D)
-                            Cadastros.Executa("UPDATE Movimento SET qtdeRequisitada = 5 WHERE nrLancamento = @p0", locLancamento)
+                            locDados.Requisicao(locAlmoxarifado, locRequisitante, "601", Today, locPapel, 3, 2.5D, parRequisitada:=5)
                             Dim locClasse = locDados.Classe.ToString("0000")
                             locEsperado = {"9 - 5,00",
                                            "9." & locClasse.Substring(0, 1) & " - 5,00",
@@ -97,10 +95,8 @@ Public Class RelatorioDemandaReprimidaTests
                             Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
                             Dim locRequisitante = locDados.Requisitante("ORGAO DE TESTE")
                             Cadastros.Executa("UPDATE Produto SET vlCustoMedio = 2.5 WHERE cdMaterial = @p0", locPapel)
-                            Dim locLancamento = locDados.Requisicao(locAlmoxarifado, locRequisitante, "601", Today, locPapel, 3, 2.5D)
-                            Cadastros.Executa("UPDATE Movimento SET qtdeRequisitada = 5 WHERE nrLancamento = @p0", locLancamento)
-                            locLancamento = locDados.Requisicao(locAlmoxarifado2, locRequisitante, "602", Today, locPapel, 1, 2.5D)
-                            Cadastros.Executa("UPDATE Movimento SET qtdeRequisitada = 2 WHERE nrLancamento = @p0", locLancamento)
+                            locDados.Requisicao(locAlmoxarifado, locRequisitante, "601", Today, locPapel, 3, 2.5D, parRequisitada:=5)
+                            locDados.Requisicao(locAlmoxarifado2, locRequisitante, "602", Today, locPapel, 1, 2.5D, parRequisitada:=2)
                             ' The same material in two warehouses: each warehouse's section holds its own.
                             locEsperado = {"Almoxarifado: " & locAlmoxarifado & " - ALMOXARIFADO DE TESTE",
                                            locPapel.ToString("000000") & " PAPEL A4 DE TESTE 5,00 3,00 2,00 0,00 5,00",
