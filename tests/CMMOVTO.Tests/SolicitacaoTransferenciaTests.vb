@@ -8,6 +8,15 @@ Imports Xunit
 ''' </summary>
 Public Class SolicitacaoTransferenciaTests
 
+    ''' <summary>Opens Solicitação de Transferência and types a new request's header, of parSolicitante to parSolicitado, up to its grid.</summary>
+    Private Shared Function AbreSolicitacao(parSolicitante As Integer, parSolicitado As Integer) As Torravo.CM.frmSolicitaTransferencia
+        Dim locTela = DirectCast(Telas.Abre("mnuSolicitaTransf"), Torravo.CM.frmSolicitaTransferencia)
+        Cadastros.Preenche(locTela, locTela.mskSolicitante, CStr(parSolicitante),
+                           locTela.mskDtSolicitacao, Today.ToString("dd/MM/yyyy"), locTela.mskNrSolicitacao, "",
+                           locTela.mskSolicitado, CStr(parSolicitado), locTela.trgMaterial)
+        Return locTela
+    End Function
+
     <Fact>
     Public Sub RecordsARequestForTwoMaterials()
         Programa.ComCadastros(Sub(locCadastros)
@@ -16,10 +25,7 @@ Public Class SolicitacaoTransferenciaTests
                                   Dim locMateriais = locCadastros.Materiais(locSolicitado, {10D, 2.5D}, {10D, 2.5D})
 
                                   Using locMensagens As New Mensagens(DialogResult.No)
-                                      Dim locTela = DirectCast(Telas.Abre("mnuSolicitaTransf"), Torravo.CM.frmSolicitaTransferencia)
-                                      Cadastros.Preenche(locTela, locTela.mskSolicitante, CStr(locSolicitante),
-                                                         locTela.mskDtSolicitacao, Today.ToString("dd/MM/yyyy"), locTela.mskNrSolicitacao, "",
-                                                         locTela.mskSolicitado, CStr(locSolicitado), locTela.trgMaterial)
+                                      Dim locTela = AbreSolicitacao(locSolicitante, locSolicitado)
                                       Dim locGrade = Telas.Grade(locTela, "trgMaterial")
                                       For i As Integer = 1 To 2
                                           Telas.Tecla(locGrade, Keys.Insert)
@@ -46,10 +52,7 @@ Public Class SolicitacaoTransferenciaTests
                                   Dim locMateriais = locCadastros.Materiais(locSolicitado, {10D, 2.5D})
 
                                   Using locMensagens As New Mensagens(DialogResult.No)
-                                      Dim locTela = DirectCast(Telas.Abre("mnuSolicitaTransf"), Torravo.CM.frmSolicitaTransferencia)
-                                      Cadastros.Preenche(locTela, locTela.mskSolicitante, CStr(locSolicitante),
-                                                         locTela.mskDtSolicitacao, Today.ToString("dd/MM/yyyy"), locTela.mskNrSolicitacao, "",
-                                                         locTela.mskSolicitado, CStr(locSolicitado), locTela.trgMaterial)
+                                      Dim locTela = AbreSolicitacao(locSolicitante, locSolicitado)
                                       Dim locGrade = Telas.Grade(locTela, "trgMaterial")
                                       Telas.Tecla(locGrade, Keys.Insert)
                                       Telas.DigitaCelula(locGrade, 1, 1, CStr(locMateriais(0)))

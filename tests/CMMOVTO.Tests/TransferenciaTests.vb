@@ -10,14 +10,20 @@ Imports Xunit
 ''' </summary>
 Public Class TransferenciaTests
 
+    ''' <summary>Opens Transferência de Almoxarifado (future with parFutura) and types a new transfer's header, from parOrigem to parDestino, up to its grid.</summary>
+    Private Shared Function AbreTransferencia(parFutura As Boolean, parOrigem As Integer, parDestino As Integer) As Torravo.CM.frmTransferencia
+        Dim locTela = DirectCast(Telas.Abre("mnuTransfere"), Torravo.CM.frmTransferencia)
+        If parFutura Then locTela.optFutura.Checked = True
+        Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(parOrigem), locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
+                           locTela.txtnrDocumento, "", locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"),
+                           locTela.mskcdAlmoxarifadoDestino, CStr(parDestino), locTela.trgMaterial)
+        Return locTela
+    End Function
+
     ''' <summary>Types a transfer of 3 of each material and records it; returns the screen's messages.</summary>
     Private Shared Function Transfere(parFutura As Boolean, parOrigem As Integer, parDestino As Integer, parMateriais As Integer()) As List(Of String)
         Using locMensagens As New Mensagens(DialogResult.No)
-            Dim locTela = DirectCast(Telas.Abre("mnuTransfere"), Torravo.CM.frmTransferencia)
-            If parFutura Then locTela.optFutura.Checked = True
-            Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(parOrigem), locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
-                               locTela.txtnrDocumento, "", locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"),
-                               locTela.mskcdAlmoxarifadoDestino, CStr(parDestino), locTela.trgMaterial)
+            Dim locTela = AbreTransferencia(parFutura, parOrigem, parDestino)
             Dim locGrade = Telas.Grade(locTela, "trgMaterial")
             For i As Integer = 1 To parMateriais.Length
                 Telas.Tecla(locGrade, Keys.Insert)
@@ -142,10 +148,7 @@ Public Class TransferenciaTests
     Public Sub RefusesAMaterialTypedAgainWithALeadingZero()
         Executa(Sub(locOrigem, locDestino, locTransito, locMateriais)
                     Using locMensagens As New Mensagens(DialogResult.No)
-                        Dim locTela = DirectCast(Telas.Abre("mnuTransfere"), Torravo.CM.frmTransferencia)
-                        Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(locOrigem), locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
-                                           locTela.txtnrDocumento, "", locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"),
-                                           locTela.mskcdAlmoxarifadoDestino, CStr(locDestino), locTela.trgMaterial)
+                        Dim locTela = AbreTransferencia(False, locOrigem, locDestino)
                         Dim locGrade = Telas.Grade(locTela, "trgMaterial")
                         Telas.Tecla(locGrade, Keys.Insert)
                         Telas.DigitaCelula(locGrade, 1, 1, CStr(locMateriais(0)))
@@ -252,27 +255,14 @@ Public Class TransferenciaTests
     <Fact>
     Public Sub TransfersTheWholeBalanceOfAClass()
         Executa(Sub(locOrigem, locDestino, locTransito, locMateriais)
-                    Dim locClasse As Integer = Telas.Proximo("Classificacao", "cdClasseReduzido")
-                    SULibrary.modSUSQL.supExecutaParametros("INSERT INTO Classificacao (cdClasseReduzido, cdClassificacao, dsClassificacao) VALUES (@p0, @p1, 'Classe de teste')", locClasse, "9" & locClasse)
+                    Dim locClasse As Integer = TransfereClasse(locOrigem, locDestino, locMateriais)
                     Try
-                        SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET cdClasseReduzido = @p0 WHERE cdMaterial IN (@p1, @p2)", locClasse, locMateriais(0), locMateriais(1))
-                        Using locMensagens As New Mensagens(DialogResult.No)
-                            Dim locTela = DirectCast(Telas.Abre("mnuTransfereGlobal"), Torravo.CM.frmTransferenciaGlobal)
-                            Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(locOrigem),
-                                               locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrDocumento, "",
-                                               locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.mskcdAlmoxarifadoDestino, CStr(locDestino),
-                                               locTela.mskcdClasseReduzido, CStr(locClasse), locTela.trgMaterial)
-                            Telas.Clica(locTela, "Grava")
-                            locTela.Close()
-                            Assert.Equal({"Transferência gravada sob número 1/" & Today.Year & "."}, locMensagens.Textos)
-                        End Using
                         Assert.Equal({locOrigem & "|" & locMateriais(0) & "|5|10", locOrigem & "|" & locMateriais(1) & "|5|10",
                                       locDestino & "|" & locMateriais(0) & "|6|10", locDestino & "|" & locMateriais(1) & "|6|10"},
                                      Cadastros.Linhas("SELECT cdAlmoxarifado, cdMaterial, cdOperacao, qtdeTransferida FROM Movimento WHERE cdOperacao IN (5, 6) AND cdAlmoxarifadoOrigem = @p0 ORDER BY 1, 2", locOrigem))
                         Assert.Equal({locDestino & "|" & locMateriais(0) & "|10", locDestino & "|" & locMateriais(1) & "|10"}, Saldos(locOrigem, locDestino, locTransito))
                     Finally
-                        SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET cdClasseReduzido = NULL WHERE cdClasseReduzido = @p0", locClasse)
-                        SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Classificacao WHERE cdClasseReduzido = @p0", locClasse)
+                        RemoveClasses(locClasse)
                     End Try
                 End Sub)
     End Sub
