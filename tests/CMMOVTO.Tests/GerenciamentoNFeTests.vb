@@ -40,16 +40,6 @@ Public Class GerenciamentoNFeTests
                                                 parNumero, parVerificacao, Today, parFornecedor)
     End Sub
 
-    ''' <summary>The lines of the report last shown (the printing stand-in's window), trimmed, runs of blanks made one; the window is closed. Empty when none is shown.</summary>
-    Private Shared Function Relatorio() As List(Of String)
-        Programa.ProcessaEventos()
-        Dim locJanela = System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().LastOrDefault(Function(f) f.Text.StartsWith("RELATORIO_"))
-        If locJanela Is Nothing Then Return New List(Of String)
-        Dim locTexto As String = locJanela.Controls.OfType(Of System.Windows.Forms.TextBox)().First().Text
-        locJanela.Close()
-        Return locTexto.Split({vbCrLf}, StringSplitOptions.None).Select(Function(l) Text.RegularExpressions.Regex.Replace(l.Trim(), " {2,}", " ")).ToList()
-    End Function
-
     <Fact>
     Public Sub DiscardsTwoNFeWithTheirReason()
         Programa.ComCadastros(Sub(locCadastros)
@@ -115,7 +105,7 @@ Public Class GerenciamentoNFeTests
                                           Telas.Clica(locTela, "Consulta")
                                           Dim locListadas = Telas.Celulas(Telas.Grade(locTela, "trgDocumentos")).Select(Function(l) l.Split("|"c)(3)).ToList()
                                           Telas.Clica(locTela, "Imprime")
-                                          Dim locLinhas = Relatorio()
+                                          Dim locLinhas = Impressos.Relatorio()
                                           locTela.Close()
                                           Assert.Empty(locMensagens.Textos)
                                           Assert.Equal({"601"}, locListadas)

@@ -114,11 +114,9 @@ Public Class InventarioTests
                                           locTela.msknrPaginaInicial.Text = "1"
                                           locTela.cmdImprimeOK.PerformClick()
                                           Programa.ProcessaEventos()
-                                          Dim locJanela As Form = Application.OpenForms.Cast(Of Form)().Last(Function(f) f.Text.StartsWith("RELATORIO_"))
-                                          Dim locTexto As String = locJanela.Controls.OfType(Of TextBox)().First().Text
-                                          locJanela.Close()
+                                          Dim locLinhas = Impressos.Relatorio()
                                           locTela.Close()
-                                          Assert.Contains(locDestino & " - Almoxarifado de teste", locTexto)
+                                          Assert.Contains(locLinhas, Function(l) l.Contains(locDestino & " - Almoxarifado de teste"))
                                       End Using
                                   Finally
                                       SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Inventario WHERE cdInventario = @p0", locInventario)
