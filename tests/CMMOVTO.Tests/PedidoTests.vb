@@ -22,21 +22,33 @@ Public Class PedidoTests
         Return locTela
     End Function
 
-    ''' <summary>Records, through the screen, an order of the storeroom's materials for the órgão (3, 4 ... of each, a new number); gives its number.</summary>
-    Friend Shared Function GravaPedido(parAlmox As Integer, parOrgao As Integer, parMateriais As Integer()) As String
+    ''' <summary>Records, through the screen, a new order of the storeroom with the items parDigita types (the number left blank); gives its number.</summary>
+    Private Shared Function Grava(parAlmox As Integer, parDigita As Action(Of Torravo.CM.frmPedido)) As String
         Using locMensagens As New Mensagens(DialogResult.No)
             Dim locTela = AbrePedido(parAlmox)
-            Cadastros.Digita(locTela, locTela.txtnrPedido, "", locTela.mskcdLocalReduzido)
-            For i As Integer = 0 To parMateriais.Length - 1
-                Cadastros.Preenche(locTela, locTela.mskcdLocalReduzido, CStr(parOrgao),
-                                   locTela.mskcdMaterial, CStr(parMateriais(i)), locTela.txtqtdePedida, CStr(3 + i),
-                                   locTela.mskcdLocalReduzido)
-            Next
+            parDigita(locTela)
             Telas.Clica(locTela, "Grava")
             Dim locNumero As String = Numero(locMensagens)
             locTela.Close()
             Return locNumero
         End Using
+    End Function
+
+    ''' <summary>Records, through the screen, an order of the storeroom's materials for the órgão (3, 4 ... of each, a new number); gives its number.</summary>
+    Friend Shared Function GravaPedido(parAlmox As Integer, parOrgao As Integer, parMateriais As Integer()) As String
+        Return Grava(parAlmox, Sub(locTela)
+                                   Cadastros.Digita(locTela, locTela.txtnrPedido, "", locTela.mskcdLocalReduzido)
+                                   For i As Integer = 0 To parMateriais.Length - 1
+                                       Cadastros.Preenche(locTela, locTela.mskcdLocalReduzido, CStr(parOrgao),
+                                                          locTela.mskcdMaterial, CStr(parMateriais(i)), locTela.txtqtdePedida, CStr(3 + i),
+                                                          locTela.mskcdLocalReduzido)
+                                   Next
+                               End Sub)
+    End Function
+
+    ''' <summary>Records, through the screen, an order of what the storeroom's requisition has pending, brought in by its number (a new number); gives its number.</summary>
+    Friend Shared Function GravaPedidoDaRequisicao(parAlmox As Integer, parRequisicao As String) As String
+        Return Grava(parAlmox, Sub(locTela) Cadastros.Preenche(locTela, locTela.txtnrPedido, "", locTela.txtnrRequisicao, parRequisicao, locTela.txtDsPrazo))
     End Function
 
     <Fact>

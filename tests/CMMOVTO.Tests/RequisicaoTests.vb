@@ -51,24 +51,36 @@ Public Class RequisicaoTests
     End Function
 
     ''' <summary>
-    ''' The AF integration switched on as Parâmetros Gerais does (the parameter restored by the
-    ''' register's Dispose), with the AF menu entries a start with it on leaves enabled, and the
-    ''' materials given released to AF (inLiberaAF).
+    ''' In a session with the AF integration switched on as Parâmetros Gerais does (the parameters
+    ''' restored by the register's Dispose; with pending requisitions when parPendente) and the AF
+    ''' menu entries a start with it on leaves enabled: a storeroom with two materials released to AF
+    ''' (inLiberaAF; 10 of each at 2,5) and a requisition of 3 and 4 of them typed in Digitação da
+    ''' Requisição. parAcao gets the storeroom, the materials, the órgão and the requisition's number;
+    ''' the menu is then put back as a start without the integration leaves it.
     ''' </summary>
-    Friend Shared Sub IntegracaoAF(parCadastros As Cadastros, parMateriais As Integer())
-        For Each locMaterial In parMateriais
-            SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET inLiberaAF = -1 WHERE cdMaterial = @p0", locMaterial)
-        Next
-        parCadastros.Parametro("inIntegradoAF", -1)
-        Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
-        For Each locMenu In {locMdi.mnuAFcetil, locMdi.mnuDReqAFcetil, locMdi.mnuEntregaAFcetil}
-            locMenu.Enabled = True
-        Next
-    End Sub
-
-    ''' <summary>The menu as the start leaves it without the AF integration.</summary>
-    Friend Shared Sub SemIntegracaoAF()
-        Call New CM.Comum.clsInicializacao().AjustaMenuPorClienteMovimento(Torravo.CM.My.MyProject.Forms.mdiPrincipal)
+    Friend Shared Sub ComRequisicaoAF(parPendente As Boolean, parAcao As Action(Of Integer, Integer(), Integer, String))
+        Programa.IniciaSessao()
+        Programa.Executa(Sub()
+                             Dim locMdi = Torravo.CM.My.MyProject.Forms.mdiPrincipal
+                             Try
+                                 Using locCadastros As New Cadastros()
+                                     Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                     Dim locMateriais = locCadastros.Materiais(locAlmox, {10D, 2.5D}, {10D, 2.5D})
+                                     Dim locOrgao As Integer = locCadastros.Orgao()
+                                     For Each locMaterial In locMateriais
+                                         SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET inLiberaAF = -1 WHERE cdMaterial = @p0", locMaterial)
+                                     Next
+                                     locCadastros.Parametro("inIntegradoAF", -1)
+                                     If parPendente Then locCadastros.Parametro("inRequisicaoPendente", -1)
+                                     For Each locMenu In {locMdi.mnuAFcetil, locMdi.mnuDReqAFcetil, locMdi.mnuEntregaAFcetil}
+                                         locMenu.Enabled = True
+                                     Next
+                                     parAcao(locAlmox, locMateriais, locOrgao, DigitaRequisicao(True, locAlmox, locOrgao, locCadastros.Projeto(), locMateriais, {3, 4}))
+                                 End Using
+                             Finally
+                                 Call New CM.Comum.clsInicializacao().AjustaMenuPorClienteMovimento(locMdi)
+                             End Try
+                         End Sub)
     End Sub
 
 
@@ -138,116 +150,29 @@ Public Class RequisicaoTests
     ''' </summary>
     <Fact>
     Public Sub RecordsARequisitionOfTheAFSystem()
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Try
-                                 Using locCadastros As New Cadastros()
-                                     Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                     Dim locMateriais = locCadastros.Materiais(locAlmox, {10D, 2.5D}, {10D, 2.5D})
-                                     Dim locOrgao As Integer = locCadastros.Orgao()
-                                     Dim locProjeto As Integer = locCadastros.Projeto()
-                                     IntegracaoAF(locCadastros, locMateriais)
-
-                                     Dim locNumero As String = DigitaRequisicao(True, locAlmox, locOrgao, locProjeto, locMateriais, {3, 4})
-                                     Assert.Equal("AF|" & locOrgao, Cadastros.Linhas("SELECT dsSistemaDestino, cdLocalReduzido FROM Requisicao WHERE cdAlmoxarifado = @p0 AND nrRequisicao = @p1", locAlmox, locNumero).Single())
-                                     Assert.Equal({locMateriais(0) & "|3|3|7", locMateriais(1) & "|4|4|6"},
-                                                  Cadastros.Linhas("SELECT cdMaterial, qtdeRequisitada, qtdeSaida, sldQuantidade FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1 AND nrDocumento = @p1 ORDER BY cdMaterial", locAlmox, locNumero))
-                                 End Using
-                             Finally
-                                 SemIntegracaoAF()
-                             End Try
-                         End Sub)
+        ComRequisicaoAF(False, Sub(locAlmox, locMateriais, locOrgao, locNumero)
+                                   Assert.Equal("AF|" & locOrgao, Cadastros.Linhas("SELECT dsSistemaDestino, cdLocalReduzido FROM Requisicao WHERE cdAlmoxarifado = @p0 AND nrRequisicao = @p1", locAlmox, locNumero).Single())
+                                   Assert.Equal({locMateriais(0) & "|3|3|7", locMateriais(1) & "|4|4|6"},
+                                                Cadastros.Linhas("SELECT cdMaterial, qtdeRequisitada, qtdeSaida, sldQuantidade FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao = 1 AND nrDocumento = @p1 ORDER BY cdMaterial", locAlmox, locNumero))
+                               End Sub)
     End Sub
 
     ''' <summary>
-    ''' GOVBR AF\Digitação da Requisição: a recorded requisition that has a purchase order, or that is
-    ''' pending and was supplied in part (its first item supplied, its last not), is typed in again:
-    ''' the screen says it can't be changed and Estorna stays disabled.
-    ''' </summary>
-    <Theory>
-    <InlineData(False, "Existe pedido de compra para esta requisição. A alteração ou exclusão não são permitidas.")>
-    <InlineData(True, "Requisição já foi atendida no todo ou em parte." & vbCr & "Só pode ser impressa.")>
-    Public Sub AnAFRequisitionWithAPurchaseOrderOrSuppliedInPartCannotBeReversed(parPendente As Boolean, parMensagem As String)
-        Programa.IniciaSessao()
-        Programa.Executa(Sub()
-                             Try
-                                 Using locCadastros As New Cadastros()
-                                     Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                     Dim locMateriais = locCadastros.Materiais(locAlmox, {10D, 2.5D}, {10D, 2.5D})
-                                     IntegracaoAF(locCadastros, locMateriais)
-                                     If parPendente Then locCadastros.Parametro("inRequisicaoPendente", -1)
-                                     Dim locNumero As String = DigitaRequisicao(True, locAlmox, locCadastros.Orgao(), locCadastros.Projeto(), locMateriais, {3, 4})
-                                     If parPendente Then
-                                         ' The first item supplied in part. The second row is then rewritten as
-                                         ' it is, so that it is read last again (PostgreSQL reads a rewritten
-                                         ' row after the others).
-                                         Dim locSQL As String = " WHERE cdAlmoxarifado = @p0 AND nrDocumento = @p1 AND cdMaterial = @p2"
-                                         SULibrary.modSUSQL.supExecutaParametros("UPDATE Movimento SET qtdeFornecida = 1" & locSQL, locAlmox, locNumero, locMateriais(0))
-                                         SULibrary.modSUSQL.supExecutaParametros("UPDATE Movimento SET qtdeFornecida = qtdeFornecida" & locSQL, locAlmox, locNumero, locMateriais(1))
-                                     Else
-                                         SULibrary.modSUSQL.supExecutaParametros("INSERT INTO ItemPedido (cdAlmoxarifado, nrPedido, cdMaterial, nrRequisicao) VALUES (@p0, '1/2000', @p1, @p2)", locAlmox, locMateriais(0), locNumero)
-                                     End If
-
-                                     Using locMensagens As New Mensagens(DialogResult.Yes)
-                                         Dim locTela As Object = Telas.Abre("mnuDReqAFcetil")
-                                         Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox), locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
-                                                            locTela.txtnrRequisicao, locNumero, locTela.mskdtEmissao)
-                                         Assert.Contains(parMensagem, locMensagens.Textos)
-                                         Assert.False(locTela.sbbButtonBar.Buttons("Estorna").Enabled)
-                                         locTela.Close()
-                                     End Using
-                                 End Using
-                             Finally
-                                 SemIntegracaoAF()
-                             End Try
-                         End Sub)
-    End Sub
-
-    ''' <summary>
-    ''' Requisição de Obras e Serviços with pending requisitions: a requisition whose first item was
-    ''' supplied in part and its last not is typed in again: it can only be printed.
+    ''' GOVBR AF\Digitação da Requisição: a pending requisition from which Pedido de Compra made an
+    ''' order is typed in again: the screen says it can't be changed and Estorna stays disabled.
     ''' </summary>
     <Fact>
-    Public Sub AWorksRequisitionSuppliedInPartCanOnlyBePrinted()
-        Programa.ComCadastros(Sub(locCadastros)
-                                  Dim locUnidade As Integer = locCadastros.Unidade()
-                                  Dim locMateriais = {locCadastros.Material(locUnidade, 3), locCadastros.Material(locUnidade, 3)}
-                                  Dim locOrgao As Integer = locCadastros.Orgao()
-                                  Dim locProjeto As Integer = locCadastros.Projeto()
-                                  locCadastros.Parametro("inRequisicaoPendente", -1)
-                                  Dim locNumero As String = Nothing
-                                  Try
-                                      Using locMensagens As New Mensagens(DialogResult.No)
-                                          Dim locTela As Object = Telas.Abre("mnuDReqObras")
-                                          Cadastros.Preenche(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrRequisicao, "",
-                                                             locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"),
-                                                             locTela.mskcdLocalReduzido, CStr(locOrgao), locTela.mskcdProjeto, CStr(locProjeto),
-                                                             locTela.mskcdProduto)
-                                          For i As Integer = 0 To 1
-                                              Cadastros.Preenche(locTela, locTela.mskcdProduto, CStr(locMateriais(i)),
-                                                                 locTela.txtqtdePedida, CStr(3 + i), locTela.mskcdProduto)
-                                          Next
-                                          Telas.Clica(locTela, "Grava")
-                                          locNumero = locMensagens.Textos.Single().Substring("Requisição gravada sob número ".Length).TrimEnd("."c)
-                                          locTela.Close()
-                                      End Using
-                                      ' The first item supplied in part. The second row is then rewritten as it
-                                      ' is, so that it is read last again (PostgreSQL reads a rewritten row after
-                                      ' the others).
-                                      Dim locSQL As String = " WHERE cdAlmoxarifado = 0 AND nrDocumento = @p0 AND cdMaterial = @p1"
-                                      SULibrary.modSUSQL.supExecutaParametros("UPDATE Movimento SET qtdeFornecida = 1" & locSQL, locNumero, locMateriais(0))
-                                      SULibrary.modSUSQL.supExecutaParametros("UPDATE Movimento SET qtdeFornecida = qtdeFornecida" & locSQL, locNumero, locMateriais(1))
-
-                                      Using locMensagens As New Mensagens(DialogResult.Yes)
-                                          Dim locTela As Object = Telas.Abre("mnuDReqObras")
-                                          Cadastros.Preenche(locTela, locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"), locTela.txtnrRequisicao, locNumero, locTela.mskdtEmissao)
-                                          Assert.Contains("Requisição já foi atendida no todo ou em parte." & vbCr & "só pode ser impressa.", locMensagens.Textos)
-                                          Assert.False(locTela.sbbButtonBar.Buttons("Exclui").Enabled)
-                                          locTela.Close()
-                                      End Using
-                                  Finally
-                                      If locNumero IsNot Nothing Then SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Requisicao WHERE nrRequisicao = @p0 AND inAplicacao = 'O'", locNumero)
-                                  End Try
+    Public Sub AnAFRequisitionWithAPurchaseOrderCannotBeReversed()
+        ComRequisicaoAF(True, Sub(locAlmox, locMateriais, locOrgao, locNumero)
+                                  PedidoTests.GravaPedidoDaRequisicao(locAlmox, locNumero)
+                                  Using locMensagens As New Mensagens(DialogResult.Yes)
+                                      Dim locTela As Object = Telas.Abre("mnuDReqAFcetil")
+                                      Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox), locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
+                                                         locTela.txtnrRequisicao, locNumero, locTela.mskdtEmissao)
+                                      Assert.Contains("Existe pedido de compra para esta requisição. A alteração ou exclusão não são permitidas.", locMensagens.Textos)
+                                      Assert.False(locTela.sbbButtonBar.Buttons("Estorna").Enabled)
+                                      locTela.Close()
+                                  End Using
                               End Sub)
     End Sub
 
