@@ -111,16 +111,25 @@ Public Class NotaCompraTests
                                   Dim locAlmox As Integer = locCadastros.Almoxarifado()
                                   Dim locMaterial As Integer = locCadastros.Materiais(locAlmox, {10, 2.5D})(0)
                                   Dim locFornecedor As Integer = locCadastros.Fornecedor()
-                                  ' Order 901 still has its 4 units to receive; order 902 was received whole.
-                                  For Each locPedido In {New Object() {"901", 0}, New Object() {"902", 4}}
-                                      SULibrary.modSUSQL.supExecutaParametros("INSERT INTO Pedido (cdAlmoxarifado, nrPedido, dtPedido, inAplicacao) VALUES (@p0, @p1, @p2, 'C')", locAlmox, locPedido(0), Today)
-                                      SULibrary.modSUSQL.supExecutaParametros("INSERT INTO ItemPedido (cdAlmoxarifado, nrPedido, cdMaterial, qtdePedida, qtdeRecebida) VALUES (@p0, @p1, @p2, 4, @p3)", locAlmox, locPedido(0), locMaterial, locPedido(1))
-                                  Next
+                                  ' Two orders of 3 units; nota 123, typed against the second, receives it whole.
+                                  Dim locOrgao As Integer = locCadastros.Orgao()
+                                  Dim locPedidos = {PedidoTests.GravaPedido(locAlmox, locOrgao, {locMaterial}), PedidoTests.GravaPedido(locAlmox, locOrgao, {locMaterial})}
+                                  Using locMensagens As New Mensagens()
+                                      Dim locNota = AbreNota(locAlmox, locFornecedor, "123")
+                                      Cadastros.Digita(locNota, locNota.txtnrPedido, locPedidos(1), locNota.chkCarregaItens)
+                                      ' Leaving the emptied number for the items' tab brings in the order's item (3 at 0,00); its price is typed.
+                                      Cadastros.Digita(locNota, locNota.txtnrPedido, "", locNota.chkCarregaItens)
+                                      Item(locNota, locMaterial, "3", "2,50")
+                                      Telas.Clica(locNota, "Grava")
+                                      locNota.Close()
+                                      Assert.Equal("Nota fiscal gravada sob número de ordem 0.", locMensagens.Textos.Last())
+                                  End Using
+                                  Assert.Equal({"3|3"}, Cadastros.Linhas("SELECT qtdePedida, qtdeRecebida FROM ItemPedido WHERE cdAlmoxarifado = @p0 AND nrPedido = @p1", locAlmox, locPedidos(1)))
 
                                   Using locMensagens As New Mensagens()
                                       Dim locTela = AbreNota(locAlmox, locFornecedor, "124")
-                                      Cadastros.Digita(locTela, locTela.txtnrPedido, "901", locTela.chkCarregaItens)
-                                      Cadastros.Digita(locTela, locTela.txtnrPedido, "902", locTela.chkCarregaItens)
+                                      Cadastros.Digita(locTela, locTela.txtnrPedido, locPedidos(0), locTela.chkCarregaItens)
+                                      Cadastros.Digita(locTela, locTela.txtnrPedido, locPedidos(1), locTela.chkCarregaItens)
                                       Dim locLinhas As Integer = locTela.trgPedido.Rows
                                       locTela.Close()
                                       Assert.Equal({"Pedido já atendido. Não pode ser reutilizado."}, locMensagens.Textos)
