@@ -51,6 +51,27 @@ Public Class PedidoTests
         Return Grava(parAlmox, Sub(locTela) Cadastros.Preenche(locTela, locTela.txtnrPedido, "", locTela.txtnrRequisicao, parRequisicao, locTela.txtDsPrazo))
     End Function
 
+    ''' <summary>
+    ''' Records, through the order screen of goods (parTipo 2) or of works and services (3), an order of
+    ''' the materials for the órgão in the management unit (3, 4 ... of each, a new number); gives its number.
+    ''' </summary>
+    Friend Shared Function GravaPedidoBensObras(parTipo As Integer, parUG As Integer, parOrgao As Integer, parMateriais As Integer()) As String
+        Using locMensagens As New Mensagens(DialogResult.No)
+            Dim locTela As Object = Telas.Abre(If(parTipo = 2, "mnuPedBens", "mnuPedObras"))
+            Cadastros.Preenche(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.txtnrPedido, "",
+                               locTela.mskcdUnidadeGestora, CStr(parUG), locTela.mskcdLocalReduzido)
+            For i As Integer = 0 To parMateriais.Length - 1
+                Cadastros.Preenche(locTela, locTela.mskcdLocalReduzido, CStr(parOrgao),
+                                   locTela.mskcdMaterial, CStr(parMateriais(i)), locTela.txtqtdePedida, CStr(3 + i),
+                                   locTela.mskcdLocalReduzido)
+            Next
+            Telas.Clica(locTela, "Grava")
+            Dim locNumero As String = Numero(locMensagens)
+            locTela.Close()
+            Return locNumero
+        End Using
+    End Function
+
     <Fact>
     Public Sub RecordsAnOrderOfConsumptionMaterials()
         Programa.ComCadastros(Sub(locCadastros)
@@ -79,19 +100,7 @@ Public Class PedidoTests
                                   Dim locOrgao As Integer = locCadastros.Orgao()
                                   Dim locNumero As String = Nothing
                                   Try
-                                      Using locMensagens As New Mensagens(DialogResult.No)
-                                          Dim locTela As Object = Telas.Abre(If(parTipo = 2, "mnuPedBens", "mnuPedObras"))
-                                          Cadastros.Preenche(locTela, locTela.mskdtEmissao, Today.ToString("dd/MM/yyyy"), locTela.txtnrPedido, "",
-                                                             locTela.mskcdUnidadeGestora, CStr(locUG), locTela.mskcdLocalReduzido)
-                                          For i As Integer = 0 To 1
-                                              Cadastros.Preenche(locTela, locTela.mskcdLocalReduzido, CStr(locOrgao),
-                                                                 locTela.mskcdMaterial, CStr(locMateriais(i)), locTela.txtqtdePedida, CStr(3 + i),
-                                                                 locTela.mskcdLocalReduzido)
-                                          Next
-                                          Telas.Clica(locTela, "Grava")
-                                          locNumero = Numero(locMensagens)
-                                          locTela.Close()
-                                      End Using
+                                      locNumero = GravaPedidoBensObras(parTipo, locUG, locOrgao, locMateriais)
 
                                       Assert.Equal(parAplicacao & "|" & Today.ToString("dd/MM/yyyy"), Cadastros.Linhas("SELECT inAplicacao, dtPedido FROM Pedido WHERE nrPedido = @p0 AND inAplicacao = @p1", locNumero, parAplicacao).Single())
                                       Assert.Equal({locMateriais(0) & "|3|" & locOrgao, locMateriais(1) & "|4|" & locOrgao},

@@ -16,6 +16,11 @@ Public Class RecepcaoBensTests
         Return locTela
     End Function
 
+    ''' <summary>The management unit of a new storeroom (Cadastros.Almoxarifado).</summary>
+    Friend Shared Function UG(parCadastros As Cadastros) As Integer
+        Return CInt(Telas.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", parCadastros.Almoxarifado()))
+    End Function
+
     ''' <summary>
     ''' Types an item (material, quantity, unit price, and the IPI percentage and discount mark when
     ''' given) into a receipt screen of goods or works and leaves its last field, which adds it to the grid.
@@ -33,33 +38,37 @@ Public Class RecepcaoBensTests
 
     ''' <summary>
     ''' Records, through a receipt screen of goods or works (parAbre: opened with its header typed
-    ''' for the supplier given), two materials of parTipo (4 × 300,00 and 2 × 500,00; no discount, IPI,
-    ''' freight nor expenses: 2200,00) without a message, and reads back the nota (parNota, of
-    ''' application parAplicacao) and one receipt movement (operation parOperacao) per item, both
-    ''' outside any storeroom (storeroom 0).
+    ''' for the supplier given), two materials of parTipo (4 × 300,00 and 2 × 500,00; no discount,
+    ''' freight nor expenses; with parComIPI the first at 0,5% IPI: the screen computes 6,00) without a
+    ''' message, and reads back the nota (parNota, of application parAplicacao: 2200,00, or 2206,00)
+    ''' and one receipt movement (operation parOperacao) per item, both outside any storeroom
+    ''' (storeroom 0); with the IPI, the first item's cost takes its share (300 + 300 / 1200 × 6).
     ''' </summary>
-    Friend Shared Sub Recebe(parCadastros As Cadastros, parMensagens As Mensagens, parTipo As Integer, parNota As String, parAplicacao As String, parOperacao As Integer, parAbre As Func(Of Integer, Object))
+    Friend Shared Sub Recebe(parCadastros As Cadastros, parMensagens As Mensagens, parTipo As Integer, parNota As String, parAplicacao As String, parOperacao As Integer, parAbre As Func(Of Integer, Object),
+                             Optional parComIPI As Boolean = False)
         Dim locUnidade As Integer = parCadastros.Unidade()
         Dim locMaterial1 As Integer = parCadastros.Material(locUnidade, parTipo)
         Dim locMaterial2 As Integer = parCadastros.Material(locUnidade, parTipo)
         Dim locFornecedor As Integer = parCadastros.Fornecedor()
         Dim locTela = parAbre(locFornecedor)
-        Item(locTela, locMaterial1, "4", "300,00")
+        Item(locTela, locMaterial1, "4", "300,00", If(parComIPI, "0,5", Nothing))
         Item(locTela, locMaterial2, "2", "500,00")
         ' Each line: code, name, unit, commitment, quantity, unit price, total, IPI %, discount.
-        Assert.Equal({locMaterial1 & "|Material de teste " & locMaterial1 & "|UT||4,0000|300,0000|1200,00|0,00|N",
+        Assert.Equal({locMaterial1 & "|Material de teste " & locMaterial1 & "|UT||4,0000|300,0000|1200,00|" & If(parComIPI, "0,50", "0,00") & "|N",
                       locMaterial2 & "|Material de teste " & locMaterial2 & "|UT||2,0000|500,0000|1000,00|0,00|N"}, Telas.Celulas(Telas.Grade(locTela, "trgMaterial", False)))
-        ' The totals' tab: no discount, IPI, freight nor expenses.
+        ' The totals' tab: the IPI computed, no discount, freight nor expenses.
+        Dim locIPI As String = If(parComIPI, "6,00", "0,00")
+        Assert.Equal(locIPI, locTela.txtvlIPI.Text)
         For Each locCampo In {locTela.txtvlDesconto, locTela.txtvlIPI, locTela.txtvlFrete, locTela.txtvlDespesa}
-            Cadastros.Digita(locTela, locCampo, "0", locTela.txtvlTotalNota)
+            Cadastros.Digita(locTela, locCampo, If(locCampo Is locTela.txtvlIPI, locIPI, "0"), locTela.txtvlTotalNota)
         Next
-        Assert.Equal("2200,00", locTela.txtvlTotalNota.Text)
+        Assert.Equal(If(parComIPI, "2206,00", "2200,00"), locTela.txtvlTotalNota.Text)
         Telas.Clica(locTela, "Grava")
         Assert.Empty(parMensagens.Textos)
         locTela.Close()
 
-        Assert.Equal({"0|" & parNota & "|" & parAplicacao & "|2200"}, Cadastros.Linhas("SELECT cdAlmoxarifado, nrNota, inAplicacao, vlTotalNota FROM NotaFiscal WHERE cdFornecedor = @p0", locFornecedor))
-        Assert.Equal({locMaterial1 & "|0|" & parOperacao & "|4|300", locMaterial2 & "|0|" & parOperacao & "|2|500"},
+        Assert.Equal({"0|" & parNota & "|" & parAplicacao & "|" & If(parComIPI, "2206", "2200")}, Cadastros.Linhas("SELECT cdAlmoxarifado, nrNota, inAplicacao, vlTotalNota FROM NotaFiscal WHERE cdFornecedor = @p0", locFornecedor))
+        Assert.Equal({locMaterial1 & "|0|" & parOperacao & "|4|" & If(parComIPI, "301.5", "300"), locMaterial2 & "|0|" & parOperacao & "|2|500"},
                      Cadastros.Linhas("SELECT cdMaterial, cdAlmoxarifado, cdOperacao, qtdeEntrada, vlCustoItem FROM Movimento WHERE cdFornecedor = @p0 ORDER BY cdMaterial", locFornecedor))
     End Sub
 
@@ -85,35 +94,6 @@ Public Class RecepcaoBensTests
         Assert.Equal("O campo ""Quantidade:"" deve ser preenchido com um valor numérico diferente de zero.", parMensagens.Textos.First())
         locTela.Close()
         Assert.Equal(0, CInt(Telas.Valor("SELECT COUNT(*) FROM NotaFiscal WHERE cdFornecedor = @p0", locFornecedor)))
-    End Sub
-
-    ''' <summary>
-    ''' A receipt screen of goods or works (parAbre, for the supplier given) with two materials of
-    ''' parTipo (4 × 300,00 at 0,5% IPI and 2 × 500,00): the IPI the screen computes (6,00) is accepted
-    ''' without a message, and the first item's cost takes its IPI share (300 + 300 / 1200 × 6).
-    ''' </summary>
-    Friend Shared Sub RecebeComIPI(parCadastros As Cadastros, parMensagens As Mensagens, parTipo As Integer, parOperacao As Integer, parAbre As Func(Of Integer, Object))
-        Dim locUnidade As Integer = parCadastros.Unidade()
-        Dim locMaterial1 As Integer = parCadastros.Material(locUnidade, parTipo)
-        Dim locMaterial2 As Integer = parCadastros.Material(locUnidade, parTipo)
-        Dim locFornecedor As Integer = parCadastros.Fornecedor()
-        Dim locTela = parAbre(locFornecedor)
-        Try
-            Item(locTela, locMaterial1, "4", "300,00", "0,5")
-            Item(locTela, locMaterial2, "2", "500,00")
-            Assert.Equal("6,00", locTela.txtvlIPI.Text)
-            For Each locCampo In {locTela.txtvlDesconto, locTela.txtvlIPI, locTela.txtvlFrete, locTela.txtvlDespesa}
-                Cadastros.Digita(locTela, locCampo, locCampo.Text, locTela.txtvlTotalNota)
-            Next
-            Assert.Equal("2206,00", locTela.txtvlTotalNota.Text)
-            Telas.Clica(locTela, "Grava")
-            Assert.Empty(parMensagens.Textos)
-        Finally
-            locTela.Close()
-        End Try
-
-        Assert.Equal({locMaterial1 & "|" & parOperacao & "|301.5", locMaterial2 & "|" & parOperacao & "|500"},
-                     Cadastros.Linhas("SELECT cdMaterial, cdOperacao, vlCustoItem FROM Movimento WHERE cdFornecedor = @p0 ORDER BY cdMaterial", locFornecedor))
     End Sub
 
     ''' <summary>
@@ -147,9 +127,8 @@ Public Class RecepcaoBensTests
     Public Sub AcceptsAFractionalIPIWithItsShareOfTheCost()
         Programa.ComCadastros(Sub(locCadastros)
                                   Using locMensagens As New Mensagens()
-                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                      Dim locUG As Integer = CInt(Telas.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmox))
-                                      RecebeComIPI(locCadastros, locMensagens, 2, 12, Function(f) Abre(locUG, f))
+                                      Dim locUG As Integer = UG(locCadastros)
+                                      Recebe(locCadastros, locMensagens, 2, "88", "B", 12, Function(f) Abre(locUG, f), True)
                                   End Using
                               End Sub)
     End Sub
@@ -158,8 +137,7 @@ Public Class RecepcaoBensTests
     Public Sub RefusesADiscountAboveItsBaseAndKeepsTheRoundingOfTheProductTotal()
         Programa.ComCadastros(Sub(locCadastros)
                                   Using locMensagens As New Mensagens()
-                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                      Dim locUG As Integer = CInt(Telas.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmox))
+                                      Dim locUG As Integer = UG(locCadastros)
                                       Totais(locCadastros, locMensagens, 2, Function(f) Abre(locUG, f))
                                   End Using
                               End Sub)
@@ -169,8 +147,7 @@ Public Class RecepcaoBensTests
     Public Sub LeavesAnEmptyMaterialCodeWithoutAnError()
         Programa.ComCadastros(Sub(locCadastros)
                                   Using locMensagens As New Mensagens()
-                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                      Dim locUG As Integer = CInt(Telas.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmox))
+                                      Dim locUG As Integer = UG(locCadastros)
                                       Dim locTela = Abre(locUG, locCadastros.Fornecedor())
                                       Try
                                           Cadastros.Digita(locTela, locTela.mskcdMaterial, "", locTela.txtsgUnidade)
@@ -183,30 +160,42 @@ Public Class RecepcaoBensTests
     End Sub
 
     ''' <summary>
-    ''' On a receipt screen of goods or works (parAbre, for the supplier given), an order of parTipo
-    ''' (application parAplicacao) with an item still pending is listed in the order grid; a second one
-    ''' whose items were all received is refused as already served.
+    ''' Two orders of a material of parTipo (3 units each) recorded in the management unit parUG by the
+    ''' order screen of goods or works; the second served in full by a receipt (parAbre, for the supplier
+    ''' given) typed against it. On another receipt the first order is listed in the order grid, and
+    ''' the second is then refused as already served.
     ''' </summary>
-    Friend Shared Sub RecusaPedidoAtendido(parCadastros As Cadastros, parMensagens As Mensagens, parTipo As Integer, parAplicacao As String, parAbre As Func(Of Integer, Object))
-        Dim locUnidade As Integer = parCadastros.Unidade()
-        Dim locFornecedor As Integer = parCadastros.Fornecedor()
-        Dim locPedidos = {locFornecedor & "1/" & Today.Year, locFornecedor & "2/" & Today.Year}
+    Friend Shared Sub RecusaPedidoAtendido(parCadastros As Cadastros, parTipo As Integer, parUG As Integer, parAbre As Func(Of Integer, Object))
+        Dim locMaterial As Integer = parCadastros.Material(parCadastros.Unidade(), parTipo)
+        Dim locOrgao As Integer = parCadastros.Orgao()
+        Dim locPedidos = {PedidoTests.GravaPedidoBensObras(parTipo, parUG, locOrgao, {locMaterial}), PedidoTests.GravaPedidoBensObras(parTipo, parUG, locOrgao, {locMaterial})}
         Try
-            For i As Integer = 0 To 1
-                SULibrary.modSUSQL.supExecutaParametros("INSERT INTO Pedido (cdAlmoxarifado, nrPedido, dtPedido, inAplicacao) VALUES (0, @p0, @p1, @p2)", locPedidos(i), Today, parAplicacao)
-                SULibrary.modSUSQL.supExecutaParametros("INSERT INTO ItemPedido (cdAlmoxarifado, nrPedido, cdMaterial, qtdePedida, qtdeRecebida, nrRequisicao) VALUES (0, @p0, @p1, 5, @p2, '')",
-                                                        locPedidos(i), parCadastros.Material(locUnidade, parTipo), 5 * i)
-            Next
-            Dim locTela = parAbre(locFornecedor)
-            Try
-                Cadastros.Digita(locTela, locTela.txtnrPedido, locPedidos(0), locTela.mskdtEmissao)
-                Assert.Empty(parMensagens.Textos)
-                Assert.Equal(1, locTela.trgPedido.Rows)
+            Using locMensagens As New Mensagens()
+                ' The order typed with its box "carrega itens" unticked; its item is typed on the items' tab, at 300,00.
+                Dim locTela = parAbre(parCadastros.Fornecedor())
+                locTela.chkCarregaItens.Value = 0
                 Cadastros.Digita(locTela, locTela.txtnrPedido, locPedidos(1), locTela.mskdtEmissao)
-                Assert.Equal({"Pedido já atendido. Não pode ser reutilizado."}, parMensagens.Textos)
-            Finally
+                Cadastros.Digita(locTela, locTela.txtnrPedido, "", locTela.mskdtEmissao)
+                Item(locTela, locMaterial, "3", "300,00")
+                For Each locCampo In {locTela.txtvlDesconto, locTela.txtvlIPI, locTela.txtvlFrete, locTela.txtvlDespesa}
+                    Cadastros.Digita(locTela, locCampo, "0", locTela.txtvlTotalNota)
+                Next
+                Telas.Clica(locTela, "Grava")
                 locTela.Close()
-            End Try
+                Assert.Empty(locMensagens.Textos)
+                Assert.Equal({"3|3"}, Cadastros.Linhas("SELECT qtdePedida, qtdeRecebida FROM ItemPedido WHERE cdAlmoxarifado = 0 AND nrPedido = @p0", locPedidos(1)))
+
+                locTela = parAbre(parCadastros.Fornecedor())
+                Try
+                    Cadastros.Digita(locTela, locTela.txtnrPedido, locPedidos(0), locTela.mskdtEmissao)
+                    Assert.Empty(locMensagens.Textos)
+                    Assert.Equal(1, locTela.trgPedido.Rows)
+                    Cadastros.Digita(locTela, locTela.txtnrPedido, locPedidos(1), locTela.mskdtEmissao)
+                    Assert.Equal({"Pedido já atendido. Não pode ser reutilizado."}, locMensagens.Textos)
+                Finally
+                    locTela.Close()
+                End Try
+            End Using
         Finally
             ' These orders are not a storeroom's: they go by their number.
             SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Pedido WHERE cdAlmoxarifado = 0 AND nrPedido IN (@p0, @p1)", locPedidos(0), locPedidos(1))
@@ -216,11 +205,8 @@ Public Class RecepcaoBensTests
     <Fact>
     Public Sub RefusesAnOrderAlreadyServedAfterAnotherOrder()
         Programa.ComCadastros(Sub(locCadastros)
-                                  Using locMensagens As New Mensagens()
-                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                      Dim locUG As Integer = CInt(Telas.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmox))
-                                      RecusaPedidoAtendido(locCadastros, locMensagens, 2, "B", Function(f) Abre(locUG, f))
-                                  End Using
+                                  Dim locUG As Integer = UG(locCadastros)
+                                  RecusaPedidoAtendido(locCadastros, 2, locUG, Function(f) Abre(locUG, f))
                               End Sub)
     End Sub
 
@@ -228,8 +214,7 @@ Public Class RecepcaoBensTests
     Public Sub RecordsTheReceiptOfTwoGoods()
         Programa.ComCadastros(Sub(locCadastros)
                                   Using locMensagens As New Mensagens()
-                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                      Dim locUG As Integer = CInt(Telas.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmox))
+                                      Dim locUG As Integer = UG(locCadastros)
                                       Recebe(locCadastros, locMensagens, 2, "88", "B", 12, Function(f) Abre(locUG, f))
                                   End Using
                               End Sub)
@@ -239,8 +224,7 @@ Public Class RecepcaoBensTests
     Public Sub RefusesAnUnknownSupplierAConsumptionMaterialAndAZeroQuantity()
         Programa.ComCadastros(Sub(locCadastros)
                                   Using locMensagens As New Mensagens()
-                                      Dim locAlmox As Integer = locCadastros.Almoxarifado()
-                                      Dim locUG As Integer = CInt(Telas.Valor("SELECT cdUnidadeGestora FROM Almoxarifado WHERE cdAlmoxarifado = @p0", locAlmox))
+                                      Dim locUG As Integer = UG(locCadastros)
                                       Recusa(locCadastros, locMensagens, 2, "Produto não cadastrado ou não é Bem Patrimonial.", Function(f) Abre(locUG, f))
                                   End Using
                               End Sub)

@@ -29,7 +29,7 @@ Public Class RecepcaoObrasTests
     Public Sub AcceptsAFractionalIPIWithItsShareOfTheCost()
         Programa.ComCadastros(Sub(locCadastros)
                                   Using locMensagens As New Mensagens()
-                                      RecepcaoBensTests.RecebeComIPI(locCadastros, locMensagens, 3, 13, AddressOf Abre)
+                                      RecepcaoBensTests.Recebe(locCadastros, locMensagens, 3, "99", "O", 13, AddressOf Abre, True)
                                   End Using
                               End Sub)
     End Sub
@@ -46,9 +46,7 @@ Public Class RecepcaoObrasTests
     <Fact>
     Public Sub RefusesAnOrderAlreadyServedAfterAnotherOrder()
         Programa.ComCadastros(Sub(locCadastros)
-                                  Using locMensagens As New Mensagens()
-                                      RecepcaoBensTests.RecusaPedidoAtendido(locCadastros, locMensagens, 3, "O", AddressOf Abre)
-                                  End Using
+                                  RecepcaoBensTests.RecusaPedidoAtendido(locCadastros, 3, RecepcaoBensTests.UG(locCadastros), AddressOf Abre)
                               End Sub)
     End Sub
 
