@@ -138,22 +138,40 @@ Public Class NotaCompraTests
                               End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Answers the lots' dialog (frmMaterialVencimento, shown modal for a material under lot control
+    ''' without place control) that parAbre opens: the lot, its validity and quantity typed, and Grava
+    ''' pressed from the keyboard (the mouse would leave the emptied lot field first, which an exit
+    ''' refuses with "Lote não cadastrado para este material.").
+    ''' </summary>
+    Private Shared Sub Lote(parAbre As Action, parLote As String, parValidade As Date, parQtde As String)
+        Programa.NaTelaModal(Of Torravo.CM.frmMaterialVencimento)(parAbre,
+                                                                  Sub(locDialogo)
+                                                                      Cadastros.Preenche(locDialogo, locDialogo.mskLote, parLote, locDialogo.mskdtValidade, parValidade.ToString("dd/MM/yyyy"),
+                                                                                         locDialogo.txtqtdeMaterial, parQtde, locDialogo.mskLote)
+                                                                      locDialogo.sbbButtonBar.Buttons("Grava").PerformClick()
+                                                                  End Sub)
+    End Sub
+
     <Fact>
     Public Sub RefusesToChangeAnItemWhoseLotARequisitionTookOut()
         Programa.ComCadastros(Sub(locCadastros)
                                   Dim locAlmox As Integer = locCadastros.Almoxarifado()
                                   Dim locMateriais = locCadastros.Materiais(locAlmox, {10, 2.5D}, {})
                                   Dim locFornecedor As Integer = locCadastros.Fornecedor()
-                                  GravaNota(locCadastros, locAlmox, locFornecedor, "123", locMateriais(0), locMateriais(1))
-
-                                  ' The first material comes under lot control: the lot L1 it brought in with the
-                                  ' nota went out in part by a requisition (operation 1, which names no supplier).
-                                  SULibrary.modSUSQL.supExecutaParametros("UPDATE Produto SET inControleVencimento = -1 WHERE cdMaterial = @p0", locMateriais(0))
-                                  SULibrary.modSUSQL.supExecutaParametros("INSERT INTO Movimento (nrLancamento, cdAlmoxarifado, cdMaterial, cdOperacao, nrDocumento, cdFornecedor, dtMovimento, qtdeSaida, sldQuantidade)" &
-                                                                          " VALUES (@p0, @p1, @p2, 1, 'R1', 0, @p3, 1, 0)", Telas.Proximo("Movimento", "nrLancamento"), locAlmox, locMateriais(0), Today)
-                                  SULibrary.modSUSQL.supExecutaParametros("INSERT INTO MovimentoVencimento (cdAlmoxarifado, cdMaterial, nrLote, dtValidade, sldQuantidade, nrLancamento, dtMovimento, qtdeMovimentada, cdOperacao)" &
-                                                                          " SELECT cdAlmoxarifado, cdMaterial, 'L1', @p2, 1, nrLancamento, dtMovimento, 1, cdOperacao FROM Movimento" &
-                                                                          " WHERE cdAlmoxarifado = @p0 AND cdMaterial = @p1 AND cdOperacao IN (1, 7)", locAlmox, locMateriais(0), Today.AddYears(1))
+                                  ' The first material is under lot control (its opening balance in lot L0); nota 123
+                                  ' brings in its 4 units as lot L1, and a requisition takes 1 of L1 out.
+                                  locCadastros.Lote(locAlmox, locMateriais(0), "L0", Today.AddYears(2), 10)
+                                  Using locMensagens As New Mensagens()
+                                      Dim locNota = AbreNota(locAlmox, locFornecedor, "123")
+                                      Lote(Sub() Item(locNota, locMateriais(0), "4", "3,00"), "L1", Today.AddYears(1), "4")
+                                      Item(locNota, locMateriais(1), "2", "5,00")
+                                      Telas.Clica(locNota, "Grava")
+                                      locNota.Close()
+                                      Assert.Equal({"Nota fiscal gravada sob número de ordem 0."}, locMensagens.Textos)
+                                  End Using
+                                  Lote(Sub() RequisicaoTests.DigitaRequisicao(False, locAlmox, locCadastros.Orgao(), locCadastros.Projeto(), {locMateriais(0)}, {1}), "L1", Today.AddYears(1), "1")
+                                  Assert.Equal({"L0|10", "L1|3"}, Cadastros.Linhas("SELECT nrLote, sldQuantidade FROM MaterialVencimento WHERE cdAlmoxarifado = @p0 AND cdMaterial = @p1 ORDER BY nrLote", locAlmox, locMateriais(0)))
 
                                   Using locMensagens As New Mensagens()
                                       Dim locTela = AbreNota(locAlmox, locFornecedor, "123")
