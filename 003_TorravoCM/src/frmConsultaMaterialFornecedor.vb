@@ -63,7 +63,7 @@ Partial Friend Class frmConsultaMaterialFornecedor
         Controlador.frmConsultaMaterialFornecedor_Unload(value)
     End Sub
 
-    Private Sub frmConsultaMaterialFornecedor_Paint()
+    Private Sub frmConsultaMaterialFornecedor_Paint() Handles MyBase.Paint
         Controlador.Form_Paint()
     End Sub
 #End Region

@@ -111,7 +111,7 @@ Partial Friend Class frmConsultaSaldoAlmoxarifado1
 	End Sub
 	
 	
-	Private Sub frmConsultaSaldoAlmoxarifado1_Paint()
+	Private Sub frmConsultaSaldoAlmoxarifado1_Paint() Handles MyBase.Paint
 		Controlador.frmConsultaSaldoAlmoxarifado1_Paint()
 	End Sub
 

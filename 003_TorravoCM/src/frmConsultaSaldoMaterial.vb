@@ -110,7 +110,7 @@ Partial Friend Class frmConsultaSaldoMaterial
         Controlador.txtcdClassificacao_Leave()
     End Sub
 
-    Private Sub frmConsultaSaldoMaterial_Paint()
+    Private Sub frmConsultaSaldoMaterial_Paint() Handles MyBase.Paint
         Controlador.Form_Paint()
     End Sub
 

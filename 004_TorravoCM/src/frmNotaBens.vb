@@ -310,7 +310,7 @@ Partial Friend Class frmNotaBens
         Me.Controlador.cmdCadFornecedor_Click()
     End Sub
 
-    Private Sub frmNotaBens_Paint()
+    Private Sub frmNotaBens_Paint() Handles MyBase.Paint
         Controlador.Form_Paint()
     End Sub
 
