@@ -106,7 +106,7 @@ Friend Module modFUNCOES
         strNomeArquivo = ""
         funArquivoBancoDadosLer = ""
 
-        If CBool(Not supCreateRecordset(parSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Snapshot, glbPlataforma, rstDados)) Then
+        If Not supCreateRecordset(parSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Snapshot, glbPlataforma, rstDados) Then
             Exit Function
         End If
 
@@ -137,7 +137,7 @@ Friend Module modFUNCOES
         lngLenBlob = rstDados(parCampo).FieldSize
         ' Example: 40000 bytes give 2 full blocks and a rest of 7232; the loop runs three times
         ' and the last read takes 7232 bytes from offset 32768.
-        lngQtosBlocos = CInt(lngLenBlob \ lngLenBloco)
+        lngQtosBlocos = lngLenBlob \ lngLenBloco
         lngResto = CShort(lngLenBlob Mod lngLenBloco)
 
         'Pega um pedaço de 16384 bytes do campo blob de cada
@@ -151,7 +151,7 @@ Friend Module modFUNCOES
                 lngLenChunk = lngResto
             End If
 
-            arrParcela = CType(rstDados(parCampo).GetChunk(lngX * lngLenBloco, lngLenChunk), Byte())
+            arrParcela = rstDados(parCampo).GetChunk(lngX * lngLenBloco, lngLenChunk)
             ''grava uma parcela do campo blob no arquivo de disco
             'Grava a parcela retornada de GetChunk
             VB6FileMethods.FilePut6(lngArq, arrParcela)
