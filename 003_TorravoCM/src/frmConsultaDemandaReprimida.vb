@@ -106,9 +106,9 @@ Friend Class frmConsultaDemandaReprimida
         Me.picConsulta.Left = 60
         Me.picConsulta.Top = 700
 
-        Me.picCriterios.BorderStyle = 0
-        Me.picMaterial.BorderStyle = 0
-        Me.picClassificacao.BorderStyle = 0
+        Me.picCriterios.BorderStyle = VBLibrary.VB6BorderStyleConstants.vbBSNone
+        Me.picMaterial.BorderStyle = VBLibrary.VB6BorderStyleConstants.vbBSNone
+        Me.picClassificacao.BorderStyle = VBLibrary.VB6BorderStyleConstants.vbBSNone
 
         ' Position and borders are set before the controller's load logic runs.
         Controlador.Form_Load()

@@ -50,11 +50,11 @@ Partial Class frmConsultaTransferencia
 
         ' The busy pointer stays up for the whole query and is set back only after the controller
         ' returns.
-        Me.MousePointer = 11 'vbHourGlass
+        Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
         Controlador.sbbButtonBar_Consulta()
 
-        Me.MousePointer = 0 'vbDefault
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
     End Sub
     Private Sub mskcdAlmoxarifadoDestino_ClickButton() Handles mskcdAlmoxarifadoDestino.ButtonClick
@@ -91,22 +91,22 @@ Partial Class frmConsultaTransferencia
         Controlador.MskDtInicio_Leave()
     End Sub
     Private Sub trgItemTransferencia_Click() Handles trgItemTransferencia.Click
-        Me.MousePointer = 11 'vbHourGlass
+        Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
         Controlador.trgItemTransferencia_Click()
 
-        Me.MousePointer = 0 'vbDefault
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
     End Sub
     Private Sub trgItemTransferencia_DblClick() Handles trgItemTransferencia.DblClick
         Controlador.trgItemTransferencia_DblClick()
     End Sub
     Private Sub trgTransferencia_Click() Handles trgTransferencia.Click
         ' The same busy pointer covers loading the chosen transfer.
-        Me.MousePointer = 11 'vbHourGlass
+        Me.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
         Controlador.trgTransferencia_Click()
 
-        Me.MousePointer = 0 'vbDefault
+        Me.MousePointer = VBRUN.MousePointerConstants.vbDefault
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
