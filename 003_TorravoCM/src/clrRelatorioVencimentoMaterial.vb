@@ -267,7 +267,7 @@ Public Class clrRelatorioVencimentoMaterial
             End If
             glbSQL &= " MaterialVencimento.dtValidade, MaterialVencimento.nrLote "
 
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, Rst) Then
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, Rst) Then
                 Exit Sub
             End If
 

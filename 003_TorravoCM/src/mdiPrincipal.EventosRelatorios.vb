@@ -322,7 +322,7 @@ Partial Class mdiPrincipal
                         If glbPlataforma = 2 Then
                             ' Running the query is what keeps the connection in use; the result
                             ' gates nothing.
-                            If supCreateRecordset("SELECT @@VERSION", 0, glbDatabase, glbDataBaseODBC, 4, glbPlataforma) Then
+                            If supCreateRecordset("SELECT @@VERSION", 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then
                             End If
                         ElseIf glbPlataforma = 3 Then
                             ' Both ODBC connections are queried so that neither one sits idle.
