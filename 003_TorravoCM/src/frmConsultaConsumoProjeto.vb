@@ -121,37 +121,35 @@ Partial Friend Class frmConsultaConsumoProjeto
     End Sub
 
     Public Function CriaAssociaControlador() As clrConsultaConsumoProjeto Implements SULibrary.ISUFormControlado(Of clrConsultaConsumoProjeto).CriaAssociaControlador
-        ' This local shadows the Controlador property, so the lines below set fields on the new
-        ' object and never re-enter the lazy getter.
-        Dim Controlador As New clrConsultaConsumoProjeto(Me)
+        Dim locControlador As New clrConsultaConsumoProjeto(Me)
 
         ' Each field gets the control reference as it is now, so this must run after the designer
         ' has created the controls. A control that is still Nothing here stays Nothing in the
         ' controller.
-        Controlador.mskcdProjeto = Me.mskcdProjeto
-        Controlador.mskcdMaterial = Me.mskcdMaterial
-        Controlador.mskdtInicio = Me.mskdtInicio
-        Controlador.mskdtFim = Me.mskdtFim
-        Controlador.mskcdClasseReduzido = Me.mskcdClasseReduzido
-        Controlador.trgProjetoMaterial = Me.trgProjetoMaterial
-        Controlador.trgProjetoClasse = Me.trgProjetoClasse
-        Controlador.picConsulta = Me.picConsulta
-        Controlador.picCriterios = Me.picCriterios
-        Controlador.picMaterial = Me.picMaterial
-        Controlador.picClassificacao = Me.picClassificacao
-        Controlador.sbbButtonBar = Me.sbbButtonBar
-        Controlador.lbldsProjeto = Me.lbldsProjeto
-        Controlador.lbldaMaterial = Me.lbldaMaterial
-        Controlador.lbldsClassificacao = Me.lbldsClassificacao
-        Controlador.chkTipoProduto0 = Me.chkTipoProduto0
-        Controlador.chkTipoProduto1 = Me.chkTipoProduto1
-        Controlador.chkTipoProduto2 = Me.chkTipoProduto2
-        Controlador.optTipoValores0 = Me.optTipoValores0
-        Controlador.optTipoValores1 = Me.optTipoValores1
-        Controlador.optOrdemMaterial0 = Me.optOrdemMaterial0
-        Controlador.optOrdemMaterial1 = Me.optOrdemMaterial1
+        locControlador.mskcdProjeto = Me.mskcdProjeto
+        locControlador.mskcdMaterial = Me.mskcdMaterial
+        locControlador.mskdtInicio = Me.mskdtInicio
+        locControlador.mskdtFim = Me.mskdtFim
+        locControlador.mskcdClasseReduzido = Me.mskcdClasseReduzido
+        locControlador.trgProjetoMaterial = Me.trgProjetoMaterial
+        locControlador.trgProjetoClasse = Me.trgProjetoClasse
+        locControlador.picConsulta = Me.picConsulta
+        locControlador.picCriterios = Me.picCriterios
+        locControlador.picMaterial = Me.picMaterial
+        locControlador.picClassificacao = Me.picClassificacao
+        locControlador.sbbButtonBar = Me.sbbButtonBar
+        locControlador.lbldsProjeto = Me.lbldsProjeto
+        locControlador.lbldaMaterial = Me.lbldaMaterial
+        locControlador.lbldsClassificacao = Me.lbldsClassificacao
+        locControlador.chkTipoProduto0 = Me.chkTipoProduto0
+        locControlador.chkTipoProduto1 = Me.chkTipoProduto1
+        locControlador.chkTipoProduto2 = Me.chkTipoProduto2
+        locControlador.optTipoValores0 = Me.optTipoValores0
+        locControlador.optTipoValores1 = Me.optTipoValores1
+        locControlador.optOrdemMaterial0 = Me.optOrdemMaterial0
+        locControlador.optOrdemMaterial1 = Me.optOrdemMaterial1
 
-        Return Controlador
+        Return locControlador
     End Function
 
     Private Sub Form_Paint() Handles MyBase.Paint

@@ -22,12 +22,11 @@ Friend Class frmConsultaDemandaReprimida
     ''' the one the handlers use.
     ''' </summary>
     Public Function CriaAssociaControlador() As clrConsultaDemandaReprimida Implements SULibrary.ISUFormControlado(Of clrConsultaDemandaReprimida).CriaAssociaControlador
-        ' This local shadows the field of the same name, so the field is not set here. The
-        ' property getter stores the result.
-        Dim _controlador As New clrConsultaDemandaReprimida(Me)
+        ' The field is not set here; the property getter stores the result.
+        Dim locControlador As New clrConsultaDemandaReprimida(Me)
         ' The controller works on this form's own controls through these references, and it
         ' receives only the controls listed here.
-        With _controlador
+        With locControlador
             .mskcdMaterial = Me.mskcdMaterial
             .mskdtInicio = Me.mskdtInicio
             .mskdtFim = Me.mskdtFim
@@ -51,7 +50,7 @@ Friend Class frmConsultaDemandaReprimida
             .optOrdemMaterial0 = Me.optOrdemMaterial0
             .optOrdemMaterial1 = Me.optOrdemMaterial1
         End With
-        Return _controlador
+        Return locControlador
     End Function
 
     Private Sub chkTipoProduto0_Click() Handles chkTipoProduto0.Click

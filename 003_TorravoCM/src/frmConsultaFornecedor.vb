@@ -14,10 +14,10 @@ Partial Friend Class frmConsultaFornecedor
     ''' Controlador caches the result, so calling this directly gives a second, uncached controller.
     ''' </summary>
     Public Function CriaAssociaControlador() As clrConsultaFornecedor Implements SULibrary.ISUFormControlado(Of clrConsultaFornecedor).CriaAssociaControlador
-        Dim objClass As New clrConsultaFornecedor(Me)
+        Dim locControlador As New clrConsultaFornecedor(Me)
         ' The controller sees only the controls assigned here; datMaterial, datCategoria and
         ' txtfocoDados are not passed.
-        With objClass
+        With locControlador
             .mskcdFornecedor = mskcdFornecedor
             .lblnrTelefone = lblnrTelefone
             .picConsulta = picConsulta
@@ -44,7 +44,7 @@ Partial Friend Class frmConsultaFornecedor
             .trgCategoria = trgCategoria
             .trgMaterial = trgMaterial
         End With
-        Return objClass
+        Return locControlador
     End Function
     Private Sub lblnrTelefone_Click() Handles lblnrTelefone.Click
 

@@ -24,21 +24,21 @@ Partial Class frmCurvaABC
     ''' InitializeComponent; before that, every field passed here is still Nothing.
     ''' </summary>
     Function CriaAssociaControlador() As clrCurvaABC Implements SULibrary.ISUFormControlado(Of clrCurvaABC).CriaAssociaControlador
-        Dim c As clrCurvaABC
+        Dim locControlador As clrCurvaABC
 
-        c = New clrCurvaABC(Me)
+        locControlador = New clrCurvaABC(Me)
 
-        c.mskcdClasseReduzido = mskcdClasseReduzido
-        c.mskdtInicial = mskdtInicial
-        c.mskdtFinal = mskdtFinal
-        c.sbbButtonBar = sbbButtonBar
-        c.optMaterial = optMaterial
-        c.lbldsClassificacao = lbldsClassificacao
-        c.optAlmoxarifado = optAlmoxarifado
-        c.Frame3D9 = Frame3D9
-        c.Frame3D1 = Frame3D1
+        locControlador.mskcdClasseReduzido = mskcdClasseReduzido
+        locControlador.mskdtInicial = mskdtInicial
+        locControlador.mskdtFinal = mskdtFinal
+        locControlador.sbbButtonBar = sbbButtonBar
+        locControlador.optMaterial = optMaterial
+        locControlador.lbldsClassificacao = lbldsClassificacao
+        locControlador.optAlmoxarifado = optAlmoxarifado
+        locControlador.Frame3D9 = Frame3D9
+        locControlador.Frame3D1 = Frame3D1
 
-        Return c
+        Return locControlador
     End Function
 
     Private Sub mskcdClasseReduzido_ClickButton() Handles mskcdClasseReduzido.ButtonClick

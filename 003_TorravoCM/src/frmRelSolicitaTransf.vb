@@ -28,21 +28,21 @@ Partial Friend Class frmRelSolicitaTransf
     ''' glfControlador; the handlers below always go through Controlador.
     ''' </summary>
     Public Function CriaAssociaControlador() As clrRelSolicitaTransf Implements SULibrary.ISUFormControlado(Of clrRelSolicitaTransf).CriaAssociaControlador
-        Dim odlgTela As New clrRelSolicitaTransf(Me)
-        odlgTela.mskSolicitante = mskSolicitante
-        odlgTela.mskSolicitado = mskSolicitado
-        odlgTela.mskNrSolicitacao = mskNrSolicitacao
-        odlgTela.mskCdMaterial = mskCdMaterial
-        odlgTela.mskdtInicial = mskdtInicial
-        odlgTela.mskdtFinal = mskdtFinal
-        odlgTela.lblSolicitante = lblSolicitante
-        odlgTela.lblSolicitado = lblSolicitado
-        odlgTela.chkAtendidas = chkAtendidas
-        odlgTela.chkPendente = chkPendente
-        odlgTela.mskUnidadeGestora = mskUnidadeGestora
+        Dim locControlador As New clrRelSolicitaTransf(Me)
+        locControlador.mskSolicitante = mskSolicitante
+        locControlador.mskSolicitado = mskSolicitado
+        locControlador.mskNrSolicitacao = mskNrSolicitacao
+        locControlador.mskCdMaterial = mskCdMaterial
+        locControlador.mskdtInicial = mskdtInicial
+        locControlador.mskdtFinal = mskdtFinal
+        locControlador.lblSolicitante = lblSolicitante
+        locControlador.lblSolicitado = lblSolicitado
+        locControlador.chkAtendidas = chkAtendidas
+        locControlador.chkPendente = chkPendente
+        locControlador.mskUnidadeGestora = mskUnidadeGestora
         ' Any control the controller has to read or change must also be assigned here.
-        odlgTela.sbbButtonBar = sbbButtonBar
-        Return odlgTela
+        locControlador.sbbButtonBar = sbbButtonBar
+        Return locControlador
     End Function
 #End Region
 

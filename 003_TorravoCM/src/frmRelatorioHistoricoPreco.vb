@@ -32,24 +32,24 @@ Friend Class frmRelatorioHistoricoPreco
     ''' </summary>
     Public Function CriaAssociaControlador() As clrRelatorioHistoricoPreco _
                     Implements SULibrary.ISUFormControlado(Of clrRelatorioHistoricoPreco).CriaAssociaControlador
-        Dim Controlador As clrRelatorioHistoricoPreco = New clrRelatorioHistoricoPreco(Me)
+        Dim locControlador As clrRelatorioHistoricoPreco = New clrRelatorioHistoricoPreco(Me)
         ' The controller keeps references to these controls, so this must run after
         ' InitializeComponent has created them, or it receives Nothing.
-        Controlador.mskcdMaterial = Me.mskcdMaterial
-        Controlador.mskcdFornecedor = Me.mskcdFornecedor
-        Controlador.mskdtInicial = Me.mskdtInicial
-        Controlador.mskdtFinal = Me.mskdtFinal
-        Controlador.optMaterialNumerico = Me.optMaterialNumerico
-        Controlador.optMaterialAlfabetico = Me.optMaterialAlfabetico
-        Controlador.optFornecedorAlfabetico = Me.optFornecedorAlfabetico
-        Controlador.optFornecedorNumerico = Me.optFornecedorNumerico
-        Controlador.chkTipoProduto1 = Me.chkTipoProduto1
-        Controlador.chkTipoProduto0 = Me.chkTipoProduto0
-        Controlador.chkTipoProduto2 = Me.chkTipoProduto2
-        Controlador.sbbButtonBar = Me.sbbButtonBar
-        Controlador.chkBloqueado = Me.chkBloqueado
+        locControlador.mskcdMaterial = Me.mskcdMaterial
+        locControlador.mskcdFornecedor = Me.mskcdFornecedor
+        locControlador.mskdtInicial = Me.mskdtInicial
+        locControlador.mskdtFinal = Me.mskdtFinal
+        locControlador.optMaterialNumerico = Me.optMaterialNumerico
+        locControlador.optMaterialAlfabetico = Me.optMaterialAlfabetico
+        locControlador.optFornecedorAlfabetico = Me.optFornecedorAlfabetico
+        locControlador.optFornecedorNumerico = Me.optFornecedorNumerico
+        locControlador.chkTipoProduto1 = Me.chkTipoProduto1
+        locControlador.chkTipoProduto0 = Me.chkTipoProduto0
+        locControlador.chkTipoProduto2 = Me.chkTipoProduto2
+        locControlador.sbbButtonBar = Me.sbbButtonBar
+        locControlador.chkBloqueado = Me.chkBloqueado
 
-        Return Controlador
+        Return locControlador
     End Function
 
     Private Sub mskcdFornecedor_ButtonClick() Handles mskcdFornecedor.ButtonClick

@@ -29,27 +29,27 @@ Partial Friend Class frmRelatorioVencimentoMaterial
      Implements SULibrary.ISUFormControlado(Of clrRelatorioVencimentoMaterial).CriaAssociaControlador
         ' Each call builds a new controller. Calling this anywhere but the Controlador property
         ' would create a second instance whose state the event handlers never see.
-        Dim Ctrl As New clrRelatorioVencimentoMaterial(Me)
+        Dim locControlador As New clrRelatorioVencimentoMaterial(Me)
 
         ' The controller acts on these control references, so every control it touches must be
         ' assigned here before it is returned. A control added to the form but left out of this
         ' list stays unassigned in the controller.
-        Ctrl.chkinVencido = chkinVencido
-        Ctrl.mskdtInicial = mskdtInicial
-        Ctrl.mskdtFinal = mskdtFinal
-        Ctrl.chkSaldoZero = chkSaldoZero
-        Ctrl.mskcdAlmoxarifado = mskcdAlmoxarifado
-        Ctrl.mskUnidadeGestora = mskUnidadeGestora
-        Ctrl.mskcdClasseReduzido = mskcdClasseReduzido
-        Ctrl.sbbButtonBar = sbbButtonBar
-        Ctrl.chkBloqueado = chkBloqueado
-        Ctrl.optAlmoxarifadoNumerico = optAlmoxarifadoNumerico
-        Ctrl.optAlmoxarifadoAlfabetico = optAlmoxarifadoAlfabetico
-        Ctrl.optMaterialAlfabetico = optMaterialAlfabetico
-        Ctrl.lbldsClassificacao = lbldsClassificacao
-        Ctrl.optMaterialData = optMaterialData
+        locControlador.chkinVencido = chkinVencido
+        locControlador.mskdtInicial = mskdtInicial
+        locControlador.mskdtFinal = mskdtFinal
+        locControlador.chkSaldoZero = chkSaldoZero
+        locControlador.mskcdAlmoxarifado = mskcdAlmoxarifado
+        locControlador.mskUnidadeGestora = mskUnidadeGestora
+        locControlador.mskcdClasseReduzido = mskcdClasseReduzido
+        locControlador.sbbButtonBar = sbbButtonBar
+        locControlador.chkBloqueado = chkBloqueado
+        locControlador.optAlmoxarifadoNumerico = optAlmoxarifadoNumerico
+        locControlador.optAlmoxarifadoAlfabetico = optAlmoxarifadoAlfabetico
+        locControlador.optMaterialAlfabetico = optMaterialAlfabetico
+        locControlador.lbldsClassificacao = lbldsClassificacao
+        locControlador.optMaterialData = optMaterialData
 
-        Return Ctrl
+        Return locControlador
     End Function
     '-------------------------------------------------------------------------------------
     Private Sub chkinVencido_Leave() Handles chkinVencido.Leave
