@@ -401,7 +401,7 @@ Public Class clrRelatorioVencimentoMaterial
 
     Public Sub mskcdClasseReduzido_Leave()
 
-        Dim Val As String = ""
+        Dim tmpClassificacao As String = ""
 
         Try
 
@@ -413,25 +413,25 @@ Public Class clrRelatorioVencimentoMaterial
 
             If mskcdClasseReduzido.Text <> "" Then
                 ' The reduced class code must be numeric for CInt.
-                Val = funProcuraClassificacao_CM(CInt(mskcdClasseReduzido.Text))
+                tmpClassificacao = funProcuraClassificacao_CM(CInt(mskcdClasseReduzido.Text))
 
-                If Val = "" Then
+                If tmpClassificacao = "" Then
                     supSMsgBox("Classificação não cadastrada!", vbExclamation)
                     supVoltaCampo(mskcdClasseReduzido)
                     Exit Sub
                 End If
 
-                If Left(Val, 1) = "S" Then
+                If Left(tmpClassificacao, 1) = "S" Then
                     ' When the lookup result starts with "S", the text between that first
                     ' character and the first space becomes a prefix filter on cdClassificacao,
                     ' and the rest is the caption. For "SABC DEF" the filter is "ABC" and the
                     ' caption "DEF". The result must contain a space, or the length passed to Mid
                     ' goes negative and the error handler shows the message.
-                    locCdClassificacao = Mid(Val, 2, InStr(Val, " ") - 2)
-                    lbldsClassificacao.Caption = Right(Val, VB6Methods.Len6(Val) - InStr(Val, " "))
+                    locCdClassificacao = Mid(tmpClassificacao, 2, InStr(tmpClassificacao, " ") - 2)
+                    lbldsClassificacao.Caption = Right(tmpClassificacao, VB6Methods.Len6(tmpClassificacao) - InStr(tmpClassificacao, " "))
                 Else
                     locCdClassificacao = ""
-                    lbldsClassificacao.Caption = Right(Val, VB6Methods.Len6(Val) - InStr(Val, " "))
+                    lbldsClassificacao.Caption = Right(tmpClassificacao, VB6Methods.Len6(tmpClassificacao) - InStr(tmpClassificacao, " "))
                 End If
             End If
 
@@ -447,15 +447,15 @@ Public Class clrRelatorioVencimentoMaterial
 
         Try
 
-            Dim t As Date
+            Dim tmpData As Date
 
             If String.IsNullOrEmpty(mskdtFinal.Text) Then
                 ' With no end date, it defaults to one day before the same day of the next month,
                 ' counted from the start date or from the first of the current month. A start of
                 ' 01/03 gives 31/03, and a start of 15/03 gives 14/04. The string-to-Date
                 ' conversion follows the current culture.
-                t = If(String.IsNullOrEmpty(mskdtInicial.Text), "01/" & Month(Now) & "/" & Year(Now), mskdtInicial.FormattedText)
-                mskdtFinal.Text = t.AddMonths(1).AddDays(-1)
+                tmpData = If(String.IsNullOrEmpty(mskdtInicial.Text), "01/" & Month(Now) & "/" & Year(Now), mskdtInicial.FormattedText)
+                mskdtFinal.Text = tmpData.AddMonths(1).AddDays(-1)
             End If
 
         Catch ex As Exception
@@ -593,15 +593,15 @@ Public Class clrRelatorioVencimentoMaterial
         '************************************
 
         Dim Linha As String = "", Cabecalho As String = "",
-            tmpCdUnidadeGestora As New VB6FixedString(37),
-            tmpCdMaterial As New VB6FixedString(27),
-            tmpAlmoxarifado As New VB6FixedString(39),
+            tmpAlmoxarifado As New VB6FixedString(37),
+            tmpUnidadeGestora As New VB6FixedString(27),
+            tmpMaterial As New VB6FixedString(39),
             tmpUMaterial As New VB6FixedString(4),
             tmpLote As New VB6FixedString(20),
             tmpVencimento As New VB6FixedString(10),
             tmpSaldoQuantidade As String = "",
-            tmpCdUnidadeGestoraAnt As New VB6FixedString(37),
-            tmpCdMaterialAnt As New VB6FixedString(27)
+            tmpAlmoxarifadoAnt As New VB6FixedString(37),
+            tmpUnidadeGestoraAnt As New VB6FixedString(27)
 
         Try
 
@@ -612,7 +612,7 @@ Public Class clrRelatorioVencimentoMaterial
 
             ' The previous-value buffers start empty, so the first row always prints both group
             ' columns.
-            tmpCdUnidadeGestoraAnt.Value = ""
+            tmpAlmoxarifadoAnt.Value = ""
 
             While Not snpParametro.EOF
 
@@ -622,12 +622,11 @@ Public Class clrRelatorioVencimentoMaterial
                 End If
 
                 'Recebe as variaveis
-                tmpCdMaterial.Value = snpParametro("cdUnidadeGestora").Value & " - " & FunRetornaDsUnidadeGestora(snpParametro("cdUnidadeGestora").Value)
-                ' The buffers are filled in header column order, not by their names. tmpCdMaterial
-                ' gets the unit, tmpCdUnidadeGestora the warehouse and tmpAlmoxarifado the
-                ' material. Their fixed widths of 37, 27 and 39 set the column widths.
-                tmpCdUnidadeGestora.Value = snpParametro("cdAlmoxarifado").Value & " - " & funProcuraDsAlmoxarifado(snpParametro("cdAlmoxarifado").Value)
-                tmpAlmoxarifado.Value = snpParametro("cdMaterial").Value & " - " & funProcuraDaProduto(snpParametro("cdMaterial").Value, 1, 0)
+                tmpUnidadeGestora.Value = snpParametro("cdUnidadeGestora").Value & " - " & FunRetornaDsUnidadeGestora(snpParametro("cdUnidadeGestora").Value)
+                ' The buffers are filled in header column order: unit, warehouse and material.
+                ' Their fixed widths of 27, 37 and 39 set the column widths.
+                tmpAlmoxarifado.Value = snpParametro("cdAlmoxarifado").Value & " - " & funProcuraDsAlmoxarifado(snpParametro("cdAlmoxarifado").Value)
+                tmpMaterial.Value = snpParametro("cdMaterial").Value & " - " & funProcuraDaProduto(snpParametro("cdMaterial").Value, 1, 0)
                 tmpUMaterial.Value = funProcuraSgUnidadeMedidaMaterial(snpParametro("cdMaterial").Value)
                 tmpLote.Value = snpParametro("nrLote").Value
                 tmpVencimento.Value = VB6Methods.Format6(snpParametro("dtValidade").Value, "dd/mm/yyyy", 0, 0)
@@ -637,9 +636,9 @@ Public Class clrRelatorioVencimentoMaterial
 
                 ' The first two columns print only when the value changes or a new page starts.
                 ' Otherwise blanks of the same width keep the later columns aligned.
-                If tmpCdMaterial.Value <> tmpCdMaterialAnt.Value Or glbSaltouPagina Then
-                    Linha &= tmpCdMaterial.Value
-                    tmpCdMaterialAnt.Value = tmpCdMaterial.Value  'att
+                If tmpUnidadeGestora.Value <> tmpUnidadeGestoraAnt.Value Or glbSaltouPagina Then
+                    Linha &= tmpUnidadeGestora.Value
+                    tmpUnidadeGestoraAnt.Value = tmpUnidadeGestora.Value  'att
                 Else
                     Linha &= VB6Methods.String6(27, " ")
                 End If
@@ -647,16 +646,16 @@ Public Class clrRelatorioVencimentoMaterial
                 Linha &= VB6Methods.String6(1, " ")
 
                 'Para listagens sem ordem
-                If tmpCdUnidadeGestora.Value <> tmpCdUnidadeGestoraAnt.Value Or glbSaltouPagina Then
-                    Linha &= tmpCdUnidadeGestora.Value
-                    tmpCdUnidadeGestoraAnt.Value = tmpCdUnidadeGestora.Value 'att
+                If tmpAlmoxarifado.Value <> tmpAlmoxarifadoAnt.Value Or glbSaltouPagina Then
+                    Linha &= tmpAlmoxarifado.Value
+                    tmpAlmoxarifadoAnt.Value = tmpAlmoxarifado.Value 'att
                 Else
                     Linha &= VB6Methods.String6(37, " ")
                 End If
 
                 Linha &= VB6Methods.String6(3, " ")
 
-                Linha &= tmpAlmoxarifado.Value
+                Linha &= tmpMaterial.Value
                 Linha &= VB6Methods.String6(3, " ")
 
                 Linha &= tmpUMaterial.Value
