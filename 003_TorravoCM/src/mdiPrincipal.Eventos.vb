@@ -698,7 +698,7 @@ TrataErro:
     End Sub
     Private Sub mnuModuloTributario_Click() Handles mnuModuloTributario.Click
 
-        On Error GoTo mnuCondominios_Click_Error
+        On Error GoTo mnuModuloTributario_Click_Error
 
         ' The call is logged and permissions are read before the desktop check, so this happens
         ' even when the function then stops on the web.
@@ -713,8 +713,8 @@ TrataErro:
 
         Dim vInicializacao As String
         Dim vCaminho As String
-        Dim vTam As String
-        Dim vComparacao As String
+        Dim vValorLido As String
+        Dim vQtdeCaracteres As String
 
         ' Dir6 returns "" when ARCETIL.INI is missing from the application folder. A backslash is
         ' added only if the path lacks one. For example, C:\App gives C:\App\ARCETIL.INI, and C:\
@@ -722,8 +722,8 @@ TrataErro:
         vInicializacao = VB6Methods.Dir6(VisualBasic6_Support.App6.Path & If(Strings.Right(VisualBasic6_Support.App6.Path, 1) = "\", "", "\") & "ARCETIL.INI", FileAttribute.Normal)
 
         vCaminho = ""
-        vTam = ""
-        vComparacao = ""
+        vValorLido = ""
+        vQtdeCaracteres = ""
 
         ' With no INI file present, the user is asked where CONSULTA.EXE is, and the answer is
         ' saved so later calls read it from the file.
@@ -761,14 +761,14 @@ TrataErro:
         Else
 
             ' The fixed 128-character buffer receives the value. Longer paths are cut to fit.
-            vTam = Space(128)
+            vValorLido = Space(128)
 
-            vComparacao = GetPrivateProfileString("EXECUTAVEL", "PATH", "", vTam, 128, VisualBasic6_Support.App6.Path & "\ARCETIL.INI")
+            vQtdeCaracteres = GetPrivateProfileString("EXECUTAVEL", "PATH", "", vValorLido, 128, VisualBasic6_Support.App6.Path & "\ARCETIL.INI")
 
             ' GetPrivateProfileString returns the number of characters copied. Under Option Strict
             ' Off that string converts to an integer for Left. For example, a stored C:\AR returns
             ' 5, and Left keeps C:\AR. A missing key returns 0, which gives "".
-            vCaminho = Strings.Left(vTam, vComparacao)
+            vCaminho = Strings.Left(vValorLido, vQtdeCaracteres)
 
         End If
 
@@ -777,7 +777,7 @@ TrataErro:
 
         Exit Sub
 
-mnuCondominios_Click_Error:
+mnuModuloTributario_Click_Error:
 
         ' The mouse pointer is reset before any message so the cursor is not left busy.
         VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault

@@ -11,7 +11,7 @@ Partial Class mdiPrincipal
     ''' Time of the last database ping. It starts as Nothing, which compares equal to "", so the
     ''' first timer tick only records the time.
     ''' </summary>
-    Private hi As Object
+    Private glfHoraUltimaConsulta As Object
 
 
     '-----------------------------------------------------------------------------------------------------------
@@ -249,8 +249,8 @@ Partial Class mdiPrincipal
 
     Private Sub ProcuraNíveisInferiores(ByVal lochWndMenu As Integer, ByVal locNível As Integer)
 
-        Dim loop_Renamed As Short
-        Dim loop1 As Short
+        Dim locPosicao As Short
+        Dim locControle As Short
         Dim loTextoItem As VBLibrary.VB6FixedString
         loTextoItem = New VBLibrary.VB6FixedString(50)
 
@@ -258,29 +258,29 @@ Partial Class mdiPrincipal
 
             ' The upper bound is GetMenuItemCount itself, one position past the last item. An item
             ' is only written when GetMenuString returns more than 0 characters.
-            For loop_Renamed = 0 To GetMenuItemCount(lochWndMenu)
+            For locPosicao = 0 To GetMenuItemCount(lochWndMenu)
 
-                ' MF_BYPOSITION makes loop_Renamed a zero-based position, not a command id. The 50
+                ' MF_BYPOSITION makes locPosicao a zero-based position, not a command id. The 50
                 ' passed as the maximum length matches the size of the fixed string, so longer
                 ' captions are cut short.
-                If GetMenuString(lochWndMenu, loop_Renamed, loTextoItem.Value, 50, MF_BYPOSITION) > 0 Then
+                If GetMenuString(lochWndMenu, locPosicao, loTextoItem.Value, 50, MF_BYPOSITION) > 0 Then
                     ' Each level is indented by five spaces, so an item at level 2 starts with 10
                     ' spaces. The caption is cut at the first vbNullChar. If the buffer holds no
                     ' vbNullChar, InStr returns 0, Mid gets a length of -1 and raises an error,
                     ' which ends up in the Catch. glbSQL is a shared global, and here it is
                     ' overwritten as the output line for each item.
                     glbSQL = Space(locNível * 5) & Mid(loTextoItem.Value, 1, InStr(loTextoItem.Value, vbNullChar) - 1)
-                    For loop1 = 0 To Controls6.Count - 1
-                        If TypeOf Controls6.Item(loop1) Is VBLibrary.VB6Menu Then
+                    For locControle = 0 To Controls6.Count - 1
+                        If TypeOf Controls6.Item(locControle) Is VBLibrary.VB6Menu Then
                             ' The same indentation is added to the control caption so it can match
                             ' the indented text. The first VB6Menu with an equal caption wins, so
                             ' duplicate captions always get that first control's Tag.
-                            If (Space((locNível * 5)) & Controls6.Item(loop1).Caption) = glbSQL Then
-                                glbSQL = glbSQL & (" - " & Controls6.Item(loop1).Tag)
+                            If (Space((locNível * 5)) & Controls6.Item(locControle).Caption) = glbSQL Then
+                                glbSQL = glbSQL & (" - " & Controls6.Item(locControle).Tag)
                                 Exit For
                             End If
                         End If
-                    Next loop1
+                    Next locControle
                     VBLibrary.VB6FileMethods.FilePrintLine6(FNum, glbSQL)
                     ' The buffer is cleared so the next item's text is not compared against this
                     ' one's.
@@ -288,10 +288,10 @@ Partial Class mdiPrincipal
                 End If
                 ' GetSubMenu returns 0 when the item has no submenu. Otherwise the submenu's items
                 ' are written right after their parent, one level deeper.
-                If GetSubMenu(lochWndMenu, loop_Renamed) > 0 Then
-                    ProcuraNíveisInferiores(GetSubMenu(lochWndMenu, loop_Renamed), locNível + 1)
+                If GetSubMenu(lochWndMenu, locPosicao) > 0 Then
+                    ProcuraNíveisInferiores(GetSubMenu(lochWndMenu, locPosicao), locNível + 1)
                 End If
-            Next loop_Renamed
+            Next locPosicao
 
         Catch ex As Exception
 
@@ -312,13 +312,13 @@ Partial Class mdiPrincipal
         ' is 1.
         If InStr(Command(), "#DESENVOLVIMENTO") <= 0 Then
             If glbPlataforma <> 1 Then
-                If hi = "" Then
-                    hi = Now
+                If glfHoraUltimaConsulta = "" Then
+                    glfHoraUltimaConsulta = Now
                 Else
                     ' DateDiff with "n" counts minute boundaries crossed, not full minutes. From
                     ' 10:00:59 to 10:03:00 it gives 3, so a ping can fire after just over two
                     ' minutes.
-                    If VBLibrary.VB6VariantMethods.DateDiff6("n", hi, Now, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) >= 3 Then
+                    If VBLibrary.VB6VariantMethods.DateDiff6("n", glfHoraUltimaConsulta, Now, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) >= 3 Then
                         If glbPlataforma = 2 Then
                             ' Running the query is what keeps the connection in use; the result
                             ' gates nothing.
@@ -332,7 +332,7 @@ Partial Class mdiPrincipal
 
                         ' The clock restarts only after a ping, so pings stay at least three
                         ' counted minutes apart.
-                        hi = Now
+                        glfHoraUltimaConsulta = Now
                     End If
                 End If
             End If
