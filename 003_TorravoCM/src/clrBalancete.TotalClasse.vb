@@ -151,7 +151,7 @@ LimpaTotais:
             Next
 
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
         End Try
     End Sub
 
@@ -282,7 +282,7 @@ LimpaTotais:
                 locValor(locIndice) = 0
             Next
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
         End Try
     End Sub
 

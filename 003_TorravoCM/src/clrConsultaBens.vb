@@ -43,7 +43,7 @@ Public Class clrConsultaBens
                 ' The pointer is restored and the recordset closed here because the early exit
                 ' skips the cleanup below.
                 If locRsProd.EOF Then
-                    supSMsgBox("Produto não cadastrado ou não é Bem Patrimonial.", 48)
+                    supSMsgBox("Produto não cadastrado ou não é Bem Patrimonial.", vbExclamation)
                     Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
                     locRsProd.Close()
                     Exit Sub
@@ -82,7 +82,7 @@ Public Class clrConsultaBens
             End If
 
         Catch err_mskcdProduto_ButtonClick As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -95,7 +95,7 @@ Public Class clrConsultaBens
             supVoltaCampo(mskcdProduto)
 
         Catch err_sbbButtonBar_Limpa As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -119,7 +119,7 @@ Public Class clrConsultaBens
             Call supAtribuiPermissaoBotoes(Form)
 
         Catch err_Form_Load As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -135,7 +135,7 @@ Public Class clrConsultaBens
             End If
 
         Catch err_Form_Paint As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -157,7 +157,7 @@ Public Class clrConsultaBens
             chkBloqueio.Checked = False
 
         Catch err_InicializaObjetos As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -176,7 +176,7 @@ Public Class clrConsultaBens
             lbldsProduto.Caption = funProcuraDsProduto(CInt(mskcdProduto.Text), 2)
             ' An empty description means not found, so focus goes back to the code field.
             If lbldsProduto.Caption = "" Then
-                supSMsgBox("Produto não cadastrado ou não é Bem Patrimonial.", 48)
+                supSMsgBox("Produto não cadastrado ou não é Bem Patrimonial.", vbExclamation)
                 supVoltaCampo(mskcdProduto)
             Else
                 supVoltaCampo(sbbButtonBar)
@@ -187,7 +187,7 @@ Public Class clrConsultaBens
         Exit Sub
 
 TrataErro:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
     End Sub

@@ -125,7 +125,7 @@ Erro:
         If optPontoControle0.Value = False And optPontoControle1.Value = False And _
            optPontoControle2.Value = False And optPontoControle3.Value = False And _
            optPontoControle4.Value = False And (mskcdProduto.Text = "") Then
-            supSMsgBox("Selecione ao menos um ponto de controle para a consulta!", 48)
+            supSMsgBox("Selecione ao menos um ponto de controle para a consulta!", vbExclamation)
             supVoltaCampo(optPontoControle0)
             Exit Sub
         Else
@@ -488,7 +488,7 @@ Erro:
                 ' With a unit filled in, the warehouse must belong to that unit.
                 If Not fugValidaAlmoxarifadoPorUGInformada(mskcdAlmoxarifado.Text, mskUnidadeGestora.Text, glfMensagem) Then
 
-                    supSMsgBox(glfMensagem, 48)
+                    supSMsgBox(glfMensagem, vbExclamation)
                     supVoltaCampo(mskcdAlmoxarifado)
                     Exit Sub
                 End If
@@ -499,7 +499,7 @@ Erro:
             lbldsAlmoxarifado.Caption = funProcuraDsAlmoxarifado(CType(mskcdAlmoxarifado.Text, Short))
 
             If funPermissaoAlmoxarifado(CType(mskcdAlmoxarifado.Text, Short)) = False Then
-                supSMsgBox("M0002 - Acesso não permitido a este almoxarifado!", 48)
+                supSMsgBox("M0002 - Acesso não permitido a este almoxarifado!", vbExclamation)
                 supVoltaCampo(mskcdAlmoxarifado)
                 Exit Sub
             Else
@@ -547,7 +547,7 @@ Erro:
                 lbldsProduto.Caption = funProcuraDsProduto(CInt(mskcdProduto.Text), 1)
 
                 If lbldsProduto.Caption = "" Then
-                    supSMsgBox("Produto não cadastrado!", 48)
+                    supSMsgBox("Produto não cadastrado!", vbExclamation)
                     supVoltaCampo(mskcdProduto)
                     Exit Sub
                 Else

@@ -85,7 +85,7 @@ Public Class clrConsultaMaterial
             End If
 
             If rsDados.EOF Then
-                Call supSMsgBox("Produto não cadastrado !", 48)
+                Call supSMsgBox("Produto não cadastrado !", vbExclamation)
                 rsDados.Close()
                 rsDados = Nothing
                 Exit Sub
@@ -145,7 +145,7 @@ Public Class clrConsultaMaterial
             mskcdMaterial.Enabled = False
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Finally
             If rsDados IsNot Nothing Then rsDados.Close()
         End Try
@@ -164,7 +164,7 @@ Public Class clrConsultaMaterial
             End If
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -174,7 +174,7 @@ Public Class clrConsultaMaterial
             Call supVoltaCampo(mskcdMaterial)
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -184,7 +184,7 @@ Public Class clrConsultaMaterial
             Call supAtribuiPermissaoBotoes(MyBase.Form)
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Sub Form_Paint()
@@ -197,7 +197,7 @@ Public Class clrConsultaMaterial
             End If
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -233,7 +233,7 @@ Public Class clrConsultaMaterial
         Exit Sub
 
 pro_Erro:
-        Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
 
@@ -254,7 +254,7 @@ pro_Erro:
             lbldsMaterial.Caption = [AS].Comum.modPROCURA.funProcuraDsProduto(mskcdMaterial.Text, modEnum.typTipoMaterial.eMaterialConsumo)
 
             If lbldsMaterial.Caption = "" Then
-                Call supSMsgBox("Produto não cadastrado ou não é material de consumo!", 48)
+                Call supSMsgBox("Produto não cadastrado ou não é material de consumo!", vbExclamation)
                 Call supVoltaCampo(mskcdMaterial)
                 Exit Sub
             End If
@@ -262,7 +262,7 @@ pro_Erro:
             ' Only type 1 goes on to the lookup; the message treats any other type as not a
             ' consumable material.
             If [AS].Comum.modPROCURA.funProcuraTpMaterial(mskcdMaterial.Text) <> 1 Then
-                Call supSMsgBox("Produto não é material de consumo.", 48)
+                Call supSMsgBox("Produto não é material de consumo.", vbExclamation)
                 Call supVoltaCampo(mskcdMaterial)
                 Exit Sub
             End If
@@ -270,7 +270,7 @@ pro_Erro:
             Call sbbButtonBar_Consulta()
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -300,7 +300,7 @@ pro_Erro:
             End Select
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -324,7 +324,7 @@ pro_Erro:
             End Select
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 

@@ -74,7 +74,7 @@ Public Class clrConsultaMaterialExclusivo1
             If Not supCreateRecordset(lstrCommand.ToString, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbSnapShot, glbPlataforma, lrecConsulta) Then Exit Sub
 
             If lrecConsulta.EOF Then
-                Call supSMsgBox("Não há produtos exclusivos cadastrados.", 48)
+                Call supSMsgBox("Não há produtos exclusivos cadastrados.", vbExclamation)
                 Call supLimpaForm(Me.Form)
             Else
                 Call subMontaTrueGridOrgao(lrecConsulta, locMaterialExclusivo)
@@ -84,7 +84,7 @@ Public Class clrConsultaMaterialExclusivo1
                 ' The recordset had rows, but the array still has UBound 0, so there is
                 ' nothing to list.
                 If UBound6(locMaterialExclusivo, 1) = 0 Then
-                    Call supSMsgBox("Não há produtos exclusivos cadastrados!", 48)
+                    Call supSMsgBox("Não há produtos exclusivos cadastrados!", vbExclamation)
                     Call supLimpaForm(Me.Form)
                 Else
                     trgMaterialExclusivo.Refresh(0)
@@ -105,7 +105,7 @@ Public Class clrConsultaMaterialExclusivo1
 
 
         Catch Excecao As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
 
@@ -126,7 +126,7 @@ Public Class clrConsultaMaterialExclusivo1
 
 
         Catch Excecao As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
     End Sub
@@ -138,7 +138,7 @@ Public Class clrConsultaMaterialExclusivo1
             Call supVoltaCampo(mskcdMaterial)
 
         Catch Excecao As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
     End Sub
@@ -154,7 +154,7 @@ Public Class clrConsultaMaterialExclusivo1
             End If
 
         Catch Excecao As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
     End Sub
@@ -168,7 +168,7 @@ Public Class clrConsultaMaterialExclusivo1
             Call subInicializaCampos()
 
         Catch Excecao As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
     End Sub
@@ -187,13 +187,13 @@ Public Class clrConsultaMaterialExclusivo1
                 lbldsMaterial.Caption = funProcuraDaProduto(CType(mskcdMaterial.Text, Integer), 1, 0)
 
                 If lbldsMaterial.Caption = "" Then
-                    Call supSMsgBox("Produto não cadastrado.", 48)
+                    Call supSMsgBox("Produto não cadastrado.", vbExclamation)
                     Call supVoltaCampo(mskcdMaterial)
                     Exit Sub
                 Else
                     ' Only material type 1 (consumption) is accepted.
                     If funProcuraTpMaterial(mskcdMaterial.Text) <> 1 Then
-                        Call supSMsgBox("Produto não é material de consumo.", 48)
+                        Call supSMsgBox("Produto não é material de consumo.", vbExclamation)
                         Call supVoltaCampo(mskcdMaterial)
                         Exit Sub
                     Else
@@ -205,7 +205,7 @@ Public Class clrConsultaMaterialExclusivo1
             End If
 
         Catch Excecao As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
     End Sub
@@ -228,7 +228,7 @@ Public Class clrConsultaMaterialExclusivo1
             ' The grid stays disabled until a query enables it.
             trgMaterialExclusivo.Enabled = False
         Catch Excecao As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
     End Sub
@@ -239,7 +239,7 @@ Public Class clrConsultaMaterialExclusivo1
             Call supTGCellChange(trgMaterialExclusivo)
 
         Catch Excecao As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
     End Sub
@@ -257,7 +257,7 @@ Public Class clrConsultaMaterialExclusivo1
             Call subMaterialModal(CStr(CInt(locMaterialExclusivo(UBound6(locMaterialExclusivo, 1) - trgMaterialExclusivo.RowIndex).cdMaterial)), 0)
 
         Catch Excecao As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
     End Sub
@@ -278,7 +278,7 @@ Public Class clrConsultaMaterialExclusivo1
             End Select
 
         Catch Excecao As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
     End Sub
@@ -287,7 +287,7 @@ Public Class clrConsultaMaterialExclusivo1
         Try
             Call supTGGotFocus(trgMaterialExclusivo)
         Catch Excecao As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
     End Sub

@@ -57,7 +57,7 @@ Public Class clrConsultaMaterialVencimento
             mskdtFim.Enabled = Not chkinVencido.Checked
 
         Catch Exception As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
     End Sub
@@ -102,7 +102,7 @@ Public Class clrConsultaMaterialVencimento
         Exit Sub
 
 Trata_Erro:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
     End Sub
@@ -213,7 +213,7 @@ Trata_Erro:
             If glfValidadeProduto.EOF Then
                 ' When there are no rows, the message is shown and the screen is reset instead of
                 ' showing an empty grid.
-                supSMsgBox("Não existem produtos para a seleção !", 48)
+                supSMsgBox("Não existem produtos para a seleção !", vbExclamation)
 
                 'Limpa Tela
                 supLimpaForm(Me.Form)
@@ -242,7 +242,7 @@ Trata_Erro:
 
         Catch ex As Exception
             VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -274,7 +274,7 @@ Trata_Erro:
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -297,7 +297,7 @@ Trata_Erro:
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -315,7 +315,7 @@ Trata_Erro:
             supVoltaCampo(mskUnidadeGestora)
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -340,7 +340,7 @@ Trata_Erro:
             supVoltaCampo(mskUnidadeGestora)
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -373,7 +373,7 @@ Trata_Erro:
 
                 'Se Almoxarifado é válido ou não
                 If Not fugValidaAlmoxarifadoPorUGInformada(CInt(mskcdAlmoxarifado.Text), CInt(mskUnidadeGestora.Text), glfMensagem) Then
-                    supSMsgBox(glfMensagem, 48)
+                    supSMsgBox(glfMensagem, vbExclamation)
                     supVoltaCampo(mskcdAlmoxarifado)
                     Exit Sub
                 End If
@@ -391,14 +391,14 @@ Trata_Erro:
 
             'Se o almoxarifado não foi localizado
             If mskcdAlmoxarifado.Description = "" Then
-                supSMsgBox("Almoxarifado não cadastrado.", 48)
+                supSMsgBox("Almoxarifado não cadastrado.", vbExclamation)
                 supVoltaCampo(mskcdAlmoxarifado)
                 Exit Sub
             End If
 
             ' This is the same permission the query enforces through PermissaoAlmoxarifado.
             If Not funPermissaoAlmoxarifado(CShort(mskcdAlmoxarifado.Text)) Then
-                supSMsgBox("M0002 - Acesso não permitido a este almoxarifado!", 48)
+                supSMsgBox("M0002 - Acesso não permitido a este almoxarifado!", vbExclamation)
                 supVoltaCampo(mskcdAlmoxarifado)
                 Exit Sub
             End If
@@ -407,7 +407,7 @@ Trata_Erro:
             mskcdAlmoxarifado.Enabled = False
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -435,7 +435,7 @@ Trata_Erro:
 
             'Se o Material não foi localizado
             If mskcdMaterial.Description = "" Then
-                supSMsgBox("Produto não cadastrado.", 48)
+                supSMsgBox("Produto não cadastrado.", vbExclamation)
                 supVoltaCampo(mskcdMaterial)
                 Exit Sub
             End If
@@ -443,7 +443,7 @@ Trata_Erro:
             'Se o Produto é um Material de Consumo
             If funProcuraTpMaterial(mskcdMaterial.Text) <> 1 Then
 
-                supSMsgBox("Produto não é material de consumo.", 48)
+                supSMsgBox("Produto não é material de consumo.", vbExclamation)
                 supVoltaCampo(mskcdMaterial)
                 Exit Sub
             End If
@@ -457,7 +457,7 @@ Trata_Erro:
             mskcdMaterial.Enabled = False
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -488,13 +488,13 @@ Trata_Erro:
 
             'Se a Data é menor que Data do Início
             If VB6VariantMethods.DateDiff6("d", mskdtInicio.Text, mskdtFim.Text, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) < 0 Then
-                supSMsgBox("Data inicial não pode ser maior que data final!", 48)
+                supSMsgBox("Data inicial não pode ser maior que data final!", vbExclamation)
                 supVoltaCampo(mskdtFim)
                 Exit Sub
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -523,13 +523,13 @@ Trata_Erro:
 
             'Se a Data é menor que Data do Início
             If VB6VariantMethods.DateDiff6("d", mskdtInicio.Text, mskdtFim.Text, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) < 0 Then
-                supSMsgBox("Data inicial não pode ser maior que data final!", 48)
+                supSMsgBox("Data inicial não pode ser maior que data final!", vbExclamation)
                 supVoltaCampo(mskdtInicio)
                 Exit Sub
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -586,7 +586,7 @@ Trata_Erro:
             trgMaterialVencimento.Enabled = False
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -613,7 +613,7 @@ Trata_Erro:
             subMaterialModal(CStr(glfValidadeProduto.FieldByName("cdMaterial").AsInteger), CStr(glfValidadeProduto.FieldByName("cdAlmoxarifado").AsInteger))
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -670,7 +670,7 @@ Trata_Erro:
             End Select
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 

@@ -139,7 +139,7 @@ Public Class clrConsultaMovimento
             glfPrimeiraVez = True
 
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -179,7 +179,7 @@ Public Class clrConsultaMovimento
             End If
 
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -206,7 +206,7 @@ Public Class clrConsultaMovimento
             End If
 
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -226,7 +226,7 @@ Public Class clrConsultaMovimento
             End If
 
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -249,7 +249,7 @@ Public Class clrConsultaMovimento
 
                 If Not modCMUG.fugValidaAlmoxarifadoPorUGInformada(mskCdAlmoxarifado.Text, mskUnidadeGestora.Text, glfMensagem) Then
 
-                    supSMsgBox(glfMensagem, 48)
+                    supSMsgBox(glfMensagem, vbExclamation)
                     supVoltaCampo(mskCdAlmoxarifado)
                     Exit Sub
                 Else
@@ -261,7 +261,7 @@ Public Class clrConsultaMovimento
 
                 If mskCdAlmoxarifado.Description = "" Then
 
-                    supSMsgBox("Almoxarifado não cadastrado.", 48)
+                    supSMsgBox("Almoxarifado não cadastrado.", vbExclamation)
                     supVoltaCampo(mskCdAlmoxarifado)
                     Exit Sub
 
@@ -270,12 +270,12 @@ Public Class clrConsultaMovimento
 
             ' The user's warehouse permission is checked in both branches above.
             If Not funPermissaoAlmoxarifado(mskCdAlmoxarifado.Text) Then
-                supSMsgBox("M0002 - Acesso não permitido a este almoxarifado!", 48)
+                supSMsgBox("M0002 - Acesso não permitido a este almoxarifado!", vbExclamation)
                 supVoltaCampo(mskCdAlmoxarifado)
             End If
 
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -291,7 +291,7 @@ Public Class clrConsultaMovimento
 
 
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -308,18 +308,18 @@ Public Class clrConsultaMovimento
             mskcdProduto.Description = funProcuraDaProduto(mskcdProduto.Text, 1, 0)
 
             If mskcdProduto.Description = "" Then
-                supSMsgBox("Produto não cadastrado.", 48)
+                supSMsgBox("Produto não cadastrado.", vbExclamation)
                 supVoltaCampo(mskcdProduto)
                 Exit Sub
 
             ElseIf funProcuraTpMaterial(mskcdProduto.Text) <> 1 Then
-                supSMsgBox("Produto não é material de consumo.", 48)
+                supSMsgBox("Produto não é material de consumo.", vbExclamation)
                 supVoltaCampo(mskcdProduto)
                 Exit Sub
             End If
 
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -335,7 +335,7 @@ Public Class clrConsultaMovimento
             End If
 
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -365,7 +365,7 @@ Public Class clrConsultaMovimento
 
             Else
                 If rsClassificacao.EOF Then
-                    supSMsgBox("Classificação não cadastrada!", 48)
+                    supSMsgBox("Classificação não cadastrada!", vbExclamation)
                     supVoltaCampo(mskcdClasseReduzido)
                     Exit Sub
                 Else
@@ -376,7 +376,7 @@ Public Class clrConsultaMovimento
             End If
 
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -392,7 +392,7 @@ Public Class clrConsultaMovimento
 
         ' A negative difference means the date lies after today.
         If DateDiff6("d", mskPeriodoInicial.Text, CDate6(Now), FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) < 0 Then
-            supSMsgBox("Data inicial não pode ser maior que a data atual.", 48)
+            supSMsgBox("Data inicial não pode ser maior que a data atual.", vbExclamation)
             supVoltaCampo(mskPeriodoInicial)
         End If
 
@@ -401,7 +401,7 @@ Public Class clrConsultaMovimento
             ' Both period handlers check the start against the end, so the dates can be typed in
             ' either order.
             If DateDiff6("d", mskPeriodoInicial.Text, mskPeriodoFinal.Text, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) < 0 Then
-                supSMsgBox("Data inicial não pode ser maior que data final!", 48)
+                supSMsgBox("Data inicial não pode ser maior que data final!", vbExclamation)
                 supVoltaCampo(mskPeriodoInicial)
             End If
 
@@ -410,7 +410,7 @@ Public Class clrConsultaMovimento
         Exit Sub
 
 Trata_Erro:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
 
@@ -425,19 +425,19 @@ Trata_Erro:
             If Not supValidaData(mskPeriodoFinal, dtDate) Then Exit Sub
 
             If DateDiff6("d", mskPeriodoFinal.Text, CDate6(Now), FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) < 0 Then
-                supSMsgBox("Data final não pode ser maior que a data atual.", 48)
+                supSMsgBox("Data final não pode ser maior que a data atual.", vbExclamation)
                 supVoltaCampo(mskPeriodoFinal)
             End If
 
             If mskPeriodoInicial.Text <> "" Then
                 If DateDiff6("d", mskPeriodoInicial.Text, mskPeriodoFinal.Text, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) < 0 Then
-                    supSMsgBox("Data inicial não pode ser maior que data final!", 48)
+                    supSMsgBox("Data inicial não pode ser maior que data final!", vbExclamation)
                     supVoltaCampo(mskPeriodoFinal)
                 End If
             End If
 
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -458,14 +458,14 @@ Trata_Erro:
         glfOperacoes = funValidaOperacoesSelecionadas()
 
         If glfOperacoes = "" Then
-            supSMsgBox("Deve ser selecionado pelo menos um tipo de operação.", 48)
+            supSMsgBox("Deve ser selecionado pelo menos um tipo de operação.", vbExclamation)
             supVoltaCampo(chkEntradas)
             Exit Sub
         End If
 
         ' At least one of original or reversed must be checked, or no SELECT would be built.
         If chkOriginais.Value = 0 And chkEstornados.Value = 0 Then
-            supSMsgBox("Deve ser selecionado pelo menos uma opção de movimento para consulta, sendo Originais, Estornados ou ambos.", 48)
+            supSMsgBox("Deve ser selecionado pelo menos uma opção de movimento para consulta, sendo Originais, Estornados ou ambos.", vbExclamation)
             supVoltaCampo(chkOriginais)
             Exit Sub
         End If
@@ -530,13 +530,13 @@ Trata_Erro:
                               rsMovimento) Then Exit Sub
 
         If rsMovimento.EOF Then
-            supSMsgBox("Não foram encontrados registros que atendam aos parâmetros informados", 64)
+            supSMsgBox("Não foram encontrados registros que atendam aos parâmetros informados", vbInformation)
 
             Call supLimpaForm(Form)
 
             Exit Sub
         ElseIf rsMovimento.RecordCount > ConstMaxRegistrosGrid Then
-            supSMsgBox("A consulta retornou mais de " & ConstMaxRegistrosGrid & " registros, excedendo o valor suportado pelo componente. Utilize os filtros para refinar a busca.", 48)
+            supSMsgBox("A consulta retornou mais de " & ConstMaxRegistrosGrid & " registros, excedendo o valor suportado pelo componente. Utilize os filtros para refinar a busca.", vbExclamation)
             Exit Sub
         Else
 
@@ -605,7 +605,7 @@ Trata_Erro:
 
 
 Trata_Erro:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
 
@@ -836,7 +836,7 @@ Finaliza:
 
         Exit Sub
 Trata_Erro:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
 
@@ -888,7 +888,7 @@ Trata_Erro:
 
         Exit Sub
 Trata_Erro:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
 
@@ -930,7 +930,7 @@ Trata_Erro:
 
 
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 48)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbExclamation)
         End Try
     End Sub
 
@@ -945,7 +945,7 @@ Trata_Erro:
             End If
 
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 

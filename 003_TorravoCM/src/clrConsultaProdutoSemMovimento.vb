@@ -52,7 +52,7 @@ Public Class clrConsultaProdutoSemMovimento
 
                 If Trim(mskUnidadeGestora.Text) = "" Then
 
-                    supSMsgBox("Este campo tem conteúdo obrigatório.", 48)
+                    supSMsgBox("Este campo tem conteúdo obrigatório.", vbExclamation)
                     supVoltaCampo(mskUnidadeGestora)
 
                 ElseIf Not fugValidaPermissaoUG(CInt(glbCdUsuario), CType(Trim(mskUnidadeGestora.Text), Integer), True) Then
@@ -75,7 +75,7 @@ Public Class clrConsultaProdutoSemMovimento
 
         Catch ex As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
 
@@ -97,7 +97,7 @@ Public Class clrConsultaProdutoSemMovimento
         End If
 
         If String.IsNullOrEmpty(mskUnidadeGestora.Text) Then
-            supSMsgBox("Este campo tem conteúdo obrigatório.", 48)
+            supSMsgBox("Este campo tem conteúdo obrigatório.", vbExclamation)
             supVoltaCampo(mskUnidadeGestora)
             Exit Sub
         End If
@@ -113,7 +113,7 @@ Public Class clrConsultaProdutoSemMovimento
         ' At least one type must be ticked, otherwise the type filter below would be empty
         ' parentheses.
         If (chkTipoProduto0.Value = 0) And (chkTipoProduto1.Value = 0) And (chkTipoProduto2.Value = 0) Then
-            supSMsgBox("Tipo de Produto não informado.", 48)
+            supSMsgBox("Tipo de Produto não informado.", vbExclamation)
             supVoltaCampo(chkTipoProduto0)
             Exit Sub
         End If
@@ -137,7 +137,7 @@ Public Class clrConsultaProdutoSemMovimento
             glbSQL = glbSQL & " AND Movimento.cdAlmoxarifado IN (" & fugRetornaAlmoxarifadosPermitidosUG(CShort(mskUnidadeGestora.Text), locMsg) & ")"
 
             If locMsg <> "" Then
-                supSMsgBox(locMsg, 48)
+                supSMsgBox(locMsg, vbExclamation)
                 Exit Sub
             End If
         End If
@@ -176,7 +176,7 @@ Public Class clrConsultaProdutoSemMovimento
 
         ' A False result is treated as no rows found, and the form is cleared.
         If Not glfMaterial.LoadFromSQL(glbSQL, glbDataBaseODBC, 512, False) Then
-            supSMsgBox("Não existem produtos sem movimentação no período selecionado.", 48)
+            supSMsgBox("Não existem produtos sem movimentação no período selecionado.", vbExclamation)
             supLimpaForm(Me.Form)
         Else
             ' On success the filters are locked so the grid stays in step with the filters shown.
@@ -194,7 +194,7 @@ Public Class clrConsultaProdutoSemMovimento
 
         Exit Sub
 Err_Trap:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
     End Sub
 
@@ -203,7 +203,7 @@ Err_Trap:
         Try
 
             If String.IsNullOrEmpty(mskUnidadeGestora.Text) Then
-                supSMsgBox("Este campo tem conteúdo obrigatório.", 48)
+                supSMsgBox("Este campo tem conteúdo obrigatório.", vbExclamation)
                 supVoltaCampo(mskUnidadeGestora)
                 Exit Sub
             End If
@@ -223,7 +223,7 @@ Err_Trap:
 
         Catch ex As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
 
@@ -238,7 +238,7 @@ Err_Trap:
 
         Catch ex As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
 
@@ -258,7 +258,7 @@ Err_Trap:
 
         Catch ex As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
 
@@ -276,7 +276,7 @@ Err_Trap:
 
         Catch ex As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
 
@@ -302,20 +302,20 @@ Err_Trap:
                 mskcdAlmoxarifado.Description = funProcuraDsAlmoxarifado(CShort(mskcdAlmoxarifado.Text))
 
                 If mskcdAlmoxarifado.Description = "" Then
-                    supSMsgBox("Almoxarifado não cadastrado.", 48)
+                    supSMsgBox("Almoxarifado não cadastrado.", vbExclamation)
                     supVoltaCampo(mskcdAlmoxarifado)
                     Exit Sub
                 End If
 
                 locMsgErro = ""
                 If Not fugValidaAlmoxarifadoPorUGInformada(CInt(mskcdAlmoxarifado.Text), CInt(mskUnidadeGestora.Text), locMsgErro) Then
-                    supSMsgBox(locMsgErro, 48)
+                    supSMsgBox(locMsgErro, vbExclamation)
                     supVoltaCampo(mskcdAlmoxarifado)
                     Exit Sub
                 End If
 
                 If Not funPermissaoAlmoxarifado(CShort(mskcdAlmoxarifado.Text)) Then
-                    supSMsgBox("Acesso não permitido a este almoxarifado.", 48)
+                    supSMsgBox("Acesso não permitido a este almoxarifado.", vbExclamation)
                     supVoltaCampo(mskcdAlmoxarifado)
                     Exit Sub
                 End If
@@ -327,7 +327,7 @@ Err_Trap:
 
         Catch ex As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
 
@@ -354,7 +354,7 @@ Err_Trap:
 
         Catch ex As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
 
@@ -378,7 +378,7 @@ Err_Trap:
 
         Catch ex As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
 
@@ -426,7 +426,7 @@ Err_Trap:
 
         Exit Sub
 Err_Trap:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
 
@@ -462,7 +462,7 @@ Err_Trap:
 
         Catch ex As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
 

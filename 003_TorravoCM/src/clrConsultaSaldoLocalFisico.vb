@@ -59,7 +59,7 @@ Public Class clrConsultaSaldoLocalFisico
             End If
 
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -87,7 +87,7 @@ Public Class clrConsultaSaldoLocalFisico
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -120,7 +120,7 @@ Public Class clrConsultaSaldoLocalFisico
             If Not funConsultaClassificacao(strTipoConsulta) Then
 
                 VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
-                supSMsgBox("Não existe saldo para a seleção!", 48)
+                supSMsgBox("Não existe saldo para a seleção!", vbExclamation)
                 ' With no balance, every field is cleared, including the filters just typed.
                 supLimpaForm(Me.Form)
 
@@ -140,7 +140,7 @@ Public Class clrConsultaSaldoLocalFisico
 
         Catch
             VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -169,7 +169,7 @@ Public Class clrConsultaSaldoLocalFisico
             End If
 
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -190,7 +190,7 @@ Public Class clrConsultaSaldoLocalFisico
             End If
 
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -211,7 +211,7 @@ Public Class clrConsultaSaldoLocalFisico
             End If
 
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -220,7 +220,7 @@ Public Class clrConsultaSaldoLocalFisico
             InicializaCampos()
 
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -249,7 +249,7 @@ Public Class clrConsultaSaldoLocalFisico
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
 
@@ -270,7 +270,7 @@ Public Class clrConsultaSaldoLocalFisico
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -432,7 +432,7 @@ Public Class clrConsultaSaldoLocalFisico
 
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             funConsultaClassificacao = 0
         End Try
 
@@ -464,7 +464,7 @@ Public Class clrConsultaSaldoLocalFisico
             supVoltaCampo(mskUnidadeGestora)
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -487,7 +487,7 @@ Public Class clrConsultaSaldoLocalFisico
                 ' absent.
                 If Not String.IsNullOrEmpty(mskUnidadeGestora.Text) AndAlso InStr(mskUnidadeGestora.Text, "9999", CompareMethod.Binary) = 0 Then
                     If Not Global.CM.Comum.modCMUG.fugValidaAlmoxarifadoPorUGInformada(mskcdAlmoxarifado.Text, mskUnidadeGestora.Text, locMensagem) Then
-                        supSMsgBox(locMensagem, 48)
+                        supSMsgBox(locMensagem, vbExclamation)
                         supVoltaCampo(mskcdAlmoxarifado)
 
                         Exit Sub
@@ -500,7 +500,7 @@ Public Class clrConsultaSaldoLocalFisico
                     ' An empty description is treated as unregistered only in this branch. The
                     ' branch above relies on fugValidaAlmoxarifadoPorUGInformada instead.
                     If lbldsAlmoxarifado.Caption = "" Then
-                        supSMsgBox("Almoxarifado não cadastrado.", 48)
+                        supSMsgBox("Almoxarifado não cadastrado.", vbExclamation)
                         supVoltaCampo(mskcdAlmoxarifado)
                         Exit Sub
                     End If
@@ -509,12 +509,12 @@ Public Class clrConsultaSaldoLocalFisico
                 ' Permission is checked after existence. On failure focus returns to the field,
                 ' but the description already loaded stays.
                 If Not Global.CM.Comum.modCMLIB.funPermissaoAlmoxarifado(mskcdAlmoxarifado.Text) Then
-                    supSMsgBox("M0002 - Acesso não permitido a este almoxarifado!", 48)
+                    supSMsgBox("M0002 - Acesso não permitido a este almoxarifado!", vbExclamation)
                     supVoltaCampo(mskcdAlmoxarifado)
                 End If
             End If
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -534,14 +534,14 @@ Public Class clrConsultaSaldoLocalFisico
                 lbldaMaterial.Caption = Global.AS.Comum.modXLIB.funProcuraDaProduto(mskcdMaterial.Text, 1, 0)
 
                 If lbldaMaterial.Caption = "" Then
-                    supSMsgBox("Produto não cadastrado.", 48)
+                    supSMsgBox("Produto não cadastrado.", vbExclamation)
                     supVoltaCampo(mskcdMaterial)
                     Exit Sub
                 End If
 
                 ' Only material type 1 is accepted.
                 If Global.AS.Comum.modPROCURA.funProcuraTpMaterial(mskcdMaterial.Text) <> 1 Then
-                    supSMsgBox("Produto não é material de consumo.", 48)
+                    supSMsgBox("Produto não é material de consumo.", vbExclamation)
                     supVoltaCampo(mskcdMaterial)
                 End If
 
@@ -549,7 +549,7 @@ Public Class clrConsultaSaldoLocalFisico
 
 
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -559,7 +559,7 @@ Public Class clrConsultaSaldoLocalFisico
             supTGCellChange(trgSaldoLocalFisico)
 
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -589,7 +589,7 @@ Public Class clrConsultaSaldoLocalFisico
 
 
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -599,7 +599,7 @@ Public Class clrConsultaSaldoLocalFisico
             supTGGotFocus(trgSaldoLocalFisico)
 
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -614,7 +614,7 @@ Public Class clrConsultaSaldoLocalFisico
             End If
 
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -624,7 +624,7 @@ Public Class clrConsultaSaldoLocalFisico
             supDigitaMascara(txtcdLocalFisico, KeyAscii, Global.CM.Comum.modCMLIB.glbMascLocalFisico)
 
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -653,7 +653,7 @@ Public Class clrConsultaSaldoLocalFisico
                 Exit Sub
             End If
             If rdoLocalFisico.EOF Then
-                supSMsgBox("Local Físico não cadastrado!", 48)
+                supSMsgBox("Local Físico não cadastrado!", vbExclamation)
                 supVoltaCampo(txtcdLocalFisico)
                 rdoLocalFisico.Close()
                 Exit Sub
@@ -664,7 +664,7 @@ Public Class clrConsultaSaldoLocalFisico
             rdoLocalFisico.Close()
 
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 

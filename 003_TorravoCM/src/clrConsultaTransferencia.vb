@@ -62,7 +62,7 @@ Inherits SUControlador
                 modRotinas.SendKeys("{TAB}", False)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     
@@ -83,7 +83,7 @@ Inherits SUControlador
                 End If
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     
@@ -182,7 +182,7 @@ Inherits SUControlador
             glbSQL = glbSQL & " GROUP BY nrDocumento, cdAlmoxarifadoOrigem, cdAlmoxarifadoDestino, dtMovimento"
             ' With no rows the whole form is cleared, so the user re-enters every filter.
             If Not funDataGridRefresh(glbSQL, glbDataBaseODBC, Me.trgTransferencia) Then
-                supSMsgBox("Não existem transferências para a seleção !", 48)
+                supSMsgBox("Não existem transferências para a seleção !", vbExclamation)
                 supLimpaForm(Me.Form)
                 Exit Sub
             Else
@@ -198,7 +198,7 @@ Inherits SUControlador
                 Me.picConsulta.Enabled = True
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     
@@ -220,7 +220,7 @@ Inherits SUControlador
                 modRotinas.SendKeys("{TAB}", False)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     
@@ -238,7 +238,7 @@ Inherits SUControlador
                 modRotinas.SendKeys("{TAB}", False)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     
@@ -249,7 +249,7 @@ Inherits SUControlador
             Me.picConsulta.Tab = 0
             Call subInicializaCampos()
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     
@@ -264,7 +264,7 @@ Inherits SUControlador
             trgItemTransferencia.Column(4).Mask = glbMascaraQtdeMaterial.Mascara(enuTipoMascara.[Decimal])
             trgDetalhesMaterial.Column(4).Mask = glbMascaraQtdeMaterial.Mascara(enuTipoMascara.[Decimal])
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     
@@ -275,7 +275,7 @@ Inherits SUControlador
                 Call subInicializaCampos()
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     
@@ -288,7 +288,7 @@ Inherits SUControlador
             If Me.mskUnidadeGestora.Text <> "" Then
                 If Convert.ToInt32(Me.mskUnidadeGestora.Text) < 9990 Then
                     If Not fugValidaAlmoxarifadoPorUGInformada(Me.mskcdAlmoxarifadoDestino.Text, Me.mskUnidadeGestora.Text, locMensagem) Then
-                        supSMsgBox(locMensagem, 48)
+                        supSMsgBox(locMensagem, vbExclamation)
                         supVoltaCampo(Me.mskcdAlmoxarifadoDestino)
                         Exit Sub
                     End If
@@ -297,26 +297,26 @@ Inherits SUControlador
             ' The codes are compared as typed text. This check exists only when leaving the
             ' destination field.
             If Me.mskcdAlmoxarifadoDestino.Text = Me.mskcdAlmoxarifadoOrigem.Text Then
-                supSMsgBox("Almoxarifado origem e destino devem ser diferentes.", 48)
+                supSMsgBox("Almoxarifado origem e destino devem ser diferentes.", vbExclamation)
                 supVoltaCampo(Me.mskcdAlmoxarifadoDestino)
                 Exit Sub
             End If
             ' An empty description means the code is not registered.
             Me.mskcdAlmoxarifadoDestino.Description = funProcuraDsAlmoxarifado(Me.mskcdAlmoxarifadoDestino.Text)
             If Me.mskcdAlmoxarifadoDestino.Description = "" Then
-                supSMsgBox("Almoxarifado não cadastrado.", 48)
+                supSMsgBox("Almoxarifado não cadastrado.", vbExclamation)
                 supVoltaCampo(Me.mskcdAlmoxarifadoDestino)
                 Exit Sub
             End If
             If Not funPermissaoAlmoxarifado(Me.mskcdAlmoxarifadoDestino.Text) Then
-                supSMsgBox("Acesso não permitido a este almoxarifado.", 48)
+                supSMsgBox("Acesso não permitido a este almoxarifado.", vbExclamation)
                 supVoltaCampo(Me.mskcdAlmoxarifadoDestino)
                 Exit Sub
             End If
             ' A validated warehouse locks the field until Limpa.
             Me.mskcdAlmoxarifadoDestino.Enabled = False
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     
@@ -327,7 +327,7 @@ Inherits SUControlador
             If Me.mskUnidadeGestora.Text <> "" Then
                 If Convert.ToInt32(Me.mskUnidadeGestora.Text) < 9990 Then
                     If Not fugValidaAlmoxarifadoPorUGInformada(Me.mskcdAlmoxarifadoOrigem.Text, Me.mskUnidadeGestora.Text, locMensagem) Then
-                        supSMsgBox(locMensagem, 48)
+                        supSMsgBox(locMensagem, vbExclamation)
                         supVoltaCampo(Me.mskcdAlmoxarifadoOrigem)
                         Exit Sub
                     End If
@@ -335,18 +335,18 @@ Inherits SUControlador
             End If
             Me.mskcdAlmoxarifadoOrigem.Description = funProcuraDsAlmoxarifado(Me.mskcdAlmoxarifadoOrigem.Text)
             If Me.mskcdAlmoxarifadoOrigem.Description = "" Then
-                supSMsgBox("Almoxarifado não cadastrado.", 48)
+                supSMsgBox("Almoxarifado não cadastrado.", vbExclamation)
                 supVoltaCampo(Me.mskcdAlmoxarifadoOrigem)
                 Exit Sub
             End If
             If Not funPermissaoAlmoxarifado(Me.mskcdAlmoxarifadoOrigem.Text) Then
-                supSMsgBox("Acesso não permitido a este Almoxarifado!", 48)
+                supSMsgBox("Acesso não permitido a este Almoxarifado!", vbExclamation)
                 supVoltaCampo(Me.mskcdAlmoxarifadoOrigem)
                 Exit Sub
             End If
             Me.mskcdAlmoxarifadoOrigem.Enabled = False
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     
@@ -358,7 +358,7 @@ Inherits SUControlador
             ' on it.
             funComparaData(mskdtInicio, mskdtFim)
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     
@@ -367,7 +367,7 @@ Inherits SUControlador
             If Not supValidaCampo(Me.mskdtInicio) Then Exit Sub
             If Not supValidaData(Me.mskdtInicio, locdtInicio) Then Exit Sub
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     
@@ -407,7 +407,7 @@ Inherits SUControlador
             Me.picConsulta.Tab = 0
             supVoltaCampo(Me.mskUnidadeGestora)
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     
@@ -429,7 +429,7 @@ Inherits SUControlador
             glbSQL &= "   AND M.cdAlmoxarifado = " & Val(Me.trgItemTransferencia.Recordset("cdAlmoxarifado").Value)
             funDataGridRefresh(glbSQL, glbDataBaseODBC, Me.trgDetalhesMaterial)
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     
@@ -439,7 +439,7 @@ Inherits SUControlador
             ' Opens the material in the origin warehouse of the selected transfer.
             subMaterialModal(CInt(Me.trgItemTransferencia.Recordset("cdMaterial").Value), CInt(Me.trgTransferencia.Recordset("cdAlmoxarifadoOrigem").Value))
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     
@@ -463,7 +463,7 @@ Inherits SUControlador
                 Value = Format6(Val(Me.trgItemTransferencia.Recordset("vlCustoMedio").Value), "#,##0.0000", 0, 0)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     
@@ -479,7 +479,7 @@ Inherits SUControlador
             ' Refreshes the batch grid for the first item, so the three grids stay in step.
             Call trgItemTransferencia_Click()
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     
@@ -497,7 +497,7 @@ Inherits SUControlador
                 Value = funProcuraDsAlmoxarifado(Val(Me.trgTransferencia.ColumnText(4)))
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 End Class

@@ -69,7 +69,7 @@ Public Class clrInventarioMensal
                 modRotinas.SendKeys("{TAB}", False)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -86,7 +86,7 @@ Public Class clrInventarioMensal
                 modRotinas.SendKeys("{TAB}", False)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -103,7 +103,7 @@ Public Class clrInventarioMensal
                 modRotinas.SendKeys("{TAB}", False)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -132,7 +132,7 @@ Public Class clrInventarioMensal
                 mskUnidadeGestora.Enabled = False
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -633,7 +633,7 @@ Fim_sbbButtonBar_Imprime:
         Exit Sub
 
 Err_Rotina:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Resume Erro_sbbButtonBar_Imprime
     End Sub
 
@@ -718,7 +718,7 @@ Err_Rotina:
 
         Exit Sub
 Err_subImprimeVencimentoPorLocal:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         Exit Sub
         Resume
@@ -761,7 +761,7 @@ Err_subImprimeVencimentoPorLocal:
 
             supVoltaCampo(mskDataReferencia)
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -783,7 +783,7 @@ Err_subImprimeVencimentoPorLocal:
                 subConfiguraRelatorio(TipoRelatorioInventario)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -795,7 +795,7 @@ Err_subImprimeVencimentoPorLocal:
                 supLimpaForm(Form)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -862,7 +862,7 @@ Err_subImprimeVencimentoPorLocal:
                 Exit Sub
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -903,7 +903,7 @@ Err_subImprimeVencimentoPorLocal:
 
             snpClassificacao.Close()
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -935,7 +935,7 @@ Err_subImprimeVencimentoPorLocal:
                 Exit Sub
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     ''' <summary>
@@ -952,12 +952,12 @@ Err_subImprimeVencimentoPorLocal:
             If Me.TipoRelatorioInventario = enuTipoRelatorioInventario.Anual Then
                 'Validação que verifica se o ano foi informado e se está entre 1.753 e data atual + 500
                 If CDbl(mskDataReferencia.Text()) < 1753 Then
-                    supSMsgBox("O ano não pode ser menor que 1753.", 48)
+                    supSMsgBox("O ano não pode ser menor que 1753.", vbExclamation)
                     supVoltaCampo(mskDataReferencia)
                     Exit Sub
 
                 ElseIf CDbl(mskDataReferencia.Text()) > Year(Today()) + 500 Then
-                    supSMsgBox("O ano não pode ser maior que " & CStr(Year(Today()) + 500) & ".", 48)
+                    supSMsgBox("O ano não pode ser maior que " & CStr(Year(Today()) + 500) & ".", vbExclamation)
                     supVoltaCampo(mskDataReferencia)
                     Exit Sub
                 End If
@@ -965,11 +965,11 @@ Err_subImprimeVencimentoPorLocal:
                 mskdtMovimento.Text = "01/" & mskDataReferencia.FormattedText
 
                 If Not IsDate6(mskdtMovimento.FormattedText) Then
-                    supSMsgBox("Data Inválida.", 48)
+                    supSMsgBox("Data Inválida.", vbExclamation)
                     supVoltaCampo(mskDataReferencia)
                     Exit Sub
                 ElseIf Not funValidaMesAno(mskDataReferencia.FormattedText) Then
-                    supSMsgBox("Data inválida.", 48)
+                    supSMsgBox("Data inválida.", vbExclamation)
                     supVoltaCampo(mskDataReferencia)
                     Exit Sub
                 End If
@@ -977,7 +977,7 @@ Err_subImprimeVencimentoPorLocal:
                 Me.mskdtMovimento.Clear()
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     ''' <summary>
@@ -988,7 +988,7 @@ Err_subImprimeVencimentoPorLocal:
         Try
             supVoltaCampo(mskDataReferencia)
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -1002,7 +1002,7 @@ Err_subImprimeVencimentoPorLocal:
             glbSQL = glbSQL & Me.mskDataReferencia.FormattedText & "@>"
             Return glbSQL
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -1101,7 +1101,7 @@ Err_subImprimeVencimentoPorLocal:
         Exit Sub
 
 Err_SubLocalFisico:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
 

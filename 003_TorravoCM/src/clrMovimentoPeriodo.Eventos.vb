@@ -66,7 +66,7 @@ Partial Public Class clrMovimentoPeriodo
             supVoltaCampo(mskUnidadeGestora)
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
         End Try
 
     End Sub
@@ -97,7 +97,7 @@ Partial Public Class clrMovimentoPeriodo
             supAtribuiPermissaoBotoes(Form)
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
         End Try
 
     End Sub
@@ -114,7 +114,7 @@ Partial Public Class clrMovimentoPeriodo
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
         End Try
 
     End Sub
@@ -166,7 +166,7 @@ Partial Public Class clrMovimentoPeriodo
             locSnpAlmox.Close()
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
         End Try
 
     End Function
@@ -189,14 +189,14 @@ Partial Public Class clrMovimentoPeriodo
             ' CShort throws on text above 32767. The error is sent to TrataErro.
             mskcdAlmoxarifado.Description = [AS].Comum.modXLIB.funProcuraDsAlmoxarifado(CShort(mskcdAlmoxarifado.Text))
             If mskcdAlmoxarifado.Description = "" Then
-                supSMsgBox("Almoxarifado não cadastrado !", 48)
+                supSMsgBox("Almoxarifado não cadastrado !", vbExclamation)
                 supVoltaCampo(mskcdAlmoxarifado)
                 Exit Sub
             End If
         End If
 
         If funPermissaoAlmoxarifado(CType(mskcdAlmoxarifado.Text, Short)) = False Then
-            supSMsgBox("M0002 - Acesso não permitido a este almoxarifado!", 48)
+            supSMsgBox("M0002 - Acesso não permitido a este almoxarifado!", vbExclamation)
             supVoltaCampo(mskcdAlmoxarifado)
             Exit Sub
         End If
@@ -207,7 +207,7 @@ Partial Public Class clrMovimentoPeriodo
         ' message when it fails.
         If mskUnidadeGestora.Text <> "" Then
             If fugValidaAlmoxarifadoPorUGInformada(CInt(mskcdAlmoxarifado.Text), CInt(mskUnidadeGestora.Text), locAux) = False Then
-                supSMsgBox(locAux, 48)
+                supSMsgBox(locAux, vbExclamation)
                 supVoltaCampo(mskcdAlmoxarifado)
                 Exit Sub
             End If
@@ -217,7 +217,7 @@ Partial Public Class clrMovimentoPeriodo
         Exit Sub
 
 TrataErro:
-        supSMsgBox(supRetornaErroTraduzido(Err), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
 
     End Sub
 
@@ -244,7 +244,7 @@ TrataErro:
 
             If locSnpClassificacao.RecordCount = 0 Then
                 locSnpClassificacao.Close()
-                supSMsgBox("Classificação não cadastrada!", 48)
+                supSMsgBox("Classificação não cadastrada!", vbExclamation)
                 supVoltaCampo(mskcdClasseReduzido)
                 Exit Sub
             End If
@@ -257,7 +257,7 @@ TrataErro:
             locSnpClassificacao.Close()
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
         End Try
 
     End Sub
@@ -274,12 +274,12 @@ TrataErro:
 
             mskcdMaterial.Description = [AS].Comum.modXLIB.funProcuraDaProduto(CInt(mskcdMaterial.Text), 1)
             If mskcdMaterial.Description = "" Then
-                supSMsgBox("Produto não cadastrado !", 48)
+                supSMsgBox("Produto não cadastrado !", vbExclamation)
                 supVoltaCampo(mskcdMaterial)
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
         End Try
 
     End Sub
@@ -299,13 +299,13 @@ TrataErro:
                 ' It is positive only when the initial date is later. Equal dates give 0 and are
                 ' accepted. A final day 10 with an initial day 12 gives 2 and is rejected.
                 If VBLibrary.VB6VariantMethods.DateDiff6("d", mskdtFinal.FormattedText, mskdtInicial.FormattedText) > 0 Then
-                    supSMsgBox("Data Final não pode ser menor que Data Inicial.", 48)
+                    supSMsgBox("Data Final não pode ser menor que Data Inicial.", vbExclamation)
                     supVoltaCampo(mskdtFinal)
                 End If
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
         End Try
 
     End Sub
@@ -324,13 +324,13 @@ TrataErro:
                 ' Same test as the final-date check: a positive day difference means the initial
                 ' date is after the final date.
                 If VBLibrary.VB6VariantMethods.DateDiff6("d", mskdtFinal.FormattedText, mskdtInicial.FormattedText) > 0 Then
-                    supSMsgBox("Data Inicial não pode ser maior que Data Final.", 48)
+                    supSMsgBox("Data Inicial não pode ser maior que Data Final.", vbExclamation)
                     supVoltaCampo(mskdtInicial)
                 End If
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
         End Try
 
     End Sub
@@ -356,7 +356,7 @@ TrataErro:
         Catch ex As Exception
 
             ' When an error is caught the function ends without Return and yields Nothing.
-            supSMsgBox(supRetornaErroTraduzido(Err), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
         End Try
 
     End Function
@@ -433,7 +433,7 @@ TrataErro:
         Exit Sub
 
 TrataErro:
-        supSMsgBox(supRetornaErroTraduzido(Err), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
 
     End Sub
 
@@ -499,7 +499,7 @@ TrataErro:
 
         Catch ex As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
         End Try
 
     End Sub

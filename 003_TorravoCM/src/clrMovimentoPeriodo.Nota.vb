@@ -165,7 +165,7 @@ Partial Public Class clrMovimentoPeriodo
 TrataErro:
         ' Errors are shown in a message box and the sub returns. Lines already printed remain.
         If snpSql IsNot Nothing Then snpSql.Close()
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
     End Sub
@@ -244,7 +244,7 @@ TrataErro:
 
         Exit Sub
 TrataErro:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
     End Sub

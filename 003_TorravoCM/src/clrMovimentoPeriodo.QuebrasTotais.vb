@@ -84,7 +84,7 @@ Partial Public Class clrMovimentoPeriodo
 ' accumulators, do not run.
 Erro_subQuebraAlmoxarifado:
 
-        supSMsgBox(supRetornaErroTraduzido([Err], True), 16)
+        supSMsgBox(supRetornaErroTraduzido([Err], True), vbCritical)
         Exit Sub
         Resume
 
@@ -166,7 +166,7 @@ Erro_subQuebraAlmoxarifado:
 
 Erro_subQuebraData:
 
-        supSMsgBox(supRetornaErroTraduzido([Err], True), 16)
+        supSMsgBox(supRetornaErroTraduzido([Err], True), vbCritical)
         Exit Sub
         Resume
 
@@ -231,7 +231,7 @@ Erro_subQuebraData:
             supImprimeLinha(locLinha, "")
 
         Catch ex As System.Exception
-            supSMsgBox(supRetornaErroTraduzido([Err], True), 16)
+            supSMsgBox(supRetornaErroTraduzido([Err], True), vbCritical)
         End Try
     End Sub
     ''' <summary>
@@ -261,7 +261,7 @@ Erro_subQuebraData:
             locSaldo(VB6ArrayMethods.UBound6(locSaldo, 1)).sldValor = locValorMovimento
 
         Catch ex As System.Exception
-            supSMsgBox(supRetornaErroTraduzido([Err], True), 16)
+            supSMsgBox(supRetornaErroTraduzido([Err], True), vbCritical)
         End Try
     End Sub
     Private Sub subTotalGeral()
@@ -337,7 +337,7 @@ Erro_subQuebraData:
 
 Erro_subTotalGeral:
 
-        supSMsgBox(supRetornaErroTraduzido([Err], True), 16)
+        supSMsgBox(supRetornaErroTraduzido([Err], True), vbCritical)
         Exit Sub
         Resume
 

@@ -102,7 +102,7 @@ Partial Public Class clrMovimentoPeriodo
                 If chkTodas.Value = 1 Then chkTodas.Value = 0
             End If
         Catch ex As Exception
-            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -124,7 +124,7 @@ Partial Public Class clrMovimentoPeriodo
             ' Only a tick can complete or change the full set; unticking leaves chkTodas as it is.
             If chkAcertoEntrada.Value = 1 Then AtualizaChkTodas()
         Catch ex As Exception
-            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 	Sub chkAcertoSaida_Click()
@@ -132,7 +132,7 @@ Partial Public Class clrMovimentoPeriodo
             If Me.Form.ActiveControl6 IsNot chkAcertoSaida Then Exit Sub
             If chkAcertoSaida.Value = 1 Then AtualizaChkTodas()
         Catch ex As Exception
-            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 	Sub chkAplicacaoImediata_Click()
@@ -140,7 +140,7 @@ Partial Public Class clrMovimentoPeriodo
             If Me.Form.ActiveControl6 IsNot chkAplicacaoImediata Then Exit Sub
             If chkAplicacaoImediata.Value = 1 Then AtualizaChkTodas()
         Catch ex As Exception
-            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 	Sub chkBaixaInserviveis_Click()
@@ -148,7 +148,7 @@ Partial Public Class clrMovimentoPeriodo
             If Me.Form.ActiveControl6 IsNot chkBaixaInserviveis Then Exit Sub
             If chkBaixaInserviveis.Value = 1 Then AtualizaChkTodas()
         Catch ex As Exception
-            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 	Sub chkDevNota_Click()
@@ -156,7 +156,7 @@ Partial Public Class clrMovimentoPeriodo
             If Me.Form.ActiveControl6 IsNot chkDevNota Then Exit Sub
             If chkDevNota.Value = 1 Then AtualizaChkTodas()
         Catch ex As Exception
-            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 	Sub chkDevRequisicao_Click()
@@ -164,7 +164,7 @@ Partial Public Class clrMovimentoPeriodo
             If Me.Form.ActiveControl6 IsNot chkDevRequisicao Then Exit Sub
             If chkDevRequisicao.Value = 1 Then AtualizaChkTodas()
         Catch ex As Exception
-            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 	Sub chkImplantacaoSaldo_Click()
@@ -172,7 +172,7 @@ Partial Public Class clrMovimentoPeriodo
             If Me.Form.ActiveControl6 IsNot chkImplantacaoSaldo Then Exit Sub
             If chkImplantacaoSaldo.Value = 1 Then AtualizaChkTodas()
         Catch ex As Exception
-            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 	Sub chkNota_Click()
@@ -190,7 +190,7 @@ Partial Public Class clrMovimentoPeriodo
                 chkImprimeNrNFe.Enabled = False
             End If
         Catch ex As Exception
-            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Sub chkNotaDoacao_Click()
@@ -198,7 +198,7 @@ Partial Public Class clrMovimentoPeriodo
             If Me.Form.ActiveControl6 IsNot chkNotaDoacao Then Exit Sub
             If chkNotaDoacao.Value = 1 Then AtualizaChkTodas()
         Catch ex As Exception
-            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 	Sub chkRequisicao_Click()
@@ -206,7 +206,7 @@ Partial Public Class clrMovimentoPeriodo
             If Me.Form.ActiveControl6 IsNot chkRequisicao Then Exit Sub
             If chkRequisicao.Value = 1 Then AtualizaChkTodas()
         Catch ex As Exception
-            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 	Sub chkTodas_Click()
@@ -228,7 +228,7 @@ Partial Public Class clrMovimentoPeriodo
                 chkNotaDoacao.Value = 0
             End If
         Catch ex As Exception
-            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 	Sub chkTransferenciaEntrada_Click()
@@ -236,7 +236,7 @@ Partial Public Class clrMovimentoPeriodo
             If Me.Form.ActiveControl6 IsNot chkTransferenciaEntrada Then Exit Sub
             If chkTransferenciaEntrada.Value = 1 Then AtualizaChkTodas()
         Catch ex As Exception
-            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 	Sub chkTransferenciaSaida_Click()
@@ -244,7 +244,7 @@ Partial Public Class clrMovimentoPeriodo
             If Me.Form.ActiveControl6 IsNot chkTransferenciaSaida Then Exit Sub
             If chkTransferenciaSaida.Value = 1 Then AtualizaChkTodas()
         Catch ex As Exception
-            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 	Sub mskcdAlmoxarifado_ButtonClick()
@@ -261,7 +261,7 @@ Partial Public Class clrMovimentoPeriodo
                 SendKeys("{TAB}", False)
             End If
         Catch ex As Exception
-            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 	Sub mskcdClasseReduzido_ButtonClick()
@@ -272,7 +272,7 @@ Partial Public Class clrMovimentoPeriodo
                 SendKeys("{TAB}", False)
             End If
         Catch ex As Exception
-            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 	Sub mskcdMaterial_ButtonClick()
@@ -283,7 +283,7 @@ Partial Public Class clrMovimentoPeriodo
                 SendKeys("{TAB}", False)
             End If
         Catch ex As Exception
-            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 	Sub mskUnidadeGestora_ButtonClick()
@@ -306,7 +306,7 @@ Partial Public Class clrMovimentoPeriodo
             End If
 
         Catch ex As Exception
-            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 	Sub mskUnidadeGestora_Leave()
@@ -337,7 +337,7 @@ Partial Public Class clrMovimentoPeriodo
             call supVoltaCampo(mskcdAlmoxarifado)
 
         Catch ex As Exception
-            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            SULibrary.modSULIB.supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 End Class
