@@ -39,7 +39,7 @@ Public Class clrRelConsumoCentroCusto
         Call SendKeys("{TAB}", False)
       End If
     Catch
-      supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+      supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 
@@ -56,7 +56,7 @@ Public Class clrRelConsumoCentroCusto
         Call SendKeys("{TAB}", False)
       End If
     Catch
-      supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+      supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 
@@ -78,7 +78,7 @@ Public Class clrRelConsumoCentroCusto
         SendKeys("{TAB}", False)
       End If
     Catch
-      supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+      supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 
@@ -102,7 +102,7 @@ Public Class clrRelConsumoCentroCusto
       ' Once validated, the unit is locked; only clearing the form enables it again.
       Me.mskUnidadeGestora.Enabled = False
     Catch
-      supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+      supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 
@@ -146,7 +146,7 @@ Public Class clrRelConsumoCentroCusto
       lcRelatorio.MostraRelatorio()
       lcRelatorio = Nothing
     Catch
-      supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+      supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 
@@ -155,7 +155,7 @@ Public Class clrRelConsumoCentroCusto
       Call InicializaCampos()
       Call supVoltaCampo(mskdtInicio)
     Catch
-      supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+      supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 
@@ -164,7 +164,7 @@ Public Class clrRelConsumoCentroCusto
       supTornaLabelTransparente(MyBase.Form)
       Call supAtribuiPermissaoBotoes(MyBase.Form)
     Catch
-      supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+      supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 
@@ -176,7 +176,7 @@ Public Class clrRelConsumoCentroCusto
         supLimpaForm(MyBase.Form)
       End If
     Catch
-      supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+      supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 
@@ -207,7 +207,7 @@ Public Class clrRelConsumoCentroCusto
 
       InicializaMascara()
     Catch
-      supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+      supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 
@@ -223,7 +223,7 @@ Public Class clrRelConsumoCentroCusto
       ' look up the description.
       If mskUnidadeGestora.Text <> "" And (Val(mskUnidadeGestora.Text) < 9990) Then
         If Not fugValidaAlmoxarifadoPorUGInformada(mskcdAlmoxarifado.Text, mskUnidadeGestora.Text, locMensagem) Then
-          supSMsgBox(locMensagem, 48)
+          supSMsgBox(locMensagem, vbExclamation)
           supVoltaCampo(mskcdAlmoxarifado)
           Exit Sub
         Else
@@ -235,14 +235,14 @@ Public Class clrRelConsumoCentroCusto
       End If
 
       If Me.mskcdAlmoxarifado.Description = "" Then
-        Call supSMsgBox("Almoxarifado não cadastrado.", 48)
+        Call supSMsgBox("Almoxarifado não cadastrado.", vbExclamation)
         Call supVoltaCampo(mskcdAlmoxarifado)
         Exit Sub
       End If
 
       'Verifica se o usuario possui acesso ao almoxarifado
       If funPermissaoAlmoxarifado(mskcdAlmoxarifado.Text) = False Then
-        Call supSMsgBox("Acesso não permitido a este almoxarifado.", 48)
+        Call supSMsgBox("Acesso não permitido a este almoxarifado.", vbExclamation)
         Call supVoltaCampo(mskcdAlmoxarifado)
         Exit Sub
       End If
@@ -251,7 +251,7 @@ Public Class clrRelConsumoCentroCusto
       Me.mskcdAlmoxarifado.Enabled = False
 
     Catch
-      supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+      supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 
@@ -265,7 +265,7 @@ Public Class clrRelConsumoCentroCusto
       Me.mskcdProduto.Description = funProcuraDaProduto(mskcdProduto.Text, lccdMaterial, 0)
 
       If mskcdProduto.Description = "" Then
-        Call supSMsgBox("Produto não cadastrado ou não pertence a esta classificação!", 48)
+        Call supSMsgBox("Produto não cadastrado ou não pertence a esta classificação!", vbExclamation)
         Call supVoltaCampo(mskcdProduto)
         Exit Sub
       Else
@@ -273,7 +273,7 @@ Public Class clrRelConsumoCentroCusto
         lccdMaterial = funProcuraTpMaterial(Me.mskcdProduto.Text)
         ' Product types 2 and 3 are rejected; any other type is accepted.
         If lccdMaterial = 2 Or lccdMaterial = 3 Then
-          Call supSMsgBox("Produto não é do tipo 'Material de Consumo'.", 48)
+          Call supSMsgBox("Produto não é do tipo 'Material de Consumo'.", vbExclamation)
           Call supVoltaCampo(mskcdProduto)
           Exit Sub
         Else
@@ -283,7 +283,7 @@ Public Class clrRelConsumoCentroCusto
       End If
 
     Catch
-      supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+      supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 
@@ -296,7 +296,7 @@ Public Class clrRelConsumoCentroCusto
         Me.mskdtFim.Text = data.AddMonths(1).AddDays(-1)
       End If
     Catch
-      supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+      supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 
@@ -309,7 +309,7 @@ Public Class clrRelConsumoCentroCusto
       If supValidaData(mskdtFim, locdtFim) Then
         'Verifica se a data inicial e maior que a data final
         If CDate(mskdtFim.FormattedText) < CDate(mskdtInicio.FormattedText) Then
-          supSMsgBox("O período final deve ser maior que o inicial.", 48)
+          supSMsgBox("O período final deve ser maior que o inicial.", vbExclamation)
           supVoltaCampo(mskdtFim)
           Exit Sub
         End If
@@ -317,7 +317,7 @@ Public Class clrRelConsumoCentroCusto
       End If
 
     Catch
-      supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+      supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 
@@ -327,7 +327,7 @@ Public Class clrRelConsumoCentroCusto
         Me.mskdtInicio.Text = If(String.IsNullOrEmpty(Me.mskdtInicio.Text), "01/" & Month(Now()) & "/" & Year(Now()), Me.mskdtInicio.FormattedText)
       End If
     Catch
-      supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+      supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 
@@ -336,7 +336,7 @@ Public Class clrRelConsumoCentroCusto
       If supValidaCampo(mskdtInicio) = False Then Exit Sub
       supValidaData(mskdtInicio, locdtInicio)
     Catch
-      supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+      supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 
@@ -354,7 +354,7 @@ Public Class clrRelConsumoCentroCusto
         SendKeys("{TAB}", False)
       End If
     Catch
-      supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+      supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 
@@ -376,7 +376,7 @@ Public Class clrRelConsumoCentroCusto
             Me.FK_CENTRO_CUSTO = glfCentroCusto.ID
           Else
             Me.mskCdCentroCusto.Description = ""
-            Call supSMsgBox("Centro de Custo não cadastrado.", 48)
+            Call supSMsgBox("Centro de Custo não cadastrado.", vbExclamation)
             Call supVoltaCampo(Me.mskCdCentroCusto)
             Exit Sub
           End If
@@ -390,7 +390,7 @@ Public Class clrRelConsumoCentroCusto
       End If
 
     Catch
-      supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+      supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 
@@ -398,7 +398,7 @@ Public Class clrRelConsumoCentroCusto
     Try
       Call supDigitaMascara(Me.mskCdCentroCusto, keyAscii, glfCentroCusto.Mascara)
     Catch
-      supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+      supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 
@@ -415,7 +415,7 @@ Public Class clrRelConsumoCentroCusto
         SendKeys(VB6VariantMethods.Chr6(255), False)
       End If
     Catch
-      supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+      supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 
@@ -428,7 +428,7 @@ Public Class clrRelConsumoCentroCusto
       glfCentroCusto.FK_Centro_Custo_Mascara = lcCentroCustoMascara.ID
       lcCentroCustoMascara = Nothing
     Catch
-      supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+      supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 #Region " PROPRIEDADES DO CONTROLADOR "

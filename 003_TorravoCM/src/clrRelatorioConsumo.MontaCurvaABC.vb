@@ -222,7 +222,7 @@ Partial Public Class clrRelatorioConsumo
 
         Catch Except As Exception
             ' Any error is shown translated in a message box with style 16, the critical icon.
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub

@@ -395,7 +395,7 @@ Partial Public Class clrRelatorioConsumo
 		
 		Catch ex As Exception
         ' Parse errors from funTextoNumerico and query errors both end up here as a message box.
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 		End Try
 	End Sub
 

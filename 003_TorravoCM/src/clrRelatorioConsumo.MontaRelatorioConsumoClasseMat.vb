@@ -315,7 +315,7 @@ Partial Public Class clrRelatorioConsumo
 
             ' The code 16 is the critical icon style of the message box. Because lines are printed
             ' only at the end, an error while building prints nothing.
-            SULibrary.modSULIB.supSMsgBox(SULibrary.modSULIB.supRetornaErroTraduzido(Err(), True), 16)
+            SULibrary.modSULIB.supSMsgBox(SULibrary.modSULIB.supRetornaErroTraduzido(Err(), True), vbCritical)
 
         End Try
 

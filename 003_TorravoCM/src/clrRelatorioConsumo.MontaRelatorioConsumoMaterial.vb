@@ -306,7 +306,7 @@ Partial Public Class clrRelatorioConsumo
 
 		Exit Sub
 trata_erro:
-		SULibrary.modSULIB.supSMsgBox(SULibrary.modSULIB.supRetornaErroTraduzido(Err, True), 16)
+		SULibrary.modSULIB.supSMsgBox(SULibrary.modSULIB.supRetornaErroTraduzido(Err, True), vbCritical)
 		Exit Sub
 		Resume
 	End Sub

@@ -412,7 +412,7 @@ Partial Public Class clrRelatorioConsumo
                 SendKeys("{TAB}")
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
         End Try
 
     End Sub
@@ -441,7 +441,7 @@ Partial Public Class clrRelatorioConsumo
                 SendKeys("{TAB}")
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
         End Try
 
     End Sub
@@ -530,7 +530,7 @@ Partial Public Class clrRelatorioConsumo
                 SendKeys("{TAB}")
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
         End Try
     End Sub
 
@@ -558,7 +558,7 @@ Partial Public Class clrRelatorioConsumo
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
         End Try
     End Sub
 
@@ -574,7 +574,7 @@ Partial Public Class clrRelatorioConsumo
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
         End Try
     End Sub
 
@@ -603,7 +603,7 @@ Partial Public Class clrRelatorioConsumo
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
         End Try
 
     End Sub

@@ -459,7 +459,7 @@ Partial Public Class clrRelatorioConsumoProjeto
                 If chkQuebraDia.Value = 1 Then
                     tabSQL.Close()
                 Else
-                    supSMsgBox("Não existe Consumo para a seleção!", 48)
+                    supSMsgBox("Não existe Consumo para a seleção!", vbExclamation)
                     tabSQL.Close()
                     VisualBasic6_Support.Screen6.MousePointer = 0
                     Exit Sub

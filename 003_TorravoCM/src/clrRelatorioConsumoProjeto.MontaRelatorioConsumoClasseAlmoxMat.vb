@@ -540,7 +540,7 @@ Partial Public Class clrRelatorioConsumoProjeto
         Catch ex As Exception
             ' Any error ends the build. It is shown in a message box, and no further lines are
             ' printed.
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub

@@ -321,7 +321,7 @@ Partial Public Class clrRelatorioConsumoProjeto
       Catch ex As Exception
          ' An error before the print loop ends the report with only this message; lines already
          ' built are never printed.
-         Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+         Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
       End Try
    End Sub
 End Class

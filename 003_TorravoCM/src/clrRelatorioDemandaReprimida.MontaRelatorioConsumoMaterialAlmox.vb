@@ -498,7 +498,7 @@ Partial Public Class clrRelatorioDemandaReprimida
 PROC_ERR:
         ' Any runtime error, including from the lookups or the recordset, shows the translated
         ' message and ends the report. Lines not yet printed are lost.
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
 

@@ -52,7 +52,7 @@ Public Class clrRelatorioHistoricoPreco
             End If
 
         Catch objError As System.Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -114,7 +114,7 @@ Public Class clrRelatorioHistoricoPreco
             End If
 
         Catch objError As System.Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -388,7 +388,7 @@ Final_Geral:
         Exit Sub
 
 Trata_Erro:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Resume Final_Geral
 
     End Sub
@@ -402,7 +402,7 @@ Trata_Erro:
             supVoltaCampo(Me.mskcdMaterial)
 
         Catch objError As System.Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -421,7 +421,7 @@ Trata_Erro:
             subInicializaCampos()
 
         Catch objError As System.Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -437,7 +437,7 @@ Trata_Erro:
             End If
 
         Catch objError As System.Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -479,7 +479,7 @@ Trata_Erro:
             Me.mskcdFornecedor.Enabled = False
 
         Catch objError As System.Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -545,7 +545,7 @@ Trata_Erro:
             End If
 
         Catch objError As System.Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
 
@@ -575,7 +575,7 @@ Trata_Erro:
             End If
 
         Catch objError As System.Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -596,7 +596,7 @@ Trata_Erro:
             End If
 
         Catch objError As System.Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -610,7 +610,7 @@ Trata_Erro:
             Return glbSQL
 
         Catch objError As System.Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
         Return Nothing
     End Function
@@ -660,7 +660,7 @@ Trata_Erro:
             End If
 
         Catch objError As System.Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub

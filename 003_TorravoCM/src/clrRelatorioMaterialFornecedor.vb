@@ -72,7 +72,7 @@ Public Class clrRelatorioMaterialFornecedor
 
         Catch exc As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
     End Sub
@@ -89,7 +89,7 @@ Public Class clrRelatorioMaterialFornecedor
             End If
 
         Catch exc As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
     End Sub
@@ -110,7 +110,7 @@ Public Class clrRelatorioMaterialFornecedor
             End If
 
         Catch exc As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -122,7 +122,7 @@ Public Class clrRelatorioMaterialFornecedor
             ' The range is checked only when a final code is given. A blank initial counts as
             ' 0, and a blank final means no upper bound.
             If mskcdFornecedorFinal.Text <> "" And Val(mskcdFornecedorInicial.Text) > Val(mskcdFornecedorFinal.Text) Then
-                supSMsgBox("O fornecedor final deve ser maior que o inicial!", 48)
+                supSMsgBox("O fornecedor final deve ser maior que o inicial!", vbExclamation)
                 supVoltaCampo(mskcdFornecedorFinal)
                 Exit Sub
             End If
@@ -130,7 +130,7 @@ Public Class clrRelatorioMaterialFornecedor
             ' At least one type must be checked. Otherwise strTipo stays empty and the filter
             ' becomes "AND ()", which the database rejects.
             If chkTipoProduto0.Value = 0 And chkTipoProduto1.Value = 0 And chkTipoProduto2.Value = 0 Then
-                supSMsgBox("Tipo de Produto não informado !", 48)
+                supSMsgBox("Tipo de Produto não informado !", vbExclamation)
                 supVoltaCampo(chkTipoProduto0)
                 Exit Sub
             End If
@@ -238,7 +238,7 @@ Public Class clrRelatorioMaterialFornecedor
 
             '-- se não tem dados para listar
             If lnpmaterialFornecedor.EOF Then
-                supSMsgBox("Não existem dados para imprimir !", 48)
+                supSMsgBox("Não existem dados para imprimir !", vbExclamation)
                 lnpmaterialFornecedor.Close()
                 Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
                 supLimpaForm(Form)
@@ -285,7 +285,7 @@ Public Class clrRelatorioMaterialFornecedor
             Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
             sbbButtonBar_Limpa()
         Catch exc As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
     End Sub
@@ -296,7 +296,7 @@ Public Class clrRelatorioMaterialFornecedor
             supVoltaCampo(chkTipoProduto0)
 
         Catch exc As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -311,7 +311,7 @@ Public Class clrRelatorioMaterialFornecedor
 
 
         Catch exc As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -334,12 +334,12 @@ Public Class clrRelatorioMaterialFornecedor
             ' Repeats the range check from printing so the user is sent back right away; a
             ' blank final already left above.
             If Val(mskcdFornecedorInicial.Text) > Val(mskcdFornecedorFinal.Text) Then
-                supSMsgBox("O fornecedor final deve ser maior que o fornecedor inicial!", 48)
+                supSMsgBox("O fornecedor final deve ser maior que o fornecedor inicial!", vbExclamation)
                 supVoltaCampo(mskcdFornecedorFinal)
                 Exit Sub
             End If
         Catch exc As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -356,7 +356,7 @@ Public Class clrRelatorioMaterialFornecedor
 
             mskcdFornecedorInicial.Description = funProcuraNmFornecedor(mskcdFornecedorInicial.Text)
         Catch exc As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -372,7 +372,7 @@ Public Class clrRelatorioMaterialFornecedor
             If String.IsNullOrEmpty(mskcdProduto.Text) Then Exit Sub
             mskcdProduto.Description = funProcuraDsProduto(mskcdProduto.Text, 0)
         Catch exc As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -385,14 +385,14 @@ Public Class clrRelatorioMaterialFornecedor
                 ' The order of the period is checked only when leaving the final date; leaving
                 ' the initial date only validates the date itself.
                 If mskdtInicial.Text <> "" AndAlso CDate6(mskDtFinal.FormattedText) < CDate6(mskdtInicial.FormattedText) Then
-                    supSMsgBox("O período final deve ser maior que o inicial!", 48)
+                    supSMsgBox("O período final deve ser maior que o inicial!", vbExclamation)
                     supVoltaCampo(mskDtFinal)
                 End If
             End If
 
 
         Catch exc As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -405,7 +405,7 @@ Public Class clrRelatorioMaterialFornecedor
             supValidaData(mskdtInicial, locdtInicial)
 
         Catch exc As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -443,7 +443,7 @@ Public Class clrRelatorioMaterialFornecedor
             chkTotal.Value = 1
 
         Catch exc As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -549,7 +549,7 @@ Public Class clrRelatorioMaterialFornecedor
 
 ErrorHandler:
         snpParametro.Close()
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
 
         Resume
@@ -757,7 +757,7 @@ ErrorHandler:
 
 ErrorHandler:
         snpParametro.Close()
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
 
         Resume

@@ -81,7 +81,7 @@ Partial Public Class clrRelatorioNotaCompra
             ' date of 10/03 and a final date of 05/03 gives 5, which is rejected. Equal dates give
             ' 0 and pass.
             If DateDiff6("d", mskdtFinal.FormattedText, mskdtInicial.FormattedText, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) > 0 Then
-                supSMsgBox("Data inicial maior que a final !", 48)
+                supSMsgBox("Data inicial maior que a final !", vbExclamation)
                 supVoltaCampo(mskdtFinal)
                 Exit Sub
             End If

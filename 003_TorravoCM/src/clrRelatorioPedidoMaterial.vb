@@ -68,7 +68,7 @@ Public Class clrRelatorioPedidoMaterial
             End If
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -99,7 +99,7 @@ Public Class clrRelatorioPedidoMaterial
             End If
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -124,7 +124,7 @@ Public Class clrRelatorioPedidoMaterial
             End If
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -326,7 +326,7 @@ Public Class clrRelatorioPedidoMaterial
             ' When nothing matches, the recordset is closed, the pointer is restored and the form
             ' is cleared before leaving.
             If snpRelatorio.EOF Then
-                Call supSMsgBox("Não existem Pedidos para a seleção!", 48)
+                Call supSMsgBox("Não existem Pedidos para a seleção!", vbExclamation)
                 snpRelatorio.Close()
                 Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
                 Call supLimpaForm(Me.Form)
@@ -353,7 +353,7 @@ Public Class clrRelatorioPedidoMaterial
             Call sbbButtonBar_Limpa()
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -364,7 +364,7 @@ Public Class clrRelatorioPedidoMaterial
             Call supVoltaCampo(chkTipoProduto0)
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -382,7 +382,7 @@ Public Class clrRelatorioPedidoMaterial
             locCabecalho = "<@" & glbGenericas.NomeCliente & "@>"
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -440,7 +440,7 @@ Public Class clrRelatorioPedidoMaterial
             chkTipoProduto2.Enabled = False
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -471,7 +471,7 @@ Public Class clrRelatorioPedidoMaterial
                 Call supVoltaCampo(mskcdProduto)
                 Exit Sub
             ElseIf funProcuraTpMaterial(mskcdProduto.Text) <> inTpMaterial Then
-                Call supSMsgBox("Produto não é do tipo selecionado.", 48)
+                Call supSMsgBox("Produto não é do tipo selecionado.", vbExclamation)
                 Call supVoltaCampo(mskcdProduto)
                 Exit Sub
             End If
@@ -484,7 +484,7 @@ Public Class clrRelatorioPedidoMaterial
             chkTipoProduto2.Enabled = False
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -497,7 +497,7 @@ Public Class clrRelatorioPedidoMaterial
             End If
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -510,7 +510,7 @@ Public Class clrRelatorioPedidoMaterial
             End If
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -561,7 +561,7 @@ Public Class clrRelatorioPedidoMaterial
             End If
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -792,7 +792,7 @@ Public Class clrRelatorioPedidoMaterial
             snpItemPedido.Close()
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -899,7 +899,7 @@ Public Class clrRelatorioPedidoMaterial
             Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
