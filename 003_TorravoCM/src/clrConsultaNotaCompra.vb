@@ -1373,7 +1373,7 @@ Inherits SULibrary.SUControlador
 
             ' Only digits (codes 48 to 57) and backspace (8) reach the field. Any other key is
             ' discarded by setting KeyAscii to 0.
-            If (KeyAscii < 48 Or KeyAscii > 57) And KeyAscii <> 8 Then
+            If (KeyAscii < 48 Or KeyAscii > 57) And KeyAscii <> vbKeyBack Then
                 KeyAscii = 0
             End If
 

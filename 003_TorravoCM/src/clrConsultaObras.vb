@@ -233,7 +233,7 @@ Public Class clrConsultaObras
     '
     Try
       '
-      If KeyCode = 114 Then
+      If KeyCode = Keys.F3 Then
       End If
       '
     Catch ex As Exception

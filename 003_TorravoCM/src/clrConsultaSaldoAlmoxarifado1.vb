@@ -996,7 +996,7 @@ TrataErro:
 
             ' Delete (46) is cancelled and character 255 is sent in its place. It then arrives
             ' through KeyPress at supDigitaMascara instead of editing the masked text directly.
-            If KeyCode = 46 Then
+            If KeyCode = Keys.Delete Then
                 KeyCode = 0
                 SendKeys(VB6VariantMethods.Chr6(255), False)
             End If

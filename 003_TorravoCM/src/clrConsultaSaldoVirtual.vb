@@ -568,7 +568,7 @@ TrataErro:
         Try
 
             ' The Delete key (46) is swallowed and replaced with a Chr(255) keystroke.
-            If KeyCode = 46 Then
+            If KeyCode = Keys.Delete Then
                 KeyCode = 0
                 modRotinas.SendKeys(CStr(VB6VariantMethods.Chr6(255)), False)
             End If

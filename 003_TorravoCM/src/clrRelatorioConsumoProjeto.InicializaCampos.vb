@@ -81,7 +81,7 @@ Partial Public Class clrRelatorioConsumoProjeto
 
     Public Sub mskcdProjeto_KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
         Try
-            If KeyCode = 46 Then
+            If KeyCode = Keys.Delete Then
                 ' KeyCode is passed ByRef, so setting it to 0 keeps the field from handling the
                 ' original key. The keystroke sent next is handled in its place.
                 KeyCode = 0

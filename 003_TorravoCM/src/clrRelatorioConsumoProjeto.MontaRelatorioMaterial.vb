@@ -387,7 +387,7 @@ Partial Public Class clrRelatorioConsumoProjeto : Inherits SUControlador
 
         Try
 
-            If KeyCode = 46 Then
+            If KeyCode = Keys.Delete Then
                 KeyCode = 0
                 Call modRotinas.SendKeys(VB6VariantMethods.Chr6(255), False)
             End If

@@ -399,7 +399,7 @@ Partial Class clrRelatorioNotaCompra
 
     ''' <summary>Only digits and backspace reach the note number.</summary>
     Public Sub txtnrNota_KeyPress(ByRef KeyAscii As Short)
-        If (KeyAscii < 48 Or KeyAscii > 57) And KeyAscii <> 8 Then KeyAscii = 0
+        If (KeyAscii < 48 Or KeyAscii > 57) And KeyAscii <> vbKeyBack Then KeyAscii = 0
     End Sub
 
     Public Sub txtnrNota_Leave()

@@ -484,7 +484,7 @@ problema:
         '******************************************************************************
         Try
             'Trata Delete
-            If KeyCode = 46 Then
+            If KeyCode = Keys.Delete Then
                 ' The Delete key is swallowed, and the Chr6(255) character is sent in its place
                 ' through SendKeys.
                 KeyCode = 0

@@ -402,7 +402,7 @@ Public Class clrRelatorioSaldoVirtual
         Try
             ' Delete (key code 46) is cancelled, and character 255 is sent in its place so it goes
             ' through KeyPress and supDigitaMascara.
-            If KeyCode = 46 Then
+            If KeyCode = Keys.Delete Then
                 KeyCode = 0
                 SendKeys(CStr(VBLibrary.VB6VariantMethods.Chr6(255)), False)
             End If
