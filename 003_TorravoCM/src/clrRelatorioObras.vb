@@ -109,7 +109,7 @@ Public Class clrRelatorioObras
             Else
                 ' Single quotes are doubled so the code stays inside the SQL string; "*" is the
                 ' wildcard for the prefix match.
-                glbSql = glbSql & " AND Classificacao_Obras.cdClassificacao LIKE '" & Replace(CStr(locClassificacao), "'", "''") & "*'"
+                glbSql = glbSql & " AND Classificacao_Obras.cdClassificacao LIKE '" & Replace(locClassificacao, "'", "''") & "*'"
             End If
         End If
 
@@ -374,7 +374,7 @@ Trata_Erro:
         Try
 
             'MONTA OS PARAMETROS.
-            glbSql = "<@" & CStr(glbGenericas.NomeCliente) & "@> <@"
+            glbSql = "<@" & glbGenericas.NomeCliente & "@> <@"
 
             If optProdutoNumerico.Value = True Then
                 glbSql = glbSql & "Numérica@>"
