@@ -120,7 +120,7 @@ Partial Public Class clrBalancete
         Dim locQtdeElementos As Short
 
         Dim locIndice As Short
-        Dim locC2 As Short
+        Dim locInicioBloco As Short
 
         Dim locMetadeAnterior As Short
         Dim locPosUltimoMembro As Short
@@ -135,14 +135,14 @@ Partial Public Class clrBalancete
 
         While locPos > 0
             locMetadeAnterior = (locQtdeElementos + 1) / locPos
-            locC2 = 1
+            locInicioBloco = 1
             For locIndice = 1 To locMetadeAnterior - 1
-                locCompara = locC2 + locPos - 1
+                locCompara = locInicioBloco + locPos - 1
                 If locCompara > locQtdeElementos - locPos Then
                     locCompara = locQtdeElementos - locPos
                 End If
 
-                For locPosUltimoMembro = locC2 To locCompara
+                For locPosUltimoMembro = locInicioBloco To locCompara
                     If If(locTotalporClasse(locPosUltimoMembro).cdClasse = "", 0, locTotalporClasse(locPosUltimoMembro).cdClasse) > If(locTotalporClasse(locPosUltimoMembro + locPos).cdClasse = "", 0, locTotalporClasse(locPosUltimoMembro + locPos).cdClasse) Then
                         ArrayWork(1) = locTotalporClasse(locPosUltimoMembro)
                         locTotalporClasse(locPosUltimoMembro) = locTotalporClasse(locPosUltimoMembro + locPos)
@@ -150,7 +150,7 @@ Partial Public Class clrBalancete
                     End If
                 Next locPosUltimoMembro
 
-                locC2 = locC2 + locPos
+                locInicioBloco = locInicioBloco + locPos
             Next locIndice
             locPos = locPos - 1
 

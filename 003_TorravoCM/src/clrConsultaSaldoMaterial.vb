@@ -295,7 +295,7 @@ Trata_Erro:
         On Error GoTo Trata_Erro
 
         Dim locTmSQL As String
-        Dim locRs1 As DAORecordset
+        Dim locRsAlmoxarifado As DAORecordset
         Dim locRs As DAORecordset
         Dim locTotalVl As Decimal
         Dim locTotalQt As Decimal
@@ -353,11 +353,11 @@ Trata_Erro:
 
             locTmSQL = "SELECT cdAlmoxarifado FROM PermissaoAlmoxarifado WHERE cdUsuario = " & glbCdUsuario
 
-            If Not SU.modSUSQL.supCreateRecordset(locTmSQL, 0, glbDatabase, SU.modSUSQL.glbDataBaseODBC, SU.TipoRecordset.SUDynaset, SU.modSUSQL.glbPlataforma, locRs1) Then Exit Sub
+            If Not SU.modSUSQL.supCreateRecordset(locTmSQL, 0, glbDatabase, SU.modSUSQL.glbDataBaseODBC, SU.TipoRecordset.SUDynaset, SU.modSUSQL.glbPlataforma, locRsAlmoxarifado) Then Exit Sub
 
             ' The past balance is the sum over only the storerooms this user may access. A
             ' storeroom with no movement for the material adds nothing.
-            While Not locRs1.EOF
+            While Not locRsAlmoxarifado.EOF
 
                 ' For each storeroom, TOP 1 ordered by date and then entry number descending picks
                 ' the last movement on or before the event date. Its running balance fields stand
@@ -366,7 +366,7 @@ Trata_Erro:
                 locTmSQL = locTmSQL & " Movimento.cdAlmoxarifado, Movimento.sldValor, Movimento.vlCustoMedio FROM Produto, Movimento "
                 locTmSQL = locTmSQL & " WHERE Produto.cdMaterial = Movimento.cdMaterial "
                 locTmSQL = locTmSQL & " AND Movimento.dtMovimento <= #" & Format6(locDtEvento, "mm/dd/yyyy") & "# "
-                locTmSQL = locTmSQL & " AND Movimento.cdAlmoxarifado = " & locRs1("cdAlmoxarifado").Value
+                locTmSQL = locTmSQL & " AND Movimento.cdAlmoxarifado = " & locRsAlmoxarifado("cdAlmoxarifado").Value
                 locTmSQL = locTmSQL & " AND Produto.cdMaterial = " & Val(mskcdMaterial.Text)
                 locTmSQL = locTmSQL & " ORDER BY dtMovimento desc, nrLancamento desc, cdalmoxarifado, "
                 If optOrdemMaterial0.Value Then
@@ -376,7 +376,7 @@ Trata_Erro:
                 End If
 
                 If Not SU.modSUSQL.supCreateRecordset(locTmSQL, 0, glbDatabase, SU.modSUSQL.glbDataBaseODBC, SU.TipoRecordset.SUDynaset, SU.modSUSQL.glbPlataforma, locRs) Then
-                    locRs1.Close()
+                    locRsAlmoxarifado.Close()
                     Exit Sub
                 End If
 
@@ -392,10 +392,10 @@ Trata_Erro:
                     locRs.MoveNext()
                 End If
                 locRs.Close()
-                locRs1.MoveNext()
+                locRsAlmoxarifado.MoveNext()
 
             End While
-            locRs1.Close()
+            locRsAlmoxarifado.Close()
 
             locIndice = 1
             ' The past-date result is always two visible rows at fixed indices 1 and 3, with index
