@@ -27,7 +27,7 @@ Partial Public Class clrRelatorioConsumo
 		Dim iTamMascaraAnterior As Short
 		Dim cValorAtual As Decimal
 		Dim zfTitulo1 As String = ""
-		Dim zf As New VBLibrary.VB6FixedString(44)
+		Dim zfLocalizacao As New VBLibrary.VB6FixedString(44)
 		Dim zfCodMaterial As New VBLibrary.VB6FixedString(6)
 		Dim sPrimeiraVez As String = ""
 
@@ -117,8 +117,8 @@ Partial Public Class clrRelatorioConsumo
 						SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cTotalRequisitado - cTotalEntregue, [AS].Comum.modXLIB.glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.StrQuantidade), 0, 0), 16, "D", 84)
 						SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cTotalDevolvido, [AS].Comum.modXLIB.glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.StrQuantidade), 0, 0), 16, "D", 100)
 					Else
-						zf.Value = sChaveAnterior & " - " & [AS].Comum.modPROCURA.funProcuradsLocalizacao(SULibrary.modSULIB.supTiraMascara(sChaveAnterior, modRotinas.glbErro), iAno)
-						SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, zf.Value, 44, "E", 2)
+						zfLocalizacao.Value = sChaveAnterior & " - " & [AS].Comum.modPROCURA.funProcuradsLocalizacao(SULibrary.modSULIB.supTiraMascara(sChaveAnterior, modRotinas.glbErro), iAno)
+						SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, zfLocalizacao.Value, 44, "E", 2)
 					End If
 
 					SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cValorAtual, "#,##0.00", 0, 0), 17, "D", 116)
@@ -152,13 +152,13 @@ Partial Public Class clrRelatorioConsumo
 							sChaveBaseAnterior = SULibrary.modSULIB.supRetornaNNiveisMascara(sChaveBaseAnterior, iIndice)
 
 							If sChaveBase <> sChaveBaseAnterior Then
-								zf.Value = sChaveBaseAnterior & " - " & [AS].Comum.modPROCURA.funProcuradsLocalizacao(SULibrary.modSULIB.supTiraMascara(sChaveBaseAnterior, modRotinas.glbErro), iAno)
+								zfLocalizacao.Value = sChaveBaseAnterior & " - " & [AS].Comum.modPROCURA.funProcuradsLocalizacao(SULibrary.modSULIB.supTiraMascara(sChaveBaseAnterior, modRotinas.glbErro), iAno)
 								cValorAtual = matTOTALRequisitante(iIndice)
 
 								iUltLinha = iUltLinha + 1
 								ReDim Preserve matTexto(VBLibrary.VB6ArrayMethods.UBound6(matTexto, 1) + 1)
 								matTexto(iUltLinha).Texto = Space(136)
-								SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, zf.Value, 44, "E", 2)
+								SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, zfLocalizacao.Value, 44, "E", 2)
 								SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cValorAtual, "#,##0.00", 0, 0), 17, "D", 116)
 								matTOTALRequisitante(iIndice) = 0
 							End If
@@ -184,8 +184,8 @@ Partial Public Class clrRelatorioConsumo
 			matTexto(iUltLinha).Numero = 0
 			' Verifica se tem que imprimir o TITULO
 			If parAgrupa = "MATERIAL" Then
-				zf.Value = SULibrary.modSULIB.supEditaMascara(snpParametro("cdLocalizacao").Value, [AS].Comum.modXLIB.glbMascLocal) & " - " & snpParametro("dsLocalizacao").Value
-				SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, Left(zf.Value, 36), 36, "E", 10)
+				zfLocalizacao.Value = SULibrary.modSULIB.supEditaMascara(snpParametro("cdLocalizacao").Value, [AS].Comum.modXLIB.glbMascLocal) & " - " & snpParametro("dsLocalizacao").Value
+				SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, Left(zfLocalizacao.Value, 36), 36, "E", 10)
 			Else
 				zfCodMaterial.Value = VBLibrary.VB6Methods.Format6(snpParametro("cdMaterial").Value, "000000", 0, 0)
 				If optDescricao0.Value Then
@@ -239,8 +239,8 @@ Partial Public Class clrRelatorioConsumo
 			SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cTotalRequisitado - cTotalEntregue, [AS].Comum.modXLIB.glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.StrQuantidade), 0, 0), 16, "D", 84)
 			SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cTotalDevolvido, [AS].Comum.modXLIB.glbMascaraQtdeMaterial.Mascara([AS].Comum.enuTipoMascara.StrQuantidade), 0, 0), 16, "D", 100)
 		Else
-			zf.Value = sChaveAnterior & " - " & [AS].Comum.modPROCURA.funProcuradsLocalizacao(SULibrary.modSULIB.supTiraMascara(sChaveAnterior, modRotinas.glbErro), iAno)
-			SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, zf.Value, 44, "E", 2)
+			zfLocalizacao.Value = sChaveAnterior & " - " & [AS].Comum.modPROCURA.funProcuradsLocalizacao(SULibrary.modSULIB.supTiraMascara(sChaveAnterior, modRotinas.glbErro), iAno)
+			SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, zfLocalizacao.Value, 44, "E", 2)
 		End If
 		SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cValorAtual, "#,##0.00", 0, 0), 17, "D", 116)
 
@@ -249,12 +249,12 @@ Partial Public Class clrRelatorioConsumo
 			' outermost, so the outermost prints first.
 			For iIndice = iTamMascara - 1 To 1 Step -1
 				sChaveAnterior = SULibrary.modSULIB.supRetornaNNiveisMascara((sChaveAnterior), iIndice)
-				zf.Value = sChaveAnterior & " - " & [AS].Comum.modPROCURA.funProcuradsLocalizacao(SULibrary.modSULIB.supTiraMascara(sChaveAnterior, modRotinas.glbErro), iAno)
+				zfLocalizacao.Value = sChaveAnterior & " - " & [AS].Comum.modPROCURA.funProcuradsLocalizacao(SULibrary.modSULIB.supTiraMascara(sChaveAnterior, modRotinas.glbErro), iAno)
 				cValorAtual = matTOTALRequisitante(iIndice)
 				iUltLinha = iUltLinha + 1
 				ReDim Preserve matTexto(VBLibrary.VB6ArrayMethods.UBound6(matTexto, 1) + 1)
 				matTexto(iUltLinha).Texto = Space(136)
-				SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, zf.Value, 44, "E", 2)
+				SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, zfLocalizacao.Value, 44, "E", 2)
 				SULibrary.modSUPRINT.supMontaLinha(matTexto(iUltLinha).Texto, VBLibrary.VB6Methods.Format6(cValorAtual, "#,##0.00", 0, 0), 17, "D", 116)
 			Next
 		End If

@@ -49,7 +49,7 @@ Partial Public Class clrRelatorioConsumoProjeto
         Dim vpNoTotal() As Decimal
         Dim vpTotalGeral As Decimal
         Dim vpCdAlmoxarifadoAnt As Short
-        Dim c2 As Integer
+        Dim vpLinhaTotalAlmox As Integer
         Dim vpCdUndGestora As Integer
 
         Try
@@ -75,11 +75,11 @@ Partial Public Class clrRelatorioConsumoProjeto
 
             vlFirst = "S"
 
-            ' Three blank slots go before the first warehouse's rows. c2 marks the middle one,
+            ' Three blank slots go before the first warehouse's rows. vpLinhaTotalAlmox marks the middle one,
             ' which later takes that warehouse's total.
             ReDim Preserve vpVetorRel(UBound6(vpVetorRel, 1) + 3)
 
-            c2 = vbIndLinha + 2
+            vpLinhaTotalAlmox = vbIndLinha + 2
 
             vpVetorRel(vbIndLinha + 1).Texto = " "
             vpVetorRel(vbIndLinha + 2).Texto = " "
@@ -293,10 +293,10 @@ Partial Public Class clrRelatorioConsumoProjeto
                             End If
 
                             ' Fills the total slot that was reserved before this warehouse's rows.
-                            vpVetorRel(c2).Texto = Space(136)
+                            vpVetorRel(vpLinhaTotalAlmox).Texto = Space(136)
 
-                            Call supMontaLinha(vpVetorRel(c2).Texto, "TOTAL Almoxarifado " & vpCdAlmoxarifadoAnt & " -  " & funProcuraDsAlmoxarifado(vpCdAlmoxarifadoAnt), 60, "E", 2)
-                            Call supMontaLinha(vpVetorRel(c2).Texto, vlTextoValor, 17, "D", 111)
+                            Call supMontaLinha(vpVetorRel(vpLinhaTotalAlmox).Texto, "TOTAL Almoxarifado " & vpCdAlmoxarifadoAnt & " -  " & funProcuraDsAlmoxarifado(vpCdAlmoxarifadoAnt), 60, "E", 2)
+                            Call supMontaLinha(vpVetorRel(vpLinhaTotalAlmox).Texto, vlTextoValor, 17, "D", 111)
 
                             ReDim Preserve vpVetorRel(UBound6(vpVetorRel, 1) + 3)
 
@@ -305,7 +305,7 @@ Partial Public Class clrRelatorioConsumoProjeto
                             vpVetorRel(vbIndLinha + 3).Texto = " "
 
                             ' Reserves the middle blank as the total slot for the next warehouse.
-                            c2 = vbIndLinha + 2
+                            vpLinhaTotalAlmox = vbIndLinha + 2
 
                             vbIndLinha = vbIndLinha + 3
 
@@ -486,10 +486,10 @@ Partial Public Class clrRelatorioConsumoProjeto
 
             End If
 
-            vpVetorRel(c2).Texto = Space(136)
+            vpVetorRel(vpLinhaTotalAlmox).Texto = Space(136)
 
-            Call supMontaLinha(vpVetorRel(c2).Texto, "TOTAL Almoxarifado " & vpCdAlmoxarifadoAnt & " -  " & funProcuraDsAlmoxarifado(vpCdAlmoxarifadoAnt), 60, "E", 2)
-            Call supMontaLinha(vpVetorRel(c2).Texto, vlTextoValor, 17, "D", 111)
+            Call supMontaLinha(vpVetorRel(vpLinhaTotalAlmox).Texto, "TOTAL Almoxarifado " & vpCdAlmoxarifadoAnt & " -  " & funProcuraDsAlmoxarifado(vpCdAlmoxarifadoAnt), 60, "E", 2)
+            Call supMontaLinha(vpVetorRel(vpLinhaTotalAlmox).Texto, vlTextoValor, 17, "D", 111)
 
             vlTextoValor = Format6(vpTotalGeral, "#,##0.00", 0, 0)
 

@@ -41,8 +41,8 @@ Partial Public Class clrRelatorioDemandaReprimida
         Dim varDSLOCALIZACAO As New VB6FixedString(30)
         Dim varDSCLASSIFICACAO As New VB6FixedString(30)
         Dim textoAUXILIAR As String = ""
-        Dim N1 As Short
-        Dim N2 As Integer
+        Dim varNivel As Short
+        Dim varLinha As Integer
         Dim varSubTotalFinal As Short
         Dim varNumeroTracos As Short
 
@@ -54,21 +54,21 @@ Partial Public Class clrRelatorioDemandaReprimida
         ' The array size comes from the mask level count left in varSubTotalFinal by the call
         ' above.
         ReDim varSubTotal(varSubTotalFinal)
-        For N1 = 0 To varSubTotalFinal
-            varSubTotal(N1) = 0
-        Next N1
+        For varNivel = 0 To varSubTotalFinal
+            varSubTotal(varNivel) = 0
+        Next varNivel
 
 
         Call snpParametro.MoveFirst()
 
-        ' Slots 0 to 2 are reserved, and N2 always equals the upper bound of varAuxiliar, so
+        ' Slots 0 to 2 are reserved, and varLinha always equals the upper bound of varAuxiliar, so
         ' appended rows start at 3. Slot 1 receives the grand total.
-        N2 = 2
+        varLinha = 2
         Dim varValorTotalMedio As Decimal
         ' "S" means no group has started yet, so the first code opens a group without emitting a
         ' subtotal.
         TipoRelatorio = "S"
-        ReDim varAuxiliar(N2)
+        ReDim varAuxiliar(varLinha)
         Dim iAno As Integer = Year(mskdtInicial.FormattedText)
         Do While Not snpParametro.EOF
             ' Rows delivered in full are skipped and count in no total. The cancel check below is
@@ -101,9 +101,9 @@ Partial Public Class clrRelatorioDemandaReprimida
                         ' depth of the current code is taken again before accumulating.
                         SULibrary.modSULIB.glbSQL = SULibrary.modSULIB.supTiraMascara(LastCDCLASSIFICACAO, varSubTotalFinal)
                         textoAUXILIAR = Format6(varSubTotal(varSubTotalFinal), "#,##0.00")
-                        N2 = N2 + 1
+                        varLinha = varLinha + 1
                         ReDim Preserve varAuxiliar(VBLibrary.VB6ArrayMethods.UBound6(varAuxiliar, 1) + 1)
-                        varAuxiliar(N2).Texto = Space(136)
+                        varAuxiliar(varLinha).Texto = Space(136)
                         If parAgrupa = "MATERIAL" Then
                             ' Se classificação tipo = 1 mascara material, tipo = 2 bens patrimoniais senão mascara de obras, serviços e diversos para o grupo
                             If LastTpMaterial = 1 Then
@@ -113,13 +113,13 @@ Partial Public Class clrRelatorioDemandaReprimida
                             Else
                                 varDSCLASSIFICACAO.Value = LastCDCLASSIFICACAO & " - " & funProcuradsClassificacaoObras(SULibrary.modSULIB.supTiraMascara(LastCDCLASSIFICACAO, modRotinas.glbErro))
                             End If
-                            Call supMontaLinha(varAuxiliar(N2).Texto, varDSCLASSIFICACAO.Value, (32), "E", 2)
+                            Call supMontaLinha(varAuxiliar(varLinha).Texto, varDSCLASSIFICACAO.Value, (32), "E", 2)
                         Else
                             varDSLOCALIZACAO.Value = LastCDCLASSIFICACAO & " - " & funProcuradsLocalizacao(SULibrary.modSULIB.supTiraMascara(LastCDCLASSIFICACAO, modRotinas.glbErro), Val(snpParametro("dtAno").Value))
-                            Call supMontaLinha(varAuxiliar(N2).Texto, varDSLOCALIZACAO.Value, (32), "E", 2)
+                            Call supMontaLinha(varAuxiliar(varLinha).Texto, varDSLOCALIZACAO.Value, (32), "E", 2)
                         End If
 
-                        Call supMontaLinha(varAuxiliar(N2).Texto, textoAUXILIAR, (17), "D", 111)
+                        Call supMontaLinha(varAuxiliar(varLinha).Texto, textoAUXILIAR, (17), "D", 111)
                         ' Linha holds the new code and Segue the closed one. Both are cut down
                         ' level by level below to find which parent groups also closed.
                         LinhaCDCLASSIFICACAO = varCDCLASSIFICACAO
@@ -130,23 +130,23 @@ Partial Public Class clrRelatorioDemandaReprimida
                         ' Clears slots from the closed code's depth to the last one. The deepest
                         ' subtotal was already formatted above, and parent slots are handled
                         ' below.
-                        For N1 = If(varSubTotalFinal = varNumeroTracos, varSubTotalFinal, varNumeroTracos) To VBLibrary.VB6ArrayMethods.UBound6(varSubTotal, 1)
-                            varSubTotal(N1) = 0
-                        Next N1
+                        For varNivel = If(varSubTotalFinal = varNumeroTracos, varSubTotalFinal, varNumeroTracos) To VBLibrary.VB6ArrayMethods.UBound6(varSubTotal, 1)
+                            varSubTotal(varNivel) = 0
+                        Next varNivel
 
                         ' Walks from the parent level up to level 1. Truncation is cumulative,
-                        ' which works because N1 only decreases. A parent whose prefix differs has
+                        ' which works because varNivel only decreases. A parent whose prefix differs has
                         ' closed, so its subtotal is emitted and reset. A parent whose prefix
                         ' matches keeps accumulating. Example: going from 1.2.3 to 1.4.1 closes
                         ' 1.2 but not 1.
-                        For N1 = If(varSubTotalFinal = varNumeroTracos, varSubTotalFinal, varNumeroTracos) - 1 To 1 Step -1
-                            LinhaCDCLASSIFICACAO = SULibrary.modSULIB.supRetornaNNiveisMascara(LinhaCDCLASSIFICACAO, N1)
-                            SegueCDCLASSIFICACAO = SULibrary.modSULIB.supRetornaNNiveisMascara(SegueCDCLASSIFICACAO, N1)
+                        For varNivel = If(varSubTotalFinal = varNumeroTracos, varSubTotalFinal, varNumeroTracos) - 1 To 1 Step -1
+                            LinhaCDCLASSIFICACAO = SULibrary.modSULIB.supRetornaNNiveisMascara(LinhaCDCLASSIFICACAO, varNivel)
+                            SegueCDCLASSIFICACAO = SULibrary.modSULIB.supRetornaNNiveisMascara(SegueCDCLASSIFICACAO, varNivel)
                             If LinhaCDCLASSIFICACAO <> SegueCDCLASSIFICACAO Then
-                                textoAUXILIAR = Format6(varSubTotal(N1), "#,##0.00")
-                                N2 = N2 + 1
+                                textoAUXILIAR = Format6(varSubTotal(varNivel), "#,##0.00")
+                                varLinha = varLinha + 1
                                 ReDim Preserve varAuxiliar(VBLibrary.VB6ArrayMethods.UBound6(varAuxiliar, 1) + 1)
-                                varAuxiliar(N2).Texto = Space(136)
+                                varAuxiliar(varLinha).Texto = Space(136)
 
                                 ' Here the lookup is chosen by the checkboxes: chkTipoProduto0
                                 ' first, then chkTipoProduto1, otherwise the Obras lookup.
@@ -160,17 +160,17 @@ Partial Public Class clrRelatorioDemandaReprimida
                                             varDSCLASSIFICACAO.Value = SegueCDCLASSIFICACAO & " - " & funProcuradsClassificacaoObras(SULibrary.modSULIB.supTiraMascara(SegueCDCLASSIFICACAO, modRotinas.glbErro))
                                         End If
                                     End If
-                                    Call supMontaLinha(varAuxiliar(N2).Texto, varDSCLASSIFICACAO.Value, (32), "E", 2)
+                                    Call supMontaLinha(varAuxiliar(varLinha).Texto, varDSCLASSIFICACAO.Value, (32), "E", 2)
                                 Else
                                     varDSLOCALIZACAO.Value = SegueCDCLASSIFICACAO & " - " & funProcuradsLocalizacao(SULibrary.modSULIB.supTiraMascara(SegueCDCLASSIFICACAO, modRotinas.glbErro), Val(snpParametro("dtAno").Value))
-                                    Call supMontaLinha(varAuxiliar(N2).Texto, varDSLOCALIZACAO.Value, (32), "E", 2)
+                                    Call supMontaLinha(varAuxiliar(varLinha).Texto, varDSLOCALIZACAO.Value, (32), "E", 2)
                                 End If
 
-                                Call supMontaLinha(varAuxiliar(N2).Texto, textoAUXILIAR, (17), "D", 111)
+                                Call supMontaLinha(varAuxiliar(varLinha).Texto, textoAUXILIAR, (17), "D", 111)
 
-                                varSubTotal(N1) = 0
+                                varSubTotal(varNivel) = 0
                             End If
-                        Next N1
+                        Next varNivel
                     End If
                     LastCDCLASSIFICACAO = varCDCLASSIFICACAO
                     LastTpMaterial = snpParametro("tpMaterial").Value
@@ -181,14 +181,14 @@ Partial Public Class clrRelatorioDemandaReprimida
                 ' Example: a Valor of -120.456 prints and accumulates as 120.46.
                 textoAUXILIAR = Format6(Format6(VB6Methods.Abs6(snpParametro("Valor").Value), "0.00"), "#,##0.00")
 
-                N2 = N2 + 1
+                varLinha = varLinha + 1
                 ReDim Preserve varAuxiliar(VBLibrary.VB6ArrayMethods.UBound6(varAuxiliar, 1) + 1)
-                varAuxiliar(N2).Texto = Space(136)
+                varAuxiliar(varLinha).Texto = Space(136)
                 ' Detail rows pass 10 where group rows pass 2, and the description is cut to 32
                 ' characters.
                 If parAgrupa = "MATERIAL" Then
                     varDSLOCALIZACAO.Value = supEditaMascara(snpParametro("cdLocalizacao").Value, modXLIB.glbMascLocal) & " - " & snpParametro("dsLocalizacao").Value
-                    Call supMontaLinha(varAuxiliar(N2).Texto, Microsoft.VisualBasic.Left(varDSLOCALIZACAO.Value, 32), (32), "E", 10)
+                    Call supMontaLinha(varAuxiliar(varLinha).Texto, Microsoft.VisualBasic.Left(varDSLOCALIZACAO.Value, 32), (32), "E", 10)
                 Else
                     If snpParametro("tpMaterial").Value = 1 Then
                         varDSCLASSIFICACAO.Value = supEditaMascara(snpParametro("cdClassificacao").Value, modXLIB.glbMascClasse) & " - " & snpParametro("dsClassificacao").Value
@@ -197,17 +197,17 @@ Partial Public Class clrRelatorioDemandaReprimida
                     Else
                         varDSCLASSIFICACAO.Value = supEditaMascara(snpParametro("cdClassificacao").Value, modXLIB.glbMascClasse) & " - " & snpParametro("dsClassificacao").Value
                     End If
-                    Call supMontaLinha(varAuxiliar(N2).Texto, Microsoft.VisualBasic.Left(varDSCLASSIFICACAO.Value, 32), (32), "E", 10)
+                    Call supMontaLinha(varAuxiliar(varLinha).Texto, Microsoft.VisualBasic.Left(varDSCLASSIFICACAO.Value, 32), (32), "E", 10)
                 End If
 
-                Call supMontaLinha(varAuxiliar(N2).Texto, funProcuraSgUnidadeMedida(snpParametro("cdUnidadeMedida").Value), 4, "E", 41)
-                Call supMontaLinha(varAuxiliar(N2).Texto, Format6(snpParametro("qtdeRequisitada").Value, "#,##0.00"), 15, "D", 48)
-                Call supMontaLinha(varAuxiliar(N2).Texto, Format6(snpParametro("qtdeEntregue").Value, "#,##0.00"), 16, "D", 63)
+                Call supMontaLinha(varAuxiliar(varLinha).Texto, funProcuraSgUnidadeMedida(snpParametro("cdUnidadeMedida").Value), 4, "E", 41)
+                Call supMontaLinha(varAuxiliar(varLinha).Texto, Format6(snpParametro("qtdeRequisitada").Value, "#,##0.00"), 15, "D", 48)
+                Call supMontaLinha(varAuxiliar(varLinha).Texto, Format6(snpParametro("qtdeEntregue").Value, "#,##0.00"), 16, "D", 63)
                 ' Always positive here, because only rows with less delivered than requested reach
                 ' this point.
-                Call supMontaLinha(varAuxiliar(N2).Texto, Format6(snpParametro("qtdeRequisitada").Value - snpParametro("qtdeEntregue").Value, "#,##0.00"), 16, "D", 79)
-                Call supMontaLinha(varAuxiliar(N2).Texto, Format6(snpParametro("qtdeDevolvida").Value, "#,##0.00"), 16, "D", 95)
-                Call supMontaLinha(varAuxiliar(N2).Texto, textoAUXILIAR, (17), "D", 111)
+                Call supMontaLinha(varAuxiliar(varLinha).Texto, Format6(snpParametro("qtdeRequisitada").Value - snpParametro("qtdeEntregue").Value, "#,##0.00"), 16, "D", 79)
+                Call supMontaLinha(varAuxiliar(varLinha).Texto, Format6(snpParametro("qtdeDevolvida").Value, "#,##0.00"), 16, "D", 95)
+                Call supMontaLinha(varAuxiliar(varLinha).Texto, textoAUXILIAR, (17), "D", 111)
 
                 varValorTotalMedio = varValorTotalMedio + CType(Format6(VB6Methods.Abs6(snpParametro("Valor").Value), "0.00"), Double)
                 ' Recomputed because a group change above may have left the closed code's depth in
@@ -217,8 +217,8 @@ Partial Public Class clrRelatorioDemandaReprimida
                 ' The amount is added to every level from the row's depth up to 1, so each level
                 ' carries the sum of everything beneath it. Example: a three-level code adds to
                 ' slots 3, 2 and 1.
-                For N1 = varSubTotalFinal To 1 Step -1
-                    varSubTotal(N1) = varSubTotal(N1) + CType(Format6(VB6Methods.Abs6(snpParametro("Valor").Value), "0.00"), Double)
+                For varNivel = varSubTotalFinal To 1 Step -1
+                    varSubTotal(varNivel) = varSubTotal(varNivel) + CType(Format6(VB6Methods.Abs6(snpParametro("Valor").Value), "0.00"), Double)
                 Next
 
             End If
@@ -230,9 +230,9 @@ Partial Public Class clrRelatorioDemandaReprimida
         ' is built.
         If TipoRelatorio = "N" Then
         textoAUXILIAR = Format6(varSubTotal(varSubTotalFinal), "#,##0.00")
-        N2 = N2 + 1
+        varLinha = varLinha + 1
         ReDim Preserve varAuxiliar(VBLibrary.VB6ArrayMethods.UBound6(varAuxiliar, 1) + 1)
-        varAuxiliar(N2).Texto = Space(136)
+        varAuxiliar(varLinha).Texto = Space(136)
 
         If parAgrupa = "MATERIAL" Then
             If chkTipoProduto0.Value = System.Windows.Forms.CheckState.Checked Then
@@ -244,22 +244,22 @@ Partial Public Class clrRelatorioDemandaReprimida
                     varDSCLASSIFICACAO.Value = LastCDCLASSIFICACAO & " - " & funProcuradsClassificacaoObras(SULibrary.modSULIB.supTiraMascara(LastCDCLASSIFICACAO, modRotinas.glbErro))
                 End If
             End If
-            Call supMontaLinha(varAuxiliar(N2).Texto, varDSCLASSIFICACAO.Value, (32), "E", 2)
+            Call supMontaLinha(varAuxiliar(varLinha).Texto, varDSCLASSIFICACAO.Value, (32), "E", 2)
         Else
             varDSLOCALIZACAO.Value = LastCDCLASSIFICACAO & " - " & funProcuradsLocalizacao(SULibrary.modSULIB.supTiraMascara(LastCDCLASSIFICACAO, modRotinas.glbErro), iAno)
-            Call supMontaLinha(varAuxiliar(N2).Texto, varDSLOCALIZACAO.Value, (32), "E", 2)
+            Call supMontaLinha(varAuxiliar(varLinha).Texto, varDSLOCALIZACAO.Value, (32), "E", 2)
         End If
 
-        Call supMontaLinha(varAuxiliar(N2).Texto, textoAUXILIAR, (17), "D", 111)
+        Call supMontaLinha(varAuxiliar(varLinha).Texto, textoAUXILIAR, (17), "D", 111)
 
 
-        For N1 = varSubTotalFinal - 1 To 1 Step -1
-            textoAUXILIAR = Format6(varSubTotal(N1), "#,##0.00")
-            ' Cumulative truncation as in the loop above, valid because N1 only decreases.
-            LastCDCLASSIFICACAO = SULibrary.modSULIB.supRetornaNNiveisMascara(LastCDCLASSIFICACAO, N1)
-            N2 = N2 + 1
+        For varNivel = varSubTotalFinal - 1 To 1 Step -1
+            textoAUXILIAR = Format6(varSubTotal(varNivel), "#,##0.00")
+            ' Cumulative truncation as in the loop above, valid because varNivel only decreases.
+            LastCDCLASSIFICACAO = SULibrary.modSULIB.supRetornaNNiveisMascara(LastCDCLASSIFICACAO, varNivel)
+            varLinha = varLinha + 1
             ReDim Preserve varAuxiliar(VBLibrary.VB6ArrayMethods.UBound6(varAuxiliar, 1) + 1)
-            varAuxiliar(N2).Texto = Space(136)
+            varAuxiliar(varLinha).Texto = Space(136)
             If parAgrupa = "MATERIAL" Then
                 If chkTipoProduto0.Value = System.Windows.Forms.CheckState.Checked Then
                     varDSCLASSIFICACAO.Value = LastCDCLASSIFICACAO & " - " & funProcuradsClassificacao(SULibrary.modSULIB.supTiraMascara(LastCDCLASSIFICACAO, modRotinas.glbErro))
@@ -270,13 +270,13 @@ Partial Public Class clrRelatorioDemandaReprimida
                         varDSCLASSIFICACAO.Value = LastCDCLASSIFICACAO & " - " & funProcuradsClassificacaoObras(SULibrary.modSULIB.supTiraMascara(LastCDCLASSIFICACAO, modRotinas.glbErro))
                     End If
                 End If
-                Call supMontaLinha(varAuxiliar(N2).Texto, varDSCLASSIFICACAO.Value, (32), "E", 2)
+                Call supMontaLinha(varAuxiliar(varLinha).Texto, varDSCLASSIFICACAO.Value, (32), "E", 2)
             Else
                 varDSLOCALIZACAO.Value = LastCDCLASSIFICACAO & " - " & funProcuradsLocalizacao(SULibrary.modSULIB.supTiraMascara(LastCDCLASSIFICACAO, modRotinas.glbErro), iAno)
-                Call supMontaLinha(varAuxiliar(N2).Texto, varDSLOCALIZACAO.Value, (32), "E", 2)
+                Call supMontaLinha(varAuxiliar(varLinha).Texto, varDSLOCALIZACAO.Value, (32), "E", 2)
             End If
 
-            Call supMontaLinha(varAuxiliar(N2).Texto, textoAUXILIAR, (17), "D", 111)
+            Call supMontaLinha(varAuxiliar(varLinha).Texto, textoAUXILIAR, (17), "D", 111)
         Next
         End If
 
@@ -288,7 +288,7 @@ Partial Public Class clrRelatorioDemandaReprimida
 
         ' Printing back to front puts the last appended rows first and ends with slots 2, 1 and 0,
         ' so the grand total comes out at the end.
-        For N2 = VBLibrary.VB6ArrayMethods.UBound6(varAuxiliar, 1) To 0 Step -1
+        For varLinha = VBLibrary.VB6ArrayMethods.UBound6(varAuxiliar, 1) To 0 Step -1
             If glbRelatorioCancelado Then
                 Exit Sub
             End If
@@ -312,8 +312,8 @@ Partial Public Class clrRelatorioDemandaReprimida
                 Call supImprimeLinha(textoLinha2, "<N>")
             End If
 
-            Call supImprimeLinha(varAuxiliar(N2).Texto, "")
-        Next N2
+            Call supImprimeLinha(varAuxiliar(varLinha).Texto, "")
+        Next varLinha
         Exit Sub
 
 ROT_ERRO:

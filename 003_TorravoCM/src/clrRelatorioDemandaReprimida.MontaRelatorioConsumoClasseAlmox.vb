@@ -25,7 +25,7 @@ Partial Public Class clrRelatorioDemandaReprimida
         Dim intControle As Integer
         Dim Contador As Integer
         Dim I As Short
-        Dim Z As Short
+        Dim intNiveisGrupo As Short
         Dim intMascaraClasse As Short = Nothing
         Dim clsCod As String = "" '--- Controle - Cod Grupo
         Dim clsCAUX As String = ""
@@ -156,14 +156,14 @@ Partial Public Class clrRelatorioDemandaReprimida
 
                             clsCAUX = ITEM
                             clsGAUX = clsCod
-                            ' Z receives the level count of the group being closed.
-                            glbSQL = supTiraMascara(clsGAUX, Z)
+                            ' intNiveisGrupo receives the level count of the group being closed.
+                            glbSQL = supTiraMascara(clsGAUX, intNiveisGrupo)
 
-                            For I = If(intMascaraClasse = Z, intMascaraClasse, Z) To UBound6(VetorValor, 1)
+                            For I = If(intMascaraClasse = intNiveisGrupo, intMascaraClasse, intNiveisGrupo) To UBound6(VetorValor, 1)
                                 VetorValor(I) = 0
                             Next I
 
-                            For I = If(intMascaraClasse = Z, intMascaraClasse, Z) - 1 To 1 Step -1
+                            For I = If(intMascaraClasse = intNiveisGrupo, intMascaraClasse, intNiveisGrupo) - 1 To 1 Step -1
 
                                 clsCAUX = supRetornaNNiveisMascara(clsCAUX, I)
                                 clsGAUX = supRetornaNNiveisMascara(clsGAUX, I)

@@ -50,8 +50,8 @@ Partial Public Class clrRelatorioDemandaReprimida
     Dim iTam As Short
     Dim i As Short
 
-    Dim ta() As Decimal
-    Dim Itam1 As Short
+    Dim dblTotalNivel() As Decimal
+    Dim iTamAnterior As Short
 
     Código = ""
     CódigoAnterior = ""
@@ -67,11 +67,11 @@ Partial Public Class clrRelatorioDemandaReprimida
       glbSQL = supTiraMascara(glbMascLocal, iTam)
       ' One running value total per level of the location mask, filled from 1 up to the full
       ' depth. The loops never use index 0.
-      ReDim ta(iTam)
+      ReDim dblTotalNivel(iTam)
 
       'CRIA ARRAY PARA ARMAZENAR TOTALIZADOR POR REQUISITANTE COM UM NÍVEL A MENOS
       For i = 0 To iTam
-        ta(i) = 0
+        dblTotalNivel(i) = 0
       Next
     End If
 
@@ -124,7 +124,7 @@ Partial Public Class clrRelatorioDemandaReprimida
           If bytControladorLinha Then
 
             ' In REQUISITANTE mode quantities are not summed; group lines there show only the
-            ' value, taken from ta.
+            ' value, taken from dblTotalNivel.
             If parAgrupa <> "REQUISITANTE" Then
               decValor = CDec(Format6(Abs6(snpParametro("Valor").Value), "0.00", 0, 0))
               dblTotqtdeRequisitada = snpParametro("qtdeRequisitada").Value
@@ -136,7 +136,7 @@ Partial Public Class clrRelatorioDemandaReprimida
           Else
             If parAgrupa = "REQUISITANTE" Then
               glbSQL = supTiraMascara(CódigoAnterior, iTam)
-              strValor = Format6(ta(iTam), "#,##0.00", 0, 0)
+              strValor = Format6(dblTotalNivel(iTam), "#,##0.00", 0, 0)
             Else
               strValor = Format6(decValor, "#,##0.00", 0, 0)
             End If
@@ -180,30 +180,30 @@ Partial Public Class clrRelatorioDemandaReprimida
             If parAgrupa = "REQUISITANTE" Then
               CódigoAuxiliar = Código
               CódigoAuxiliarAnterior = CódigoAnterior
-              glbSQL = supTiraMascara(CódigoAnterior, Itam1)
-              ' Both branches give Itam1, the depth of the code being closed.
-              vbTipo = If(iTam = Itam1, iTam, Itam1)
+              glbSQL = supTiraMascara(CódigoAnterior, iTamAnterior)
+              ' Both branches give iTamAnterior, the depth of the code being closed.
+              vbTipo = If(iTam = iTamAnterior, iTam, iTamAnterior)
               ' Sums at the closed code's depth and deeper are cleared, so the new group starts
               ' from zero there.
-              For i = vbTipo To UBound6(ta, 1)
-                ta(i) = 0
+              For i = vbTipo To UBound6(dblTotalNivel, 1)
+                dblTotalNivel(i) = 0
               Next
 
               'ESCREVE TOTALIZADOR DO REQUISITANTE/ALMOXARIFADO COM UM NÍVEL A MENOS
-              For i = (If(iTam = Itam1, iTam, Itam1) - 1) To 1 Step -1
+              For i = (If(iTam = iTamAnterior, iTam, iTamAnterior) - 1) To 1 Step -1
                 CódigoAuxiliar = supRetornaNNiveisMascara(CódigoAuxiliar, i)
                 CódigoAuxiliarAnterior = supRetornaNNiveisMascara(CódigoAuxiliarAnterior, i)
                 ' A level total is written only where the two codes differ at that level; its
                 ' sum then restarts.
                 If CódigoAuxiliar <> CódigoAuxiliarAnterior Then
                   dsLocalizacao.Value = CódigoAuxiliarAnterior & " - " & funProcuradsLocalizacao(supTiraMascara(CódigoAuxiliarAnterior, glbErro), CShort(Val(snpParametro("dtAno").Value)))
-                  strValor = Format6(ta(i), "#,##0.00", 0, 0)
+                  strValor = Format6(dblTotalNivel(i), "#,##0.00", 0, 0)
                   intTamanhoArray = intTamanhoArray + 1
                   ReDim Preserve lin(UBound6(lin, 1) + 1)
                   lin(intTamanhoArray).Texto = Space(136)
                   supMontaLinha(lin(intTamanhoArray).Texto, dsLocalizacao.Value, 32, "E", 2)
                   supMontaLinha(lin(intTamanhoArray).Texto, strValor, 17, "D", 111)
-                  ta(i) = 0
+                  dblTotalNivel(i) = 0
                 End If
               Next i
             End If
@@ -247,7 +247,7 @@ Partial Public Class clrRelatorioDemandaReprimida
           'REALIZA TOTALIZADOR DO MATERIAL POR REQUISITANTE
           For i = iTam To 1 Step -1
             ' Each row adds its value to every level from its own depth up to level 1.
-            ta(i) = ta(i) + Format6(Abs6(snpParametro("Valor").Value), "0.00", 0, 0)
+            dblTotalNivel(i) = dblTotalNivel(i) + Format6(Abs6(snpParametro("Valor").Value), "0.00", 0, 0)
           Next i
         End If
 
@@ -260,7 +260,7 @@ Partial Public Class clrRelatorioDemandaReprimida
 
     'ESCREVE TOTALIZADOR DO ULTIMO AGRUPAMENTO. (POR REQUISITANTE OU POR MATERIAL)
     If parAgrupa = "REQUISITANTE" Then
-      strValor = Format6(ta(iTam), "#,##0.00", 0, 0)
+      strValor = Format6(dblTotalNivel(iTam), "#,##0.00", 0, 0)
     Else
       strValor = Format6(decValor, "#,##0.00", 0, 0)
     End If
@@ -293,7 +293,7 @@ Partial Public Class clrRelatorioDemandaReprimida
       For i = (iTam - 1) To 1 Step -1
         CódigoAnterior = supRetornaNNiveisMascara(CódigoAnterior, i)
         dsLocalizacao.Value = CódigoAnterior & " - " & funProcuradsLocalizacao(supTiraMascara(CódigoAnterior, glbErro), CShort(intAno))
-        strValor = Format6(ta(i), "#,##0.00", 0, 0)
+        strValor = Format6(dblTotalNivel(i), "#,##0.00", 0, 0)
         intTamanhoArray = intTamanhoArray + 1
         ReDim Preserve lin(UBound6(lin, 1) + 1)
         lin(intTamanhoArray).Texto = Space(136)
