@@ -362,7 +362,7 @@ Public Class clrRelatorioMaterial: Inherits SUControlador
 
         VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, vlConsulta) Then Exit Sub
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, vlConsulta) Then Exit Sub
 
         ' When nothing matches, the form is cleared and no report is started.
         If vlConsulta.EOF Then
@@ -519,7 +519,7 @@ Public Class clrRelatorioMaterial: Inherits SUControlador
 
                     ' Exit Do here, like the one in the departments block, ends the listing early.
                     ' The total line is still printed, with the count reached so far.
-                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, rsLocalFisico) Then
+                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, rsLocalFisico) Then
                         Exit Do
                     End If
 
@@ -554,7 +554,7 @@ Public Class clrRelatorioMaterial: Inherits SUControlador
                     glbSQL = glbSQL & " WHERE ProdutoOrgao.cdLocalReduzido = Localizacao.cdLocalReduzido"
                     glbSQL = glbSQL & " AND cdMaterial = " & vlConsulta("cdMaterial").Value
 
-                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, rsProdutoOrgao) Then
+                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, rsProdutoOrgao) Then
                         Exit Do
                     End If
                     If Not rsProdutoOrgao.EOF Then
@@ -689,7 +689,7 @@ Trata_Erro:
             glbSQL = "SELECT * FROM Classificacao "
             glbSQL = glbSQL & " WHERE cdClasseReduzido = " & Val(mskcdClasseReduzido.Text)
 
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, rsClass) Then
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, rsClass) Then
                 Exit Sub
             End If
 
@@ -814,7 +814,7 @@ Trata_Erro:
             glbSQL = glbSQL & "   AND t.cdUF = " & modXLIB.glbPrefeitura.cdUF
             glbSQL = glbSQL & " ORDER BY T.cdTpMaterialTCE"
 
-            If Not supCreateRecordset(glbSQL, 512, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, rsTipoMaterial) Then
+            If Not supCreateRecordset(glbSQL, 512, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, rsTipoMaterial) Then
                 Return False
             End If
 
