@@ -353,7 +353,7 @@ Public Class clrConsultaConsumoProjeto
             ' it.
             glbSQL = glbSQL & " GROUP BY Requisicao.nrRequisicao"
 
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, locRst) Then
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, locRst) Then
                 VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
                 Exit Sub
             End If
@@ -745,7 +745,7 @@ Public Class clrConsultaConsumoProjeto
                 End If
             End If
 
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, locRst) Then
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, locRst) Then
                 Exit Sub
             End If
 
@@ -907,7 +907,7 @@ Public Class clrConsultaConsumoProjeto
             End If
 
 
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, locRst) Then
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, locRst) Then
                 Exit Sub
             End If
 

@@ -87,7 +87,7 @@ Trata_Erro:
         End If
 
         glbSQL = "SELECT dsAlmoxarifado FROM Almoxarifado WHERE cdAlmoxarifado = " & funNumeroSQL(mskCdAlmoxarifado.Text)
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, locRS) Then Exit Function
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, locRS) Then Exit Function
 
         ' When the code is not found, the function returns "", so the description label is cleared
         ' and focus goes back to the field.
@@ -134,7 +134,7 @@ Trata_Erro:
             glbSQL = glbSQL & " AND ParametrosGerais.dsChave = 'cdAlmoxarifadoPadrao' "
             glbSQL = glbSQL & "WHERE PermissaoAlmoxarifado.cdUsuario = " & glbCdUsuario
 
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, locRS) Then Exit Sub
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, locRS) Then Exit Sub
             If locRS.EOF Then
             Else
                 mskCdAlmoxarifado.Text = locRS("dsValor").Value
@@ -184,7 +184,7 @@ Trata_Erro:
             lblDsMaterial.Caption = ""
         Else
             glbSQL = "SELECT dsMaterial, inBloqueio FROM Produto WHERE cdMaterial = " & funNumeroSQL(mskCdMaterial.Text)
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, locRS) Then Exit Sub
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, locRS) Then Exit Sub
             If locRS.EOF Then
                 supSMsgBox("Material não cadastrado.", vbExclamation + vbOKOnly)
                 supVoltaCampo(mskCdMaterial)
@@ -226,7 +226,7 @@ Trata_Erro:
         End If
 
         glbSQL = "SELECT dsMaterial, inBloqueio FROM Produto WHERE cdMaterial = " & funNumeroSQL(mskCdMaterial.Text)
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, locRS) Then Exit Function
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, locRS) Then Exit Function
         If locRS.EOF Then
             supSMsgBox("Material não cadastrado.", vbExclamation + vbOKOnly)
             supVoltaCampo(mskCdMaterial)
@@ -293,7 +293,7 @@ Trata_Erro:
         End If
 
         glbSQL = "SELECT dsClassificacao FROM Classificacao WHERE cdClasseReduzido = " & funNumeroSQL(mskClassificacao.Text)
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, locRS) Then Exit Function
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, locRS) Then Exit Function
         If locRS.EOF Then
             supSMsgBox("Classificação não cadastrada.", vbExclamation + vbOKOnly)
             supVoltaCampo(mskClassificacao)
@@ -572,7 +572,7 @@ Trata_Erro:
             ' glbSQL holds only the FROM and WHERE part, starting at " FROM". Each query puts its
             ' own SELECT list in front of it.
             locTextoSQL2 = locTextoSQL2 & glbSQL
-            If Not supCreateRecordset(locTextoSQL2, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, locRS) Then Exit Sub
+            If Not supCreateRecordset(locTextoSQL2, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, locRS) Then Exit Sub
 
             If Not locRS.EOF Then
                 locDtInicial = locRS("Inicio").Value
@@ -596,7 +596,7 @@ Trata_Erro:
         locTextoSQL2 = locTextoSQL2 & " ORDER BY Almoxarifado.cdAlmoxarifado, Produto.cdMaterial, Movimento.dtMovimento, Movimento.nrLancamento "
 
 
-        If Not supCreateRecordset(locTextoSQL2, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, locRS) Then Exit Sub
+        If Not supCreateRecordset(locTextoSQL2, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, locRS) Then Exit Sub
         If locRS.EOF Then
             supSMsgBox("Não existem movimentações a serem listadas.", vbExclamation + vbOKOnly)
             locRS.Close()
@@ -776,7 +776,7 @@ Trata_Erro:
         ' nrLancamento breaking ties within a day. Its sldQuantidade is the balance after that
         ' movement, which is the opening balance here. With no earlier movement the balance is 0.
         glbSQL = glbSQL & "ORDER BY dtMovimento DESC, nrLancamento DESC "
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, locRS) Then Exit Function
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, locRS) Then Exit Function
         If locRS.EOF Then
             funSldInicialQtdeMaterial = 0
         Else
@@ -803,7 +803,7 @@ Trata_Erro:
         glbSQL = glbSQL & "  AND cdAlmoxarifado =  " & parcdAlmoxarifado
         glbSQL = glbSQL & "  AND cdMaterial =  " & parcdMaterial
         glbSQL = glbSQL & "ORDER BY dtMovimento DESC, nrLancamento DESC "
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, locRS) Then Exit Function
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, locRS) Then Exit Function
         If locRS.EOF Then
             funSldInicialVlrMaterial = 0
         Else

@@ -189,7 +189,7 @@ Partial Public Class clrRelatorioConsumo : Inherits SUControlador
 
             glbSQL = glbSQL & " GROUP BY Localizacao.cdLocalizacao"
 
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, bacMaterial) Then
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, bacMaterial) Then
                Exit Sub
             End If
 

@@ -361,7 +361,7 @@ Partial Public Class clrRelatorioDemandaReprimida
 				End If
 			End If
 
-			If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, rsDemandaReprimida) Then
+			If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, rsDemandaReprimida) Then
 				Exit Sub
 			End If
 			' The grouping option is passed on to the layout, which needs to know if rows are

@@ -270,7 +270,7 @@ Partial Public Class clrRelatorioDemandaReprimida
                 End If
             End If
             ' If the recordset cannot be opened, no report is built.
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, locrstAgrupamento) Then
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, locrstAgrupamento) Then
                 Exit Sub
             End If
             ' The builder is told which grouping the rows follow, because the ORDER BY differs

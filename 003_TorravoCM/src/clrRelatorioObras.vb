@@ -141,7 +141,7 @@ Public Class clrRelatorioObras
         End If
 
         VisualBasic6_Support.Screen6.MousePointer = MousePointerConstants.vbHourglass
-        If Not supCreateRecordset(glbSql, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, snpProduto) Then Exit Sub
+        If Not supCreateRecordset(glbSql, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpProduto) Then Exit Sub
         If snpProduto.EOF Then
             supSMsgBox("Não existem dados para imprimir !", vbExclamation)
             supLimpaForm(MyBase.Form)
@@ -201,7 +201,7 @@ Public Class clrRelatorioObras
 
                 ' A failed query exits the product loop. The total and the end of the report are
                 ' still printed, with the count so far.
-                If Not supCreateRecordset(glbSql, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, snpProdutoOrgao) Then Exit While
+                If Not supCreateRecordset(glbSql, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpProdutoOrgao) Then Exit While
                 If snpProdutoOrgao.EOF = False Then
                     supImprimeLinha(locLinhaOrgao, "")
                     While snpProdutoOrgao.EOF = False
@@ -328,7 +328,7 @@ Trata_Erro:
             locLike = False
             glbSql = "SELECT * FROM Classificacao_Obras "
             glbSql = glbSql & " WHERE cdClasseReduzido = " & CLng(Val(mskcdClasseReduzido.Text))
-            If Not supCreateRecordset(glbSql, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, snpClassificacao) Then Exit Sub
+            If Not supCreateRecordset(glbSql, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpClassificacao) Then Exit Sub
             ' Rejects an unknown code and sends focus back to the field.
             If snpClassificacao.RecordCount = 0 Then
                 supSMsgBox("Classificação não cadastrada!", vbExclamation)

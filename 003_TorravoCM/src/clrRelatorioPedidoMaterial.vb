@@ -321,7 +321,7 @@ Public Class clrRelatorioPedidoMaterial
             ' This sort order groups the printed orders by warehouse, then by kind.
             glbSQL = glbSQL & " ORDER BY Pedido.cdAlmoxarifado, Pedido.inAplicacao, Pedido.nrPedido"
 
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, snpRelatorio) Then Exit Sub
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpRelatorio) Then Exit Sub
 
             ' When nothing matches, the recordset is closed, the pointer is restored and the form
             ' is cleared before leaving.
@@ -727,7 +727,7 @@ Public Class clrRelatorioPedidoMaterial
 
             glbSQL = glbSQL & stSQL
 
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, snpItemPedido) Then Exit Sub
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpItemPedido) Then Exit Sub
 
             ' If no item matches, nothing is printed below the order line that was already
             ' printed.

@@ -232,7 +232,7 @@ problema:
 
             glbSQL = glbSQL & " GROUP BY A.cdUnidadeGestora, S.cdAlmoxarifado ORDER BY S.cdAlmoxarifado DESC"
 
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, rdbAlmoxarifado) Then
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, rdbAlmoxarifado) Then
                 Exit Function
             End If
 
@@ -285,7 +285,7 @@ problema:
                 glbSQL = glbSQL & "LocalFisico.inNatureza, SaldoLocalFisico.cdMaterial "
                 glbSQL = glbSQL & "ORDER BY LocalFisico.cdLocalFisico DESC, SaldoLocalFisico.cdMaterial DESC"
 
-                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, rdbLocFisico) Then
+                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, rdbLocFisico) Then
                     rdbAlmoxarifado.Close()
                     Exit Function
                 End If
@@ -522,7 +522,7 @@ problema:
                 glbSQL = "SELECT * FROM LocalFisico "
                 glbSQL = glbSQL & " WHERE LocalFisico.cdLocalFisico = '" & Replace(supTiraMascara(Me.txtcdLocalFisico.Text, locCodLocFisicoFiltro), "'", "''") & "'"
 
-                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, rdbLocFisico) Then
+                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, rdbLocFisico) Then
                     Exit Sub
                 End If
 
