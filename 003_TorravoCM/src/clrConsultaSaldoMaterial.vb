@@ -96,7 +96,7 @@ Public Class clrConsultaSaldoMaterial
             End If
         End If
 
-        Screen6.MousePointer = 11
+        Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
         If mskcdMaterial.Text <> "" Then
             locCdConsulta = "MATERIAL"
@@ -158,7 +158,7 @@ Public Class clrConsultaSaldoMaterial
         If locRs.EOF Then
             SU.modSULIB.supSMsgBox("Não existe saldo para o produto selecionado ou está bloqueado!", vbExclamation)
             locRs.Close()
-            Screen6.MousePointer = 0
+            Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
             Exit Sub
         Else
             If Not locdtHoje Then
@@ -167,7 +167,7 @@ Public Class clrConsultaSaldoMaterial
                 Else
                     SU.modSULIB.supSMsgBox("Não existe nenhum movimento anterior a esta data!", vbExclamation)
                     locRs.Close()
-                    Screen6.MousePointer = 0
+                    Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
                     Exit Sub
                 End If
             End If
@@ -184,7 +184,7 @@ Public Class clrConsultaSaldoMaterial
             ReDim locSaldoMaterial(0)
             trgSaldoMaterial.Rows = 0
             trgSaldoMaterial.Refresh(0)
-            Screen6.MousePointer = 0
+            Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
             Exit Sub
         End If
         ' Class totals are built only for today, because the past-date path produces a single
@@ -207,7 +207,7 @@ Public Class clrConsultaSaldoMaterial
         Else
             SU.modSULIB.supVoltaCampo(trgSaldoClasse)
         End If
-        Screen6.MousePointer = 0
+        Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
         Exit Sub
 
@@ -427,7 +427,7 @@ Trata_Erro:
             If locRs.EOF Then
                 SU.modSULIB.supSMsgBox("Não existe saldo para o produto selecionado!", vbExclamation)
                 locRs.Close()
-                Screen6.MousePointer = 0
+                Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
                 Exit Sub
             Else
                 ' subMontaTrueGridMaterial fills locSaldoMaterial from the recordset, and the grid

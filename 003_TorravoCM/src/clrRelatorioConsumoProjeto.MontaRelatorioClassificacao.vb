@@ -461,7 +461,7 @@ Partial Public Class clrRelatorioConsumoProjeto
                 Else
                     supSMsgBox("Não existe Consumo para a seleção!", vbExclamation)
                     tabSQL.Close()
-                    VisualBasic6_Support.Screen6.MousePointer = 0
+                    VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
                     Exit Sub
                 End If
             Else

@@ -93,7 +93,7 @@ Public Class clrRelatorioSugestaoCompra
 
             Dim strLinha As String = ""
 
-            VisualBasic6_Support.Screen6.MousePointer = 11
+            VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
             ' If report 32 is set to the 10cpi font, it is switched to 17cpi. Printed lines reach
             ' column 129 (113 + 16).
@@ -241,9 +241,9 @@ Public Class clrRelatorioSugestaoCompra
             End If
 
             ' The pointer is normal while the report is initialized, then busy again for printing.
-            VisualBasic6_Support.Screen6.MousePointer = 0
+            VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
             If Not supInicializaRelatorio(32, "<@" + modRotinas.glbGenericas.NomeCliente + "@> ", Nothing) Then Exit Sub
-            VisualBasic6_Support.Screen6.MousePointer = 11
+            VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
             ' Warehouse codes must fit in a Short (up to 32767).
             Dim glbAlmoxarifado As Short
@@ -362,7 +362,7 @@ Public Class clrRelatorioSugestaoCompra
             ' filters.
             snpAlmoxarifado.Close()
 
-            VisualBasic6_Support.Screen6.MousePointer = 0
+            VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
             Call sbbButtonBar_Limpa()
         End Try
 

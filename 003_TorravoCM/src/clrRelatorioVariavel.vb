@@ -300,7 +300,7 @@ Public Class clrRelatorioVariavel
             Call supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
 
         Finally
-            Screen6.MousePointer = 0
+            Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
         End Try
 
@@ -1147,7 +1147,7 @@ Public Class clrRelatorioVariavel
 
             Call supVoltaCampo(mskUnidadeGestora)
 
-            Screen6.MousePointer = 0
+            Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
 
         Catch ex As Exception
