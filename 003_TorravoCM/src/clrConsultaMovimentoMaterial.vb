@@ -318,16 +318,16 @@ L0:
 
             Case 4
                 Select Case glfMovimentos.FieldByName("cdOperacao").AsInteger
-                    Case 1, 2, 3
+                    Case Enum_TipoOperacao.Requisicao, Enum_TipoOperacao.RequisicaoImediato, Enum_TipoOperacao.DevolucaoRequisicao
                         ' The prefix marks a requester (R), supplier (F) or warehouse (A). The
                         ' text after it is cut to 28 characters, so a cell holds at most 32, and
                         ' the tooltip shows the full text.
                         Value = "(R) " + Left(CStr(glfMovimentos.FieldByName("cdOrgaoReduzido").AsInteger) + " - " + glfMovimentos.FieldByName("DSLOCALIZACAO").AsString, 28)
-                    Case 4, 7
+                    Case Enum_TipoOperacao.DevolucaoNota, Enum_TipoOperacao.NotaFiscal
                         Value = "(F) " + Left(CStr(glfMovimentos.FieldByName("cdFornecedor").AsInteger) + " - " + glfMovimentos.FieldByName("NMFANTASIA").AsString, 28)
-                    Case 5
+                    Case Enum_TipoOperacao.TransferenciaSaida
                         Value = "(A) " + Left(CStr(glfMovimentos.FieldByName("cdAlmoxarifadoDestino").AsInteger) + " - " + glfMovimentos.FieldByName("DSALMOXARIFADODESTINO").AsString, 28)
-                    Case 6
+                    Case Enum_TipoOperacao.TransferenciaEntrada
                         Value = "(A) " + Left(CStr(glfMovimentos.FieldByName("cdAlmoxarifadoOrigem").AsInteger) + " - " + glfMovimentos.FieldByName("DSALMOXARIFADOORIGEM").AsString, 28)
                     Case Else
                         Value = ""
@@ -342,21 +342,21 @@ L0:
                 ' Each operation keeps its quantity in a different field. For operations 1 and 2
                 ' the requested quantity wins when non-zero.
                 Select Case glfMovimentos.FieldByName("cdOperacao").AsInteger
-                    Case 0
+                    Case Enum_TipoOperacao.Implantacao
                         Value = VB6Methods.Format6(glfMovimentos.FieldByName("sldQuantidade").AsCurrency, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Normal), 0, 0)
-                    Case 1, 2
+                    Case Enum_TipoOperacao.Requisicao, Enum_TipoOperacao.RequisicaoImediato
                         If (glfMovimentos.FieldByName("qtdeRequisitada").AsCurrency <> 0) Then
                             Value = VB6Methods.Format6(glfMovimentos.FieldByName("qtdeRequisitada").AsCurrency, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Normal), 0, 0)
                         Else
                             Value = VB6Methods.Format6(glfMovimentos.FieldByName("qtdeFornecida").AsCurrency, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Normal), 0, 0)
                         End If
-                    Case 3, 4, 9
+                    Case Enum_TipoOperacao.DevolucaoRequisicao, Enum_TipoOperacao.DevolucaoNota, Enum_TipoOperacao.InventarioSaida
                         Value = VB6Methods.Format6(glfMovimentos.FieldByName("qtdeDevolvida").AsCurrency, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Normal), 0, 0)
-                    Case 5, 6
+                    Case Enum_TipoOperacao.TransferenciaSaida, Enum_TipoOperacao.TransferenciaEntrada
                         Value = VB6Methods.Format6(glfMovimentos.FieldByName("qtdeTransferida").AsCurrency, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Normal), 0, 0)
-                    Case 7, 8
+                    Case Enum_TipoOperacao.NotaFiscal, Enum_TipoOperacao.InventarioEntrada
                         Value = VB6Methods.Format6(glfMovimentos.FieldByName("qtdeComprada").AsCurrency, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Normal), 0, 0)
-                    Case 15
+                    Case Enum_TipoOperacao.BaixaInservivel
                         Value = VB6Methods.Format6(glfMovimentos.FieldByName("qtdeDevolvida").AsCurrency, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Normal), 0, 0)
                 End Select
                 ' Parses the formatted text back into a decimal, so the quantity mask must produce
@@ -428,13 +428,13 @@ L0:
                     End If
                 Case 4
                     Select Case glfMovimentos.FieldByName("cdOperacao").AsInteger
-                        Case 1, 2, 3
+                        Case Enum_TipoOperacao.Requisicao, Enum_TipoOperacao.RequisicaoImediato, Enum_TipoOperacao.DevolucaoRequisicao
                             Value = "(R) " + CStr(glfMovimentos.FieldByName("cdOrgaoReduzido").AsInteger) + " - " + glfMovimentos.FieldByName("DSLOCALIZACAO").AsString
-                        Case 4, 7
+                        Case Enum_TipoOperacao.DevolucaoNota, Enum_TipoOperacao.NotaFiscal
                             Value = "(F) " + CStr(glfMovimentos.FieldByName("cdFornecedor").AsInteger) + " - " + glfMovimentos.FieldByName("NMFANTASIA").AsString
-                        Case 5
+                        Case Enum_TipoOperacao.TransferenciaSaida
                             Value = "(A) " + CStr(glfMovimentos.FieldByName("cdAlmoxarifadoDestino").AsInteger) + " - " + glfMovimentos.FieldByName("DSALMOXARIFADODESTINO").AsString
-                        Case 6
+                        Case Enum_TipoOperacao.TransferenciaEntrada
                             Value = "(A) " + CStr(glfMovimentos.FieldByName("cdAlmoxarifadoOrigem").AsInteger) + " - " + glfMovimentos.FieldByName("DSALMOXARIFADOORIGEM").AsString
                         Case Else
                             Value = ""
