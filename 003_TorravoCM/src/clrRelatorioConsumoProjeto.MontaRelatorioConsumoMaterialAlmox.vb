@@ -30,7 +30,6 @@ Partial Public Class clrRelatorioConsumoProjeto
         Dim vlDaMaterial As New VB6FixedString(23)
         Dim vlCdMaterial As New VB6FixedString(6)
         Dim vlVlItemStr As String = ""
-        Dim vlTamanhoArray As Integer
         Dim vlLinhaTotalAlmox As Integer
         Dim vlQtdeRqt As Decimal
         Dim vlQtdeEnt As Decimal
@@ -274,8 +273,7 @@ Partial Public Class clrRelatorioConsumoProjeto
                 supMontaLinha(vlArrayRel(1).Texto, vlVlItemStr, 17, "D", 111)
             End If
 
-            vlTamanhoArray = UBound(vlArrayRel)
-            vlLinha = vlTamanhoArray
+            vlLinha = UBound(vlArrayRel)
             Do While vlLinha >= 0  'SE MUDAR A FORMA DE IMPRIMIR TAMBEM TEM QUE ATUALIZAR AS LINHAS FIXADAS PARA IMPRIMIR.
                 If glbRelatorioCancelado Then
                     Exit Do

@@ -1272,7 +1272,6 @@ Public Class clrRelatorioVariavel
     Public Sub mskcdAlmoxarifado_Leave()
         Try
 
-            Dim tpAcao As String
             Dim msgMensagem As String
 
             If Not supValidaCampo(mskcdAlmoxarifado) Then Exit Sub
@@ -1288,9 +1287,7 @@ Public Class clrRelatorioVariavel
             ' the short list.
             If Val(mskcdAlmoxarifado.Text) = 0 AndAlso Val(mskUnidadeGestora.Text) >= UNIDADE_GESTORA_LIMITE Then
 
-                tpAcao = glfTipoRelatorio
-
-                Select Case tpAcao
+                Select Case glfTipoRelatorio
                     Case "R", "P"
                         cboTipoDocumento.AddItem("Bens Patrimoniais")
                         cboTipoDocumento.AddItem("Obras e Serviços")
