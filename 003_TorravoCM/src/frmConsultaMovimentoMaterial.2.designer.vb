@@ -1,4 +1,0 @@
-Partial Class frmConsultaMovimentoMaterial
-    Inherits SUControls.SUForm
-
-End Class
