@@ -23,13 +23,13 @@ Public Class clrCadastroCargo
             locPrimeiraVez = True
 
             glfCargo.Inicializa(0)
-            funMudaHelp(CType(Me.Form, Object))
-            supTornaLabelTransparente(CType(Me.Form, Object))
-            supAtribuiPermissaoBotoes(CType(Me.Form, Object))
+            funMudaHelp(Me.Form)
+            supTornaLabelTransparente(Me.Form)
+            supAtribuiPermissaoBotoes(Me.Form)
             ' Both stay hidden until mskCodigo_Leave accepts a code.
             Me.sbbButtonBar.Buttons("Exclui").Visible = False
             Me.sbbButtonBar.Buttons("Grava").Visible = False
-            supCentralizaForm(CType(Me.Form, Object))
+            supCentralizaForm(Me.Form)
 
         Catch ex As Exception
             supSMsgBox(supRetornaErroTraduzido(Err, True), MsgBoxStyle.Critical)
@@ -44,7 +44,7 @@ Public Class clrCadastroCargo
             ' Clearing is done once, on the first Paint after Form_Load sets the flag.
             If locPrimeiraVez Then
                 locPrimeiraVez = False
-                supLimpaForm(CType(Me.Form, Object))
+                supLimpaForm(Me.Form)
             End If
 
         Catch ex As Exception
