@@ -23,7 +23,6 @@ Public Class clrClassificacaoObras
 
       Dim strMascSuperior As String
       Dim intNivelSuperior As Short
-      Dim strClaSuperior As String
       Dim snpSuperior As DAORecordset
 
       On Error GoTo ErroInicio
@@ -37,8 +36,7 @@ Public Class clrClassificacaoObras
       End If
 
       ' This strips the mask and fills intNivelSuperior with the code's level.
-      strClaSuperior = supTiraMascara(TxtCdClassificacao.Text, intNivelSuperior)
-      strMascSuperior = strClaSuperior
+      strMascSuperior = supTiraMascara(TxtCdClassificacao.Text, intNivelSuperior)
 
       ' These fields come from the recordset that TxtCdClassificacao_Leave left open on the
       ' current code. A row marked "S" is checked for sublevels and any other row for registered
