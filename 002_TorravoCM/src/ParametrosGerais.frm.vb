@@ -29,7 +29,7 @@ Partial Public Class clrParametrosGerais
         End If
         If Not supValidaCGC(Me.txtCNPJ) Then
              SSTab.Tab = 5
-             supSMsgBox("O CNPJ informado é inválido.", 48)
+             supSMsgBox("O CNPJ informado é inválido.", vbExclamation)
              supVoltaCampo(txtCNPJ)
              Exit Sub
         End If
@@ -43,7 +43,7 @@ Partial Public Class clrParametrosGerais
 
             If funProcuranmPais(CType(mskcdPais.Text, Integer)) = "" Then
                 SSTab.Tab = 1
-                supSMsgBox("País não cadastrado.", 48)
+                supSMsgBox("País não cadastrado.", vbExclamation)
                 supVoltaCampo(mskcdPais)
                 Exit Sub
             End If
@@ -56,7 +56,7 @@ Partial Public Class clrParametrosGerais
 
                 If funProcuraNmUF(mskcdPais.Text, mskcdUF.Text) = "" Then
                     Me.SSTab.Tab = 1
-                    supSMsgBox("Unidade da Federação não cadastrada.", 48)
+                    supSMsgBox("Unidade da Federação não cadastrada.", vbExclamation)
                     supVoltaCampo(Me.mskcdUF)
                     Exit Sub
                 End If
@@ -64,7 +64,7 @@ Partial Public Class clrParametrosGerais
                 If Val(mskcdMunicipio.Text) <> 0 Then
                     If funProcuraNmMunicipio((mskcdPais.Text), (mskcdUF.Text), (mskcdMunicipio.Text)) = "" Then
                         Me.SSTab.Tab = 1
-                        supSMsgBox("Município não cadastrado.", 48)
+                        supSMsgBox("Município não cadastrado.", vbExclamation)
                         supVoltaCampo(Me.mskcdMunicipio)
                         Exit Sub
                     End If
@@ -78,7 +78,7 @@ Partial Public Class clrParametrosGerais
         ' found in UnidadeFederacao for that country before the UF_VALIDA check runs.
         If Trim(txtUF.Text) <> "" Then
             If Val(mskcdPais.Text) = 0 Then
-                supSMsgBox("Informe o País na guia de dados gerais.", 48)
+                supSMsgBox("Informe o País na guia de dados gerais.", vbExclamation)
                 Me.SSTab.Tab = 0
                 supVoltaCampo(mskcdPais)
                 Exit Sub
@@ -93,7 +93,7 @@ Partial Public Class clrParametrosGerais
             ' reuse it.
             If glbSnapShot.EOF Then
                 glbSnapShot.Close()
-                supSMsgBox("Unidade de Federação não cadastrada.", 48)
+                supSMsgBox("Unidade de Federação não cadastrada.", vbExclamation)
                 Me.SSTab.Tab = 5
                 supVoltaCampo(txtUF)
                 Exit Sub
@@ -103,7 +103,7 @@ Partial Public Class clrParametrosGerais
             ' The text is upper-cased before the InStr lookup, so lower-case input passes and is
             ' saved upper-cased.
             If InStr(UF_VALIDA, UCase(txtUF.Text)) = 0 Then
-                supSMsgBox("Unidade de Federação inválida.", 48)
+                supSMsgBox("Unidade de Federação inválida.", vbExclamation)
                 Me.SSTab.Tab = 5
                 supVoltaCampo(txtUF)
                 Exit Sub
@@ -137,7 +137,7 @@ Partial Public Class clrParametrosGerais
         ' The three masks below are required. Each check returns the user to tab 4 and to the
         ' empty field.
         If String.IsNullOrEmpty(txtMaterialConsumo.Text) Then
-            supSMsgBox("Este campo tem conteúdo obrigatório!", 48)
+            supSMsgBox("Este campo tem conteúdo obrigatório!", vbExclamation)
             Me.SSTab.Tab = 4
             supVoltaCampo(txtMaterialConsumo)
             Exit Sub
@@ -145,14 +145,14 @@ Partial Public Class clrParametrosGerais
 
 
         If String.IsNullOrEmpty(txtOrgao.Text) Then
-            supSMsgBox("Este campo tem conteúdo obrigatório.", 48)
+            supSMsgBox("Este campo tem conteúdo obrigatório.", vbExclamation)
             Me.SSTab.Tab = 4
             supVoltaCampo(txtOrgao)
             Exit Sub
         End If
 
         If String.IsNullOrEmpty(txtLocalFisico.Text) Then
-            supSMsgBox("Este campo tem conteúdo obrigatório.", 48)
+            supSMsgBox("Este campo tem conteúdo obrigatório.", vbExclamation)
             Me.SSTab.Tab = 4
             supVoltaCampo(txtLocalFisico)
             Exit Sub
@@ -488,14 +488,14 @@ Partial Public Class clrParametrosGerais
         End If
 
         If supAmbienteDesktop() Then
-            If supFMsgBox("Parâmetros Gerais atualizados com sucesso." & vbCrLf & vbCrLf & "Deseja continuar na janela de Parâmetros Gerais?", 292, 0) = vbYes Then
+            If supFMsgBox("Parâmetros Gerais atualizados com sucesso." & vbCrLf & vbCrLf & "Deseja continuar na janela de Parâmetros Gerais?", vbQuestion + vbYesNo + vbDefaultButton2, 0) = vbYes Then
                 sbbButtonBar_OutrosEventos("Restaura")
             Else
                 sbbButtonBar.Buttons("Grava").Enabled = False
                 supFechaForm()
             End If
         Else
-            supSMsgBox("Parâmetros Gerais atualizados com sucesso.", 64)
+            supSMsgBox("Parâmetros Gerais atualizados com sucesso.", vbInformation)
             sbbButtonBar_OutrosEventos("Restaura")
         End If
 
@@ -521,7 +521,7 @@ LbTrata:
         Exit Sub
 
 LbErro:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
 
     End Sub

@@ -17,7 +17,7 @@ Public Class clrCentroCustoMascara
         ' A mask already in use cannot be deleted. This check runs before the permission prompts.
         If Not glfCentroCustoMascara.PermiteAlterarExcluirMascara Then
             VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
-            Call supSMsgBox("Exclusão não permitida. A máscara está sendo utilizada.", 48)
+            Call supSMsgBox("Exclusão não permitida. A máscara está sendo utilizada.", vbExclamation)
             Exit Sub
         End If
 
@@ -46,14 +46,14 @@ Public Class clrCentroCustoMascara
                 Call supRollback()
             End If
             VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
-            Call supSMsgBox("Exclusão não realizada.", 64)
+            Call supSMsgBox("Exclusão não realizada.", vbInformation)
             Exit Sub
         End If
 
         Call supCommitTrans()
 
         VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
-        Call supSMsgBox("Exclusão realizada com sucesso.", 64)
+        Call supSMsgBox("Exclusão realizada com sucesso.", vbInformation)
 
         Call supLimpaForm(Form)
 
@@ -64,7 +64,7 @@ Public Class clrCentroCustoMascara
             Call supRollback()
         End If
 
-        Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
 
@@ -86,7 +86,7 @@ Public Class clrCentroCustoMascara
         ' A mask already in use cannot be changed, even when the user has the Grava right.
         If Not glfCentroCustoMascara.PermiteAlterarExcluirMascara Then
             Call supSMsgBox("Alteração não permitida." & vbCrLf & _
-                            "A máscara já esta sendo utilizada.", 48)
+                            "A máscara já esta sendo utilizada.", vbExclamation)
             Exit Sub
         End If
 
@@ -99,14 +99,14 @@ Public Class clrCentroCustoMascara
                 Call supRollback()
             End If
             VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
-            Call supSMsgBox("Gravação da Máscara não realizada.", 48)
+            Call supSMsgBox("Gravação da Máscara não realizada.", vbExclamation)
             Exit Sub
         End If
 
         Call supCommitTrans()
 
         VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
-        Call supSMsgBox("Máscara gravada com sucesso.", 64)
+        Call supSMsgBox("Máscara gravada com sucesso.", vbInformation)
 
         Call supLimpaForm(Form)
 
@@ -117,7 +117,7 @@ Public Class clrCentroCustoMascara
             Call supRollback()
         End If
 
-        Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
 
@@ -146,7 +146,7 @@ Public Class clrCentroCustoMascara
         Exit Sub
 
     TrataErro:
-        Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
 
@@ -166,7 +166,7 @@ Public Class clrCentroCustoMascara
         Exit Sub
 
     TrataErro:
-        Call supSMsgBox(supRetornaErroTraduzido(Err, True), 48)
+        Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbExclamation)
         Exit Sub
         Resume
 
@@ -189,7 +189,7 @@ Public Class clrCentroCustoMascara
 
             ' Val gives 0 for text that is not a number, so such text is rejected here too.
             If Val(mskdtAnoExercicio.Text) < 1900 Then
-                Call supSMsgBox("Ano inválido.", 48)
+                Call supSMsgBox("Ano inválido.", vbExclamation)
                 Call supVoltaCampo(mskdtAnoExercicio)
                 Exit Sub
             End If
@@ -203,7 +203,7 @@ Public Class clrCentroCustoMascara
             sbbButtonBar.Buttons.Item("Grava").Enabled = Not glfCentroCustoMascara.EOF
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -217,7 +217,7 @@ Public Class clrCentroCustoMascara
             End If
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -250,7 +250,7 @@ Public Class clrCentroCustoMascara
 
             End If
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -261,7 +261,7 @@ Public Class clrCentroCustoMascara
                 keyCode = 0
             End If
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -291,7 +291,7 @@ Public Class clrCentroCustoMascara
 
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -314,7 +314,7 @@ Public Class clrCentroCustoMascara
             glfCentroCustoMascara.Mascara = mskMascara.Text
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -333,7 +333,7 @@ Public Class clrCentroCustoMascara
         Exit Sub
 
     TrataErro:
-        Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
 
@@ -348,7 +348,7 @@ Public Class clrCentroCustoMascara
 
             End If
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub

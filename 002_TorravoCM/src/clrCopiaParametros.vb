@@ -52,7 +52,7 @@ Public Class clrCopiaParametros
             modXLIB.glbParametro = "0"
             modSULIB.supFechaForm(Form)
         Catch ex As Exception
-            modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), 16)
+            modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub cmdOK_Click()
@@ -62,7 +62,7 @@ Public Class clrCopiaParametros
             modXLIB.glbParametro = mskcdUsuario.Text
             modSULIB.supFechaForm(Form)
         Catch ex As Exception
-            modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), 16)
+            modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub Form_Load()
@@ -70,7 +70,7 @@ Public Class clrCopiaParametros
             modSULIB.supTornaLabelTransparente(Form)
             modSULIB.supAtribuiPermissaoBotoes(Form)
         Catch ex As Exception
-            modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), 16)
+            modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mskcdUsuario_ButtonClick()
@@ -85,7 +85,7 @@ Public Class clrCopiaParametros
                 modRotinas.SendKeys("{TAB}", False)
             End If
         Catch ex As Exception
-            modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), 16)
+            modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mskcdUsuario_Leave()
@@ -107,15 +107,15 @@ Public Class clrCopiaParametros
                 ' Compares the values as numbers, so "007" and "7" count as the same user and are
                 ' rejected.
                 If Val(mskcdUsuario.Text) = Val(Tag) Then
-                    modSULIB.supSMsgBox("O usuário selecionado deve ser diferente do usuário receptor!", 48)
+                    modSULIB.supSMsgBox("O usuário selecionado deve ser diferente do usuário receptor!", vbExclamation)
                     modSULIB.supVoltaCampo(mskcdUsuario)
                 End If
             Else
-                modSULIB.supSMsgBox("Usuário não encontrado!", 48)
+                modSULIB.supSMsgBox("Usuário não encontrado!", vbExclamation)
                 modSULIB.supVoltaCampo(mskcdUsuario)
             End If
         Catch ex As Exception
-            modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), 16)
+            modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 

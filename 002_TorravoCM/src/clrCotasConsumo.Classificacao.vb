@@ -58,7 +58,7 @@ Partial Public Class clrCotasConsumo
 		Exit Sub
 		
 Erro_Trg: 
-		supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+		supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 		
 	End Sub
 	
@@ -79,7 +79,7 @@ Erro_Trg:
 			End If
 			
 		Catch ex As Exception
-			supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+			supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 		End Try
 		
 	End Sub
@@ -93,7 +93,7 @@ Erro_Trg:
 		Exit Sub
 		
 Erro_txtCdClassificacao_KeyPress: 
-		supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+		supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 		
 	End Sub
 	
@@ -123,7 +123,7 @@ Erro_txtCdClassificacao_KeyPress:
 		
 		' Verifica se tamanho do texto digitado é maior que o permitido
 		If VB6Methods.Len6(TxtCdClassificacao.Text) > VB6Methods.Len6(glbMascClasse) Then
-			supSMsgBox("Código de Classificação não corresponde à máscara!", 48)
+			supSMsgBox("Código de Classificação não corresponde à máscara!", vbExclamation)
 			supVoltaCampo(TxtCdClassificacao)
 			Exit Sub
 		End If
@@ -157,7 +157,7 @@ Erro_txtCdClassificacao_KeyPress:
 		' When every character matches the mask, the loop ends with iCont = Len + 1. A smaller
 		' value means Exit For stopped it at the first character that did not match.
 		If iCont <= VB6Methods.Len6(TxtCdClassificacao.Text) Then
-			supSMsgBox("Código de Classificação não corresponde à máscara!", 48)
+			supSMsgBox("Código de Classificação não corresponde à máscara!", vbExclamation)
 			supVoltaCampo(TxtCdClassificacao)
 			Exit Sub
 		End If
@@ -179,7 +179,7 @@ Erro_txtCdClassificacao_KeyPress:
 		' without a parent.
 		If snpClassificacao.RecordCount = 0 Then
 			If iNivel > 1 Then
-				supSMsgBox("Nível superior não cadastrado!", 48)
+				supSMsgBox("Nível superior não cadastrado!", vbExclamation)
 				supVoltaCampo(TxtCdClassificacao)
 				snpClassificacao.Close()
 				Exit Sub
@@ -189,7 +189,7 @@ Erro_txtCdClassificacao_KeyPress:
 			' classifications.
 			If snpClassificacao.Fields("inNatureza").Value = "A" Then
 				If PesquisaMaterial(snpClassificacao.Fields("cdClasseReduzido").Value) Then
-					supSMsgBox("Já existem materiais cadastrados para o nível superior!", 48)
+					supSMsgBox("Já existem materiais cadastrados para o nível superior!", vbExclamation)
 					supVoltaCampo(TxtCdClassificacao)
 					snpClassificacao.Close()
 					Exit Sub
@@ -222,7 +222,7 @@ Erro_txtCdClassificacao_KeyPress:
 			lblReduzido2.Visible = True
 			lblCodigoReduzido2.Visible = True
 		Else
-			supSMsgBox("Classificação não cadastrada!", 48)
+			supSMsgBox("Classificação não cadastrada!", vbExclamation)
 			snpClassificacao.Close()
 			supVoltaCampo(TxtCdClassificacao)
 			Exit Sub
@@ -270,7 +270,7 @@ Erro_txtCdClassificacao_KeyPress:
 							glbSQL = glbSQL & "         Classificação com controle: " & supEditaMascara(snpLocalizacao.Fields("cdClassificacao").Value, modXLIB.glbMascClasse) & vbCr & vbCr
 							glbSQL = glbSQL & "Para que seja possível controlar em outros níveis, "
 							glbSQL = glbSQL & "os controles atuais para a Classificação " & supEditaMascara(snpLocalizacao.Fields("cdClassificacao").Value, modXLIB.glbMascClasse) & " deverão ser excluídos antes."
-							supSMsgBox(glbSQL, 48)
+							supSMsgBox(glbSQL, vbExclamation)
 							snpLocalizacao.Close()
 							supVoltaCampo(TxtCdClassificacao)
 							Exit Sub
@@ -285,7 +285,7 @@ Erro_txtCdClassificacao_KeyPress:
 							glbSQL = glbSQL & "         Classificação com controle: " & supEditaMascara(snpLocalizacao.Fields("cdClassificacao").Value, modXLIB.glbMascClasse) & vbCr & vbCr
 							glbSQL = glbSQL & "Para que seja possível controlar em outros níveis, "
 							glbSQL = glbSQL & "os controles atuais para a Classificação " & supEditaMascara(snpLocalizacao.Fields("cdClassificacao").Value, modXLIB.glbMascClasse) & " deverão ser excluídos antes."
-							supSMsgBox(glbSQL, 48)
+							supSMsgBox(glbSQL, vbExclamation)
 							snpLocalizacao.Close()
 							supVoltaCampo(TxtCdClassificacao)
 							Exit Sub
@@ -306,7 +306,7 @@ Erro_txtCdClassificacao_KeyPress:
 		
 Erro_txtCdClassificacao_Leave: 
 		
-		supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+		supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 		
 		Exit Sub
 		
@@ -321,7 +321,7 @@ Erro_txtCdClassificacao_Leave:
 		Exit Sub
 		
 Erro_TxTcdLocalizacao_KeyPress: 
-		supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+		supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 		
 	End Sub
 	

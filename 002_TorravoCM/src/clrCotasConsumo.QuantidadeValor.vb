@@ -53,7 +53,7 @@ Partial Public Class clrCotasConsumo
             If (SULibrary.modSULIB.supValidaCampo((txtdsLocalizacao))) = False Then Exit Sub
 
         Catch
-            SULibrary.modSULIB.supSMsgBox(SULibrary.modSULIB.supRetornaErroTraduzido(Err, True), 16)
+            SULibrary.modSULIB.supSMsgBox(SULibrary.modSULIB.supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -82,7 +82,7 @@ Partial Public Class clrCotasConsumo
             txtQuantidade.Clear()
 
         Catch
-            SULibrary.modSULIB.supSMsgBox(SULibrary.modSULIB.supRetornaErroTraduzido(Err, True), 16)
+            SULibrary.modSULIB.supSMsgBox(SULibrary.modSULIB.supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -106,7 +106,7 @@ Partial Public Class clrCotasConsumo
             txtValor.Clear()
 
         Catch
-            SULibrary.modSULIB.supSMsgBox(SULibrary.modSULIB.supRetornaErroTraduzido(Err, True), 16)
+            SULibrary.modSULIB.supSMsgBox(SULibrary.modSULIB.supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 

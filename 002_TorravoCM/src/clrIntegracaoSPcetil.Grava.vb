@@ -66,7 +66,7 @@ Partial Public Class clrIntegracaoSPcetil
 
         Catch
             Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub

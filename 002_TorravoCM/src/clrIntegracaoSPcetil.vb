@@ -31,7 +31,7 @@ Partial Public Class clrIntegracaoSPcetil
                 fraUtilizaIntegracao.Visible = False
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub txtdsCaminho_ButtonClick()
@@ -59,7 +59,7 @@ Partial Public Class clrIntegracaoSPcetil
             ' the same way as a typed one.
             SendKeys("{TAB}", False)
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -89,7 +89,7 @@ Partial Public Class clrIntegracaoSPcetil
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     '------------------------------------------------------------------------------------------
@@ -112,7 +112,7 @@ Partial Public Class clrIntegracaoSPcetil
             locPrimeiraVez = True
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -128,7 +128,7 @@ Partial Public Class clrIntegracaoSPcetil
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -158,7 +158,7 @@ Partial Public Class clrIntegracaoSPcetil
             supCampoPreenchido(txtdsCaminho)
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 

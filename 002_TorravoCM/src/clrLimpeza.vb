@@ -108,7 +108,7 @@ Public Class clrLimpeza
 		Exit Sub
 		
 GestErro: 
-		supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+		supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
 	End Sub
 	
 	''' <summary>
@@ -146,12 +146,12 @@ GestErro:
 		'Caso alguma módulo esteja em uso
 		If supAplicacaoAtiva("CM - Movimentações - " & modRotinas.glbGenericas.NomeCliente, False) Then
 			' Modules are detected by window title plus the client name.
-			supSMsgBox("Não é possível efetuar a limpeza enquanto o Módulo de Movimentações não for finalizado. Feche-o e tente novamente.", 16)
+			supSMsgBox("Não é possível efetuar a limpeza enquanto o Módulo de Movimentações não for finalizado. Feche-o e tente novamente.", vbCritical)
 			Exit Sub
 		End If
 		
 		If supAplicacaoAtiva("CM - Informações - " & modRotinas.glbGenericas.NomeCliente, False) Then
-			supSMsgBox("Não é possível efetuar a limpeza enquanto o Módulo de Informações não for finalizado. Feche-o e tente novamente.", 16)
+			supSMsgBox("Não é possível efetuar a limpeza enquanto o Módulo de Informações não for finalizado. Feche-o e tente novamente.", vbCritical)
 			Exit Sub
 			
 		End If
@@ -199,7 +199,7 @@ GestErro:
 					
 					'verifica se o exercício de movimentação possui integração com o CP
 					If fugVerificaIntegracaoCP(Year(DirectCast(mskdtMovimento, SUControls.ISUControl).Text)) Then
-						supSMsgBox("Integração com o CP ativa no exercício selecionado, Limpeza de Movimentação não permitida.", 48)
+						supSMsgBox("Integração com o CP ativa no exercício selecionado, Limpeza de Movimentação não permitida.", vbExclamation)
 						Exit Sub
 					End If
 					
@@ -207,7 +207,7 @@ GestErro:
 					If funVerificaViradaMensal() = False Then
 						' Warehouses must share the same month and year of movement before
 						' cleanup. A different day within the same month passes.
-						supSMsgBox("Atenção! Operação cancelada." & vbCr & "Há divergência na data de movimentação dos almoxarifados." & vbCr & "Para efetuar a limpeza de movimentação, os Almoxarifados devem estar com a mesma data.", 48)
+						supSMsgBox("Atenção! Operação cancelada." & vbCr & "Há divergência na data de movimentação dos almoxarifados." & vbCr & "Para efetuar a limpeza de movimentação, os Almoxarifados devem estar com a mesma data.", vbExclamation)
 						supLimpaForm(Me.Form)
 						Exit Sub
 					End If
@@ -220,7 +220,7 @@ GestErro:
 						' The run is cancelled when the cutoff is later than one month before the
 						' latest movement date.
 						If VBLibrary.VB6VariantMethods.DateDiff6("d", DirectCast(mskdtMovimento, SUControls.ISUControl).Text, VBLibrary.VB6VariantMethods.DateAdd6("m", -1, rsDataMovimento("MesAnoSaldo").Value), FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) < 0 Then
-							supSMsgBox("Data de limpeza maior que a virada mensal." & vbCr & " Operação cancelada.", 48)
+							supSMsgBox("Data de limpeza maior que a virada mensal." & vbCr & " Operação cancelada.", vbExclamation)
 							rsDataMovimento.Close()
 							Exit Sub
 						End If
@@ -229,7 +229,7 @@ GestErro:
 					Screen6.MousePointer = MousePointerConstants.vbHourglass
 					' The CMVELHO settings file must exist before anything is deleted.
 					If Dir6(System.IO.Path.Combine(supCaminhoAplicacao(), "CMVELHO.INI"), FileAttribute.Normal) = vbNullString Then
-						supSMsgBox("Arquivo de inicialização CMVELHO.INI não localizado.", 48)
+						supSMsgBox("Arquivo de inicialização CMVELHO.INI não localizado.", vbExclamation)
 						Screen6.MousePointer = MousePointerConstants.vbDefault
 						Exit Sub
 					End If
@@ -282,7 +282,7 @@ GestErro:
 							' Finding no movements from the cutoff on is treated as nothing to
 							' clean, and the form is reset.
 							If rsMovimento.EOF Then
-								supSMsgBox("Não há movimentações cadastradas até o período informado!", 48)
+								supSMsgBox("Não há movimentações cadastradas até o período informado!", vbExclamation)
 								rsMovimento.Close()
 								supLimpaForm(Me.Form)
 								Exit Sub
@@ -610,7 +610,7 @@ GestErro:
 								strSQL = "UPDATE DataMovimento SET dtMovimento = #" & Format6(mskdtMovimento.FormattedText, "mm/dd/yyyy", 0, 0) & "#"
 								If Not supCreateRecordset(strSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dynaSet, glbPlataforma) Then Exit Sub
 								
-								supSMsgBox("Término da Limpeza do Banco de dados !", 64)
+								supSMsgBox("Término da Limpeza do Banco de dados !", vbInformation)
 								' Saving is disabled after a run, so the same cleanup cannot be
 								' started twice without clearing the form.
 								Me.sbbButtonBar.Buttons("Grava").Enabled = False
@@ -701,7 +701,7 @@ GestErro:
 		Exit Sub
 		
 GestErro: 
-		supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+		supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
 	End Sub
 	
 	''' <summary>
@@ -720,18 +720,18 @@ GestErro:
 		
 GestErro: 
 		Screen6.MousePointer = MousePointerConstants.vbDefault
-		supSMsgBox("M0013 - Problemas na criação da tabela " & UCase(pNomeTabela) & "! Erro: " & Trim(ErrorToString()), 16)
+		supSMsgBox("M0013 - Problemas na criação da tabela " & UCase(pNomeTabela) & "! Erro: " & Trim(ErrorToString()), vbCritical)
 		Screen6.MousePointer = MousePointerConstants.vbHourglass
 		Resume Next
 		
 Fim2: 
 		Screen6.MousePointer = MousePointerConstants.vbDefault
-		supSMsgBox("M0014 - Problemas na criação de índice na tabela " & UCase(pNomeTabela) & "! Erro: " & Trim(ErrorToString()), 16)
+		supSMsgBox("M0014 - Problemas na criação de índice na tabela " & UCase(pNomeTabela) & "! Erro: " & Trim(ErrorToString()), vbCritical)
 		Screen6.MousePointer = MousePointerConstants.vbHourglass
 		Resume Next
 		
 GestErro2: 
-		supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+		supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
 	End Sub
 	
 	''' <summary>
@@ -752,7 +752,7 @@ GestErro2:
 		Exit Sub
 		
 GestErro: 
-		supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+		supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
 	End Sub
 	
 	Public Sub Form_Paint()
@@ -768,7 +768,7 @@ GestErro:
 		
 		Exit Sub
 GestErro: 
-		supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+		supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
 	End Sub
 	
 	''' <summary>
@@ -851,7 +851,7 @@ GestErro:
 				
 			End If
 			If Err.Number > 0 Then
-				supSMsgBox("M0089 - Não foi possível abrir o banco de dados através de uma conexão ODBC." & vbCr & vbCr & supRetornaErroTraduzido(Err, True), 16)
+				supSMsgBox("M0089 - Não foi possível abrir o banco de dados através de uma conexão ODBC." & vbCr & vbCr & supRetornaErroTraduzido(Err, True), vbCritical)
 				Exit Function
 			End If
 			On Error GoTo 0
@@ -879,7 +879,7 @@ GestErro:
 		Exit Function
 		
 GestErro: 
-		supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+		supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
 	End Function
 	
 	''' <summary>
@@ -946,7 +946,7 @@ GestErro:
 		Exit Function
 		
 GestErro: 
-		supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+		supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
 	End Function
 	
 	''' <summary>
@@ -1014,7 +1014,7 @@ GestErro:
 		Exit Function
 		
 GestErro: 
-		supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+		supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
 		Exit Function
 		Resume
 	End Function
@@ -1107,7 +1107,7 @@ GestErro:
 		' Only the checks above write to the log, so any line in it aborts the run before changes
 		' are made.
 		If FileLen("Limpeza.log") > 0 Then
-			supSMsgBox("Existem Erro(s) na Limpeza do banco de dados! " & vbCr & vbCr & "Verifique o arquivo Limpeza.log.", 16)
+			supSMsgBox("Existem Erro(s) na Limpeza do banco de dados! " & vbCr & vbCr & "Verifique o arquivo Limpeza.log.", vbCritical)
 			Exit Sub
 		End If
 		
@@ -1117,7 +1117,7 @@ GestErro:
 			' CMVELHO.MDB is opened exclusively on platform 1.
 			Me.glbDataBaseVelho = DBEngine6.OpenDatabase(glbPathDatabase & "\CMVELHO.MDB", True, False, Nothing)
 			If Err.Number <> 0 Then
-				supSMsgBox("Erro de Abertura do Banco CMVELHO.mdb " & vbCr & CStr(Err.Number) & " - " & ErrorToString(), 48)
+				supSMsgBox("Erro de Abertura do Banco CMVELHO.mdb " & vbCr & CStr(Err.Number) & " - " & ErrorToString(), vbExclamation)
 				Exit Sub
 			End If
 		End If
@@ -1591,7 +1591,7 @@ pula:
 			' A failed compaction or copy ends the application, because the main database has
 			' already been closed.
 			If Err.Number <> 0 Then
-				supSMsgBox("Erro na compactação do Banco de Dados !" & vbCr & CStr(Err.Number) & "-" & ErrorToString(), 16)
+				supSMsgBox("Erro na compactação do Banco de Dados !" & vbCr & CStr(Err.Number) & "-" & ErrorToString(), vbCritical)
 				modGARTATOR.EncerraAplicacao()
 				Exit Sub
 			End If
@@ -1599,7 +1599,7 @@ pula:
 			FileCopy(glbPathDatabase & "\CMtemp.mdb", glbPathDatabase & "\GartaTor.mdb")
 			
 			If Err.Number <> 0 Then
-				supSMsgBox("Erro na cópia do Banco de Dados !" & vbCr & CStr(Err.Number) & "-" & ErrorToString(), 16)
+				supSMsgBox("Erro na cópia do Banco de Dados !" & vbCr & CStr(Err.Number) & "-" & ErrorToString(), vbCritical)
 				modGARTATOR.EncerraAplicacao()
 				Exit Sub
 			End If
@@ -1650,7 +1650,7 @@ pula:
 		' No monthly balance at or before the cutoff means there is no opening stock to rebuild,
 		' so the application ends.
 		If glbSnapShot.EOF Then
-			supSMsgBox("Erro de Leitura da tabela de saldomensal", 16)
+			supSMsgBox("Erro de Leitura da tabela de saldomensal", vbCritical)
 			modGARTATOR.EncerraAplicacao()
 			Exit Sub
 		End If
@@ -1921,12 +1921,12 @@ pula:
 		If Not glbPlataforma = 1 Then
 			Me.glbDataBaseODBCLimpeza.Close()
 		End If
-		supSMsgBox("Término da Limpeza do Banco de dados !", 48)
+		supSMsgBox("Término da Limpeza do Banco de dados !", vbExclamation)
 		
 		Exit Sub
 		
 TrataErro: 
-		supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+		supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
 	End Sub
 	
 	''' <summary>
@@ -1945,7 +1945,7 @@ TrataErro:
 		lbldsMotivo.Caption = funProcuraDsMotivo(CInt(DirectCast(mskcdMotivo, SUControls.ISUControl).Text))
 		
 		If lbldsMotivo.Caption = "" Then
-			supSMsgBox("Motivo não cadastrado !", 48)
+			supSMsgBox("Motivo não cadastrado !", vbExclamation)
 			supVoltaCampo(mskcdMotivo)
 			Exit Sub
 		End If
@@ -1953,7 +1953,7 @@ TrataErro:
 		Exit Sub
 		
 GestErro: 
-		supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+		supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
 	End Sub
 	
 	Private Declare Function DiskSpaceFree Lib "SETUPKIT.DLL" Alias "DiskSpaceFree" () As Integer
@@ -1981,7 +1981,7 @@ GestErro:
 		DirectCast(mskdtMovimento, SUControls.ISUControl).Text = CStr(VBLibrary.VB6VariantMethods.DateAdd6("d", -1, VBLibrary.VB6VariantMethods.DateAdd6("m", 1, Format6(mskdtMovimento.FormattedText, "dd/mm/yyyy", 0, 0))))
 		If CDate6(mskdtMovimento.FormattedText) > Today Then
 			' 36 is a Yes/No question box, and 7 is the No answer.
-			If supFMsgBox("Data de movimento será maior que a data atual. " & vbCr & "Confirma?", 36, 0) = 7 Then
+			If supFMsgBox("Data de movimento será maior que a data atual. " & vbCr & "Confirma?", vbQuestion + vbYesNo, 0) = 7 Then
 				supVoltaCampo(Me.mskDataReferencia)
 				Exit Sub
 			End If
@@ -1989,7 +1989,7 @@ GestErro:
 		
 		'verifica se o exercício de movimentação possui integração com o CP
 		If fugVerificaIntegracaoCP(Year(DirectCast(mskdtMovimento, SUControls.ISUControl).Text)) Then
-			supSMsgBox("Integração com o CP ativa no exercício selecionado, Limpeza de Movimentação não permitida.", 48)
+			supSMsgBox("Integração com o CP ativa no exercício selecionado, Limpeza de Movimentação não permitida.", vbExclamation)
 		End If
 		
 		Me.sbbButtonBar.Buttons("Grava").Enabled = True
@@ -1997,7 +1997,7 @@ GestErro:
 		Exit Sub
 		
 GestErro: 
-		supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+		supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
 	End Sub
 	
 	''' <summary>
@@ -2016,7 +2016,7 @@ GestErro:
 		Exit Function
 		
 GestErro: 
-		supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+		supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
 	End Function
 	
 	''' <summary>
@@ -2045,7 +2045,7 @@ GestErro:
 Fim_Invalida: 
 		parDataRetorno = ""
 		
-		supSMsgBox("M0006 - Data inválida!", 48)
+		supSMsgBox("M0006 - Data inválida!", vbExclamation)
 		subValidaData = 0
 		
 		Exit Function
@@ -2070,7 +2070,7 @@ GestErro:
 		If Not supCreateRecordset("SELECT DISTINCT Almoxarifado.* FROM Almoxarifado, Saldo " & " WHERE Almoxarifado.cdAlmoxarifado = Saldo.cdAlmoxarifado", 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpShot, glbPlataforma, rs) Then Exit Function
 		
 		If rs.EOF Then
-			supSMsgBox("Não há saldos implantados !", 48)
+			supSMsgBox("Não há saldos implantados !", vbExclamation)
 			rs.Close()
 			Exit Function
 		End If
@@ -2079,7 +2079,7 @@ GestErro:
 			If Not supCreateRecordset("SELECT * FROM DataMovimento WHERE cdAlmoxarifado = " & rs("cdAlmoxarifado").Value, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpShot, glbPlataforma, Rs2) Then Exit Function
 			
 			If Rs2.EOF = True Then
-				supSMsgBox("Erro de leitura da tabela Data de Movimento do Almoxarifado " & rs("cdAlmoxarifado").Value & " !", 16)
+				supSMsgBox("Erro de leitura da tabela Data de Movimento do Almoxarifado " & rs("cdAlmoxarifado").Value & " !", vbCritical)
 				rs.Close()
 				Rs2.Close()
 				Exit Function
@@ -2089,7 +2089,7 @@ GestErro:
 				' A positive day difference means the cutoff is later than the warehouse's current
 				' movement date.
 				If VBLibrary.VB6VariantMethods.DateDiff6("d", Rs2("dtMovimento").Value, mskdtMovimento.FormattedText, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) > 0 Then
-					supSMsgBox("Data Limite da Limpeza não pode ser maior que a data de Movimento do Almoxarifado " & Rs2("cdAlmoxarifado").Value & ", que é de " & Format6(Rs2("dtMovimento").Value, "dd/mm/yyyy", 0, 0) & "!", 16)
+					supSMsgBox("Data Limite da Limpeza não pode ser maior que a data de Movimento do Almoxarifado " & Rs2("cdAlmoxarifado").Value & ", que é de " & Format6(Rs2("dtMovimento").Value, "dd/mm/yyyy", 0, 0) & "!", vbCritical)
 					rs.Close()
 					Rs2.Close()
 					Exit Function
@@ -2109,6 +2109,6 @@ GestErro:
 		Exit Function
 		
 GestErro: 
-		supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+		supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
 	End Function
 End Class

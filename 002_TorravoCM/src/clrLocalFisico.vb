@@ -114,7 +114,7 @@ Public Class clrLocalFisico
                 modSULIB.supLimpaForm(Form)
             End If
         Catch ex As Exception
-            modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), 16)
+            modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 

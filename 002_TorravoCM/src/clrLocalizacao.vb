@@ -89,14 +89,14 @@ Public Class clrLocalizacao
 
         'Verifica se há subitens cadastrados para o código a ser excluido.
         If snpLocalizacao("inNatureza").Value = "S" Then
-            supSMsgBox("Existem outros órgãos requisitantes cadastradas sob este órgão requisitante!" & Chr(13) & "Não é possível excluir.", 48)
+            supSMsgBox("Existem outros órgãos requisitantes cadastradas sob este órgão requisitante!" & Chr(13) & "Não é possível excluir.", vbExclamation)
             supLimpaForm(Form)
             Exit Sub
         End If
         ' snpLocalizacao is the row loaded when the code field was left. A requisition for the
         ' code or any code below it blocks the delete.
         If PesquisaRequisicao(snpLocalizacao("cdLocalizacao").Value, mskDtAno.Text) Then
-            supSMsgBox("Já existem requisições cadastradas para este Órgão Requisitante ou seus subníveis!" & Chr(13) & "Não é possível excluir.", 48)
+            supSMsgBox("Já existem requisições cadastradas para este Órgão Requisitante ou seus subníveis!" & Chr(13) & "Não é possível excluir.", vbExclamation)
             supLimpaForm(Form)
             Exit Sub
         End If
@@ -111,7 +111,7 @@ Public Class clrLocalizacao
         If Not lrsProdutosOrgao.EOF Then
             ' Existing products only prompt, and do not block. A reply of 7 (No in MsgBox results)
             ' abandons the delete, while Yes goes on to remove them below.
-            If supFMsgBox("Existe(m) Produto(s) para este Órgão." & Chr(13) & "Deseja excluir mesmo assim? ", 36, 0) = 7 Then
+            If supFMsgBox("Existe(m) Produto(s) para este Órgão." & Chr(13) & "Deseja excluir mesmo assim? ", vbQuestion + vbYesNo, 0) = 7 Then
                 lrsProdutosOrgao.Close()
                 supLimpaForm(Form)
                 Exit Sub

@@ -51,7 +51,7 @@ Partial Public Class clrParametrosGerais
         Catch tmpEx As Exception
 
             'Tratamento de erros
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
     End Sub
@@ -68,7 +68,7 @@ Partial Public Class clrParametrosGerais
         Catch tmpEx As Exception
 
             'Tratamento de erros
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
     End Sub
@@ -98,7 +98,7 @@ Partial Public Class clrParametrosGerais
         Catch tmpEx As Exception
 
             'Tratamento de erros
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
     End Sub

@@ -18,7 +18,7 @@ Partial Public Class clrParametrosGerais
             ' The stored parameters are loaded on the first paint.
             locPrimeiraVez = True
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -40,11 +40,11 @@ Partial Public Class clrParametrosGerais
             If CDbl(parCampo.Text) = 0 Then Exit Sub
             parLabel.Caption = funProcuraNmRelatorio(parCampo.Text, parTipo)
             If parLabel.Caption = "" Then
-                supSMsgBox("Formulário não cadastrado !", 48)
+                supSMsgBox("Formulário não cadastrado !", vbExclamation)
                 supVoltaCampo(parCampo)
             End If
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -94,11 +94,11 @@ Partial Public Class clrParametrosGerais
             End If
             parLabel.Caption = parDescricao(CInt(Val(parCampo.Text)))
             If Trim(parLabel.Caption) = "" Then
-                supSMsgBox(parMensagem, 48)
+                supSMsgBox(parMensagem, vbExclamation)
                 supVoltaCampo(parCampo)
             End If
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -130,7 +130,7 @@ Partial Public Class clrParametrosGerais
             End If
             mskcdPais.Description = funProcuranmPais(CInt(Val(mskcdPais.Text)))
             If mskcdPais.Description = "" Then
-                supSMsgBox("País não cadastrado.", 48)
+                supSMsgBox("País não cadastrado.", vbExclamation)
                 supVoltaCampo(mskcdPais)
                 Exit Sub
             End If
@@ -141,7 +141,7 @@ Partial Public Class clrParametrosGerais
                 mskcdMunicipio.Clear()
             End If
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -154,11 +154,11 @@ Partial Public Class clrParametrosGerais
             End If
             mskcdMunicipio.Description = funProcuraNmMunicipio(CShort(Val(mskcdPais.Text)), CShort(Val(mskcdUF.Text)), CInt(Val(mskcdMunicipio.Text)))
             If mskcdMunicipio.Description = "" Then
-                supSMsgBox("Município não cadastrado.", 48)
+                supSMsgBox("Município não cadastrado.", vbExclamation)
                 supVoltaCampo(mskcdMunicipio)
             End If
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -171,21 +171,21 @@ Partial Public Class clrParametrosGerais
             If Trim(txtUF.Text) = "" Then Exit Sub
             txtUF.Text = UCase(Trim(txtUF.Text))
             If InStr(UF_VALIDA, "'" & txtUF.Text & "'") = 0 Then
-                supSMsgBox("Unidade de Federação inválida.", 48)
+                supSMsgBox("Unidade de Federação inválida.", vbExclamation)
                 supVoltaCampo(txtUF)
                 Exit Sub
             End If
             If Not supCreateRecordsetParametros("SELECT NmUF FROM UnidadeFederacao WHERE CdPais = @p0 AND SgUF = @p1", rs, CInt(Val(mskcdPais.Text)), txtUF.Text) Then Exit Sub
             If rs.EOF Then
                 rs.Close()
-                supSMsgBox("Unidade de Federação não cadastrada.", 48)
+                supSMsgBox("Unidade de Federação não cadastrada.", vbExclamation)
                 supVoltaCampo(txtUF)
                 Exit Sub
             End If
             txtUF.Description = rs("NmUF").Value
             rs.Close()
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 

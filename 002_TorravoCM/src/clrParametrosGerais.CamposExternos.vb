@@ -47,11 +47,11 @@ Partial Public Class clrParametrosGerais
             lblnmRequisicao.Caption = funProcuraNmRelatorio(mskcdRequisicao.Text, "R")
             'UPGRADE_WARNING: Couldn't resolve default property of object lblnmRequisicao.Caption. Click for more: 'ms-help://MS.VSCC.v120/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
             If lblnmRequisicao.Caption = "" Then
-                supSMsgBox("Formulário não cadastrado.", 48)
+                supSMsgBox("Formulário não cadastrado.", vbExclamation)
                 supVoltaCampo(mskcdRequisicao)
             End If
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
     End Sub
@@ -70,11 +70,11 @@ Partial Public Class clrParametrosGerais
             lblnmRequisicaoBens.Caption = funProcuraNmRelatorio(mskcdRequisicaoBens.Text, "R")
             'UPGRADE_WARNING: Couldn't resolve default property of object lblnmRequisicaoBens.Caption. Click for more: 'ms-help://MS.VSCC.v120/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
             If lblnmRequisicaoBens.Caption = "" Then
-                supSMsgBox("Formulário não cadastrado !", 48)
+                supSMsgBox("Formulário não cadastrado !", vbExclamation)
                 supVoltaCampo(mskcdRequisicaoBens)
             End If
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
     End Sub
@@ -92,11 +92,11 @@ Partial Public Class clrParametrosGerais
             lblnmRequisicaoObras.Caption = funProcuraNmRelatorio(mskcdRequisicaoObras.Text, "R")
             'UPGRADE_WARNING: Couldn't resolve default property of object lblnmRequisicaoObras.Caption. Click for more: 'ms-help://MS.VSCC.v120/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
             If lblnmRequisicaoObras.Caption = "" Then
-                supSMsgBox("Formulário não cadastrado !", 48)
+                supSMsgBox("Formulário não cadastrado !", vbExclamation)
                 supVoltaCampo(mskcdRequisicaoObras)
             End If
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
     End Sub
@@ -114,13 +114,13 @@ Partial Public Class clrParametrosGerais
             lblnmTransferencia.Caption = funProcuraNmRelatorio(mskcdTransferencia.Text, "T")
             'UPGRADE_WARNING: Couldn't resolve default property of object lblnmTransferencia.Caption. Click for more: 'ms-help://MS.VSCC.v120/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
             If lblnmTransferencia.Caption = "" Then
-                supSMsgBox("Formulário não cadastrado !", 48)
+                supSMsgBox("Formulário não cadastrado !", vbExclamation)
                 supVoltaCampo(mskcdTransferencia)
                 'UPGRADE_WARNING: Couldn't resolve default property of object lblnmTransferencia.Caption. Click for more: 'ms-help://MS.VSCC.v120/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
                 lblnmTransferencia.Caption = ""
             End If
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
     End Sub
@@ -141,7 +141,7 @@ Partial Public Class clrParametrosGerais
                 ' The state lookup is keyed by country, so the country is checked first and its
                 ' error is reported against the country field.
                 If Not funConsistePais(mskcdPais.Text) Then
-                    supSMsgBox("País não informado.", 48)
+                    supSMsgBox("País não informado.", vbExclamation)
                     supVoltaCampo(mskcdPais)
                     Exit Sub
                 End If
@@ -154,7 +154,7 @@ Partial Public Class clrParametrosGerais
                 ' throws OverflowException and ends in the Catch message.
                 mskcdUF.Description = funProcurasgUF(CInt(mskcdPais.Text), CInt(mskcdUF.Text), False)
                 If mskcdUF.Description = "" Then
-                    supSMsgBox("Unidade Federativa não cadastrada.", 48)
+                    supSMsgBox("Unidade Federativa não cadastrada.", vbExclamation)
                     supVoltaCampo(mskcdUF)
                     Exit Sub
                 End If
@@ -169,7 +169,7 @@ Partial Public Class clrParametrosGerais
             End If
             Exit Sub
         Catch excecao As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub
@@ -263,7 +263,7 @@ Partial Public Class clrParametrosGerais
 
         Exit Sub
 TrataErro:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
     End Sub

@@ -78,7 +78,7 @@ TrataErro:
 
         ' Style 16 is the critical-icon message box. Errors are shown and the event ends, so they
         ' never reach the caller.
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
     End Sub
 
@@ -102,7 +102,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
     End Sub
 
@@ -116,7 +116,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
     End Sub
 
@@ -140,7 +140,7 @@ TrataErro:
                 If rs("nrOrdemNota").Value > Val(Value) Then
                     ' Style 48 is the exclamation-icon message box, used here for input the user
                     ' can correct.
-                    supSMsgBox("Já existe seqüência de ordem maior que a seqüência informado.", 48)
+                    supSMsgBox("Já existe seqüência de ordem maior que a seqüência informado.", vbExclamation)
                     SendKeys("{HOME}", False)
                     Cancel = True
                     ' The recordset is closed on both the rejection path and the normal path.
@@ -159,7 +159,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
     End Sub
 
@@ -209,7 +209,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
     End Sub
 
@@ -222,7 +222,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
     End Sub
 
@@ -241,7 +241,7 @@ TrataErro:
         If Not supValidaCGC(txtCNPJ) Then
             SSTab.Tab = 5
             'Informa ao usuário que o CNPJ é inválido
-            supSMsgBox("O CNPJ informado é inválido.", 48)
+            supSMsgBox("O CNPJ informado é inválido.", vbExclamation)
             supVoltaCampo(txtCNPJ)
             Exit Sub
         Else
@@ -253,7 +253,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 
     Public Sub TxtConverteBens_Change()
@@ -280,7 +280,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 
     Public Sub TxtConverteLocalFisico_Change()
@@ -307,7 +307,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 
     Public Sub txtConverteMat_Change()
@@ -333,7 +333,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 
     Public Sub TxtConverteObras_Change()
@@ -360,7 +360,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 
     Public Sub TxtConverteOrgao_Change()
@@ -387,7 +387,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 
     Public Sub txtFoco_Enter()
@@ -399,7 +399,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
     End Sub
 
@@ -440,7 +440,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
     End Sub
 
@@ -453,7 +453,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 
     Public Sub txtMaterialConsumo_KeyPress(ByRef KeyAscii As Short)
@@ -492,7 +492,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
     End Sub
 
@@ -505,7 +505,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 
     Public Sub txtObrasServico_KeyPress(ByRef KeyAscii As Short)
@@ -544,7 +544,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
     End Sub
 
@@ -557,7 +557,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 
     Public Sub txtOrgao_KeyPress(ByRef KeyAscii As Short)
@@ -591,7 +591,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
     End Sub
 
@@ -604,7 +604,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
     End Sub
 
@@ -615,7 +615,7 @@ TrataErro:
         ' The state lookup filters by country, so a country must be given first. Val of an empty
         ' field is 0 and is treated as missing.
         If Val(mskcdPais.Text) = 0 Then
-            supSMsgBox("Informe o país na guia de dados gerais.", 48)
+            supSMsgBox("Informe o país na guia de dados gerais.", vbExclamation)
             supVoltaCampo(txtUF)
             Exit Sub
         End If
@@ -660,7 +660,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 
     Public Sub txtUF_KeyPress(ByRef KeyAscii As Short)
@@ -680,6 +680,6 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 End Class

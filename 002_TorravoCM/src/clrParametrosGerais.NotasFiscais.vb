@@ -35,7 +35,7 @@ Partial Public Class clrParametrosGerais
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public WithEvents optNaoExisteRequisicao As SUControls.ISUOptionButton
@@ -55,7 +55,7 @@ Partial Public Class clrParametrosGerais
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -74,7 +74,7 @@ Partial Public Class clrParametrosGerais
 
         ' A folder that does not exist is cleared and focus returns to the field.
         If Not fileFolder.FolderExists(mskNFe.Text) Then
-            supSMsgBox("Caminho inválido.", 48)
+            supSMsgBox("Caminho inválido.", vbExclamation)
             Call Me.mskNFe.Clear()
             supVoltaCampo(mskNFe)
         End If
@@ -83,7 +83,7 @@ Partial Public Class clrParametrosGerais
 
 Erro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
     End Sub
@@ -101,7 +101,7 @@ Erro:
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -117,7 +117,7 @@ Erro:
         If Trim$(mskNFSe.Text) = "" Then Exit Sub
 
         If Not fileFolder.FolderExists(mskNFSe.Text) Then
-            supSMsgBox("Caminho inválido.", 48)
+            supSMsgBox("Caminho inválido.", vbExclamation)
             Call Me.mskNFSe.Clear()
             supVoltaCampo(mskNFSe)
         End If
@@ -126,7 +126,7 @@ Erro:
 
 Erro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
     End Sub
@@ -152,7 +152,7 @@ Erro:
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -183,7 +183,7 @@ Erro:
             lblNotaRecebimento.Caption = If(rdoTemp.EOF, "", rdoTemp("nmRelatorio").Value)
 
             If lblNotaRecebimento.Caption = "" Then
-                supSMsgBox("Formulário não cadastrado !", 48)
+                supSMsgBox("Formulário não cadastrado !", vbExclamation)
                 supVoltaCampo(mskNotaRecebimento)
                 lblNotaRecebimento.Caption = ""
                 rdoTemp.Close()
@@ -193,7 +193,7 @@ Erro:
 
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub

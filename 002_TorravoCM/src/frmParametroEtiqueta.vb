@@ -232,7 +232,7 @@ Partial Friend Class frmParametroEtiqueta
             glfPosicaoCampo(Index).nrColuna = lbldsCampo(Index).Left
 
         Catch e As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub

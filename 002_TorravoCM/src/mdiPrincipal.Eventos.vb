@@ -40,7 +40,7 @@ Partial Friend Class mdiPrincipal
         Catch ex As Exception
             ' Every handler reports errors with style 16, the critical icon. The exit and restart
             ' refusals use 48, the exclamation icon.
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -72,25 +72,25 @@ Partial Friend Class mdiPrincipal
             ' exactly, client name included. The user is asked to confirm first and only then told
             ' about modules still open.
             If supAplicacaoAtiva("CM - Movimentações - " & glbGenericas.NomeCliente, False) Then
-                supSMsgBox("Não é possível finalizar uma aplicação se algum de seus módulos continua ativo. Feche-os e tente novamente.", 48)
+                supSMsgBox("Não é possível finalizar uma aplicação se algum de seus módulos continua ativo. Feche-os e tente novamente.", vbExclamation)
                 Cancel = -1
                 Exit Sub
             End If
 
             If supAplicacaoAtiva("CM - Informações - " & glbGenericas.NomeCliente, False) Then
-                supSMsgBox("Não é possível finalizar uma aplicação se algum de seus módulos continua ativo. Feche-os e tente novamente.", 48)
+                supSMsgBox("Não é possível finalizar uma aplicação se algum de seus módulos continua ativo. Feche-os e tente novamente.", vbExclamation)
                 Cancel = -1
                 Exit Sub
             End If
 
             If supAplicacaoAtiva("CM - Cadastros - " & glbGenericas.NomeCliente, False) Then
-                supSMsgBox("Não é possível finalizar uma aplicação se algum de seus módulos continua ativo. Feche-os e tente novamente.", 48)
+                supSMsgBox("Não é possível finalizar uma aplicação se algum de seus módulos continua ativo. Feche-os e tente novamente.", vbExclamation)
                 Cancel = -1
                 Exit Sub
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -119,7 +119,7 @@ Partial Friend Class mdiPrincipal
         Exit Sub
 
 Erro1:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
     End Sub
 
@@ -145,7 +145,7 @@ Erro1:
             glbErro = HtmlHelp(Me.hWnd, VisualBasic6_Support.App6.HelpFile, &H0, &H0)
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -390,17 +390,17 @@ Erro1:
 
         ' Same check as on exit. A restart closes the connections that the other modules use.
         If supAplicacaoAtiva("CM - Movimentações - " & glbGenericas.NomeCliente, False) Then
-            supSMsgBox("Não é possível finalizar uma aplicação se algum de seus módulos continua ativo. Feche-os e tente novamente.", 48)
+            supSMsgBox("Não é possível finalizar uma aplicação se algum de seus módulos continua ativo. Feche-os e tente novamente.", vbExclamation)
             Exit Sub
         End If
 
         If supAplicacaoAtiva("CM - Informações - " & glbGenericas.NomeCliente, False) Then
-            supSMsgBox("Não é possível finalizar uma aplicação se algum de seus módulos continua ativo. Feche-os e tente novamente.", 48)
+            supSMsgBox("Não é possível finalizar uma aplicação se algum de seus módulos continua ativo. Feche-os e tente novamente.", vbExclamation)
             Exit Sub
         End If
 
         If supAplicacaoAtiva("CM - Cadastros - " & glbGenericas.NomeCliente, False) Then
-            supSMsgBox("Não é possível finalizar uma aplicação se algum de seus módulos continua ativo. Feche-os e tente novamente.", 48)
+            supSMsgBox("Não é possível finalizar uma aplicação se algum de seus módulos continua ativo. Feche-os e tente novamente.", vbExclamation)
             Exit Sub
         End If
 
@@ -435,7 +435,7 @@ Erro1:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
 
@@ -456,7 +456,7 @@ TrataErro:
             VB6Methods.Unload6(Me)
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -544,7 +544,7 @@ TrataErro:
             Next
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -593,7 +593,7 @@ TrataErro:
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -603,7 +603,7 @@ TrataErro:
         Try
             sugExibeNovidades("NovidadesCM.xml", 0L, 0, Nothing, True)
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -629,7 +629,7 @@ TrataErro:
                     objExclusao.ExcluiFornecedoresSemDocumentos()
                     objExclusao = Nothing
                 Catch ex As Exception
-                    supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+                    supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
                 Finally
                     ' The AF database is closed after the deletion returns or fails.
                     FechaBaseAF()

@@ -159,7 +159,7 @@ Partial Friend Class mdiPrincipal
             ' The failure is reported and swallowed here, so a failing toolbar action never
             ' propagates and the main window stays open. The message text is built from Err, not
             ' from ex.
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -170,7 +170,7 @@ Partial Friend Class mdiPrincipal
         Catch ex As Exception
             ' Errors raised while closing are shown to the user instead of being rethrown. If
             ' unloading fails, the form may remain open.
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -180,7 +180,7 @@ Partial Friend Class mdiPrincipal
             ' therefore only works while something in the application still reacts to F9.
             modRotinas.SendKeys("{F9}", False)
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 

@@ -67,7 +67,7 @@ Module modGARTATOR
 
             Else
 
-                supSMsgBox(glbSQL, 48)
+                supSMsgBox(glbSQL, vbExclamation)
 
             End If
 
@@ -87,7 +87,7 @@ Module modGARTATOR
 
                 funVerificaUGxAlmoxarifado = 1
 
-                supSMsgBox("Para continuar a utilização do produto é necessário cadastrar uma Unidade Gestora do tipo Administração Direta. Essa manutenção pode ser realizada no próprio cadastro da Unidade Gestora.", 48)
+                supSMsgBox("Para continuar a utilização do produto é necessário cadastrar uma Unidade Gestora do tipo Administração Direta. Essa manutenção pode ser realizada no próprio cadastro da Unidade Gestora.", vbExclamation)
 
                 CDRSAux2.Close()
 
@@ -111,7 +111,7 @@ Module modGARTATOR
 
 L0:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         Exit Function
 
@@ -180,7 +180,7 @@ L0:
 
         Catch ex As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
 
@@ -336,7 +336,7 @@ L0:
 
                 glbSQL = glbSQL & "que está em " & supCaminhoAplicacao() & vbNewLine
 
-                supSMsgBox(glbSQL, 48)
+                supSMsgBox(glbSQL, vbExclamation)
 
             End If
 

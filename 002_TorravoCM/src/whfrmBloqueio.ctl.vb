@@ -29,7 +29,7 @@ Public Class clrBloqueio
                 modRotinas.SendKeys("{TAB}", False)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -50,7 +50,7 @@ Public Class clrBloqueio
         ' Compares against the date loaded when the warehouse was read. Saving an unblocked
         ' warehouse as unblocked also stops here, because both values are empty.
         If locDtBloqueioAnterior = mskdtBloqueio.Text Then
-            supSMsgBox("Não houve alteração na data de bloqueio.", 48)
+            supSMsgBox("Não houve alteração na data de bloqueio.", vbExclamation)
             Exit Sub
         End If
 
@@ -161,7 +161,7 @@ Public Class clrBloqueio
 ErrorHandler:
         If locTransacao Then supRollback()
         VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
     End Sub
@@ -189,7 +189,7 @@ ErrorHandler:
             supVoltaCampo(mskcdAlmoxarifado)
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -198,7 +198,7 @@ ErrorHandler:
             locPrimeiraVez = True
             subInicializaForm(Me.Form)
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -210,7 +210,7 @@ ErrorHandler:
                 supLimpaForm(Me.Form)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -225,7 +225,7 @@ ErrorHandler:
         If Not supCampoPreenchido(mskcdAlmoxarifado) Then Exit Sub
 
         If Not funPermissaoAlmoxarifado(mskcdAlmoxarifado.Text) Then
-            supSMsgBox("Acesso não permitido a este almoxarifado.", 48)
+            supSMsgBox("Acesso não permitido a este almoxarifado.", vbExclamation)
             supVoltaCampo(mskcdAlmoxarifado)
             Exit Sub
         End If
@@ -266,7 +266,7 @@ ErrorHandler:
             ' Keeps the loaded date for the no-change check in Grava.
             locDtBloqueioAnterior = mskdtBloqueio.Text
         Else
-            supSMsgBox("Almoxarifado não cadastrado.", 48)
+            supSMsgBox("Almoxarifado não cadastrado.", vbExclamation)
             supVoltaCampo(mskcdAlmoxarifado)
             rs.Close()
             Exit Sub
@@ -289,7 +289,7 @@ ErrorHandler:
 
 ErrorHandler:
         If Not rs Is Nothing Then rs.Close()
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
     End Sub
@@ -307,7 +307,7 @@ ErrorHandler:
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -319,7 +319,7 @@ ErrorHandler:
         Exit Sub
 
 ErrorHandler:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
     End Sub
@@ -336,7 +336,7 @@ ErrorHandler:
         Exit Sub
 
 ErrorHandler:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
     End Sub
@@ -382,7 +382,7 @@ ErrorHandler:
         End If
 
         parDataRetorno = ""
-        supSMsgBox("M0006 - Data inválida!", 48)
+        supSMsgBox("M0006 - Data inválida!", vbExclamation)
         supVoltaCampo(parData)
 
         Return retorno
