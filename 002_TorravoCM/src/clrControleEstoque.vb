@@ -198,7 +198,7 @@ Public Class clrControleEstoque
     Sub sbbButtonBar_Exclui()
         Try
             ' 6 is vbYes. Any other answer cancels the delete.
-            If val(supFMsgBox("Deseja excluir a parametrização de controle de estoque para todos os almoxatifado?", vbQuestion + vbYesNo, 0)) <> 6 Then Exit Sub
+            If val(supFMsgBox("Deseja excluir a parametrização de controle de estoque para todos os almoxatifado?", vbQuestion + vbYesNo, 0)) <> vbYes Then Exit Sub
 
             glbSQL = "DELETE PARAMETROESTOQUE"
             glbSQL = glbSQL & " WHERE CDMATERIAL = " & CInt(mskcdProduto.Text)

@@ -1981,7 +1981,7 @@ GestErro:
 		DirectCast(mskdtMovimento, SUControls.ISUControl).Text = CStr(VBLibrary.VB6VariantMethods.DateAdd6("d", -1, VBLibrary.VB6VariantMethods.DateAdd6("m", 1, Format6(mskdtMovimento.FormattedText, "dd/mm/yyyy", 0, 0))))
 		If CDate6(mskdtMovimento.FormattedText) > Today Then
 			' 36 is a Yes/No question box, and 7 is the No answer.
-			If supFMsgBox("Data de movimento será maior que a data atual. " & vbCr & "Confirma?", vbQuestion + vbYesNo, 0) = 7 Then
+			If supFMsgBox("Data de movimento será maior que a data atual. " & vbCr & "Confirma?", vbQuestion + vbYesNo, 0) = vbNo Then
 				supVoltaCampo(Me.mskDataReferencia)
 				Exit Sub
 			End If

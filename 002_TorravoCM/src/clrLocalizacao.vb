@@ -111,7 +111,7 @@ Public Class clrLocalizacao
         If Not lrsProdutosOrgao.EOF Then
             ' Existing products only prompt, and do not block. A reply of 7 (No in MsgBox results)
             ' abandons the delete, while Yes goes on to remove them below.
-            If supFMsgBox("Existe(m) Produto(s) para este Órgão." & Chr(13) & "Deseja excluir mesmo assim? ", vbQuestion + vbYesNo, 0) = 7 Then
+            If supFMsgBox("Existe(m) Produto(s) para este Órgão." & Chr(13) & "Deseja excluir mesmo assim? ", vbQuestion + vbYesNo, 0) = vbNo Then
                 lrsProdutosOrgao.Close()
                 supLimpaForm(Form)
                 Exit Sub
