@@ -226,12 +226,12 @@ trata:
     Public Sub mskCdCentroCusto_KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
         On Error GoTo trata
 
-        If KeyCode = 45 And Shift = 1 Then  'Shift + insert
+        If KeyCode = vbKeyInsert And Shift = vbShiftMask Then  'Shift + insert
             KeyCode = 0
             SendKeys(VBLibrary.VB6VariantMethods.Chr6(255))              'Não pode passar nada para mascara
         End If
 
-        If KeyCode = 46 Then                'Delete
+        If KeyCode = vbKeyDelete Then                'Delete
             KeyCode = 0
             SendKeys(VBLibrary.VB6VariantMethods.Chr6(255))              'Não pode passar nada para mascara
         End If

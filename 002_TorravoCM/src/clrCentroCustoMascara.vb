@@ -230,12 +230,12 @@ Public Class clrCentroCustoMascara
 
             ' Only backspace, dot, the digit 9 and code 159 get through. Setting keyAscii to 0
             ' discards the key, and uppercasing first means letter keys are tested as capitals.
-            If (keyAscii <> 8) And (keyAscii <> 46) And (keyAscii <> 57) And (keyAscii <> 159) Then
+            If (keyAscii <> vbKeyBack) And (keyAscii <> 46) And (keyAscii <> vbKey9) And (keyAscii <> 159) Then
                 keyAscii = 0
                 Exit Sub
             End If
 
-            If keyAscii = 57 Then
+            If keyAscii = vbKey9 Then
                 nQuant = 0
 
                 ' Counts the digits already in the mask by skipping the dots. A new 9 is refused
@@ -257,7 +257,7 @@ Public Class clrCentroCustoMascara
     Public Sub mskMascara_KeyDown(ByRef keyCode As Short, ByRef shift As Short)
         Try
             ' Blocks Shift+Insert so a paste cannot slip past the KeyPress filter.
-            If keyCode = 45 And shift = 1 Then
+            If keyCode = vbKeyInsert And shift = vbShiftMask Then
                 keyCode = 0
             End If
         Catch ex As Exception

@@ -538,7 +538,7 @@ Public Class clrControleEstoque
             ' Only key codes 48 to 58 and backspace (8) get through. Any other key is cancelled by
             ' setting it to 0.
             If KeyAscii < 48 Or KeyAscii > 58 Then
-                If KeyAscii <> 8 Then
+                If KeyAscii <> vbKeyBack Then
                     KeyAscii = 0
                 End If
             End If
@@ -722,7 +722,7 @@ Public Class clrControleEstoque
         Try
             If keyAscii < 48 _
                Or keyAscii > 58 Then
-                If keyAscii <> 8 Then
+                If keyAscii <> vbKeyBack Then
                     keyAscii = 0
                 End If
             End If

@@ -188,7 +188,7 @@ TrataErro:
 
     Public Sub mskdsFabricante_KeyPress(ByRef KeyAscii As Short)
         ' Enter is swallowed in the description field instead of being passed to the control.
-        If KeyAscii = 13 Then
+        If KeyAscii = vbKeyReturn Then
             KeyAscii = 0
         End If
     End Sub
@@ -888,7 +888,7 @@ TrataErro:
     Public Sub msksgUF_KeyPress(ByRef KeyAscii As Short)
 
         Try
-            If KeyAscii = 8 Then Exit Sub
+            If KeyAscii = vbKeyBack Then Exit Sub
             ' Only ASCII letters pass, and they are upper-cased, e.g. typing "s" then "p" gives
             ' "SP". Backspace (8) is let through so the field can still be edited.
             If InStr("abcdefghijklmnopqrstuvwxyzABCDEFGHIJKLMNOPQRSTUVWXYZ", VB6VariantMethods.Chr6(KeyAscii)) = 0 Then

@@ -822,7 +822,7 @@ trata_erro:
         Try
 
             ' Se foi pressionado SHIFT + INSERT
-            If KeyCode = 45 And Shift = 1 Then
+            If KeyCode = vbKeyInsert And Shift = vbShiftMask Then
 
                 ' Cancela a tecla quando apertado SHIFT + INSERT
                 KeyCode = 0
@@ -830,8 +830,7 @@ trata_erro:
 
             End If
 
-            ' 46 is the Delete key code.
-            If KeyCode = 46 Then
+            If KeyCode = vbKeyDelete Then
 
                 ' Forca a nao mudar de campo quando apertado DELETE
                 KeyCode = 0
@@ -1237,7 +1236,7 @@ trata_erro:
         Try
 
             ' Se foi pressionado SHIFT + INSERT
-            If keyCode = 45 And shift = 1 Then
+            If keyCode = vbKeyInsert And shift = vbShiftMask Then
 
                 ' Cancela a tecla quando apertado SHIFT + INSERT
                 keyCode = 0
@@ -1245,7 +1244,7 @@ trata_erro:
 
             End If
 
-            If keyCode = 46 Then
+            If keyCode = vbKeyDelete Then
 
                 ' Forca a nao mudar de campo quando apertado DELETE
                 keyCode = 0
