@@ -575,7 +575,7 @@ Public Class clrControleEstoque
     End Sub
 
     Sub trgMaterial_CellValidate(ByRef Row As Integer, ByRef col As Short, ByRef Value As String, ByRef Cancel As Boolean) Handles trgMaterial.CellValidate
-        Dim rs1 As DAORecordset
+        Dim rsAlmoxarifado As DAORecordset
 
         Try
             Select Case col
@@ -613,12 +613,12 @@ Public Class clrControleEstoque
 
                     glbSQL = "SELECT * FROM Almoxarifado WHERE cdAlmoxarifado = " & CInt(Value)
 
-                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.RS_SNAPSHOT, glbPlataforma, rs1) Then
+                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.RS_SNAPSHOT, glbPlataforma, rsAlmoxarifado) Then
                         Exit Sub
                     End If
 
-                    If rs1.EOF Then
-                        rs1.Close()
+                    If rsAlmoxarifado.EOF Then
+                        rsAlmoxarifado.Close()
                         supSMsgBox("M0032 - Almoxarifado não cadastrado!", vbOKOnly + vbExclamation)
                         SendKeys("{HOME}", False)
                         Cancel = True
@@ -626,11 +626,11 @@ Public Class clrControleEstoque
                     Else
                         ' The code and description are stored as read back from the table, not as
                         ' typed.
-                        glbControleEstoque(Row).cdAlmoxarifado = rs1("cdAlmoxarifado").Value
-                        glbControleEstoque(Row).dsAlmoxarifado = rs1("dsAlmoxarifado").Value
+                        glbControleEstoque(Row).cdAlmoxarifado = rsAlmoxarifado("cdAlmoxarifado").Value
+                        glbControleEstoque(Row).dsAlmoxarifado = rsAlmoxarifado("dsAlmoxarifado").Value
                         glbControleEstoque(Row).cdMaterial = mskcdProduto.Text
                         trgMaterial.Refresh(0)
-                        rs1.Close()
+                        rsAlmoxarifado.Close()
                     End If
                 Case GridColumnNamesTrgMaterial.quantidadeEstoqueMaximo
                     If val(Value) < 0 Then

@@ -11,7 +11,7 @@ Partial Public Class clrCotasConsumo
 
         Dim locNivel As Short
         Dim clsRS As DAORecordset
-        Dim clsRS2 As DAORecordset
+        Dim clsRSSequencia As DAORecordset
 
         ' Errors during the checks below show the translated message and leave without touching
         ' the database.
@@ -144,18 +144,18 @@ Partial Public Class clrCotasConsumo
                             locString = locString & " FROM CotasConsumoAutorizacao"
                             locString = locString & " ORDER BY CotasConsumoAutorizacao.nrSequencia DESC"
 
-                            If Not supCreateRecordset(locString, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.DAORecordset, glbPlataforma, clsRS2) Then
+                            If Not supCreateRecordset(locString, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.DAORecordset, glbPlataforma, clsRSSequencia) Then
                                 supRollback()
                                 GoTo EndSub
                             End If
 
-                            If clsRS2.EOF Then
+                            If clsRSSequencia.EOF Then
                                 locInd = 1
                             Else
-                                locInd = clsRS2("nrSequencia").Value + 1
+                                locInd = clsRSSequencia("nrSequencia").Value + 1
                             End If
 
-                            clsRS2.Close()
+                            clsRSSequencia.Close()
 
                             locString = "INSERT INTO CotasConsumoAutorizacao "
                             locString = locString & "(nrSequencia, cdUsuario, dtMovimento, "
@@ -252,18 +252,18 @@ Partial Public Class clrCotasConsumo
                     locString = locString & " FROM CotasConsumoAutorizacao"
                     locString = locString & " ORDER BY CotasConsumoAutorizacao.nrSequencia DESC"
 
-                    If Not supCreateRecordset(locString, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.DAORecordset, glbPlataforma, clsRS2) Then
+                    If Not supCreateRecordset(locString, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.DAORecordset, glbPlataforma, clsRSSequencia) Then
                         supRollback()
                         GoTo EndSub
                     End If
 
-                    If clsRS2.EOF Then
+                    If clsRSSequencia.EOF Then
                         locInd = 1
                     Else
-                        locInd = clsRS2("nrSequencia").Value + 1
+                        locInd = clsRSSequencia("nrSequencia").Value + 1
                     End If
 
-                    clsRS2.Close()
+                    clsRSSequencia.Close()
 
                     locString = "INSERT INTO CotasConsumoAutorizacao "
                     locString = locString & "(nrSequencia, cdUsuario, dtMovimento, "

@@ -2062,7 +2062,7 @@ GestErro:
 	Private Function VerificaDados() As Short
 		
 		Dim rs As DAORecordset
-		Dim Rs2 As DAORecordset
+		Dim rsDataMovimento As DAORecordset
 		
 		On Error GoTo GestErro
 		
@@ -2076,29 +2076,29 @@ GestErro:
 		End If
 		
 		Do While rs.EOF = False
-			If Not supCreateRecordset("SELECT * FROM DataMovimento WHERE cdAlmoxarifado = " & rs("cdAlmoxarifado").Value, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpShot, glbPlataforma, Rs2) Then Exit Function
+			If Not supCreateRecordset("SELECT * FROM DataMovimento WHERE cdAlmoxarifado = " & rs("cdAlmoxarifado").Value, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpShot, glbPlataforma, rsDataMovimento) Then Exit Function
 			
-			If Rs2.EOF = True Then
+			If rsDataMovimento.EOF = True Then
 				supSMsgBox("Erro de leitura da tabela Data de Movimento do Almoxarifado " & rs("cdAlmoxarifado").Value & " !", vbCritical)
 				rs.Close()
-				Rs2.Close()
+				rsDataMovimento.Close()
 				Exit Function
 			End If
 			
-			Do While Not Rs2.EOF
+			Do While Not rsDataMovimento.EOF
 				' A positive day difference means the cutoff is later than the warehouse's current
 				' movement date.
-				If VBLibrary.VB6VariantMethods.DateDiff6("d", Rs2("dtMovimento").Value, mskdtMovimento.FormattedText, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) > 0 Then
-					supSMsgBox("Data Limite da Limpeza não pode ser maior que a data de Movimento do Almoxarifado " & Rs2("cdAlmoxarifado").Value & ", que é de " & Format6(Rs2("dtMovimento").Value, "dd/mm/yyyy", 0, 0) & "!", vbCritical)
+				If VBLibrary.VB6VariantMethods.DateDiff6("d", rsDataMovimento("dtMovimento").Value, mskdtMovimento.FormattedText, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) > 0 Then
+					supSMsgBox("Data Limite da Limpeza não pode ser maior que a data de Movimento do Almoxarifado " & rsDataMovimento("cdAlmoxarifado").Value & ", que é de " & Format6(rsDataMovimento("dtMovimento").Value, "dd/mm/yyyy", 0, 0) & "!", vbCritical)
 					rs.Close()
-					Rs2.Close()
+					rsDataMovimento.Close()
 					Exit Function
 				End If
 				
-				Rs2.MoveNext()
+				rsDataMovimento.MoveNext()
 			Loop
 			
-			Rs2.Close()
+			rsDataMovimento.Close()
 			rs.MoveNext()
 		Loop
 		

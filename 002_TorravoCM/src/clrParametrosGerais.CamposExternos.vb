@@ -179,19 +179,19 @@ Partial Public Class clrParametrosGerais
 #Region "Funções Adicionais"
 
     Private Sub picPaginaPrincipal_MouseUp(ByVal Button As Short, ByVal Shift As Short, ByVal x As Single, ByVal Y As Single)
-        Dim e As Short
+        Dim locPagina As Short
         On Error GoTo TrataErro
-        ' Only the value 9999 in Button makes Shift the page number. Any other button leaves e at
+        ' Only the value 9999 in Button makes Shift the page number. Any other button leaves locPagina at
         ' 0, which matches Case 0 and changes nothing.
         If Button = 9999 Then
             'Para uso do evento não faça nada só coloque o parametro Shift 
-            e = Shift
+            locPagina = Shift
         End If
 
         ' Page numbers do not match control names above 3: 4 shows picPaginaImpressao, 5 shows
         ' picPagina4, 6 shows picPagina5 and 7 shows picPagina6. Each case must set all seven
         ' pages so that exactly one stays visible.
-        Select Case e
+        Select Case locPagina
             Case 1
                 picPagina1.Visible = True
                 picPagina2.Visible = False

@@ -429,7 +429,7 @@ trata_erro:
     ''' Validates the user and loads that user's stored grants into the list and grid.
     ''' </summary>
     Public Sub mskcdUsuario_Leave()
-        Dim rs As DAORecordset, rs1 As DAORecordset
+        Dim rs As DAORecordset, rsPermissaoAlmoxarifado As DAORecordset
 
         On Error GoTo trata_erro
 
@@ -459,27 +459,27 @@ trata_erro:
                                 " FROM PERMISSAOALMOXARIFADO PER INNER JOIN ALMOXARIFADO ALM " & _
                                   "   ON PER.CDALMOXARIFADO = ALM.CDALMOXARIFADO" & _
                                 " WHERE PER.CDUSUARIO = " & Val(mskcdUsuario.Text) & _
-                                " ORDER BY PER.CDALMOXARIFADO ", 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Snapshot, glbPlataforma, rs1) Then
+                                " ORDER BY PER.CDALMOXARIFADO ", 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Snapshot, glbPlataforma, rsPermissaoAlmoxarifado) Then
             supVoltaCampo(mskcdUsuario)
             Exit Sub
         End If
 
         ' An empty result gets an empty container with the same four fields, so Insert and
         ' FieldByName still work when the first warehouse is added.
-        If (Not rs1.EOF) Then
+        If (Not rsPermissaoAlmoxarifado.EOF) Then
             glfAlmoxarife = New clsContainer
-            glfAlmoxarife.LoadFromRecordset(rs1, False)
+            glfAlmoxarife.LoadFromRecordset(rsPermissaoAlmoxarifado, False)
             trgAlmoxarife.Rows = glfAlmoxarife.Count
             trgAlmoxarife.Refresh(0)
 
-            rs1.MoveFirst()
-            Do While Not rs1.EOF
-                If rs1("inAlmoxarife").Value = "N" Then
+            rsPermissaoAlmoxarifado.MoveFirst()
+            Do While Not rsPermissaoAlmoxarifado.EOF
+                If rsPermissaoAlmoxarifado("inAlmoxarife").Value = "N" Then
                     locAlmoxarife = "Não"
                 Else
                     locAlmoxarife = "Sim"
                 End If
-                rs1.MoveNext()
+                rsPermissaoAlmoxarifado.MoveNext()
             Loop
         Else
             glfAlmoxarife = New clsContainer
@@ -490,7 +490,7 @@ trata_erro:
             trgAlmoxarife.Rows = glfAlmoxarife.Count
             trgAlmoxarife.Refresh(0)
         End If
-        rs1.Close()
+        rsPermissaoAlmoxarifado.Close()
         Exit Sub
 
 trata_erro:
