@@ -18,7 +18,7 @@ Public Class clrClassificacaoBens
     Public Property lblCodigoReduzido As ISULabel
 
     Public Sub sbbButtonBar_Exclui()
-        On Error GoTo L3
+        On Error GoTo ErroInicio
 
         Dim intTam As Short
         Dim locNivel As String = ""
@@ -64,7 +64,7 @@ Public Class clrClassificacaoBens
             Exit Sub
         End If
 
-        On Error GoTo L2
+        On Error GoTo Erro
 
         supBeginTrans()
 
@@ -73,7 +73,7 @@ Public Class clrClassificacaoBens
 
         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Execucao, glbPlataforma) Then
             supRollback()
-            GoTo L1
+            GoTo Saindo
         End If
 
         Dim snpClassificacaoVerifica As DAORecordset
@@ -94,7 +94,7 @@ Public Class clrClassificacaoBens
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Execucao, glbPlataforma) Then
                     supRollback()
                     snpClassificacaoVerifica.Close()
-                    GoTo L1
+                    GoTo Saindo
                 End If
             End If
         End If
@@ -103,16 +103,16 @@ Public Class clrClassificacaoBens
 
         If Not supLogAtualizacao(mdiPrincipal.mnuClasseBem, "EXC CLASSIFICACAO_BENS:" & TxtCdClassificacao.Text & " - " & TxtDsClassificacao.Text) Then
             supRollback()
-            GoTo L1
+            GoTo Saindo
         End If
 
         supCommitTrans()
 
-L1:
+Saindo:
         supLimpaForm(Form)
 
         Exit Sub
-L2:
+Erro:
         Select Case supVerificaErro(Err)
             Case 1
                 Resume
@@ -121,13 +121,13 @@ L2:
                 Exit Sub
         End Select
         Exit Sub
-L3:
+ErroInicio:
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 
 
     Public Sub sbbButtonBar_Grava()
-        On Error GoTo L2
+        On Error GoTo ErroInicio
 
         Dim snpClassificacaoVerifica As DAORecordset
         Dim intTam As Short
@@ -167,7 +167,7 @@ L3:
             Exit Sub
         End If
 
-        On Error GoTo L1
+        On Error GoTo Erro
 
         supBeginTrans()
 
@@ -178,7 +178,7 @@ L3:
 
             If Not supCreateRecordset(strSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Execucao, glbPlataforma) Then
                 supRollback()
-                GoTo L0
+                GoTo Saindo
             End If
         End If
 
@@ -204,23 +204,23 @@ L3:
 
         If Not supCreateRecordset(strSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.Execucao, glbPlataforma) Then
             supRollback()
-            GoTo L0
+            GoTo Saindo
         End If
 
         If Not supLogAtualizacao(mdiPrincipal.mnuClasseBem, If(sbbButtonBar.Buttons("Exclui").Enabled, "ALT", "INC") & " CLASSIFICACAO_BENS:" & TxtCdClassificacao.Text & " - " & TxtDsClassificacao.Text) Then
             supRollback()
-            GoTo L0
+            GoTo Saindo
         End If
 
         supCommitTrans()
 
-L0:
+Saindo:
         snpClassificacaoVerifica.Close()
 
         supLimpaForm(Form)
 
         Exit Sub
-L1:
+Erro:
         Select Case supVerificaErro(Err)
             Case 1
                 Resume
@@ -229,7 +229,7 @@ L1:
                 Exit Sub
         End Select
         Exit Sub
-L2:
+ErroInicio:
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 

@@ -18,7 +18,7 @@ Module modGARTATOR
         Dim CDRSAux2 As DAORecordset
         Dim strRetorno As String
 
-        On Error GoTo L0
+        On Error GoTo TrataErro
 
         strRetorno = ""
 
@@ -109,7 +109,7 @@ Module modGARTATOR
 
         Exit Function
 
-L0:
+TrataErro:
 
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
@@ -122,7 +122,7 @@ L0:
 
         Dim strSql1 As String
 
-        On Error GoTo L0
+        On Error GoTo TrataErro
 
         ' Next file-type code is MAX + 1. For example, a MAX of 7 gives 8. An empty table leaves
         ' the default of 1.
@@ -143,7 +143,7 @@ L0:
 
         Exit Function
 
-L0:
+TrataErro:
         Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
         ' supVerificaErro decides the outcome: 1 continues after the failing line, 2 clears the
         ' form, and any other value leaves the function with its current result.
@@ -190,7 +190,7 @@ L0:
 
         Dim objProgresso As New SULibrary.clsProgresso
 
-        On Error GoTo L0
+        On Error GoTo TrataErro
 
         Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
@@ -349,7 +349,7 @@ L0:
         Exit Sub
 
 ' Reports the error, hides the progress window, and continues after the failing line.
-L0:
+TrataErro:
 
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
@@ -375,7 +375,7 @@ L0:
         NomeArqui = "Class" & (IIf(Month(Today) < 10, 0 & Month(Today), Month(Today))) & "" & Year(Today) & ".log"
         DescricaoMaterial = ""
 
-        On Error GoTo L0
+        On Error GoTo TrataErro
 
         Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
@@ -530,7 +530,7 @@ L0:
 
         Exit Sub
 
-L0:
+TrataErro:
 
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
@@ -918,15 +918,15 @@ L0:
     End Sub
 
     Private Sub subRecriaStoredProcedures()
-        On Error GoTo L0
+        On Error GoTo TrataErro
 
-        ' A False result also falls through into L0, so the message is shown both for a raised
+        ' A False result also falls through into TrataErro, so the message is shown both for a raised
         ' error and for a False return.
         If modRECALC.fun_RecriaStore() Then
             Exit Sub
         End If
 
-L0:
+TrataErro:
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
     End Sub
