@@ -77,9 +77,9 @@ Partial Public Class clrParametroCampo
     Public Sub cboMascaraCampo_KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
         Try
 
-            ' Only the up (38) and down (40) arrow keys are recorded. Every other key keeps
+            ' Only the up and down arrow keys are recorded. Every other key keeps
             ' the value stored before.
-            If KeyCode <> 38 And KeyCode <> 40 Then Exit Sub
+            If KeyCode <> Keys.Up And KeyCode <> Keys.Down Then Exit Sub
 
             locKeyCode = KeyCode
 
@@ -364,9 +364,9 @@ TrataErro:
             ' locKeyCode to 0 first so that an old arrow press does not shift the preview.
             locSearchIdx = cboMascaraCampo.ListIndex
 
-            If locKeyCode = 38 Then
+            If locKeyCode = Keys.Up Then
                 If locSearchIdx <> 0 Then locSearchIdx = locSearchIdx - 1
-            ElseIf locKeyCode = 40 Then
+            ElseIf locKeyCode = Keys.Down Then
                 If locSearchIdx <> cboMascaraCampo.ListCount - 1 Then locSearchIdx = locSearchIdx + 1
             End If
 
