@@ -62,10 +62,10 @@ Public Class clrComissaoInventario
 #Region " Número da Portaria "
 
     Public Sub mskNrPortaria_ButtonClick()
-        Dim locComoisao As String
-        locComoisao = glfComissao.ConsultaF2()
-        If locComoisao <> String.Empty Then
-            mskNrPortaria.Text = locComoisao.ToString
+        Dim locNrPortaria As String
+        locNrPortaria = glfComissao.ConsultaF2()
+        If locNrPortaria <> String.Empty Then
+            mskNrPortaria.Text = locNrPortaria.ToString
         End If
     End Sub
 

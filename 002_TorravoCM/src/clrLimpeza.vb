@@ -780,7 +780,7 @@ GestErro:
 		Dim strSQL As String
 		
 		Dim intCtd As Short
-		Dim strString As String = ""
+		Dim strCaminhoINI As String = ""
 		
 		
 		On Error GoTo GestErro
@@ -790,15 +790,15 @@ GestErro:
 		' A name containing a backslash is used as a full path. Otherwise it is resolved in the
 		' application folder.
 		If InStr(parINI, "\") > 0 Then
-			strString = parINI
+			strCaminhoINI = parINI
 		Else
-			strString = System.IO.Path.Combine(supCaminhoAplicacao(), parINI)
+			strCaminhoINI = System.IO.Path.Combine(supCaminhoAplicacao(), parINI)
 		End If
 		
 		Dim strPlataforma As String = Space(128)
 		' Each INI value is read into a 128-character buffer, and only the returned length is
 		' used. Longer values are cut.
-		intCtd = modRotinas.GetPrivateProfileString("DATABASE", "PLATAFORMA", "", strPlataforma, 128, strString)
+		intCtd = modRotinas.GetPrivateProfileString("DATABASE", "PLATAFORMA", "", strPlataforma, 128, strCaminhoINI)
 		If intCtd > 0 Then
 			glbPlataforma = Left(strPlataforma, intCtd)
 		Else
@@ -809,19 +809,19 @@ GestErro:
 		If Not glbPlataforma = 1 Then
 			Dim strODBC As String = "ODBC;"
 			strPlataforma = Space(128)
-			intCtd = modRotinas.GetPrivateProfileString(parSecaoODBC, "DSN", "", strPlataforma, 128, strString)
+			intCtd = modRotinas.GetPrivateProfileString(parSecaoODBC, "DSN", "", strPlataforma, 128, strCaminhoINI)
 			If intCtd > 0 Then
 				strODBC = strODBC & "DSN=" & (Left(strPlataforma, intCtd)) & ";"
 			End If
 			
 			strPlataforma = Space(128)
-			intCtd = modRotinas.GetPrivateProfileString(parSecaoODBC, "DATABASE", "", strPlataforma, 128, strString)
+			intCtd = modRotinas.GetPrivateProfileString(parSecaoODBC, "DATABASE", "", strPlataforma, 128, strCaminhoINI)
 			If intCtd > 0 Then
 				strODBC = strODBC & "DATABASE=" & (Left(strPlataforma, intCtd)) & ";"
 			End If
 			
 			strPlataforma = Space(128)
-			intCtd = modRotinas.GetPrivateProfileString(parSecaoODBC, "UID", "", strPlataforma, 128, strString)
+			intCtd = modRotinas.GetPrivateProfileString(parSecaoODBC, "UID", "", strPlataforma, 128, strCaminhoINI)
 			Dim glbUIDODBC As String = ""
 			Dim glbSenhaODBC As String = ""
 			If intCtd > 0 Then
@@ -831,7 +831,7 @@ GestErro:
 			End If
 			
 			strPlataforma = Space(128)
-			intCtd = modRotinas.GetPrivateProfileString(parSecaoODBC, "PWD", "", strPlataforma, 128, strString)
+			intCtd = modRotinas.GetPrivateProfileString(parSecaoODBC, "PWD", "", strPlataforma, 128, strCaminhoINI)
 			If intCtd > 0 Then
 				' The stored password is decoded using the UID as the key, so it must be read
 				' after the UID.

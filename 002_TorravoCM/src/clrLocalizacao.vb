@@ -624,27 +624,27 @@ trata_erro:
     '
     Private Function FunProcuraProximoCodigo() As Integer
 
-        Dim slrs As DAORecordset
+        Dim snpProximoCodigo As DAORecordset
 
         FunProcuraProximoCodigo = 0
 
         Try
 
             ' Acha o ultimo codigo reduzido +1
-            If Not supCreateRecordset("SELECT MAX(cdLocalReduzido) AS PROXIMO FROM Localizacao", 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, slrs) Then
+            If Not supCreateRecordset("SELECT MAX(cdLocalReduzido) AS PROXIMO FROM Localizacao", 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpProximoCodigo) Then
 
                 Exit Function
 
             End If
 
             ' Se encontrou codigo pega o proximo
-            If Not IsNull(slrs("Proximo")) Then
-                FunProcuraProximoCodigo = slrs("Proximo").Value + 1
+            If Not IsNull(snpProximoCodigo("Proximo")) Then
+                FunProcuraProximoCodigo = snpProximoCodigo("Proximo").Value + 1
             Else
                 FunProcuraProximoCodigo = 1
             End If
 
-            slrs.Close()
+            snpProximoCodigo.Close()
 
         Catch ex As Exception
 

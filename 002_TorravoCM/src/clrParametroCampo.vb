@@ -336,7 +336,7 @@ TrataErro:
 
             Dim locSearchIdx As Short
 
-            Dim locStrDeciminal As String = ""
+            Dim locStrExemplo As String = ""
 
             locMascaraValida = 0
 
@@ -353,10 +353,10 @@ TrataErro:
             ' which is 8 characters in all.
             Dim locPontoVirgula As Short = If(locvlDecimaisCampo > 0, locvlDecimaisCampo + 1, 0)
 
-            locStrDeciminal = String6((mskvlTamanhoCampo.Text - locPontoVirgula), "9")
+            locStrExemplo = String6((mskvlTamanhoCampo.Text - locPontoVirgula), "9")
 
             If locvlDecimaisCampo > 0 Then
-                locStrDeciminal = locStrDeciminal & "," & String6(locvlDecimaisCampo, "9")
+                locStrExemplo = locStrExemplo & "," & String6(locvlDecimaisCampo, "9")
             End If
 
             ' The index moves one step in the direction of the last arrow key recorded by
@@ -374,12 +374,12 @@ TrataErro:
             ' 10, instead of from the string of nines. ValidaMascara follows the same rule, so
             ' both produce the same sample for a given mask.
             If mskvlTamanhoCampo.Text > 15 Then
-                txtExemplo.Text = Format6(Val(locStrDeciminal) - 10, cboMascaraCampo.List(locSearchIdx), 0, 0)
+                txtExemplo.Text = Format6(Val(locStrExemplo) - 10, cboMascaraCampo.List(locSearchIdx), 0, 0)
             Else
                 If cboMascaraCampo.List(locSearchIdx) = "DD/MM/YYYY" Then
                     txtExemplo.Text = "31/12/2008"
                 Else
-                    txtExemplo.Text = Format6(locStrDeciminal, cboMascaraCampo.List(locSearchIdx), 0, 0)
+                    txtExemplo.Text = Format6(locStrExemplo, cboMascaraCampo.List(locSearchIdx), 0, 0)
                 End If
             End If
 
@@ -515,14 +515,14 @@ TrataErro:
     Private Function ValidaMascara(ByVal parMascara As String) As Short
         On Error GoTo TrataErro
 
-        Dim locStrDeciminal As String = ""
+        Dim locStrExemplo As String = ""
 
         Dim locPontoVirgula As Short = If(locvlDecimaisCampo > 0, locvlDecimaisCampo + 1, 0)
 
-        locStrDeciminal = String6((mskvlTamanhoCampo.Text - locPontoVirgula), "9")
+        locStrExemplo = String6((mskvlTamanhoCampo.Text - locPontoVirgula), "9")
 
         If locvlDecimaisCampo > 0 Then
-            locStrDeciminal = locStrDeciminal & "," & String6(locvlDecimaisCampo, "9")
+            locStrExemplo = locStrExemplo & "," & String6(locvlDecimaisCampo, "9")
         End If
 
         'traps the error in case of an invalid picture
@@ -531,9 +531,9 @@ TrataErro:
         Err.Number = 0
 
         If mskvlTamanhoCampo.Text > 15 Then
-            txtExemplo.Text = Format6(Val(locStrDeciminal) - 10, parMascara, 0, 0)
+            txtExemplo.Text = Format6(Val(locStrExemplo) - 10, parMascara, 0, 0)
         Else
-            txtExemplo.Text = Format6(locStrDeciminal, parMascara, 0, 0)
+            txtExemplo.Text = Format6(locStrExemplo, parMascara, 0, 0)
         End If
 
         ValidaMascara = (Err.Number = 0)

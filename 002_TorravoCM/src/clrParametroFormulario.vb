@@ -702,12 +702,12 @@ Public Class clrParametroFormulario
 
                 varCaption = String6(varTamanhoColuna, "X")
 
-                Dim varOq As String
-                varOq = " ** " & vlNrLinhas & " Linhas ** "
+                Dim varTextoLinhas As String
+                varTextoLinhas = " ** " & vlNrLinhas & " Linhas ** "
                 ' Centres the text in the row of X's, starting no earlier than position 1.
                 ' Example: 30 columns and " ** 4 Linhas ** " (16 chars) give a start of 15 - 8 =
                 ' 7.
-                Mid$(varCaption, If(varTamanhoColuna \ 2 - Len6(varOq) \ 2 < 1, 1, varTamanhoColuna \ 2 - Len6(varOq) \ 2), Len6(varOq)) = varOq
+                Mid$(varCaption, If(varTamanhoColuna \ 2 - Len6(varTextoLinhas) \ 2 < 1, 1, varTamanhoColuna \ 2 - Len6(varTextoLinhas) \ 2), Len6(varTextoLinhas)) = varTextoLinhas
             Else
                 varCaption = String6(parPosicaoCampo.vlTamanhoCampo, "X")
             End If
