@@ -65,7 +65,7 @@ Public Class clrComissaoInventario
         Dim locNrPortaria As String
         locNrPortaria = glfComissao.ConsultaF2()
         If locNrPortaria <> String.Empty Then
-            mskNrPortaria.Text = locNrPortaria.ToString
+            mskNrPortaria.Text = locNrPortaria
         End If
     End Sub
 
@@ -74,10 +74,10 @@ Public Class clrComissaoInventario
             ' Inicializa returns False when no committee has this ordinance number. The typed
             ' number is then kept to start a new committee.
             If glfComissao.Inicializa(glfComissao.RetornaID(mskNrPortaria.Text)) Then
-                mskDtPublicacao.Text = glfComissao.DataPublicacao.ToString()
-                mskdtInicio.Text = glfComissao.DataInicioVigencia.ToString()
-                mskdtFinal.Text = glfComissao.DataFinalVigencia.ToString()
-                mskNomeComissao.Text = glfComissao.NomeComissao.ToString()
+                mskDtPublicacao.Text = glfComissao.DataPublicacao
+                mskdtInicio.Text = glfComissao.DataInicioVigencia
+                mskdtFinal.Text = glfComissao.DataFinalVigencia
+                mskNomeComissao.Text = glfComissao.NomeComissao
                 If glfComissao.Membros.Count > 0 Then
                     tgrIntegranteComissao.Rows = glfComissao.Membros.Count
                     tgrIntegranteComissao.Refresh(0)
@@ -141,7 +141,7 @@ Public Class clrComissaoInventario
             glfComissao.DataPublicacao = mskDtPublicacao.Text
             glfComissao.DataInicioVigencia = mskdtInicio.Text
             glfComissao.DataFinalVigencia = mskdtFinal.Text
-            glfComissao.NomeComissao = mskNomeComissao.Text.ToString()
+            glfComissao.NomeComissao = mskNomeComissao.Text
 
             If glfComissao.Grava() Then
                 sbbButtonBar_Limpa()
