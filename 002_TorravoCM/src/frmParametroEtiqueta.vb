@@ -618,7 +618,7 @@ Partial Friend Class frmParametroEtiqueta
         ' The ruler is one character width per column, matching the 120-unit column grid only as
         ' far as the font width does.
         pEscala.Move(0, 0, W * pnrColuna + 1.5, H)
-        pEscala.Line(CType(8, VBRUN.GraphicsOptions), 0, 0, pEscala.Width, pEscala.Height, pEscala.BackColor)
+        pEscala.Line(VBRUN.GraphicsOptions.BoxFilled, 0, 0, pEscala.Width, pEscala.Height, pEscala.BackColor)
 
         pEscala.Line(CType(0, VBRUN.GraphicsOptions), 0, 15, 0, pEscala.Height, 0)
 
@@ -626,7 +626,7 @@ Partial Friend Class frmParametroEtiqueta
         For intColuna = 1 To pnrColuna
             If intColuna Mod 5 = 0 Then
                 pEscala.Line(CType(0, VBRUN.GraphicsOptions), X, 15, X, pEscala.Height, Color.Black)
-                If intColuna Mod 10 <> 0 Then pEscala.Line(CType(8, VBRUN.GraphicsOptions), X, 0, X + W, pEscala.Height / 2, pEscala.BackColor)
+                If intColuna Mod 10 <> 0 Then pEscala.Line(VBRUN.GraphicsOptions.BoxFilled, X, 0, X + W, pEscala.Height / 2, pEscala.BackColor)
             ElseIf intColuna Mod 10 = 0 Then
                 pEscala.Line(CType(0, VBRUN.GraphicsOptions), X, hMarcas, X, pEscala.Height, Color.Black)
             Else
@@ -645,7 +645,7 @@ Partial Friend Class frmParametroEtiqueta
         Next
         ' The end mark is drawn 20 units inside the border's right edge.
         X = pBorda.Width - 20
-        pBorda.Line(CType(8, VBRUN.GraphicsOptions), X, 15, X, pBorda.Height, 0)
+        pBorda.Line(VBRUN.GraphicsOptions.BoxFilled, X, 15, X, pBorda.Height, 0)
 
     End Sub
     ' ********************************************************************************************
@@ -675,7 +675,7 @@ Partial Friend Class frmParametroEtiqueta
         Y = H
         pBorda.Move(pLeftBorda, pTopBorda, H, pHeightBorda)
         pEscala.Move(0, 0, H, H * pnrLinha + 1.5)
-        pEscala.Line(CType(8, VBRUN.GraphicsOptions), 0, 0, pEscala.Width, pEscala.Height, pEscala.BackColor)
+        pEscala.Line(VBRUN.GraphicsOptions.BoxFilled, 0, 0, pEscala.Width, pEscala.Height, pEscala.BackColor)
 
         pEscala.Line(CType(0, VBRUN.GraphicsOptions), 15, 0, pEscala.Width, 0, 0)
 
@@ -683,7 +683,7 @@ Partial Friend Class frmParametroEtiqueta
         For intLinha = 1 To pnrLinha
             If intLinha Mod 5 = 0 Then
                 pEscala.Line(CType(0, VBRUN.GraphicsOptions), 15, Y, pEscala.Width, Y, Color.Black)
-                If intLinha Mod 10 <> 0 Then pEscala.Line(CType(8, VBRUN.GraphicsOptions), 0, Y + (H / 2), W / 2, Y - (H / 2), pEscala.BackColor)
+                If intLinha Mod 10 <> 0 Then pEscala.Line(VBRUN.GraphicsOptions.BoxFilled, 0, Y + (H / 2), W / 2, Y - (H / 2), pEscala.BackColor)
             ElseIf intLinha Mod 10 = 0 Then
                 pEscala.Line(CType(0, VBRUN.GraphicsOptions), 15, Y, pEscala.Width, Y, Color.Black)
             Else

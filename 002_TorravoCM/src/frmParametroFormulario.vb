@@ -163,11 +163,11 @@ Friend Class frmParametroFormulario
             panPagina2.Height = 3910
 
             ' 'ajustando as configurações do picture box do canvas
-            Call zzzAjustaPictureBox(picEscalaH, CType(0, VBLibrary.VB6BorderStyleConstants), False, "Arial", 7)
-            Call zzzAjustaPictureBox(picEscalaV, CType(0, VBLibrary.VB6BorderStyleConstants), False, "Arial", 7)
-            Call zzzAjustaPictureBox(picBordaGeral, CType(1, VBLibrary.VB6BorderStyleConstants), True, "Courier", 9.75)
-            Call zzzAjustaPictureBox(picBordaEscalaH, CType(0, VBLibrary.VB6BorderStyleConstants), False, "Courier", 9.75)
-            Call zzzAjustaPictureBox(picBordaEscalaV, CType(0, VBLibrary.VB6BorderStyleConstants), False, "Courier", 9.75)
+            Call zzzAjustaPictureBox(picEscalaH, VBLibrary.VB6BorderStyleConstants.vbBSNone, False, "Arial", 7)
+            Call zzzAjustaPictureBox(picEscalaV, VBLibrary.VB6BorderStyleConstants.vbBSNone, False, "Arial", 7)
+            Call zzzAjustaPictureBox(picBordaGeral, VBLibrary.VB6BorderStyleConstants.vbFixedSingle, True, "Courier", 9.75)
+            Call zzzAjustaPictureBox(picBordaEscalaH, VBLibrary.VB6BorderStyleConstants.vbBSNone, False, "Courier", 9.75)
+            Call zzzAjustaPictureBox(picBordaEscalaV, VBLibrary.VB6BorderStyleConstants.vbBSNone, False, "Courier", 9.75)
 
             picEscalaH.BackColor = picBordaEscalaH.BackColor
             picEscalaV.BackColor = picBordaEscalaV.BackColor
@@ -191,7 +191,7 @@ Friend Class frmParametroFormulario
             picGuia.Top = 0
             picGuia.Left = 0
             picGuia.Width = 15900
-            picGuia.BorderStyle = CType(0, VBLibrary.VB6BorderStyleConstants)
+            picGuia.BorderStyle = VBLibrary.VB6BorderStyleConstants.vbBSNone
 
             hsbScroll.Left = picBordaGeral.Left
             hsbScroll.Width = picBordaGeral.Width
@@ -742,7 +742,7 @@ Friend Class frmParametroFormulario
         pEscala.Move(0, 0, pLarguraLetrasEmTwips * pnrColuna + 1.5, pAlturaLetrasEmTwips)
 
         ' inicializando o picEscalaH  
-        pEscala.Line(CType(8, VBLibrary.VBRUN.GraphicsOptions), 0, 0, pEscala.Width, pEscala.Height, pEscala.BackColor)
+        pEscala.Line(VBLibrary.VBRUN.GraphicsOptions.BoxFilled, 0, 0, pEscala.Width, pEscala.Height, pEscala.BackColor)
 
         'colocando os separadores da muda lateral 
         pEscala.Line(CType(0, VBLibrary.VBRUN.GraphicsOptions), 0, 15, 0, pEscala.Height, 0)
@@ -760,7 +760,7 @@ Friend Class frmParametroFormulario
                     ' On multiples of 5 that are not multiples of 10, the top half of the tick is
                     ' painted over with the back colour, so multiples of 10 stand out as
                     ' full-height marks.
-                    pEscala.Line(CType(8, VBLibrary.VBRUN.GraphicsOptions), _
+                    pEscala.Line(VBLibrary.VBRUN.GraphicsOptions.BoxFilled, _
                                  pLarguraLetrasEmTwipsMetade, 0, _
                                  pLarguraLetrasEmTwipsMetade + pLarguraLetrasEmTwips, pEscala.Height / 2, _
                                  pEscala.BackColor)
@@ -796,7 +796,7 @@ Friend Class frmParametroFormulario
         pLarguraLetrasEmTwipsMetade = pBorda.Width - 20
 
         'colocando a borda direira da escala da régua
-        pBorda.Line(CType(8, VBLibrary.VBRUN.GraphicsOptions), pLarguraLetrasEmTwipsMetade, 15, _
+        pBorda.Line(VBLibrary.VBRUN.GraphicsOptions.BoxFilled, pLarguraLetrasEmTwipsMetade, 15, _
                     pLarguraLetrasEmTwipsMetade, pBorda.Height, 0)
 
     End Sub
@@ -830,7 +830,7 @@ Friend Class frmParametroFormulario
         Dim pLinha As Single = 255
         Dim pColuna As Single = pEscala.CurrentX + (pLarguraLetrasEmTwips / 2)
 
-        pEscala.Line(CType(8, VBLibrary.VBRUN.GraphicsOptions), 0, 0, pEscala.Width, pEscala.Height, pEscala.BackColor)
+        pEscala.Line(VBLibrary.VBRUN.GraphicsOptions.BoxFilled, 0, 0, pEscala.Width, pEscala.Height, pEscala.BackColor)
         'colocando os separadores de coluna da régua
         pEscala.Line(CType(0, VBLibrary.VBRUN.GraphicsOptions), 15, 0, pEscala.Width, 0, 0)
 
@@ -842,7 +842,7 @@ Friend Class frmParametroFormulario
                 pEscala.Line(CType(0, VBLibrary.VBRUN.GraphicsOptions), 15, pLinha, pEscala.Width, pLinha, Color.Black)
                 If (IX Mod 10 <> 0) Then
                     ' apagando o traço para distinguir linha de 10 origem em 0 com a linha de 10 de origem em 5
-                    pEscala.Line(CType(8, VBLibrary.VBRUN.GraphicsOptions), _
+                    pEscala.Line(VBLibrary.VBRUN.GraphicsOptions.BoxFilled, _
                                  0, pLinha + pAlturaLetrasEmTwips / 2, _
                                  pLarguraLetrasEmTwips / 2, pLinha - pAlturaLetrasEmTwips / 2, _
                                  pEscala.BackColor)
