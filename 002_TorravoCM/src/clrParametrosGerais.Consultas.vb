@@ -274,8 +274,6 @@ Partial Public Class clrParametrosGerais
 
     Public Sub mskcdAlmoxarifado_ButtonClick()
         Try
-            Dim lngGlbPlataforma As Short
-
             ' These globals set up the lookup opened by supConsultaTabela2, so they must all be
             ' assigned before that call. glbCampo and glbNomeColunas pair fields with headers by
             ' position.
@@ -297,8 +295,6 @@ Partial Public Class clrParametrosGerais
             Else
                 glbConnect = glbDataBaseODBC.Connect
             End If
-
-            lngGlbPlataforma = CShort(glbPlataforma)
 
             Call supConsultaTabela2("", glbSQL, 0, Nothing)
             If glbItemSelect <> "" Then

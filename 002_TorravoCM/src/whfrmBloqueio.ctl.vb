@@ -350,7 +350,6 @@ ErrorHandler:
 
         On Error Resume Next
 
-        Dim retorno As Short = 0
         Dim locData As String
 
         locData = parData.Text.Replace("/", "")
@@ -385,7 +384,7 @@ ErrorHandler:
         supSMsgBox("M0006 - Data inválida!", vbExclamation)
         supVoltaCampo(parData)
 
-        Return retorno
+        Return 0
 
     End Function
 End Class
