@@ -120,16 +120,16 @@ TrataErro:
 
     Public Function funProxCodArquivo() As Integer
 
-        Dim strSql1 As String
+        Dim strSQL As String
 
         On Error GoTo TrataErro
 
         ' Next file-type code is MAX + 1. For example, a MAX of 7 gives 8. An empty table leaves
         ' the default of 1.
-        strSql1 = "Select Max(cdTipoFormato) as MaxcdArquivoa from TipoArquivo"
+        strSQL = "Select Max(cdTipoFormato) as MaxcdArquivoa from TipoArquivo"
 
         funProxCodArquivo = 1
-        If Not supCreateRecordset(strSql1, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma) Then
+        If Not supCreateRecordset(strSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma) Then
             Err.Raise(32000)
         End If
 
