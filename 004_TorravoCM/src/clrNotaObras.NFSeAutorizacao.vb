@@ -47,7 +47,7 @@ Partial Public Class clrNotaObras
                 ' The recordset is closed before focus goes back to the field.
                 If snpCFOP.EOF Then
                     snpCFOP.Close()
-                    supSMsgBox("Operação não cadastrada.", 48)
+                    supSMsgBox("Operação não cadastrada.", vbExclamation)
                     supVoltaCampo(mskcdCFOP)
                     Exit Function
                 End If

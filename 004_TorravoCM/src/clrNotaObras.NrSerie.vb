@@ -32,7 +32,7 @@ Partial Public Class clrNotaObras
             If Not parRecordSet.EOF Then
                 If parRecordSet("inAplicacao").Value <> "O" Then
                     parRecordSet.Close()
-                    supSMsgBox("Esta nota já está cadastrada e não é de Obras e Serviços.", 48)
+                    supSMsgBox("Esta nota já está cadastrada e não é de Obras e Serviços.", vbExclamation)
                     supLimpaForm(Form)
                     Return False
                 Else
@@ -49,7 +49,7 @@ Partial Public Class clrNotaObras
                         Return False
                     Else
                         If Not snpxRef.EOF Then
-                            supSMsgBox("Existe devolução para esta nota. A alteração e exclusão não são permitidas.", 48)
+                            supSMsgBox("Existe devolução para esta nota. A alteração e exclusão não são permitidas.", vbExclamation)
                             snpxRef.Close()
                             parRecordSet.Close()
                             supLimpaForm(Form)
@@ -67,7 +67,7 @@ Partial Public Class clrNotaObras
 
             ValidaNrSerie = True
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -98,7 +98,7 @@ RETORNO:
             End If
 
             If Not rsNotaFiscal.EOF Then
-                If supFMsgBox("Nota já digitada para este fornecedor. Deseja Alterar?", 36, 0) <> 6 Then
+                If supFMsgBox("Nota já digitada para este fornecedor. Deseja Alterar?", vbYesNo + vbQuestion, 0) <> vbYes Then
                     rsNotaFiscal.Close()
                     sbbButtonBar_Limpa()
                     Exit Sub
@@ -232,7 +232,7 @@ RETORNO:
 
                     supSMsgBox(String.Format("A alteração de Nota Fiscal não é permitida quando existe Pedido de Compra e Integração com o {0}.", "GOVBR LC") _
                                & vbNewLine & vbNewLine _
-                               & "Somente será permitida a sua exclusão.", 48)
+                               & "Somente será permitida a sua exclusão.", vbExclamation)
                     txtnrPedido.Enabled = False
                     mskNrAutorizacao.Enabled = False
                     sbbButtonBar.Buttons("Grava").Enabled = False
@@ -315,7 +315,7 @@ RETORNO:
 
             tabAbas.Enabled = True
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -333,7 +333,7 @@ RETORNO:
 
             ValidaPerIPI = True
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -348,7 +348,7 @@ RETORNO:
 
             ValidaPerIPI()
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -367,7 +367,7 @@ RETORNO:
 
             ValidaQtdeMaterial = True
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -383,7 +383,7 @@ RETORNO:
 
             ValidaQtdeMaterial()
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 End Class

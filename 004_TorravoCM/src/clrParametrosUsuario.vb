@@ -64,7 +64,7 @@ Public Class clrParametrosUsuario
                 mskcdProjeto.Description = "Não parametrizado"
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -77,7 +77,7 @@ Public Class clrParametrosUsuario
                 Call SendKeys("{TAB}", False)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -103,26 +103,26 @@ Public Class clrParametrosUsuario
             ' CShort fails above 32767, and the Catch below shows that as an error message.
             Call objAlmoxarifado.Inicializa(CShort((mskcdAlmoxarifado.Text)))
             If objAlmoxarifado.EOF Then
-                supSMsgBox("Almoxarifado não cadastrado.", 48)
+                supSMsgBox("Almoxarifado não cadastrado.", vbExclamation)
                 supVoltaCampo(mskcdAlmoxarifado)
                 Exit Sub
             End If
 
             If funPermissaoAlmoxarifado(CShort((mskcdAlmoxarifado.Text))) = False Then
-                supSMsgBox("Acesso não permitido a este almoxarifado.", 48)
+                supSMsgBox("Acesso não permitido a este almoxarifado.", vbExclamation)
                 supVoltaCampo(mskcdAlmoxarifado)
                 Exit Sub
             End If
 
             If objAlmoxarifado.EhAlmoxarifaTransferencia(dsMotivo) Then
-                supSMsgBox(dsMotivo, 48)
+                supSMsgBox(dsMotivo, vbExclamation)
                 supVoltaCampo(mskcdAlmoxarifado)
                 Exit Sub
             End If
 
             mskcdAlmoxarifado.Description = objAlmoxarifado.dsAlmoxarifado
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -137,7 +137,7 @@ Public Class clrParametrosUsuario
                 Call SendKeys("{TAB}", False)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -161,7 +161,7 @@ Public Class clrParametrosUsuario
             mskcdLocalReduzido.Description = Mid(strDummy, 2)
 
             If mskcdLocalReduzido.Description = "" Then
-                supSMsgBox("Órgão Requisitante não cadastrado.", 48)
+                supSMsgBox("Órgão Requisitante não cadastrado.", vbExclamation)
                 supVoltaCampo(mskcdLocalReduzido)
                 Exit Sub
             End If
@@ -169,7 +169,7 @@ Public Class clrParametrosUsuario
             '14/12/2009
             ' Se for um local sintético, não pode deixar o almoxarifado trabalhar;
             If Microsoft.VisualBasic.Left(strDummy, 1) = "S" Then
-                supSMsgBox("Não é possível utilizar Órgão Requisitante sintético.", 48)
+                supSMsgBox("Não é possível utilizar Órgão Requisitante sintético.", vbExclamation)
                 supVoltaCampo(mskcdLocalReduzido)
                 Exit Sub
             End If
@@ -178,12 +178,12 @@ Public Class clrParametrosUsuario
             ' button handler.
             If Not funUsuarioXOrgaoVerificaPermissao(CInt(mskcdLocalReduzido.Text), CStr(Year(Now))) Then
                 'Usuário sem permissão para o uso do órgão requisitante
-                supSMsgBox("Usuário " & glbnmUsuario & " sem permissão para uso deste Órgão Requisitante.", 48)
+                supSMsgBox("Usuário " & glbnmUsuario & " sem permissão para uso deste Órgão Requisitante.", vbExclamation)
                 supVoltaCampo(mskcdLocalReduzido)
                 Exit Sub
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -196,7 +196,7 @@ Public Class clrParametrosUsuario
                 Call SendKeys("{TAB}", False)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -215,12 +215,12 @@ Public Class clrParametrosUsuario
             mskcdProjeto.Description = funProcuraDsProjeto(CShort(mskcdProjeto.Text))
 
             If mskcdProjeto.Description = "" Then
-                supSMsgBox("Projeto não cadastrado.", 48)
+                supSMsgBox("Projeto não cadastrado.", vbExclamation)
                 supVoltaCampo(mskcdProjeto)
                 Exit Sub
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -240,15 +240,15 @@ Public Class clrParametrosUsuario
             ' A failed Configura only shows a message. The other parameters are still written and
             ' the profile is still saved.
             If Not glbPerfil.Configura("Almoxarifado_padrao", "global", mskcdAlmoxarifado.Text) Then
-                supSMsgBox("Erro na gravação do parâmentro.", 48)
+                supSMsgBox("Erro na gravação do parâmentro.", vbExclamation)
             End If
 
             If Not glbPerfil.Configura("Orgao_padrao", "global", mskcdLocalReduzido.Text) Then
-                supSMsgBox("Erro na gravação do parâmentro.", 48)
+                supSMsgBox("Erro na gravação do parâmentro.", vbExclamation)
             End If
 
             If Not glbPerfil.Configura("Projeto_Padrao", "global", mskcdProjeto.Text) Then
-                supSMsgBox("Erro na gravação do parâmentro.", 48)
+                supSMsgBox("Erro na gravação do parâmentro.", vbExclamation)
             End If
 
             Call glbPerfil.Grava(sbbButtonBar.Menu)
@@ -265,7 +265,7 @@ Public Class clrParametrosUsuario
 
             Exit Sub
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         Finally
             sbbButtonBar.Buttons("Grava").Enabled = True

@@ -59,7 +59,7 @@ Public Class clrPedido
             sbbButtonBar.Buttons("Imprime").Enabled() = True
             sbbButtonBar.Buttons("Limpa").Enabled() = True
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub
@@ -77,7 +77,7 @@ Public Class clrPedido
             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpBlindagem, glbPlataforma) Then
                 supRollback()
                 VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
-                supSMsgBox("Erro na atualização da tabela ItemPedido. Transação não realizada!", 48)
+                supSMsgBox("Erro na atualização da tabela ItemPedido. Transação não realizada!", vbExclamation)
                 Exit Sub
             End If
             VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
@@ -100,7 +100,7 @@ Public Class clrPedido
             supVoltaCampo(txtnrPedido)
             SendKeys("{TAB}", False)
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
 
         End Try
@@ -115,7 +115,7 @@ Public Class clrPedido
                 SendKeys("{TAB}", False)
             End If
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub
@@ -131,7 +131,7 @@ Public Class clrPedido
                 SendKeys("{TAB}", False)
             End If
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub
@@ -164,7 +164,7 @@ Public Class clrPedido
                 Else
                     ' A leading "S" marks a synthetic órgão, which cannot receive items.
                     If Left(locString, 1) = "S" Then
-                        supSMsgBox("Não é possível utilizar órgão requisitante sintético.", 48)
+                        supSMsgBox("Não é possível utilizar órgão requisitante sintético.", vbExclamation)
                         supVoltaCampo(mskcdLocalReduzido)
                         Exit Function
                     End If
@@ -184,7 +184,7 @@ Public Class clrPedido
             ValidaCdLocalReduzido = True
 
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Function
         End Try
 
@@ -206,7 +206,7 @@ Public Class clrPedido
             'atualiza grid para habilitar o botao grava quando o primeiro material eh digitado
             trgMaterial.Refresh(0)
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub
@@ -220,7 +220,7 @@ Public Class clrPedido
                 SendKeys("{TAB}", False)
             End If
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub
@@ -236,7 +236,7 @@ Public Class clrPedido
                 SendKeys("{TAB}", False)
             End If
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub
@@ -275,7 +275,7 @@ Public Class clrPedido
                 End If
             End If
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
 
@@ -316,7 +316,7 @@ Public Class clrPedido
                 txtqtdePedida.Clear()
             End If
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub
@@ -333,7 +333,7 @@ Public Class clrPedido
                 Value = "Usuário sem permissão para acesso a informação do órgão"
             End If
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub
@@ -359,7 +359,7 @@ Public Class clrPedido
                 SendKeys("{TAB}", False)
             End If
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub
@@ -393,7 +393,7 @@ Public Class clrPedido
                 SendKeys("{TAB}", False)
             End If
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub
@@ -428,7 +428,7 @@ Public Class clrPedido
         ' A fiscal note against the order means it was served, and such an order is never deleted
         ' here.
         If Not snpxRef.EOF Then
-            supSMsgBox("Existe nota fiscal para este pedido. Exclusão não permitida.", 48)
+            supSMsgBox("Existe nota fiscal para este pedido. Exclusão não permitida.", vbExclamation)
             supLimpaForm(Me.Form)
             snpxRef.Close()
             Exit Sub
@@ -448,7 +448,7 @@ Public Class clrPedido
             glbSQL = glbSQL & " AND Requisicao.cdLocalReduzido NOT IN " & funUsuarioXOrgaoSQLF2("")
             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpSomenteLeitura, glbPlataforma, snpxRef) Then Exit Sub
             If Not snpxRef.EOF Then
-                supSMsgBox("Existem requisições vinculadas a este pedido de orgãos que o usuário " & funRetornoDescricao(glbCdUsuario, "Usuario", "cdUsuario", "nmUsuario") & " não tem permissão. Exclusão não permitida.", 48)
+                supSMsgBox("Existem requisições vinculadas a este pedido de orgãos que o usuário " & funRetornoDescricao(glbCdUsuario, "Usuario", "cdUsuario", "nmUsuario") & " não tem permissão. Exclusão não permitida.", vbExclamation)
                 supLimpaForm(Me.Form)
                 snpxRef.Close()
                 Exit Sub
@@ -467,7 +467,7 @@ Public Class clrPedido
 
         ' A nonzero nrProcesso means a purchase process was formalized for the order.
         If snpxRef("nrProcesso").Value <> 0 Then
-            supSMsgBox("Para este pedido de compra foi formalizado o Processo de Compra número " & snpxRef("nrProcesso").Value & ", do ano de " & snpxRef("dtAnoProcesso").Value & " no sistema de Licitações e Contratos. Exclusão não permitida.", 48)
+            supSMsgBox("Para este pedido de compra foi formalizado o Processo de Compra número " & snpxRef("nrProcesso").Value & ", do ano de " & snpxRef("dtAnoProcesso").Value & " no sistema de Licitações e Contratos. Exclusão não permitida.", vbExclamation)
             supLimpaForm(Me.Form)
             snpxRef.Close()
             Exit Sub
@@ -543,7 +543,7 @@ TrataErro:
         End Select
 
 TrataErroGeral:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
     'Chama a sub de impressão do pedido de compra e material de consumo
     Private Sub Imprimir()
@@ -580,7 +580,7 @@ TrataErroGeral:
             End If
 
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
 
@@ -652,7 +652,7 @@ TrataErroGeral:
 
             supVoltaCampo(mskcdAlmoxarifado)
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Sub Form_Load()
@@ -665,7 +665,7 @@ TrataErroGeral:
             supCentralizaForm(Me.Form)
             SSPanel1.Visible() = False
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub
@@ -678,7 +678,7 @@ TrataErroGeral:
                 supLimpaForm(Me.Form)
             End If
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub
@@ -728,7 +728,7 @@ TrataErroGeral:
             GoTo Sair
         End If
         If snpxRef.EOF Then
-            supSMsgBox("Erro de Leitura da tabela Pedido." & Chr(13) & "A alteração não é permitida.", 48)
+            supSMsgBox("Erro de Leitura da tabela Pedido." & Chr(13) & "A alteração não é permitida.", vbExclamation)
             snpxRef.Close()
             GoTo Sair
         End If
@@ -760,7 +760,7 @@ TrataErroGeral:
         ' the user to confirm.
         If Not locRecordSetProcessoPesquisa.EOF Then
             If locRecordSetProcessoPesquisa("nrProcesso").Value <> 0 Then
-                supSMsgBox("Processo de compra já formalizado." & Chr(13) & "A alteração não é permitida.", 48)
+                supSMsgBox("Processo de compra já formalizado." & Chr(13) & "A alteração não é permitida.", vbExclamation)
                 locRecordSetProcessoPesquisa.Close()
                 snpxRef.Close()
                 GoTo Sair
@@ -808,7 +808,7 @@ TrataErroGeral:
 
 ' TrataErro returns 0 without closing the recordsets.
 TrataErro:
-        supSMsgBox("Ocorreu o seguinte erro ao tentar gravar no LC." & Chr(13) & "Erro " & CStr(Err.Number) & "-" & supRetornaErroTraduzido(Err, False), 16)
+        supSMsgBox("Ocorreu o seguinte erro ao tentar gravar no LC." & Chr(13) & "Erro " & CStr(Err.Number) & "-" & supRetornaErroTraduzido(Err, False), vbCritical)
         Exit Function
 
 Sair:
@@ -818,7 +818,7 @@ Sair:
         Exit Function
 
 TrataErroGeral:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Function
 
     End Function
@@ -863,7 +863,7 @@ TrataErroGeral:
                 GoTo Sair
             End If
             If snpxRef.EOF Then
-                supSMsgBox("Erro de Leitura da tabela Pedido." & Chr(13) & "A alteração não é permitida.", 48)
+                supSMsgBox("Erro de Leitura da tabela Pedido." & Chr(13) & "A alteração não é permitida.", vbExclamation)
                 snpxRef.Close()
                 If Not locRecordSetPesquisa Is Nothing Then locRecordSetPesquisa.Close()
                 GoTo Sair
@@ -895,7 +895,7 @@ TrataErroGeral:
                 locpesquisaNova = True
                 locNrPesquisa = locRecordSetPesquisa("nrpesquisa").Value
                 If locRecordSetPesquisa("nrProcesso").Value <> 0 Then
-                    supSMsgBox("Processo de compra já formalizado." & Chr(13) & "A alteração não é permitida.", 48)
+                    supSMsgBox("Processo de compra já formalizado." & Chr(13) & "A alteração não é permitida.", vbExclamation)
                     locRecordSetPesquisa.Close()
                     GoTo Sair
                 End If
@@ -1289,7 +1289,7 @@ TrataErroGeral:
         Exit Function
 
 TrataErro:
-        supSMsgBox("Ocorreu o seguinte erro ao tentar gravar no LC." & Chr(13) & "Erro " & CStr(Err.Number) & "-" & supRetornaErroTraduzido(Err, False), 16)
+        supSMsgBox("Ocorreu o seguinte erro ao tentar gravar no LC." & Chr(13) & "Erro " & CStr(Err.Number) & "-" & supRetornaErroTraduzido(Err, False), vbCritical)
         Exit Function
 
 Sair:
@@ -1304,7 +1304,7 @@ Sair:
         Exit Function
 
 TrataErroGeral:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Function
 
     End Function
@@ -1329,7 +1329,7 @@ TrataErroGeral:
             ValidaCampos = True
 
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Function
         End Try
 
@@ -1393,7 +1393,7 @@ TrataErroGeral:
             mskdtEmissao.Text = funProcuraDtMovimento(mskcdAlmoxarifado.Text)
 
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
 
@@ -1412,7 +1412,7 @@ TrataErroGeral:
                 SendKeys("{TAB}", False)
             End If
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
 
@@ -1439,7 +1439,7 @@ TrataErroGeral:
                 If Not String.IsNullOrWhiteSpace(cdMaterialFabrica) Then
                     mskcdMaterial.Text = cdMaterialFabrica
                 Else
-                    supSMsgBox("Material não cadastrado.", 48)
+                    supSMsgBox("Material não cadastrado.", vbExclamation)
                     supVoltaCampo(mskcdMaterial)
                     Exit Function
                 End If
@@ -1476,7 +1476,7 @@ TrataErroGeral:
                 If VB6ArrayMethods.UBound6(locMaterial, 1) > 0 Then
                     For locIndice = 1 To VB6ArrayMethods.UBound6(locMaterial, 1)
                         If locMaterial(locIndice).cdClassificacao <> locClasse Then
-                            supSMsgBox("Conforme parametrização do sistema, não é permitida a digitação de materiais com classificações diferentes em um mesmo Pedido de Compra.", 48)
+                            supSMsgBox("Conforme parametrização do sistema, não é permitida a digitação de materiais com classificações diferentes em um mesmo Pedido de Compra.", vbExclamation)
                             supVoltaCampo(mskcdMaterial)
                             Exit Function
                         End If
@@ -1532,7 +1532,7 @@ TrataErroGeral:
             'Apresentando a descrição da unidade do produto.
             lblDsUnidade.Caption = funProcuraDsUnidadeMaterial(mskcdMaterial.Text)
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub
@@ -1550,7 +1550,7 @@ TrataErroGeral:
             ValidaDtEmissao = True
 
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Function
         End Try
 
@@ -1570,7 +1570,7 @@ TrataErroGeral:
             picResto.Enabled() = True
 
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub
@@ -1606,7 +1606,7 @@ TrataErroGeral:
                 supVoltaCampo(txtnrRequisicao)
             End If
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub
@@ -1639,7 +1639,7 @@ TrataErroGeral:
                     Value = VB6Methods.Format6(locMaterial(Row).qtdePedida, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.qtdeMaterialFormatado), 0, 0)
             End Select
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub
@@ -1659,7 +1659,7 @@ TrataErroGeral:
                 End If
             End If
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub
@@ -1668,7 +1668,7 @@ TrataErroGeral:
         Try
             Call supValidaCampo(txtDsGarantia)
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub
@@ -1677,7 +1677,7 @@ TrataErroGeral:
         Try
             Call supValidaCampo(txtDsPrazo)
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub
@@ -1751,7 +1751,7 @@ TrataErroGeral:
 
                 If Not snpxNotaFiscal.EOF Then
                     'Se houve exclusão sistema não permite e limpa form
-                    supSMsgBox("Pedido já atendido. Não pode ser alterado nem excluído.", 48)
+                    supSMsgBox("Pedido já atendido. Não pode ser alterado nem excluído.", vbExclamation)
                     locSolicita = 0
                 End If
                 snpxNotaFiscal.Close()
@@ -1761,12 +1761,12 @@ TrataErroGeral:
                     Select Case snpxPedido("inAplicacao").Value
 
                         Case "B"
-                            supSMsgBox("Pedido é de Bens Patrimoniais." & Chr(13) & "Não pode ser alterado por esta funcionalidade.", 48)
+                            supSMsgBox("Pedido é de Bens Patrimoniais." & Chr(13) & "Não pode ser alterado por esta funcionalidade.", vbExclamation)
                             supLimpaForm(Me.Form)
                             snpxPedido.Close()
                             Exit Sub
                         Case "O"
-                            supSMsgBox("Pedido é de Obras e Serviços." & Chr(13) & "Não pode ser alterado por esta funcionalidade.", 48)
+                            supSMsgBox("Pedido é de Obras e Serviços." & Chr(13) & "Não pode ser alterado por esta funcionalidade.", vbExclamation)
                             supLimpaForm(Me.Form)
                             snpxPedido.Close()
                             Exit Sub
@@ -1951,7 +1951,7 @@ TrataErroGeral:
             txtnrPedido.Enabled() = False
             Exit Sub
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub
@@ -1995,15 +1995,15 @@ TrataErroGeral:
 
                     Select Case snpxMovimento("inAplicacao").Value
                         Case "I"
-                            supSMsgBox("Esta requisição é de aplicação imediata e não pode ser usada para o pedido.", 48)
+                            supSMsgBox("Esta requisição é de aplicação imediata e não pode ser usada para o pedido.", vbExclamation)
                             supVoltaCampo(txtnrRequisicao)
                             Exit Function
                         Case "B"
-                            supSMsgBox("Esta requisição é de Bens Patrimoniais e não pode ser usada para o pedido.", 48)
+                            supSMsgBox("Esta requisição é de Bens Patrimoniais e não pode ser usada para o pedido.", vbExclamation)
                             supVoltaCampo(txtnrRequisicao)
                             Exit Function
                         Case "O"
-                            supSMsgBox("Esta requisição é de Obras e Serviços e não pode ser usada para o pedido.", 48)
+                            supSMsgBox("Esta requisição é de Obras e Serviços e não pode ser usada para o pedido.", vbExclamation)
                             supVoltaCampo(txtnrRequisicao)
                             Exit Function
                     End Select
@@ -2032,7 +2032,7 @@ TrataErroGeral:
                             ' link to this same order is accepted, so a reopened order can keep
                             ' its own requisitions.
                             If snpxRef("nrPedido").Value <> txtnrPedido.Text Then
-                                supSMsgBox("Esta requisição já esta contida no Pedido No. " & snpxRef("nrPedido").Value & ".", 48)
+                                supSMsgBox("Esta requisição já esta contida no Pedido No. " & snpxRef("nrPedido").Value & ".", vbExclamation)
                                 supVoltaCampo(txtnrRequisicao)
                                 Exit Function
                             End If
@@ -2072,7 +2072,7 @@ TrataErroGeral:
                     Try
                         ' No movement row at all is treated the same as fully served.
                         If parRecordSetMovimento.EOF Then
-                            supSMsgBox("Requisição já foi atendida no todo." & Chr(13) & "Não pode ser usada para pedido de compra.", 48)
+                            supSMsgBox("Requisição já foi atendida no todo." & Chr(13) & "Não pode ser usada para pedido de compra.", vbExclamation)
                             txtnrRequisicao.Clear()
                             supVoltaCampo(txtnrRequisicao)
                             Exit Function
@@ -2080,7 +2080,7 @@ TrataErroGeral:
                         ' Only the first group is tested for zero. Other groups with nothing
                         ' pending are skipped by the caller's qtdeRequisitada > 0 test.
                         If parRecordSetMovimento("qtdeRequisitada").Value = 0 Then
-                            supSMsgBox("Requisição já foi atendida no todo." & Chr(13) & "Não pode ser usada para pedido de compra.", 48)
+                            supSMsgBox("Requisição já foi atendida no todo." & Chr(13) & "Não pode ser usada para pedido de compra.", vbExclamation)
                             txtnrRequisicao.Clear()
                             supVoltaCampo(txtnrRequisicao)
                             Exit Function
@@ -2089,7 +2089,7 @@ TrataErroGeral:
                         If VB6VariantMethods.DateDiff6("d", mskdtEmissao.FormattedText, snpxMovimento("dtRequisicao").Value, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) > 0 Then
                             ' Reached when the requisition date is later than the emission date.
                             ' The date field is enabled again so the user can correct it.
-                            supSMsgBox("Data de Emissão não pode ser menor que a data da Requisicao.", 48)
+                            supSMsgBox("Data de Emissão não pode ser menor que a data da Requisicao.", vbExclamation)
                             mskdtEmissao.Enabled() = True
                             supVoltaCampo(mskdtEmissao)
                             Exit Function
@@ -2108,7 +2108,7 @@ TrataErroGeral:
             ValidaNrRequisicao = True
 
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Function
         End Try
 
@@ -2216,7 +2216,7 @@ Bloqueia:
             supVoltaCampo(txtnrRequisicao)
 
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub
@@ -2225,7 +2225,7 @@ Bloqueia:
         Try
             supTiraFormatoNumerico(txtqtdePedida)
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -2293,7 +2293,7 @@ Resto:
                 supVoltaCampo(txtnrRequisicao)
             End If
         Catch Ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
     End Sub

@@ -104,13 +104,13 @@ Partial Public Class clrRequisicao
             ' balance.
             If glbDtAnterior Then
                 If CDec(txtqtdePedida.Text) > locQtdePedido + funProcuraQtdeSaldoData(CInt(mskcdAlmoxarifado.Text), CLng(mskcdMaterial.Text), CStr(CDate6(mskdtMovimento.FormattedText))) Then
-                    Call supSMsgBox("Não há saldo suficiente para a entrega.", 48)
+                    Call supSMsgBox("Não há saldo suficiente para a entrega.", vbExclamation)
                     Call supVoltaCampoComSSTab(ocxTab, txtqtdePedida)
                     Exit Sub
                 End If
             Else
                 If CDec(txtqtdePedida.Text) > locQtdePedido + funProcuraQtdeSaldo(CInt(mskcdAlmoxarifado.Text), CLng(mskcdMaterial.Text)) Then
-                    Call supSMsgBox("Não há saldo suficiente para a entrega.", 48)
+                    Call supSMsgBox("Não há saldo suficiente para a entrega.", vbExclamation)
                     Call supVoltaCampoComSSTab(ocxTab, txtqtdePedida)
                     Exit Sub
                 End If

@@ -49,7 +49,7 @@ Partial Public Class clrSaldo
                 glfEngrenagemCM.Conectar(CShort(Year(locDtMovimento)))
                 If Not glfEngrenagemCM.ValidaContasLancamentos() Then
                     glfEngrenagemCM.Desconectar()
-                    supSMsgBox(glfEngrenagemCM.MsgRetorno, 48)
+                    supSMsgBox(glfEngrenagemCM.MsgRetorno, vbExclamation)
                     Exit Sub
                 End If
                 glfEngrenagemCM.Desconectar()
@@ -64,7 +64,7 @@ Partial Public Class clrSaldo
                                                         snpAux, locAlmoxarifado, locMaterial) Then GoTo Desfaz
             If Not snpAux.EOF Then
                 snpAux.Close()
-                supSMsgBox("Já foi feita a implantação de saldo para este material.", 48)
+                supSMsgBox("Já foi feita a implantação de saldo para este material.", vbExclamation)
                 GoTo Desfaz
             End If
             snpAux.Close()
@@ -98,7 +98,7 @@ Partial Public Class clrSaldo
                 glfEngrenagemCM.Conectar(CShort(Year(locDtMovimento)))
                 If Not glfEngrenagemCM.GravaLancamentos("Implantação de Saldo", False, "", locDtMovimento) Then
                     glfEngrenagemCM.Desconectar()
-                    supSMsgBox(glfEngrenagemCM.MsgRetorno, 48)
+                    supSMsgBox(glfEngrenagemCM.MsgRetorno, vbExclamation)
                     GoTo Desfaz
                 End If
                 glfEngrenagemCM.Desconectar()
@@ -115,7 +115,7 @@ Desfaz:
         Catch ex As Exception
             supRollback()
             VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 

@@ -172,7 +172,7 @@ Public Class clrSaldo
                 SendKeys("{TAB}", False)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -184,7 +184,7 @@ Public Class clrSaldo
                 SendKeys("{TAB}", False)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -196,7 +196,7 @@ Public Class clrSaldo
                 SendKeys("{TAB}", False)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -229,7 +229,7 @@ Public Class clrSaldo
             txtqtdeMaterial.Mask = glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Zero)
             supVoltaCampo(Me.mskcdAlmoxarifado)
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -276,7 +276,7 @@ Public Class clrSaldo
                 End If
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -309,7 +309,7 @@ Public Class clrSaldo
                 locFocoVencimento = 0
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -321,7 +321,7 @@ Public Class clrSaldo
             funMudaHelp(Me.Form)
             supCentralizaForm(Me.Form)
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -332,7 +332,7 @@ Public Class clrSaldo
                 supLimpaForm(Me.Form)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -364,7 +364,7 @@ Public Class clrSaldo
 
             ValidaCampos = True
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -374,13 +374,13 @@ Public Class clrSaldo
             If supCampoPreenchido(mskcdAlmoxarifado) = False Then Exit Function
             mskcdAlmoxarifado.Description = funProcuraDsAlmoxarifado(CShort(mskcdAlmoxarifado.Text))
             If String.IsNullOrWhiteSpace(mskcdAlmoxarifado.Description) Then
-                supSMsgBox("Almoxarifado não cadastrado.", 48)
+                supSMsgBox("Almoxarifado não cadastrado.", vbExclamation)
                 supVoltaCampo(Me.mskcdAlmoxarifado)
                 Exit Function
             End If
 
             If funPermissaoAlmoxarifado(mskcdAlmoxarifado.Text) = False Then
-                supSMsgBox("Acesso não permitido a este almoxarifado.", 48)
+                supSMsgBox("Acesso não permitido a este almoxarifado.", vbExclamation)
                 supVoltaCampo(Me.mskcdAlmoxarifado)
                 Exit Function
             End If
@@ -394,7 +394,7 @@ Public Class clrSaldo
             End If
             ValidaCdAlmoxarifado = True
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -407,7 +407,7 @@ Public Class clrSaldo
             locCdUg = funProcuraUGAlmoxarifado(CShort(mskcdAlmoxarifado.Text), locMensagem)
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -415,7 +415,7 @@ Public Class clrSaldo
         Try
             txtqtdeMaterial.Enabled = True
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -428,7 +428,7 @@ Public Class clrSaldo
                 SendKeys("{TAB}", False)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -447,7 +447,7 @@ Public Class clrSaldo
                 If Not String.IsNullOrWhiteSpace(locCdMaterialFabricante) Then
                     mskcdMaterial.Text = locCdMaterialFabricante
                 Else
-                    supSMsgBox("Material não cadastrado.", 48)
+                    supSMsgBox("Material não cadastrado.", vbExclamation)
                     supVoltaCampo(Me.mskcdMaterial)
                     Exit Function
                 End If
@@ -462,13 +462,13 @@ Public Class clrSaldo
             If Not supCreateRecordset(strComandoSQL.ToString, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpForwardSomenteLeitura, glbPlataforma, snpMaterial) Then Exit Function
 
             If snpMaterial.EOF Then
-                supSMsgBox("Material não cadastrado.", 48)
+                supSMsgBox("Material não cadastrado.", vbExclamation)
                 supVoltaCampo(Me.mskcdMaterial)
                 Exit Function
             End If
 
             If snpMaterial("tpMaterial").Value <> 1 Then
-                supSMsgBox("O material não é de consumo.", 48)
+                supSMsgBox("O material não é de consumo.", vbExclamation)
                 supVoltaCampo(Me.mskcdMaterial)
                 Exit Function
             End If
@@ -500,7 +500,7 @@ Public Class clrSaldo
                 If Not supCreateRecordset(strComandoSQL.ToString, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpForwardSomenteLeitura, glbPlataforma, snpMovimentoVencimento) Then Exit Function
                 soAlterar = False 'Flag para pode-se fazer alterações.
                 If Not snpMovimentoVencimento.EOF Then
-                    supSMsgBox("Material tem controle de vencimento e possui movimentações." & Chr(13) & "Só poderá ser Alterado.", 48)
+                    supSMsgBox("Material tem controle de vencimento e possui movimentações." & Chr(13) & "Só poderá ser Alterado.", vbExclamation)
                     soAlterar = True 'Flag para apenas alterar dados.
                 End If
                 snpMovimentoVencimento.Close()
@@ -526,7 +526,7 @@ Public Class clrSaldo
             End If
             ValidaCdMaterial = True
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -645,7 +645,7 @@ Public Class clrSaldo
                 If txtqtdeMaterial.Enabled = True Then supVoltaCampo(Me.txtqtdeMaterial)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -656,13 +656,13 @@ Public Class clrSaldo
             mskcdMotivo.Text = Val(mskcdMotivo.Text)
             mskcdMotivo.Description = funProcuraDsMotivo(mskcdMotivo.Text)
             If String.IsNullOrWhiteSpace(mskcdMotivo.Description) Then
-                supSMsgBox("Motivo não cadastrado.", 48)
+                supSMsgBox("Motivo não cadastrado.", vbExclamation)
                 supVoltaCampo(Me.mskcdMotivo)
                 Exit Function
             End If
             ValidaCdMotivo = True
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -672,7 +672,7 @@ Public Class clrSaldo
             If Not ValidaCdMotivo() Then Exit Sub
             supVoltaCampo(Me.sbbButtonBar)
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -687,7 +687,7 @@ Public Class clrSaldo
             End If
             ValidaDtMovimento = True
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -698,7 +698,7 @@ Public Class clrSaldo
             mskdtMovimento.Enabled = False
             supVoltaCampo(Me.mskcdMaterial)
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -725,7 +725,7 @@ Public Class clrSaldo
             loccdMotivo = snpAux("cdMotivo").Value
             snpAux.Close()
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -754,7 +754,7 @@ Public Class clrSaldo
                 glbSQL = glbSQL & " AND cdOperacao <> 0"
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpForwardSomenteLeitura, glbPlataforma, snpAux) Then Exit Sub
                 If snpAux.RecordCount > 0 Then
-                    supSMsgBox("Existe movimento para este material. Não é permitido estornar o movimento de saldo.", 48)
+                    supSMsgBox("Existe movimento para este material. Não é permitido estornar o movimento de saldo.", vbExclamation)
                     supVoltaCampo(Me.mskcdMotivo)
                     snpAux.Close()
                     Exit Sub
@@ -816,7 +816,7 @@ Public Class clrSaldo
                             glfEngrenagemCM.Desconectar()
                             DoEvents6()
                             supRollback()
-                            supSMsgBox(glfEngrenagemCM.MsgRetorno, 48)
+                            supSMsgBox(glfEngrenagemCM.MsgRetorno, vbExclamation)
                             GoTo L6
                         End If
                     End If
@@ -1099,7 +1099,7 @@ Public Class clrSaldo
                     If Not glfEngrenagemCM.GravaLancamentos("Estorno de Transferência de Almoxarifado", True, glbJustificativaEstorno, CDate(glbDtEstorno)) Then
                         supRollback()
                         glfEngrenagemCM.Desconectar()
-                        supSMsgBox(glfEngrenagemCM.MsgRetorno, 48)
+                        supSMsgBox(glfEngrenagemCM.MsgRetorno, vbExclamation)
                         GoTo L6
                     End If
                     glfEngrenagemCM.Desconectar()
@@ -1127,7 +1127,7 @@ L7:
                 Exit Sub
         End Select
 L8:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 
     Public Sub txtLocalFisico_Enter()
@@ -1168,7 +1168,7 @@ L8:
             End If
             supVoltaCampo(Me.txtvlCustoMedio)
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -1181,7 +1181,7 @@ L8:
                 If snpMovimento("sldQuantidade").Value > CDec(txtqtdeMaterial.Text) Then
                     locDiferenca = snpMovimento("sldQuantidade").Value - CDec(txtqtdeMaterial.Text)
                     If snpSaldo("sldQuantidade").Value - locDiferenca < 0 Then
-                        supSMsgBox("Quantidade não aceita. Saldo do Material ficaria negativo em " & Format6(snpSaldo("dtUltimoMovimento").Value, "dd/mm/yyyy", 0, 0) & "!", 16 + 32)
+                        supSMsgBox("Quantidade não aceita. Saldo do Material ficaria negativo em " & Format6(snpSaldo("dtUltimoMovimento").Value, "dd/mm/yyyy", 0, 0) & "!", vbCritical + vbQuestion)
                         supVoltaCampo(txtqtdeMaterial)
                         Exit Function
                     End If
@@ -1189,7 +1189,7 @@ L8:
             End If
             ValidaQtdeMaterial = True
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -1209,7 +1209,7 @@ L8:
                 glbLocalFisico(UBound6(glbLocalFisico, 1)).qtdeMaterialAnterior = Format6(0, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Inteiro), 0, 0)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -1247,7 +1247,7 @@ L8:
             End If
             supVoltaCampo(Me.txtvlCustoMedio)
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -1265,12 +1265,12 @@ L8:
             If Trim(txtqtdeMaterial.Text) = "" Then txtqtdeMaterial.Text = 0
             If Trim(txtvlCustoMedio.Text) = "" Then txtvlCustoMedio.Text = 0
             If CDec(txtqtdeMaterial.Text) = CDec(0) And CDec(txtvlCustoMedio.Text) > CDec(0) Then
-                supSMsgBox("Quantidade não pode ser zerada.", 16 + 32)
+                supSMsgBox("Quantidade não pode ser zerada.", vbCritical + vbQuestion)
                 supVoltaCampo(Me.txtqtdeMaterial)
                 Exit Function
             ElseIf CDec(txtvlCustoMedio.Text) = CDec(0) Then
                 If CDec(txtqtdeMaterial.Text) > CDec(0) Then
-                    supSMsgBox("Valor do custo unitário não pode ser zerado.", 16 + 32)
+                    supSMsgBox("Valor do custo unitário não pode ser zerado.", vbCritical + vbQuestion)
                     supVoltaCampo(Me.txtvlCustoMedio)
                     Exit Function
                 End If
@@ -1286,7 +1286,7 @@ L8:
 
                 Try
                     If Not snpVerificaMovimento.EOF Then
-                        supSMsgBox("Já existe movimento de acerto de inventário, o valor do custo unitário não pode ser zerado.", 16 + 32)
+                        supSMsgBox("Já existe movimento de acerto de inventário, o valor do custo unitário não pode ser zerado.", vbCritical + vbQuestion)
                         supVoltaCampo(Me.txtvlCustoMedio)
                         Exit Function
                     End If
@@ -1298,7 +1298,7 @@ L8:
 
             ValidaVlCustoMedio = True
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -1315,7 +1315,7 @@ L8:
                 txtValor.Text = Format6(CDec(txtvlCustoMedio.Text) * CDec(txtqtdeMaterial.Text), "0.00", 0, 0)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 

@@ -26,7 +26,7 @@ Partial Public Class clrTermoDiario
             supFechaForm(Form)
         Catch ex As Exception
             supRollback()
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 

@@ -21,7 +21,7 @@ Public Class clrTermoDiario
         supVoltaCampo(txtTermoAbertura)
         Exit Sub
 TrataErro:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 
     Public Shadows Sub Form_Load()
@@ -38,7 +38,7 @@ TrataErro:
 
         Exit Sub 'DO NOT REMOVE
 TrataErro: 'DO NOT REMOVE
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)  'DO NOT REMOVE THIS LINE
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)  'DO NOT REMOVE THIS LINE
     End Sub
 
     Public Shadows Sub Form_Paint()
@@ -72,7 +72,7 @@ TrataErro: 'DO NOT REMOVE
 
         Exit Sub 'DO NOT REMOVE
 TrataErro: 'DO NOT REMOVE
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)  'DO NOT REMOVE THIS LINE
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)  'DO NOT REMOVE THIS LINE
     End Sub
 
     Public Shadows Sub mskNrPagina_Leave()
@@ -80,7 +80,7 @@ TrataErro: 'DO NOT REMOVE
         supValidaCampo(mskNrPagina)
         Exit Sub
 TrataErro:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 
     Public Shadows Sub txtTermoAbertura_Enter()
@@ -92,7 +92,7 @@ TrataErro:
 
         Exit Sub
 TrataErro:  'DO NOT REMOVE THIS LINE
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 
     Public Shadows Sub txtTermoAbertura_KeyPress(ByRef KeyAscii As Short)
@@ -102,13 +102,13 @@ TrataErro:  'DO NOT REMOVE THIS LINE
         ' Enters one to fifteen pass; when the count reaches 16 the key is dropped by zeroing
         ' KeyAscii.
         If KeyAscii = 13 AndAlso locNrEnters > 15 Then
-            supSMsgBox("Termo Não pode ter mais do que 15 linhas.", 48)
+            supSMsgBox("Termo Não pode ter mais do que 15 linhas.", vbExclamation)
             KeyAscii = 0
         End If
 
         Exit Sub
 TrataErro:  'DO NOT REMOVE THIS LINE
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 
     Public Shadows Sub txtTermoAbertura_Leave()
@@ -120,7 +120,7 @@ TrataErro:  'DO NOT REMOVE THIS LINE
 
         Exit Sub
 TrataErro:  'DO NOT REMOVE THIS LINE
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 
     Public Shadows Sub txtTermoEncerramento_Enter()
@@ -129,7 +129,7 @@ TrataErro:  'DO NOT REMOVE THIS LINE
 
         Exit Sub
 TrataErro:  'DO NOT REMOVE THIS LINE
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 
     Public Shadows Sub txtTermoEncerramento_KeyPress(ByRef KeyAscii As Short)
@@ -138,13 +138,13 @@ TrataErro:  'DO NOT REMOVE THIS LINE
         If KeyAscii = 13 Then locNrEnters += 1
 
         If KeyAscii = 13 AndAlso locNrEnters > 15 Then
-            supSMsgBox("Termo Não pode ter mais do que 15 linhas.", 16)
+            supSMsgBox("Termo Não pode ter mais do que 15 linhas.", vbCritical)
             KeyAscii = 0
         End If
 
         Exit Sub
 TrataErro:  'DO NOT REMOVE THIS LINE
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 #End Region
 

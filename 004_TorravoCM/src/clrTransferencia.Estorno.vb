@@ -40,7 +40,7 @@ Partial Public Class clrTransferencia
             mskdtEmissao.enabled = False
             supVoltaCampo(mskcdAlmoxarifadoDestino)
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -61,7 +61,7 @@ Partial Public Class clrTransferencia
 
             ValidaDtMovimento = True
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -94,7 +94,7 @@ Partial Public Class clrTransferencia
             supVoltaCampo(mskSolicitacao)
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -132,7 +132,7 @@ Partial Public Class clrTransferencia
             glbSQL = "SELECT cdAlmoxarifado FROM Almoxarifado WHERE inTransferencia = -1"
             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, locRS) Then Exit Sub
             If locRS.EOF Then
-                supSMsgBox("Erro ao estornar a transferência.", 48)
+                supSMsgBox("Erro ao estornar a transferência.", vbExclamation)
                 Screen6.MousePointer = MousePointerConstants.vbDefault
                 locRS.Close()
                 Exit Sub
@@ -195,7 +195,7 @@ Partial Public Class clrTransferencia
             glbSQL = "SELECT cdAlmoxarifado FROM Almoxarifado WHERE inTransferencia = -1"
             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, 2, glbPlataforma, locRS) Then Exit Sub
             If locRS.EOF Then
-                supSMsgBox("Não existe almoxarifado para Transferência Futura.", 48)
+                supSMsgBox("Não existe almoxarifado para Transferência Futura.", vbExclamation)
                 locRS.Close()
                 Exit Sub
             Else
@@ -571,7 +571,7 @@ Trata_Erro:
         End Select
 
 Erro:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 
 End Class

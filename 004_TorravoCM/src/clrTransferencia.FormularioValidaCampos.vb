@@ -73,7 +73,7 @@ Partial Public Class clrTransferencia
             Call supVoltaCampo(Me.mskcdAlmoxarifado)
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -88,7 +88,7 @@ Partial Public Class clrTransferencia
             Me.trgMaterial.Column(6).Mask = glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Edicao)
             Call VB6ArrayMethods.Redim6(locMaterial, 0, 0)
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -101,7 +101,7 @@ Partial Public Class clrTransferencia
                 Call supLimpaForm(Me.Form)
             End If
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -174,7 +174,7 @@ Partial Public Class clrTransferencia
                 locMaterialLocalFisicoSaida(VB6ArrayMethods.UBound6(locMaterialLocalFisicoSaida, 1)).qtdeMaterial = VB6Methods.Format6(parqtdeMaterial, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0)
             End If
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -202,7 +202,7 @@ Partial Public Class clrTransferencia
             locMaterialVencimento(VB6ArrayMethods.UBound6(locMaterialVencimento, 1)).dtValidade = pardtValidade
             locMaterialVencimento(VB6ArrayMethods.UBound6(locMaterialVencimento, 1)).qtdeMaterial = VB6Methods.Format6(parqtdeMaterial, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0)
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -219,7 +219,7 @@ Partial Public Class clrTransferencia
                     ' A quantity that does not parse counts as 0, so it is rejected along with
                     ' zero and negative values.
                     If TryParseDecimal(locMaterial(i).qtdeMaterial, 0) <= 0 Then
-                        Call supSMsgBox(String.Format("Quantidade não informada para o material {0} - {1}.", locMaterial(i).cdMaterial, locMaterial(i).nmMaterial), 48)
+                        Call supSMsgBox(String.Format("Quantidade não informada para o material {0} - {1}.", locMaterial(i).cdMaterial, locMaterial(i).nmMaterial), vbExclamation)
                         Call supVoltaCampo(Me.trgMaterial)
                         Exit Function
                     End If
@@ -228,13 +228,13 @@ Partial Public Class clrTransferencia
             ' This runs after blank rows are removed, so a grid holding only blank rows is
             ' reported as having no material.
             If VB6ArrayMethods.UBound6(locMaterial, 1) = 0 Then
-                Call supSMsgBox("Material não informado.", 48)
+                Call supSMsgBox("Material não informado.", vbExclamation)
                 Call supVoltaCampo(Me.trgMaterial)
                 Exit Function
             End If
             ValidaCamposMaterial = True
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -253,7 +253,7 @@ Partial Public Class clrTransferencia
             If Not ValidaCamposMaterial() Then Exit Function
             ValidaCampos = True
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -263,13 +263,13 @@ Partial Public Class clrTransferencia
             If Not supCampoPreenchido(Me.mskcdAlmoxarifado) Then Exit Function
             locMensagem = String.Empty
             If Not fugValidaAlmoxarifadoPorUGInformada(CInt(Me.mskcdAlmoxarifado.Text), 9999, locMensagem) Then
-                Call supSMsgBox(locMensagem, 48)
+                Call supSMsgBox(locMensagem, vbExclamation)
                 Call supVoltaCampo(Me.mskcdAlmoxarifado)
                 Exit Function
             End If
 
             If Not funPermissaoAlmoxarifado(CShort(Me.mskcdAlmoxarifado.Text)) Then
-                Call supSMsgBox("Acesso não permitido a este almoxarifado.", 48)
+                Call supSMsgBox("Acesso não permitido a este almoxarifado.", vbExclamation)
                 Call supVoltaCampo(Me.mskcdAlmoxarifado)
                 Exit Function
             End If
@@ -278,7 +278,7 @@ Partial Public Class clrTransferencia
             ' storeroom. Future transfers skip this check.
             If Me.optImediata.Value Then
                 If Not funUsuarioAlmoxarife(CInt(Me.mskcdAlmoxarifado.Text)) Then
-                    Call supSMsgBox("A utilização do recurso da Transferência de Almoxarifado Imediata não é permitida. O usuário " & funRetornoDescricao(CStr(glbCdUsuario), "Usuario", "cdUsuario", "nmUsuario") & " não está cadastrado como almoxarife para o almoxarifado selecionado: " & Me.mskcdAlmoxarifado.Text & " - " & Me.mskcdAlmoxarifado.Description & ".", 48)
+                    Call supSMsgBox("A utilização do recurso da Transferência de Almoxarifado Imediata não é permitida. O usuário " & funRetornoDescricao(CStr(glbCdUsuario), "Usuario", "cdUsuario", "nmUsuario") & " não está cadastrado como almoxarife para o almoxarifado selecionado: " & Me.mskcdAlmoxarifado.Text & " - " & Me.mskcdAlmoxarifado.Description & ".", vbExclamation)
                     Call supVoltaCampo(Me.mskcdAlmoxarifado)
                     Exit Function
                 End If
@@ -299,7 +299,7 @@ Partial Public Class clrTransferencia
             ValidaCdAlmoxarifado = True
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -324,7 +324,7 @@ Partial Public Class clrTransferencia
             Me.mskdtMovimento.Text = CStr(funProcuraDtMovimento(CShort((Me.mskcdAlmoxarifado.Text))))
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -334,13 +334,13 @@ Partial Public Class clrTransferencia
             If Not supCampoPreenchido(Me.mskcdAlmoxarifadoDestino) Then Exit Function
             locMensagem = String.Empty
             If Not fugValidaAlmoxarifadoPorUGInformada(CInt(Me.mskcdAlmoxarifadoDestino.Text), 9999, locMensagem) Then
-                Call supSMsgBox(locMensagem, 48)
+                Call supSMsgBox(locMensagem, vbExclamation)
                 Call supVoltaCampo(Me.mskcdAlmoxarifadoDestino)
                 Exit Function
             End If
 
             If Me.mskcdAlmoxarifado.Text = Me.mskcdAlmoxarifadoDestino.Text Then
-                Call supSMsgBox("Almoxarifado de origem e destino devem ser diferentes.", 48)
+                Call supSMsgBox("Almoxarifado de origem e destino devem ser diferentes.", vbExclamation)
                 Call supVoltaCampo(Me.mskcdAlmoxarifadoDestino)
                 Exit Function
             End If
@@ -349,13 +349,13 @@ Partial Public Class clrTransferencia
             ' transfer. A future transfer still has to pass the other checks below.
             If Me.optImediata.Value Then
                 If Not funPermissaoAlmoxarifado(CShort(Me.mskcdAlmoxarifadoDestino.Text)) Then
-                    Call supSMsgBox("Acesso não permitido a este almoxarifado.", 48)
+                    Call supSMsgBox("Acesso não permitido a este almoxarifado.", vbExclamation)
                     Call supVoltaCampo(Me.mskcdAlmoxarifadoDestino)
                     Exit Function
                 End If
 
                 If Not funUsuarioAlmoxarife(CInt(Me.mskcdAlmoxarifadoDestino.Text)) Then
-                    Call supSMsgBox("A utilização do recurso da Transferência de Almoxarifado Imediata não é permitida. O usuário " & funRetornoDescricao(CStr(glbCdUsuario), "Usuario", "cdUsuario", "nmUsuario") & " não está cadastrado como almoxarife para o almoxarifado selecionado: " & Me.mskcdAlmoxarifadoDestino.Text & " - " & funProcuraDsAlmoxarifado(CShort(Me.mskcdAlmoxarifadoDestino.Text)) & ".", 48)
+                    Call supSMsgBox("A utilização do recurso da Transferência de Almoxarifado Imediata não é permitida. O usuário " & funRetornoDescricao(CStr(glbCdUsuario), "Usuario", "cdUsuario", "nmUsuario") & " não está cadastrado como almoxarife para o almoxarifado selecionado: " & Me.mskcdAlmoxarifadoDestino.Text & " - " & funProcuraDsAlmoxarifado(CShort(Me.mskcdAlmoxarifadoDestino.Text)) & ".", vbExclamation)
                     Call supVoltaCampo(Me.mskcdAlmoxarifadoDestino)
                     Exit Function
                 End If
@@ -379,7 +379,7 @@ Partial Public Class clrTransferencia
             ValidaCdAlmoxarifadoDestino = True
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -412,7 +412,7 @@ Partial Public Class clrTransferencia
             Me.mskSolicitacao.Enabled = False
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -426,7 +426,7 @@ Partial Public Class clrTransferencia
             ' date is later. An issue on the 10th and a movement on the 8th give -2 and are
             ' rejected, and the same day gives 0 and passes.
             If VB6VariantMethods.DateDiff6("d", Me.mskdtEmissao.FormattedText, Me.mskdtMovimento.FormattedText, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) < 0 Then
-                Call supSMsgBox("Data de Emissão não pode ser maior que a data de Movimento.", 48)
+                Call supSMsgBox("Data de Emissão não pode ser maior que a data de Movimento.", vbExclamation)
                 Call supVoltaCampo(Me.mskdtEmissao)
                 Exit Function
             End If
@@ -434,7 +434,7 @@ Partial Public Class clrTransferencia
             ValidaDtEmissao = True
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 

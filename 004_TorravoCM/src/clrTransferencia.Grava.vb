@@ -42,7 +42,7 @@ Partial Public Class clrTransferencia
         For locIndice = 1 To VB6ArrayMethods.UBound6(locMaterial, 1)
             glfMaterial.Inicializa(locMaterial(locIndice).cdMaterial, [AS].Comum.enuTpMaterial.Ambos)
             If glfMaterial.MaterialBloqueado(glbSQL) Then
-                supSMsgBox(glbSQL, 48)
+                supSMsgBox(glbSQL, vbExclamation)
                 VisualBasic6_Support.Screen6.MousePointer = 0
                 Exit Sub
             End If
@@ -68,13 +68,13 @@ Partial Public Class clrTransferencia
                     Next
 
                     If Not locFlagLocalFisico Then
-                        supSMsgBox("Local Físico do Material não foi digitado.", 48)
+                        supSMsgBox("Local Físico do Material não foi digitado.", vbExclamation)
                         Exit Sub
                     End If
 
                     If locQtdeLocal <> CDec(locMaterial(locIndice).qtdeMaterial) Then
                         supSMsgBox("Quantidade informada no local físico do Material é " & Chr(13) & _
-                               "diferente do total do Produto.", 48)
+                               "diferente do total do Produto.", vbExclamation)
                         Exit Sub
                     End If
 
@@ -96,13 +96,13 @@ Partial Public Class clrTransferencia
                     Next
 
                     If Not locFlagLocalFisico Then
-                        supSMsgBox("Vencimento do Material não foi digitado.", 48)
+                        supSMsgBox("Vencimento do Material não foi digitado.", vbExclamation)
                         Exit Sub
                     End If
 
                     If locQtdeLote <> CDec(locMaterial(locIndice).qtdeMaterial) Then
                         supSMsgBox("Quantidade informada nos lotes do Material é" & Chr(13) & _
-                               "diferente do total do Material.", 48)
+                               "diferente do total do Material.", vbExclamation)
                         Exit Sub
                     End If
 
@@ -113,7 +113,7 @@ Partial Public Class clrTransferencia
 
         ' The limit applies to the sum over all items, not to each line.
         If locTotalMaterial >= 1000000000 Then
-            supSMsgBox("O valor total da operação não pode ser superior a 1.000.000.000,00.", 48)
+            supSMsgBox("O valor total da operação não pode ser superior a 1.000.000.000,00.", vbExclamation)
             Exit Sub
         End If
 
@@ -128,7 +128,7 @@ Partial Public Class clrTransferencia
                 Exit Sub
             End If
             If locRecordset.EOF Then
-                supSMsgBox("Não existe almoxarifado para Transferência Futura.", 48)
+                supSMsgBox("Não existe almoxarifado para Transferência Futura.", vbExclamation)
                 locRecordset.Close()
                 Exit Sub
             End If
@@ -229,14 +229,14 @@ sbbButtonBar_Grava_Begin:
             ' Checks the origin balance for every item, including those with zero quantity.
             If Not Global.CM.Comum.modCMLIB.funValidaSaldoMaterial_MovimentoSaida(CInt(mskcdAlmoxarifado.Text), locMaterial(locIndice).cdMaterial, mskdtMovimento.Text, locMaterial(locIndice).qtdeMaterial, locMensagem, -1, 0) Then
                 supRollback()
-                If locMensagem <> "" Then supSMsgBox(locMensagem, 48) : GoTo sbbButtonBar_Grava_Fim Else GoTo sbbButtonBar_Grava_Fim
+                If locMensagem <> "" Then supSMsgBox(locMensagem, vbExclamation) : GoTo sbbButtonBar_Grava_Fim Else GoTo sbbButtonBar_Grava_Fim
             End If
 
         Next
 
         If Not Global.CM.Comum.modCMLIB.funValidaSaldoLoteMaterial_MovimentoSaida(locMaterialVencimento, mskdtMovimento.Text, locMensagem) Then
             supRollback()
-            If locMensagem <> "" Then supSMsgBox(locMensagem, 48)
+            If locMensagem <> "" Then supSMsgBox(locMensagem, vbExclamation)
             GoTo sbbButtonBar_Grava_Fim
         End If
 
@@ -270,7 +270,7 @@ sbbButtonBar_Grava_Begin:
                         supRollback()
                         supSMsgBox("Não é possível a gravação, pois o saldo do Material " & Chr(13) & _
                                 locMaterial(locIndice).cdMaterial & " - " & locMaterial(locIndice).nmMaterial & Chr(13) & _
-                                " ficaria negativo.", 48)
+                                " ficaria negativo.", vbExclamation)
                         GoTo sbbButtonBar_Grava_Fim
                     End If
                 End If
@@ -328,7 +328,7 @@ sbbButtonBar_Grava_Begin:
 
             supRollback()
             If locMensagem <> "" Then
-                supSMsgBox(locMensagem, 48)
+                supSMsgBox(locMensagem, vbExclamation)
             End If
             GoTo sbbButtonBar_Grava_Fim
         End If
@@ -343,7 +343,7 @@ sbbButtonBar_Grava_Begin:
                 ' and the movement rows.
                 If locMaterial(locIndice).qtdeMaterial > funCalcPendente(locMaterial(locIndice).cdMaterial) Then
                     supRollback()
-                    supSMsgBox("O valor informado para transferência do material: " & locMaterial(locIndice).cdMaterial & " - " & locMaterial(locIndice).nmMaterial & ", é maior que o valor pendente na Solicitação " & mskSolicitacao.Text & ". Operação cancelada.", 48)
+                    supSMsgBox("O valor informado para transferência do material: " & locMaterial(locIndice).cdMaterial & " - " & locMaterial(locIndice).nmMaterial & ", é maior que o valor pendente na Solicitação " & mskSolicitacao.Text & ". Operação cancelada.", vbExclamation)
                     GoTo sbbButtonBar_Grava_Fim
                 End If
             Next

@@ -92,7 +92,7 @@ Partial Public Class clrTransferencia
                 End If
 
                 If rs.EOF Then
-                    supSMsgBox("Solicitação inexistente.", 48)
+                    supSMsgBox("Solicitação inexistente.", vbExclamation)
                     mskSolicitacao.Clear()
                     supVoltaCampo(mskSolicitacao)
                     Exit Sub
@@ -137,7 +137,7 @@ Partial Public Class clrTransferencia
                     ' example, a request on the 10th and a transfer on the 9th gives -1 and is
                     ' rejected.
                     If DateDiff6("d", rs("dtMovimento").Value, mskdtMovimento.Text) < 0 Then
-                        supSMsgBox("A data da Transferência não pode ser menor que a data da Solicitação de Transferência (" & rs("dtMovimento").Value & ").", 48)
+                        supSMsgBox("A data da Transferência não pode ser menor que a data da Solicitação de Transferência (" & rs("dtMovimento").Value & ").", vbExclamation)
                         If mskdtMovimento.Enabled = False Then
                             mskdtMovimento.Enabled = True
                         End If
@@ -175,7 +175,7 @@ Partial Public Class clrTransferencia
                 ' user registered there as storekeeper. Either failure clears the whole form.
                 If optImediata.Value Then
                     If Not funPermissaoAlmoxarifado(mskcdAlmoxarifadoDestino.Text) Then
-                        supSMsgBox("Acesso não permitido para o Almoxarifado de Destino. Será permitido realizar somente a Transferência de Almoxarifado Futura.", 48)
+                        supSMsgBox("Acesso não permitido para o Almoxarifado de Destino. Será permitido realizar somente a Transferência de Almoxarifado Futura.", vbExclamation)
                         DoEvents6()
                         supLimpaForm(Me.Form)
                         Exit Sub
@@ -185,7 +185,7 @@ Partial Public Class clrTransferencia
                         supSMsgBox("A utilização do recurso da Transferência de Almoxarifado Imediata não é permitida. O usuário " &
                                    funRetornoDescricao(glbCdUsuario, "Usuario", "cdUsuario", "nmUsuario") &
                                    " não está cadastrado como almoxarife para o almoxarifado selecionado: " &
-                                   mskcdAlmoxarifadoDestino.Text & " - " & mskcdAlmoxarifadoDestino.Description & ".", 48)
+                                   mskcdAlmoxarifadoDestino.Text & " - " & mskcdAlmoxarifadoDestino.Description & ".", vbExclamation)
 
                         DoEvents6()
                         supLimpaForm(Me.Form)
@@ -237,7 +237,7 @@ Partial Public Class clrTransferencia
 
                 If totSaldoPendente = 0 Then
                     sbbButtonBar.Buttons.Item("Grava").Enabled = False
-                    supSMsgBox("Não existe pendência de transferência para esta solicitação.", 48)
+                    supSMsgBox("Não existe pendência de transferência para esta solicitação.", vbExclamation)
                     txtnrDocumento.Enabled = False
                     mskdtEmissao.Enabled = False
                     trgMaterial.Enabled = False
@@ -254,7 +254,7 @@ Partial Public Class clrTransferencia
             End If
 
         Catch exc As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Finally
             If rs IsNot Nothing Then
                 rs.Close()

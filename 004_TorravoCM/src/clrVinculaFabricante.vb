@@ -128,7 +128,7 @@ EHTrans:
         End Select
 
 EH:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 
     Public Sub Form_Load()
@@ -141,7 +141,7 @@ EH:
 
         Exit Sub
 EH:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 #End Region
 

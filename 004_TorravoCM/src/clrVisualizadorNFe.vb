@@ -274,7 +274,7 @@ Public Class clrVisualizadorNFe
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         If Not rstNFe Is Nothing Then rstNFe.Close()
         Exit Sub
         Resume
@@ -531,7 +531,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
 
@@ -589,7 +589,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
 
@@ -764,7 +764,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         If Not rstNFSe Is Nothing Then rstNFSe.Close()
         Exit Sub
         Resume
@@ -821,7 +821,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
 
@@ -843,7 +843,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
     End Sub
 
@@ -872,7 +872,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
     End Sub
 
@@ -889,7 +889,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
 
@@ -951,7 +951,7 @@ TrataErro:
 
 TrataErro:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
 

@@ -306,8 +306,7 @@ Partial Friend Class frmNota
             ' In a Visual Basic Catch block the Err object holds the caught exception. That is why
             ' Err, not ex, is passed here.
             mensagem = supRetornaErroTraduzido(Err, True)
-            ' 16 is the Visual Basic MsgBox critical-icon style.
-            supSMsgBox(mensagem, 16)
+            supSMsgBox(mensagem, vbCritical)
             Exit Sub
         End Try
 

@@ -43,7 +43,7 @@ Partial Module modCPLIBINT
 
         Catch e As Exception
             ' Any failure shows the translated error and the function returns False.
-            supSMsgBox(supRetornaErroTraduzido(Err(), True), 64)
+            supSMsgBox(supRetornaErroTraduzido(Err(), True), vbInformation)
 
         End Try
     End Function

@@ -104,7 +104,7 @@ Partial Module modCPLIBINT
             ' found.
             If tmValida Then
                 tmMsg = Left(tmMsg, Len(tmMsg) - 1)
-                Call supSMsgBox(tmMsg, 48)
+                Call supSMsgBox(tmMsg, vbExclamation)
                 Exit Function
             End If
         Else
@@ -116,7 +116,7 @@ Partial Module modCPLIBINT
 
 ' Runtime errors are shown and the function returns False.
 funVerificaEstLiqPendente_Error:
-        Call supSMsgBox(supRetornaErroTraduzido(Err), 16)
+        Call supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
 
 
     End Function

@@ -242,7 +242,7 @@ Partial Module modCPLIBINT
             ' This one check reports any error raised since On Error Resume Next, including the
             ' ChDir calls.
             If Err.Number > 0 Then
-                supSMsgBox("M0089 - Não foi possível abrir o banco de dados através de uma conexão ODBC." & vbCr & vbCr & supRetornaErroTraduzido(Err, True), 16)
+                supSMsgBox("M0089 - Não foi possível abrir o banco de dados através de uma conexão ODBC." & vbCr & vbCr & supRetornaErroTraduzido(Err, True), vbCritical)
                 Exit Function
             End If
 
@@ -303,7 +303,7 @@ Partial Module modCPLIBINT
                 End If
 
                 If Err.Number > 0 Then
-                    supSMsgBox("M0089 - Não foi possível abrir o banco de dados através de uma conexão ODBC." & vbCr & vbCr & supRetornaErroTraduzido(Err, True), 16)
+                    supSMsgBox("M0089 - Não foi possível abrir o banco de dados através de uma conexão ODBC." & vbCr & vbCr & supRetornaErroTraduzido(Err, True), vbCritical)
                     ' A failure here ends the application rather than returning 0.
                     EncerraAplicacao()
                     Exit Function
@@ -374,7 +374,7 @@ Partial Module modCPLIBINT
             End If
 
             If Err.Number > 0 Then
-                supSMsgBox("M0089 - Não foi possível abrir o banco de dados através de uma conexão ODBC." & vbCr & vbCr & supRetornaErroTraduzido(Err, True), 16)
+                supSMsgBox("M0089 - Não foi possível abrir o banco de dados através de uma conexão ODBC." & vbCr & vbCr & supRetornaErroTraduzido(Err, True), vbCritical)
                 EncerraAplicacao()
                 Exit Function
             End If
