@@ -1403,7 +1403,7 @@ TrataErroGeral:
 
         Try
             'Verifica se a tecla pressionada foi o enter, se for tecla tab é acionada
-            If KeyAscii = 13 Then
+            If KeyAscii = vbKeyReturn Then
                 ' Enter behaves like TAB, and a 14-character code also advances automatically.
                 SendKeys("{TAB}", False)
             End If
@@ -1646,7 +1646,7 @@ TrataErroGeral:
 
     Sub trgMaterial_KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
         Try
-            If KeyCode = 13 Then
+            If KeyCode = vbKeyReturn Then
                 txtnrRequisicao.Text = locMaterial(trgMaterial.RowIndex).nrDocumento
                 mskcdMaterial.Text = locMaterial(trgMaterial.RowIndex).cdMaterial
                 lbldaMaterial.Caption = locMaterial(trgMaterial.RowIndex).nmMaterial

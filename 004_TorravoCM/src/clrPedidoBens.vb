@@ -215,7 +215,7 @@ Public Class clrPedidoBens
 
 	Public Sub mskcdMaterial_KeyPress(ByRef KeyAscii As Short)
 		Try
-			If KeyAscii = 13 Then SendKeys("{TAB}", False)
+			If KeyAscii = vbKeyReturn Then SendKeys("{TAB}", False)
 			' Moves on after 14 characters without Enter. Codes that long go through the
 			' alternate-code lookup in ValidaCdMaterial.
 			If Len6(Me.mskcdMaterial.Text) = 14 Then SendKeys("{TAB}", False)
@@ -1619,7 +1619,7 @@ End Sub
     '----------------------------------------------------------------------*
     Public Sub trgMaterial_KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
         Try
-            If KeyCode = 13 Then
+            If KeyCode = vbKeyReturn Then
                 Me.txtnrRequisicao.Text = CStr(locMaterial(Me.trgMaterial.RowIndex).nrDocumento)
                 Me.mskcdMaterial.Text = locMaterial(Me.trgMaterial.RowIndex).cdMaterial
                 Me.mskcdMaterial.Description = locMaterial(Me.trgMaterial.RowIndex).nmMaterial

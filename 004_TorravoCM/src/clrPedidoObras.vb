@@ -1769,9 +1769,9 @@ TrataErro:
 
     Public Sub trgMaterial_KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
         Try
-            ' 13 is the Enter key code. Enter copies the row into the editors, and requisition
+            ' Enter copies the row into the editors, and requisition
             ' rows send focus to the requisition field.
-            If KeyCode = 13 Then
+            If KeyCode = vbKeyReturn Then
                 Me.txtnrRequisicao.Text = locMaterial(Me.trgMaterial.RowIndex).nrDocumento
                 Me.mskcdMaterial.Text = locMaterial(Me.trgMaterial.RowIndex).cdMaterial
                 Me.mskcdMaterial.Description = locMaterial(Me.trgMaterial.RowIndex).nmMaterial

@@ -393,7 +393,7 @@ Partial Public Class clrRequisicao
    Public Sub trgMaterial_KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
       Try
          ' Enter loads the current row into the fields, the same way a double click does.
-         If KeyCode = 13 Then trgMaterial_DblClick() 'ENTER
+         If KeyCode = vbKeyReturn Then trgMaterial_DblClick() 'ENTER
       Catch ex As Exception
          supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
       End Try

@@ -216,7 +216,7 @@ Partial Public Class clrRequisicao
     Public Sub mskcdMaterial_KeyPress(ByRef KeyAscii As Short)
         Try
             'Data: 14/07/2005      Hora: 17:46
-            If KeyAscii = 13 Then
+            If KeyAscii = vbKeyReturn Then
                 SendKeys("{TAB}", False)
             End If
             ' The length is checked when a key is pressed, so focus moves on once the text is 14

@@ -166,8 +166,8 @@ Partial Public Class clrRequisicaoAF
 		Try
 
 
-			' 13 is Enter. A fourteenth typed character also moves on without Enter.
-			If KeyAscii = 13 Then
+			' A fourteenth typed character also moves on without Enter.
+			If KeyAscii = vbKeyReturn Then
 				modRotinas.SendKeys("{TAB}", False)
 			End If
 			If VB6Methods.Len6(mskcdMaterial.Text) = 14 Then
@@ -1446,10 +1446,10 @@ Saida:  '*** Rotina de Saida ***
 		Try
 
 
-			' KeyCode 46 is Delete. The row's lot entries are blanked in place rather than
+			' On Delete, the row's lot entries are blanked in place rather than
 			' removed, so UBound of locMaterialVencimento does not shrink. The material is
 			' recorded once in locMaterialDeletado together with its nrLancamento.
-			If KeyCode = 46 And VB6ArrayMethods.UBound6(locMaterial, 1) > 0 Then
+			If KeyCode = vbKeyDelete And VB6ArrayMethods.UBound6(locMaterial, 1) > 0 Then
 
 				If VB6ArrayMethods.UBound6(locMaterialVencimento, 1) > 0 Then
 					For locIndice = 1 To VB6ArrayMethods.UBound6(locMaterialVencimento, 1)
@@ -1500,7 +1500,7 @@ RecalculaGrid:
 				lbldaMaterial.Caption = ""
 				txtqtdePedida.Clear()
 				supVoltaCampo(mskcdMaterial)
-			ElseIf KeyCode = 13 Then
+			ElseIf KeyCode = vbKeyReturn Then
 				mskcdMaterial.Text = locMaterial(trgMaterial.RowIndex).cdMaterial
 				lbldaMaterial.Caption = locMaterial(trgMaterial.RowIndex).nmMaterial
 				txtqtdePedida.Text = locMaterial(trgMaterial.RowIndex).qtdePedida

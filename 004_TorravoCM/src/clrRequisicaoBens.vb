@@ -974,7 +974,7 @@ MostraErro:
         Try
             ' Enter loads the current row into the entry fields for editing, as a double click
             ' does; leaving the quantity then updates that row in place.
-            If KeyCode = 13 Then trgProduto_DblClick()
+            If KeyCode = vbKeyReturn Then trgProduto_DblClick()
 
         Catch ex As Exception
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
@@ -1250,7 +1250,7 @@ prosseguir:
         Try
 
             ' Enter is discarded, so it inserts nothing into the observation.
-            If KeyAscii = 13 Then
+            If KeyAscii = vbKeyReturn Then
                 KeyAscii = 0
             End If
 

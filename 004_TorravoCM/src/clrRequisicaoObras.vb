@@ -1078,7 +1078,7 @@ ValidaProduto:
     Public Sub trgProduto_KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
 
         Try
-            If KeyCode = 46 And VB6ArrayMethods.UBound6(locProduto, 1) > 0 Then
+            If KeyCode = vbKeyDelete And VB6ArrayMethods.UBound6(locProduto, 1) > 0 Then
                 If VB6ArrayMethods.UBound6(locProdutoDeletado, 1) > 0 Then
                     For locIndice = 1 To VB6ArrayMethods.UBound6(locProdutoDeletado, 1)
                         If locProdutoDeletado(locIndice).cdMaterial = locProduto(trgProduto.RowIndex).cdMaterial Then
@@ -1116,7 +1116,7 @@ Delete:
                 lblDsUnidade.Caption = ""
                 txtqtdePedida.Clear()
                 supVoltaCampo(mskcdProduto)
-            ElseIf KeyCode = 13 Then
+            ElseIf KeyCode = vbKeyReturn Then
                 mskcdProduto.Text = locProduto(trgProduto.RowIndex).cdMaterial
                 lbldaProduto.Caption = locProduto(trgProduto.RowIndex).nmMaterial
                 lblDsUnidade.Caption = locProduto(trgProduto.RowIndex).NmUnidade
@@ -1364,7 +1364,7 @@ ItemRequisicao:
 
     Public Sub txtObservacao_KeyPress(ByRef KeyAscii As Short)
         ' Enter is discarded in the observation box, so it never adds a line break.
-        If KeyAscii = 13 Then
+        If KeyAscii = vbKeyReturn Then
             KeyAscii = 0
         End If
     End Sub

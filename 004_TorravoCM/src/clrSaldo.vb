@@ -421,7 +421,7 @@ Public Class clrSaldo
 
     Public Sub mskcdMaterial_KeyPress(ByRef KeyAscii As Short)
         Try
-            If KeyAscii = 13 Then
+            If KeyAscii = vbKeyReturn Then
                 SendKeys("{TAB}", False)
             End If
             If Len6(mskcdMaterial.Text) = 14 Then

@@ -97,11 +97,11 @@ TrataErro:  'DO NOT REMOVE THIS LINE
 
     Public Shadows Sub txtTermoAbertura_KeyPress(ByRef KeyAscii As Short)
         On Error GoTo TrataErro 'DO NOT REMOVE
-        If KeyAscii = 13 Then locNrEnters += 1
+        If KeyAscii = vbKeyReturn Then locNrEnters += 1
 
         ' Enters one to fifteen pass; when the count reaches 16 the key is dropped by zeroing
         ' KeyAscii.
-        If KeyAscii = 13 AndAlso locNrEnters > 15 Then
+        If KeyAscii = vbKeyReturn AndAlso locNrEnters > 15 Then
             supSMsgBox("Termo Não pode ter mais do que 15 linhas.", vbExclamation)
             KeyAscii = 0
         End If
@@ -135,9 +135,9 @@ TrataErro:  'DO NOT REMOVE THIS LINE
     Public Shadows Sub txtTermoEncerramento_KeyPress(ByRef KeyAscii As Short)
         On Error GoTo TrataErro 'DO NOT REMOVE
 
-        If KeyAscii = 13 Then locNrEnters += 1
+        If KeyAscii = vbKeyReturn Then locNrEnters += 1
 
-        If KeyAscii = 13 AndAlso locNrEnters > 15 Then
+        If KeyAscii = vbKeyReturn AndAlso locNrEnters > 15 Then
             supSMsgBox("Termo Não pode ter mais do que 15 linhas.", vbCritical)
             KeyAscii = 0
         End If

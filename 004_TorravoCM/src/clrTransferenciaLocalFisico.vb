@@ -1238,7 +1238,7 @@ ErrorHandlerRollback:
 
     Public Sub mskcdMaterial_KeyPress(ByRef KeyAscii As Short)
         Try
-            If KeyAscii = 13 Then
+            If KeyAscii = vbKeyReturn Then
                 SendKeys("{TAB}", False)
             End If
 
@@ -1547,7 +1547,7 @@ ErrorHandlerRollback:
 
     Public Sub trgLocalFisico_KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
         Try
-            If KeyCode = 13 Then
+            If KeyCode = vbKeyReturn Then
 
                 mskcdLocalFisicoOrigem.Text = tabLocalFisico(trgLocalfisico.RowIndex).cdLocalFisicoOrigem
                 mskcdLocalFisicoOrigem.Description = tabLocalFisico(trgLocalfisico.RowIndex).dsLocalFisicoOrigem
