@@ -533,9 +533,9 @@ TrataErro:
         ' A result of 1 retries the failing statement with Resume, and 2 clears the form. Any
         ' other result leaves without clearing.
         Select Case supVerificaErro(Err)
-            Case 1
+            Case MSGError.Tratada
                 Resume
-            Case 2
+            Case MSGError.Desabilitada
                 supLimpaForm(Me.Form)
                 Exit Sub
             Case Else

@@ -519,9 +519,9 @@ QuadroSai:
 		Exit Sub
 QuadroErro:
 		Select Case supVerificaErro(Err)
-			Case 1
+			Case MSGError.Tratada
 				Resume
-			Case 2
+			Case MSGError.Desabilitada
 				supLimpaForm(Me.Form)
 			Case Else
 		End Select
@@ -725,9 +725,9 @@ QuadroErro:
         ' A supVerificaErro result of 1 retries the failing statement with Resume, and 2 clears
         ' the form. Any other value leaves the form as it is.
         Select Case supVerificaErro(Err)
-            Case 1
+            Case MSGError.Tratada
                 Resume
-            Case 2
+            Case MSGError.Desabilitada
                 supLimpaForm(Me.Form)
             Case Else
         End Select
@@ -974,9 +974,9 @@ QuadroErro:
         Resume
         Screen6.MousePointer = MousePointerConstants.vbDefault
         Select Case supVerificaErro(Err)
-            Case 1
+            Case MSGError.Tratada
                 Resume
-            Case 2
+            Case MSGError.Desabilitada
                 Exit Function
         End Select
 QuadroSai:
@@ -1385,9 +1385,9 @@ QuadroErro:
     Exit Function
     Screen6.MousePointer = MousePointerConstants.vbDefault
     Select Case supVerificaErro(Err)
-        Case 2
+        Case MSGError.Desabilitada
             Exit Function
-        Case 1
+        Case MSGError.Tratada
             Resume
     End Select
 ' Every failed step lands here and rolls back the shared transaction; Grava also calls supRollback

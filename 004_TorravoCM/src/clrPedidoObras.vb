@@ -542,8 +542,8 @@ TrataErroRecordSet:
         ' supVerificaErro returning 1 makes Resume retry the failing statement. Returning 2 clears
         ' the form. Any other value leaves without clearing.
         Select Case supVerificaErro(Err)
-            Case 1 : Resume
-            Case 2 : Call supLimpaForm(MyBase.Form) : Exit Sub
+            Case MSGError.Tratada : Resume
+            Case MSGError.Desabilitada : Call supLimpaForm(MyBase.Form) : Exit Sub
             Case Else : Exit Sub
         End Select
 TrataErro:
@@ -792,8 +792,8 @@ ProximoRegistro:
 ' form. Any other value leaves without clearing.
 TrataErroRecordSet:
         Select Case supVerificaErro(Err)
-            Case 1 : Resume
-            Case 2 : Call supLimpaForm(MyBase.Form) : Exit Sub
+            Case MSGError.Tratada : Resume
+            Case MSGError.Desabilitada : Call supLimpaForm(MyBase.Form) : Exit Sub
             Case Else : Exit Sub
         End Select
 

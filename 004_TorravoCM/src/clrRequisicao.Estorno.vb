@@ -526,9 +526,9 @@ ErroRecordSet:
         ' Any other result has no Case and falls through into ErroRollBack, which rolls back and
         ' clears the form.
         Select Case supVerificaErro(Err)
-            Case 1
+            Case MSGError.Tratada
                 Resume
-            Case 2
+            Case MSGError.Desabilitada
                 supRollback()
                 supLimpaForm(Me.Form)
                 Screen6.MousePointer = vbNormal

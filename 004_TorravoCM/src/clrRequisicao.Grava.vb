@@ -1598,10 +1598,10 @@ FECHA:
 Trata_Erro:
 
 		Select Case modSULIB.supVerificaErro(Err)
-			Case 1
+			Case MSGError.Tratada
 				Resume
 
-			Case 2
+			Case MSGError.Desabilitada
 
                 supRollback()
                 VB6Methods.DoEvents6()

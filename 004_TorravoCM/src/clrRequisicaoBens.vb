@@ -347,9 +347,9 @@ TrataErro:
         ' Result 1 re-runs the failing statement. Result 2 rolls back and clears the form. Any other
         ' result falls through to the message below.
         Select Case supVerificaErro(Err)
-            Case 1
+            Case MSGError.Tratada
                 Resume
-            Case 2
+            Case MSGError.Desabilitada
                 supRollback()
                 supLimpaForm(Me.Form)
                 Exit Sub

@@ -557,12 +557,12 @@ Trata_Erro:
         ' Result 1 uses Resume to run the failing statement again. Result 2 clears the form. Any
         ' other result leaves without a message.
         Select Case supVerificaErro(Err)
-            Case 2
+            Case MSGError.Desabilitada
                 DoEvents6()
                 supLimpaForm(Me.Form)
                 Exit Sub
 
-            Case 1
+            Case MSGError.Tratada
                 Resume
 
             Case Else

@@ -493,9 +493,9 @@ Trata_Erro:
 
         ' Result 1 retries the failing statement. Result 2 clears the form and leaves.
         Select Case supVerificaErro(Err)
-            Case 1
+            Case MSGError.Tratada
                 Resume
-            Case 2
+            Case MSGError.Desabilitada
                 VB6Methods.DoEvents6()
                 Call supLimpaForm(Me.Form)
                 Exit Sub

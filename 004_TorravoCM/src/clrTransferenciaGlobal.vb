@@ -759,9 +759,9 @@ PROC_EXIT:
 
 TRATA_ERRO:
         Select Case supVerificaErro(Err)
-            Case 1
+            Case MSGError.Tratada
                 Resume
-            Case 2
+            Case MSGError.Desabilitada
                 supLimpaForm(MyBase.Form)
                 Exit Sub
         End Select

@@ -859,9 +859,9 @@ L0:
         ' open transaction is rolled back, the database is closed and the function exits. Any
         ' other value reaches the Resume below and the statement is retried.
         Select Case supVerificaErro(Err)
-            Case 1 ' 1- Acao de Resume
+            Case MSGError.Tratada ' 1- Acao de Resume
                 Resume
-            Case 2 ' 2- Acao de Exit Function / Sub
+            Case MSGError.Desabilitada ' 2- Acao de Exit Function / Sub
                 If glbInTransacao Then
                     supRollback()
                 End If

@@ -441,9 +441,9 @@ TrataErro:
         Resume
         VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
         Select Case supVerificaErro(Err)
-            Case 1
+            Case MSGError.Tratada
                 Resume
-            Case 2
+            Case MSGError.Desabilitada
                 If Not funFechaBanco(-1, -1) Then Exit Function
         End Select
         Resume

@@ -395,9 +395,9 @@ L1:
         ' A result of 1 retries the failing statement and 2 leaves with 0. Any other result falls
         ' through into L2 and rolls back.
         Select Case supVerificaErro(Err)
-            Case 1
+            Case MSGError.Tratada
                 Resume
-            Case 2
+            Case MSGError.Desabilitada
                 Exit Function
         End Select
 
