@@ -43,7 +43,7 @@ Partial Public Class clrTransferencia
             glfMaterial.Inicializa(locMaterial(locIndice).cdMaterial, [AS].Comum.enuTpMaterial.Ambos)
             If glfMaterial.MaterialBloqueado(glbSQL) Then
                 supSMsgBox(glbSQL, vbExclamation)
-                VisualBasic6_Support.Screen6.MousePointer = 0
+                VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
                 Exit Sub
             End If
 
@@ -143,7 +143,7 @@ sbbButtonBar_Grava_Begin:
         ' From here on, errors go to Trata_Erro instead of the message handler at the end.
         On Error GoTo Trata_Erro
 
-        VisualBasic6_Support.Screen6.MousePointer = 11
+        VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbHourglass
 
         If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Grava") Then
             Exit Sub
@@ -481,7 +481,7 @@ sbbButtonBar_Grava_Begin:
 ' restored.
 sbbButtonBar_Grava_Fim:
 
-        VisualBasic6_Support.Screen6.MousePointer = 0
+        VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
         VB6Methods.DoEvents6()
 

@@ -56,7 +56,7 @@ Friend Class frmASToolTip
         Caption = parCaption
         Top = parTop
         Left = parLeft
-        Show(1, Nothing)
+        Show(vbModal, Nothing)
     End Sub
     Public Sub sugExibeToolTipTipoExecucao(ByVal parTop As Single, ByVal parLeft As Single)
         Controlador.sugExibeToolTipTipoExecucao(parTop, parLeft)
@@ -68,6 +68,6 @@ Friend Class frmASToolTip
         Caption = "Tipo de Execução"
         Top = parTop
         Left = parLeft
-        Show(1, Nothing)
+        Show(vbModal, Nothing)
     End Sub
 End Class
