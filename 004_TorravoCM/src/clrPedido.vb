@@ -1622,7 +1622,7 @@ TrataErroGeral:
                     ' blank when the órgão is 0. Row indexes locMaterial directly.
                     If Val(locMaterial(Row).cdLocalReduzido) <> 0 Then
                         If funUsuarioXOrgaoVerificaPermissao(locMaterial(Row).cdLocalReduzido, Year(mskdtEmissao.FormattedText)) Then
-                            Value = CStr(locMaterial(Row).cdLocalReduzido)
+                            Value = locMaterial(Row).cdLocalReduzido
                         Else
                             Value = "X"
                         End If
@@ -1632,9 +1632,9 @@ TrataErroGeral:
                 Case 3
                     Value = VB6Methods.Format6(locMaterial(Row).cdMaterial, "0", 0, 0)
                 Case 4
-                    Value = CStr(locMaterial(Row).nmMaterial)
+                    Value = locMaterial(Row).nmMaterial
                 Case 5
-                    Value = CStr(locMaterial(Row).NmUnidade)
+                    Value = locMaterial(Row).NmUnidade
                 Case 6
                     Value = VB6Methods.Format6(locMaterial(Row).qtdePedida, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.qtdeMaterialFormatado), 0, 0)
             End Select

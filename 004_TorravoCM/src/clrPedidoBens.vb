@@ -361,7 +361,7 @@ Public Class clrPedidoBens
                 Value = "Item pedido sem identificação do órgão"
             Else
                 If funUsuarioXOrgaoVerificaPermissao(locMaterial(Row).cdLocalReduzido, CStr(Year(CType(Me.mskdtEmissao.FormattedText, Date)))) Then
-                    Value = funRetornoDescricao(CStr(locMaterial(Row).cdLocalReduzido), "Localizacao", "cdLocalReduzido", "dsLocalizacao")
+                    Value = funRetornoDescricao(locMaterial(Row).cdLocalReduzido, "Localizacao", "cdLocalReduzido", "dsLocalizacao")
                 Else
                     Value = "Usuário sem permissão para acesso a informação do órgão."
                 End If
@@ -1549,18 +1549,18 @@ End Sub
         Try
             ' Row 0 holds no item, since locMaterial starts at 1.
             If Me.trgMaterial.RowIndex = 0 Then Exit Sub
-            Me.txtnrRequisicao.Text = CStr(locMaterial(Me.trgMaterial.RowIndex).nrDocumento)
+            Me.txtnrRequisicao.Text = locMaterial(Me.trgMaterial.RowIndex).nrDocumento
             Me.mskcdMaterial.Text = locMaterial(Me.trgMaterial.RowIndex).cdMaterial
             Me.mskcdMaterial.Description = locMaterial(Me.trgMaterial.RowIndex).nmMaterial
             Me.lblDsUnidade.Caption = locMaterial(Me.trgMaterial.RowIndex).NmUnidade
             Me.txtqtdePedida.Text = locMaterial(Me.trgMaterial.RowIndex).qtdePedida
-            Me.mskcdLocalReduzido.Text = CStr(locMaterial(Me.trgMaterial.RowIndex).cdLocalReduzido)
+            Me.mskcdLocalReduzido.Text = locMaterial(Me.trgMaterial.RowIndex).cdLocalReduzido
 
             ' Val is nonzero for a set órgão. The field is kept only when the user has permission,
             ' and mskcdLocalReduzido_Leave then revalidates it and fills its description.
             If Val(locMaterial(Me.trgMaterial.RowIndex).cdLocalReduzido) Then
                 If funUsuarioXOrgaoVerificaPermissao(CInt(locMaterial(Me.trgMaterial.RowIndex).cdLocalReduzido), CStr(Year(CType(Me.mskdtEmissao.FormattedText, Date)))) Then
-                    Me.mskcdLocalReduzido.Text = CStr(locMaterial(Me.trgMaterial.RowIndex).cdLocalReduzido)
+                    Me.mskcdLocalReduzido.Text = locMaterial(Me.trgMaterial.RowIndex).cdLocalReduzido
                     mskcdLocalReduzido_Leave()
                 Else
                     Me.mskcdLocalReduzido.Clear()
@@ -1592,7 +1592,7 @@ End Sub
                     ' blank when the órgão is 0. FetchToolTip gives the matching text.
                     If Val(locMaterial(Row).cdLocalReduzido) Then
                         If funUsuarioXOrgaoVerificaPermissao(CInt(locMaterial(Row).cdLocalReduzido), CStr(Year(CType(Me.mskdtEmissao.FormattedText, Date)))) Then
-                            Value = CStr(locMaterial(Row).cdLocalReduzido)
+                            Value = locMaterial(Row).cdLocalReduzido
                         Else
                             Value = "X"
                         End If
@@ -1620,7 +1620,7 @@ End Sub
     Public Sub trgMaterial_KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
         Try
             If KeyCode = vbKeyReturn Then
-                Me.txtnrRequisicao.Text = CStr(locMaterial(Me.trgMaterial.RowIndex).nrDocumento)
+                Me.txtnrRequisicao.Text = locMaterial(Me.trgMaterial.RowIndex).nrDocumento
                 Me.mskcdMaterial.Text = locMaterial(Me.trgMaterial.RowIndex).cdMaterial
                 Me.mskcdMaterial.Description = locMaterial(Me.trgMaterial.RowIndex).nmMaterial
                 Me.lblDsUnidade.Caption = locMaterial(Me.trgMaterial.RowIndex).NmUnidade

@@ -751,7 +751,7 @@ TrataErro:
                         ' dot as decimal separator for the SQL text.
                         glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VBLibrary.VB6Methods.Format6(CType(locMaterial(locIndice).qtdePedida, Decimal), glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Entrada), 0, 0))
                         glbSQL = glbSQL & ", " & 0
-                        glbSQL = glbSQL & ", " & CStr(locMaterial(locIndice).cdLocalReduzido)
+                        glbSQL = glbSQL & ", " & locMaterial(locIndice).cdLocalReduzido
                         glbSQL = glbSQL & ",  Null"
                         glbSQL = glbSQL & ")"
                         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.enuForwardOnly, glbPlataforma) Then
@@ -1434,7 +1434,7 @@ TrataErro:
             ' In the final rows, nmLote carries the order number, replacing the single space
             ' written in the first pass.
             locSQL = locSQL & ", " & Chr(34) & supDuplicaAspas("Gerado pelo Ped.Compras " & Me.txtnrPedido.Text & String.Format(" no {0}", "GARMETIX CM")) & Chr(34)
-            locSQL = locSQL & ", " & CStr(locMaterialPesquisa(locIndice).nrItem)
+            locSQL = locSQL & ", " & locMaterialPesquisa(locIndice).nrItem
             locSQL = locSQL & ", " & CInt(locMaterialPesquisa(locIndice).cdMaterial)
             locSQL = locSQL & ", " & Chr(34) & supDuplicaAspas(" ") & Chr(34)
             locSQL = locSQL & ", " & Chr(34) & supDuplicaAspas(" ") & Chr(34)

@@ -1253,7 +1253,7 @@ Partial Public Class clrRequisicao
 
                             If locMaterialVencimento(locContador).cdMaterial = CInt(locMaterial(locIndice).cdMaterial) Then
 
-                                If Not objMaterialVencimento.Inicializa(CShort(locMaterialVencimento(locContador).cdAlmoxarifado), CInt(locMaterialVencimento(locContador).cdMaterial), CStr(locMaterialVencimento(locContador).lote)) Then
+                                If Not objMaterialVencimento.Inicializa(CShort(locMaterialVencimento(locContador).cdAlmoxarifado), CInt(locMaterialVencimento(locContador).cdMaterial), locMaterialVencimento(locContador).lote) Then
                                     supRollback()
                                     GoTo ROLLBACK
                                 End If

@@ -820,7 +820,7 @@ Partial Public Module modCMMOVTO
 
                                         For inCont1 = (inOrdemLote + 1) To VB6ArrayMethods.UBound6(parTranMaterialLocalFisico, 1)
                                             If CInt(parTranMaterialLocalFisico(inCont1).cdMaterial) <> 0 Then
-                                                If CStr(parTranMaterialLocalFisico(inCont1).cdMaterial) = parTranMaterialLocalFisico(inOrdemLote).cdMaterial And CStr(parTranMaterialLocalFisico(inCont1).cdLocalFisicoOrigem) = parTranMaterialLocalFisico(inOrdemLote).cdLocalFisicoOrigem And CStr(parTranMaterialLocalFisico(inCont1).lote) = parTranMaterialLocalFisico(inOrdemLote).lote Then
+                                                If parTranMaterialLocalFisico(inCont1).cdMaterial = parTranMaterialLocalFisico(inOrdemLote).cdMaterial And parTranMaterialLocalFisico(inCont1).cdLocalFisicoOrigem = parTranMaterialLocalFisico(inOrdemLote).cdLocalFisicoOrigem And parTranMaterialLocalFisico(inCont1).lote = parTranMaterialLocalFisico(inOrdemLote).lote Then
                                                     decTrans = decTrans + CDec(parTranMaterialLocalFisico(inCont1).qtdeMaterial)
                                                     parTranMaterialLocalFisico(inCont1).cdLocalFisicoOrigem = "0"
                                                 End If
@@ -1364,7 +1364,7 @@ Partial Public Module modCMMOVTO
 
                                         For inCont1 = (inOrdemLote + 1) To VB6ArrayMethods.UBound6(parTranMaterialLocalFisico, 1)
                                             If CInt(parTranMaterialLocalFisico(inCont1).cdMaterial) <> 0 Then
-                                                If CStr(parTranMaterialLocalFisico(inCont1).cdMaterial) = parTranMaterialLocalFisico(inOrdemLote).cdMaterial And CStr(parTranMaterialLocalFisico(inCont1).cdLocalFisicoDestino) = parTranMaterialLocalFisico(inOrdemLote).cdLocalFisicoDestino And CStr(parTranMaterialLocalFisico(inCont1).lote) = parTranMaterialLocalFisico(inOrdemLote).lote Then
+                                                If parTranMaterialLocalFisico(inCont1).cdMaterial = parTranMaterialLocalFisico(inOrdemLote).cdMaterial And parTranMaterialLocalFisico(inCont1).cdLocalFisicoDestino = parTranMaterialLocalFisico(inOrdemLote).cdLocalFisicoDestino And parTranMaterialLocalFisico(inCont1).lote = parTranMaterialLocalFisico(inOrdemLote).lote Then
                                                     decTrans = decTrans + CDec(parTranMaterialLocalFisico(inCont1).qtdeMaterial)
                                                     parTranMaterialLocalFisico(inCont1).cdLocalFisicoDestino = "0"
                                                 End If

@@ -71,10 +71,10 @@ Partial Public Module modCMMOVTO
         glbSQL = glbSQL & " ," & CStr(pMovto.cdUsuario)
         glbSQL = glbSQL & " ," & CStr(pMovto.cdAlmoxarifado)
         glbSQL = glbSQL & " ," & pMovto.dtBloqueio
-        glbSQL = glbSQL & " ,""" & supDuplicaAspas(CStr(pMovto.dsMotivo)) & """"
+        glbSQL = glbSQL & " ,""" & supDuplicaAspas(pMovto.dsMotivo) & """"
         glbSQL = glbSQL & " ," & CStr(pMovto.nrLacamento)
-        glbSQL = glbSQL & " ,""" & supDuplicaAspas(CStr(pMovto.nrDocumento)) & """"
-        glbSQL = glbSQL & " ,""" & supDuplicaAspas(CStr(pMovto.nrSerie)) & """"
+        glbSQL = glbSQL & " ,""" & supDuplicaAspas(pMovto.nrDocumento) & """"
+        glbSQL = glbSQL & " ,""" & supDuplicaAspas(pMovto.nrSerie) & """"
         glbSQL = glbSQL & " ," & CStr(pMovto.cdOperacao)
         glbSQL = glbSQL & " ," & CStr(pMovto.cdMaterial)
         glbSQL = glbSQL & " ," & pMovto.dtMovtoRet
@@ -245,7 +245,7 @@ Trata_Erro:
                 ' and material. Its nrLancamento is passed to the balance checks at the
                 ' destination warehouse.
                 glbSQL = glbSQL & "   and cdOperacao = 6"
-                glbSQL = glbSQL & "   and cdMaterial = " & CStr(parMaterial(inConta).cdMaterial)
+                glbSQL = glbSQL & "   and cdMaterial = " & parMaterial(inConta).cdMaterial
 
                 If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, ADO_OptimisticReadOnly, glbPlataforma, rsVerifica) = 0 Then
                     VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
@@ -286,7 +286,7 @@ Trata_Erro:
                 glbSQL = glbSQL & "   and cdAlmoxarifadoDestino = " & CStr(parcdAlmoxarifadoDestino)
                 glbSQL = glbSQL & "   and nrDocumento = """ & supDuplicaAspas(parNrDocumento) & """"
                 glbSQL = glbSQL & "   and cdOperacao = 6"
-                glbSQL = glbSQL & "   and cdMaterial = " & CStr(parTranLocalFisico(inConta).cdMaterial)
+                glbSQL = glbSQL & "   and cdMaterial = " & parTranLocalFisico(inConta).cdMaterial
 
                 If supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, ADO_OptimisticReadOnly, glbPlataforma, rsVerifica) = 0 Then
                     VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault

@@ -570,7 +570,7 @@ Partial Module modCPLIBINT
                         glbSQL = glbSQL & locNrMovimentoDisponivel & ", "
                         ' Jet date literal in month/day/year order, which does not depend on the
                         ' regional date format.
-                        glbSQL = glbSQL & "#" & (Format6(CDate(parDataMovimento), "mm/dd/yyyy", 0, 0)) & "#"
+                        glbSQL = glbSQL & "#" & (Format6(parDataMovimento, "mm/dd/yyyy", 0, 0)) & "#"
                         glbSQL = glbSQL & ", 0 "
                         glbSQL = glbSQL & ", 0 "
                         glbSQL = glbSQL & ", 0 "
@@ -748,7 +748,7 @@ Partial Module modCPLIBINT
                         glbSQL = glbSQL & "Values ("
                         glbSQL = glbSQL & parTipoMovimento
                         glbSQL = glbSQL & ", " & locNrMovimentoDisponivel
-                        glbSQL = glbSQL & ", " & "#" & (Format6(CDate(parDataMovimento), "mm/dd/yyyy", 0, 0)) & "#"
+                        glbSQL = glbSQL & ", " & "#" & (Format6(parDataMovimento, "mm/dd/yyyy", 0, 0)) & "#"
                         glbSQL = glbSQL & ", 0 "
                         glbSQL = glbSQL & ", 0 "
                         glbSQL = glbSQL & ", 0 "
