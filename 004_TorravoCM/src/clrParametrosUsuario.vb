@@ -142,7 +142,7 @@ Public Class clrParametrosUsuario
     End Sub
 
     Public Sub mskcdLocalReduzido_Leave()
-        Dim strDummy As String
+        Dim strLocalizacao As String
 
         Try
             If supValidaCampo(mskcdLocalReduzido) = False Then
@@ -157,8 +157,8 @@ Public Class clrParametrosUsuario
             ' The first character of the returned text is a flag and the rest is the description,
             ' so Mid(..., 2) drops the flag. A flag of "S" marks a synthetic department, which is
             ' refused below.
-            strDummy = funProcuraLocalizacao_CM(CInt(mskcdLocalReduzido.Text), 0, "TODOS")
-            mskcdLocalReduzido.Description = Mid(strDummy, 2)
+            strLocalizacao = funProcuraLocalizacao_CM(CInt(mskcdLocalReduzido.Text), 0, "TODOS")
+            mskcdLocalReduzido.Description = Mid(strLocalizacao, 2)
 
             If mskcdLocalReduzido.Description = "" Then
                 supSMsgBox("Órgão Requisitante não cadastrado.", vbExclamation)
@@ -168,7 +168,7 @@ Public Class clrParametrosUsuario
 
             '14/12/2009
             ' Se for um local sintético, não pode deixar o almoxarifado trabalhar;
-            If Microsoft.VisualBasic.Left(strDummy, 1) = "S" Then
+            If Microsoft.VisualBasic.Left(strLocalizacao, 1) = "S" Then
                 supSMsgBox("Não é possível utilizar Órgão Requisitante sintético.", vbExclamation)
                 supVoltaCampo(mskcdLocalReduzido)
                 Exit Sub

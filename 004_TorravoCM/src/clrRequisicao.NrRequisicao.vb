@@ -8,7 +8,7 @@ Partial Public Class clrRequisicao
     Inherits SULibrary.SUControlador
 
     Public Sub txtnrRequisicao_Leave()
-        Dim locIndex As Short
+        Dim locInAplic As Short
         Dim snpRecibo As DAORecordset
 
         Try
@@ -151,10 +151,10 @@ ConsisteRequisicao:
 
                     mskdtEmissao.Text = SnpRequisicao.Item("dtRequisicao").Value
 
-                    ' locIndex is not set anywhere else in this method, so the receipt filter
+                    ' locInAplic is not set anywhere else in this method, so the receipt filter
                     ' below depends on what this call leaves in it. locEntrega decides the
                     ' read-only case further down.
-                    If Not funRequisicaoEntregue(mskcdAlmoxarifado.Text, txtnrRequisicao.Text, locIndex, locEntrega) Then
+                    If Not funRequisicaoEntregue(mskcdAlmoxarifado.Text, txtnrRequisicao.Text, locInAplic, locEntrega) Then
                         supVoltaCampo(txtnrRequisicao) : Exit Sub
                     End If
 
@@ -186,9 +186,9 @@ ConsisteRequisicao:
 
                     glbSQL = glbSQL & " AND nrDocumento = """ & Replace(txtnrRequisicao.Text, """", """""") & """"
 
-                    ' A false locIndex limits the items to movements whose receipt is a single
+                    ' A false locInAplic limits the items to movements whose receipt is a single
                     ' blank.
-                    If Not locIndex Then
+                    If Not locInAplic Then
                         glbSQL = glbSQL & " AND nrRecibo = ' '"
                     End If
 

@@ -15,7 +15,7 @@ Partial Public Class clrRequisicao
 #Region "FUNCOES LOCAIS"
 
     Private Function funRequisicaoEntregue(ByVal parcdAlmoxarifado As Integer, _
-                                   ByVal txtnrRequisicao As String, _
+                                   ByVal parnrRequisicao As String, _
                                    Optional ByRef parInAplic As Short = 0, _
                                    Optional ByRef parlocEntrega As Short = 0) _
                                    As Boolean
@@ -29,7 +29,7 @@ Partial Public Class clrRequisicao
             funRequisicaoEntregue = False
 
             'SELECIONA A QUANTIDADE ENTREGUE DA REQUISICAO
-            strSQL = "SELECT qtdeFornecida FROM Movimento WHERE cdAlmoxarifado = " & CLng(Me.mskcdAlmoxarifado.Text) & " AND (cdOperacao = 1 or cdOperacao = 2)" & " AND nrDocumento = """ & Replace(txtnrRequisicao, """", """""") & """"
+            strSQL = "SELECT qtdeFornecida FROM Movimento WHERE cdAlmoxarifado = " & CLng(Me.mskcdAlmoxarifado.Text) & " AND (cdOperacao = 1 or cdOperacao = 2)" & " AND nrDocumento = """ & Replace(parnrRequisicao, """", """""") & """"
 
             ' On failure the ByRef flags keep the caller's values, since they are reset only
             ' below.

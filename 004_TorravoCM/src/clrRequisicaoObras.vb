@@ -1136,7 +1136,7 @@ Delete:
     ''' one.
     ''' </summary>
     Public Sub txtnrRequisicao_Leave()
-        Dim Sp As Boolean
+        Dim locTemPedido As Boolean
         Try
             If Not supValidaCampo(txtnrRequisicao) Then Exit Sub
 
@@ -1197,11 +1197,11 @@ Delete:
                     ' printed.
                     If Not snpxRef.EOF Then
                         supSMsgBox("Existe pedido de compra para esta requisição. A alteração ou exclusão não são permitidas.", vbExclamation)
-                        Sp = -1
+                        locTemPedido = -1
                     End If
                     snpxRef.Close()
 
-                    If Sp = False Then
+                    If locTemPedido = False Then
                         If supFMsgBox("Requisição já cadastrada. Deseja Alterar?", vbYesNo + vbQuestion, 0) <> vbYes Then
                             SnpRequisicao.Close()
                             supLimpaForm(Form)
@@ -1348,7 +1348,7 @@ ItemRequisicao:
                 Exit Sub
             End If
 
-            If Sp = True Then
+            If locTemPedido = True Then
                 sbbButtonBar.Buttons.Item("Grava").Enabled = False
                 sbbButtonBar.Buttons.Item("Exclui").Enabled = False
             End If

@@ -14,8 +14,8 @@ Partial Module modCPLIBINT
     Public Function funSaldoPagoLiquidacao(ByVal parCdUG As Int16, ByVal parDtAnoEmissao As Short, ByVal parnrEmpenho As String, ByVal parInMovimentoRestos As Short, ByVal parSequenciaLiquidacao As Int32, ByVal parTabela As Int16) As Decimal
         Dim rsSql As DAORecordset
         Dim rsEstorno As DAORecordset
-        Dim rsTmp As DAORecordset
-        Dim rsTmp1 As DAORecordset
+        Dim rsHistorico455 As DAORecordset
+        Dim rsHistorico512 As DAORecordset
         Dim vlTotal As Decimal
 
         ' If any query fails, the function returns 0, not a partial sum, because vlTotal is only
@@ -114,11 +114,11 @@ Partial Module modCPLIBINT
                 Exit Function
             End If
 
-            rsTmp = glbSnapShot.Clone
+            rsHistorico455 = glbSnapShot.Clone
             glbSnapShot.Close()
 
-            Do While Not rsTmp.EOF
-                vlTotal = vlTotal + rsTmp("VlMovimento").Value
+            Do While Not rsHistorico455.EOF
+                vlTotal = vlTotal + rsHistorico455("VlMovimento").Value
 
                 glbSQL = "SELECT SUM(vlMovimento) as SomaEstorno"
                 If parTabela = 1 Then
@@ -131,12 +131,12 @@ Partial Module modCPLIBINT
                 glbSQL = glbSQL & " AND nrEmpenho =  '" & Replace(parnrEmpenho, "'", "''") & "'"
                 glbSQL = glbSQL & " AND nrSequenciaSubempenho = 0"
                 glbSQL = glbSQL & " AND idEmpenho = " & 1
-                glbSQL = glbSQL & " AND nrSequenciaSistema = " & rsTmp("nrSequencia").Value
+                glbSQL = glbSQL & " AND nrSequenciaSistema = " & rsHistorico455("nrSequencia").Value
                 glbSQL = glbSQL & " AND cdUnidadeGestora = " & parCdUG
                 glbSQL = glbSQL & " AND cdHistoricoSistema = 456"
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabaseMvto, glbDatabaseMvtoODBC, TYPE_SNAPSHOT, glbPlataforma) Then
-                    rsTmp.Close()
+                    rsHistorico455.Close()
                     rsSql.Close()
                     Exit Function
                 End If
@@ -152,9 +152,9 @@ Partial Module modCPLIBINT
 
                 rsEstorno.Close()
 
-                rsTmp.MoveNext()
+                rsHistorico455.MoveNext()
             Loop
-            rsTmp.Close()
+            rsHistorico455.Close()
 
             glbSQL = "SELECT nrSequencia, vlMovimento"
             If parTabela = 1 Then
@@ -178,11 +178,11 @@ Partial Module modCPLIBINT
                 Exit Function
             End If
 
-            rsTmp1 = glbSnapShot.Clone
+            rsHistorico512 = glbSnapShot.Clone
             glbSnapShot.Close()
 
-            Do While Not rsTmp1.EOF
-                vlTotal = vlTotal - rsTmp1("VlMovimento").Value
+            Do While Not rsHistorico512.EOF
+                vlTotal = vlTotal - rsHistorico512("VlMovimento").Value
 
                 glbSQL = "SELECT SUM(vlMovimento) as SomaEstorno"
                 If parTabela = 1 Then
@@ -195,12 +195,12 @@ Partial Module modCPLIBINT
                 glbSQL = glbSQL & " AND nrEmpenho =  '" & Replace(parnrEmpenho, "'", "''") & "'"
                 glbSQL = glbSQL & " AND nrSequenciaSubempenho = 0"
                 glbSQL = glbSQL & " AND idEmpenho = " & 1
-                glbSQL = glbSQL & " AND nrSequenciaSistema = " & rsTmp1("nrSequencia").Value
+                glbSQL = glbSQL & " AND nrSequenciaSistema = " & rsHistorico512("nrSequencia").Value
                 glbSQL = glbSQL & " AND cdUnidadeGestora = " & parCdUG
                 glbSQL = glbSQL & " AND cdHistoricoSistema = 513"
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabaseMvto, glbDatabaseMvtoODBC, TYPE_SNAPSHOT, glbPlataforma) Then
-                    rsTmp1.Close()
+                    rsHistorico512.Close()
                     rsSql.Close()
                     Exit Function
                 End If
@@ -218,9 +218,9 @@ Partial Module modCPLIBINT
 
                 rsEstorno.Close()
 
-                rsTmp1.MoveNext()
+                rsHistorico512.MoveNext()
             Loop
-            rsTmp1.Close()
+            rsHistorico512.Close()
 
             rsSql.MoveNext()
         Loop
