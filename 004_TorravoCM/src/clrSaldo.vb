@@ -748,7 +748,7 @@ Public Class clrSaldo
                 snpSaldoMensal.Close()
                 snpMovimentoVencimento.Close()
                 snpSaldoLocalFisicoMensal.Close()
-                On Error GoTo L8
+                On Error GoTo TrataErro
                 glbSQL = "SELECT nrLancamento FROM Movimento WHERE cdAlmoxarifado = " & mskcdAlmoxarifado.Text
                 glbSQL = glbSQL & " AND cdMaterial = " & mskcdMaterial.Text
                 glbSQL = glbSQL & " AND cdOperacao <> 0"
@@ -817,15 +817,15 @@ Public Class clrSaldo
                             DoEvents6()
                             supRollback()
                             supSMsgBox(glfEngrenagemCM.MsgRetorno, vbExclamation)
-                            GoTo L6
+                            GoTo Fim
                         End If
                     End If
                 End If
                 If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Estorna") Then
                     supRollback()
-                    GoTo L6
+                    GoTo Fim
                 End If
-                On Error GoTo L7
+                On Error GoTo VerificaErro
                 supBeginTrans()
                 If Not supBloqueiaTabela(glbDataBaseODBC, "CTRLMULTIUSUARIO" & mskcdAlmoxarifado.Text, glbPlataforma) Then
                     supRollback()
@@ -837,12 +837,12 @@ Public Class clrSaldo
                 glbSQL = glbSQL & " AND cdMaterial = " & mskcdMaterial.Text
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpView, glbPlataforma) Then
                     supRollback()
-                    GoTo L6
+                    GoTo Fim
                 End If
 
                 If Not supLogAtualizacao(My.Forms.mdiPrincipal.mnuImplantaSaldo, "EXC MOVIMENTO IMPLANTAÇÃO DE SALDO-cdAlmoxarifado:" & mskcdAlmoxarifado.Text & ";cdMaterial:" & snpMovimento("cdMaterial").Value & ";QtdeOperacao:" & snpMovimento("qtdeEntrada").Value & ";dtMovimento:" & snpMovimento("dtMovimento").Value & ";nrLancamento:" & snpMovimento("nrLancamento").Value & ";nrVersao:" & clsVersaoSistema.CompletaFormatada & ";Integrado-CP:" & If(locIntegradoCP, "SIM", "NAO")) Then
                     supRollback()
-                    GoTo L6
+                    GoTo Fim
                 End If
 
                 glbSQL = "DELETE FROM Movimento WHERE "
@@ -851,7 +851,7 @@ Public Class clrSaldo
                 glbSQL = glbSQL & " AND cdMaterial = " & mskcdMaterial.Text
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpView, glbPlataforma) Then
                     supRollback()
-                    GoTo L6
+                    GoTo Fim
                 End If
 
                 glbSQL = "DELETE FROM MovimentoLocalFisico WHERE "
@@ -859,7 +859,7 @@ Public Class clrSaldo
                 glbSQL = glbSQL & " AND cdMaterial = " & mskcdMaterial.Text
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpView, glbPlataforma) Then
                     supRollback()
-                    GoTo L6
+                    GoTo Fim
                 End If
 
                 glbSQL = "DELETE FROM SaldoLocalFisico WHERE "
@@ -867,7 +867,7 @@ Public Class clrSaldo
                 glbSQL = glbSQL & " AND cdMaterial = " & mskcdMaterial.Text
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpView, glbPlataforma) Then
                     supRollback()
-                    GoTo L6
+                    GoTo Fim
                 End If
 
                 locMesAno = Mid(DateAdd6("m", -1, mskdtMovimento.FormattedText), 4, 2)
@@ -878,20 +878,20 @@ Public Class clrSaldo
                 glbSQL = glbSQL & " AND cdMaterial = " & mskcdMaterial.Text
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpView, glbPlataforma) Then
                     supRollback()
-                    GoTo L6
+                    GoTo Fim
                 End If
 
                 glbSQL = "DELETE FROM SaldoMensal WHERE cdAlmoxarifado = " & mskcdAlmoxarifado.Text
                 glbSQL = glbSQL & " AND cdMaterial = " & mskcdMaterial.Text
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpView, glbPlataforma) Then
                     supRollback()
-                    GoTo L6
+                    GoTo Fim
                 End If
 
                 glbSQL = "SELECT sldQuantidade, vlCustoMedio FROM Saldo WHERE cdMaterial = " & mskcdMaterial.Text
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpForwardSomenteLeitura, glbPlataforma, snpAux) Then
                     supRollback()
-                    GoTo L6
+                    GoTo Fim
                 End If
 
                 While Not snpAux.EOF
@@ -912,7 +912,7 @@ Public Class clrSaldo
                 glbSQL = glbSQL & "cdMaterial = " & mskcdMaterial.Text
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpView, glbPlataforma) Then
                     supRollback()
-                    GoTo L6
+                    GoTo Fim
                 End If
 
                 glbSQL = "SELECT nrLote, dtValidade, sldQuantidade FROM MovimentoVencimento "
@@ -921,18 +921,18 @@ Public Class clrSaldo
                 glbSQL = glbSQL & " AND nrLancamento = " & locnrLancamento
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpForwardSomenteLeitura, glbPlataforma, snpMovimentoVencimento) Then
                     supRollback()
-                    GoTo L6
+                    GoTo Fim
                 End If
 
                 'Exclusão de todas as tabelas relacionadas
                 While Not snpMovimentoVencimento.EOF
                     If Not objMaterialVencimento.Inicializa(CShort(mskcdAlmoxarifado.Text), mskcdMaterial.Text, snpMovimentoVencimento("nrLote").Value) Then
                         supRollback()
-                        GoTo L6
+                        GoTo Fim
                     End If
                     If Not objMaterialVencimento.Exclui() Then
                         supRollback()
-                        GoTo L6
+                        GoTo Fim
                     End If
                     snpMovimentoVencimento.MoveNext()
                 End While
@@ -944,13 +944,13 @@ Public Class clrSaldo
                 glbSQL = glbSQL & " AND nrLancamento = " & locnrLancamento
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpView, glbPlataforma) Then
                     supRollback()
-                    GoTo L6
+                    GoTo Fim
                 End If
 
                 'Exclui movimentoLoteLocal
                 If Not funExcluiMovimentoLoteLocal(mskcdAlmoxarifado.Text, mskcdMaterial.Text, CInt(locnrLancamento)) Then
                     supRollback()
-                    GoTo L6
+                    GoTo Fim
                 End If
 
                 'Grava tabela de estorno de movimento
@@ -1033,7 +1033,7 @@ Public Class clrSaldo
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpView, glbPlataforma) Then
                     supRollback()
-                    GoTo L6
+                    GoTo Fim
                 End If
 
                 If locIntegradoCP Then
@@ -1100,19 +1100,19 @@ Public Class clrSaldo
                         supRollback()
                         glfEngrenagemCM.Desconectar()
                         supSMsgBox(glfEngrenagemCM.MsgRetorno, vbExclamation)
-                        GoTo L6
+                        GoTo Fim
                     End If
                     glfEngrenagemCM.Desconectar()
                 End If
 
         End Select
         supCommitTrans()
-L6:
+Fim:
         VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
         DoEvents6()
         sbbButtonBar_Limpa()
         Exit Sub
-L7:
+VerificaErro:
         Select Case supVerificaErro(Err)
             Case MSGError.Tratada
                 Resume
@@ -1126,7 +1126,7 @@ L7:
                 supLimpaForm(Me.Form)
                 Exit Sub
         End Select
-L8:
+TrataErro:
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 

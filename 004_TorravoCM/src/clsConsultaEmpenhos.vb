@@ -14,7 +14,7 @@ Partial Friend Class clsConsultaEmpenhos
     ''' matches or an error is shown.
     ''' </summary>
     Private Function funRetornaCaminhoCPODBCPorAno(ByVal parDtAno As Short) As String
-        On Error GoTo L0
+        On Error GoTo TrataErro
 
         funRetornaCaminhoCPODBCPorAno = ""
         Dim locIteLista As Short
@@ -36,7 +36,7 @@ Partial Friend Class clsConsultaEmpenhos
         Next
 
         Exit Function
-L0:
+TrataErro:
         SULibrary.modSULIB.supSMsgBox(SULibrary.modSULIB.supRetornaErroTraduzido(Err, True), vbCritical + vbOKOnly)
         Exit Function
         Resume

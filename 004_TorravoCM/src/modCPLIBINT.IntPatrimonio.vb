@@ -10,8 +10,8 @@ Partial Module modCPLIBINT
     ''' success, because True converts to -1 as a Short.
     ''' </summary>
     Function funIntPatrimonioGartaTor(pardtMovimento As Date, parIdMovimento As Short, parcdEvento As Integer, ByRef parVlMovimento As Decimal) As Short
-        ' Errors in the setup reads go to L1. The handler changes at 103 and again at 149.
-        On Error GoTo L1
+        ' Errors in the setup reads go to TrataErro, and from the event code on to VerificaErro.
+        On Error GoTo TrataErro
 
         funIntPatrimonioGartaTor = False
 
@@ -160,11 +160,11 @@ Partial Module modCPLIBINT
 
         rdsParametros.Close()
 
-        On Error GoTo L0
+        On Error GoTo VerificaErro
         ' The event code is read as text: characters 1–2 give the event group and characters 4–6
         ' the event within it, and character 3 is skipped. For 120345 the group is 12 and the
         ' event is 345. A code with fewer than four digits leaves an empty string here, and
-        ' converting it to Short raises an error that goes to L0.
+        ' converting it to Short raises an error that goes to VerificaErro.
         intEvento = Mid(Trim(VB6Methods.Str6(parcdEvento)), 1, 2)
         intEventoCancelamento = 0
         intAtualizaCP = Mid(Trim(VB6Methods.Str6(parcdEvento)), 4, 3)
@@ -852,7 +852,7 @@ Partial Module modCPLIBINT
 
         Return True
 
-L0:
+VerificaErro:
         Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
         ' supVerificaErro decides the action, and 1 retries the statement that failed. For 2 any
@@ -870,7 +870,7 @@ L0:
         End Select
 
         Resume
-L1:
+TrataErro:
         ' Errors before the ledger database is opened only show the translated message, and the
         ' return value stays 0.
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbInformation)

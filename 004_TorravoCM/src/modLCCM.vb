@@ -17,7 +17,7 @@ Module modLCCM
                                              Optional parTipoNota As String = "OUTROS", Optional parAnoAutorizacao As Short = 0, _
                                              Optional codigoUnidadeGestoraNotaCompra As Short = -1) As String
 
-        On Error GoTo L2
+        On Error GoTo TrataErro
 
         If parTipoNota = "CONSUMOPORUG" Then
             'opcao que considera quando a nota se refere a uma UG intermediador ou almoxarifado de centralizado
@@ -219,7 +219,7 @@ Module modLCCM
             End If
         End If
         Exit Function
-L2:
+TrataErro:
         Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical + vbOKOnly)
         Exit Function
         Resume
@@ -235,7 +235,7 @@ L2:
         Dim rs As DAORecordset
         Dim parQuantidadeAjuste As Decimal
 
-        On Error GoTo L3
+        On Error GoTo TrataErro
 
         funIntLicitacaoExcluiNota = 0
         If Not glbinIntegradoLC Then
@@ -243,7 +243,7 @@ L2:
             Exit Function
         End If
 
-        On Error GoTo L1
+        On Error GoTo VerificaErro
 
         ' With an order number, rows are reached through Pedido by process, and the supplier is
         ' not part of that filter. Without one, the authorization year, number and supplier select
@@ -284,7 +284,7 @@ L2:
         If Not supCreateRecordset(glbSQL, 0, _
                               glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, rs) Then
             funIntLicitacaoExcluiNota = 0
-            GoTo L2
+            GoTo Desfaz
         End If
 
         parQuantidadeAjuste = parqtdeMaterial
@@ -322,7 +322,7 @@ L2:
                     If Not supCreateRecordset(glbSQL, 0, _
                                           glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then
                         rs.Close()
-                        GoTo L2
+                        GoTo Desfaz
                     End If
                 Else
                     ' This is what stays received after taking the remainder off this row.
@@ -350,7 +350,7 @@ L2:
                         If Not supCreateRecordset(glbSQL, 0, _
                                               glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then
                             rs.Close()
-                            GoTo L2
+                            GoTo Desfaz
                         End If
 
                     Else
@@ -376,7 +376,7 @@ L2:
                         If Not supCreateRecordset(glbSQL, 0, _
                                               glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then
                             rs.Close()
-                            GoTo L2
+                            GoTo Desfaz
                         End If
                     End If
                 End If
@@ -390,10 +390,10 @@ L2:
 
         Exit Function
 
-L1:
+VerificaErro:
         Screen6.MousePointer = MousePointerConstants.vbDefault
         ' A result of 1 retries the failing statement and 2 leaves with 0. Any other result falls
-        ' through into L2 and rolls back.
+        ' through into Desfaz and rolls back.
         Select Case supVerificaErro(Err)
             Case MSGError.Tratada
                 Resume
@@ -401,13 +401,13 @@ L1:
                 Exit Function
         End Select
 
-L2:
+Desfaz:
         ' Errors from the rollback itself are ignored, so the function still leaves with 0.
         On Error Resume Next
         supRollback()
         Exit Function
 
-L3:
+TrataErro:
         Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical + vbOKOnly)
         Exit Function
         Resume
@@ -423,7 +423,7 @@ L3:
         Dim rs As DAORecordset
         Dim parAjusteQuantidade As Decimal
 
-        On Error GoTo L4
+        On Error GoTo TrataErro
 
         funIntLicitacaoNota = 0
         If Not (glbinIntegradoLC) Then
@@ -431,7 +431,7 @@ L3:
             Exit Function
         End If
 
-        On Error GoTo L0
+        On Error GoTo TrataErroLC
 
         If VB6Methods.Len6(parnrPedido) > 0 Then
             glbSQL = "SELECT DISTINCT qtdePedida, qtdeRecebida, IntegraInstrumentoPedido.nrProcesso, "
@@ -470,7 +470,7 @@ L3:
 
         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, rs) Then
             funIntLicitacaoNota = 0
-            GoTo L3
+            GoTo Desfaz
         End If
 
         ' The note quantity is spread over the matching rows in the order the recordset returns
@@ -502,7 +502,7 @@ L3:
                         glbSQL = glbSQL & " AND cdMaterial = " & rs("cdMaterial").Value
                         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then
                             rs.Close()
-                            GoTo L3
+                            GoTo Desfaz
                         End If
                         ' The remainder is reduced by the amount added to this row. Example:
                         ' remainder 10 on a row ordered 6 and received 2 gives a row of 6 and a
@@ -526,7 +526,7 @@ L3:
                         glbSQL = glbSQL & " AND cdMaterial = " & rs("cdMaterial").Value
                         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then
                             rs.Close()
-                            GoTo L3
+                            GoTo Desfaz
                         End If
                         parAjusteQuantidade = 0
                     End If
@@ -539,17 +539,17 @@ L3:
         rs.Close()
         funIntLicitacaoNota = -1
         Exit Function
-L0:
+TrataErroLC:
         Call supSMsgBox("Ocorreu o seguinte erro ao tentar gravar no Licitações e Contratos." & Chr(13) & "Erro " & Err.Number & "-" & supRetornaErroTraduzido(Err, False), vbCritical + vbOKOnly)
         Exit Function
         Resume
 
-L3:
+Desfaz:
         On Error Resume Next
         supRollback()
         Exit Function
 
-L4:
+TrataErro:
         Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical + vbOKOnly)
         Exit Function
 
@@ -910,13 +910,13 @@ L4:
 
             If Not supCreateRecordset(sql, 0, _
                                   glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, rs) Then
-                GoTo L0
+                GoTo Fim
             End If
 
             If rs.EOF Then
                 supSMsgBox(String.Format("Produto não autorizado para este fornecedor pelo Setor de Compras - {0}.", "GARMETIX LC"), vbOKOnly + vbExclamation)
                 rs.Close()
-                GoTo L0
+                GoTo Fim
             Else
 
                 ' parqtdeMaterial is added back to the pending quantity before parQtdeReceber is
@@ -928,7 +928,7 @@ L4:
                                      VB6Methods.Format6((rs("TotalPedido").Value - rs("TotalRecebido").Value) + parqtdeMaterial, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Exibicao), 0, 0) & "."
                     supSMsgBox(sql, vbOKOnly + vbExclamation)
                     rs.Close()
-                    GoTo L0
+                    GoTo Fim
                 End If
 
 
@@ -943,7 +943,7 @@ L4:
                             If parProduto(i).vlPrecoUnitario < rs("vlItem").Value Then
                                 supSMsgBox(String.Format("Valor do Produto não confere com o autorizado pelo Setor de Compras - {0}.", "GARMETIX LC") & vbCr & "O Valor autorizado é de " & VB6Methods.Format6(rs("vlItem").Value, "0.00##", 0, 0), vbOKOnly + vbExclamation)
                                 rs.Close()
-                                GoTo L0
+                                GoTo Fim
                             End If
                         Else
                             If parProduto(i).vlPrecoUnitario < rs("vlUnitario").Value Then
@@ -951,7 +951,7 @@ L4:
 
 
                                 rs.Close()
-                                GoTo L0
+                                GoTo Fim
                             End If
                         End If
                     End If
@@ -968,7 +968,7 @@ L4:
             funNotaValidaQuantidadePrecoLCCM = False
         End Try
 ' Every rejection jumps here, leaving the result False.
-L0:
+Fim:
     End Function
 
     ''' <summary>
@@ -1122,7 +1122,7 @@ L0:
     ''' </summary>
     Public Function funRetornaDataInstrumentoContratual(pardtAnoInstrumentoContratual As Short, parnrInstrumentoContratual As Integer, parTpInstrumentoContratual As Short, parcdUnidadeGestora As Short, parcdFornecedor As Integer) As String
 
-        On Error GoTo L0
+        On Error GoTo TrataErro
         Dim rs As DAORecordset
         Dim sql As String
 
@@ -1152,7 +1152,7 @@ L0:
 
         End If
 
-L0:
+TrataErro:
         Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical + vbOKOnly)
 
         Exit Function
