@@ -433,7 +433,6 @@ Public Class clrSaldo
     End Sub
 
     Private Function ValidaCdMaterial() As Boolean
-        Dim varMsgBox As Short
         Dim strComandoSQL As New System.Text.StringBuilder
 
         ValidaCdMaterial = False
@@ -518,8 +517,7 @@ Public Class clrSaldo
             If Not supCreateRecordset(strComandoSQL.ToString, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.snpForwardSomenteLeitura, glbPlataforma, snpMovimento) Then Exit Function
 
             If Not snpMovimento.EOF Then
-                varMsgBox = supFMsgBox("Já foi feita a implantação de saldo para este material. " & Chr(13) & "Deseja Estornar?", vbQuestion + vbYesNo, 0)
-                If varMsgBox <> vbYes Then
+                If supFMsgBox("Já foi feita a implantação de saldo para este material. " & Chr(13) & "Deseja Estornar?", vbQuestion + vbYesNo, 0) <> vbYes Then
                     supLimpaForm(Me.Form)
                     Exit Function
                 End If

@@ -302,11 +302,9 @@ Partial Friend Class frmNota
                 picAutorizacao.BackColor = SystemColors.Control
             End If
         Catch ex As Exception
-            Dim mensagem As String
             ' In a Visual Basic Catch block the Err object holds the caught exception. That is why
             ' Err, not ex, is passed here.
-            mensagem = supRetornaErroTraduzido(Err, True)
-            supSMsgBox(mensagem, vbCritical)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             Exit Sub
         End Try
 
