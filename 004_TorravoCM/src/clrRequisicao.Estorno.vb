@@ -244,12 +244,12 @@ Partial Public Class clrRequisicao
 
             If glfIntegradoCP And (Not glbinRequisicaoPendente Or chkEntregaImediata.Value = vbChecked) Then
 
-                Dim xAnoTmpContabil As Integer
+                Dim xNrLancamentoCP As Integer
                 Dim xValorTmpContabil As Decimal
                 ' A null accounting number is sent as 0. A nonzero result picks the plain reversal
                 ' history, and in the current-year case it is passed on to InsereLancamento. Zero
                 ' picks the inventory-adjustment history.
-                xAnoTmpContabil = glfEngrenagemCM.funProcuraNrLancamentoCP(CInt(If(IsNull(snpMovimento("nrLancamentoContabil")), 0, _
+                xNrLancamentoCP = glfEngrenagemCM.funProcuraNrLancamentoCP(CInt(If(IsNull(snpMovimento("nrLancamentoContabil")), 0, _
                                                                            snpMovimento("nrLancamentoContabil").Value)))
                 ' The cost used is vlCustoMedioContabilizado if nonzero, else vlCustoMedio if
                 ' nonzero, else vlCustoItem. The entry amount is that cost times qtdeRequisitada
@@ -261,7 +261,7 @@ Partial Public Class clrRequisicao
                     xValorTmpContabil = snpMovimento("vlCustoMedio").Value
                 End If
 
-                If xAnoTmpContabil Then
+                If xNrLancamentoCP Then
                     glfHistorico = "Requisição de Material - CM (Estorno)" & Chr(13) & Chr(10) & _
                                    "Número da Requisição: " & txtnrRequisicao.Text & Chr(13) & Chr(10) & _
                                    "Data da Emissão: " & Format6(mskdtEmissao.FormattedText, "mm/dd/yyyy", 0, 0) & Chr(13) & Chr(10) & _
@@ -271,7 +271,7 @@ Partial Public Class clrRequisicao
                     If glfDtMovimentoAnoAnterior Then
                         glfEngrenagemCM.InsereLancamento(1, CInt(mskcdAlmoxarifado.Text), funProcuraClassificacaoMaterial(snpMovimento("cdMaterial").Value), Format6(xValorTmpContabil * CDec(snpMovimento("qtdeRequisitada").Value), "0.00", 0, 0), CDate(glbDtEstorno), funProcuraUGAlmoxarifado(CInt(mskcdAlmoxarifado.Text), glfMensagem), glfHistorico, "0", snpMovimento("nrLancamento").Value, 0, enumTipoExecucao_DLL.EstorDeRequisicao, 1)
                     Else
-                        glfEngrenagemCM.InsereLancamento(1, CInt(mskcdAlmoxarifado.Text), funProcuraClassificacaoMaterial(snpMovimento("cdMaterial").Value), Format6(xValorTmpContabil * CDec(snpMovimento("qtdeRequisitada").Value), "0.00", 0, 0), CDate(glbDtEstorno), funProcuraUGAlmoxarifado(CInt(mskcdAlmoxarifado.Text), glfMensagem), glfHistorico, "0", snpMovimento("nrLancamento").Value, xAnoTmpContabil, enumTipoExecucao_DLL.EstorDeRequisicao, 0)
+                        glfEngrenagemCM.InsereLancamento(1, CInt(mskcdAlmoxarifado.Text), funProcuraClassificacaoMaterial(snpMovimento("cdMaterial").Value), Format6(xValorTmpContabil * CDec(snpMovimento("qtdeRequisitada").Value), "0.00", 0, 0), CDate(glbDtEstorno), funProcuraUGAlmoxarifado(CInt(mskcdAlmoxarifado.Text), glfMensagem), glfHistorico, "0", snpMovimento("nrLancamento").Value, xNrLancamentoCP, enumTipoExecucao_DLL.EstorDeRequisicao, 0)
                     End If
                     ' This stores the movement's nrLancamento against its material in locMaterial,
                     ' which InsereLancamentosAcerto later reads. It must therefore run for every

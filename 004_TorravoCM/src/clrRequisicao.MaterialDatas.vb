@@ -51,12 +51,12 @@ Partial Public Class clrRequisicao
                   supVoltaCampoComSSTab(ocxTab, mskcdMaterial, 0)
                   Exit Try
                Else
-                  Dim parMensagem As String = ""
+                  Dim locMensagem As String = ""
                   lbldaMaterial.Caption = glfMaterial.daMaterial
 
                   ' Verifica se o material esta bloqueado, caso esteja, posiciona no campo.
-                  If glfMaterial.MaterialBloqueado(parMensagem) Then
-                     supSMsgBox(parMensagem, vbExclamation)
+                  If glfMaterial.MaterialBloqueado(locMensagem) Then
+                     supSMsgBox(locMensagem, vbExclamation)
                      supVoltaCampoComSSTab(ocxTab, mskcdMaterial, 0)
                      Exit Try
                   End If

@@ -34,9 +34,9 @@ Partial Public Class clrTransferencia
 
     Public Function funCalcPendente(ByVal parcdMaterial As Integer) As Double
 
-        Dim glbSolicitacao As VBLibrary.DAORecordset
-        Dim glbTransferencia As VBLibrary.DAORecordset
-        Dim glbItemTransf As VBLibrary.DAORecordset
+        Dim snpSolicitacao As VBLibrary.DAORecordset
+        Dim snpTransferencia As VBLibrary.DAORecordset
+        Dim snpItemTransf As VBLibrary.DAORecordset
         Dim dblQtdeTransferida As Double
         Dim dblQtdePend As Double
 
@@ -54,7 +54,7 @@ Partial Public Class clrTransferencia
         End If
         glbSQL = glbSQL & " And nrDocumento = """ & funTextoSQL(mskSolicitacao.Text) & """"
         glbSQL = glbSQL & " and cdMaterial = " & CStr(parcdMaterial)
-        If supCreateRecordset(glbSQL, False, glbDatabase, glbDataBaseODBC, supForwardOnly, glbPlataforma, glbSolicitacao) = 0 Then
+        If supCreateRecordset(glbSQL, False, glbDatabase, glbDataBaseODBC, supForwardOnly, glbPlataforma, snpSolicitacao) = 0 Then
             GoTo funCalcPendente_Fim
         End If
 
@@ -63,33 +63,33 @@ Partial Public Class clrTransferencia
             glbSQL = glbSQL & " and cdAlmoxarifadoSolicitante = " & mskcdAlmoxarifadoDestino.Text
         End If
         glbSQL = glbSQL & " and cdAlmoxarifadoSolicitado = " & mskcdAlmoxarifado.Text
-        If supCreateRecordset(glbSQL, False, glbDatabase, glbDataBaseODBC, supForwardOnly, glbPlataforma, glbTransferencia) = 0 Then
+        If supCreateRecordset(glbSQL, False, glbDatabase, glbDataBaseODBC, supForwardOnly, glbPlataforma, snpTransferencia) = 0 Then
             GoTo funCalcPendente_Fim
         End If
 
-        If glbTransferencia.EOF Then
-            dblQtdePend = glbSolicitacao.Fields("qtdeRequisitada").Value
+        If snpTransferencia.EOF Then
+            dblQtdePend = snpSolicitacao.Fields("qtdeRequisitada").Value
         Else
-            While Not glbTransferencia.EOF
+            While Not snpTransferencia.EOF
                 glbSQL = "Select qtdeTransferida from Movimento where cdAlmoxarifado = " & mskcdAlmoxarifado.Text
                 glbSQL = glbSQL & " and cdOperacao = 5 "
-                glbSQL = glbSQL & " and nrDocumento =" & """" & funTextoSQL(CStr(glbTransferencia.Fields("NRTRANSFENVIO").Value)) & """"
+                glbSQL = glbSQL & " and nrDocumento =" & """" & funTextoSQL(CStr(snpTransferencia.Fields("NRTRANSFENVIO").Value)) & """"
                 glbSQL = glbSQL & " and cdMaterial = " & CStr(parcdMaterial)
-                If supCreateRecordset(glbSQL, False, glbDatabase, glbDataBaseODBC, supForwardOnly, glbPlataforma, glbItemTransf) = 0 Then
+                If supCreateRecordset(glbSQL, False, glbDatabase, glbDataBaseODBC, supForwardOnly, glbPlataforma, snpItemTransf) = 0 Then
                     GoTo funCalcPendente_Fim
                 End If
-                If Not glbItemTransf.EOF Then
-                    dblQtdeTransferida = dblQtdeTransferida + glbItemTransf.Fields("qtdeTransferida").Value
+                If Not snpItemTransf.EOF Then
+                    dblQtdeTransferida = dblQtdeTransferida + snpItemTransf.Fields("qtdeTransferida").Value
                 End If
-                glbItemTransf.Close()
-                glbTransferencia.MoveNext()
+                snpItemTransf.Close()
+                snpTransferencia.MoveNext()
             End While
 
-            dblQtdePend = glbSolicitacao.Fields("qtdeRequisitada").Value - dblQtdeTransferida
+            dblQtdePend = snpSolicitacao.Fields("qtdeRequisitada").Value - dblQtdeTransferida
 
         End If
-        glbTransferencia.Close()
-        glbSolicitacao.Close()
+        snpTransferencia.Close()
+        snpSolicitacao.Close()
 
         funCalcPendente = dblQtdePend
 
@@ -105,7 +105,7 @@ funCalcPendente_Fim:
 
     Public Function funQtdeRecebida(parNrTransferencia As String, parAlmoxarifadoOrigem As Short, parAlmoxaridadoDestino As Short, parcdMaterial As Integer) As Integer
 
-        Dim glbItemTransf As VBLibrary.DAORecordset
+        Dim snpItemTransf As VBLibrary.DAORecordset
         Dim intResultado As Integer
 
         On Error GoTo funQtdeRecebida_Erro
@@ -117,13 +117,13 @@ funCalcPendente_Fim:
         glbSQL = glbSQL & " and nrDocumento =" & """" & funTextoSQL(parNrTransferencia) & """"
         glbSQL = glbSQL & " and cdMaterial = " & CStr(parcdMaterial)
         glbSQL = glbSQL & " and cdAlmoxarifadoDestino =" & CStr(parAlmoxaridadoDestino)
-        If supCreateRecordset(glbSQL, False, glbDatabase, glbDataBaseODBC, supForwardOnly, glbPlataforma, glbItemTransf) = 0 Then
+        If supCreateRecordset(glbSQL, False, glbDatabase, glbDataBaseODBC, supForwardOnly, glbPlataforma, snpItemTransf) = 0 Then
             GoTo funQtdeRecebida_Fim
         End If
-        If Not glbItemTransf.EOF Then
-            intResultado = glbItemTransf.Fields("qtdeTransferida").Value
+        If Not snpItemTransf.EOF Then
+            intResultado = snpItemTransf.Fields("qtdeTransferida").Value
         End If
-        glbItemTransf.Close()
+        snpItemTransf.Close()
 
         funQtdeRecebida = intResultado
 
@@ -139,7 +139,7 @@ funQtdeRecebida_Fim:
 
     Public Function funSaldoAlmox(parcdMaterial As Integer) As Integer
 
-        Dim glbSaldoAlmox As VBLibrary.DAORecordset
+        Dim snpSaldoAlmox As VBLibrary.DAORecordset
         Dim intResultado As Integer
 
         On Error GoTo funSaldoAlmox_Erro
@@ -150,13 +150,13 @@ funQtdeRecebida_Fim:
         glbSQL = glbSQL & " WHERE cdAlmoxarifado = " & mskcdAlmoxarifado.Text
         glbSQL = glbSQL & " AND cdMaterial = " & CStr(parcdMaterial)
 
-        If supCreateRecordset(glbSQL, False, glbDatabase, glbDataBaseODBC, supForwardOnly, glbPlataforma, glbSaldoAlmox) = 0 Then
+        If supCreateRecordset(glbSQL, False, glbDatabase, glbDataBaseODBC, supForwardOnly, glbPlataforma, snpSaldoAlmox) = 0 Then
             GoTo funSaldoAlmox_Fim
         End If
-        If Not glbSaldoAlmox.EOF Then
-            intResultado = glbSaldoAlmox.Fields("sldQuantidade").Value
+        If Not snpSaldoAlmox.EOF Then
+            intResultado = snpSaldoAlmox.Fields("sldQuantidade").Value
         End If
-        glbSaldoAlmox.Close()
+        snpSaldoAlmox.Close()
 
         funSaldoAlmox = intResultado
 

@@ -99,16 +99,16 @@ Partial Module modCPLIBINT
             glbRetorno = "(funCalculaSaldoCotasPR) - Erro na procura da conta contábil " & parcdConta
             Exit Function
         Else
-            Dim parCdGrupoContabil As Double
+            Dim locCdGrupoContabil As Double
             Dim DbGrupoContaCaixa As Short
             Dim SaldoMovimentoCredito As Decimal
             Dim SaldoMovimentoDebito As Decimal
-            parCdGrupoContabil = CDbl(glbSnapShot("cdGrupoContabil").Value)
+            locCdGrupoContabil = CDbl(glbSnapShot("cdGrupoContabil").Value)
             glbSnapShot.Close()
 
             'Se não for dos grupos 8302 e 8301, não há saldo a verificar
-            If CDbl(Mid(parCdGrupoContabil, 1, 4)) <> 8302 And
-                CDbl(Mid(parCdGrupoContabil, 1, 4)) <> 8301 Then
+            If CDbl(Mid(locCdGrupoContabil, 1, 4)) <> 8302 And
+                CDbl(Mid(locCdGrupoContabil, 1, 4)) <> 8301 Then
 
                 funCalculaSaldoCotasPR = -1
 
@@ -158,7 +158,7 @@ Partial Module modCPLIBINT
                     'Totaliza Créditos do Mês
                     SaldoMovimentoCredito = CDec(If(IsNull(glbSnapShot("ValorCredito")), 0, glbSnapShot("ValorCredito").Value))
 
-                    If (CDbl(Mid(parCdGrupoContabil, 1, 4)) = 8302) Then
+                    If (CDbl(Mid(locCdGrupoContabil, 1, 4)) = 8302) Then
                         ' For group 8302 the balance is credit minus debit. It must stay at or
                         ' above zero after the posting value is subtracted.
                         If (SaldoMovimentoCredito - SaldoMovimentoDebito - parVlMovimento) >= 0 Then
@@ -176,7 +176,7 @@ Partial Module modCPLIBINT
 
                             Exit Function
                         End If
-                    ElseIf CDbl(Mid(parCdGrupoContabil, 1, 4)) = 8301 Then
+                    ElseIf CDbl(Mid(locCdGrupoContabil, 1, 4)) = 8301 Then
                         ' For group 8301 the balance is debit minus credit instead.
                         If (SaldoMovimentoDebito - SaldoMovimentoCredito - parVlMovimento) >= 0 Then
                             'não é negativo

@@ -233,7 +233,7 @@ TrataErro:
                                        pardtAnoAutorizacao As Short, parnrAutorizacao As Integer, parcdFornecedor As Integer, Optional parLote As Integer = 0, Optional parNrItem As Integer = 0) As Short
 
         Dim rs As DAORecordset
-        Dim parQuantidadeAjuste As Decimal
+        Dim locQuantidadeAjuste As Decimal
 
         On Error GoTo TrataErro
 
@@ -287,21 +287,21 @@ TrataErro:
             GoTo Desfaz
         End If
 
-        parQuantidadeAjuste = parqtdeMaterial
+        locQuantidadeAjuste = parqtdeMaterial
 
         While Not (rs.EOF)
 
             ' Only a positive remainder is reversed. A zero or negative quantity leaves every row
             ' unchanged and still returns -1.
-            If parQuantidadeAjuste > 0 Then
+            If locQuantidadeAjuste > 0 Then
 
                 ' This compares the row's ordered quantity with the full note quantity
                 ' parqtdeMaterial, not with what is still left. When the ordered quantity is
                 ' smaller and the received amount fits in the remainder, the row is zeroed and
                 ' its received amount comes off the remainder.
-                If rs("qtdePedida").Value < parqtdeMaterial AndAlso rs("qtdeRecebida").Value <= parQuantidadeAjuste Then
+                If rs("qtdePedida").Value < parqtdeMaterial AndAlso rs("qtdeRecebida").Value <= locQuantidadeAjuste Then
 
-                    parQuantidadeAjuste = parQuantidadeAjuste - rs("qtdeRecebida").Value
+                    locQuantidadeAjuste = locQuantidadeAjuste - rs("qtdeRecebida").Value
 
                     glbSQL = "UPDATE IntegraInstrumentoPedido SET qtdeRecebida = 0"
                     glbSQL = glbSQL & " WHERE dtAnoProcesso = " & rs("dtAnoProcesso").Value
@@ -328,11 +328,11 @@ TrataErro:
                     ' This is what stays received after taking the remainder off this row.
                     ' Example: received 8 and remainder 5 write 3 and carry nothing. Received 3
                     ' and remainder 5 give -2, so the row is zeroed and 2 carries to the next row.
-                    Dim parQuantidadeOriginal As Decimal = rs("qtdeRecebida").Value - parQuantidadeAjuste
+                    Dim locQuantidadeOriginal As Decimal = rs("qtdeRecebida").Value - locQuantidadeAjuste
 
-                    If parQuantidadeOriginal <= 0 Then
+                    If locQuantidadeOriginal <= 0 Then
 
-                        parQuantidadeAjuste = parQuantidadeOriginal * -1
+                        locQuantidadeAjuste = locQuantidadeOriginal * -1
 
                         glbSQL = "UPDATE IntegraInstrumentoPedido SET qtdeRecebida = 0"
                         glbSQL = glbSQL & " WHERE dtAnoProcesso = " & rs("dtAnoProcesso").Value
@@ -354,12 +354,12 @@ TrataErro:
                         End If
 
                     Else
-                        parQuantidadeAjuste = 0
+                        locQuantidadeAjuste = 0
 
                         ' The new quantity passes through the glbMascaraQtdeMaterial edit mask and
                         ' supConverteNumeroFormatoAmericano before it goes into the SQL text.
                         glbSQL = "UPDATE IntegraInstrumentoPedido SET qtdeRecebida = " & _
-                            supConverteNumeroFormatoAmericano(VB6Methods.Format6(parQuantidadeOriginal, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Edicao), 0, 0))
+                            supConverteNumeroFormatoAmericano(VB6Methods.Format6(locQuantidadeOriginal, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Edicao), 0, 0))
 
                         glbSQL = glbSQL & " WHERE dtAnoProcesso = " & rs("dtAnoProcesso").Value
                         glbSQL = glbSQL & " AND cdTipoProcesso = " & rs("cdTipoProcesso").Value
@@ -421,7 +421,7 @@ TrataErro:
                                  pardtAnoAutorizacao As Integer, parnrAutorizacao As Integer, parcdFornecedor As Integer, Optional parLote As Integer = 0, Optional parNrItem As Integer = 0) As Short
 
         Dim rs As DAORecordset
-        Dim parAjusteQuantidade As Decimal
+        Dim locAjusteQuantidade As Decimal
 
         On Error GoTo TrataErro
 
@@ -475,15 +475,15 @@ TrataErro:
 
         ' The note quantity is spread over the matching rows in the order the recordset returns
         ' them. The query has no ORDER BY.
-        parAjusteQuantidade = parqtdeMaterial
+        locAjusteQuantidade = parqtdeMaterial
 
         While Not (rs.EOF)
             ' Once the quantity is used up, the loop keeps reading rows but writes nothing.
-            If parAjusteQuantidade <> 0 Then
+            If locAjusteQuantidade <> 0 Then
                 ' Rows already received in full are skipped, and the remainder moves on to the
                 ' next row.
                 If rs("qtdePedida").Value > rs("qtdeRecebida").Value Then
-                    If rs("qtdePedida").Value < parAjusteQuantidade Then
+                    If rs("qtdePedida").Value < locAjusteQuantidade Then
                         glbSQL = "UPDATE IntegraInstrumentoPedido SET qtdeRecebida = " & funConvNumAmericano(rs("qtdePedida").Value)
                         glbSQL = glbSQL & " WHERE dtAnoProcesso = " & rs("dtAnoProcesso").Value
                         glbSQL = glbSQL & " AND cdTipoProcesso = " & rs("cdTipoProcesso").Value
@@ -507,12 +507,12 @@ TrataErro:
                         ' The remainder is reduced by the amount added to this row. Example:
                         ' remainder 10 on a row ordered 6 and received 2 gives a row of 6 and a
                         ' remainder of 6.
-                        parAjusteQuantidade = parAjusteQuantidade - (rs("qtdePedida").Value - rs("qtdeRecebida").Value)
+                        locAjusteQuantidade = locAjusteQuantidade - (rs("qtdePedida").Value - rs("qtdeRecebida").Value)
                     Else
                         ' This branch runs when qtdePedida is not below the remainder. All of the
                         ' remainder is added to this row and the distribution ends. Example:
                         ' received 2 and remainder 3 give 5.
-                        glbSQL = "UPDATE IntegraInstrumentoPedido SET qtdeRecebida = " & funConvNumAmericano(rs("qtdeRecebida").Value + parAjusteQuantidade)
+                        glbSQL = "UPDATE IntegraInstrumentoPedido SET qtdeRecebida = " & funConvNumAmericano(rs("qtdeRecebida").Value + locAjusteQuantidade)
                         glbSQL = glbSQL & " WHERE dtAnoProcesso = " & rs("dtAnoProcesso").Value
                         glbSQL = glbSQL & " AND cdTipoProcesso = " & rs("cdTipoProcesso").Value
                         glbSQL = glbSQL & " AND nrProcesso = " & rs("nrProcesso").Value
@@ -528,7 +528,7 @@ TrataErro:
                             rs.Close()
                             GoTo Desfaz
                         End If
-                        parAjusteQuantidade = 0
+                        locAjusteQuantidade = 0
                     End If
                 End If
             End If
