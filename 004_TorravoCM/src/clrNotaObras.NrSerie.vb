@@ -224,7 +224,7 @@ RETORNO:
                 trgPedido.Rows = locPedido.Count
                 trgPedido.RowIndex = locPedido.Count
                 trgPedido.Refresh(0)
-                chkCarregaItens.Value = 0
+                chkCarregaItens.Value = vbUnchecked
 
                 glfQuestionaMaterial = False
 

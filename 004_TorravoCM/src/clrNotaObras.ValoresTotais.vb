@@ -633,7 +633,7 @@ Partial Public Class clrNotaObras
         'e que não possui nenhuma relação com outra linha ou coluna, portanto não podemos tratar coluna,
         'nem Grupo de Colunas.
 
-        If chkCarregaItens.Value = 1 Then
+        If chkCarregaItens.Value = vbChecked Then
             glfQuestionaMaterial = True
         Else
             glfQuestionaMaterial = False

@@ -105,7 +105,7 @@ Partial Public Class clrNotaObras
             ' The quantity mask is reapplied after clearing, using the global quantity mask.
             txtqtdeMaterial.Mask = modXLIB.glbMascaraQtdeMaterial.Mascara
             txtnrEmpenho.Clear()
-            chkCarregaItens.Value = 1
+            chkCarregaItens.Value = vbChecked
             txtnrPedido.Clear()
             txtvlPrecoUnitario.Clear()
 
@@ -244,7 +244,7 @@ Partial Public Class clrNotaObras
                     locMaterial(locIndice).vlPrecoUnitario = txtvlPrecoUnitario.Text
                     locMaterial(locIndice).perIPI = txtPerIPI.Text
                     ' A checked box (1) is stored as "S"; any other value is stored as "N".
-                    locMaterial(locIndice).inDesconto.Value = If(chkinDesconto.Value = 1, "S", "N")
+                    locMaterial(locIndice).inDesconto.Value = If(chkinDesconto.Value = vbChecked, "S", "N")
 
                     trgMaterial.RowIndex = locIndice
                     trgMaterial.Refresh(locIndice)
@@ -280,7 +280,7 @@ Partial Public Class clrNotaObras
             End If
             locMaterial(locIndice).vlPrecoUnitario = txtvlPrecoUnitario.Text
             locMaterial(locIndice).perIPI = txtPerIPI.Text
-            locMaterial(locIndice).inDesconto.Value = If(chkinDesconto.Value = 1, "S", "N")
+            locMaterial(locIndice).inDesconto.Value = If(chkinDesconto.Value = vbChecked, "S", "N")
 
             trgMaterial.Rows = VB6ArrayMethods.UBound6(locMaterial, 1)
             trgMaterial.Refresh(0)
@@ -312,7 +312,7 @@ ProximoMaterial:
             txtPerIPI.Clear()
             txtPerIPI.Enabled = True
             ' The discount box is reset to 0, so the next item defaults to "N".
-            chkinDesconto.Value = 0
+            chkinDesconto.Value = vbUnchecked
 
             ' Habilita o botão "Grava"
             If locAplicacao <> -1 Then

@@ -74,7 +74,7 @@ Partial Public Class clrRequisicao
             ' parOrdena is passed as True when chkOrdena is unchecked and False when it is
             ' checked. The field texts go through CShort and Year, so an empty store room or
             ' date raises an error, which is caught below and shown as a message.
-            subImprime(CShort(mskcdAlmoxarifado.Text), txtnrRequisicao.Text, CShort(Year(mskdtMovimento.FormattedText)), chkEntregaImediata.Value = 1, IIf(chkOrdena.Value = 1, False, True), chkClasse.Value = 1, chkLocal.Value = 1)
+            subImprime(CShort(mskcdAlmoxarifado.Text), txtnrRequisicao.Text, CShort(Year(mskdtMovimento.FormattedText)), chkEntregaImediata.Value = vbChecked, IIf(chkOrdena.Value = vbChecked, False, True), chkClasse.Value = vbChecked, chkLocal.Value = vbChecked)
 
         Catch ex As Exception
             supSMsgBox(supRetornaErroTraduzido(Err, True), MsgBoxStyle.Critical)
@@ -84,7 +84,7 @@ Partial Public Class clrRequisicao
     Public Sub sbbButtonBar_Limpa()
         Try
 
-            chkOrdena.Value = 0
+            chkOrdena.Value = vbUnchecked
 
             glfMaterial = Nothing
             glfAlmoxarifado = Nothing
@@ -173,16 +173,16 @@ Partial Public Class clrRequisicao
                 ReDim locLoteLocal(0)
                 ' The keep-typing checkbox is reset here and in the lines below. This block
                 ' only runs when that checkbox is already off.
-                chkManterDigitacao.Value = 0
+                chkManterDigitacao.Value = vbUnchecked
                 sbbButtonBar.Buttons.Item("Grava").Enabled = False
 
-                chkClasse.Value = 0
+                chkClasse.Value = vbUnchecked
                 glbImpClasse = 0
 
-                chkLocal.Value = 0
+                chkLocal.Value = vbUnchecked
                 glbImpLocal = 0
 
-                chkEntregaImediata.Value = 0
+                chkEntregaImediata.Value = vbUnchecked
                 Me.picResto.Enabled = False
                 Me.trgMaterial.Enabled = False
 
@@ -194,7 +194,7 @@ Partial Public Class clrRequisicao
                 If glbInEntregaImediata Then
                     chkEntregaImediata.Visible = True
                     chkEntregaImediata.Enabled = True
-                    chkEntregaImediata.Value = 0
+                    chkEntregaImediata.Value = vbUnchecked
                 End If
             End If
 
@@ -237,7 +237,7 @@ Partial Public Class clrRequisicao
 
                 If glbInEntregaImediata Then
                     chkEntregaImediata.Visible = True
-                    chkEntregaImediata.Value = 0
+                    chkEntregaImediata.Value = vbUnchecked
                 Else
                     chkEntregaImediata.Visible = False
                 End If
@@ -247,7 +247,7 @@ Partial Public Class clrRequisicao
 
                 If glbInEntregaImediata Then
                     chkEntregaImediata.Visible = True
-                    chkEntregaImediata.Value = 0
+                    chkEntregaImediata.Value = vbUnchecked
                 Else
                     chkEntregaImediata.Visible = False
                 End If
@@ -411,7 +411,7 @@ Partial Public Class clrRequisicao
 
             mskcdAlmoxarifado.Description = glfAlmoxarifado.dsAlmoxarifado
 
-            If chkEntregaImediata.Value = 1 Then
+            If chkEntregaImediata.Value = vbChecked Then
 
                 chkEntregaImediata.Enabled = False
 

@@ -1523,7 +1523,7 @@ Partial Public Class clrRequisicao
         ' Pergunta se Deseja Imprimir Requisição / Recibo
         If chkEntregaImediata.Value = System.Windows.Forms.CheckState.Checked Then
             If (glbinImprimeRecibo = TipoImpressaoMovimento.PerguntaRespostaNao Or glbinImprimeRecibo = TipoImpressaoMovimento.Pergunta) Then
-                locManterDigitacao = chkManterDigitacao.Value <> 0
+                locManterDigitacao = chkManterDigitacao.Value <> vbUnchecked
                 If modSULIB.supFMsgBox("Deseja imprimir o Recibo de Entrega?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, 0) = MsgBoxResult.Yes Then
                     If modSULIB.supAmbienteDesktop() Then
                         modSULIB.supLimpaForm(Form)
@@ -1534,7 +1534,7 @@ Partial Public Class clrRequisicao
 
         Else
             If (glbinImprimeRequisicao = TipoImpressaoMovimento.Pergunta Or glbinImprimeRequisicao = TipoImpressaoMovimento.PerguntaRespostaNao) Then
-                locManterDigitacao = chkManterDigitacao.Value <> 0
+                locManterDigitacao = chkManterDigitacao.Value <> vbUnchecked
                 If modSULIB.supFMsgBox("Deseja imprimir a Requisição?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, 0) = MsgBoxResult.Yes Then
                     If modSULIB.supAmbienteDesktop() Then
                         modSULIB.supLimpaForm(Form)
@@ -1581,7 +1581,7 @@ ROLLBACK:
         Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
         ' recupera estado do check box para efetuar a rotina manter digitação
-        locManterDigitacao = chkManterDigitacao.Value <> 0
+        locManterDigitacao = chkManterDigitacao.Value <> vbUnchecked
 
         VB6Methods.DoEvents6()
 

@@ -194,7 +194,7 @@ ConsisteRequisicao:
 
                     ' With immediate delivery ticked, only the movements of the receipt found
                     ' above are listed.
-                    If chkEntregaImediata.Value = 1 Then
+                    If chkEntregaImediata.Value = vbChecked Then
                         glbSQL = glbSQL & " AND nrRecibo = '" & Replace(locRecibo, "'", "''") & "'"
                     End If
 
@@ -313,7 +313,7 @@ ConsisteRequisicao:
                         ' The checkbox is shown ticked and locked only when a receipt was found
                         ' and immediate delivery is on globally.
                         If Not String.IsNullOrWhiteSpace(locRecibo) And glbInEntregaImediata = -1 Then
-                            chkEntregaImediata.Value = 1
+                            chkEntregaImediata.Value = vbChecked
                             chkEntregaImediata.Enabled = False
                         End If
                         SnpRequisicao.Close()

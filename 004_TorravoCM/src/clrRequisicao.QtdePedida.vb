@@ -88,7 +88,7 @@ Partial Public Class clrRequisicao
             End If
         End If
         '    *** fim da funcao controle de cotas ***
-        If (glbinRequisicaoPendente = 0) Or (chkEntregaImediata.Value = 1) Then
+        If (glbinRequisicaoPendente = 0) Or (chkEntregaImediata.Value = vbChecked) Then
             ' In edit mode the quantity already on the grid for this material has left stock, so
             ' it is added back to the balance. With balance 3, grid 10 and typed 12, the check
             ' passes because 12 <= 13. If several grid lines match, the last one wins.

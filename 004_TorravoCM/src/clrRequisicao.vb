@@ -115,7 +115,7 @@ Partial Public Class clrRequisicao
         Try
             ' Value 1 means checked. Immediate delivery locks the requisition number. Unchecking
             ' only unlocks that field; the other controls keep their state.
-            If chkEntregaImediata.Value = 1 Then
+            If chkEntregaImediata.Value = vbChecked Then
                 txtnrRequisicao.Enabled = False
                 picResto.Enabled = True
                 ocxTab.Enabled = True
