@@ -242,7 +242,7 @@ ExcluirErro:
     ''' is written. Every write shares one transaction, and any failure rolls back.
     ''' </summary>
     Public Sub sbbButtonBar_Grava()
-        Dim bln As Boolean
+        Dim locNumeroGerado As Boolean
 
         On Error GoTo GravarErro
 
@@ -289,12 +289,12 @@ ExcluirErro:
         End If
 
         If Not sbbButtonBar.Buttons.Item("Exclui").Enabled Then
-            ' bln records that the number was generated rather than typed, so the assigned number
-            ' is announced after commit.
+            ' locNumeroGerado records that the number was generated rather than typed, so the
+            ' assigned number is announced after commit.
             If String.IsNullOrEmpty(txtnrRequisicao.Text) Then
-                bln = True
+                locNumeroGerado = True
             Else
-                bln = False
+                locNumeroGerado = False
             End If
             ' The number is taken inside the transaction, while the CTRLMULTIUSUARIO lock is held.
             ' A typed number is passed along. A result whose numeric value is 0 means no number
@@ -572,7 +572,7 @@ ExcluirErro:
         'INC/ALT ITEM REQUISICAO
 
         supCommitTrans()
-        If bln Then
+        If locNumeroGerado Then
             supSMsgBox("Requisição gravada sob número " & txtnrRequisicao.Text & ".", vbInformation)
         End If
 
@@ -795,7 +795,7 @@ GravarErro:
 
     Private Function ValidaCdProduto() As Boolean
 
-        Dim snp As VBLibrary.DAORecordset
+        Dim snpProdutoOrgao As VBLibrary.DAORecordset
 
         Try
 
@@ -834,26 +834,26 @@ GravarErro:
             ' A product with any ProdutoOrgao row is restricted to the departments listed there. A
             ' product with no rows may be requested by any department.
             glbSQL = "SELECT cdMaterial FROM ProdutoOrgao WHERE cdMaterial = " & mskcdProduto.Text
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, SULibrary.TipoRecordset.snpReadOnly, glbPlataforma, snp) Then
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, SULibrary.TipoRecordset.snpReadOnly, glbPlataforma, snpProdutoOrgao) Then
                 supVoltaCampo(mskcdProduto)
                 Exit Function
             End If
-            If Not snp.EOF Then
-                snp.Close()
+            If Not snpProdutoOrgao.EOF Then
+                snpProdutoOrgao.Close()
                 glbSQL = "SELECT cdMaterial FROM ProdutoOrgao WHERE cdMaterial = " & mskcdProduto.Text
                 glbSQL = glbSQL & " AND cdLocalReduzido = " & mskcdLocalReduzido.Text
-                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, SULibrary.TipoRecordset.snpReadOnly, glbPlataforma, snp) Then
+                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, SULibrary.TipoRecordset.snpReadOnly, glbPlataforma, snpProdutoOrgao) Then
                     supVoltaCampo(mskcdProduto)
                     Exit Function
                 End If
-                If snp.EOF Then
+                If snpProdutoOrgao.EOF Then
                     supSMsgBox("Produto é exclusivo e não pode ser requisitado por este órgão.", vbExclamation)
-                    snp.Close()
+                    snpProdutoOrgao.Close()
                     supVoltaCampo(mskcdProduto)
                     Exit Function
                 End If
             End If
-            snp.Close()
+            snpProdutoOrgao.Close()
 
             ValidaCdProduto = True
 
