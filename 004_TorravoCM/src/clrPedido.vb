@@ -2147,18 +2147,18 @@ TrataErroGeral:
             End If
 
             snpxMovimento.MoveFirst()
-            Dim isParital As Boolean = False
+            Dim isPartial As Boolean = False
             'check if we have partial delivery for this requisicao
             Do Until snpxMovimento.EOF
                 If snpxMovimento!PartialAtendida.Value = 1 Then
-                    isParital = True
+                    isPartial = True
                     Exit Do
                 End If
                 snpxMovimento.MoveNext()
             Loop
             snpxMovimento.MoveFirst()
             'Display a warning
-            If isParital Then
+            If isPartial Then
                 supSMsgBox("Requisição tem itens parcialmente atendidos, por isso nem todos os itens estão disponíveis para gerar o seu pedido.", vbExclamation)
             End If
             ' verifica se materiais da requisição poderemetro já estão no array

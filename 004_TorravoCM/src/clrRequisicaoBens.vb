@@ -985,7 +985,7 @@ MostraErro:
 
     Public Sub txtnrRequisicao_Leave()
 
-        Dim stfFlag As Short
+        Dim locTemPedido As Short
 
         Dim snpRequisicao,
             snpItemPedido As VBLibrary.DAORecordset
@@ -1049,16 +1049,16 @@ MostraErro:
                         Exit Sub
                     End If
 
-                    ' If a purchase order exists, the requisition still loads but stfFlag later
+                    ' If a purchase order exists, the requisition still loads but locTemPedido later
                     ' disables Grava and Exclui; Imprime stays available.
                     If Not snpItemPedido.EOF Then
                         supSMsgBox("Existe pedido de compra para esta requisição. A alteração ou exclusão não são permitidas.", vbExclamation)
-                        stfFlag = True
+                        locTemPedido = True
                     End If
 
                     snpItemPedido.Close()
 
-                    If stfFlag = False Then
+                    If locTemPedido = False Then
 
                         If supFMsgBox("Requisição já cadastrada. Deseja Alterar?", vbYesNo + vbQuestion, 0) <> MsgBoxResult.Yes Then
                             snpRequisicao.Close()
@@ -1097,9 +1097,9 @@ MostraErro:
 
                     'Verifica se ja houve atendimento para a requisição.
 
-                    Dim lginReqReturnBens As Short
+                    Dim locRequisicaoAtendida As Short
 
-                    lginReqReturnBens = 0
+                    locRequisicaoAtendida = 0
 
                     ' This first pass scans all rows of the requisition, including those with a
                     ' receipt, for any quantity already supplied.
@@ -1108,7 +1108,7 @@ MostraErro:
                         If snpMovimento("qtdeFornecida").Value > 0 Then
                             ' -1 is the Short value of True, so the "= True" test below matches
                             ' it.
-                            lginReqReturnBens = -1
+                            locRequisicaoAtendida = -1
                         End If
 
                         snpMovimento.MoveNext()
@@ -1167,7 +1167,7 @@ MostraErro:
 
                     '* pesquisa para verificar se já exitem itens da requisição que foi atendida *
 
-                    If lginReqReturnBens = True Then
+                    If locRequisicaoAtendida = True Then
 
                         supSMsgBox("Requisição já foi atendida no todo ou em parte." & Chr(13) & "só pode ser impressa.", vbExclamation)
 
@@ -1231,7 +1231,7 @@ MostraErro:
 
 prosseguir:
 
-            If stfFlag = True Then
+            If locTemPedido = True Then
                 sbbButtonBar.Buttons("Grava").Enabled = False
                 sbbButtonBar.Buttons("Exclui").Enabled = False
             End If

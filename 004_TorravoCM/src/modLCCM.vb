@@ -566,7 +566,7 @@ TrataErro:
         Dim rsAutorizacao As DAORecordset
         Dim rs1 As DAORecordset
         Dim inAutorizacaoCompraPorValor As Boolean
-        Dim dtInstrumentoContratually As String = String.Empty
+        Dim dtInstrumentoContratual As String = String.Empty
         Dim UnidadeGestoraDescricao As String = String.Empty
         Dim sql As New System.Text.StringBuilder
 
@@ -641,7 +641,7 @@ TrataErro:
 
                         ' A warehouse of 0 or less passes -1, which drops the UG filter in
                         ' funRetornaDataInstrumentoContratual.
-                        dtInstrumentoContratually = funRetornaDataInstrumentoContratual(parAnoAutorizacao, _
+                        dtInstrumentoContratual = funRetornaDataInstrumentoContratual(parAnoAutorizacao, _
                                                                                                 parnrAutorizacao, _
                                                                                                 parTpInstrumentoContratual, _
                                                                                                 If(parcdAlmoxarifado > 0, _
@@ -652,18 +652,18 @@ TrataErro:
 
                         ' An empty date, because no instrument was found or the lookup failed,
                         ' skips the date check.
-                        If VB6Methods.Len6(Trim(dtInstrumentoContratually)) > 0 Then
+                        If VB6Methods.Len6(Trim(dtInstrumentoContratual)) > 0 Then
 
                             ' A negative result means the movement comes before the instrument
                             ' date. The same day gives 0 and is accepted. Example: instrument on
                             ' the 10th and movement on the 9th give -1, which is rejected.
-                            If VB6VariantMethods.DateDiff6("d", dtInstrumentoContratually, pardtMovimento, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) < 0 Then
+                            If VB6VariantMethods.DateDiff6("d", dtInstrumentoContratual, pardtMovimento, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) < 0 Then
 
                                 ' Type 3 only changes the wording of the message.
                                 If parTpNotaFiscal = 3 Then
-                                    supSMsgBox(String.Concat("Data do movimento da nota de compra anterior a data da Ordem de Execução de Serviço (", dtInstrumentoContratually, ")."), vbOKOnly + vbExclamation)
+                                    supSMsgBox(String.Concat("Data do movimento da nota de compra anterior a data da Ordem de Execução de Serviço (", dtInstrumentoContratual, ")."), vbOKOnly + vbExclamation)
                                 Else
-                                    supSMsgBox(String.Concat("Data do movimento da nota de compra anterior a data da Autorização de Compra (", dtInstrumentoContratually, ")."), vbOKOnly + vbExclamation)
+                                    supSMsgBox(String.Concat("Data do movimento da nota de compra anterior a data da Autorização de Compra (", dtInstrumentoContratual, ")."), vbOKOnly + vbExclamation)
                                 End If
 
                                 Exit Function
