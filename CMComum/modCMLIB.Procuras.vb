@@ -276,16 +276,16 @@ Namespace Global.CM.Comum
         ''' <summary>A descrição da operação do movimento (cdOperacao).</summary>
         Public Function funRetornaDsOperacao(ByVal parcdOperacao As Object, Optional ByVal parDoacao As Boolean = False) As String
             Select Case funNumero(parcdOperacao)
-                Case 0 : Return "Implantação de Saldo"
-                Case 1 : Return "Entrega Material"
-                Case 2 : Return "Aplicação Imediata"
-                Case 3 : Return "Devolução de Requisição"
-                Case 4 : Return "Devolução de Nota"
-                Case 5 : Return "Transferência (Saída)"
-                Case 6 : Return "Transferência (Entrada)"
-                Case 7 : Return If(parDoacao, "Entrada por Doação", "Nota de Compra")
-                Case 8 : Return "Acerto de Inventário (Entrada)"
-                Case 9 : Return "Acerto de Inventário (Saída)"
+                Case Enum_TipoOperacao.Implantacao : Return "Implantação de Saldo"
+                Case Enum_TipoOperacao.Requisicao : Return "Entrega Material"
+                Case Enum_TipoOperacao.RequisicaoImediato : Return "Aplicação Imediata"
+                Case Enum_TipoOperacao.DevolucaoRequisicao : Return "Devolução de Requisição"
+                Case Enum_TipoOperacao.DevolucaoNota : Return "Devolução de Nota"
+                Case Enum_TipoOperacao.TransferenciaSaida : Return "Transferência (Saída)"
+                Case Enum_TipoOperacao.TransferenciaEntrada : Return "Transferência (Entrada)"
+                Case Enum_TipoOperacao.NotaFiscal : Return If(parDoacao, "Entrada por Doação", "Nota de Compra")
+                Case Enum_TipoOperacao.InventarioEntrada : Return "Acerto de Inventário (Entrada)"
+                Case Enum_TipoOperacao.InventarioSaida : Return "Acerto de Inventário (Saída)"
                 Case 10 : Return "Entrada por Doação"
                 Case 11 : Return "Acerto de Inventário"
                 Case Else : Return "Operação " & funNumero(parcdOperacao)
@@ -297,7 +297,7 @@ Namespace Global.CM.Comum
         ''' pendente (quantidade requisitada, com requisição pendente) é a requisição.
         ''' </summary>
         Public Function funProcuradsOperacao(ByVal parcdOperacao As Object, ByVal parqtdeRequisitada As Object, ByVal parinDoacao As Object) As String
-            If funNumero(parcdOperacao) = 1 AndAlso [AS].Comum.modXLIB.glbinRequisicaoPendente <> 0 AndAlso funDecimalValor(parqtdeRequisitada) <> 0 Then Return "Requisição"
+            If funNumero(parcdOperacao) = Enum_TipoOperacao.Requisicao AndAlso [AS].Comum.modXLIB.glbinRequisicaoPendente <> 0 AndAlso funDecimalValor(parqtdeRequisitada) <> 0 Then Return "Requisição"
             Return funRetornaDsOperacao(parcdOperacao, funNumero(parinDoacao) <> 0)
         End Function
 
