@@ -211,14 +211,14 @@ Namespace Global.SUControls
         ' Raises the bar's event of that name as a click on its button does (also used by
         ' SULibrary's supLimpaForm, while the form may not be shown yet).
         Friend Sub ExecutaEvento(ByVal parEvento As String)
-            Dim b As String = If(parEvento, "")
-            Select Case b.ToLowerInvariant()
+            Dim locEvento As String = If(parEvento, "")
+            Select Case locEvento.ToLowerInvariant()
                 Case "grava" : RaiseEvent Grava(Me, EventArgs.Empty)
                 Case "limpa" : RaiseEvent Limpa(Me, EventArgs.Empty)
                 Case "exclui" : RaiseEvent Exclui(Me, EventArgs.Empty)
                 Case "imprime" : RaiseEvent Imprime(Me, EventArgs.Empty)
                 Case "consulta" : RaiseEvent Consulta(Me, EventArgs.Empty)
-                Case Else : RaiseEvent OutrosEventos(b)
+                Case Else : RaiseEvent OutrosEventos(locEvento)
             End Select
         End Sub
 
