@@ -290,7 +290,7 @@ ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS nrSerie varchar(10);
 ALTER TABLE ItemNota ADD COLUMN IF NOT EXISTS InNecessitaConferencia smallint DEFAULT 0;
 ALTER TABLE Movimento ADD COLUMN IF NOT EXISTS nrRecibo varchar(20);
 ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS nrRecibo varchar(20);
--- The rest of Movimento's columns that the reversals of the first commit copy (clrSaldo "Estorna": INSERT INTO MOVIMENTOESTORNO ...).
+-- The rest of Movimento's columns that the programs' reversals copy (clrSaldo "Estorna": INSERT INTO MOVIMENTOESTORNO ...).
 ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS qtdeRequisitada numeric(22,8) DEFAULT 0;
 ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS qtdeDevolvida numeric(22,8) DEFAULT 0;
 ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS qtdeTransferida numeric(22,8) DEFAULT 0;
@@ -862,9 +862,9 @@ ALTER TABLE Almoxarifado ADD COLUMN IF NOT EXISTS dtVigencia timestamp DEFAULT '
 -- The processing time of an electronic note is written as text 'hh:mm:ss' (CONVERT style 108).
 ALTER TABLE NFSE ADD COLUMN IF NOT EXISTS HR_PROCESSAMENTO varchar(8);
 
--- Columns whose type an earlier schema gave otherwise than the code writes: the application of
+-- Columns an existing database may hold with another type than the code writes: the application of
 -- a note or order ('C' consumo, 'B' bens, 'O' obras), write-off, receipt and requisition numbers
--- ('n/yyyy'), the processing time of an NF-e. Changed once on an existing database.
+-- ('n/yyyy'), the processing time of an NF-e. Changed once where the type differs.
 DO $$
 DECLARE c record;
 BEGIN
@@ -912,7 +912,7 @@ ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS nrProcesso integer;
 ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS nrModalidade integer;
 ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS cdTipoProcesso integer;
 ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS cdTipoModalidade integer;
--- vlCustoItem is a line's unit cost (the first commit writes prices and average costs there, 003's
+-- vlCustoItem is a line's unit cost (the programs write prices and average costs there, 003's
 -- Balancete prints it as 'Vl. Unit.' with 8 decimals): as many decimals as vlCustoMedio.
 ALTER TABLE Movimento ALTER COLUMN vlCustoItem TYPE numeric(22,8);
 ALTER TABLE MovimentoEstorno ALTER COLUMN vlCustoItem TYPE numeric(22,8);
