@@ -240,7 +240,7 @@ ProximoRec:
 
 funGravaLocalFisico_Error:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Function
         Resume
 

@@ -367,7 +367,7 @@ Saida:
                 If glbRetorno <> "" Then
                     mskcdMaterial.Text = glbRetorno
                 Else
-                    Call supSMsgBox("Material não cadastrado.", 48)
+                    Call supSMsgBox("Material não cadastrado.", vbExclamation)
                     Call supVoltaCampo(mskcdMaterial)
 
                     GoTo Saida
@@ -375,7 +375,7 @@ Saida:
             End If
 
             If losMateriais.Inicializa(mskcdMaterial.Text, enuTpMaterial.ConsumoNormal) = False Then
-                Call supSMsgBox("Material não cadastrado.", 48)
+                Call supSMsgBox("Material não cadastrado.", vbExclamation)
                 Call supVoltaCampo(mskcdMaterial)
 
                 GoTo Saida
@@ -563,7 +563,7 @@ Saida:
 
                 'Caso o campo não esteja cadastrado, não sair da tela.
                 If String.IsNullOrWhiteSpace(mskcdMotivo.Description) Then
-                    Call supSMsgBox("Motivo não cadastrado.", 48)
+                    Call supSMsgBox("Motivo não cadastrado.", vbExclamation)
                     Call supVoltaCampo(mskcdMotivo)
                     GoTo Saida
                 End If

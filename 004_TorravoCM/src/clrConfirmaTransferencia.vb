@@ -80,7 +80,7 @@ Public Class clrConfirmaTransferencia
                 End If
             End If
         Catch excErro As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         End Try
 
     End Sub
@@ -118,7 +118,7 @@ Public Class clrConfirmaTransferencia
             ReDim locTransferencias(0)
             If locRec.EOF Then
                 Screen6.MousePointer = MousePointerConstants.vbDefault
-                supSMsgBox("Não foram encontradas transferências com recebimento pendente.", 48)
+                supSMsgBox("Não foram encontradas transferências com recebimento pendente.", vbExclamation)
                 trgTransferencias.Rows = 0
                 trgTransferencias.Refresh(0)
                 trgMaterial.Rows = 0
@@ -142,7 +142,7 @@ Public Class clrConfirmaTransferencia
             trgTransferencias.Refresh(0)
         Catch Err_Renamed As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         Finally
             Screen6.MousePointer = MousePointerConstants.vbDefault
         End Try
@@ -207,7 +207,7 @@ Public Class clrConfirmaTransferencia
 
         Catch Err_Renamed As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
 
         End Try
 
@@ -330,7 +330,7 @@ Public Class clrConfirmaTransferencia
             End If
         Catch Err_Renamed As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         End Try
 
     End Sub
@@ -343,7 +343,7 @@ Public Class clrConfirmaTransferencia
             supBackColorSSPanel(Form)
         Catch Err_Renamed As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         End Try
     End Sub
 
@@ -356,7 +356,7 @@ Public Class clrConfirmaTransferencia
             End If
         Catch Err_Renamed As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         End Try
 
     End Sub
@@ -373,7 +373,7 @@ Public Class clrConfirmaTransferencia
             End If
         Catch Err_Renamed As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         End Try
     End Sub
 
@@ -397,7 +397,7 @@ Public Class clrConfirmaTransferencia
                 Return True
             End If
         Catch Err_Renamed As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -420,7 +420,7 @@ Public Class clrConfirmaTransferencia
             End If
         Catch Err_Renamed As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         End Try
     End Sub
     ''' <summary>
@@ -436,7 +436,7 @@ Public Class clrConfirmaTransferencia
             End If
         Catch Err_Renamed As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         End Try
     End Sub
     ''' <summary>
@@ -449,14 +449,14 @@ Public Class clrConfirmaTransferencia
             If mskcdAlmoxarifadoOrigem.Text <> "" Then
                 mskcdAlmoxarifadoOrigem.Description = funProcuraDsAlmoxarifado(mskcdAlmoxarifadoOrigem.Text)
                 If mskcdAlmoxarifadoOrigem.Description = "" Then
-                    supSMsgBox("Almoxarifado não cadastrado.", 48)
+                    supSMsgBox("Almoxarifado não cadastrado.", vbExclamation)
                     mskcdAlmoxarifadoOrigem.Clear()
                     supVoltaCampo(mskcdAlmoxarifadoOrigem)
                 End If
             End If
         Catch Err_Renamed As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         End Try
     End Sub
 
@@ -474,7 +474,7 @@ Public Class clrConfirmaTransferencia
 
             mskdtEmissao.Enabled = False
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         End Try
     End Sub
     Public Sub mskdtMovimento_Leave()
@@ -490,7 +490,7 @@ Public Class clrConfirmaTransferencia
             End If
         Catch Err_Renamed As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         End Try
 
     End Sub
@@ -502,7 +502,7 @@ Public Class clrConfirmaTransferencia
             End If
         Catch Err_Renamed As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         End Try
     End Sub
 
@@ -532,7 +532,7 @@ Public Class clrConfirmaTransferencia
         Next
 
         If dcmValorTotalGeral >= 1000000000 Then
-            supSMsgBox("O valor total da operação não pode ser maior ou igual a 1.000.000.000, 0.", 48)
+            supSMsgBox("O valor total da operação não pode ser maior ou igual a 1.000.000.000, 0.", vbExclamation)
             Exit Sub
         End If
 
@@ -586,7 +586,7 @@ Public Class clrConfirmaTransferencia
                     End If
 
                     If locFim = 0 Then
-                        supSMsgBox("Local Físico Do material não foi digitado.", 48)
+                        supSMsgBox("Local Físico Do material não foi digitado.", vbExclamation)
                         supVoltaCampo(trgMaterial)
                         trgMaterial.RowIndex = intI
                         trgMaterial.ColumnIndex = 4
@@ -594,7 +594,7 @@ Public Class clrConfirmaTransferencia
                     End If
 
                     If dcmQtdeLocal <> CDec(locMaterial(intI).qtdeReceber) Then
-                        supSMsgBox("Quantidade informada no local físico Do material é diferente Do total Do material.", 48)
+                        supSMsgBox("Quantidade informada no local físico Do material é diferente Do total Do material.", vbExclamation)
                         supVoltaCampo(trgMaterial)
                         trgMaterial.RowIndex = intI
                         trgMaterial.ColumnIndex = 4
@@ -606,7 +606,7 @@ Public Class clrConfirmaTransferencia
             End If
         Next intI
         If IndReceber = False Then
-            supSMsgBox("Para efetuar o recebimento da transferência é necessário que ao menos um dos materiais apresentados na grade tenha quantidade a receber maior que zero.", 48)
+            supSMsgBox("Para efetuar o recebimento da transferência é necessário que ao menos um dos materiais apresentados na grade tenha quantidade a receber maior que zero.", vbExclamation)
             supVoltaCampo(trgMaterial)
             trgMaterial.RowIndex = intI
             trgMaterial.ColumnIndex = 4
@@ -626,7 +626,7 @@ Public Class clrConfirmaTransferencia
                         End If
                     Next
                     If locFim = 0 Then
-                        supSMsgBox("Não foi informado o(s) Lote(s) Do material " & locMaterial(intI).cdMaterial & " não foi digitado.", 48)
+                        supSMsgBox("Não foi informado o(s) Lote(s) Do material " & locMaterial(intI).cdMaterial & " não foi digitado.", vbExclamation)
                         Exit Sub
                     End If
                 End If
@@ -636,7 +636,7 @@ Public Class clrConfirmaTransferencia
         glbSQL = "Select cdAlmoxarifado FROM Almoxarifado WHERE inTransferencia = -1"
         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, enuTipoRecordSet.Leitura, glbPlataforma, locRec) Then Exit Sub
         If locRec.EOF Then
-            supSMsgBox("Não existe almoxarifado para Transferência Futura.", 48)
+            supSMsgBox("Não existe almoxarifado para Transferência Futura.", vbExclamation)
             locRec.Close()
             Exit Sub
         End If
@@ -691,7 +691,7 @@ Public Class clrConfirmaTransferencia
             If CDec(locMaterial(intI).qtdeReceber) > 0 Then
                 If CDec(locMaterial(intI).qtdeMaterial) > CDec(locMaterial(intI).qtdePendente) Then
                     supRollback()
-                    supSMsgBox("Quantidade a receber Do material " & locMaterial(intI).cdMaterial & " - " & locMaterial(intI).nmMaterial & " não pode ser superior a quantidade transferida.", 64)
+                    supSMsgBox("Quantidade a receber Do material " & locMaterial(intI).cdMaterial & " - " & locMaterial(intI).nmMaterial & " não pode ser superior a quantidade transferida.", vbInformation)
                     GoTo Err_Rollback
                 End If
             End If
@@ -708,7 +708,7 @@ Public Class clrConfirmaTransferencia
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, enuTipoRecordSet.Leitura, glbPlataforma, locRec) Then GoTo Err_Rollback
                 If Not locRec.EOF Then
                     supRollback()
-                    supSMsgBox("Não é possível a gravação, pois o saldo do material " & vbCr & locMaterial(intI).cdMaterial & " - " & locMaterial(intI).nmMaterial & vbCr & "ficaria negativo em " & Format6(locRec("dtMovimento").Value, "dd/mm/yyyy", 0, 0) & ".", 48)
+                    supSMsgBox("Não é possível a gravação, pois o saldo do material " & vbCr & locMaterial(intI).cdMaterial & " - " & locMaterial(intI).nmMaterial & vbCr & "ficaria negativo em " & Format6(locRec("dtMovimento").Value, "dd/mm/yyyy", 0, 0) & ".", vbExclamation)
                     locRec.Close()
                     GoTo Err_Rollback
                 End If
@@ -722,7 +722,7 @@ Public Class clrConfirmaTransferencia
                 If Not locRec.EOF Then
                     If locRec("sldQuantidade").Value < CDec(locMaterial(intI).qtdeReceber) Then
                         supRollback()
-                        supSMsgBox("Não é possível a gravação, pois o saldo do Produto " & vbCr & locMaterial(intI).cdMaterial & " - " & locMaterial(intI).nmMaterial & vbCr & "ficaria negativo em " & Format6(locRec("dtMovimento").Value, "dd/mm/yyyy", 0, 0) & ".", 48)
+                        supSMsgBox("Não é possível a gravação, pois o saldo do Produto " & vbCr & locMaterial(intI).cdMaterial & " - " & locMaterial(intI).nmMaterial & vbCr & "ficaria negativo em " & Format6(locRec("dtMovimento").Value, "dd/mm/yyyy", 0, 0) & ".", vbExclamation)
                         locRec.Close()
                         GoTo Err_Rollback
                     End If
@@ -739,7 +739,7 @@ Public Class clrConfirmaTransferencia
         If Not locRec.EOF Then
             If DateDiff6("d", Format6(locRec("dtMovimento").Value, "dd/mm/yyyy", 0, 0), mskdtMovimento.Text, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) < 0 Then
                 supRollback()
-                supSMsgBox("A data de movimento de Recebimento da Transferência é menor que a data de movimento da Transferência de Envio.", 48)
+                supSMsgBox("A data de movimento de Recebimento da Transferência é menor que a data de movimento da Transferência de Envio.", vbExclamation)
                 locRec.Close()
                 GoTo Err_Rollback
             End If
@@ -763,7 +763,7 @@ Public Class clrConfirmaTransferencia
                 locRec.Close()
                 If txtJustificativaEstorno <> "" Then
                     supRollback()
-                    supSMsgBox(txtJustificativaEstorno, 48)
+                    supSMsgBox(txtJustificativaEstorno, vbExclamation)
                 End If
             Else
                 txtnrAutorizacao.Text = txtnrDocumento
@@ -809,7 +809,7 @@ Public Class clrConfirmaTransferencia
                                         supRollback()
                                         locProgresso.EscondeJanela()
 
-                                        supSMsgBox(txtJustificativaEstorno, 48)
+                                        supSMsgBox(txtJustificativaEstorno, vbExclamation)
                                         GoTo Err_Estoque
                                     Else
                                         GoTo Err_Estoque
@@ -822,10 +822,10 @@ Public Class clrConfirmaTransferencia
                         End If
                         supCommitTrans()
                         Screen6.MousePointer = MousePointerConstants.vbDefault
-                        supSMsgBox("Recebimento da Trasferência de Número: " & txtnrDocumento & ".", 64)
+                        supSMsgBox("Recebimento da Trasferência de Número: " & txtnrDocumento & ".", vbInformation)
 
                         'Imprime somente se confirmar a impressão, voltando após a impressão para o formulário.
-                        If supFMsgBox("Deseja imprimir o Recebimento da Transferência?", 36, 0) = vbYes Then
+                        If supFMsgBox("Deseja imprimir o Recebimento da Transferência?", vbYesNo + vbQuestion, 0) = vbYes Then
                             funFDImprimeRecebimentoTransferencia(mskcdAlmoxarifado.Text, txtnrDocumento, False)
                         End If
 
@@ -842,7 +842,7 @@ Public Class clrConfirmaTransferencia
 Err_Estoque:
         supRollback()
         Screen6.MousePointer = MousePointerConstants.vbDefault
-        If txtJustificativaEstorno <> "" Then supSMsgBox(txtJustificativaEstorno, 16)
+        If txtJustificativaEstorno <> "" Then supSMsgBox(txtJustificativaEstorno, vbCritical)
 
         DoEvents6()
         supLimpaForm(Form)
@@ -854,7 +854,7 @@ Err_Rollback:
         Exit Sub
 
 Err_Integridade:
-        supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         DoEvents6()
         supLimpaForm(Form)
         Exit Sub
@@ -910,7 +910,7 @@ Err_Integridade:
         Try
             funFDImprimeRecebimentoTransferencia(mskcdAlmoxarifado.Text, txtnrAutorizacao.Text, False)
         Catch Err_Renamed As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         End Try
 
     End Sub
@@ -970,7 +970,7 @@ Err_Integridade:
             Screen6.MousePointer = MousePointerConstants.vbDefault
             executandoLimpa = False
         Catch Err_Renamed As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
             executandoLimpa = False
         End Try
 
@@ -993,7 +993,7 @@ Err_Integridade:
         executandoEstorna = True
         On Error GoTo Err_Integridade
         If trgTransferencias.RowIndex = 0 Then
-            supSMsgBox("Nenhuma Transferência de Almoxarifado foi selecionada.", 48)
+            supSMsgBox("Nenhuma Transferência de Almoxarifado foi selecionada.", vbExclamation)
             supVoltaCampo(trgTransferencias)
             executandoEstorna = False
             Exit Sub
@@ -1022,7 +1022,7 @@ Err_Integridade:
                 glbSQL = "SELECT cdAlmoxarifado FROM Almoxarifado WHERE inTransferencia = -1"
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, enuTipoRecordSet.Leitura, glbPlataforma, locRec) Then executandoEstorna = False : Exit Sub
                 If locRec.EOF Then
-                    supSMsgBox("Não existe almoxarifado para Transferência Futura.", 48)
+                    supSMsgBox("Não existe almoxarifado para Transferência Futura.", vbExclamation)
                     locRec.Close()
                     executandoEstorna = False
                     Exit Sub
@@ -1166,7 +1166,7 @@ Err_Integridade:
                                             supRollback()
                                             locProgresso.EscondeJanela()
                                             If locMensagem <> "" Then
-                                                supSMsgBox(locMensagem, 48)
+                                                supSMsgBox(locMensagem, vbExclamation)
                                                 GoTo Err_Exit
                                             Else
                                                 GoTo Err_Exit
@@ -1180,7 +1180,7 @@ Err_Integridade:
                                             supRollback()
                                             locProgresso.EscondeJanela()
                                             If locMensagem <> "" Then
-                                                supSMsgBox(locMensagem, 48)
+                                                supSMsgBox(locMensagem, vbExclamation)
                                                 GoTo Err_Exit
                                             Else
                                                 GoTo Err_Exit
@@ -1198,7 +1198,7 @@ Err_Integridade:
                                         If Not glfEngrenagemCM.GravaLancamentos(locMensagem, True, glbJustificativaEstorno, CDate(glbDtEstorno)) Then
                                             glfEngrenagemCM.Desconectar()
                                             supRollback()
-                                            supSMsgBox(glfEngrenagemCM.MsgRetorno, 48)
+                                            supSMsgBox(glfEngrenagemCM.MsgRetorno, vbExclamation)
                                             GoTo Err_Exit
                                         End If
                                         glfEngrenagemCM.Desconectar()
@@ -1238,7 +1238,7 @@ Err_estorno:
         End Select
 
 Err_Integridade:
-        supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         executandoEstorna = False
         Exit Sub
     End Sub
@@ -1272,7 +1272,7 @@ Err_Integridade:
 
         Catch Err_Renamed As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         End Try
 
     End Sub
@@ -1286,7 +1286,7 @@ Err_Integridade:
             End If
         Catch Err_Renamed As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         End Try
 
     End Sub
@@ -1297,7 +1297,7 @@ Err_Integridade:
                 Case 6
                     If Value = "" Then Exit Sub
                     If CDec(Value) > CDec(locMaterial(Row).qtdePendente) Then
-                        supSMsgBox("Quantidade a receber não pode ser superior a quantidade transferida.", 64)
+                        supSMsgBox("Quantidade a receber não pode ser superior a quantidade transferida.", vbInformation)
                         SendKeys("{HOME}", False)
                         Cancel = True
                         Exit Sub
@@ -1318,7 +1318,7 @@ Err_Integridade:
             End Select
         Catch Err_Renamed As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
             Cancel = True
 
         End Try
@@ -1354,7 +1354,7 @@ Err_Integridade:
             End Select
         Catch Err_Renamed As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
 
         End Try
 
@@ -1379,7 +1379,7 @@ Err_Integridade:
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, enuTipoRecordSet.Leitura, glbPlataforma, locRec) Then Exit Sub
                 If Not locRec.EOF Then
                     If DateDiff6("d", Format6(locRec("dtMovimento").Value, "dd/mm/yyyy", 0, 0), mskdtMovimento.Text, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) < 0 Then
-                        supSMsgBox("A data de movimento de Recebimento da Transferência é menor que a data de movimento da Transferência de Envio.", 48)
+                        supSMsgBox("A data de movimento de Recebimento da Transferência é menor que a data de movimento da Transferência de Envio.", vbExclamation)
                         supVoltaCampo(trgMaterial)
                     End If
                 End If
@@ -1389,7 +1389,7 @@ Err_Integridade:
             End If
         Catch Err_Renamed As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         End Try
 
     End Sub
@@ -1577,7 +1577,7 @@ Err_Integridade:
             End If
         Catch Err_Renamed As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         End Try
 
     End Sub
@@ -1592,7 +1592,7 @@ Err_Integridade:
             End If
         Catch Err_Renamed As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         End Try
 
     End Sub
@@ -1624,7 +1624,7 @@ Err_Integridade:
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, enuTipoRecordSet.Leitura, glbPlataforma, locRec) Then Exit Sub
                 If locRec.EOF Then
-                    supSMsgBox("Recebimento não localizado.", 48)
+                    supSMsgBox("Recebimento não localizado.", vbExclamation)
                     supVoltaCampo(txtnrAutorizacao)
                     locRec.Close()
                     Exit Sub
@@ -1665,7 +1665,7 @@ Err_Integridade:
             End If
 
         Catch Err_Renamed As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         End Try
 
 
@@ -1676,7 +1676,7 @@ Err_Integridade:
             supVoltaCampo(sbbButtonBar)
         Catch Err_Renamed As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         End Try
     End Sub
 
@@ -1687,7 +1687,7 @@ Err_Integridade:
                 supVoltaCampoComSSTab(ocxTab, trgMaterial, 0)
             End If
         Catch Err_Renamed As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err.Number, True), vbCritical)
         End Try
     End Sub
 End Class

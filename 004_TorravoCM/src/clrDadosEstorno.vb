@@ -40,7 +40,7 @@ Public Class clrDadosEstorno
             subInicializaForm(Form)
             supCentralizaForm(Form)
         Catch objException As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -53,7 +53,7 @@ Public Class clrDadosEstorno
                 supLimpaForm(Form)
             End If
         Catch objException As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub Form_Unload(ByRef Cancel As Short)
@@ -62,7 +62,7 @@ Public Class clrDadosEstorno
             ' Asks only on desktop, and only while nothing has been stored. After cmdEstorno_Click
             ' stores both values, closing does not ask.
             If supAmbienteDesktop AndAlso glbDtEstorno = "" AndAlso glbJustificativaEstorno = "" Then
-                If supFMsgBox("Informações podem não ter sido gravadas. Deseja realmente abandonar o formulário? ", 36, 0) = vbYes Then
+                If supFMsgBox("Informações podem não ter sido gravadas. Deseja realmente abandonar o formulário? ", vbYesNo + vbQuestion, 0) = vbYes Then
                     glbDtEstorno = ""
                     glbJustificativaEstorno = ""
                 Else
@@ -116,7 +116,7 @@ Public Class clrDadosEstorno
                 End If
             End If
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -137,7 +137,7 @@ Public Class clrDadosEstorno
                 Call supCampoPreenchido(mskJustificativa)
             End If
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -157,7 +157,7 @@ Public Class clrDadosEstorno
             sbbButtonBar.Buttons.Item("Estorna").Enabled = False
             supVoltaCampo(mskdtEstorno)
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub sbbButtonBar_OutrosEventos(ByVal parEvento As String)
@@ -186,7 +186,7 @@ Public Class clrDadosEstorno
             supFechaForm(Form)
 
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub

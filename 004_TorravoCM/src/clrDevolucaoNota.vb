@@ -133,7 +133,7 @@ Partial Public Class clrDevolucaoNota
             End If
 
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -149,7 +149,7 @@ Partial Public Class clrDevolucaoNota
             End Select
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -177,7 +177,7 @@ Partial Public Class clrDevolucaoNota
 
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -197,7 +197,7 @@ Partial Public Class clrDevolucaoNota
             End If
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -226,7 +226,7 @@ Partial Public Class clrDevolucaoNota
             End If
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -243,7 +243,7 @@ Partial Public Class clrDevolucaoNota
             End If
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -259,7 +259,7 @@ Partial Public Class clrDevolucaoNota
                 funFDImprimeDevolucaoNota(txtnrDevolucao.Text, mskcdAlmoxarifado.Text, False)
             End If
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -334,7 +334,7 @@ Partial Public Class clrDevolucaoNota
             locDevolucaoRequisicao = False
 
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -351,7 +351,7 @@ Partial Public Class clrDevolucaoNota
             Call supCentralizaForm(Form)
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -371,7 +371,7 @@ Partial Public Class clrDevolucaoNota
             End If
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -529,7 +529,7 @@ Partial Public Class clrDevolucaoNota
 
         Exit Function
 
-        supSMsgBox("Ocorreu o seguinte erro ao tentar gravar no Licitações e Contratos." & vbCr & "Erro " & CStr(Err.Number) & "-" & supRetornaErroTraduzido(Err, False), 16)
+        supSMsgBox("Ocorreu o seguinte erro ao tentar gravar no Licitações e Contratos." & vbCr & "Erro " & CStr(Err.Number) & "-" & supRetornaErroTraduzido(Err, False), vbCritical)
         Exit Function
 
 Err_Renamed:
@@ -548,7 +548,7 @@ Err_Renamed:
         supRollback()
         Exit Function
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
     End Function
 
@@ -676,7 +676,7 @@ Err_Renamed:
 
 Err_dbLicit:
 
-        supSMsgBox("Ocorreu o seguinte erro ao tentar gravar no Licitações e Contratos." & vbCr & "Erro " & CStr(Err.Number) & "-" & supRetornaErroTraduzido(Err, False), 16)
+        supSMsgBox("Ocorreu o seguinte erro ao tentar gravar no Licitações e Contratos." & vbCr & "Erro " & CStr(Err.Number) & "-" & supRetornaErroTraduzido(Err, False), vbCritical)
         Exit Function
         Resume
 
@@ -699,7 +699,7 @@ Fim_Exclui:
 
 Err_Renamed:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
     End Function
 
@@ -772,7 +772,7 @@ Err_Renamed:
             End If
             retorno = True
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
         Return retorno
@@ -793,7 +793,7 @@ Err_Renamed:
             mskdtMovimento.Text = funProcuraDtMovimento(CShort(mskcdAlmoxarifado.Text))
 
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -848,7 +848,7 @@ Err_Renamed:
                 SendKeys("{TAB}", False)
             End If
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -874,7 +874,7 @@ Err_Renamed:
             ValidaCamposMaterial = True
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
 
@@ -997,7 +997,7 @@ Err_Renamed:
             ValidaCdMaterial = True
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
     Public Sub mskCdMaterial_Leave()
@@ -1068,7 +1068,7 @@ Err_Renamed:
             Loop
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -1090,7 +1090,7 @@ Err_Renamed:
                 ValidaCdMotivo = True
             End If
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -1102,7 +1102,7 @@ Err_Renamed:
             Call ValidaCdMotivo()
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -1116,7 +1116,7 @@ Err_Renamed:
             End If
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -1139,7 +1139,7 @@ Err_Renamed:
                 ValidaDtEmissao = True
             End If
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
     Public Sub mskdtEmissao_Leave()
@@ -1156,7 +1156,7 @@ Err_Renamed:
             supVoltaCampo((mskcdMotivo))
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -1180,7 +1180,7 @@ Err_Renamed:
                 ValidaDtMovimento = True
             End If
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -1197,7 +1197,7 @@ Err_Renamed:
             supVoltaCampo(mskcdFornecedor)
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -1217,7 +1217,7 @@ Err_Renamed:
             ValidaNrNota = True
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
 
@@ -1241,7 +1241,7 @@ Err_Renamed:
             If Not ValidaNrNota() Then Exit Sub
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
 
@@ -1272,7 +1272,7 @@ Err_Renamed:
             supVoltaCampo(mskcdMaterial)
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -1301,7 +1301,7 @@ Err_Renamed:
             End Select
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -1376,7 +1376,7 @@ Err_Renamed:
             End If
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -1565,7 +1565,7 @@ Err_Renamed:
             txtvlCustoItem.Enabled = False
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -1590,7 +1590,7 @@ Err_Renamed:
             End If
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -1639,7 +1639,7 @@ Err_Renamed:
             snpDevolucaoRequisicao.Close()
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -1676,7 +1676,7 @@ Err_Renamed:
 
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -1689,7 +1689,7 @@ Err_Renamed:
             KeyAscii = Asc(UCase(Chr6(KeyAscii)))
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -1830,7 +1830,7 @@ Err_Renamed:
             ValidaNrSerie = True
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
 
@@ -1859,7 +1859,7 @@ Err_Renamed:
 
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -1889,7 +1889,7 @@ Err_Renamed:
                 ValidaQtdeMaterial = True
             End If
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -2325,7 +2325,7 @@ Fim:
             End If
 
         Catch
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -2357,7 +2357,7 @@ Fim:
 
             snpTempLiq.Close()
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
     Private Function funPreContabilizacao(ByVal parEhEstorno As Boolean) As Boolean
@@ -2535,7 +2535,7 @@ Fim:
             funPreContabilizacao = True
 
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
     Public Sub cmdCadFornecedor_Click()
@@ -2545,7 +2545,7 @@ Fim:
             supChamaModulo(supCaminhoAplicacao() & If(Right(supCaminhoAplicacao(), 1) = "\", "", "\") & "CADASTRO.EXE", "CM - Cadastros - " & glbGenericas.NomeCliente, "@" & glbGenericas.CodigoIdentificadorSistema & "@CadastroFornecedor")
 
         Catch
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 

@@ -26,7 +26,7 @@ Partial Public Class clrDevolucaoRequisicao
         Try
             If Not ValidaCampos() Then Exit Sub
             If UBound6(locMaterial, 1) = 0 Then
-                supSMsgBox("Nenhum material informado para a devolução.", 48)
+                supSMsgBox("Nenhum material informado para a devolução.", vbExclamation)
                 supVoltaCampo(mskcdMaterial)
                 Exit Sub
             End If
@@ -78,7 +78,7 @@ Partial Public Class clrDevolucaoRequisicao
 
             supCommitTrans()
             VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
-            supSMsgBox("Devolução número " & txtnrDevolucao.Text & " gravada.", 64)
+            supSMsgBox("Devolução número " & txtnrDevolucao.Text & " gravada.", vbInformation)
             supLimpaForm(Form)
             Exit Sub
 Desfaz:

@@ -448,7 +448,7 @@ Public Class clrDevolucaoRequisicao : Inherits SULibrary.SUControlador
             mskcdAlmoxarifado.Description = funProcuraDsAlmoxarifado(mskcdAlmoxarifado.Text)
 
             If mskcdAlmoxarifado.Description = "" Then
-                supSMsgBox("Almoxarifado não cadastrado.", 48)
+                supSMsgBox("Almoxarifado não cadastrado.", vbExclamation)
                 supVoltaCampo(Me.mskcdAlmoxarifado)
                 Exit Function
             End If
@@ -457,7 +457,7 @@ Public Class clrDevolucaoRequisicao : Inherits SULibrary.SUControlador
             '-------------------------------------------------------
             If Global.CM.Comum.modCMLIB.funPermissaoAlmoxarifado(mskcdAlmoxarifado.Text) = False Then
                 '-------------------------------------------------------
-                supSMsgBox("Acesso não permitido a este almoxarifado.", 48)
+                supSMsgBox("Acesso não permitido a este almoxarifado.", vbExclamation)
                 supVoltaCampo(Me.mskcdAlmoxarifado)
                 Exit Function
             End If
@@ -543,7 +543,7 @@ Public Class clrDevolucaoRequisicao : Inherits SULibrary.SUControlador
                 If String.IsNullOrWhiteSpace(codigoFabrica) = False Then
                     mskcdMaterial.Text = codigoFabrica
                 Else
-                    supSMsgBox("Material não cadastrado.", 48)
+                    supSMsgBox("Material não cadastrado.", vbExclamation)
                     supVoltaCampo(Me.mskcdMaterial)
                     Exit Function
                 End If
@@ -583,7 +583,7 @@ Public Class clrDevolucaoRequisicao : Inherits SULibrary.SUControlador
 
 
             If snpMovimento.EOF Then
-                supSMsgBox("Material não cadastrado na requisição.", 48)
+                supSMsgBox("Material não cadastrado na requisição.", vbExclamation)
                 supVoltaCampo(Me.mskcdMaterial)
                 Exit Function
             End If
@@ -733,7 +733,7 @@ Public Class clrDevolucaoRequisicao : Inherits SULibrary.SUControlador
             mskcdMotivo.Description = funProcuraDsMotivo(CInt(mskcdMotivo.Text))
 
             If String.IsNullOrWhiteSpace(mskcdMotivo.Description) Then
-                supSMsgBox("Motivo não cadastrado.", 48)
+                supSMsgBox("Motivo não cadastrado.", vbExclamation)
                 supVoltaCampo(mskcdMotivo)
                 Exit Function
             End If
@@ -787,7 +787,7 @@ Public Class clrDevolucaoRequisicao : Inherits SULibrary.SUControlador
             '------------------------------------------------------
 
             If DateDiff6("d", mskdtEmissao.FormattedText, mskdtMovimento.FormattedText, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) < 0 Then
-                supSMsgBox("Data de Emissão não pode ser maior que a Data de Movimento.", 48)
+                supSMsgBox("Data de Emissão não pode ser maior que a Data de Movimento.", vbExclamation)
                 supVoltaCampo(Me.mskdtEmissao)
                 Exit Function
 
@@ -1073,7 +1073,7 @@ Public Class clrDevolucaoRequisicao : Inherits SULibrary.SUControlador
                         If funUsuarioXOrgaoVerificaPermissao(CInt(Me.snpMovimento("cdOrgaoReduzido").Value), CStr(Year(CDate(mskdtMovimento.Text)))) = False Then
 
 
-                            supSMsgBox("Usuário " & funRetornoDescricao(glbCdUsuario, "Usuario", "cdUsuario", "nmUsuario") & " sem permissão para acesso a esta devolução de requisição/recibo.", 48)
+                            supSMsgBox("Usuário " & funRetornoDescricao(glbCdUsuario, "Usuario", "cdUsuario", "nmUsuario") & " sem permissão para acesso a esta devolução de requisição/recibo.", vbExclamation)
                             snpMovimento.Close()
                             supVoltaCampo(Me.txtnrDevolucao)
                             VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
@@ -1083,7 +1083,7 @@ Public Class clrDevolucaoRequisicao : Inherits SULibrary.SUControlador
                         '------------------------------------------------------------------------------------
 
 
-                        supSMsgBox("Devolução de requisição já cadastrada. Não é permitido a alteração.", 48)
+                        supSMsgBox("Devolução de requisição já cadastrada. Não é permitido a alteração.", vbExclamation)
                         ' Header fields are taken from the first row of the recorded return.
                         mskdtMovimento.Text = snpMovimento("dtMovimento").Value
                         mskdtEmissao.Text = Me.snpMovimento("dtEmissao").Value
@@ -1244,7 +1244,7 @@ Public Class clrDevolucaoRequisicao : Inherits SULibrary.SUControlador
                                     ' year of the movement date.
                                     txtnrDevolucao.Text &= "/" & Format6(mskdtMovimento.FormattedText, "yyyy", 0, 0)
                                     If Not (InStr(1, txtnrDevolucao.Text, "/", CompareMethod.Text) <> 0) Then
-                                        supSMsgBox("Ano obrigatório neste campo.", 48)
+                                        supSMsgBox("Ano obrigatório neste campo.", vbExclamation)
                                         supVoltaCampo(Me.txtnrDevolucao)
                                         VisualBasic6_Support.Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
                                         Exit Sub
@@ -1346,7 +1346,7 @@ Public Class clrDevolucaoRequisicao : Inherits SULibrary.SUControlador
                     ' DateDiff is positive when the receipt date is after the emission date. The
                     ' return may therefore be dated on the receipt day or later, but not before.
                     If DateDiff6("d", mskdtEmissao.FormattedText, Me.snpRecibo("dtRecibo").Value, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) > 0 Then
-                        supSMsgBox("Data de emissão da devolução não pode ser menor que a data do recibo.", 48)
+                        supSMsgBox("Data de emissão da devolução não pode ser menor que a data do recibo.", vbExclamation)
                         supVoltaCampo(Me.txtNumero)
                         Exit Function
                     End If
@@ -1354,7 +1354,7 @@ Public Class clrDevolucaoRequisicao : Inherits SULibrary.SUControlador
 
                 Else
 
-                    supSMsgBox("Recibo de Entrega não cadastrado.", 48)
+                    supSMsgBox("Recibo de Entrega não cadastrado.", vbExclamation)
                     supVoltaCampo(Me.txtNumero)
                     Exit Function
                 End If
@@ -1385,7 +1385,7 @@ Public Class clrDevolucaoRequisicao : Inherits SULibrary.SUControlador
                 ' receipt mode the message names the receipt instead.
                 If funUsuarioXOrgaoVerificaPermissao(CInt(Me.SnpRequisicao("cdLocalReduzido").Value), CStr(Year(CDate(mskdtMovimento.Text)))) = False Then
 
-                    supSMsgBox("Usuário " & glbnmUsuario & " sem permissão para acesso a " & If(glbinRequisicaoPendente = 0, "esta requisição.", "este recibo."), 48)
+                    supSMsgBox("Usuário " & glbnmUsuario & " sem permissão para acesso a " & If(glbinRequisicaoPendente = 0, "esta requisição.", "este recibo."), vbExclamation)
 
                     SnpRequisicao.Close()
                     supVoltaCampo(Me.txtNumero)
@@ -1397,7 +1397,7 @@ Public Class clrDevolucaoRequisicao : Inherits SULibrary.SUControlador
                 ' Requisitions with "I" in inAplicacao cannot be returned. This check runs after
                 ' the permission check and before the date check.
                 If Me.SnpRequisicao("inAplicacao").Value = "I" Then
-                    supSMsgBox("A Requisição se destina a Aplicação Imediata." & vbCr & "A mesma não pode ser devolvida.", 48)
+                    supSMsgBox("A Requisição se destina a Aplicação Imediata." & vbCr & "A mesma não pode ser devolvida.", vbExclamation)
                     SnpRequisicao.Close()
                     supVoltaCampo(Me.txtNumero)
                     Exit Function
@@ -1407,14 +1407,14 @@ Public Class clrDevolucaoRequisicao : Inherits SULibrary.SUControlador
                 '------------------------------------------------------                
 
                 If DateDiff6("d", mskdtEmissao.FormattedText, Me.SnpRequisicao("dtRequisicao").Value, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) > 0 Then
-                    supSMsgBox("Data de emissão da devolução não pode ser menor que a data da requisição.", 48)
+                    supSMsgBox("Data de emissão da devolução não pode ser menor que a data da requisição.", vbExclamation)
                     supVoltaCampo(Me.txtNumero)
                     Exit Function
                 End If
                 '------------------------------------------------------
             Else
 
-                supSMsgBox("Requisição não cadastrada.", 48)
+                supSMsgBox("Requisição não cadastrada.", vbExclamation)
                 supVoltaCampo(Me.txtNumero)
                 Exit Function
             End If
@@ -1535,7 +1535,7 @@ Public Class clrDevolucaoRequisicao : Inherits SULibrary.SUControlador
             ' summed in mskCdMaterial_Leave, so that handler must have run for this material
             ' first.
             If TryParseDecimal(txtqtdeDevolvida.Text, 0D) > (glfQtdeFornecida - glfQtdeDevolvida) Then
-                supSMsgBox("Quantidade devolvida é maior que a fornecida.", 48)
+                supSMsgBox("Quantidade devolvida é maior que a fornecida.", vbExclamation)
                 supVoltaCampo(Me.txtqtdeDevolvida)
                 Exit Sub
             End If
@@ -1817,7 +1817,7 @@ Public Class clrDevolucaoRequisicao : Inherits SULibrary.SUControlador
                         '------------------------------------------------------                
                         If snpxRef.EOF = False Then
 
-                            supSMsgBox("Não é possível a gravação, pois o saldo do Material " & vbCr & mskcdMaterial.Text & " - " & funProcuraDaProduto(CInt(mskcdMaterial.Text), 1, 0) & vbCr & "no local físico " & Me.snpxRef("cdLocalFisicoReduzido").Value & " - " & funProcuraDsLocalFisico(CInt(Me.snpxRef("cdLocalFisicoReduzido").Value)) & Chr(13) & " ficaria negativo em " & Format6(Me.snpxRef("dtMovimento").Value, "dd/mm/yyyy", 0, 0) & ".", 48)
+                            supSMsgBox("Não é possível a gravação, pois o saldo do Material " & vbCr & mskcdMaterial.Text & " - " & funProcuraDaProduto(CInt(mskcdMaterial.Text), 1, 0) & vbCr & "no local físico " & Me.snpxRef("cdLocalFisicoReduzido").Value & " - " & funProcuraDsLocalFisico(CInt(Me.snpxRef("cdLocalFisicoReduzido").Value)) & Chr(13) & " ficaria negativo em " & Format6(Me.snpxRef("dtMovimento").Value, "dd/mm/yyyy", 0, 0) & ".", vbExclamation)
 
                             Me.snpxRef.Close()
                             supVoltaCampo(Me.txtqtdeDevolvida)
@@ -2079,7 +2079,7 @@ locSaida:   'SAIDA DO LOOP
 
                 If glfEngrenagemCM.ValidaContasLancamentos() = False Then
                     glfEngrenagemCM.Desconectar()
-                    supSMsgBox(glfEngrenagemCM.MsgRetorno, 48)
+                    supSMsgBox(glfEngrenagemCM.MsgRetorno, vbExclamation)
                     Exit Function
                 End If
             End If

@@ -62,7 +62,7 @@ Partial Public Class clrDoacao
             If Not snpVerificaNota.EOF Then
                 excluirLinha = False
                 ' 36 is vbYesNo plus vbQuestion. Any answer other than Yes clears the whole form.
-                If supFMsgBox("Nota já digitada para este fornecedor. Deseja Visualizar?", 36, 0) <> vbYes Then
+                If supFMsgBox("Nota já digitada para este fornecedor. Deseja Visualizar?", vbYesNo + vbQuestion, 0) <> vbYes Then
                     snpVerificaNota.Close()
                     supLimpaForm(Me.Form)
                     Exit Sub

@@ -73,7 +73,7 @@ Partial Public Class clrEntregaMaterial
 
         Catch ex As Exception
 
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         End Try
 
@@ -179,7 +179,7 @@ Partial Public Class clrEntregaMaterial
 
 		Catch e As Exception
 
-			supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+			supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
 		End Try
         ' Lowered outside the Try so that a reset that failed with an error does not leave
@@ -201,7 +201,7 @@ Partial Public Class clrEntregaMaterial
 
 		Catch e As Exception
 
-			supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+			supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
 		End Try
 
@@ -220,7 +220,7 @@ Partial Public Class clrEntregaMaterial
 
 		Catch e As Exception
 
-			supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+			supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
 		End Try
 
@@ -290,7 +290,7 @@ Partial Public Class clrEntregaMaterial
 
 		Catch e As Exception
 
-			supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+			supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
 		End Try
 
@@ -320,13 +320,13 @@ Partial Public Class clrEntregaMaterial
 			lbldsAlmoxarifado.Caption = funProcuraDsAlmoxarifado(mskcdAlmoxarifado.Text)
 
 			If lbldsAlmoxarifado.Caption = "" Then
-				supSMsgBox("Almoxarifado não cadastrado.", 48)
+				supSMsgBox("Almoxarifado não cadastrado.", vbExclamation)
 				supVoltaCampo(mskcdAlmoxarifado)
 				Exit Function
 			End If
 
 			If Not funPermissaoAlmoxarifado(mskcdAlmoxarifado.Text) Then
-				supSMsgBox("Acesso não permitido a este almoxarifado.", 48)
+				supSMsgBox("Acesso não permitido a este almoxarifado.", vbExclamation)
 				supVoltaCampo(mskcdAlmoxarifado)
 				Exit Function
 			End If
@@ -340,7 +340,7 @@ Partial Public Class clrEntregaMaterial
 
 		Catch e As Exception
 
-			supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+			supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
 		End Try
 
@@ -376,7 +376,7 @@ Partial Public Class clrEntregaMaterial
 
 		Catch e As Exception
 
-			supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+			supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
 		End Try
 
@@ -433,7 +433,7 @@ Partial Public Class clrEntregaMaterial
 
             Catch e As Exception
 
-                supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+                supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
             End Try
         End If
@@ -454,7 +454,7 @@ Partial Public Class clrEntregaMaterial
 
 		Catch e As Exception
 
-			supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+			supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
 		End Try
 

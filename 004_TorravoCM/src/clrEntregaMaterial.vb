@@ -112,7 +112,7 @@ Partial Public Class clrEntregaMaterial
                 SendKeys("{TAB}")
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
         End Try
     End Sub
 
@@ -140,7 +140,7 @@ Partial Public Class clrEntregaMaterial
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
         End Try
     End Sub
 
@@ -225,7 +225,7 @@ ProximoMaterial:
 
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
         End Try
 
     End Sub
@@ -246,7 +246,7 @@ ProximoMaterial:
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
         End Try
     End Sub
 
@@ -280,7 +280,7 @@ ProximoMaterial:
                 supVoltaCampo(txtnrRequisicao)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err), vbCritical)
         End Try
 
     End Sub

@@ -150,7 +150,7 @@ Partial Public Class clrEntregaMaterialAF
             End If
 
         Catch pErro As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 #End Region
@@ -182,7 +182,7 @@ Partial Public Class clrEntregaMaterialAF
                 SendKeys("{TAB}", False)
             End If
         Catch pErro As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 #End Region
@@ -198,7 +198,7 @@ Partial Public Class clrEntregaMaterialAF
                 SendKeys("{TAB}", False)
             End If
         Catch pErro As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 #End Region
@@ -278,7 +278,7 @@ SaiProcura:
             End If
 
         Catch pErro As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 #End Region
@@ -300,7 +300,7 @@ SaiProcura:
             End If
 
         Catch pErro As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 #End Region
@@ -320,7 +320,7 @@ SaiProcura:
             End If
 
         Catch pErro As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 #End Region
@@ -336,7 +336,7 @@ SaiProcura:
             End If
 
         Catch pErro As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 #End Region

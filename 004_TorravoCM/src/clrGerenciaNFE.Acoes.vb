@@ -88,9 +88,9 @@ Partial Public Class clrGerenciaNFE
 
         ' 36 is a Yes/No question box and 6 is the Yes answer. A failed or cancelled export,
         ' including no folder being chosen, aborts the deletion.
-        If supFMsgBox("Deseja exportar os itens antes de excluir?", 36, 0) = 6 Then
+        If supFMsgBox("Deseja exportar os itens antes de excluir?", vbYesNo + vbQuestion, 0) = vbYes Then
             If Not funExportar() Then
-                supSMsgBox("Operação cancelada.", 48)
+                supSMsgBox("Operação cancelada.", vbExclamation)
 
                 Exit Sub
             End If
@@ -124,14 +124,14 @@ Partial Public Class clrGerenciaNFE
 
         supCommitTrans()
 
-        supSMsgBox("Exclusão concluída com sucesso.", 64)
+        supSMsgBox("Exclusão concluída com sucesso.", vbInformation)
         subConsulta()
 
         ' Keeps the success path from falling into the error handler.
         Exit Sub
 Trata_Erro:
         supRollback()
-        supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
     End Sub
 
     Private Sub subDescartar(parcdMotivo As Int16)
@@ -165,13 +165,13 @@ Trata_Erro:
 
         supCommitTrans()
 
-        supSMsgBox("Descarte concluído com sucesso.", 64)
+        supSMsgBox("Descarte concluído com sucesso.", vbInformation)
         subConsulta()
 
         Exit Sub
 Trata_Erro:
         supRollback()
-        supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
     End Sub
 
     Private Sub subImportar()
@@ -286,7 +286,7 @@ Trata_Erro:
         parMensagem = "Importação concluída com sucesso. " & vbNewLine & _
                       "Deseja remover as notas importadas da pasta '" & glfConsultaCaminhoArquivos & "'?"
 
-        If supFMsgBox(parMensagem, 36, 0) = 6 Then
+        If supFMsgBox(parMensagem, vbYesNo + vbQuestion, 0) = vbYes Then
             For glfContador = 1 To UBound6(glfMtzNFes, 1)
                 If glfMtzNFes(glfContador).flCheckado = True Then
                     ' Só apaga caso tenha sido importada.
@@ -298,7 +298,7 @@ Trata_Erro:
                 End If
             Next
 
-            supSMsgBox("Notas excluídas.", 64)
+            supSMsgBox("Notas excluídas.", vbInformation)
         End If
 
         subConsulta()
@@ -307,7 +307,7 @@ Sai:
         Exit Sub
 Trata_Erro:
         supRollback()
-        supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
     End Sub
 
     ''' <summary>
@@ -394,7 +394,7 @@ Trata_Erro:
             End If
         Next
 
-        supSMsgBox("Exportação concluída com sucesso.", 64)
+        supSMsgBox("Exportação concluída com sucesso.", vbInformation)
 
         ' True only when every selected note was exported. Cancelling, an export failure or an
         ' error all return False through Sai, which still closes the progress bar.
@@ -404,7 +404,7 @@ Sai:
         Exit Function
 Trata_Erro:
         ' Errors are reported and then routed to Sai so that the progress bar is always closed.
-        supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
         GoTo Sai
     End Function
 
@@ -444,7 +444,7 @@ Trata_Erro:
 
         Exit Sub
 Trata_Erro:
-        supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
     End Sub
 
     Public Sub trgDocumentos_ClickOnPoint(row As Integer, col As Short, botao As Short, ByRef Cancel As Boolean)
@@ -470,7 +470,7 @@ Trata_Erro:
 
         Exit Sub
 Trata_Erro:
-        supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
     End Sub
 
     Public Sub trgDocumentos_Click()
@@ -495,7 +495,7 @@ Trata_Erro:
                 txtLocalNFE_NFSE.Text = parLocalNfe
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
         End Try
     End Sub
 
@@ -532,7 +532,7 @@ Sai:
             If Not supValidaCampo(txtLocalNFE_NFSE) Then Exit Sub
             If Not supCampoPreenchido(txtLocalNFE_NFSE) Then Exit Sub
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
         End Try
     End Sub
 
@@ -713,7 +713,7 @@ Sai:
         Exit Sub
 Trata_Erro:
         supRollback()
-        supSMsgBox(supRetornaErroTraduzido(Err(), True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err(), True), vbCritical)
     End Sub
 
     Public Sub sbbButtonBar_Grava()

@@ -175,7 +175,7 @@ Partial Public Class clrInventario
 
 L0:
         If rs IsNot Nothing Then rs.Close()
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Sub
 
     '****************************************************************************************
@@ -275,7 +275,7 @@ L0:
         Exit Function
 
 L1:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Function
 
     '****************************************************************************************
@@ -327,7 +327,7 @@ L1:
         Exit Sub
 L0:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
         Exit Sub
         Resume

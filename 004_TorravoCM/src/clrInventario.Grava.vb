@@ -92,7 +92,7 @@ Desfaz:
         Catch ex As Exception
             supRollback()
             Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -115,7 +115,7 @@ Desfaz:
             supLimpaForm(Me.Form)
         Catch ex As Exception
             supRollback()
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 

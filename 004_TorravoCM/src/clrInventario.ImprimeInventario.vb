@@ -351,7 +351,7 @@ Partial Public Class clrInventario
         Exit Sub
 
 DeuMerda:
-        Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
     End Sub

@@ -117,7 +117,7 @@ Partial Public Class clrInventario
       modSUPRINT.supMontaLinha(glfLinha, CStr(DateAndTime.Day(CDate(mskdtInicio.FormattedText))) & " de " & Trim(funMesExtenso(CShort(Month(CDate(mskdtInicio.FormattedText))))) & " de " & CStr(Year(CDate(mskdtInicio.FormattedText))), 57, "D", 14)
       modSUPRINT.supImprimeLinha(glfLinha, "")
     Catch ex As Exception
-      modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), 16)
+      modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 
@@ -165,7 +165,7 @@ Partial Public Class clrInventario
       modSUPRINT.supMontaLinha(glfLinha, CStr(DateAndTime.Day(CDate(mskdtInicio.FormattedText))) & " de " & Trim(funMesExtenso(CShort(Month(CDate(mskdtInicio.FormattedText))))) & " de " & CStr(Year(CDate(mskdtInicio.FormattedText))), 57, "D", 14)
       modSUPRINT.supImprimeLinha(glfLinha, "")
     Catch ex As Exception
-      modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), 16)
+      modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 
@@ -179,7 +179,7 @@ Partial Public Class clrInventario
       trgInventarioMaterial.Rows = VB6ArrayMethods.UBound6(locInventarioMaterial, 1)
       trgInventarioMaterial.Refresh(0)
     Catch ex As Exception
-      modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), 16)
+      modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
   End Sub
 
@@ -219,7 +219,7 @@ Partial Public Class clrInventario
     Exit Sub
 
 TrataErro:
-    modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), 16)
+    modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), vbCritical)
   End Sub
 
   ''' <summary>
@@ -252,7 +252,7 @@ TrataErro:
     mskcdAlmox.Description = modXLIB.funProcuraDsAlmoxarifado(CShort(mskcdAlmox.Text))
     ' An empty description means the code was not found, so focus returns to the field.
     If mskcdAlmox.Description = "" Then
-      modSULIB.supSMsgBox("Almoxarifado não cadastrado.", 48)
+      modSULIB.supSMsgBox("Almoxarifado não cadastrado.", vbExclamation)
       modSULIB.supVoltaCampo(mskcdAlmox)
       Exit Sub
     End If
@@ -269,7 +269,7 @@ TrataErro:
     Exit Sub
 
 TrataErro:
-    modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), 16)
+    modSULIB.supSMsgBox(modSULIB.supRetornaErroTraduzido(Err, True), vbCritical)
     Exit Sub
     Resume
   End Sub

@@ -63,7 +63,7 @@ Partial Public Class clrInventario
         Catch ex As Exception
             ' Errors are shown to the user in a critical-style message box (16) instead of being
             ' raised.
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -123,7 +123,7 @@ Partial Public Class clrInventario
             End If
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -180,7 +180,7 @@ Partial Public Class clrInventario
             ' message points the user to changing the balance instead.
             If (cboOperacao.ListIndex = 1 Or cboOperacao.ListIndex = 2 Or _
                 cboOperacao.ListIndex = 3 Or cboOperacao.ListIndex = 4) AndAlso CDec(txtqtdeMaterialAtual.Text) < 0 Then
-                supSMsgBox("Operação não permitida. O Estoque atual do material está negativo. Utilize a operação Alterar Saldo para ajustar o estoque.", 48)
+                supSMsgBox("Operação não permitida. O Estoque atual do material está negativo. Utilize a operação Alterar Saldo para ajustar o estoque.", vbExclamation)
                 Call supVoltaCampo(cboOperacao)
                 Exit Sub
             End If
@@ -213,7 +213,7 @@ Partial Public Class clrInventario
                             If rsMaterialVencimento.EOF = False Then
                                 If IsNull(rsMaterialVencimento!sldQuantidade) = False Then
                                     If CDec(rsSaldo!sldQuantidade.Value) <> CDec(rsMaterialVencimento!sldQuantidade.Value) Then
-                                        supSMsgBox("Existe divergência de saldo entre o Material e os Lotes. Para realizar o Inventário de Almoxarifado deverá ser utilizado as operações Alterar Saldo entre Lotes ou Alterar Saldo.", 48)
+                                        supSMsgBox("Existe divergência de saldo entre o Material e os Lotes. Para realizar o Inventário de Almoxarifado deverá ser utilizado as operações Alterar Saldo entre Lotes ou Alterar Saldo.", vbExclamation)
                                         rsMaterialVencimento.Close()
                                         rsSaldo.Close()
                                         Call supVoltaCampo(cboOperacao)
@@ -234,21 +234,21 @@ Partial Public Class clrInventario
             llRetorno = funBuscaOperacaoArray(CInt(mskcdAlmox.Text), CInt(mskcdMaterial.Text), CInt(mskcdLocalFisicoAtual.Text))
             If llRetorno = 2 Then
                 If cboOperacao.ListIndex = 0 Then
-                    Call supSMsgBox("Não é permitido fazer Inclusão em um Material já existente.", 48)
+                    Call supSMsgBox("Não é permitido fazer Inclusão em um Material já existente.", vbExclamation)
                     Call supVoltaCampo(cboOperacao)
                     Exit Sub
                 ElseIf cboOperacao.ListIndex = 2 Then
-                    Call supSMsgBox("Não é permitido fazer uma Baixa após ter sido feito um Acrescimo.", 48)
+                    Call supSMsgBox("Não é permitido fazer uma Baixa após ter sido feito um Acrescimo.", vbExclamation)
                     Call supVoltaCampo(cboOperacao)
                     Exit Sub
                 End If
             ElseIf llRetorno = 3 Then
                 If cboOperacao.ListIndex = 0 Then
-                    Call supSMsgBox("Não é permitido fazer Inclusão em um Material já existente.", 48)
+                    Call supSMsgBox("Não é permitido fazer Inclusão em um Material já existente.", vbExclamation)
                     Call supVoltaCampo(cboOperacao)
                     Exit Sub
                 ElseIf cboOperacao.ListIndex = 1 Then
-                    Call supSMsgBox("Não é permitido fazer um Acrescimo após ter sido feita uma Baixa.", 48)
+                    Call supSMsgBox("Não é permitido fazer um Acrescimo após ter sido feita uma Baixa.", vbExclamation)
                     Call supVoltaCampo(cboOperacao)
                     Exit Sub
                 End If
@@ -258,18 +258,18 @@ Partial Public Class clrInventario
             ' operation needs the material to already be in the list.
             If cboOperacao.ListIndex = 0 Then
                 If Not oCMaterial.inEstocavel Then
-                    Call supSMsgBox("Material não é estocável, não pode ser incluído.", 48)
+                    Call supSMsgBox("Material não é estocável, não pode ser incluído.", vbExclamation)
                     Call supVoltaCampo(cboOperacao)
                     Exit Sub
                 End If
                 If funExistenaArray(CInt(mskcdMaterial.Text), CInt(mskcdLocalFisicoAtual.Text)) Then
-                    Call supSMsgBox("Material já existe, não pode ser incluído.", 48)
+                    Call supSMsgBox("Material já existe, não pode ser incluído.", vbExclamation)
                     Call supVoltaCampo(cboOperacao)
                     Exit Sub
                 End If
             Else
                 If Not funExistenaArray(CInt(mskcdMaterial.Text), CInt(mskcdLocalFisicoAtual.Text)) Then
-                    supSMsgBox("Este material não possui movimentação no almoxarifado " & mskcdAlmoxarifado.Text & ", não sendo possível realizar a operação de '" & cboOperacao.Text & "'." & vbNewLine & vbNewLine & "Sugestão: Utilize a operação 'Incluir Material'.", 48)
+                    supSMsgBox("Este material não possui movimentação no almoxarifado " & mskcdAlmoxarifado.Text & ", não sendo possível realizar a operação de '" & cboOperacao.Text & "'." & vbNewLine & vbNewLine & "Sugestão: Utilize a operação 'Incluir Material'.", vbExclamation)
                     Call supVoltaCampo(cboOperacao)
                     Exit Sub
                 End If
@@ -279,7 +279,7 @@ Partial Public Class clrInventario
             ' becomes 12.5. A zero average cost with nonzero stock is rejected.
             If CDec("0" & txtvlCustoMedio.Text) = 0 And _
                CDec(glbTotalMaterial) <> 0 Then
-                supSMsgBox("Não é possível efetuar a operação, pois o material não tem custo médio mas possui saldo em estoque.", 48)
+                supSMsgBox("Não é possível efetuar a operação, pois o material não tem custo médio mas possui saldo em estoque.", vbExclamation)
                 supVoltaCampo(cboOperacao)
                 Exit Sub
             End If
@@ -288,12 +288,12 @@ Partial Public Class clrInventario
             ' control both location and expiry.
             If cboOperacao.ListIndex = 3 Then
                 If Not oCMaterial.inControleLocalFisico Then
-                    supSMsgBox("Este Material não controla local físico.", 48)
+                    supSMsgBox("Este Material não controla local físico.", vbExclamation)
                     Call supVoltaCampo(cboOperacao)
                     Exit Sub
                 End If
                 If oCMaterial.inControleLocalFisico And oCMaterial.inControleVencimento Then
-                    supSMsgBox("Esta funcionalidade não está preparada para realizar a transferência de Local Físico para materiais que possuam controle de Local Físico e controle de Vencimento.", 48)
+                    supSMsgBox("Esta funcionalidade não está preparada para realizar a transferência de Local Físico para materiais que possuam controle de Local Físico e controle de Vencimento.", vbExclamation)
                     Call supVoltaCampo(cboOperacao)
                     Exit Sub
                 End If
@@ -318,7 +318,7 @@ Partial Public Class clrInventario
 
                 ' Changing lots needs a nonzero current stock to distribute.
                 If CDec(txtqtdeMaterialAtual.Text) = 0 Then
-                    supSMsgBox("Material não possui saldo a ser alterado entre os lotes.", 48)
+                    supSMsgBox("Material não possui saldo a ser alterado entre os lotes.", vbExclamation)
                     supVoltaCampoComSSTab(SSTab, cboOperacao, 1)
                     Exit Sub
                 End If
@@ -337,7 +337,7 @@ Partial Public Class clrInventario
                     ' The lot quantities entered must add up exactly to the current stock.
                     ' Otherwise glbVerificaFoco is cleared and nothing is recorded.
                     If CDec(txtqtdeMaterialAtual.Text) <> locSomaLote Then
-                        supSMsgBox("Total dos lotes deve ser igual ao saldo do material.", 48)
+                        supSMsgBox("Total dos lotes deve ser igual ao saldo do material.", vbExclamation)
                         glbVerificaFoco = False
                         Exit Sub
                     End If
@@ -392,7 +392,7 @@ Partial Public Class clrInventario
             End Select
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -460,7 +460,7 @@ Partial Public Class clrInventario
         Exit Sub
 
 TrataErro:
-        Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
 
@@ -473,7 +473,7 @@ TrataErro:
         Try
 
             ' Style 36 is a Yes/No question box, and 6 is the Yes answer.
-            If supFMsgBox("Confirma a exclusão do movimento de acerto para o material " & mskcdMaterial.Text & "?", 36, 0) = 6 Then
+            If supFMsgBox("Confirma a exclusão do movimento de acerto para o material " & mskcdMaterial.Text & "?", vbYesNo + vbQuestion, 0) = vbYes Then
 
                 For locIndice = 1 To VB6ArrayMethods.UBound6(locInventarioMaterial, 1)
                     ' Only the first row matching warehouse and material is undone, whatever its
@@ -537,7 +537,7 @@ TrataErro:
             End If
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -562,7 +562,7 @@ TrataErro:
             cmdExcluiAcerto.Visible = False
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -581,7 +581,7 @@ TrataErro:
             End If
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub

@@ -52,7 +52,7 @@ Partial Public Class clrInventario
         'VerIfica se a quantitade informada é maior que o saldo atual.
         If loccdOperacao = 4 Then
             If CDec(txtqtdeMaterialOperacao.Text) > CDec(txtqtdeMaterialAtual.Text) Then
-                supSMsgBox("Quantidade não pode ser maior que a quantidade atual.", 48)
+                supSMsgBox("Quantidade não pode ser maior que a quantidade atual.", vbExclamation)
                 Call subInicializaTela()
                 Call supVoltaCampo(mskcdMaterial)
                 Exit Sub
@@ -309,7 +309,7 @@ Partial Public Class clrInventario
                         Else
                             ' An unchanged balance leaves the sub before the grid refresh, with
                             ' focus kept on the quantity.
-                            Call supSMsgBox("Um valor diferente do saldo atual deve ser informado.", 48)
+                            Call supSMsgBox("Um valor diferente do saldo atual deve ser informado.", vbExclamation)
                             Call supVoltaCampo(txtqtdeMaterialOperacao)
                             Exit Sub
                         End If
@@ -348,7 +348,7 @@ Partial Public Class clrInventario
 ' Any runtime error in this sub, including failed numeric conversions, ends here with the
 ' translated message. No partial grid refresh happens after it.
 L1:
-        Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Sub
         Resume
     End Sub
@@ -424,7 +424,7 @@ L1:
             End If
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -440,7 +440,7 @@ L1:
                 mskcdAlmoxarifado.Text = glbcdAlmoxarifadoPadrao
             End If
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 

@@ -103,7 +103,7 @@ skipTRANSFERENCIALOCALFISICO:
 
         Catch ex As Exception
             ' After the message the function ends without a return value, so the result is 0.
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -135,7 +135,7 @@ skipTRANSFERENCIALOCALFISICO:
             Next
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -153,7 +153,7 @@ skipTRANSFERENCIALOCALFISICO:
             ' Removing exactly the current quantity is allowed and leaves zero. An empty or
             ' non-numeric current quantity makes CDec throw, and the error is shown by the Catch.
             If parValorBaixar > CDec(txtqtdeMaterialAtual.Text) Then
-                supSMsgBox("Quantidade não pode ser maior que a quantidade atual.", 48)
+                supSMsgBox("Quantidade não pode ser maior que a quantidade atual.", vbExclamation)
                 ' A rejected value clears the screen and returns focus to the material field, so
                 ' the row is left as it was.
                 subInicializaTela()
@@ -176,7 +176,7 @@ skipTRANSFERENCIALOCALFISICO:
             Next
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -224,7 +224,7 @@ skipTRANSFERENCIALOCALFISICO:
             picTransferenciaAlmox.Enabled = False
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub

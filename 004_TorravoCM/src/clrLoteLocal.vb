@@ -701,7 +701,7 @@ Sub mskdtValidade_Leave()
             ' MaterialVencimento and to the three movement tables inside one transaction, and any
             ' failed step rolls everything back.
             If supFMsgBox("Esta alteração influênciará em todas as movimentação já cadastradas para este lote." & Chr(13) _
-                       & "Confirma a alteração da data de validade para este lote?", 292, 0) = 6 Then
+                       & "Confirma a alteração da data de validade para este lote?", vbQuestion + vbYesNo + vbDefaultButton2, 0) = vbYes Then
 
                 Call supBeginTrans()
                 'BLOQUEIA A TABELA DE CONTROLE

@@ -12,7 +12,7 @@ Partial Public Class clrMdiMovimento
             If funTrataMenu(mnuMenu) = False Then Exit Sub
             supAbreForm(mnuMenu, Sub() frmGerenciaNFE.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 

@@ -38,7 +38,7 @@ Public Class clrMdiMovimento
             If funTrataMenu(mnuMenu) = False Then Exit Sub
             supAbreForm(mnuMenu, Sub() frmAcertoDataValidade.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuAltReqPen_Click()
@@ -47,7 +47,7 @@ Public Class clrMdiMovimento
             If funTrataMenu(mnuMenu) = False Then Exit Sub
             supAbreForm(mnuMenu, Sub() frmAlteraReqPendente.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuBaixaInservivel_Click()
@@ -57,7 +57,7 @@ Public Class clrMdiMovimento
             If funTrataMenu(mnuMenu) = False Then Exit Sub
             supAbreForm(mnuMenu, Sub() frmBaixaInservivel.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuConferencia_Click()
@@ -66,7 +66,7 @@ Public Class clrMdiMovimento
             If funTrataMenu(mnuMenu) = False Then Exit Sub
             supAbreForm(mnuMenu, Sub() frmConferencia.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuManutValor_Click()
@@ -78,7 +78,7 @@ Public Class clrMdiMovimento
             supLog(mnuMenu, "")
             supAbreForm(mnuMenu, Sub() frmManuValorCompra.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuCancelRecebeTr_Click()
@@ -95,7 +95,7 @@ Public Class clrMdiMovimento
             If funTrataMenu(mnuMenu) = False Then Exit Sub
             supAbreForm(mnuMenu, Sub() frmConfirmaTransferencia.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuSolicitaTransferencia_Click()
@@ -104,7 +104,7 @@ Public Class clrMdiMovimento
             supAbreForm(mnuMenu, Sub() frmSolicitaTransferencia.Show(0, Nothing))
 
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuSolicitaTransf_Click()
@@ -116,7 +116,7 @@ Public Class clrMdiMovimento
 
             supAbreForm(mnuMenu, Sub() frmSolicitaTransferencia.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     ''' <summary>
@@ -134,7 +134,7 @@ Public Class clrMdiMovimento
         funTrataMenu = True
         Exit Function
 TrataErro:
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Exit Function
         Resume
     End Function
@@ -143,7 +143,7 @@ TrataErro:
             If funTrataMenu(mnuMenu) = False Then Exit Sub
             supAbreForm(mnuMenu, Sub() frmAcertoVenc.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuDefinicaoRelatorios_Click()
@@ -153,7 +153,7 @@ TrataErro:
             ' supAbreForm.
             frmDefinicaoRelatorio.Show(1, Nothing)
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuDevNota_Click()
@@ -161,7 +161,7 @@ TrataErro:
             If funTrataMenu(mnuMenu) = False Then Exit Sub
             supAbreForm(mnuMenu, Sub() frmDevolucaoNota.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuDevRequisicao_Click()
@@ -169,7 +169,7 @@ TrataErro:
             If funTrataMenu(mnuMenu) = False Then Exit Sub
             supAbreForm(mnuMenu, Sub() frmDevolucaoRequisicao.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuDigNota_Click()
@@ -177,7 +177,7 @@ TrataErro:
             If funTrataMenu(mnuMenu) = False Then Exit Sub
             supAbreForm(mnuMenu, Sub() frmNota.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuDoacao_Click()
@@ -185,7 +185,7 @@ TrataErro:
             If funTrataMenu(mnuMenu) = False Then Exit Sub
             supAbreForm(mnuMenu, Sub() frmDoacao.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuDReqAFcetil_Click()
@@ -193,7 +193,7 @@ TrataErro:
             If funTrataMenu(mnuMenu) = False Then Exit Sub
             supAbreForm(mnuMenu, Sub() frmRequisicaoAF.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuDReqBens_Click()
@@ -201,7 +201,7 @@ TrataErro:
             If funTrataMenu(mnuMenu) = False Then Exit Sub
             supAbreForm(mnuMenu, Sub() frmRequisicaoBens.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuDReqMaterial_Click()
@@ -212,7 +212,7 @@ TrataErro:
             glbParametro = "GARTATOR"
             supAbreForm(mnuMenu, Sub() frmRequisicao.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuDReqObras_Click()
@@ -220,7 +220,7 @@ TrataErro:
             If funTrataMenu(mnuMenu) = False Then Exit Sub
             supAbreForm(mnuMenu, Sub() frmRequisicaoObras.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuEntrega_Click()
@@ -229,7 +229,7 @@ TrataErro:
             glbParametro = "GARTATOR"
             supAbreForm(mnuMenu, Sub() frmEntregaMaterial.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuEntregaAFcetil_Click()
@@ -237,7 +237,7 @@ TrataErro:
             If funTrataMenu(mnuMenu) = False Then Exit Sub
             supAbreForm(mnuMenu, Sub() frmEntregaMaterialAF.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuEquivalenciaFontes_Click()
@@ -246,7 +246,7 @@ TrataErro:
             ' Opened directly with 1, the same way as the report definition screen.
             frmEquivalenciaFontes.Show(1, Nothing)
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuImplantaSaldo_Click()
@@ -254,7 +254,7 @@ TrataErro:
             If funTrataMenu(mnuMenu) = False Then Exit Sub
             supAbreForm(mnuMenu, Sub() frmSaldo.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuInventarioAlmoxarifado_Click()
@@ -262,7 +262,7 @@ TrataErro:
             If funTrataMenu(mnuMenu) = False Then Exit Sub
             supAbreForm(mnuMenu, Sub() frmInventario.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuPedBens_Click()
@@ -270,7 +270,7 @@ TrataErro:
             If funTrataMenu(mnuMenu) = False Then Exit Sub
             supAbreForm(mnuMenu, Sub() frmPedidoBens.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuPedMaterial_Click()
@@ -278,7 +278,7 @@ TrataErro:
             If funTrataMenu(mnuMenu) = False Then Exit Sub
             supAbreForm(mnuMenu, Sub() frmPedido.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuPedObras_Click()
@@ -286,7 +286,7 @@ TrataErro:
             If funTrataMenu(mnuMenu) = False Then Exit Sub
             supAbreForm(mnuMenu, Sub() frmPedidoObras.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuRecepcaoBens_Click()
@@ -294,7 +294,7 @@ TrataErro:
             If funTrataMenu(mnuMenu) = False Then Exit Sub
             supAbreForm(mnuMenu, Sub() frmNotaBens.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuRecepcaoObras_Click()
@@ -302,7 +302,7 @@ TrataErro:
             If funTrataMenu(mnuMenu) = False Then Exit Sub
             supAbreForm(mnuMenu, Sub() frmNotaObras.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuTransfere_Click()
@@ -313,7 +313,7 @@ TrataErro:
 
             supAbreForm(mnuMenu, Sub() frmTransferencia.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuTransfereGlobal_Click()
@@ -322,7 +322,7 @@ TrataErro:
 
             supAbreForm(mnuMenu, Sub() frmTransferenciaGlobal.Show(0, Nothing))
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuTransfereLocalFisico_Click()
@@ -340,7 +340,7 @@ TrataErro:
                                      End With
                                  End Sub)
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub mnuVisualizacaoRelatorios_Click()
@@ -354,7 +354,7 @@ TrataErro:
             lodImpressao.ApresentaVisualizacaoRelatorio()
             lodImpressao = Nothing
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
     Public Sub timDataHora_Timer()
@@ -383,7 +383,7 @@ TrataErro:
                 End If
             End If
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -411,7 +411,7 @@ TrataErro:
 
             End If
         Catch e As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub

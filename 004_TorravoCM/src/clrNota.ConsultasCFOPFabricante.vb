@@ -26,7 +26,7 @@ Partial Public Class clrNota
                 mskAnoAutorizacao.Text = Year(CDate(mskdtEmissao.Text))
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -35,7 +35,7 @@ Partial Public Class clrNota
             If supValidaCampo(mskAnoAutorizacao) = False Then Exit Sub
             supCampoPreenchido(mskAnoAutorizacao)
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -74,7 +74,7 @@ Partial Public Class clrNota
 
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -127,7 +127,7 @@ Partial Public Class clrNota
 
             ValidaCdCFOP()
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -146,7 +146,7 @@ Partial Public Class clrNota
 
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -158,14 +158,14 @@ Partial Public Class clrNota
                 ' An empty description means the code was not found.
                 mskcdFabricante.Description = funProcuraNmFabricante(mskcdFabricante.Text)
                 If mskcdFabricante.Description = "" Then
-                    supSMsgBox("Fabricante não cadastrado.", 48)
+                    supSMsgBox("Fabricante não cadastrado.", vbExclamation)
                     supVoltaCampo(mskcdFabricante)
                     Exit Function
                 End If
             End If
             ValidaCdFabricante = True
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -265,7 +265,7 @@ Partial Public Class clrNota
                 SendKeys("{TAB}", False)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -286,7 +286,7 @@ Partial Public Class clrNota
 
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -305,7 +305,7 @@ Partial Public Class clrNota
 
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -342,7 +342,7 @@ Partial Public Class clrNota
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -358,7 +358,7 @@ Partial Public Class clrNota
                 SendKeys("{TAB}", False)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 End Class

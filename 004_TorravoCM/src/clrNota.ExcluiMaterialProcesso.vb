@@ -31,7 +31,7 @@ Partial Public Class clrNota
                     Exit Sub
                 End If
                 If snpMovimentoVencimento.EOF = False Then
-                    supSMsgBox("Material controla vencimento, não pode ser Alterado!", 48)
+                    supSMsgBox("Material controla vencimento, não pode ser Alterado!", vbExclamation)
                     Call snpMovimentoVencimento.Close()
                     Exit Sub
                 End If
@@ -68,7 +68,7 @@ Partial Public Class clrNota
                 Call snpSaldo.Close()
             Else
                 If Not snpSaldo.EOF AndAlso snpSaldo("sldQuantidade").Value - locMaterial(trgMaterial.RowIndex).qtdeMaterial.TryParseDecimal(0) < 0 Then
-                    supSMsgBox("Material não pode ser eliminado. Saldo do Material ficaria negativo.", 48)
+                    supSMsgBox("Material não pode ser eliminado. Saldo do Material ficaria negativo.", vbExclamation)
                     Call snpSaldo.Close()
                     Call snpMovimento.Close()
                     Exit Sub
@@ -90,7 +90,7 @@ Partial Public Class clrNota
                 End If
 
                 If snpMovimento.EOF = False Then
-                    supSMsgBox("Material não pode ser eliminado. Saldo do Material ficaria negativo em " & VB6Methods.Format6(snpMovimento("dtMovimento").Value, "dd/mm/yyyy", 0, 0), 48)
+                    supSMsgBox("Material não pode ser eliminado. Saldo do Material ficaria negativo em " & VB6Methods.Format6(snpMovimento("dtMovimento").Value, "dd/mm/yyyy", 0, 0), vbExclamation)
                     Call snpMovimento.Close()
                     Exit Sub
                 End If
@@ -185,7 +185,7 @@ Avanca:
             txtvlPrecoUnitario.Clear()
             Call supVoltaCampo(mskcdMaterial)
         Catch expUnknown As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -196,7 +196,7 @@ Avanca:
                     Value = "Fabricante: " & locMaterial(Row).cdfabricante & "-" & locMaterial(Row).nmFabricante
             End Select
         Catch expUnknown As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -235,7 +235,7 @@ Avanca:
                 End Select
             End With
         Catch expUnknown As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -247,7 +247,7 @@ Avanca:
                 End If
             End With
         Catch expUnknown As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -261,7 +261,7 @@ Avanca:
             End If
 
         Catch expUnknown As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -271,7 +271,7 @@ Avanca:
                 Case 5
                     If Val(Value) Then
                         If Value < 1900 Then
-                            Call supSMsgBox("Ano inválido.", 48)
+                            Call supSMsgBox("Ano inválido.", vbExclamation)
                             Call modRotinas.SendKeys("{HOME}", False)
                             Cancel = True
                             Exit Sub
@@ -296,17 +296,17 @@ Avanca:
                     End If
             End Select
         Catch expUnknown As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
     Public Sub txtnrEmpenho_ButtonClick()
         If Not glfIntegradoCP Then
-            supSMsgBox(String.Format("Consulta permitida somente quando a integração com {0} estiver ativa a partir de 2013.", "GOVBR CP"), 48)
+            supSMsgBox(String.Format("Consulta permitida somente quando a integração com {0} estiver ativa a partir de 2013.", "GOVBR CP"), vbExclamation)
             Exit Sub
         End If
         If glfConsultaEmpenhos.AbreConsulta(Year(VB6Methods.CDate6(mskdtMovimento.Text)), glfCDUG, mskcdFornecedor.Text) = False Then
-            supSMsgBox(glfConsultaEmpenhos.MsgRetorno, 48)
+            supSMsgBox(glfConsultaEmpenhos.MsgRetorno, vbExclamation)
         End If
 
         If glfConsultaEmpenhos.EmpenhoSelecionado <> "" Then
@@ -321,7 +321,7 @@ Avanca:
                 SSTabNota.Tab = 1
             End If
         Catch expUnknown As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -338,7 +338,7 @@ Avanca:
                 Call modRotinas.SendKeys("{TAB}", False)
             End If
         Catch expUnknown As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -353,7 +353,7 @@ Avanca:
                 Call modRotinas.SendKeys("{TAB}", False)
             End If
         Catch expUnknown As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -379,7 +379,7 @@ Avanca:
                 Call modRotinas.SendKeys("{TAB}", False)
             End If
         Catch expUnknown As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 

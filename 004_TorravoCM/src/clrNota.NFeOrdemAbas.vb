@@ -65,7 +65,7 @@ Partial Public Class clrNota
 
             If snpNFe.EOF Then
                 snpNFe.Close()
-                supSMsgBox("Número da NF-e não encontrada.", 48)
+                supSMsgBox("Número da NF-e não encontrada.", vbExclamation)
                 mskNrNFe.Clear()
                 supVoltaCampo(mskNrNFe)
                 Exit Sub
@@ -96,7 +96,7 @@ Partial Public Class clrNota
 
                 VisualBasic6_Support.Screen6.MousePointer = 0
 
-                supSMsgBox(locMsg & locComplementoMsg, 48)
+                supSMsgBox(locMsg & locComplementoMsg, vbExclamation)
 
                 mskNrNFe.Clear()
                 supVoltaCampo(mskNrNFe)
@@ -162,7 +162,7 @@ Partial Public Class clrNota
 
                     locMsg &= vbNewLine
                     locMsg &= "Não será possível sua vinculação."
-                    supSMsgBox(locMsg, 48)
+                    supSMsgBox(locMsg, vbExclamation)
 
                     mskNrNFe.Clear()
                     supVoltaCampo(mskNrNFe)
@@ -201,7 +201,7 @@ Partial Public Class clrNota
 
                     mskNrNFe.Clear()
 
-                    supSMsgBox(locMsg, 48)
+                    supSMsgBox(locMsg, vbExclamation)
 
                     snpAuxiliar.Close()
 
@@ -265,7 +265,7 @@ Partial Public Class clrNota
             snpNFe.Close()
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Finally
             VisualBasic6_Support.Screen6.MousePointer = 0
         End Try
@@ -296,13 +296,13 @@ Partial Public Class clrNota
             'pesquisa pela nota do estoque
 
             If Trim(mskcdAlmoxarifado.Text) = "" Then
-                supSMsgBox("Este campo tem conteúdo obrigatório.", 48)
+                supSMsgBox("Este campo tem conteúdo obrigatório.", vbExclamation)
                 supVoltaCampo(mskcdAlmoxarifado)
                 Exit Sub
             End If
 
             If Trim(mskcdFornecedor.Text) = "" Then
-                supSMsgBox("Este campo tem conteúdo obrigatório.", 48)
+                supSMsgBox("Este campo tem conteúdo obrigatório.", vbExclamation)
                 supVoltaCampo(mskcdFornecedor)
                 Exit Sub
             End If
@@ -339,7 +339,7 @@ Partial Public Class clrNota
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -371,7 +371,7 @@ Partial Public Class clrNota
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -414,7 +414,7 @@ Partial Public Class clrNota
                 If snpNota.EOF Then
 
                     '-> Número de Ordem inexistente.
-                    supSMsgBox("Número de Ordem inexistente.", 48)
+                    supSMsgBox("Número de Ordem inexistente.", vbExclamation)
                     snpNota.Close()
                     mskNrOrdem.Clear()
                     supVoltaCampo(mskNrOrdem)
@@ -457,7 +457,7 @@ Partial Public Class clrNota
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -489,7 +489,7 @@ Partial Public Class clrNota
                         ' The Material tab is refused while any order that has a number still
                         ' lacks an authorization number.
                         If locPedido.Exists(Function(x) Not String.IsNullOrWhiteSpace(x.nrPedido) And x.nrAutorizacao = 0) Then
-                            supSMsgBox("Autorização de Compra não informado.", 48)
+                            supSMsgBox("Autorização de Compra não informado.", vbExclamation)
                             If supAmbienteDesktop() Then
                                 supVoltaCampoComSSTab(SSTabNota, mskNrAutorizacao, 0)
                             End If
@@ -577,7 +577,7 @@ Partial Public Class clrNota
             End Select
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -589,7 +589,7 @@ Partial Public Class clrNota
             trgMaterial.Column(5).HelpButton = locPedido.FindAll(Function(x) x.cdMaterial = modXLIB.TryParseInteger(locMaterial(trgMaterial.RowIndex).cdMaterial, 0)).Count > 1
             trgMaterial.RefreshColumn = 5
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub

@@ -100,7 +100,7 @@ Partial Public Class clrNota
 
             mskcdAlmoxarifado.Description = funProcuraDsAlmoxarifado(mskcdAlmoxarifado.Text)
             If mskcdAlmoxarifado.Description = "" Then
-                Call supSMsgBox("Almoxarifado não cadastrado.", 48)
+                Call supSMsgBox("Almoxarifado não cadastrado.", vbExclamation)
                 Call supVoltaCampo(mskcdAlmoxarifado)
                 Exit Function
             End If
@@ -112,7 +112,7 @@ Partial Public Class clrNota
             End If
 
             If Not funPermissaoAlmoxarifado(mskcdAlmoxarifado.Text) Then
-                Call supSMsgBox("Acesso não permitido a este almoxarifado.", 48)
+                Call supSMsgBox("Acesso não permitido a este almoxarifado.", vbExclamation)
                 Call supVoltaCampo(mskcdAlmoxarifado)
                 Exit Function
             End If
@@ -129,7 +129,7 @@ Partial Public Class clrNota
             ValidaCdAlmoxarifado = True
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -143,7 +143,7 @@ Partial Public Class clrNota
             mskdtMovimento.Text = funProcuraDtMovimento(mskcdAlmoxarifado.Text)
             Call supVoltaCampo(If(mskNrOrdem.Visible = True, mskNrOrdem, mskdtMovimento))
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -159,7 +159,7 @@ Partial Public Class clrNota
 
         mskcdFornecedor.Description = funProcuraNmFornecedor(mskcdFornecedor.Text)
         If mskcdFornecedor.Description = "" Then
-            Call supSMsgBox("Fornecedor não cadastrado.", 48)
+            Call supSMsgBox("Fornecedor não cadastrado.", vbExclamation)
             Call supVoltaCampo(mskcdFornecedor)
             Exit Function
         End If
@@ -217,11 +217,11 @@ Partial Public Class clrNota
                 ' with "S" marks a synthetic location, which is refused.
                 stResultado = funProcuraLocalizacao_CM(mskcdLocalReduzido.Text, Year(mskdtMovimento.FormattedText), "TODOS")
                 If stResultado = "" Then
-                    Call supSMsgBox("Órgão requisitante não cadastrado.", 48)
+                    Call supSMsgBox("Órgão requisitante não cadastrado.", vbExclamation)
                     Call supVoltaCampo(mskcdLocalReduzido)
                     Exit Function
                 ElseIf Left(stResultado, 1) = "S" Then
-                    Call supSMsgBox("Não é possível utilizar órgão requisitante sintético.", 48)
+                    Call supSMsgBox("Não é possível utilizar órgão requisitante sintético.", vbExclamation)
                     Call supVoltaCampo(mskcdLocalReduzido)
                     Exit Function
                 Else
@@ -232,7 +232,7 @@ Partial Public Class clrNota
             End If
 
             If Not funUsuarioXOrgaoVerificaPermissao(mskcdLocalReduzido.Text, Year(mskdtMovimento.FormattedText)) Then
-                Call supSMsgBox("Usuário " & funRetornoDescricao(CStr(glbCdUsuario), "Usuario", "cdUsuario", "nmUsuario") & " sem permissão para uso deste Órgão Requisitante.", 48)
+                Call supSMsgBox("Usuário " & funRetornoDescricao(CStr(glbCdUsuario), "Usuario", "cdUsuario", "nmUsuario") & " sem permissão para uso deste Órgão Requisitante.", vbExclamation)
                 Call supVoltaCampo(mskcdLocalReduzido)
                 Exit Function
             End If
@@ -240,7 +240,7 @@ Partial Public Class clrNota
             ValidaCdLocalReduzido = True
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -249,7 +249,7 @@ Partial Public Class clrNota
             If Not supValidaCampo(mskcdLocalReduzido) Then Exit Sub
             ValidaCdLocalReduzido()
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -274,7 +274,7 @@ Partial Public Class clrNota
             End If
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -332,7 +332,7 @@ Partial Public Class clrNota
             ValidaCamposMaterial = True
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Function
@@ -363,7 +363,7 @@ Partial Public Class clrNota
                     GoTo ValidaCdMaterial
                 Else
                     'Material Fabricante não cadatrado
-                    Call supSMsgBox("Material não cadastrado.", 48)
+                    Call supSMsgBox("Material não cadastrado.", vbExclamation)
                     Call supVoltaCampoComSSTab(SSTabNota, mskcdMaterial, 1) : Exit Function
                 End If
             End If
@@ -388,7 +388,7 @@ ValidaCdMaterial:
 
             If rst.EOF Then
                 'Material nao cadastrado
-                Call supSMsgBox("Material não cadastrado ou não é Material de Consumo.", 48)
+                Call supSMsgBox("Material não cadastrado ou não é Material de Consumo.", vbExclamation)
                 Call supVoltaCampoComSSTab(SSTabNota, mskcdMaterial, 1) : GoTo ValidaCdMaterialExit
             End If
 
@@ -575,7 +575,7 @@ ValidaCdMaterial:
             End If
 
         Catch ex As Exception
-            Call supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            Call supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
             GoTo ValidaCdMaterialExit
         Finally
             If rst IsNot Nothing Then rst.Close()

@@ -494,7 +494,7 @@ Partial Public Class clrNota
                                 Exit Function
                             End If
                             If Not snpxRef.EOF Then
-                                supSMsgBox("Não é possível a gravação, pois o saldo do Material " & vbCr & CInt(locMaterial(locIndice).cdMaterial) & " - " & funProcuraDaProduto(locMaterial(locIndice).cdMaterial) & vbCr & "ficaria negativo em " & Format6(snpxRef("dtMovimento").Value, "dd/mm/yyyy"), 48)
+                                supSMsgBox("Não é possível a gravação, pois o saldo do Material " & vbCr & CInt(locMaterial(locIndice).cdMaterial) & " - " & funProcuraDaProduto(locMaterial(locIndice).cdMaterial) & vbCr & "ficaria negativo em " & Format6(snpxRef("dtMovimento").Value, "dd/mm/yyyy"), vbExclamation)
                                 snpxRef.Close()
                                 snpMovimento.Close()
                                 Screen6.MousePointer = vbDefault
@@ -513,7 +513,7 @@ Partial Public Class clrNota
                             End If
                             If Not snpxRef.EOF Then
                                 If snpxRef("sldQuantidade").Value < TryParseDecimal(locMaterial(locIndice).qtdeMaterial) Then
-                                    supSMsgBox("Não é possível a gravação, pois o saldo do Material " & vbCr & CInt(locMaterial(locIndice).cdMaterial) & " - " & funProcuraDaProduto(locMaterial(locIndice).cdMaterial) & vbCr & "ficaria negativo em " & Format6(snpxRef("dtMovimento").Value, "dd/mm/yyyy"), 48)
+                                    supSMsgBox("Não é possível a gravação, pois o saldo do Material " & vbCr & CInt(locMaterial(locIndice).cdMaterial) & " - " & funProcuraDaProduto(locMaterial(locIndice).cdMaterial) & vbCr & "ficaria negativo em " & Format6(snpxRef("dtMovimento").Value, "dd/mm/yyyy"), vbExclamation)
                                     snpxRef.Close()
                                     snpMovimento.Close()
                                     Screen6.MousePointer = vbDefault

@@ -19,7 +19,7 @@ Partial Public Class clrNotaBens
             'para atualizar o botão de parâmetro
             Me.trgMaterial.RefreshColumn = 5
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -66,7 +66,7 @@ Partial Public Class clrNotaBens
          End If
 
       Catch ex As Exception
-         supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
       End Try
 
      End Sub
@@ -239,7 +239,7 @@ Partial Public Class clrNotaBens
          Me.mskNrNFe.Enabled = False
 
       Catch ex As Exception
-         supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
       Finally
          ' The cursor is restored on every exit, including the early Exit Sub paths.
          VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
@@ -275,7 +275,7 @@ Partial Public Class clrNotaBens
       Try
          ' Validar se foi digitado o Cod. Fornecedor
          If Trim((mskcdFornecedor).Text) = "" Then
-            supSMsgBox("Este campo tem conteúdo obrigatório.", 48)
+            supSMsgBox("Este campo tem conteúdo obrigatório.", vbExclamation)
             supVoltaCampo(mskcdFornecedor)
             Exit Sub
          End If
@@ -320,7 +320,7 @@ Partial Public Class clrNotaBens
         End If
 
     Catch ex As Exception
-    supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+    supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
     End Try
 
    End Sub
@@ -337,7 +337,7 @@ Partial Public Class clrNotaBens
          End If
 
       Catch ex As Exception
-         supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
       End Try
 
    End Sub
@@ -359,7 +359,7 @@ Partial Public Class clrNotaBens
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -462,7 +462,7 @@ Partial Public Class clrNotaBens
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub
@@ -504,7 +504,7 @@ Partial Public Class clrNotaBens
             VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
 
       Catch ex As Exception
-         supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
       End Try
 
    End Sub

@@ -51,12 +51,12 @@ Partial Public Class clrNotaBens
             ' exactly, rounded to two places. Only lines with a non-zero IPI percentage count
             ' toward it.
             If Format6(locDiferenca, "0.00", 0, 0) <> CDec(txtvlBaseIPI.Text) Then
-                supSMsgBox("Valor da base do IPI não confere com o calculado.", 48)
+                supSMsgBox("Valor da base do IPI não confere com o calculado.", vbExclamation)
                 supVoltaCampo(txtvlBaseIPI)
             End If
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -73,7 +73,7 @@ Partial Public Class clrNotaBens
             ' This checks against the product total first. The tighter limit, the discount base, is
             ' checked below and also applied in subRecalculaTotalProduto.
             If CDec(txtvlDesconto.Text) > CDec(txtvlTotalProduto.Text) Then
-                supSMsgBox("O desconto não pode ser maior que o total de produtos.", 48)
+                supSMsgBox("O desconto não pode ser maior que o total de produtos.", vbExclamation)
                 supVoltaCampo(txtvlDesconto)
                 Exit Sub
             End If
@@ -90,14 +90,14 @@ Partial Public Class clrNotaBens
                 Next
 
                 If locDiferenca > 0 Then
-                    supSMsgBox("Não existe Produto com desconto.", 48)
+                    supSMsgBox("Não existe Produto com desconto.", vbExclamation)
                     supVoltaCampo(txtvlDesconto)
                     Exit Sub
                 End If
             End If
 
             If CDec(txtvlDesconto.Text) > TryParseDecimal(txtvlBaseDesconto.Text, 0) Then
-                supSMsgBox("O desconto não pode ser maior que a base do desconto.", 48)
+                supSMsgBox("O desconto não pode ser maior que a base do desconto.", vbExclamation)
                 supVoltaCampo(txtvlDesconto)
                 Exit Sub
             End If
@@ -105,7 +105,7 @@ Partial Public Class clrNotaBens
             subRecalculaTotalNota()
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -122,7 +122,7 @@ Partial Public Class clrNotaBens
             subRecalculaTotalNota()
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -139,7 +139,7 @@ Partial Public Class clrNotaBens
             subRecalculaTotalNota()
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -162,7 +162,7 @@ Partial Public Class clrNotaBens
             ' subRecalculaTotalProduto uses. A calculated IPI and a typed one therefore round
             ' alike.
             If Format6(Format6(locDiferenca, "0.000", 0, 0), "0.00", 0, 0) <> CDec(txtvlIPI.Text) Then
-                supSMsgBox("Valor do IPI não confere com os percentuais.", 48)
+                supSMsgBox("Valor do IPI não confere com os percentuais.", vbExclamation)
                 supVoltaCampo(txtvlIPI)
                 Exit Sub
             End If
@@ -170,7 +170,7 @@ Partial Public Class clrNotaBens
             subRecalculaTotalNota()
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -185,7 +185,7 @@ Partial Public Class clrNotaBens
             Return True
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Function
 
@@ -202,7 +202,7 @@ Partial Public Class clrNotaBens
             ' Once the unit price is valid, focus moves on to the IPI percentage.
             supVoltaCampo(txtPerIPI)
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -218,7 +218,7 @@ Partial Public Class clrNotaBens
             ' the old typed total no longer applies.
             txtVlArredondamentoNota.Clear()
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -254,7 +254,7 @@ Partial Public Class clrNotaBens
                 ' kept as the rounding value. For example, with a calculated 100.00, a typed
                 ' 100.02 and a tolerance of 0.05, the total is accepted and the rounding is 0.02.
                 If Abs6(CDec(txtvlTotalNota.Text) - Format6(locDiferenca, "0.00", 0, 0)) > CDec(glbvlArredondamentoNota) Then
-                    supSMsgBox("Valor total da nota não confere.", 48)
+                    supSMsgBox("Valor total da nota não confere.", vbExclamation)
                     supVoltaCampo(txtvlTotalNota)
                     Exit Sub
                 End If
@@ -264,7 +264,7 @@ Partial Public Class clrNotaBens
                 txtVlArredondamentoNota.Text = Format6((CDec(txtvlTotalNota.Text) - Format6(locDiferenca, "0.00", 0, 0)), "0.00", 0, 0)
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -308,7 +308,7 @@ Partial Public Class clrNotaBens
             subRecalculaTotalNota()
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -325,7 +325,7 @@ Partial Public Class clrNotaBens
 
             If Format6(locDiferenca, "0.00", 0, 0) <> CDec(txtvlTotalProduto.Text) Then
                 If Abs6(CDec(txtvlTotalProduto.Text) - Format6(locDiferenca, "0.00", 0, 0)) > CDec(glbvlArredondamentoNota) Then
-                    supSMsgBox("Preço total do produto não confere com o calculado.", 48)
+                    supSMsgBox("Preço total do produto não confere com o calculado.", vbExclamation)
                     supVoltaCampo(txtvlTotalProduto)
                     Exit Sub
                 End If
@@ -337,7 +337,7 @@ Partial Public Class clrNotaBens
                 subRecalculaTotalNota()
             End If
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
     End Sub
 
@@ -372,7 +372,7 @@ Partial Public Class clrNotaBens
             funExisteNotaFiscalBensUGTCE = Not rst.EOF
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Finally
             If rst IsNot Nothing Then rst.Close()
         End Try
@@ -434,7 +434,7 @@ deletaMat:
             supChamaModulo(supCaminhoAplicacao() & If(Right(supCaminhoAplicacao(), 1) = "\", "", "\") & "CADASTRO.EXE", "CM - Cadastros - " & modRotinas.glbGenericas.NomeCliente, "@" & modRotinas.glbGenericas.CodigoIdentificadorSistema & "@CadastroFornecedor")
 
         Catch ex As Exception
-            supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+            supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
 
     End Sub

@@ -129,7 +129,7 @@ trgPedido_Fetch_Error:
 
 trgPedido_Enter_Error:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
     End Sub
 
@@ -162,7 +162,7 @@ trgPedido_Enter_Error:
                     ' database still shows as outstanding. For example, 60 proposed and 60
                     ' outstanding allow up to 120. Text that does not parse counts as 0.
                     If TryParseDecimal(Value, 0D) > .qtdeRecebidaGravada + QtdeRestante Then
-                        supSMsgBox("Quantidade recebida é maior que a pedida.", 48)
+                        supSMsgBox("Quantidade recebida é maior que a pedida.", vbExclamation)
                         ' Cancel keeps the edit in the cell, and HOME puts the caret at its start
                         ' so the user can retype.
                         SendKeys("{HOME}", False)
@@ -188,7 +188,7 @@ trgPedido_Enter_Error:
 
 trgPedido_CellValidate_Error:
 
-        supSMsgBox(supRetornaErroTraduzido(Err, True), 16)
+        supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
 
     End Sub
 
