@@ -300,7 +300,7 @@ Saida:
 
         Try
 
-            If KeyAscii = 13 Then
+            If KeyAscii = vbKeyReturn Then
                 Call SendKeys("{TAB}", False)
             End If
 

@@ -936,7 +936,7 @@ TrataErro:
 
         Try
             ' Enter returns the selected requisition, as a double click does.
-            If KeyCode = 13 Then
+            If KeyCode = vbKeyReturn Then
                 Call subExecutaItemRequisicao()
             End If
         Catch ex As System.Exception

@@ -839,7 +839,7 @@ Err_Renamed:
 
         Try
 
-            If KeyAscii = 13 Then
+            If KeyAscii = vbKeyReturn Then
                 SendKeys("{TAB}", False)
             End If
 
@@ -1310,7 +1310,7 @@ Err_Renamed:
         Try
 
             ' Key code 46 is Delete. It does nothing when the grid is empty.
-            If KeyCode = 46 And UBound(locMaterial) > 0 Then
+            If KeyCode = vbKeyDelete And UBound(locMaterial) > 0 Then
 
                 'Tabela de Vencimentos
                 If UBound(locMaterialVencimento) > 0 Then

@@ -508,7 +508,7 @@ Public Class clrDevolucaoRequisicao : Inherits SULibrary.SUControlador
         Try
 
 
-            If KeyAscii = 13 Then
+            If KeyAscii = vbKeyReturn Then
                 SendKeys("{TAB}", False)
             End If
 

@@ -279,7 +279,7 @@ Public Class clrDigitacaoLocalFisico
         Try
             ' 13 is the Enter key, which loads the current row into the edit fields like a
             ' double click.
-            If KeyCode = 13 And trgLocalFisico.RowIndex <> 0 Then
+            If KeyCode = vbKeyReturn And trgLocalFisico.RowIndex <> 0 Then
                 mskcdLocalFisico.Text = tabLocalFisico(trgLocalFisico.RowIndex).cdLocalFisicoReduzido
                 mskcdLocalFisico.Description = tabLocalFisico(trgLocalFisico.RowIndex).dsLocalFisico
                 txtqtdeMaterial.Text = tabLocalFisico(trgLocalFisico.RowIndex).qtdeMaterial

@@ -415,7 +415,7 @@ Partial Public Class clrDoacao
         Try
 
             ' Only the Enter key (13) loads the row; focus then goes to the note number.
-            If KeyCode <> 13 Then
+            If KeyCode <> vbKeyReturn Then
                 Exit Sub
             Else
                 mskcdMaterial.Text = locMaterial(trgMaterial.RowIndex).cdMaterial

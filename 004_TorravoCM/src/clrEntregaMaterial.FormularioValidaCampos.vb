@@ -443,7 +443,7 @@ Partial Public Class clrEntregaMaterial
 	Public Sub mskcdMaterial_KeyPress(ByRef KeyAscii As Short)
 
 		Try
-			If KeyAscii = 13 Then
+			If KeyAscii = vbKeyReturn Then
 				modRotinas.SendKeys("{TAB}", False)
 
 			' The text is read before this key is added, so a printable key on 13 characters

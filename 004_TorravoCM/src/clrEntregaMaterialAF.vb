@@ -190,7 +190,7 @@ Partial Public Class clrEntregaMaterialAF
 #Region "mskcdMaterial_KeyPress(Keyascii)"
     Public Sub mskcdMaterial_KeyPress(ByRef KeyAscii As Short)
         Try
-            If KeyAscii = 13 Then
+            If KeyAscii = vbKeyReturn Then
                 SendKeys("{TAB}", False)
                 ' The text is read before this key is added, so a printable key on 13
                 ' characters completes the 14-character code.

@@ -64,7 +64,7 @@ Public Class clrManuValorCompra
         On Error GoTo TrataErro
 
         ' 11 is the hourglass pointer; 0 restores the default.
-        Screen6.MousePointer = 11
+        Screen6.MousePointer = vbHourglass
 
         If optDigManual.Value = True Then
 
@@ -101,7 +101,7 @@ Public Class clrManuValorCompra
             If locRstMaterial.EOF Then
                 supSMsgBox("Material não encontrado!", MB_ICONEXCLAMATION)
                 locRstMaterial.Close()
-                Screen6.MousePointer = 0
+                Screen6.MousePointer = vbDefault
                 Exit Sub
             End If
 
@@ -126,7 +126,7 @@ Public Class clrManuValorCompra
 
             If String.IsNullOrEmpty(mskImportacao.Text) Then
                 supSMsgBox("Preenchimento do campo Arquivo de Importação é obrigatório!", MB_ICONEXCLAMATION)
-                Screen6.MousePointer = 0
+                Screen6.MousePointer = vbDefault
                 supVoltaCampo(mskImportacao)
                 Exit Sub
             End If
@@ -150,7 +150,7 @@ Public Class clrManuValorCompra
             If Err.Number <> 0 Then
                 supSMsgBox("Erro na abertura do arquivo de Importação. Verifique se o caminho informado está correto!", MB_ICONEXCLAMATION)
                 FileClose6(1)
-                Screen6.MousePointer = 0
+                Screen6.MousePointer = vbDefault
                 supVoltaCampo(mskImportacao)
                 Exit Sub
             End If
@@ -167,7 +167,7 @@ Public Class clrManuValorCompra
                 supSMsgBox("Versão do Arquivo de importação não está compatível com a versão do sistema!", MB_ICONEXCLAMATION)
                 FileClose6(locNumeroAquivo)
                 FileClose6(1)
-                Screen6.MousePointer = 0
+                Screen6.MousePointer = vbDefault
                 Exit Sub
             End If
 
@@ -185,7 +185,7 @@ Public Class clrManuValorCompra
                     If Not supCreateRecordset(locSQL, 0, glbDatabase, glbDataBaseODBC, RSTRO, glbPlataforma) Then
                         FileClose6(locNumeroAquivo)
                         FileClose6(1)
-                        Screen6.MousePointer = 0
+                        Screen6.MousePointer = vbDefault
                         Exit Sub
                     End If
                     If Not glbSnapShot.EOF Then
@@ -249,12 +249,12 @@ ConNovoArquivo:
         ' Switches to the grid tab once materials are loaded.
         tabManutencao.Tab = 1
 
-        Screen6.MousePointer = 0
+        Screen6.MousePointer = vbDefault
         Exit Sub
 
 TrataErro:
         supSMsgBox(supRetornaErroTraduzido(Err, True), MB_ICONSTOP)
-        Screen6.MousePointer = 0
+        Screen6.MousePointer = vbDefault
     End Sub
 
     Public Sub Form_Load()

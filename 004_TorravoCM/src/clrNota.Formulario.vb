@@ -84,7 +84,7 @@ Partial Public Class clrNota
                     sbbButtonBar.Buttons("Grava").Enabled = True
                 End If
                 ' The mouse pointer is reset here because this path leaves before the normal end.
-                Screen6.MousePointer = 0
+                Screen6.MousePointer = vbDefault
                 Exit Function
             End If
             ' When requisitions are not numbered globally, the year of the movement date is
@@ -135,9 +135,9 @@ Partial Public Class clrNota
                 ' A filled NF-e number marks the invoice as issued for printing.
                 vlemitido = True
             End If
-            Screen6.MousePointer = 11
+            Screen6.MousePointer = vbHourglass
             Call subImprimeNotaCompra(1, 1, vlemitido, mskNrNFe.Text, "", "", "", mskcdAlmoxarifado.Text, "", mskcdFornecedor.Text, msknrNota.Text, txtnrSerie.Text, mskdtMovimento.FormattedText, mskdtMovimento.FormattedText, False, True, False, True)
-            Screen6.MousePointer = 0
+            Screen6.MousePointer = vbDefault
         Catch ex As Exception
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         End Try
@@ -275,7 +275,7 @@ Partial Public Class clrNota
 
             glfEntradaNota = 0
 
-            Screen6.MousePointer = 0
+            Screen6.MousePointer = vbDefault
             ' Focus returns to the warehouse code, the first field of a new entry.
             Call supVoltaCampo(mskcdAlmoxarifado)
         Catch

@@ -281,7 +281,7 @@ Partial Public Class clrNota
     Public Sub trgMaterial_KeyDown(ByRef KeyCode As Short, ByRef Shift As Short)
         Try
             ' Enter (key code 13) loads the selected row into the edit fields.
-            If KeyCode = 13 Then
+            If KeyCode = vbKeyReturn Then
                 If locMaterial(trgMaterial.RowIndex).nrEmpenho = "Possui" Then
                     txtnrEmpenho.Clear()
                 Else

@@ -26,7 +26,7 @@ Partial Public Class clrNota
         locMsg = ""
         locComplementoMsg = ""
 
-        VisualBasic6_Support.Screen6.MousePointer = 11
+        VisualBasic6_Support.Screen6.MousePointer = vbHourglass
 
         ' The pointer is set to busy before the Try, and the Finally restores it on every exit
         ' inside the Try, including each early Exit Sub.
@@ -94,7 +94,7 @@ Partial Public Class clrNota
             If locMsg <> "" Then
                 snpNFe.Close()
 
-                VisualBasic6_Support.Screen6.MousePointer = 0
+                VisualBasic6_Support.Screen6.MousePointer = vbDefault
 
                 supSMsgBox(locMsg & locComplementoMsg, vbExclamation)
 
@@ -134,7 +134,7 @@ Partial Public Class clrNota
                 glbSQL &= vbCr & "       NFE_CRITICA.FK_NFE_NFSE_CRITICA_PROCESSAMENTO <> " & enumCriticaArquivoNF.CodigoRevisado
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, SULibrary.TipoRecordset), glbPlataforma, snpxRef) Then
-                    VisualBasic6_Support.Screen6.MousePointer = 0
+                    VisualBasic6_Support.Screen6.MousePointer = vbDefault
                     snpNFe.Close()
                     Exit Sub
                 End If
@@ -267,7 +267,7 @@ Partial Public Class clrNota
         Catch ex As Exception
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
         Finally
-            VisualBasic6_Support.Screen6.MousePointer = 0
+            VisualBasic6_Support.Screen6.MousePointer = vbDefault
         End Try
 
     End Sub

@@ -36,11 +36,11 @@ Partial Public Class clrNota
                 If locPedido.Count > 0 Then
                     If (Form.ActiveControl6 IsNot trgPedido) Then
                         SSTabNota.Tab = 1
-                        Screen6.MousePointer = 0
+                        Screen6.MousePointer = vbDefault
                         Exit Sub
                     Else
                         SULibrary.modSULIB.supVoltaCampoComSSTab(SSTabNota, trgPedido, 0)
-                        Screen6.MousePointer = 0
+                        Screen6.MousePointer = vbDefault
                         Exit Sub
                     End If
                 Else
@@ -49,13 +49,13 @@ Partial Public Class clrNota
                     If Not mskNrAutorizacao.Visible And modXLIB.funPressionadoTab() Then
                         SULibrary.modSULIB.supVoltaCampoComSSTab(SSTabNota, txtnrEmpenho, 1)
                     End If
-                    Screen6.MousePointer = 0
+                    Screen6.MousePointer = vbDefault
                     Exit Sub
                 End If
             End If
 
             ' The busy cursor is paired with the resets to 0 on the exits below.
-            Screen6.MousePointer = 11
+            Screen6.MousePointer = vbHourglass
             prgSQL.Clear()
             prgSQL.AppendLine("SELECT Pedido.dtPedido")
             prgSQL.AppendLine("     , Pedido.dtAnoProcesso")
@@ -84,7 +84,7 @@ Partial Public Class clrNota
                                      SULibrary.TipoRecordset.trOpenForwardOnly, _
                                      SULibrary.modSUSQL.glbPlataforma, prgrsRecordset) Then
                 supVoltaCampoComSSTab(SSTabNota, txtnrPedido, 0)
-                Screen6.MousePointer = 0
+                Screen6.MousePointer = vbDefault
                 Exit Sub
             End If
 
@@ -92,7 +92,7 @@ Partial Public Class clrNota
                 supSMsgBox("Pedido não cadastrado ou não é de Material de Consumo.", MsgBoxStyle.Exclamation)
                 supVoltaCampoComSSTab(SSTabNota, txtnrPedido, 0)
                 prgrsRecordset.Close()
-                Screen6.MousePointer = 0
+                Screen6.MousePointer = vbDefault
                 Exit Sub
             End If
 
@@ -105,7 +105,7 @@ Partial Public Class clrNota
                         SULibrary.modSULIB.supSMsgBox("Requisição de Compra " & prgrsRecordset("nrpesquisa").Value & "/" & prgrsRecordset("dtAnoPesquisa").Value & " referente ao Pedido de Compras não foi formalizada.", MsgBoxStyle.Exclamation)
                         SULibrary.modSULIB.supVoltaCampoComSSTab(SSTabNota, txtnrPedido, 0)
                         prgrsRecordset.Close()
-                        Screen6.MousePointer = 0
+                        Screen6.MousePointer = vbDefault
                         Exit Sub
                     End If
                 End If
@@ -118,7 +118,7 @@ Partial Public Class clrNota
             If DateDiff6("d", prgrsRecordset("dtPedido").Value, mskdtMovimento.FormattedText, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) < 0 Then
                 supSMsgBox("Data do movimento da nota de compra anterior a data do Pedido de Compra (" & prgrsRecordset("dtPedido").Value & ").", MsgBoxStyle.Exclamation)
                 prgrsRecordset.Close()
-                Screen6.MousePointer = 0
+                Screen6.MousePointer = vbDefault
                 SULibrary.modSULIB.supVoltaCampoComSSTab(SSTabNota, txtnrPedido, 0)
                 Exit Sub
             Else
@@ -156,7 +156,7 @@ Partial Public Class clrNota
                                            SULibrary.modSUSQL.glbPlataforma, tmpscmdRecordsetAC) Then
 
                                 prgrsRecordset.Close()
-                                Screen6.MousePointer = 0
+                                Screen6.MousePointer = vbDefault
                                 Exit Sub
                             End If
 
@@ -198,7 +198,7 @@ Partial Public Class clrNota
                                        modXLIB.glbPlataformaLC, tmpscmdRecordsetAC) Then
 
                                 prgrsRecordset.Close()
-                                Screen6.MousePointer = 0
+                                Screen6.MousePointer = vbDefault
                                 Exit Sub
 
                             End If
@@ -266,7 +266,7 @@ Partial Public Class clrNota
                     If locPedido.Count = tmpQtdePedidoAnterior Then
                         supSMsgBox("Pedido já atendido. Não pode ser reutilizado.", vbExclamation)
                         prgrsRecordset.Close()
-                        Screen6.MousePointer = 0
+                        Screen6.MousePointer = vbDefault
                         SULibrary.modSULIB.supVoltaCampoComSSTab(SSTabNota, txtnrPedido, 0)
                         Exit Sub
                     End If
@@ -300,7 +300,7 @@ Partial Public Class clrNota
 
                 If Not SULibrary.modSUSQL.supCreateRecordset(prgSQL.ToString(), 0, SULibrary.modSULIB.glbDatabase, SULibrary.modSUSQL.glbDataBaseODBC, SULibrary.TipoRecordset.trOpenForwardOnly, SULibrary.modSUSQL.glbPlataforma, tmpscmdRecordsetAC) Then
                     prgrsRecordset.Close()
-                    Screen6.MousePointer = 0
+                    Screen6.MousePointer = vbDefault
                     Exit Sub
                 Else
                     If Not tmpscmdRecordsetAC.EOF Then
@@ -311,7 +311,7 @@ Partial Public Class clrNota
                             If Trim(locDataInstrumentoContratual) <> "" Then
                                 If DateDiff6("d", locDataInstrumentoContratual, mskdtMovimento.FormattedText, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) < 0 Then
                                     supSMsgBox("Data do movimento da nota de compra anterior a data da Autorização de Compra (" & locDataInstrumentoContratual & ").", MsgBoxStyle.Exclamation)
-                                    Screen6.MousePointer = 0
+                                    Screen6.MousePointer = vbDefault
                                     tmpscmdRecordsetAC.Close()
                                     prgrsRecordset.Close()
                                     SULibrary.modSULIB.supVoltaCampoComSSTab(SSTabNota, mskNrAutorizacao, 0)
@@ -333,10 +333,10 @@ Partial Public Class clrNota
             End If
 
             prgrsRecordset.Close()
-            Screen6.MousePointer = 0
+            Screen6.MousePointer = vbDefault
 
         Catch ex As Exception
-            Screen6.MousePointer = 0
+            Screen6.MousePointer = vbDefault
             SULibrary.modSULIB.supSMsgBox(SULibrary.modSULIB.supRetornaErroTraduzido(Err, True), MsgBoxStyle.Critical)
             supFechaRecordsetPedido(prgrsRecordset)
             supFechaRecordsetPedido(tmpscmdRecordsetAC)

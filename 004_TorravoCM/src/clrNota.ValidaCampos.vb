@@ -515,7 +515,7 @@ ValidaCdMaterial:
                 If DateDiff6("d", Me.snpxRef("dtMovimento").Value, Me.mskdtMovimento.Text, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) < 0 Then
                     Call supSMsgBox("Data do movimento do Material " & mskcdMaterial.Text & "-" & funProcuraDaProduto(mskcdMaterial.Text, 0, 0) & vbCr & "não pode ser inferior à implantação de seu saldo.", vbExclamation)
                     ' Resets the mouse pointer before the message returns focus.
-                    VisualBasic6_Support.Screen6.MousePointer = 0
+                    VisualBasic6_Support.Screen6.MousePointer = vbDefault
                     Me.snpxRef.Close()
                     Call supVoltaCampoComSSTab(SSTabNota, mskcdMaterial, 1) : GoTo ValidaCdMaterialExit
                 End If

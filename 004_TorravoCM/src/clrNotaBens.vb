@@ -393,7 +393,7 @@ RecalculaTotal:
         Try
 
             ' Enter (13) moves focus on, and so does a code text length of 14.
-            If KeyAscii = 13 Then
+            If KeyAscii = vbKeyReturn Then
                 modRotinas.SendKeys("{TAB}", False)
             End If
 

@@ -143,10 +143,10 @@ txtnrPedido_ButtonClick_Error:
             On Error Resume Next
             snpItemEntregue.Close()
             snpMovimento.Close()
-            VisualBasic6_Support.Screen6.MousePointer = 11
+            VisualBasic6_Support.Screen6.MousePointer = vbHourglass
 
             If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Exclui") Then
-                VisualBasic6_Support.Screen6.MousePointer = 0
+                VisualBasic6_Support.Screen6.MousePointer = vbDefault
                 Exit Sub
             End If
 
@@ -156,7 +156,7 @@ sbbButtonBar_ExcluiTransacao:
 
             If Not supBloqueiaTabela(glbDataBaseODBC, "CTRLMULTIUSUARIO", glbPlataforma) Then
                 supRollBack()
-                VisualBasic6_Support.Screen6.MousePointer = 0
+                VisualBasic6_Support.Screen6.MousePointer = vbDefault
                 Exit Sub
             End If
 
@@ -349,7 +349,7 @@ sbbButtonBar_ExcluitrataErro:
         locRefazTransacao = glbInTransacao
         If glbInTransacao Then
             supRollBack()
-            VisualBasic6_Support.Screen6.MousePointer = 0
+            VisualBasic6_Support.Screen6.MousePointer = vbDefault
         End If
 
         Select Case supVerificaErro(Err)
@@ -381,12 +381,12 @@ sbbButtonBar_Exclui_Error:
                 ImprimeItens = True
             End If
 
-            VisualBasic6_Support.Screen6.MousePointer = 11
+            VisualBasic6_Support.Screen6.MousePointer = vbHourglass
             subImprimeNotaCompra(3, 1, ImprimeItens, "", mskNrNFSe.Text, "", "", "", "", mskcdFornecedor.Text, msknrNota.Text, txtnrSerie.Text, mskdtMovimento.Text, mskdtMovimento.Text, False, False, False, True)
-            VisualBasic6_Support.Screen6.MousePointer = 0
+            VisualBasic6_Support.Screen6.MousePointer = vbDefault
 
         Catch ex As Exception
-            VisualBasic6_Support.Screen6.MousePointer = 0
+            VisualBasic6_Support.Screen6.MousePointer = vbDefault
             supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical + vbOKOnly)
         End Try
 

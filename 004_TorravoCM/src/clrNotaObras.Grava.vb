@@ -227,7 +227,7 @@ Partial Public Class clrNotaObras
          txtvlPrecoUnitario.Text = locMaterial(locIndice).vlPrecoUnitario
          txtPerIPI.Text = locMaterial(locIndice).perIPI
          chkinDesconto.Value = If(locMaterial(locIndice).inDesconto.Value <> "S", 0, 1)
-         VisualBasic6_Support.Screen6.MousePointer = 0
+         VisualBasic6_Support.Screen6.MousePointer = vbDefault
          supVoltaCampo(mskcdMaterial)
          Exit Sub
       End If
@@ -254,7 +254,7 @@ Partial Public Class clrNotaObras
       On Error Resume Next
       snpMovimento.Close()
       snpItemEntregue.Close()
-      VisualBasic6_Support.Screen6.MousePointer = 11
+      VisualBasic6_Support.Screen6.MousePointer = vbHourglass
 
       If Not supVerificaAutorizacao(sbbButtonBar.Menu, "Grava") Then Exit Sub
 
@@ -636,7 +636,7 @@ RefazTransacao:
          If locCustoItem <= 0 Then
             supRollback()
             supSMsgBox("O Custo do material " & locMaterial(locIndice).cdMaterial & " não pode ser zero.", vbExclamation)
-            VisualBasic6_Support.Screen6.MousePointer = 0
+            VisualBasic6_Support.Screen6.MousePointer = vbDefault
             Exit Sub
          End If
 
@@ -917,7 +917,7 @@ TrataErro:
       locRefazTransacao = glbInTransacao
       If glbInTransacao Then
          supRollback()
-         VisualBasic6_Support.Screen6.MousePointer = 0
+         VisualBasic6_Support.Screen6.MousePointer = vbDefault
       End If
 
       ' A result of 1 retries the failing statement, or the whole transaction when one was rolled
