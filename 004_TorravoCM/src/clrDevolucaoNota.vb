@@ -448,7 +448,7 @@ Partial Public Class clrDevolucaoNota
         glbSQL &= " AND Pedido.nrPedido=""" & (supDuplicaAspas(snpItemEntregue("nrPedido").Value)) & """"
         glbSQL &= " AND IntegraInstrumentoPedido.cdMaterial=" & snpItemEntregue("cdMaterial").Value
 
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, snpQtdePedida) Then Exit Function
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpQtdePedida) Then Exit Function
 
         ' No contract rows for this order and material means nothing to reverse, which is also
         ' success.
@@ -481,7 +481,7 @@ Partial Public Class clrDevolucaoNota
                 glbSQL &= " AND cdFornecedor = " & snpQtdePedida("cdFornecedor").Value
                 glbSQL &= " AND cdMaterial = " & snpQtdePedida("cdMaterial").Value
 
-                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then
+                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then
                     snpQtdePedida.Close()
                     Exit Function
                 End If
@@ -504,7 +504,7 @@ Partial Public Class clrDevolucaoNota
                     glbSQL &= " AND cdFornecedor = " & snpQtdePedida("cdFornecedor").Value
                     glbSQL &= " AND cdMaterial = " & snpQtdePedida("cdMaterial").Value
 
-                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then
+                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then
                         snpQtdePedida.Close()
                         Exit Function
                     End If
@@ -585,7 +585,7 @@ Err_Renamed:
         glbSQL &= " AND Pedido.nrPedido=" & fugAjustaCampoSQL(snpItemPedido("nrPedido").Value, enuContainerDataType.fugAjustaStr, False)
         glbSQL &= " AND IntegraInstrumentoPedido.cdMaterial=" & snpItemPedido("cdMaterial").Value
 
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, snpQtdePedida) Then Exit Function
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpQtdePedida) Then Exit Function
 
         ' A missing contract row is treated as an error and rolls back, unlike the reversal in
         ' funIntLicitacaoExcluiNota.
@@ -622,7 +622,7 @@ Err_Renamed:
                         glbSQL &= " AND cdFornecedor = " & snpQtdePedida("cdFornecedor").Value
                         glbSQL &= " AND cdMaterial = " & snpQtdePedida("cdMaterial").Value
 
-                        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then Exit Function
+                        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then Exit Function
 
                         locQtdeItem = locQtdeItem - (snpQtdePedida("qtdePedida").Value - snpQtdePedida("qtdeRecebida").Value)
                     Else
@@ -637,7 +637,7 @@ Err_Renamed:
                         glbSQL &= " AND cdFornecedor = " & snpQtdePedida("cdFornecedor").Value
                         glbSQL &= " AND cdMaterial = " & snpQtdePedida("cdMaterial").Value
 
-                        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then Exit Function
+                        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then Exit Function
 
                         locQtdeItem = 0
                     End If
@@ -652,7 +652,7 @@ Err_Renamed:
         glbSQL = "UPDATE IntegraParametrosLCCM SET "
         glbSQL &= "nrVersao = nrVersao + 1"
 
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then
             funIntLicitacaoNota = False
             GoTo Fim_Exclui
         End If
@@ -662,7 +662,7 @@ Err_Renamed:
         glbSQL &= "nrVersao = nrVersao + 1"
 
 
-        If Not supCreateRecordset(glbSQL, 0, glbDataBaseLC, glbDataBaseODBCLC, CType(4, TipoRecordset), CInt(glbPlataformaLC)) Then
+        If Not supCreateRecordset(glbSQL, 0, glbDataBaseLC, glbDataBaseODBCLC, TipoRecordset.dbOpenSnapshot, CInt(glbPlataformaLC)) Then
             funIntLicitacaoNota = False
             GoTo Fim_Exclui
         End If
@@ -923,7 +923,7 @@ Err_Renamed:
 
             ' snpMovimento now holds this material's operation 7 row on the invoice.
             ' ValidaQtdeMaterial compares against it.
-            If Not supCreateRecordset(sql.ToString(), 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, snpMovimento) Then
+            If Not supCreateRecordset(sql.ToString(), 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpMovimento) Then
                 supVoltaCampo(mskcdMaterial)
                 Exit Function
             End If
@@ -973,7 +973,7 @@ Err_Renamed:
                 sql.AppendLine("   AND cdOperacao IN (7,4)")
 
                 Dim rs As DAORecordset
-                If Not supCreateRecordset(sql.ToString(), 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, rs) Then
+                If Not supCreateRecordset(sql.ToString(), 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, rs) Then
                     supVoltaCampo(mskcdMaterial)
                     Exit Function
                 End If
@@ -1028,7 +1028,7 @@ Err_Renamed:
             glbSQL = "SELECT * FROM SaldoLocalFisico" & " WHERE cdAlmoxarifado = " & mskcdAlmoxarifado.Text
             glbSQL = glbSQL & " AND cdMaterial = " & mskcdMaterial.Text
 
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, snpSaldoLocalFisico) Then
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpSaldoLocalFisico) Then
                 supVoltaCampo(mskcdMaterial)
                 Exit Sub
             End If
@@ -1425,7 +1425,7 @@ Err_Renamed:
                 glbSQL &= " AND cdOperacao = 4"
                 glbSQL &= " AND cdFornecedor = " & CStr(Val(mskcdFornecedor.Text))
 
-                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, snpMovimento) Then
+                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpMovimento) Then
                     supVoltaCampo(txtnrDevolucao)
                     Exit Sub
                 End If
@@ -1461,7 +1461,7 @@ Err_Renamed:
                         glbSQL &= " AND cdFornecedor = " & snpMovimento("cdFornecedor").Value
 
 
-                        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, snpItemNota) Then
+                        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpItemNota) Then
                             supVoltaCampo(txtnrDevolucao)
                             Exit Sub
                         End If
@@ -1498,7 +1498,7 @@ Err_Renamed:
                         glbSQL &= " AND cdMaterial = " & snpMovimento("cdMaterial").Value
                         glbSQL &= " AND nrLancamento = " & snpMovimento("nrLancamento").Value
 
-                        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, snpMovimentoLocalFisico) Then
+                        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpMovimentoLocalFisico) Then
                             supVoltaCampo(txtnrDevolucao)
                             Exit Sub
                         End If
@@ -1619,7 +1619,7 @@ Err_Renamed:
             ' first operation 7 row before it enables this field, so that must happen first.
             glbSQL &= " AND nrRequisicao <> " & fugAjustaCampoSQL(snpMovimento("nrRequisicao").Value, enuContainerDataType.fugAjustaStr, False)
 
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, snpDevolucaoRequisicao) Then
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpDevolucaoRequisicao) Then
                 supVoltaCampo(txtnrDevolucaoEntrega)
                 Exit Sub
             End If
@@ -1718,7 +1718,7 @@ Err_Renamed:
             sql.AppendLine("   AND nrSerie = {0}", fugAjustaCampoSQL(If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text), enuContainerDataType.fugAjustaStr, False))
             sql.AppendLine("   AND cdFornecedor = {0}", mskcdFornecedor.Text)
 
-            If Not supCreateRecordset(sql.ToString(), 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, snpItem) Then
+            If Not supCreateRecordset(sql.ToString(), 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpItem) Then
                 supVoltaCampo(txtnrSerie)
                 Exit Function
             End If
@@ -1777,7 +1777,7 @@ Err_Renamed:
             sql.AppendLine("   AND nrSerie = {0}", fugAjustaCampoSQL(If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text), enuContainerDataType.fugAjustaStr, False))
             sql.AppendLine("   AND cdFornecedor = {0}", mskcdFornecedor.Text)
 
-            If Not supCreateRecordset(sql.ToString(), 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, snpMovimento) Then
+            If Not supCreateRecordset(sql.ToString(), 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpMovimento) Then
                 supVoltaCampo(txtnrSerie)
                 Exit Function
             End If
@@ -1964,7 +1964,7 @@ Err_Renamed:
                     glbSQL &= " AND nrSerie = " & fugAjustaCampoSQL(If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text), enuContainerDataType.fugAjustaStr, False)
                     glbSQL &= " AND cdFornecedor = " & CStr(Val(mskcdFornecedor.Text))
 
-                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, snpMovimento) Then
+                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpMovimento) Then
                         supVoltaCampo(txtqtdeMaterial)
                         Exit Sub
                     End If
@@ -1978,7 +1978,7 @@ Err_Renamed:
                         glbSQL &= " AND cdMaterial = " & mskcdMaterial.Text
                         glbSQL &= " AND nrLancamento = " & locnrLancamento
 
-                        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, snpMovimentoVencimento) Then
+                        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpMovimentoVencimento) Then
                             supVoltaCampo(txtqtdeMaterial)
                             Exit Sub
                         End If
@@ -2119,7 +2119,7 @@ Err_Renamed:
                             glbSQL &= " AND nrSerie = " & fugAjustaCampoSQL(If(String.IsNullOrEmpty(txtnrSerie.Text), " ", txtnrSerie.Text), enuContainerDataType.fugAjustaStr, False)
                             glbSQL &= " AND cdFornecedor = " & CStr(Val(mskcdFornecedor.Text))
 
-                            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, snpMovimento) Then
+                            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpMovimento) Then
                                 supVoltaCampo(txtqtdeMaterial)
                                 Exit Sub
                             End If
@@ -2131,7 +2131,7 @@ Err_Renamed:
                                 glbSQL &= " AND cdMaterial = " & mskcdMaterial.Text
                                 glbSQL &= " AND nrLancamento = " & locnrLancamento
 
-                                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, snpMovimentoLocalFisico) Then
+                                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpMovimentoLocalFisico) Then
                                     supVoltaCampo(txtqtdeMaterial)
                                     Exit Sub
                                 End If
@@ -2180,7 +2180,7 @@ Err_Renamed:
                          & " AND dtMovimento >=#" & Format6(mskdtMovimento.FormattedText, "mm/dd/yyyy", 0, 0) & "#" _
                          & " AND (qtdeEntrada  > 0 OR qtdeSaida > 0)" _
                          & " AND (sldQuantidade - (" & funConvNumAmericano(CDec(If(glbLocalFisico(locIndice).qtdeMaterialAnterior = "", 0, glbLocalFisico(locIndice).qtdeMaterialAnterior)) - CDec(If(glbLocalFisico(locIndice).qtdeMaterial = "", 0, glbLocalFisico(locIndice).qtdeMaterial))) & ")) < 0"
-                        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, snpItem) Then
+                        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpItem) Then
                             supVoltaCampo(txtqtdeMaterial)
                             Exit Sub
                         End If
@@ -2349,7 +2349,7 @@ Fim:
             glbSQL &= " AND MOVMAT.cdMaterial = " & parcdMaterial
             glbSQL &= " AND MOVMAT.cdFornecedor = " & parcdFornecedor
 
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, snpTempLiq) Then
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, snpTempLiq) Then
                 Exit Function
             End If
 
@@ -2419,7 +2419,7 @@ Fim:
                         glbSQL &= " AND NrSerie = " & fugAjustaCampoSQL(locMaterial(locIndice).nrSerie, enuContainerDataType.fugAjustaStr, False)
                     End If
 
-                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, rs) Then
+                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, rs) Then
                         Exit Function
                     End If
 
@@ -2471,7 +2471,7 @@ Fim:
                     Else
                         glbSQL &= " AND cdOperacao = 2 "
                     End If
-                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, rs) Then
+                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, rs) Then
                         Exit Function
                     End If
 

@@ -66,7 +66,7 @@ Partial Public Class clrInventario
         glbSQL = glbSQL & " AND cdMaterial = " & pcdMaterial
         ' If the material has no Saldo row in this warehouse, the call returns 0 before anything
         ' is written.
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, locrecMovimento) Then Exit Function
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, locrecMovimento) Then Exit Function
         If locrecMovimento.EOF Then
             supSMsgBox("Tabela de Saldos não encontrada.", vbExclamation)
             GoTo Sair
@@ -76,7 +76,7 @@ Partial Public Class clrInventario
         glbSQL = "SELECT cdMaterial FROM Produto WHERE cdMaterial = " & pcdMaterial
         ' Only materials with tpMaterial = 1 are accepted.
         glbSQL = glbSQL & " AND tpMaterial = 1"
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, locRecProduto) Then GoTo Sair
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, locRecProduto) Then GoTo Sair
         If locRecProduto.EOF Then
             supSMsgBox("Tabela de Materiais não encontrada.", vbExclamation)
             GoTo Sair
@@ -123,7 +123,7 @@ Partial Public Class clrInventario
         glbSQL = glbSQL & " WHERE "
         glbSQL = glbSQL & "cdAlmoxarifado = " & pcdAlmoxarifado
         glbSQL = glbSQL & " AND cdMaterial = " & pcdMaterial
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then GoTo Sair
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then GoTo Sair
 
         'Procura o próximo número de lançamento
         locNrLancamento = funProcuraProximoLancamento()
@@ -205,7 +205,7 @@ Partial Public Class clrInventario
         glbSQL = glbSQL & ", " & 0
         glbSQL = glbSQL & ", " & 0
         glbSQL = glbSQL & ")"
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then GoTo Sair
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then GoTo Sair
 
         'Grava o movimento no log do acerto retroativo para ser posteriormente obtida a 
         'verdadeira posição de estoque
@@ -340,7 +340,7 @@ Partial Public Class clrInventario
                     Else
                         glbSQL = glbSQL & ", " & CStr(8) & ")"
                     End If
-                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then GoTo Sair
+                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then GoTo Sair
                     ' Lot movements are written only when funProcurainLocalFisico returns 0. The
                     ' last argument is True for a new lot and False for an existing one. For
                     ' operation 6 the quantity passed is the previous balance minus the informed
@@ -384,7 +384,7 @@ Partial Public Class clrInventario
         glbSQL = glbSQL & " WHERE cdMaterial = " & pcdMaterial
         glbSQL = glbSQL & " AND cdAlmoxarifado = " & pcdAlmoxarifado
         glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & pcdLocalFisico
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, locrecSaldoLocal) Then GoTo Sair
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, locrecSaldoLocal) Then GoTo Sair
 
         ' This exit calls supRollback before returning, unlike the earlier failure exits. By this
         ' point Saldo, Movimento and the lot rows have already been written.
@@ -410,7 +410,7 @@ Partial Public Class clrInventario
         glbSQL = glbSQL & " cdMaterial = " & pcdMaterial
         glbSQL = glbSQL & " AND cdAlmoxarifado = " & pcdAlmoxarifado
         glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & pcdLocalFisico
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then GoTo Sair
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then GoTo Sair
         subFechaRecordset(locrecSaldoLocal)
 
         glbSQL = "INSERT INTO MovimentoLocalFisico ("
@@ -436,7 +436,7 @@ Partial Public Class clrInventario
         glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(pQtdeOperacao, glbMascaraQtdeMaterial.Mascara, 0, 0))
         glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(locCM, glbMascaraQtdeMaterial.Mascara, 0, 0))
         glbSQL = glbSQL & ")"
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then GoTo Sair
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then GoTo Sair
 
         ' This builds the previous month's key as the month followed by the four-digit year, read
         ' by position from dd/mm/yyyy text. Because lococtpLancamento is an Integer, a leading
@@ -448,7 +448,7 @@ Partial Public Class clrInventario
         glbSQL = glbSQL & " AND cdMaterial = " & pcdMaterial
         glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & pcdLocalFisico
         glbSQL = glbSQL & " AND mesanoSaldo = " & lococtpLancamento
-        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, TipoRecordset), glbPlataforma, locrecSaldoLocalMensal) Then GoTo Sair
+        If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, locrecSaldoLocalMensal) Then GoTo Sair
         ' This only makes sure the monthly row exists, with zero quantity and value. An existing
         ' row is left unchanged.
         If locrecSaldoLocalMensal.EOF Then
@@ -468,7 +468,7 @@ Partial Public Class clrInventario
             glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(0, glbMascaraQtdeMaterial.Mascara, 0, 0))
             glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(VB6Methods.Format6(0, glbMascaraQtdeMaterial.Mascara, 0, 0))
             glbSQL = glbSQL & ")"
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(4, TipoRecordset), glbPlataforma) Then GoTo Sair
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenSnapshot, glbPlataforma) Then GoTo Sair
         End If
         locrecSaldoLocalMensal.Close()
 

@@ -59,7 +59,7 @@ Partial Public Class clrNota
             ' Single quotes are doubled so a quote typed in the key stays inside the SQL literal.
             glbSQL &= vbCr & "NFE.NR_NFE = '" & Replace(mskNrNFe.Text, "'", "''") & "'"
 
-            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, SULibrary.TipoRecordset), glbPlataforma, snpNFe) Then
+            If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, SULibrary.TipoRecordset.dbOpenDynaset, glbPlataforma, snpNFe) Then
                 Exit Sub
             End If
 
@@ -133,7 +133,7 @@ Partial Public Class clrNota
                 ' block the invoice.
                 glbSQL &= vbCr & "       NFE_CRITICA.FK_NFE_NFSE_CRITICA_PROCESSAMENTO <> " & enumCriticaArquivoNF.CodigoRevisado
 
-                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, SULibrary.TipoRecordset), glbPlataforma, snpxRef) Then
+                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, SULibrary.TipoRecordset.dbOpenDynaset, glbPlataforma, snpxRef) Then
                     VisualBasic6_Support.Screen6.MousePointer = vbDefault
                     snpNFe.Close()
                     Exit Sub
@@ -181,7 +181,7 @@ Partial Public Class clrNota
                 ' doubled.
                 glbSQL &= " Where NFE.NR_NFE =""" & Replace(mskNrNFe.Text, """", """""") & """"
 
-                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, SULibrary.TipoRecordset), glbPlataforma, snpAuxiliar) Then
+                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, SULibrary.TipoRecordset.dbOpenDynaset, glbPlataforma, snpAuxiliar) Then
                     snpNFe.Close()
                     supVoltaCampo(mskNrNFe)
                     Exit Sub
@@ -407,7 +407,7 @@ Partial Public Class clrNota
                 glbSQL &= " and year(dtMovimento) = year(" & supRetornaDataSQL(mskdtMovimento.Text) & ")"
                 glbSQL &= " AND inDoacao = 0"
 
-                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, CType(2, SULibrary.TipoRecordset), glbPlataforma, snpNota) Then
+                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, SULibrary.TipoRecordset.dbOpenDynaset, glbPlataforma, snpNota) Then
                     Exit Sub
                 End If
 
