@@ -156,7 +156,7 @@ TrataErro:
             ' user.
             locSQL = locSQL & " WHERE (M.cdAlmoxarifado IN (SELECT PermissaoAlmoxarifado.cdAlmoxarifado "
             locSQL = locSQL & "                              FROM PermissaoAlmoxarifado"
-            locSQL = locSQL & "                              WHERE PermissaoAlmoxarifado.cdUsuario = " & CInt(glbCdUsuario) & ")"
+            locSQL = locSQL & "                              WHERE PermissaoAlmoxarifado.cdUsuario = " & glbCdUsuario & ")"
             locSQL = locSQL & " OR M.cdAlmoxarifado = 0)"
             locSQL = locSQL & " AND r.cdAlmoxarifado = a.cdAlmoxarifado"
             ' The items query uses the same cdOperacao list, so item totals add up to the

@@ -662,7 +662,7 @@ Err_Renamed:
         glbSQL &= "nrVersao = nrVersao + 1"
 
 
-        If Not supCreateRecordset(glbSQL, 0, glbDataBaseLC, glbDataBaseODBCLC, TipoRecordset.dbOpenSnapshot, CInt(glbPlataformaLC)) Then
+        If Not supCreateRecordset(glbSQL, 0, glbDataBaseLC, glbDataBaseODBCLC, TipoRecordset.dbOpenSnapshot, glbPlataformaLC) Then
             funIntLicitacaoNota = False
             GoTo Fim_Exclui
         End If

@@ -278,7 +278,7 @@ Partial Public Class clrInventario
             ' Prefixing "0" lets an empty cost field convert to 0, so "" becomes 0 and "12.5"
             ' becomes 12.5. A zero average cost with nonzero stock is rejected.
             If CDec("0" & txtvlCustoMedio.Text) = 0 And _
-               CDec(glbTotalMaterial) <> 0 Then
+               glbTotalMaterial <> 0 Then
                 supSMsgBox("Não é possível efetuar a operação, pois o material não tem custo médio mas possui saldo em estoque.", vbExclamation)
                 supVoltaCampo(cboOperacao)
                 Exit Sub

@@ -151,12 +151,12 @@ Partial Public Class clrInventario
 
         ' The document number is based on the origin warehouse and the date. Both Movimento rows
         ' share it, which ties the outgoing and incoming records together.
-        locDocDestino = funProximaTransferencia2(pcdAlmoxarifadoOrigem, Format6(CStr(mskdtFinal.FormattedText), "dd/mm/yyyy", 0, 0))
+        locDocDestino = funProximaTransferencia2(pcdAlmoxarifadoOrigem, Format6(mskdtFinal.FormattedText, "dd/mm/yyyy", 0, 0))
 
         ' When glbinTransferenciaGeral is 0, the document gets "/" and the four-digit year
         ' appended, so "15" becomes "15/" plus the year.
         If glbinTransferenciaGeral = 0 Then
-            locDocDestino = locDocDestino & "/" & Format6(CStr(mskdtFinal.FormattedText), "yyyy", 0, 0)
+            locDocDestino = locDocDestino & "/" & Format6(mskdtFinal.FormattedText, "yyyy", 0, 0)
         End If
 
         pNrLancamentoGera = funProcuraProximoLancamento()
@@ -208,7 +208,7 @@ Partial Public Class clrInventario
         glbSQL = glbSQL & ", " & CStr(0)
         glbSQL = glbSQL & ", " & CStr(pcdMaterial)
         glbSQL = glbSQL & ", " & CStr(pNrLancamentoGera)
-        glbSQL = glbSQL & ", #" & Format6(CStr(mskdtFinal.FormattedText), "mm/dd/yyyy", 0, 0) & "#"
+        glbSQL = glbSQL & ", #" & Format6(mskdtFinal.FormattedText, "mm/dd/yyyy", 0, 0) & "#"
         glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(locVlCustoItem)
         glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(locVlCustoItem)
         glbSQL = glbSQL & ", " & CStr(0)
@@ -231,7 +231,7 @@ Partial Public Class clrInventario
         glbSQL = glbSQL & ", """ & supDuplicaAspas(" ") & """"
         glbSQL = glbSQL & ", """ & supDuplicaAspas(" ") & """"
         glbSQL = glbSQL & ", """ & supDuplicaAspas(" ") & """"
-        glbSQL = glbSQL & ", #" & Format6(CStr(mskdtFinal.FormattedText), "mm/dd/yyyy", 0, 0) & "#"
+        glbSQL = glbSQL & ", #" & Format6(mskdtFinal.FormattedText, "mm/dd/yyyy", 0, 0) & "#"
         glbSQL = glbSQL & ", " & CStr(0)
         glbSQL = glbSQL & ", " & CStr(pcdAlmoxarifadoOrigem)
         glbSQL = glbSQL & ", " & CStr(pcdAlmoxarifadoDestino)
@@ -305,7 +305,7 @@ Partial Public Class clrInventario
                     ' quantity. Operation code 5 matches the origin Movimento row.
                     glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(CDec(locMaterialVencimento(glfContador).qtdeMaterial), glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
                     glbSQL = glbSQL & ", " & CStr(pNrLancamentoGera)
-                    glbSQL = glbSQL & ", #" & Format6(CStr(mskdtFinal.FormattedText), "mm/dd/yyyy", 0, 0) & "#"
+                    glbSQL = glbSQL & ", #" & Format6(mskdtFinal.FormattedText, "mm/dd/yyyy", 0, 0) & "#"
                     glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(CDec(locMaterialVencimento(glfContador).qtdeMaterial), glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
                     glbSQL = glbSQL & ", " & CStr(5) & ")"
 
@@ -377,7 +377,7 @@ Partial Public Class clrInventario
         ' material and location. A row already present for that key is updated instead of
         ' duplicated.
         glbSQL = glbSQL & " AND nrLancamento = " & CStr(pNrLancamentoGera)
-        glbSQL = glbSQL & " AND dtMovimento = #" & Format6(CStr(mskdtFinal.FormattedText), "mm/dd/yyyy", 0, 0) & "#"
+        glbSQL = glbSQL & " AND dtMovimento = #" & Format6(mskdtFinal.FormattedText, "mm/dd/yyyy", 0, 0) & "#"
 
         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, objMovimentoLocalFisico) Then
             Exit Function
@@ -410,7 +410,7 @@ Partial Public Class clrInventario
             glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(locVlCustoItem)
 
             glbSQL = glbSQL & ", " & CStr(pNrLancamentoGera)
-            glbSQL = glbSQL & ", #" & Format6(CStr(mskdtFinal.FormattedText), "mm/dd/yyyy", 0, 0) & "#"
+            glbSQL = glbSQL & ", #" & Format6(mskdtFinal.FormattedText, "mm/dd/yyyy", 0, 0) & "#"
 
             glbSQL = glbSQL & ")"
         Else
@@ -427,7 +427,7 @@ Partial Public Class clrInventario
             glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & CStr(pcdLocalFisico)
 
             glbSQL = glbSQL & " AND nrLancamento = " & CStr(pNrLancamentoGera)
-            glbSQL = glbSQL & " AND dtMovimento = #" & Format6(CStr(mskdtFinal.FormattedText), "mm/dd/yyyy", 0, 0) & "#"
+            glbSQL = glbSQL & " AND dtMovimento = #" & Format6(mskdtFinal.FormattedText, "mm/dd/yyyy", 0, 0) & "#"
         End If
 
 
@@ -485,7 +485,7 @@ Partial Public Class clrInventario
         glbSQL = glbSQL & ", " & CStr(0)
         glbSQL = glbSQL & ", " & CStr(pcdMaterial)
         glbSQL = glbSQL & ", " & CStr(pNrLancamentoGera)
-        glbSQL = glbSQL & ", #" & Format6(CStr(mskdtFinal.FormattedText), "mm/dd/yyyy", 0, 0) & "#"
+        glbSQL = glbSQL & ", #" & Format6(mskdtFinal.FormattedText, "mm/dd/yyyy", 0, 0) & "#"
         glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(locVlCustoItem)
         glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(locVlCustoItem)
         glbSQL = glbSQL & ", " & CStr(0)
@@ -505,7 +505,7 @@ Partial Public Class clrInventario
         glbSQL = glbSQL & ", """ & supDuplicaAspas(" ") & """"
         glbSQL = glbSQL & ", """ & supDuplicaAspas(" ") & """"
         glbSQL = glbSQL & ", """ & supDuplicaAspas(" ") & """"
-        glbSQL = glbSQL & ", #" & Format6(CStr(mskdtFinal.FormattedText), "mm/dd/yyyy", 0, 0) & "#"
+        glbSQL = glbSQL & ", #" & Format6(mskdtFinal.FormattedText, "mm/dd/yyyy", 0, 0) & "#"
         glbSQL = glbSQL & ", " & CStr(0)
         glbSQL = glbSQL & ", " & CStr(pcdAlmoxarifadoOrigem)
         glbSQL = glbSQL & ", " & CStr(pcdAlmoxarifadoDestino)
@@ -571,7 +571,7 @@ Partial Public Class clrInventario
                     ' quantity.
                     glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(CDec(pQtdeOperacao), glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
                     glbSQL = glbSQL & ", " & CStr(pNrLancamentoGera)
-                    glbSQL = glbSQL & ", #" & Format6(CStr(mskdtFinal.FormattedText), "mm/dd/yyyy", 0, 0) & "#"
+                    glbSQL = glbSQL & ", #" & Format6(mskdtFinal.FormattedText, "mm/dd/yyyy", 0, 0) & "#"
                     glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(CDec(locMaterialVencimento(glfContador).qtdeMaterial), glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
                     glbSQL = glbSQL & ", " & CStr(6) & ")"
 
@@ -654,7 +654,7 @@ Partial Public Class clrInventario
         glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & CStr(pcdLocalFisico)
 
         glbSQL = glbSQL & " AND nrLancamento = " & CStr(pNrLancamentoGera)
-        glbSQL = glbSQL & " AND dtMovimento = #" & Format6(CStr(mskdtFinal.FormattedText), "mm/dd/yyyy", 0, 0) & "#"
+        glbSQL = glbSQL & " AND dtMovimento = #" & Format6(mskdtFinal.FormattedText, "mm/dd/yyyy", 0, 0) & "#"
 
         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.dbOpenDynaset, glbPlataforma, objMovimentoLocalFisico) Then
             Exit Function
@@ -683,7 +683,7 @@ Partial Public Class clrInventario
             glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(locsldQuantidade, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.Formatacao), 0, 0))
             glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(locVlCustoItem)
 
-            glbSQL = glbSQL & ", #" & Format6(CStr(mskdtFinal.FormattedText), "mm/dd/yyyy", 0, 0) & "#"
+            glbSQL = glbSQL & ", #" & Format6(mskdtFinal.FormattedText, "mm/dd/yyyy", 0, 0) & "#"
             glbSQL = glbSQL & ", " & CStr(pNrLancamentoGera)
 
             glbSQL = glbSQL & ")"
@@ -701,7 +701,7 @@ Partial Public Class clrInventario
             glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & CStr(pcdLocalFisico)
 
             glbSQL = glbSQL & " AND nrLancamento = " & CStr(pNrLancamentoGera)
-            glbSQL = glbSQL & " AND dtMovimento = #" & Format6(CStr(mskdtFinal.FormattedText), "mm/dd/yyyy", 0, 0) & "#"
+            glbSQL = glbSQL & " AND dtMovimento = #" & Format6(mskdtFinal.FormattedText, "mm/dd/yyyy", 0, 0) & "#"
 
         End If
 

@@ -69,7 +69,7 @@ Partial Public Class clrNota
 			'UPGRADE_WARNING: New format() behavior has changed  Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"'
 			If CDbl(Format6(locDiferenca, "0.00")) <> CDbl(TryParseDecimal(txtvlTotalNota.Text, 0)) Then
 				'UPGRADE_WARNING: Abs has a new behavior  Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="9B7D5ADD-D8FE-4819-A36C-6DDEF2F06ABC"'
-                If Abs6(CDbl(TryParseDecimal(txtvlTotalNota.Text, 0)) - CDbl(Format6(locDiferenca, "0.00"))) > CDbl(glbvlArredondamentoNota) Then
+                If Abs6(CDbl(TryParseDecimal(txtvlTotalNota.Text, 0)) - CDbl(Format6(locDiferenca, "0.00"))) > glbvlArredondamentoNota Then
                     supSMsgBox("Valor total da nota não confere.", MsgBoxStyle.Exclamation)
 					supVoltaCampo(txtvlTotalNota)
 					Exit Sub
@@ -183,7 +183,7 @@ Partial Public Class clrNota
 			'UPGRADE_WARNING: New format() behavior has changed  Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"'
 			If CDbl(Format6(locDiferenca, "0.00")) <> CDbl(TryParseDecimal(txtvlTotalProduto.Text, 0)) Then
 				'UPGRADE_WARNING: Abs has a new behavior  Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="9B7D5ADD-D8FE-4819-A36C-6DDEF2F06ABC"'
-                If Abs6(CDbl(TryParseDecimal(txtvlTotalProduto.Text, 0)) - CDbl(Format6(locDiferenca, "0.00"))) > CDbl(glbvlArredondamentoNota) Then
+                If Abs6(CDbl(TryParseDecimal(txtvlTotalProduto.Text, 0)) - CDbl(Format6(locDiferenca, "0.00"))) > glbvlArredondamentoNota Then
                     supSMsgBox("Preço total do Material não confere com o calculado.", MsgBoxStyle.Exclamation)
 					supVoltaCampo(txtvlTotalProduto)
 					Exit Sub

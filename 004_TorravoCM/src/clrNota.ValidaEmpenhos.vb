@@ -250,7 +250,7 @@ Partial Public Class clrNota
                                 rReq.Insert()
 
                                 rReq.FieldByName("Comando").AsString = "VerificaDespesaConsumoImediato"
-                                rReq.FieldByName("cdUnidadeGestora").AsInteger = CInt(glfCDUG)
+                                rReq.FieldByName("cdUnidadeGestora").AsInteger = glfCDUG
                                 rReq.FieldByName("dtAnoEmissao").AsInteger = CInt(Right(locEmpenhoMaterial(lngAux).nrEmpenho, 4))
                                 ' Pads the part before "/" with zeros to six digits. Example:
                                 ' "123/2023" gives "000123". The year comes from the last four
