@@ -376,8 +376,7 @@ Partial Public Class clrNota
     ''' list beforehand.
     ''' </summary>
     Private Function BuscaMaterialLista(parCdMaterial As Integer) As clsMaterial
-        Dim objMaterial As clsMaterial = glfMateriais.Where(Function(m) m.cdMaterial = parCdMaterial).Select(Function(m) m).First()
-        Return objMaterial
+        Return glfMateriais.Where(Function(m) m.cdMaterial = parCdMaterial).Select(Function(m) m).First()
     End Function
 
     ''' <summary>
