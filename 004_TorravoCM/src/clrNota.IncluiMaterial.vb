@@ -197,17 +197,17 @@ Partial Public Class clrNota
 
                     glbParametro = mskcdAlmoxarifado.Text & "@" & mskcdMaterial.Text & "@0@0@0@0@0"
 
-                    Dim clr2 As clrDigitacaoLocalFisico
+                    Dim lclrDigitacaoLocalFisico As clrDigitacaoLocalFisico
 
-                    clr2 = supInicializaFormModal(Of frmDigitacaoLocalFisico, clrDigitacaoLocalFisico)()
+                    lclrDigitacaoLocalFisico = supInicializaFormModal(Of frmDigitacaoLocalFisico, clrDigitacaoLocalFisico)()
 
                     If sbbButtonBar.Buttons("Estorna").Enabled Then
-                        clr2.txtTipo.Text = "ALTERAMATERIAL"
+                        lclrDigitacaoLocalFisico.txtTipo.Text = "ALTERAMATERIAL"
                     Else
-                        clr2.txtTipo.Text = "ENTRADA"
+                        lclrDigitacaoLocalFisico.txtTipo.Text = "ENTRADA"
                     End If
 
-                    clr2.QtdeMaterial = txtqtdeMaterial.Text
+                    lclrDigitacaoLocalFisico.QtdeMaterial = txtqtdeMaterial.Text
 
                     'MONTA A MATRIZ COM OS LOCAIS FÍSICOS DO MATERIAL NA DATA DO MOVIMENTO
                     If sbbButtonBar.Buttons("Estorna").Enabled And UBound6(glbLocalFisico, 1) = 0 Then
@@ -264,7 +264,7 @@ Partial Public Class clrNota
                         snpMovimento.Close()
                     End If
 
-                    Call supAbreFormModal(clr2, "", True)
+                    Call supAbreFormModal(lclrDigitacaoLocalFisico, "", True)
 
                     glbParametro = ""
 

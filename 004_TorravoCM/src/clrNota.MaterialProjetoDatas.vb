@@ -96,14 +96,14 @@ Partial Public Class clrNota
             If funProcurainLocalFisico(CInt(mskcdMaterial.Text)) <> 0 Then
 
                 'Se for controlado por local Físico, busca os LocaisFísicos onde o material possui saldo.
-                Dim d As DAORecordset = Nothing
+                Dim snpSaldoLocalFisico As DAORecordset = Nothing
 
                 ' CInt(Val()) turns a blank warehouse into 0. CInt on the material code throws
                 ' on non-digits, and the Catch below handles it.
                 glbSQL = "SELECT cdLocalFisicoReduzido, sldQuantidade FROM SaldoLocalFisico WHERE cdAlmoxarifado = " & CInt(Val(mskcdAlmoxarifado.Text))
                 glbSQL = glbSQL & " And cdMaterial = " & CInt(mskcdMaterial.Text)
 
-                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, tagTipoRecordset.tagForwardOnly, glbPlataforma, d) Then
+                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, tagTipoRecordset.tagForwardOnly, glbPlataforma, snpSaldoLocalFisico) Then
                     supVoltaCampoComSSTab(SSTabNota, mskcdMaterial, 1)
                     Exit Sub
                 End If
@@ -111,14 +111,14 @@ Partial Public Class clrNota
                 ' An entry is added only when its warehouse, material and location are not
                 ' already in locMaterialLocalFisico. Leaving the field again therefore never
                 ' duplicates a location.
-                Do While Not d.EOF
+                Do While Not snpSaldoLocalFisico.EOF
 
                     Dim Existe As Boolean = False
 
                     For locIndice = 1 To UBound6(locMaterialLocalFisico)
 
                         If locMaterialLocalFisico(locIndice).cdAlmoxarifado = mskcdAlmoxarifado.Text And locMaterialLocalFisico(locIndice).cdMaterial = mskcdMaterial.Text And _
-                           locMaterialLocalFisico(locIndice).cdLocalFisicoReduzido = d("cdLocalFisicoReduzido").Value.ToString Then
+                           locMaterialLocalFisico(locIndice).cdLocalFisicoReduzido = snpSaldoLocalFisico("cdLocalFisicoReduzido").Value.ToString Then
                             Existe = True
                         End If
 
@@ -131,9 +131,9 @@ Partial Public Class clrNota
 
                         locMaterialLocalFisico(UBound6(locMaterialLocalFisico)).cdAlmoxarifado = CShort(mskcdAlmoxarifado.Text)
                         locMaterialLocalFisico(UBound6(locMaterialLocalFisico)).cdMaterial = CInt(mskcdMaterial.Text)
-                        locMaterialLocalFisico(UBound6(locMaterialLocalFisico)).cdLocalFisicoReduzido = CStr(d("cdLocalFisicoReduzido").Value)
-                        locMaterialLocalFisico(UBound6(locMaterialLocalFisico)).dsLocalFisico = funProcuraDsLocalFisico(CInt(d("cdLocalFisicoReduzido").Value))
-                        locMaterialLocalFisico(UBound6(locMaterialLocalFisico)).sldQuantidade = CStr(d("sldQuantidade").Value)
+                        locMaterialLocalFisico(UBound6(locMaterialLocalFisico)).cdLocalFisicoReduzido = CStr(snpSaldoLocalFisico("cdLocalFisicoReduzido").Value)
+                        locMaterialLocalFisico(UBound6(locMaterialLocalFisico)).dsLocalFisico = funProcuraDsLocalFisico(CInt(snpSaldoLocalFisico("cdLocalFisicoReduzido").Value))
+                        locMaterialLocalFisico(UBound6(locMaterialLocalFisico)).sldQuantidade = CStr(snpSaldoLocalFisico("sldQuantidade").Value)
                         ' A new location starts with zero quantity, both current and previous,
                         ' in the quantity mask.
                         locMaterialLocalFisico(UBound6(locMaterialLocalFisico)).qtdeMaterial = Format6(0, glbMascaraQtdeMaterial.Mascara)
@@ -141,11 +141,11 @@ Partial Public Class clrNota
 
                     End If
 
-                    d.MoveNext()
+                    snpSaldoLocalFisico.MoveNext()
 
                 Loop
 
-                d.Close()
+                snpSaldoLocalFisico.Close()
 
             End If
 
@@ -163,7 +163,7 @@ Partial Public Class clrNota
     ''' </summary>
     Private Function ValidaCdProjeto() As Boolean
 
-        Dim d As DAORecordset = Nothing
+        Dim snpItemPedido As DAORecordset = Nothing
 
         ValidaCdProjeto = False
 
@@ -184,7 +184,7 @@ Partial Public Class clrNota
                 str.AppendLine(" WHERE cdAlmoxarifado = {0}", CInt(Val(mskcdAlmoxarifado.Text)))
                 str.AppendLine("   And nrPedido = {0}", fugAjustaCampoSQL(txtnrPedidoAplicacao.Text))
 
-                If Not supCreateRecordset(str.ToString(), 0, glbDatabase, glbDataBaseODBC, tagTipoRecordset.tagForwardOnly, glbPlataforma, d) Then
+                If Not supCreateRecordset(str.ToString(), 0, glbDatabase, glbDataBaseODBC, tagTipoRecordset.tagForwardOnly, glbPlataforma, snpItemPedido) Then
 
                     supVoltaCampo(txtnrPedidoAplicacao)
                     Exit Try
@@ -193,13 +193,13 @@ Partial Public Class clrNota
 
                 ' Finally closes the recordset even if reading nrRequisicao throws.
                 Try
-                    If Not d.EOF Then
-                        If Trim(CStr(d("nrRequisicao").Value)) <> "" Then
+                    If Not snpItemPedido.EOF Then
+                        If Trim(CStr(snpItemPedido("nrRequisicao").Value)) <> "" Then
                             valida = True
                         End If
                     End If
                 Finally
-                    d.Close()
+                    snpItemPedido.Close()
                 End Try
 
                 If valida Then

@@ -125,8 +125,8 @@ Partial Public Class clrNota
                 ' Items are loaded only the first time this order number is entered, so leaving
                 ' the field again with the same number adds no duplicate rows. The date checks
                 ' above still run every time.
-                Dim tmpPedido = locPedido.Exists(Function(x) x.nrPedido = Me.txtnrPedido.Text)
-                If Not tmpPedido Then
+                Dim tmpPedidoCarregado = locPedido.Exists(Function(x) x.nrPedido = Me.txtnrPedido.Text)
+                If Not tmpPedidoCarregado Then
                     Dim tmpQtdePedidoAnterior As Integer = locPedido.Count
                     While Not prgrsRecordset.EOF
 
@@ -216,29 +216,29 @@ Partial Public Class clrNota
                         ' additions exceeds what was already received. For example, 10 ordered + 2
                         ' added with 12 received is skipped, but with 8 received it is loaded.
                         If prgrsRecordset("qtdePedida").Value + tmpdbQtdeAC > prgrsRecordset("qtdeRecebida").Value Then
-                            Dim tmpPedido1 As New clsPedido
-                            tmpPedido1.nrPedido = txtnrPedido.Text
-                            tmpPedido1.dtPedido = prgrsRecordset("dtPedido").Value
-                            tmpPedido1.nrRequisicao = prgrsRecordset("nrRequisicao").Value
-                            tmpPedido1.nmMaterial = Format6(prgrsRecordset("cdMaterial").Value, "0000000", 0, 0) & "-" & funProcuraDaProduto(prgrsRecordset("cdMaterial").Value, 0, 0)
-                            tmpPedido1.qtdePedida = Format6(prgrsRecordset("qtdePedida").Value + tmpdbQtdeAC, glbMascaraQtdeMaterial.Mascara, 0, 0)
-                            tmpPedido1.qtdeCancelada = Format6(tmpdbQtdeComplementACancelado, glbMascaraQtdeMaterial.Mascara, 0, 0)
-                            tmpPedido1.inNecessitaRateio = False
-                            tmpPedido1.LoteAC = 0
-                            tmpPedido1.nrItemAC = 0
+                            Dim tmpItemPedido As New clsPedido
+                            tmpItemPedido.nrPedido = txtnrPedido.Text
+                            tmpItemPedido.dtPedido = prgrsRecordset("dtPedido").Value
+                            tmpItemPedido.nrRequisicao = prgrsRecordset("nrRequisicao").Value
+                            tmpItemPedido.nmMaterial = Format6(prgrsRecordset("cdMaterial").Value, "0000000", 0, 0) & "-" & funProcuraDaProduto(prgrsRecordset("cdMaterial").Value, 0, 0)
+                            tmpItemPedido.qtdePedida = Format6(prgrsRecordset("qtdePedida").Value + tmpdbQtdeAC, glbMascaraQtdeMaterial.Mascara, 0, 0)
+                            tmpItemPedido.qtdeCancelada = Format6(tmpdbQtdeComplementACancelado, glbMascaraQtdeMaterial.Mascara, 0, 0)
+                            tmpItemPedido.inNecessitaRateio = False
+                            tmpItemPedido.LoteAC = 0
+                            tmpItemPedido.nrItemAC = 0
 
                             ' The open balance is ordered plus additions, minus cancelled, minus
                             ' received. For example, 12 − 1 − 8 = 3. When nothing has been
                             ' received, the last subtraction is left out.
                             If prgrsRecordset("qtdeRecebida").Value = 0 Then
-                                tmpPedido1.qtdeRecebida = Format6(tmpPedido1.qtdePedida - tmpPedido1.qtdeCancelada, glbMascaraQtdeMaterial.Mascara, 0, 0)
+                                tmpItemPedido.qtdeRecebida = Format6(tmpItemPedido.qtdePedida - tmpItemPedido.qtdeCancelada, glbMascaraQtdeMaterial.Mascara, 0, 0)
                             Else
-                                tmpPedido1.qtdeRecebida = Format6(tmpPedido1.qtdePedida - tmpPedido1.qtdeCancelada - prgrsRecordset("qtdeRecebida").Value, glbMascaraQtdeMaterial.Mascara, 0, 0)
+                                tmpItemPedido.qtdeRecebida = Format6(tmpItemPedido.qtdePedida - tmpItemPedido.qtdeCancelada - prgrsRecordset("qtdeRecebida").Value, glbMascaraQtdeMaterial.Mascara, 0, 0)
                             End If
 
                             ' Keeps the balance as computed at load time, next to qtdeRecebida.
-                            tmpPedido1.qtdeRecebidaGravada = tmpPedido1.qtdeRecebida
-                            locPedido.Add(tmpPedido1)
+                            tmpItemPedido.qtdeRecebidaGravada = tmpItemPedido.qtdeRecebida
+                            locPedido.Add(tmpItemPedido)
 
                             ' Outside integration, processes are reloaded after each added item
                             ' when the form uses processes. The whole list is passed each time.
@@ -366,9 +366,9 @@ Partial Public Class clrNota
                     AndAlso UBound6(locAplicacaoImediata, 1) = 0) Then
 
                 If locPedido.Count > 0 Then
-                    Dim tmpPedido = locPedido.Exists(Function(x) x.nrPedido = Me.txtnrPedidoAplicacao.Text)
+                    Dim tmpPedidoCarregado = locPedido.Exists(Function(x) x.nrPedido = Me.txtnrPedidoAplicacao.Text)
 
-                    If Not tmpPedido Then
+                    If Not tmpPedidoCarregado Then
                         supSMsgBox("Este pedido não foi informado para esta nota de compra.", MsgBoxStyle.Exclamation)
                         SULibrary.modSULIB.supVoltaCampo(txtnrPedidoAplicacao)
                         Exit Function

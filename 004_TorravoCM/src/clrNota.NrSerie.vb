@@ -21,7 +21,7 @@ Partial Public Class clrNota
     ''' requisitions and orders, and can link an NF-e to it.
     ''' </summary>
     Public Sub txtnrSerie_Leave()
-        Dim Indice1 As Short, Indice2 As Short
+        Dim IndiceLocalFisico As Short, IndiceVencimento As Short
         Dim snpMovNota As DAORecordset = Nothing
         Dim snpObjetoMovimento As DAORecordset = Nothing
         Dim snpItemNota As DAORecordset = Nothing
@@ -220,18 +220,18 @@ Loop_:
                         ' Indices start at 0 and are incremented before use, so slot 0 stays
                         ' unused. Each index matches the new upper bound only while the array
                         ' starts with upper bound 0.
-                        Indice1 = Indice1 + 1
+                        IndiceLocalFisico = IndiceLocalFisico + 1
                         ReDim Preserve locMaterialLocalFisico(UBound6(locMaterialLocalFisico, 1) + 1)
-                        locMaterialLocalFisico(Indice1).cdAlmoxarifado = CShort(mskcdAlmoxarifado.Text)
-                        locMaterialLocalFisico(Indice1).cdMaterial = snpMovimentoLocalFisico.Item("cdMaterial").Value
-                        locMaterialLocalFisico(Indice1).cdLocalFisicoReduzido = snpMovimentoLocalFisico.Item("cdLocalFisicoReduzido").Value
-                        locMaterialLocalFisico(Indice1).dsLocalFisico = modXLIB.funProcuraDsLocalFisico(snpMovimentoLocalFisico.Item("cdLocalFisicoReduzido").Value)
-                        locMaterialLocalFisico(Indice1).qtdeMaterial = snpMovimentoLocalFisico.Item("qtdeEntrada").Value
-                        locMaterialLocalFisico(Indice1).sldQuantidade = snpMovimentoLocalFisico.Item("sldQuantidade").Value
-                        locMaterialLocalFisico(Indice1).qtdeMaterialAnterior = snpMovimentoLocalFisico.Item("qtdeEntrada").Value
+                        locMaterialLocalFisico(IndiceLocalFisico).cdAlmoxarifado = CShort(mskcdAlmoxarifado.Text)
+                        locMaterialLocalFisico(IndiceLocalFisico).cdMaterial = snpMovimentoLocalFisico.Item("cdMaterial").Value
+                        locMaterialLocalFisico(IndiceLocalFisico).cdLocalFisicoReduzido = snpMovimentoLocalFisico.Item("cdLocalFisicoReduzido").Value
+                        locMaterialLocalFisico(IndiceLocalFisico).dsLocalFisico = modXLIB.funProcuraDsLocalFisico(snpMovimentoLocalFisico.Item("cdLocalFisicoReduzido").Value)
+                        locMaterialLocalFisico(IndiceLocalFisico).qtdeMaterial = snpMovimentoLocalFisico.Item("qtdeEntrada").Value
+                        locMaterialLocalFisico(IndiceLocalFisico).sldQuantidade = snpMovimentoLocalFisico.Item("sldQuantidade").Value
+                        locMaterialLocalFisico(IndiceLocalFisico).qtdeMaterialAnterior = snpMovimentoLocalFisico.Item("qtdeEntrada").Value
                         ' The returned quantity is looked up per material for this invoice's
                         ' number, series and supplier as typed on the form.
-                        locMaterialLocalFisico(Indice1).qtdeDevolvida = funBuscaQtdDevoldidaMaterialNF(CShort(Me.mskcdAlmoxarifado.Text), Me.msknrNota.Text, Me.txtnrSerie.Text, CInt(mskcdFornecedor.Text), snpMovimentoLocalFisico.Item("cdMaterial").Value)
+                        locMaterialLocalFisico(IndiceLocalFisico).qtdeDevolvida = funBuscaQtdDevoldidaMaterialNF(CShort(Me.mskcdAlmoxarifado.Text), Me.msknrNota.Text, Me.txtnrSerie.Text, CInt(mskcdFornecedor.Text), snpMovimentoLocalFisico.Item("cdMaterial").Value)
                         snpMovimentoLocalFisico.MoveNext()
                     Loop
                     snpMovimentoLocalFisico.Close()
@@ -246,14 +246,14 @@ Loop_:
                     End If
                     Do While Not snpMovimentoVencimento.EOF
 
-                        Indice2 = Indice2 + 1
+                        IndiceVencimento = IndiceVencimento + 1
                         ReDim Preserve locMaterialVencimento(UBound6(locMaterialVencimento, 1) + 1)
-                        locMaterialVencimento(Indice2).lote = snpMovimentoVencimento.Item("nrLote").Value
-                        locMaterialVencimento(Indice2).dtValidade = snpMovimentoVencimento.Item("dtValidade").Value
-                        locMaterialVencimento(Indice2).qtdeMaterial = snpMovimentoVencimento.Item("qtdeMovimentada").Value
-                        locMaterialVencimento(Indice2).cdMaterial = CInt(snpMovimentoVencimento.Item("cdMaterial").Value)
-                        locMaterialVencimento(Indice2).cdAlmoxarifado = snpMovimentoVencimento.Item("cdAlmoxarifado").Value
-                        locMaterialVencimento(Indice2).sldMaterial = snpMovimentoVencimento.Item("sldQuantidade").Value
+                        locMaterialVencimento(IndiceVencimento).lote = snpMovimentoVencimento.Item("nrLote").Value
+                        locMaterialVencimento(IndiceVencimento).dtValidade = snpMovimentoVencimento.Item("dtValidade").Value
+                        locMaterialVencimento(IndiceVencimento).qtdeMaterial = snpMovimentoVencimento.Item("qtdeMovimentada").Value
+                        locMaterialVencimento(IndiceVencimento).cdMaterial = CInt(snpMovimentoVencimento.Item("cdMaterial").Value)
+                        locMaterialVencimento(IndiceVencimento).cdAlmoxarifado = snpMovimentoVencimento.Item("cdAlmoxarifado").Value
+                        locMaterialVencimento(IndiceVencimento).sldMaterial = snpMovimentoVencimento.Item("sldQuantidade").Value
                         snpMovimentoVencimento.MoveNext()
                     Loop
                     snpMovimentoVencimento.Close()
@@ -365,7 +365,7 @@ FimLoopLocal:
                 ' Movimento rows.
                 If Not snpItemNota.EOF Then
                     locIndice = 0
-                    Indice1 = 0
+                    IndiceLocalFisico = 0
                     Do While Not snpItemNota.EOF
                         locIndice = locIndice + 1
                         ' locIndice restarts at 0 and the array grows by one per row, so the rows
@@ -397,7 +397,7 @@ FimLoopLocal:
 
                 Else
                     locIndice = 0
-                    Indice1 = 0
+                    IndiceLocalFisico = 0
                     If Not snpMovimento.BOF Then snpMovimento.MoveFirst()
                     Do While Not snpMovimento.EOF
                         locIndice = locIndice + 1
@@ -427,18 +427,18 @@ FimLoopLocal:
                         End If
                         Do While Not snpMovimentoLocalFisico.EOF
 
-                            Indice1 = Indice1 + 1
+                            IndiceLocalFisico = IndiceLocalFisico + 1
                             ReDim Preserve locMaterialLocalFisico(UBound6(locMaterialLocalFisico, 1) + 1)
-                            locMaterialLocalFisico(Indice1).cdAlmoxarifado = CShort(mskcdAlmoxarifado.Text)
-                            locMaterialLocalFisico(Indice1).cdMaterial = snpMovimentoLocalFisico.Item("cdMaterial").Value
-                            locMaterialLocalFisico(Indice1).cdLocalFisicoReduzido = snpMovimentoLocalFisico.Item("cdLocalFisicoReduzido").Value
-                            locMaterialLocalFisico(Indice1).dsLocalFisico = modXLIB.funProcuraDsLocalFisico(snpMovimentoLocalFisico.Item("cdLocalFisicoReduzido").Value)
-                            locMaterialLocalFisico(Indice1).qtdeMaterial = snpMovimentoLocalFisico.Item("qtdeEntrada").Value
-                            locMaterialLocalFisico(Indice1).sldQuantidade = snpMovimentoLocalFisico.Item("sldQuantidade").Value
-                            locMaterialLocalFisico(Indice1).qtdeMaterialAnterior = snpMovimentoLocalFisico.Item("qtdeEntrada").Value
+                            locMaterialLocalFisico(IndiceLocalFisico).cdAlmoxarifado = CShort(mskcdAlmoxarifado.Text)
+                            locMaterialLocalFisico(IndiceLocalFisico).cdMaterial = snpMovimentoLocalFisico.Item("cdMaterial").Value
+                            locMaterialLocalFisico(IndiceLocalFisico).cdLocalFisicoReduzido = snpMovimentoLocalFisico.Item("cdLocalFisicoReduzido").Value
+                            locMaterialLocalFisico(IndiceLocalFisico).dsLocalFisico = modXLIB.funProcuraDsLocalFisico(snpMovimentoLocalFisico.Item("cdLocalFisicoReduzido").Value)
+                            locMaterialLocalFisico(IndiceLocalFisico).qtdeMaterial = snpMovimentoLocalFisico.Item("qtdeEntrada").Value
+                            locMaterialLocalFisico(IndiceLocalFisico).sldQuantidade = snpMovimentoLocalFisico.Item("sldQuantidade").Value
+                            locMaterialLocalFisico(IndiceLocalFisico).qtdeMaterialAnterior = snpMovimentoLocalFisico.Item("qtdeEntrada").Value
                             ' Unlike the earlier loop, the returned quantity here uses the
                             ' document, series and supplier stored on the storage-place row.
-                            locMaterialLocalFisico(Indice1).qtdeDevolvida = funBuscaQtdDevoldidaMaterialNF(CShort(Me.mskcdAlmoxarifado.Text), snpMovimentoLocalFisico.Item("nrDocumento").Value, snpMovimentoLocalFisico.Item("nrSerie").Value, CInt(snpMovimentoLocalFisico.Item("cdFornecedor").Value), snpMovimentoLocalFisico.Item("cdMaterial").Value)
+                            locMaterialLocalFisico(IndiceLocalFisico).qtdeDevolvida = funBuscaQtdDevoldidaMaterialNF(CShort(Me.mskcdAlmoxarifado.Text), snpMovimentoLocalFisico.Item("nrDocumento").Value, snpMovimentoLocalFisico.Item("nrSerie").Value, CInt(snpMovimentoLocalFisico.Item("cdFornecedor").Value), snpMovimentoLocalFisico.Item("cdMaterial").Value)
                             snpMovimentoLocalFisico.MoveNext()
                         Loop
                         snpMovimentoLocalFisico.Close()

@@ -356,38 +356,38 @@ Partial Public Class clrNotaBens
 
     Public Sub trgPedido_Fetch(ByRef Row As Integer, ByRef col As Short, ByRef Value As String) Handles trgPedido.Fetch
 
-        Dim TMP As clsPedido
+        Dim locItemPedido As clsPedido
 
         Try
             ' Grid rows start at 1 while locPedido is a zero-based List, hence Row - 1.
-            TMP = locPedido(Row - 1)
+            locItemPedido = locPedido(Row - 1)
 
             Select Case col
 
                 Case 1
-                    Value = TMP.nrPedido
+                    Value = locItemPedido.nrPedido
                 Case 2
                     ' When column 1 is hidden, columns 2 and 3 show the authorization year and
                     ' number instead of the order date and requisition.
                     If Not trgPedido.Column(1).Visible Then
-                        Value = TMP.dtAnoAutorizacao
+                        Value = locItemPedido.dtAnoAutorizacao
                     Else
-                        Value = TMP.dtPedido
+                        Value = locItemPedido.dtPedido
                     End If
                 Case 3
                     If Not trgPedido.Column(1).Visible Then
-                        Value = TMP.nrAutorizacao
+                        Value = locItemPedido.nrAutorizacao
                     Else
-                        Value = TMP.nrRequisicao
+                        Value = locItemPedido.nrRequisicao
                     End If
                 Case 4
-                    Value = TMP.nmMaterial
+                    Value = locItemPedido.nmMaterial
                 Case 5
-                    Value = Format6(TMP.qtdePedida, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.PedidoQtde), 0, 0)
+                    Value = Format6(locItemPedido.qtdePedida, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.PedidoQtde), 0, 0)
                 Case 6
-                    Value = Format6(TMP.qtdeCancelada, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.PedidoQtde), 0, 0)
+                    Value = Format6(locItemPedido.qtdeCancelada, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.PedidoQtde), 0, 0)
                 Case 7
-                    Value = Format6(TMP.qtdeRecebida, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.PedidoQtde), 0, 0)
+                    Value = Format6(locItemPedido.qtdeRecebida, glbMascaraQtdeMaterial.Mascara(enuTipoMascara.PedidoQtde), 0, 0)
 
             End Select
 
@@ -422,20 +422,20 @@ Partial Public Class clrNotaBens
 
     Public Sub trgPedido_CellValidate(ByRef Row As Integer, ByRef col As Short, ByRef Value As String, ByRef Cancel As Boolean) Handles trgPedido.CellValidate
 
-        Dim TMP As clsPedido
+        Dim locItemPedido As clsPedido
         Dim rs As DAORecordset
         Dim QtdeRestante As Decimal
 
         Try
             If col = 7 And Value <> "" Then
                 ' Same one-based to zero-based mapping as in trgPedido_Fetch.
-                TMP = locPedido(Row - 1)
+                locItemPedido = locPedido(Row - 1)
                 '->Verifica se a quantidade do item a ser recebido (no momento do cadastro da nota) não ultrapassa a quantidade pedida
                 glbSQL = "SELECT (qtdePedida - qtdeRecebida) as qtdeRestante FROM ItemPedido WHERE cdAlmoxarifado= 0"
                 ' Single quotes in nrPedido are doubled so the order number stays inside its SQL
                 ' string literal.
-                glbSQL += " AND nrPedido = '" & Replace(TMP.nrPedido, "'", "''") & "'"
-                glbSQL += " AND cdMaterial = " & TMP.cdMaterial
+                glbSQL += " AND nrPedido = '" & Replace(locItemPedido.nrPedido, "'", "''") & "'"
+                glbSQL += " AND cdMaterial = " & locItemPedido.cdMaterial
 
                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.tpPadrao, glbPlataforma, rs) Then Exit Sub
 
@@ -449,18 +449,18 @@ Partial Public Class clrNotaBens
                 ' amount already recorded for this row. For example, with qtdePedida 10,
                 ' qtdeRecebida 4 and qtdeRecebidaGravada 2, pending is 6 and at most 8 is
                 ' accepted.
-                If TryParseDecimal(Value, 0) > (TMP.qtdeRecebidaGravada + QtdeRestante) Then
+                If TryParseDecimal(Value, 0) > (locItemPedido.qtdeRecebidaGravada + QtdeRestante) Then
                     supSMsgBox("Quantidade recebida é maior que a pedida.", vbExclamation)
                     SendKeys("{HOME}", False)
-                    ' Cancel keeps the cell in edit so the rejected value is not stored in TMP,
+                    ' Cancel keeps the cell in edit so the rejected value is not stored in locItemPedido,
                     ' and HOME moves the caret to the start of the cell for retyping.
                     Cancel = True
                     Exit Sub
                 End If
-                TMP.qtdeRecebida = TryParseDecimal(Value, 0)
-                Value = TMP.qtdeRecebida
+                locItemPedido.qtdeRecebida = TryParseDecimal(Value, 0)
+                Value = locItemPedido.qtdeRecebida
 
-                Value = Str6(Format6(TMP.qtdeRecebida, "0.00", 0, 0))
+                Value = Str6(Format6(locItemPedido.qtdeRecebida, "0.00", 0, 0))
 
                 ' After an accepted quantity, focus goes to the order number if it can still be
                 ' edited, otherwise back to the emission date.
