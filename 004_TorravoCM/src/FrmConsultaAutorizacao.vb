@@ -64,8 +64,8 @@ Friend Class FrmConsultaAutorizacao
     Function CriaAssociaControlador() As clrConsultaAutorizacao Implements SULibrary.ISUFormControlado(Of clrConsultaAutorizacao).CriaAssociaControlador
         ' The controller works only on the control references copied here; a control left out
         ' stays unset inside it.
-        Dim R As New clrConsultaAutorizacao(Me)
-        With R
+        Dim lclControlador As New clrConsultaAutorizacao(Me)
+        With lclControlador
             .trgAutorizacao = Me.trgAutorizacao
             .trgItens = Me.trgItens
 
@@ -79,7 +79,7 @@ Friend Class FrmConsultaAutorizacao
 
 
         End With
-        Return R
+        Return lclControlador
     End Function
 
     'Diretrizes:

@@ -513,7 +513,7 @@ Public Class clrConfirmaTransferencia
         Dim locRec As DAORecordset
         Dim loctipoDebtoCred As Int16
         Dim locFim As Int16
-        Dim locIntCont2 As Double
+        Dim locnrLancamento As Double
         Dim intI As Integer
         Dim intJ As Integer
 
@@ -666,7 +666,7 @@ Public Class clrConfirmaTransferencia
 
 
         supBeginTrans()
-        locIntCont2 = funAtualizanrLancamento(locIntCont)
+        locnrLancamento = funAtualizanrLancamento(locIntCont)
         supCommitTrans()
 
         supBeginTrans()
@@ -759,7 +759,7 @@ Public Class clrConfirmaTransferencia
                 supRollback()
                 txtJustificativaEstorno = "Não foi possivel localizar a Transferência de Origem! Recebimento não gravado!"
                 locRec.Close()
-            ElseIf Not funGravaTransferencia(CodigoAlmoxarifadoTransferencia, mskcdAlmoxarifado.Text, mskdtMovimento.FormattedText, mskdtEmissao.FormattedText, txtnrDocumento, locMaterial, locMaterialVencimento, locMaterialLocalFisicoSaida, locMaterialLocalFisicoEntrada, locTranLocalFisico, sbbButtonBar.Buttons.Item("Estorna").Enabled, 9999, locIntCont2, "Recebimento da Transferência Futura", locTransferencias(trgTransferencias.RowIndex).cdAlmoxarifadoOrigem, txtJustificativaEstorno, "", glfEngrenagemCM, 0) Then
+            ElseIf Not funGravaTransferencia(CodigoAlmoxarifadoTransferencia, mskcdAlmoxarifado.Text, mskdtMovimento.FormattedText, mskdtEmissao.FormattedText, txtnrDocumento, locMaterial, locMaterialVencimento, locMaterialLocalFisicoSaida, locMaterialLocalFisicoEntrada, locTranLocalFisico, sbbButtonBar.Buttons.Item("Estorna").Enabled, 9999, locnrLancamento, "Recebimento da Transferência Futura", locTransferencias(trgTransferencias.RowIndex).cdAlmoxarifadoOrigem, txtJustificativaEstorno, "", glfEngrenagemCM, 0) Then
                 locRec.Close()
                 If txtJustificativaEstorno <> "" Then
                     supRollback()
@@ -1397,7 +1397,7 @@ Err_Integridade:
     Public Sub trgTransferencias_RowChange() Handles trgTransferencias.RowChange
         Dim locRec As DAORecordset
         Dim locrec2 As DAORecordset
-        Dim locrec3 As DAORecordset
+        Dim locRecLocalDestino As DAORecordset
         Dim loctrgMaterial As New clsTransferenciaAlmoxarifado
         Try
 
@@ -1486,20 +1486,20 @@ Err_Integridade:
                     glbSQL = glbSQL & "   and M.cdOperacao = 6"
                     glbSQL = glbSQL & " order by M.cdAlmoxarifado, M.cdMaterial, MLF.cdLocalFisicoReduzido"
 
-                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, enuTipoRecordSet.Leitura, glbPlataforma, locrec3) Then
+                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, enuTipoRecordSet.Leitura, glbPlataforma, locRecLocalDestino) Then
                         supVoltaCampo(txtnrAutorizacao)
                         Exit Sub
                     End If
                     ReDim locTranLocalFisico(0)
-                    Do While Not locrec3.EOF
+                    Do While Not locRecLocalDestino.EOF
                         ReDim Preserve locTranLocalFisico(UBound6(locTranLocalFisico, 1) + 1)
-                        locTranLocalFisico(UBound6(locTranLocalFisico, 1)).cdAlmoxarifadoDestino = locrec3("cdAlmoxarifado").Value
-                        locTranLocalFisico(UBound6(locTranLocalFisico, 1)).cdMaterial = locrec3("cdMaterial").Value
-                        locTranLocalFisico(UBound6(locTranLocalFisico, 1)).cdLocalFisicoDestino = locrec3("cdLocalFisicoReduzido").Value
-                        locTranLocalFisico(UBound6(locTranLocalFisico, 1)).qtdeMaterial = Format6(locrec3("qtdeEntrada").Value, glbMascaraQtdeMaterial.Mascara, 0, 0)
-                        locrec3.MoveNext()
+                        locTranLocalFisico(UBound6(locTranLocalFisico, 1)).cdAlmoxarifadoDestino = locRecLocalDestino("cdAlmoxarifado").Value
+                        locTranLocalFisico(UBound6(locTranLocalFisico, 1)).cdMaterial = locRecLocalDestino("cdMaterial").Value
+                        locTranLocalFisico(UBound6(locTranLocalFisico, 1)).cdLocalFisicoDestino = locRecLocalDestino("cdLocalFisicoReduzido").Value
+                        locTranLocalFisico(UBound6(locTranLocalFisico, 1)).qtdeMaterial = Format6(locRecLocalDestino("qtdeEntrada").Value, glbMascaraQtdeMaterial.Mascara, 0, 0)
+                        locRecLocalDestino.MoveNext()
                     Loop
-                    locrec3.Close()
+                    locRecLocalDestino.Close()
                 Else
                     ReDim locTranLocalFisico(0)
                     glbSQL = "SELECT MovimentoLoteLocal.* FROM MovimentoLoteLocal,Movimento, Produto"

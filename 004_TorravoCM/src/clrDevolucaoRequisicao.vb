@@ -1991,8 +1991,8 @@ locSaida:   'SAIDA DO LOOP
 
 
                     cdAlmoxarifado = mskcdAlmoxarifado.Text
-                    Dim cdDestino As String = ""
-                    Dim cd As Integer = funProcuraUGAlmoxarifado(cdAlmoxarifado, cdDestino)
+                    Dim dsMensagemUG As String = ""
+                    Dim cdUG As Integer = funProcuraUGAlmoxarifado(cdAlmoxarifado, dsMensagemUG)
                     ' The classification comes from locMaterial at the same row index, so
                     ' parMaterial and locMaterial must line up row for row.
                     cdClasseReduzido = funProcuraCdClassificacao(CInt(locMaterial(locNumlinha).cdClassificacao))
@@ -2018,7 +2018,7 @@ locSaida:   'SAIDA DO LOOP
                         ' entry was found for the issued item.
                         If inExisteOrigem = False Then
 
-                            glfEngrenagemCM.InsereLancamento(8, mskcdAlmoxarifado.Text, cdClasseReduzido, 0.01D, mskdtMovimento.Text, cd, "", "0", -1, 0, Global.CM.Comum.enumTipoExecucao_DLL.enumExecucao_SemMensagem, 0)
+                            glfEngrenagemCM.InsereLancamento(8, mskcdAlmoxarifado.Text, cdClasseReduzido, 0.01D, mskdtMovimento.Text, cdUG, "", "0", -1, 0, Global.CM.Comum.enumTipoExecucao_DLL.enumExecucao_SemMensagem, 0)
                         End If
                     Else
                         'Estorno
@@ -2039,7 +2039,7 @@ locSaida:   'SAIDA DO LOOP
                             ' Reversal entries are dated glbDtEstorno. The type is 1 when an
                             ' original entry exists and 9 otherwise. The last argument is 1 here
                             ' and 0 for same-year reversals.
-                            glfEngrenagemCM.InsereLancamento(CShort(If(inExisteOrigem, 1, 9)), mskcdAlmoxarifado.Text, cdClasseReduzido, 0.01D, glbDtEstorno, cd, "", "0", -1, 0, Global.CM.Comum.enumTipoExecucao_DLL.enumExecucao_SemMensagem, 1)
+                            glfEngrenagemCM.InsereLancamento(CShort(If(inExisteOrigem, 1, 9)), mskcdAlmoxarifado.Text, cdClasseReduzido, 0.01D, glbDtEstorno, cdUG, "", "0", -1, 0, Global.CM.Comum.enumTipoExecucao_DLL.enumExecucao_SemMensagem, 1)
 
                         Else
 
@@ -2051,7 +2051,7 @@ locSaida:   'SAIDA DO LOOP
                             End If
                             If inNumLanc > 0 Then inNumLancCOriginal = glfEngrenagemCM.funProcuraNrLancamentoContabilOriginal(inNumLanc)
                             inExisteOrigem = inNumLanc > 0 And inNumLancCOriginal > 0
-                            glfEngrenagemCM.InsereLancamento(CShort(If(inExisteOrigem, 1, 9)), mskcdAlmoxarifado.Text, cdClasseReduzido, 0.01D, glbDtEstorno, cd, "", "0", -1, 0, Global.CM.Comum.enumTipoExecucao_DLL.enumExecucao_SemMensagem, 0)
+                            glfEngrenagemCM.InsereLancamento(CShort(If(inExisteOrigem, 1, 9)), mskcdAlmoxarifado.Text, cdClasseReduzido, 0.01D, glbDtEstorno, cdUG, "", "0", -1, 0, Global.CM.Comum.enumTipoExecucao_DLL.enumExecucao_SemMensagem, 0)
 
                         End If
                     End If
@@ -2059,8 +2059,8 @@ locSaida:   'SAIDA DO LOOP
 
                     'Se movimento é do Ano anterior = Entao gera as contas 9814.01 - 9814.02 no próprio ano
                     If glbDtAnterior And funPossuiMovimentosFuturosMaterial(mskcdAlmoxarifado.Text, CInt(parMaterial(locNumlinha).cdMaterial), mskdtMovimento.Text) Then
-                        glfEngrenagemCM.InsereLancamento(16, mskcdAlmoxarifado.Text, cdClasseReduzido, 0.01D, mskdtMovimento.Text, cd, "", "0", -1, 0, Global.CM.Comum.enumTipoExecucao_DLL.enumExecucao_SemMensagem, 0)
-                        glfEngrenagemCM.InsereLancamento(17, mskcdAlmoxarifado.Text, cdClasseReduzido, 0.01D, mskdtMovimento.Text, cd, "", "0", -1, 0, Global.CM.Comum.enumTipoExecucao_DLL.enumExecucao_SemMensagem, 0)
+                        glfEngrenagemCM.InsereLancamento(16, mskcdAlmoxarifado.Text, cdClasseReduzido, 0.01D, mskdtMovimento.Text, cdUG, "", "0", -1, 0, Global.CM.Comum.enumTipoExecucao_DLL.enumExecucao_SemMensagem, 0)
+                        glfEngrenagemCM.InsereLancamento(17, mskcdAlmoxarifado.Text, cdClasseReduzido, 0.01D, mskdtMovimento.Text, cdUG, "", "0", -1, 0, Global.CM.Comum.enumTipoExecucao_DLL.enumExecucao_SemMensagem, 0)
                     End If
 
                 Next

@@ -33,7 +33,7 @@ Partial Public Class clrDoacao
         Dim locClsMaterialVencimento As New [AS].Comum.clsMaterialVencimento
         Dim locBloqueio As String
         Dim snpMovimentoRequisicao As DAORecordset
-        Dim snpMovimentoRequisicao0 As DAORecordset
+        Dim snpMovimentoAplicacao As DAORecordset
         Dim snpRecibo As DAORecordset
 
 
@@ -457,19 +457,19 @@ Partial Public Class clrDoacao
                     glbSQL = glbSQL & " AND cdMaterial = " & CStr(CInt(locMaterial(locIndice).cdMaterial))
                     glbSQL = glbSQL & " AND cdFornecedor = " & CStr(CInt(mskcdFornecedor.Text))
                     glbSQL = glbSQL & " AND inAplicacaoImediata = true"
-                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, supRecordsetTypeConstants.rsOpenForwardOnly, glbPlataforma, snpMovimentoRequisicao0) Then
+                    If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, supRecordsetTypeConstants.rsOpenForwardOnly, glbPlataforma, snpMovimentoAplicacao) Then
                         supRollback()
                         GoTo Saida
                     End If
-                    Do Until snpMovimentoRequisicao0.EOF
-                        If snpMovimentoRequisicao0("cdOperacao").Value = 2 Then
+                    Do Until snpMovimentoAplicacao.EOF
+                        If snpMovimentoAplicacao("cdOperacao").Value = 2 Then
                             ' The operation 1 row with the same document has its qtdeFornecida
                             ' lowered by this exit's qtdeSaida. Example: supplied 10, exit 4,
                             ' leaves 6.
-                            glbSQL = "UPDATE Movimento SET qtdeFornecida = qtdeFornecida - " & supConverteNumeroFormatoAmericano(snpMovimentoRequisicao0("qtdeSaida"))
+                            glbSQL = "UPDATE Movimento SET qtdeFornecida = qtdeFornecida - " & supConverteNumeroFormatoAmericano(snpMovimentoAplicacao("qtdeSaida"))
                             glbSQL = glbSQL & " WHERE cdOperacao = 1"
                             glbSQL = glbSQL & " AND cdMaterial = " & CStr(CInt(locMaterial(locIndice).cdMaterial))
-                            glbSQL = glbSQL & " AND nrDocumento= " & "'" & Convert.ToString(snpMovimentoRequisicao0("nrDocumento").Value).Replace("'", "''") & "'"
+                            glbSQL = glbSQL & " AND nrDocumento= " & "'" & Convert.ToString(snpMovimentoAplicacao("nrDocumento").Value).Replace("'", "''") & "'"
                             If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, supRecordsetTypeConstants.rsOpenDynamic, glbPlataforma) Then
                                 supRollback()
                                 GoTo Saida
@@ -480,13 +480,13 @@ Partial Public Class clrDoacao
                         If locExcluiRequisicao = True Then
                             ' Only requisitions with inAplicacao 'I' are deleted.
                             glbSQL = "DELETE FROM Requisicao WHERE cdAlmoxarifado = " & CStr(CInt(mskcdAlmoxarifado.Text))
-                            glbSQL = glbSQL & " AND nrRequisicao = """ & supDuplicaAspas(Convert.ToString(snpMovimentoRequisicao0("nrDocumento").Value)) & """"
+                            glbSQL = glbSQL & " AND nrRequisicao = """ & supDuplicaAspas(Convert.ToString(snpMovimentoAplicacao("nrDocumento").Value)) & """"
                             glbSQL = glbSQL & " AND inAplicacao = 'I'"
                         Else
                             glbSQL = "UPDATE Requisicao SET "
                             glbSQL = glbSQL & " inAplicacao = " & ChrW(34) & supDuplicaAspas("E") & ChrW(34)
                             glbSQL = glbSQL & " WHERE cdAlmoxarifado = " & CStr(CInt(mskcdAlmoxarifado.Text))
-                            glbSQL = glbSQL & " AND nrRequisicao = """ & supDuplicaAspas(Convert.ToString(snpMovimentoRequisicao0("nrDocumento").Value)) & """"
+                            glbSQL = glbSQL & " AND nrRequisicao = """ & supDuplicaAspas(Convert.ToString(snpMovimentoAplicacao("nrDocumento").Value)) & """"
                         End If
 
                         If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, supRecordsetTypeConstants.rsOpenDynamic, glbPlataforma) Then
@@ -495,7 +495,7 @@ Partial Public Class clrDoacao
                         End If
                         ' The number is kept before this Movimento row is deleted, because the lot
                         ' and location rows below are found by it.
-                        locnrLancamento = snpMovimentoRequisicao0("nrLancamento").Value
+                        locnrLancamento = snpMovimentoAplicacao("nrLancamento").Value
 
                         glbSQL = "DELETE FROM Movimento WHERE cdAlmoxarifado = " & CStr(CInt(mskcdAlmoxarifado.Text))
 
@@ -639,7 +639,7 @@ Partial Public Class clrDoacao
                         locValorMovimento = CDec(Format6(CDec(locMaterial(locIndice).vlPrecoUnitario) * CDec(locMaterial(locIndice).qtdeMaterial), "0.00"))
 
                         'ao estornar o movimento a favor de o compras é programado para dar entrada quanto existir estorno final só será carregado para integração compras quando a soma 
-                        If glfIntegradoCP And (snpMovimentoRequisicao0("qtdeEntrada").Value > 0 Or snpMovimentoRequisicao0("qtdeSaida").Value > 0) Then
+                        If glfIntegradoCP And (snpMovimentoAplicacao("qtdeEntrada").Value > 0 Or snpMovimentoAplicacao("qtdeSaida").Value > 0) Then
 
                             If glbAnoAtualFechado Then
 
@@ -656,7 +656,7 @@ Partial Public Class clrDoacao
                                 ' With no accounting number on the row there is nothing to pair
                                 ' with, so code 8 is posted on its own. Otherwise the CP entry is
                                 ' looked up and posted in pairs.
-                                If IsNull(snpMovimentoRequisicao0("nrLancamentoContabil")) Then
+                                If IsNull(snpMovimentoAplicacao("nrLancamentoContabil")) Then
                                     locMovimentoCP = 0
                                     locHistorico = "Acerto de Inventário (Acrescentar) referente a:" & vbCr &
                                                "Requisição de Material - CM" & vbCr &
@@ -664,24 +664,24 @@ Partial Public Class clrDoacao
                                              "Data da Emissão: " & mskdtEmissao.Text & vbCr &
                                              "Órgão Requisitante: " & mskcdLocalReduzido.Text & vbCr &
                                              "Projeto: " & mskcdProjeto.Text
-                                    glfEngrenagemCM.InsereLancamento(8, mskcdAlmoxarifado.Text, locMaterial(locIndice).cdClassificacao, locValorMovimento, glbDtEstorno, locCdUg, locHistorico, If(chkAplicacaoImediata.Value <> 0, "1", "0"), snpMovimentoRequisicao0("nrLancamento").Value, 0, TipoExecucao_POR_MOVIMENTO, 0)
+                                    glfEngrenagemCM.InsereLancamento(8, mskcdAlmoxarifado.Text, locMaterial(locIndice).cdClassificacao, locValorMovimento, glbDtEstorno, locCdUg, locHistorico, If(chkAplicacaoImediata.Value <> 0, "1", "0"), snpMovimentoAplicacao("nrLancamento").Value, 0, TipoExecucao_POR_MOVIMENTO, 0)
                                 Else
                                     locHistorico = "Requisição de Material - CM (Estorno)" & vbCr &
                                        "Número da Requisição: " & txtnrRequisicao.Text & vbCr &
                                      "Data da Emissão: " & mskdtEmissao.Text & vbCr &
                                      "Órgão Requisitante: " & mskcdLocalReduzido.Text & vbCr &
                                      "Projeto: " & mskcdProjeto.Text
-                                    locMovimentoCP = glfEngrenagemCM.funProcuraNrLancamentoCP(snpMovimentoRequisicao0("nrLancamentoContabil").Value)
-                                    glfEngrenagemCM.InsereLancamento(1, mskcdAlmoxarifado.Text, locMaterial(locIndice).cdClassificacao, locValorMovimento, glbDtEstorno, locCdUg, locHistorico, If(chkAplicacaoImediata.Value <> 0, "1", "0"), snpMovimentoRequisicao0("nrLancamento").Value, locMovimentoCP, TipoExecucao_POR_PARES, 0)
+                                    locMovimentoCP = glfEngrenagemCM.funProcuraNrLancamentoCP(snpMovimentoAplicacao("nrLancamentoContabil").Value)
+                                    glfEngrenagemCM.InsereLancamento(1, mskcdAlmoxarifado.Text, locMaterial(locIndice).cdClassificacao, locValorMovimento, glbDtEstorno, locCdUg, locHistorico, If(chkAplicacaoImediata.Value <> 0, "1", "0"), snpMovimentoAplicacao("nrLancamento").Value, locMovimentoCP, TipoExecucao_POR_PARES, 0)
                                 End If
                             End If
                         End If
                         ' The lançamento number is stored in locMaterial so that
                         ' InsereLancamentosAcerto can use it after recalculation.
-                        subPreencheNumeroLancamentoMaterial(locMaterial, locMaterial(locIndice).cdMaterial, snpMovimentoRequisicao0("nrLancamento").Value)
-                        snpMovimentoRequisicao0.MoveNext()
+                        subPreencheNumeroLancamentoMaterial(locMaterial, locMaterial(locIndice).cdMaterial, snpMovimentoAplicacao("nrLancamento").Value)
+                        snpMovimentoAplicacao.MoveNext()
                     Loop
-                    snpMovimentoRequisicao0.Close()
+                    snpMovimentoAplicacao.Close()
 
                     'Estorno da Requisição gerado em Aquisição
                     glbSQL = "SELECT nrLancamento, nrDocumento, nrRecibo FROM Movimento WHERE cdAlmoxarifado = " & CStr(CInt(mskcdAlmoxarifado.Text))

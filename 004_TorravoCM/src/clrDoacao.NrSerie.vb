@@ -112,7 +112,7 @@ Partial Public Class clrDoacao
                             locIndice = 0
                             ' Declared outside the material loop so location entries from every
                             ' material pile up in one array instead of restarting per material.
-                            Dim locIndice1 As Int16 = 0
+                            Dim locIndiceLocalFisico As Int16 = 0
                             Do While Not snpMovimento.EOF
                                 ' The counter is bumped before use, so this loop fills entries
                                 ' from 1 up and never fills slot 0.
@@ -142,17 +142,17 @@ Partial Public Class clrDoacao
                                 Else
                                     If Not snpMovimentoLocalFisico.EOF Then
                                         Do While Not snpMovimentoLocalFisico.EOF
-                                            locIndice1 += 1
+                                            locIndiceLocalFisico += 1
                                             ReDim Preserve locMaterialLocalFisico(VB6ArrayMethods.UBound6(locMaterialLocalFisico, 1) + 1)
-                                            locMaterialLocalFisico(locIndice1).cdAlmoxarifado = mskcdAlmoxarifado.Text
-                                            locMaterialLocalFisico(locIndice1).cdMaterial = snpMovimentoLocalFisico("cdMaterial").Value
-                                            locMaterialLocalFisico(locIndice1).cdLocalFisicoReduzido = snpMovimentoLocalFisico("cdLocalFisicoReduzido").Value
-                                            locMaterialLocalFisico(locIndice1).dsLocalFisico = funProcuraDsLocalFisico(snpMovimentoLocalFisico("cdLocalFisicoReduzido").Value)
-                                            locMaterialLocalFisico(locIndice1).qtdeMaterial = snpMovimentoLocalFisico("qtdeEntrada").Value
-                                            locMaterialLocalFisico(locIndice1).sldQuantidade = snpMovimentoLocalFisico("sldQuantidade").Value
+                                            locMaterialLocalFisico(locIndiceLocalFisico).cdAlmoxarifado = mskcdAlmoxarifado.Text
+                                            locMaterialLocalFisico(locIndiceLocalFisico).cdMaterial = snpMovimentoLocalFisico("cdMaterial").Value
+                                            locMaterialLocalFisico(locIndiceLocalFisico).cdLocalFisicoReduzido = snpMovimentoLocalFisico("cdLocalFisicoReduzido").Value
+                                            locMaterialLocalFisico(locIndiceLocalFisico).dsLocalFisico = funProcuraDsLocalFisico(snpMovimentoLocalFisico("cdLocalFisicoReduzido").Value)
+                                            locMaterialLocalFisico(locIndiceLocalFisico).qtdeMaterial = snpMovimentoLocalFisico("qtdeEntrada").Value
+                                            locMaterialLocalFisico(locIndiceLocalFisico).sldQuantidade = snpMovimentoLocalFisico("sldQuantidade").Value
                                             ' Same idea per location: qtdeMaterialAnterior keeps
                                             ' the quantity as loaded.
-                                            locMaterialLocalFisico(locIndice1).qtdeMaterialAnterior = snpMovimentoLocalFisico("qtdeEntrada").Value
+                                            locMaterialLocalFisico(locIndiceLocalFisico).qtdeMaterialAnterior = snpMovimentoLocalFisico("qtdeEntrada").Value
                                             snpMovimentoLocalFisico.MoveNext()
                                         Loop
                                     End If

@@ -35,7 +35,7 @@ Partial Public Class clrEntregaMaterial
         Dim fDados As typParametrosCota
         Dim fSaldoMovimento As typControleCotas()
         Dim dblValorTotalEntrega As Decimal
-        Dim flag1 As Int16
+        Dim flgDigitado As Int16
         Dim dblTotalLocal As Decimal
         Dim cdUG As Short
 
@@ -96,7 +96,7 @@ Partial Public Class clrEntregaMaterial
         '*****************************************
         'Verificacao dos Materiais com Local Físico
         '*****************************************
-        flag1 = 0
+        flgDigitado = 0
         ' For every material with physical location control and a positive quantity, the location
         ' rows must add up to the delivered quantity exactly. For example, 10 split as 6 + 4
         ' passes, and 6 + 3 is refused. Zero-quantity lines are skipped.
@@ -107,10 +107,10 @@ Partial Public Class clrEntregaMaterial
                     For locContador = 1 To UBound6(locMaterialLocalFisico)
                         If CInt(locMaterial(locIndice).cdMaterial) = locMaterialLocalFisico(locContador).cdMaterial Then
                             dblTotalLocal = dblTotalLocal + locMaterialLocalFisico(locContador).qtdeMaterial
-                            flag1 = True
+                            flgDigitado = True
                         End If
                     Next 'locContador
-                    If flag1 = False Then
+                    If flgDigitado = False Then
                         supSMsgBox("Local Físico do Material não foi digitado.", vbExclamation)
                         ' The offending material is put back into the entry fields, so the user
                         ' lands on it to correct the split.
@@ -188,7 +188,7 @@ Partial Public Class clrEntregaMaterial
         '*****************************************
         'Verificacao dos Materiais com Vencimento
         '*****************************************
-        flag1 = 0
+        flgDigitado = 0
         dblTotalLocal = 0
         ' Lots follow the same rule as locations: the lot quantities of a material must add up to
         ' its delivered quantity.
@@ -199,10 +199,10 @@ Partial Public Class clrEntregaMaterial
                     For locContador = 1 To UBound6(locMaterialVencimento)
                         If CInt(locMaterial(locIndice).cdMaterial) = locMaterialVencimento(locContador).cdMaterial Then
                             dblTotalLocal = dblTotalLocal + locMaterialVencimento(locContador).qtdeMaterial
-                            flag1 = True
+                            flgDigitado = True
                         End If
                     Next locContador
-                    If flag1 = False Then
+                    If flgDigitado = False Then
                         supSMsgBox("Vencimento do Material não foi digitado.", vbExclamation)
                         mskcdMaterial.Text = locMaterial(locIndice).cdMaterial
                         lbldaMaterial.Caption = locMaterial(locIndice).nmMaterial

@@ -664,17 +664,17 @@ Sub mskdtValidade_Leave()
         End If
 
         'Uma nota pode ter 2 itens do mesmo matl com validades diferentes
-        Dim m As Boolean
-        m = True
+        Dim locLoteSemOutraValidade As Boolean
+        locLoteSemOutraValidade = True
         For locIndice = 1 To UBound6(tabMaterial, 1)
             If tabMaterial(locIndice).lote = mskLote.Text And _
                tabMaterial(locIndice).dtValidade <> mskdtValidade.FormattedText Then
-                m = False
+                locLoteSemOutraValidade = False
                 Exit For
             End If
         Next
 
-        If m Then
+        If locLoteSemOutraValidade Then
 
             If Trim(lblTipo.Caption) = "Implantação" Then
                 If Not supCreateRecordset("SELECT * FROM MaterialVencimento WHERE cdMaterial = " & loccdMaterial _
