@@ -278,7 +278,7 @@ End Sub
 ''' totals.
 ''' </summary>
 Sub sbbButtonBar_Limpa()
-    Dim snpTmp As VBLibrary.DAORecordset
+    Dim snpMovimentoLancamento As VBLibrary.DAORecordset
     Dim snpAuxiliar As VBLibrary.DAORecordset
 
     On Error GoTo Erro
@@ -329,7 +329,7 @@ Sub sbbButtonBar_Limpa()
                 Else
                     glbSQL = glbSQL & " AND nrDocumento ='" & Replace(locnrRecibo, "'", "''") & "'"
                 End If
-                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, VBLibrary.Constants.dbOpenSnapshot, glbPlataforma, snpTmp) Then
+                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, VBLibrary.Constants.dbOpenSnapshot, glbPlataforma, snpMovimentoLancamento) Then
                     Exit Sub
                 End If
             Case 7
@@ -339,7 +339,7 @@ Sub sbbButtonBar_Limpa()
                 glbSQL = glbSQL & " AND cdOperacao =" & loccdOperacao
                 glbSQL = glbSQL & " AND nrNota ='" & Replace(locnrNota, "'", "''") & "'"
                 glbSQL = glbSQL & " AND nrSerie ='" & Replace(locnrSerie, "'", "''") & "'"
-                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, VBLibrary.Constants.dbOpenSnapshot, glbPlataforma, snpTmp) Then
+                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, VBLibrary.Constants.dbOpenSnapshot, glbPlataforma, snpMovimentoLancamento) Then
                     Exit Sub
                 End If
         End Select
@@ -352,9 +352,9 @@ Sub sbbButtonBar_Limpa()
         glbSQL = glbSQL & " WHERE M.cdMaterial = " & loccdMaterial
         glbSQL = glbSQL & " AND M.cdAlmoxarifado = " & loccdAlmoxarifado
         ' Only the first matching movement's nrLancamento is used to fetch its lots.
-        glbSQL = glbSQL & " AND M.nrLancamento = " & snpTmp("nrLancamento").Value
+        glbSQL = glbSQL & " AND M.nrLancamento = " & snpMovimentoLancamento("nrLancamento").Value
         glbSQL = glbSQL & " ORDER BY M.dtValidade, M.nrLote"
-        snpTmp.Close()
+        snpMovimentoLancamento.Close()
 
     ElseIf lblTipo.Caption = "Implantação" Then
         glbSQL = "SELECT MOVIMENTOVENCIMENTO.* FROM MOVIMENTO,  MOVIMENTOVENCIMENTO"
