@@ -375,7 +375,7 @@ Public Class clrDigitacaoLocalFisico
             tabLocalFisico(UBound(tabLocalFisico)).cdLocalFisicoReduzido = mskcdLocalFisico.Text
             tabLocalFisico(UBound(tabLocalFisico)).dsLocalFisico = mskcdLocalFisico.Description
             tabLocalFisico(UBound(tabLocalFisico)).qtdeMaterial = txtqtdeMaterial.Text
-            locSaldoQuantidade = CDec(funProcuraQtdeSaldoLocalFisico(loccdAlmoxarifado, loccdMaterial, mskcdLocalFisico.Text))
+            locSaldoQuantidade = funProcuraQtdeSaldoLocalFisico(loccdAlmoxarifado, loccdMaterial, mskcdLocalFisico.Text)
             tabLocalFisico(UBound(tabLocalFisico)).sldQuantidade = locSaldoQuantidade
             trgLocalFisico.Rows = UBound(tabLocalFisico)
             trgLocalFisico.Refresh(0)

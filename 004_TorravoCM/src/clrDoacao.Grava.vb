@@ -1036,7 +1036,7 @@ Partial Public Class clrDoacao
                                 GoTo TerminaExecucao
                             End If
 
-                            If Not CBool(funProcurainLocalFisico(locMaterialVencimento(locIndiceLocal).cdMaterial)) Then
+                            If Not funProcurainLocalFisico(locMaterialVencimento(locIndiceLocal).cdMaterial) Then
 
                                 If Not modCMVENLOC.funGravaMovimentoLote(locMaterialVencimento(locIndiceLocal).cdAlmoxarifado, locMaterialVencimento(locIndiceLocal).cdMaterial, locnrLancamento, locMaterialVencimento(locIndiceLocal).lote, locMaterialVencimento(locIndiceLocal).dtValidade, locMaterialVencimento(locIndiceLocal).qtdeMaterial, True) Then
                                     supRollback()

@@ -1138,7 +1138,7 @@ Partial Public Class clrEntregaMaterial
                             glbSQL = glbSQL & CInt(locMaterialVencimento(locContador).cdAlmoxarifado)
                             glbSQL = glbSQL & ", " & CInt(locMaterialVencimento(locContador).cdMaterial)
                             glbSQL = glbSQL & ", """ & supDuplicaAspas(locMaterialVencimento(locContador).lote) & """"
-                            glbSQL = glbSQL & ", " & CStr(funRetornaDataValidadeLote(locMaterialVencimento(locContador).cdMaterial, locMaterialVencimento(locContador).lote, CDate6(locMaterialVencimento(locContador).dtValidade), False))
+                            glbSQL = glbSQL & ", " & funRetornaDataValidadeLote(locMaterialVencimento(locContador).cdMaterial, locMaterialVencimento(locContador).lote, CDate6(locMaterialVencimento(locContador).dtValidade), False)
                             glbSQL = glbSQL & ", " & supConverteNumeroFormatoAmericano(Format6(locsldQuantidade, glbMascaraQtdeMaterial.Mascara))
                             glbSQL = glbSQL & ", " & locnrLancamento
                             glbSQL = glbSQL & ", #" & Format6(mskdtMovimento.FormattedText, "mm/dd/yyyy") & "#"
@@ -1151,7 +1151,7 @@ Partial Public Class clrEntregaMaterial
                                 GoTo L6
                             End If
                             ' Grava Lote de Material
-                            If Not CBool(funProcurainLocalFisico(locMaterialVencimento(locContador).cdMaterial)) Then
+                            If Not funProcurainLocalFisico(locMaterialVencimento(locContador).cdMaterial) Then
                                 If Not funGravaMovimentoLote(locMaterialVencimento(locContador).cdAlmoxarifado, locMaterialVencimento(locContador).cdMaterial, locnrLancamento, locMaterialVencimento(locContador).lote, locMaterialVencimento(locContador).dtValidade, locMaterialVencimento(locContador).qtdeMaterial, False) Then
                                     Call supRollback()
                                     GoTo L6

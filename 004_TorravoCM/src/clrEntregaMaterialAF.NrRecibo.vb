@@ -309,8 +309,8 @@ Partial Public Class clrEntregaMaterialAF
                             locMaterial(locIndice).qtdeMaterialGravada = snpMovimento("qtdeFornecida").Value
                             locMaterial(locIndice).cdTanqueCombustivel = snpMovimento("CdTqCombustivel").Value
 
-                            locMaterial(locIndice).inControleLocalFisico = CType(funProcurainLocalFisico(snpMovimento("cdMaterial").Value), Boolean)
-                            locMaterial(locIndice).inControleVencimento = CType(funProcurainVencimento(snpMovimento("cdMaterial").Value), Boolean)
+                            locMaterial(locIndice).inControleLocalFisico = funProcurainLocalFisico(snpMovimento("cdMaterial").Value)
+                            locMaterial(locIndice).inControleVencimento = funProcurainVencimento(snpMovimento("cdMaterial").Value)
 
                         End If
 
@@ -398,8 +398,8 @@ Partial Public Class clrEntregaMaterialAF
                                 locMaterial(UBound6(locMaterial, 1)).qtdeFornecida = rsMovimentoAux("qtdeRestante").Value
                                 locMaterial(UBound6(locMaterial, 1)).qtdeMaterialGravada = rsMovimentoAux("qtdeRestante").Value
 
-                                locMaterial(UBound6(locMaterial, 1)).inControleLocalFisico = CType(funProcurainLocalFisico(rsMovimentoAux("cdMaterial").Value), Boolean)
-                                locMaterial(UBound6(locMaterial, 1)).inControleVencimento = CType(funProcurainVencimento(rsMovimentoAux("cdMaterial").Value), Boolean)
+                                locMaterial(UBound6(locMaterial, 1)).inControleLocalFisico = funProcurainLocalFisico(rsMovimentoAux("cdMaterial").Value)
+                                locMaterial(UBound6(locMaterial, 1)).inControleVencimento = funProcurainVencimento(rsMovimentoAux("cdMaterial").Value)
                                 locMaterial(UBound6(locMaterial, 1)).cdTanqueCombustivel = rsMovimentoAux("CdTqCombustivel").Value
                                 If Not locMaterial(UBound6(locMaterial, 1)).inControleLocalFisico Then
                                     ReDim Preserve locMaterialLocalFisico(0 To UBound6(locMaterialLocalFisico, 1) + 1)

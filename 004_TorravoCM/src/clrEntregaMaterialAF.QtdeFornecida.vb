@@ -321,8 +321,8 @@ AtualizaMaterial:
                     locMaterial(locIndice).qtdePedida = Str6(funProcuraQtdePedidaRequisicao(mskcdAlmoxarifado.Text, mskcdMaterial.Text, txtnrRequisicao.Text))
                     locMaterial(locIndice).qtdeFornecida = txtqtdeFornecida.Text
                     locMaterial(locIndice).cdTanqueCombustivel = CShort(If(String.IsNullOrEmpty(mskCdTanqueCombustivel.Text), 0, mskCdTanqueCombustivel.Text))
-                    locMaterial(locIndice).inControleLocalFisico = CBool(funProcurainLocalFisico(mskcdMaterial.Text))
-                    locMaterial(locIndice).inControleVencimento = CBool(funProcurainVencimento(mskcdMaterial.Text))
+                    locMaterial(locIndice).inControleLocalFisico = funProcurainLocalFisico(mskcdMaterial.Text)
+                    locMaterial(locIndice).inControleVencimento = funProcurainVencimento(mskcdMaterial.Text)
 
                     trgMaterial.Refresh(locIndice)
                     supVoltaCampo(mskcdMaterial)
@@ -342,8 +342,8 @@ AtualizaMaterial:
             locMaterial(locIndice).qtdePedida = Str6(funProcuraQtdePedidaRequisicao(mskcdAlmoxarifado.Text, mskcdMaterial.Text, txtnrRequisicao.Text))
             locMaterial(locIndice).qtdeFornecida = txtqtdeFornecida.Text
             locMaterial(locIndice).cdTanqueCombustivel = CShort(If(String.IsNullOrEmpty(mskCdTanqueCombustivel.Text), 0, mskCdTanqueCombustivel.Text))
-            locMaterial(locIndice).inControleLocalFisico = CBool(funProcurainLocalFisico(mskcdMaterial.Text))
-            locMaterial(locIndice).inControleVencimento = CBool(funProcurainVencimento(mskcdMaterial.Text))
+            locMaterial(locIndice).inControleLocalFisico = funProcurainLocalFisico(mskcdMaterial.Text)
+            locMaterial(locIndice).inControleVencimento = funProcurainVencimento(mskcdMaterial.Text)
 
             ' Element 0 is unused, so the upper bound is also the row count.
             trgMaterial.Rows = UBound6(locMaterial, 1)

@@ -70,7 +70,7 @@ Partial Public Class clrInventario
 
         ' An empty result from the lookup leaves the typed code unchanged.
         If retorno <> String.Empty Then
-            mskComissao.Text = retorno.ToString
+            mskComissao.Text = retorno
         End If
 
     End Sub

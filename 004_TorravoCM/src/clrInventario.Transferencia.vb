@@ -328,7 +328,7 @@ Partial Public Class clrInventario
         Dim locnrLancamento As Integer = funProcuraProximoLancamento()
         ' pvlCustoMedio is ByRef, so the caller sees this converted value after the call. The same
         ' converted value is used for both movement rows and the destination balance.
-        pvlCustoMedio = CDec(funConverteDecimal(CDbl(pvlCustoMedio)))
+        pvlCustoMedio = funConverteDecimal(CDbl(pvlCustoMedio))
 
         glbSQL = "INSERT INTO MovimentoLocalFisico ("
         glbSQL = glbSQL & "cdAlmoxarifado, "
