@@ -1873,14 +1873,14 @@ Err_Renamed:
             ' returned and a balance of 25, 30 passes the first check and fails the second.
             If supNumericoPreenchido(txtqtdeMaterial, False) Then
                 'Testa se a quantidade Devolvida é Maior que a Quantidade Recebida
-                If CDec(TryParseDecimal(txtqtdeMaterial.Text, 0)) > (CDec(snpMovimento("qtdeComprada").Value) - CDec(snpMovimento("qtdeDevolvida").Value)) Then
+                If TryParseDecimal(txtqtdeMaterial.Text, 0) > (CDec(snpMovimento("qtdeComprada").Value) - CDec(snpMovimento("qtdeDevolvida").Value)) Then
                     supSMsgBox("Quantidade devolvida é maior que a comprada.", vbExclamation + vbOKOnly)
                     supVoltaCampo(txtqtdeMaterial)
                     Exit Function
                 End If
 
                 'Testa se o campo de Quantidade está preenchido ou se o campo está Zerado 
-                If CDec(TryParseDecimal(txtqtdeMaterial.Text, 0)) > locsldQuantidade Then
+                If TryParseDecimal(txtqtdeMaterial.Text, 0) > locsldQuantidade Then
                     supSMsgBox("Não existe saldo para a devolução Do Produto.", vbExclamation + vbOKOnly)
                     supVoltaCampo(txtqtdeMaterial)
                     Exit Function

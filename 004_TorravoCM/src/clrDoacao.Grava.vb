@@ -1130,8 +1130,8 @@ Partial Public Class clrDoacao
 
                             If CDec(locMaterialLocalFisico(locIndiceLocal).qtdeMaterial) <> 0 Then
                                 glbSQL = "SELECT sldQuantidade FROM SaldoLocalFisico "
-                                glbSQL = glbSQL & " WHERE cdMaterial = " & CStr(locMaterialLocalFisico(locIndiceLocal).cdMaterial)
-                                glbSQL = glbSQL & " AND cdAlmoxarifado = " & CStr(locMaterialLocalFisico(locIndiceLocal).cdAlmoxarifado)
+                                glbSQL = glbSQL & " WHERE cdMaterial = " & locMaterialLocalFisico(locIndiceLocal).cdMaterial
+                                glbSQL = glbSQL & " AND cdAlmoxarifado = " & locMaterialLocalFisico(locIndiceLocal).cdAlmoxarifado
                                 glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & CStr(CInt(locMaterialLocalFisico(locIndiceLocal).cdLocalFisicoReduzido))
 
                                 If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, ABSOLUTA, glbPlataforma, snpSaldoLocalFisico) Then
@@ -1160,8 +1160,8 @@ Partial Public Class clrDoacao
                                     glbSQL = "UPDATE SaldoLocalFisico SET "
                                     glbSQL = glbSQL & "sldQuantidade = " & supConverteNumeroFormatoAmericano(Format6(snpSaldoLocalFisico("sldQuantidade").Value + CDec(locMaterialLocalFisico(locIndiceLocal).qtdeMaterial), glbMascaraQtdeMaterial.Mascara, 0, 0))
                                     glbSQL = glbSQL & ", sldValor = " & supConverteNumeroFormatoAmericano(Format6((snpSaldoLocalFisico("sldQuantidade").Value + CDec(locMaterialLocalFisico(locIndiceLocal).qtdeMaterial)) * locCusto, "0.00", 0, 0))
-                                    glbSQL = glbSQL & " WHERE cdMaterial = " & CStr(locMaterialLocalFisico(locIndiceLocal).cdMaterial)
-                                    glbSQL = glbSQL & " AND cdAlmoxarifado = " & CStr(locMaterialLocalFisico(locIndiceLocal).cdAlmoxarifado)
+                                    glbSQL = glbSQL & " WHERE cdMaterial = " & locMaterialLocalFisico(locIndiceLocal).cdMaterial
+                                    glbSQL = glbSQL & " AND cdAlmoxarifado = " & locMaterialLocalFisico(locIndiceLocal).cdAlmoxarifado
                                     glbSQL = glbSQL & " AND cdLocalFisicoReduzido = " & CStr(CInt(locMaterialLocalFisico(locIndiceLocal).cdLocalFisicoReduzido))
 
                                     locsldQuantidade = Format6(snpSaldoLocalFisico("sldQuantidade").Value + CDec(locMaterialLocalFisico(locIndiceLocal).qtdeMaterial), Nothing, 0, 0)

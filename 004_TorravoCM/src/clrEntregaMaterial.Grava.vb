@@ -1101,7 +1101,7 @@ Partial Public Class clrEntregaMaterial
                     If locMaterialVencimento(locContador).cdMaterial Then
 
                         If locMaterialVencimento(locContador).cdMaterial = CInt(locMaterial(locIndice).cdMaterial) Then
-                            If Not MaterialVencimento.Inicializa(CInt(locMaterialVencimento(locContador).cdAlmoxarifado), CInt(locMaterialVencimento(locContador).cdMaterial), CStr(locMaterialVencimento(locContador).lote)) Then
+                            If Not MaterialVencimento.Inicializa(CInt(locMaterialVencimento(locContador).cdAlmoxarifado), CInt(locMaterialVencimento(locContador).cdMaterial), locMaterialVencimento(locContador).lote) Then
                                 Call supRollback()
                                 GoTo L6
                             End If

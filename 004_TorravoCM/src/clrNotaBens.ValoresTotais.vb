@@ -211,7 +211,7 @@ Partial Public Class clrNotaBens
 
             ' Unparseable or blank fields count as 0 here, so the total can be rebuilt from partly
             ' filled fields.
-            txtvlTotalNota.Text = CDec(TryParseDecimal(txtvlTotalProduto.Text, CDec(0)) - TryParseDecimal(txtvlDesconto.Text, CDec(0)) + TryParseDecimal(txtvlIPI.Text, CDec(0)) + TryParseDecimal(txtvlFrete.Text, CDec(0)) + TryParseDecimal(txtvlDespesa.Text, CDec(0)))
+            txtvlTotalNota.Text = TryParseDecimal(txtvlTotalProduto.Text, CDec(0)) - TryParseDecimal(txtvlDesconto.Text, CDec(0)) + TryParseDecimal(txtvlIPI.Text, CDec(0)) + TryParseDecimal(txtvlFrete.Text, CDec(0)) + TryParseDecimal(txtvlDespesa.Text, CDec(0))
             txtvlTotalNota.Text = Format6(txtvlTotalNota.Text, "0.00", 0, 0)
 
             ' A recalculated total replaces whatever the user typed, so any rounding taken from
