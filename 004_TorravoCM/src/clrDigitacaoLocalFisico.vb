@@ -293,7 +293,6 @@ Public Class clrDigitacaoLocalFisico
     Public Sub txtqtdeMaterial_Leave()
         Try
             Dim locQuantidade As Decimal
-            Dim locSaldoQuantidade As Decimal
             Dim locNovoLocalFisico As Boolean
             Dim locrsLocalFisico As DAORecordset
 
@@ -375,8 +374,7 @@ Public Class clrDigitacaoLocalFisico
             tabLocalFisico(UBound(tabLocalFisico)).cdLocalFisicoReduzido = mskcdLocalFisico.Text
             tabLocalFisico(UBound(tabLocalFisico)).dsLocalFisico = mskcdLocalFisico.Description
             tabLocalFisico(UBound(tabLocalFisico)).qtdeMaterial = txtqtdeMaterial.Text
-            locSaldoQuantidade = funProcuraQtdeSaldoLocalFisico(loccdAlmoxarifado, loccdMaterial, mskcdLocalFisico.Text)
-            tabLocalFisico(UBound(tabLocalFisico)).sldQuantidade = locSaldoQuantidade
+            tabLocalFisico(UBound(tabLocalFisico)).sldQuantidade = funProcuraQtdeSaldoLocalFisico(loccdAlmoxarifado, loccdMaterial, mskcdLocalFisico.Text)
             trgLocalFisico.Rows = UBound(tabLocalFisico)
             trgLocalFisico.Refresh(0)
             trgLocalFisico.RowIndex = UBound(tabLocalFisico)
