@@ -174,10 +174,10 @@ Partial Public Class clrNota
     ''' </summary>
     Private Sub AtualizaProcessos()
         If Not glbinIntegradoLC And glfUsaProcesso Then
-            Dim p As clsProcesso
+            Dim locProcessoPedido As clsProcesso
             For Each Pedido As clsPedido In locPedido
-                p = locProcesso.Find(Function(x) x.cdMaterial = Pedido.cdMaterial AndAlso x.nrPedido = Pedido.nrPedido)
-                p.qtdeMaterial = Pedido.qtdeEntregue
+                locProcessoPedido = locProcesso.Find(Function(x) x.cdMaterial = Pedido.cdMaterial AndAlso x.nrPedido = Pedido.nrPedido)
+                locProcessoPedido.qtdeMaterial = Pedido.qtdeEntregue
             Next
             trgProcesso.Refresh(0)
         End If
