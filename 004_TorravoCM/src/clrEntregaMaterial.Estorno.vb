@@ -99,7 +99,7 @@ Partial Public Class clrEntregaMaterial
                     End If
                 Next
 
-                Call glfEngrenagemCM.Conectar(CInt(Year(glbDtEstorno)))
+                Call glfEngrenagemCM.Conectar(Year(glbDtEstorno))
                 If glfEngrenagemCM.ValidaContasLancamentos() = False Then
                     Call glfEngrenagemCM.Desconectar()
                     Call supSMsgBox(glfEngrenagemCM.MsgRetorno, vbExclamation)
@@ -424,7 +424,7 @@ Partial Public Class clrEntregaMaterial
         If glfIntegradoCP Then
             ' Accounting entries are written only after all stock changes succeed. A failure here
             ' also rolls back those stock changes.
-            Call glfEngrenagemCM.Conectar(CInt(Year(glbDtEstorno)))
+            Call glfEngrenagemCM.Conectar(Year(glbDtEstorno))
             'estorna o lancamento contabil
             If glfEngrenagemCM.GravaLancamentos("Estorno de Transferência de Almoxarifado", True, glbJustificativaEstorno, CDate(glbDtEstorno)) = False Then
                 Call glfEngrenagemCM.Desconectar()
