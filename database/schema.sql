@@ -127,7 +127,7 @@ CREATE TABLE IF NOT EXISTS ControleLancamento (idControle integer PRIMARY KEY, n
 -- is one row per storeroom/material).
 
 
--- A flag the movement screens read with CBool (004 clrPedido.vb:649, clrRequisicao.FormularioValidaCampos.vb:256 ...): its
+-- A flag the movement screens read with CBool (CMMOVTO clrPedido.vb:649, clrRequisicao.FormularioValidaCampos.vb:256 ...): its
 -- default, off (0), as Parâmetros Gerais writes it (-1/0).
 INSERT INTO ParametrosGerais (dsChave, dsValor) SELECT 'inPermiteClassificacaoDiferente', '0' WHERE NOT EXISTS (SELECT 1 FROM ParametrosGerais WHERE dsChave = 'inPermiteClassificacaoDiferente');
 
@@ -428,7 +428,7 @@ CREATE TABLE IF NOT EXISTS UnidadeGestoraXAlmoxarifado (cdUnidadeGestora integer
 ALTER TABLE UnidadeGestoraXAlmoxarifado ADD COLUMN IF NOT EXISTS dtVigencia timestamp;
 
 
--- The last movement number, kept by Limpeza de Movimentação (002 clrLimpeza reads, empties and writes it).
+-- The last movement number, kept by Limpeza de Movimentação (GARTATOR clrLimpeza reads, empties and writes it).
 CREATE TABLE IF NOT EXISTS ProximoMovimento (nrMovimento integer);
 CREATE TABLE IF NOT EXISTS SaldoMensal (cdAlmoxarifado integer NOT NULL, cdMaterial integer NOT NULL, mesAnoSaldo integer NOT NULL, PRIMARY KEY (cdAlmoxarifado, cdMaterial, mesAnoSaldo));
 ALTER TABLE SaldoMensal ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8) DEFAULT 0;
@@ -609,7 +609,7 @@ ALTER TABLE MovimentoLoteLocal ADD COLUMN IF NOT EXISTS qtdeMovimentada numeric(
 
 ALTER TABLE ParametroEtiqueta ADD COLUMN IF NOT EXISTS inNotaFiscal smallint DEFAULT 0;
 
--- Report settings, one row a report. 003 clrRelatorioTCERJ.vb:283 inserts its row by position
+-- Report settings, one row a report. CMINFORM clrRelatorioTCERJ.vb:283 inserts its row by position
 -- (28 values), so the columns stand in that order; the code reads cdRelatorio, dsCabecalho1,
 -- nmFonteDados and dsNomeArquivo by name, the rest are named by their position.
 CREATE TABLE IF NOT EXISTS ParametrosRelatorio (cdRelatorio integer PRIMARY KEY, nmRelatorio varchar(60),
@@ -619,15 +619,15 @@ CREATE TABLE IF NOT EXISTS ParametrosRelatorio (cdRelatorio integer PRIMARY KEY,
   nr20 integer, nr21 integer, nr22 integer, nmFonteDados varchar(40), nr24 integer, nr25 integer,
   dsNomeArquivo varchar(255), nr27 integer, nr28 integer);
 
--- Signature of the TCE/RJ Modelo 21 report (003 clsRodapeRelatorioModelo21TCERJ.vb): one row.
+-- Signature of the TCE/RJ Modelo 21 report (CMINFORM clsRodapeRelatorioModelo21TCERJ.vb): one row.
 CREATE TABLE IF NOT EXISTS RODAPE_RELATORIO_MODELO21_TCE_RJ (ID serial PRIMARY KEY);
 ALTER TABLE RODAPE_RELATORIO_MODELO21_TCE_RJ ADD COLUMN IF NOT EXISTS NOME_ELABORADO varchar(100);
 ALTER TABLE RODAPE_RELATORIO_MODELO21_TCE_RJ ADD COLUMN IF NOT EXISTS MATRICULA_ELABORADO varchar(30);
 ALTER TABLE RODAPE_RELATORIO_MODELO21_TCE_RJ ADD COLUMN IF NOT EXISTS CARGO_FUNCAO_ELABORADO varchar(100);
 ALTER TABLE RODAPE_RELATORIO_MODELO21_TCE_RJ ADD COLUMN IF NOT EXISTS DATA_ELABORADO timestamp;
 
--- Log of the blocks of a storeroom's movements (002 clrBloqueio, whfrmBloqueio.ctl.vb) and of
--- retroactive movements (004 modCMMOVTO.funGravaLogMovtoRetroativo): both insert every column;
+-- Log of the blocks of a storeroom's movements (GARTATOR clrBloqueio, whfrmBloqueio.ctl.vb) and of
+-- retroactive movements (CMMOVTO modCMMOVTO.funGravaLogMovtoRetroativo): both insert every column;
 -- the block screen's Leave reads the latest dsMotivo by chMovimento. nrLacamento is spelled so.
 CREATE TABLE IF NOT EXISTS MovimentoBloqueio (chMovimento integer PRIMARY KEY);
 ALTER TABLE MovimentoBloqueio ADD COLUMN IF NOT EXISTS dtMovimento timestamp;
@@ -646,7 +646,7 @@ ALTER TABLE MovimentoBloqueio ADD COLUMN IF NOT EXISTS qtdeMaterial numeric(22,8
 ALTER TABLE MovimentoBloqueio ADD COLUMN IF NOT EXISTS sldQuantidade numeric(22,8);
 
 -- ---------------------------------------------------------------- tables and columns the jobs reach
--- Operação Fiscal (002 clrcfop): the CFOP code and its description (txtCFOP holds up to 500).
+-- Operação Fiscal (GARTATOR clrcfop): the CFOP code and its description (txtCFOP holds up to 500).
 CREATE TABLE IF NOT EXISTS OperacaoFiscal (cdCFOP integer PRIMARY KEY);
 ALTER TABLE OperacaoFiscal ADD COLUMN IF NOT EXISTS dsCFOP varchar(500);
 
@@ -654,7 +654,7 @@ ALTER TABLE OperacaoFiscal ADD COLUMN IF NOT EXISTS dsCFOP varchar(500);
 -- Requisitante, Produtos Exclusivos, reports of materials).
 CREATE TABLE IF NOT EXISTS ProdutoOrgao (cdMaterial integer NOT NULL, cdLocalReduzido integer NOT NULL);
 
--- Log of the changes of the consumption quotas (002 clrCotasConsumo): one row a change, numbered
+-- Log of the changes of the consumption quotas (GARTATOR clrCotasConsumo): one row a change, numbered
 -- by nrSequencia; a material row holds cdMaterial/qtMaterial, a class row cdClasse/vlClasse.
 CREATE TABLE IF NOT EXISTS CotasConsumoAutorizacao (nrSequencia integer PRIMARY KEY);
 ALTER TABLE CotasConsumoAutorizacao ADD COLUMN IF NOT EXISTS cdUsuario integer;
@@ -668,7 +668,7 @@ ALTER TABLE CotasConsumoAutorizacao ADD COLUMN IF NOT EXISTS nrAno integer;
 ALTER TABLE CotasConsumoAutorizacao ADD COLUMN IF NOT EXISTS nrMes integer;
 ALTER TABLE CotasConsumoAutorizacao ADD COLUMN IF NOT EXISTS tpMovimento varchar(1);
 
--- Labels (002 clrParametroEtiqueta, 003 clrRelatorioMaterialEtiqueta): the layout of a label
+-- Labels (GARTATOR clrParametroEtiqueta, CMINFORM clrRelatorioMaterialEtiqueta): the layout of a label
 -- report, the catalogue of the fields a label may show and the fields placed on each report.
 ALTER TABLE ParametroEtiqueta ADD COLUMN IF NOT EXISTS nrLinhaEtiqueta integer;
 ALTER TABLE ParametroEtiqueta ADD COLUMN IF NOT EXISTS nrColunaEtiqueta integer;
@@ -698,7 +698,7 @@ ALTER TABLE PosicaoCampoEtiqueta ADD COLUMN IF NOT EXISTS inMascaraCampo varchar
 -- The screen keeps a field's mask there ('#', '#0.00', 'DD/MM/YYYY'): widened on an existing database.
 ALTER TABLE PosicaoCampoEtiqueta ALTER COLUMN inMascaraCampo TYPE varchar(20);
 
--- Address tables of Consulta/Impressão de Tabelas (003) and of the suppliers' addresses.
+-- Address tables of Consulta/Impressão de Tabelas (CMINFORM) and of the suppliers' addresses.
 ALTER TABLE Pais ADD COLUMN IF NOT EXISTS sgPais varchar(3);
 ALTER TABLE Municipio ADD COLUMN IF NOT EXISTS sgMunicipio varchar(10);
 ALTER TABLE Logradouro ADD COLUMN IF NOT EXISTS naLogradouro varchar(30);
@@ -714,7 +714,7 @@ CREATE TABLE IF NOT EXISTS Agencia (cdBanco integer NOT NULL, cdAgencia integer 
 ALTER TABLE Agencia ADD COLUMN IF NOT EXISTS dgAgencia varchar(2);
 ALTER TABLE Agencia ADD COLUMN IF NOT EXISTS nmAgencia varchar(60);
 
--- Signatures of the TCE/RJ Modelo 24 and Modelo 30 reports (003 clsRodapeRelatorioModelo24TCERJ,
+-- Signatures of the TCE/RJ Modelo 24 and Modelo 30 reports (CMINFORM clsRodapeRelatorioModelo24TCERJ,
 -- clsRodapeRelatorioModelo30TCERJ): one row each, its ID read back through @@IDENTITY.
 CREATE TABLE IF NOT EXISTS RODAPE_RELATORIO_MODELO24_TCE_RJ (ID serial PRIMARY KEY);
 ALTER TABLE RODAPE_RELATORIO_MODELO24_TCE_RJ ADD COLUMN IF NOT EXISTS NOME_RESPONSAVEL_SUBSTITUIDO varchar(100);
@@ -739,7 +739,7 @@ ALTER TABLE RODAPE_RELATORIO_MODELO30_TCE_RJ ADD COLUMN IF NOT EXISTS CRC_RJ_RES
 ALTER TABLE RODAPE_RELATORIO_MODELO30_TCE_RJ ADD COLUMN IF NOT EXISTS DATA_RESPONSAVEL_CONTABIL timestamp;
 ALTER TABLE RODAPE_RELATORIO_MODELO30_TCE_RJ ADD COLUMN IF NOT EXISTS FL_POSSUI_PARIDADE smallint;
 
--- Future transfers (004 Transferência, Recebimento, Cancelamento do Recebimento): the transfer sent
+-- Future transfers (CMMOVTO Transferência, Recebimento, Cancelamento do Recebimento): the transfer sent
 -- (pending until fully received), its receipts, the storerooms' transfer document, the
 -- cancellations and the movements each cancellation made. Movimento.ID is the movement's own key
 -- (CANCELAMENTO_TRANSF_MOVIMENTO.ID_MOVIMENTO); MovimentoEstorno holds every column of Movimento,
@@ -781,7 +781,7 @@ ALTER TABLE MovimentoEstorno ADD COLUMN IF NOT EXISTS nrLancamentoContabil integ
 CREATE TABLE IF NOT EXISTS CtrlMultiUsuario ();
 
 -- Commitments of a note's items, their settlement by the accounting system and the conference of
--- the note (004 Conferência da Nota, Nota, Devolução; 003 Consulta de Nota, Movimento por Período).
+-- the note (CMMOVTO Conferência da Nota, Nota, Devolução; CMINFORM Consulta de Nota, Movimento por Período).
 CREATE TABLE IF NOT EXISTS ItemNotaEmpenho (cdAlmoxarifado integer NOT NULL, cdFornecedor integer NOT NULL, nrNota varchar(20) NOT NULL, nrSerie varchar(10), cdMaterial integer NOT NULL);
 ALTER TABLE ItemNotaEmpenho ADD COLUMN IF NOT EXISTS nrEmpenho varchar(20);
 ALTER TABLE ItemNotaEmpenho ADD COLUMN IF NOT EXISTS qtdeEmpenho numeric(22,8);
@@ -796,13 +796,13 @@ ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS vlLiquidado numeric(18,2);
 ALTER TABLE NotaFiscal ADD COLUMN IF NOT EXISTS ID serial;
 CREATE TABLE IF NOT EXISTS ARQUIVO_NOTAFISCAL (FK_NOTAFISCAL integer NOT NULL);
 
--- The management unit of a note of goods (004 Recepção de Bens, 003 TCE/RJ), and the receipt
--- numbering of notes by storeroom and year (004 Nota/Doação, 002 Parâmetros Gerais).
+-- The management unit of a note of goods (CMMOVTO Recepção de Bens, CMINFORM TCE/RJ), and the receipt
+-- numbering of notes by storeroom and year (CMMOVTO Nota/Doação, GARTATOR Parâmetros Gerais).
 CREATE TABLE IF NOT EXISTS NotaFiscalBens_UG_TCE (cdAlmoxarifado integer NOT NULL, cdFornecedor integer NOT NULL, nrNota varchar(20) NOT NULL, nrSerie varchar(10), cdUG integer);
 CREATE TABLE IF NOT EXISTS AlmoxarifadoNrOrdemNota (dtAno integer NOT NULL, cdAlmoxarifado integer NOT NULL, PRIMARY KEY (dtAno, cdAlmoxarifado));
 ALTER TABLE AlmoxarifadoNrOrdemNota ADD COLUMN IF NOT EXISTS nrOrdemNota integer;
 
--- Manufacturers (002 Fabricante): CNPJ and CEP as numbers (Val), the rest as typed.
+-- Manufacturers (GARTATOR Fabricante): CNPJ and CEP as numbers (Val), the rest as typed.
 ALTER TABLE Fabricante ADD COLUMN IF NOT EXISTS nrCNPJ numeric(14,0);
 ALTER TABLE Fabricante ADD COLUMN IF NOT EXISTS nrFoneFabricante varchar(30);
 ALTER TABLE Fabricante ADD COLUMN IF NOT EXISTS nmPessoaContato varchar(100);
@@ -883,15 +883,15 @@ BEGIN
   END LOOP;
 END $$;
 
--- The receipt counter of a storeroom (004 Nota with immediate application and a receipt number
--- typed: UPDATE ProximoRecibo), the accounting entries of the storeroom's movements (002
--- Almoxarifado changing its management unit, 004 reversal of a write-off: MovimentoContabilCP).
+-- The receipt counter of a storeroom (CMMOVTO Nota with immediate application and a receipt number
+-- typed: UPDATE ProximoRecibo), the accounting entries of the storeroom's movements (GARTATOR
+-- Almoxarifado changing its management unit, CMMOVTO reversal of a write-off: MovimentoContabilCP).
 CREATE TABLE IF NOT EXISTS ProximoRecibo (cdAlmoxarifado integer NOT NULL, dtAno integer NOT NULL DEFAULT 0, PRIMARY KEY (cdAlmoxarifado, dtAno));
 ALTER TABLE ProximoRecibo ADD COLUMN IF NOT EXISTS nrRecibo integer;
 CREATE TABLE IF NOT EXISTS MovimentoContabilCP (cdAlmoxarifado integer NOT NULL, nrLancamentoContabil integer NOT NULL, AnoExercicioContabil integer NOT NULL);
 ALTER TABLE MovimentoContabilCP ADD COLUMN IF NOT EXISTS nrLancamentoContabilCP integer;
 ALTER TABLE MovimentoContabilCP ADD COLUMN IF NOT EXISTS vlLancamento numeric(18,2);
--- What a nota received against each order or contract item (004 clsItemEntregueService, read back when a
+-- What a nota received against each order or contract item (CMMOVTO clsItemEntregueService, read back when a
 -- nota is viewed or reversed) and the orders a nota served (clsNotaFiscalPedidoService; the Pedido screens
 -- refuse to change an order already served).
 CREATE TABLE IF NOT EXISTS ItemEntregue (cdAlmoxarifado integer NOT NULL, nrPedido varchar(15), cdMaterial integer NOT NULL, cdFornecedor integer, nrNota varchar(20), nrSerie varchar(10));
@@ -902,7 +902,7 @@ ALTER TABLE ItemEntregue ADD COLUMN IF NOT EXISTS dtAnoInstrumentoContratual int
 ALTER TABLE ItemEntregue ADD COLUMN IF NOT EXISTS LoteAC integer DEFAULT 0;
 ALTER TABLE ItemEntregue ADD COLUMN IF NOT EXISTS nrItemAC integer DEFAULT 0;
 CREATE TABLE IF NOT EXISTS NotaFiscalPedido (cdAlmoxarifado integer NOT NULL, nrNota varchar(20), nrSerie varchar(10), cdFornecedor integer, nrPedido varchar(15));
--- The purchase processes of a nota's items (004 clrNota.funProcesso writes and reads them back).
+-- The purchase processes of a nota's items (CMMOVTO clrNota.funProcesso writes and reads them back).
 CREATE TABLE IF NOT EXISTS NotaProcesso (cdAlmoxarifado integer NOT NULL, cdFornecedor integer NOT NULL, nrNota varchar(20) NOT NULL, nrSerie varchar(10), nrPedido varchar(15));
 ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS nrAutorizacao varchar(20);
 ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS cdMaterial integer;
@@ -912,7 +912,7 @@ ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS nrProcesso integer;
 ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS nrModalidade integer;
 ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS cdTipoProcesso integer;
 ALTER TABLE NotaProcesso ADD COLUMN IF NOT EXISTS cdTipoModalidade integer;
--- vlCustoItem is a line's unit cost (the programs write prices and average costs there, 003's
+-- vlCustoItem is a line's unit cost (the programs write prices and average costs there, CMINFORM's
 -- Balancete prints it as 'Vl. Unit.' with 8 decimals): as many decimals as vlCustoMedio.
 ALTER TABLE Movimento ALTER COLUMN vlCustoItem TYPE numeric(22,8);
 ALTER TABLE MovimentoEstorno ALTER COLUMN vlCustoItem TYPE numeric(22,8);

@@ -3,7 +3,7 @@
 -- so the file can be loaded again and a row the user changed stays as the user left it.
 
 -- CampoEtiqueta: the fields a label layout can hold (GARTATOR Parâmetros\Etiqueta de Material).
--- One a column of the label's selection (003 clrRelatorioMaterialEtiqueta.funMontaSQLCadastro), named
+-- One a column of the label's selection (CMINFORM clrRelatorioMaterialEtiqueta.funMontaSQLCadastro), named
 -- by dsIdentificacaoCampo: those both selections give, those only the nota fiscal's gives (the ones
 -- GARTATOR leaves out of a label not from notas), and NomeCliente, the entity's name, which
 -- funConteudoCampo fills itself. tpCampo A text, N number, D date; vlTamanhoCampo the characters
@@ -215,7 +215,7 @@ INSERT INTO CampoRelatorioVariavel (tpRelatorio, nrCampoBoletim, dsLabelTela, ds
 ON CONFLICT (tpRelatorio, nrCampoBoletim) DO NOTHING;
 
 -- ParametrosRelatorio: the reports' settings that the reports read.
--- Report 26, Relatórios\Histórico de Requisição (003 clrRelHistoricoRequisicao): it reads this row's
+-- Report 26, Relatórios\Histórico de Requisição (CMINFORM clrRelHistoricoRequisicao): it reads this row's
 -- heading and file name ("Relatório não cadastrado !" without the row), sets its own (the values
 -- below) while it prints and then writes back the ones it read, so a run stopped halfway leaves the
 -- row as shipped.

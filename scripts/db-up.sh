@@ -3,7 +3,7 @@
 # GARTATOR.INI names ("gartator"; user cm, password cm) with its schema when they are missing.
 set -euo pipefail
 root=$(cd "$(dirname "$0")/.." && pwd)
-db=$(sed -n 's/^DATABASE=\(.*\)\r*$/\1/p' "$root/002_TorravoCM/src/GARTATOR.INI" | tr -d '\r' | head -1)
+db=$(sed -n 's/^DATABASE=\(.*\)\r*$/\1/p' "$root/GARTATOR/src/GARTATOR.INI" | tr -d '\r' | head -1)
 pg_ctlcluster 15 main start 2>/dev/null || true
 for i in $(seq 1 30); do pg_isready -q -h 127.0.0.1 && break; sleep 1; done
 as_pg() { su postgres -c "$1"; }

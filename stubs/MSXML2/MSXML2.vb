@@ -1,4 +1,4 @@
-' Stands in for the MSXML2 COM library (Microsoft XML DOM) that 004 reads SEFAZ replies and NF-e
+' Stands in for the MSXML2 COM library (Microsoft XML DOM) that CMMOVTO reads SEFAZ replies and NF-e
 ' files with: DOMDocument, IXMLDOMNode and IXMLDOMNodeList over System.Xml, with the members the
 ' code calls (loadXML, selectSingleNode/selectNodes by XPath, nodeName, nodeValue, parentNode,
 ' text, xml, hasChildNodes, length, the list's items).

@@ -1,5 +1,5 @@
 ' Stands in for the integration client of the maker's financial system (namespace
-' TorravoFinanceiro: clsIntegrador and its service FinanceiroServico), through which 004 asks the
+' TorravoFinanceiro: clsIntegrador and its service FinanceiroServico), through which CMMOVTO asks the
 ' accounting system (CP) about commitments. That system is another product and is not here: the
 ' connection is always refused, with the reason in DescricaoErro.
 Imports SULibrary

@@ -28,7 +28,7 @@ namespace CM.WebApi.Tests
 
         // The database GARTATOR.INI names, as the host reads it.
         private static readonly string Conexao = "Host=127.0.0.1;Port=5432;Username=cm;Password=cm;Database=" +
-            File.ReadLines(Path.Combine(PastaRaiz(), "002_TorravoCM", "src", "GARTATOR.INI")).First(l => l.StartsWith("DATABASE=")).Substring(9).Trim();
+            File.ReadLines(Path.Combine(PastaRaiz(), "GARTATOR", "src", "GARTATOR.INI")).First(l => l.StartsWith("DATABASE=")).Substring(9).Trim();
         private static readonly string[] Parametros = { "UF", "inIntegradoAF" };
         private readonly Dictionary<string, string> parametrosAnteriores = new Dictionary<string, string>();
         private readonly Process host;

@@ -20,7 +20,7 @@ Module modINFORM
 #End Region
 
 #Region "Unidade gestora"
-    ' The management-unit look-up of the screens whose controllers lack it, as the other 003 screens
+    ' The management-unit look-up of the screens whose controllers lack it, as the other CMINFORM screens
     ' look it up (lookup 78, the units above 9990 offered too): the unit picked goes into parUnidade
     ' and the focus moves on. With parAlmoxarifado, subLiberaAlmoxarifado runs first.
     Public Sub subConsultaUnidadeGestora(ByVal parUnidade As SUControls.ISUMask, Optional ByVal parAlmoxarifado As SUControls.ISUMask = Nothing)

@@ -86,7 +86,7 @@ Class clsLocalFisico
 
 End Class
 
-' clsRotinas is built once, in CMComum (from 003's clsRotinas.vb, as Torravo.CM.modRotinas.glbRotinas);
+' clsRotinas is built once, in CMComum (from CMINFORM's clsRotinas.vb, as Torravo.CM.modRotinas.glbRotinas);
 ' this second copy stays out of CMMOVTO's build.
 #If False Then
 Public Class clsRotinas

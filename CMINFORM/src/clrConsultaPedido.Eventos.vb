@@ -1,7 +1,7 @@
-' Look-up of the management unit (Unidade Gestora) that frmRelHistoricoRequisicao.vb calls and the first commit's
-' controller lacks: modINFORM's, as the other 003 screens look it up.
+' Look-up of the management unit (Unidade Gestora) that frmConsultaPedido.vb calls and the first commit's
+' controller lacks: modINFORM's, as the other CMINFORM screens look it up.
 
-Partial Class clrRelHistoricoRequisicao
+Partial Class clrConsultaPedido
 
     Public Sub mskUnidadeGestora_ButtonClick()
         subConsultaUnidadeGestora(mskUnidadeGestora, mskcdAlmoxarifado)

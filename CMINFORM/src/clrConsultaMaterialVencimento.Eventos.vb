@@ -1,5 +1,5 @@
 ' Look-up of the management unit (Unidade Gestora) that frmConsultaMaterialVencimento.vb calls and the first commit's
-' controller lacks: modINFORM's, as the other 003 screens look it up.
+' controller lacks: modINFORM's, as the other CMINFORM screens look it up.
 
 Partial Class clrConsultaMaterialVencimento
 

@@ -1,7 +1,7 @@
-' Look-up of the management unit (Unidade Gestora) that frmConsultaSugestaoCompra.vb calls and the first commit's
-' controller lacks: modINFORM's, as the other 003 screens look it up.
+' Look-up of the management unit (Unidade Gestora) that frmRelHistoricoRequisicao.vb calls and the first commit's
+' controller lacks: modINFORM's, as the other CMINFORM screens look it up.
 
-Partial Class clrConsultaSugestaoCompra
+Partial Class clrRelHistoricoRequisicao
 
     Public Sub mskUnidadeGestora_ButtonClick()
         subConsultaUnidadeGestora(mskUnidadeGestora, mskcdAlmoxarifado)
