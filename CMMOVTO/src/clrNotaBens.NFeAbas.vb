@@ -330,7 +330,7 @@ Partial Public Class clrNotaBens
       Try
 
          ' Permitir apenas números
-         If (((KeyAscii < 48) Or (KeyAscii > 57)) And KeyAscii <> 8) Then
+         If (((KeyAscii < 48) Or (KeyAscii > 57)) And KeyAscii <> vbKeyBack) Then
             ' 48–57 are the ASCII digits 0–9 and 8 is backspace. Any other key is discarded by
             ' setting it to 0.
             KeyAscii = 0
