@@ -43,13 +43,13 @@ Partial Public Class clrRequisicao
             Do While Not reg.EOF
                 ' -1 is the VB True value. Any movement row marks the requisition as in use.
                 parInAplic = -1
-                ' Stops at the first positive quantity, so locEntrega ends -1. It is 0 if
-                ' every row is zero, and unchanged when there are no rows.
+                ' Stops at the first positive quantity, so parlocEntrega ends -1. It stays 0
+                ' when every row is zero or there are no rows.
                 If reg("qtdeFornecida").Value > 0 Then
-                    locEntrega = -1
+                    parlocEntrega = -1
                     Exit Do
                 Else
-                    locEntrega = 0
+                    parlocEntrega = 0
                     reg.MoveNext()
                 End If
             Loop
