@@ -39,6 +39,7 @@ Partial Public Class clrAlteraReqPendente
                     pCota.pqtdePedida = locLiberado
                     If Not funControleCotas(pCota, tmpControle) Then
                         supRollback()
+                        Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
                         Exit Sub
                     End If
 

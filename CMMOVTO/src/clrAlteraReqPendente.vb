@@ -264,6 +264,8 @@ Partial Public Class clrAlteraReqPendente
             pCota.pqtdePedida = Val(locItensRequisicao(locIndice).qtPedida)
 
             If Not funControleCotas(pCota, tmpControle) Then
+                supRollback()
+                Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
                 Exit Sub
             End If
 
