@@ -224,6 +224,7 @@ Sub mskcdClasseReduzido_Leave()
     End If
 
     mskcdClasseReduzido.Description = CStr(snpClassificacao!dsclassificacao.Value)
+    locClassificacao = CStr(snpClassificacao!cdClassificacao.Value)
     locCdClassificacao = CInt(snpClassificacao!cdClassificacao.Value)
     ' A classification with inNatureza = "S" switches the report from an exact reduced-code match
     ' to a prefix match on cdClassificacao.
