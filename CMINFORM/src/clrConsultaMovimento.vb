@@ -666,7 +666,7 @@ Trata_Erro:
         glbSQL &= "     WHEN 4 THEN MOVIMENTO.vlCustoItem "
         glbSQL &= "     WHEN 7 THEN MOVIMENTO.vlCustoItem "
         glbSQL &= "     WHEN 8 THEN MOVIMENTO.vlCustoItem "
-        glbSQL &= "     WHEN 4 THEN MOVIMENTO.vlCustoItem "
+        glbSQL &= "     WHEN 15 THEN MOVIMENTO.vlCustoItem "
         glbSQL &= "     ELSE MOVIMENTO.vlCustoMedio "
         glbSQL &= " END) AS vlUnitario, "
         ' The movement value is unit cost times quantity. For example, operation 7 with

@@ -94,4 +94,41 @@ Public Class ConsultaMovimentoTests
         Assert.Equal(locEsperadas, locLinhas)
     End Sub
 
+    ''' <summary>
+    ''' A write-off of unusable items (operation 15) of 1 of 3 papers bought at 1,00 and 2,00: the
+    ''' recalculation values it at the average of the moment (1,3333), as its value (1,33) is,
+    ''' while the average after it is 1,335.
+    ''' </summary>
+    <Fact>
+    Public Sub BaixaDeInservivelMostraOCustoDoItem()
+        Dim locLinhas As New List(Of String)
+        Dim locMensagens() As String = Nothing
+        Sessao.ComDados(Sub(locMdi, locDados)
+                            Dim locAlmox = locDados.Almoxarifado("ALMOXARIFADO CENTRAL DE TESTE")
+                            Dim locPapel = locDados.Material("PAPEL A4 DE TESTE")
+                            Dim locFornecedor = locDados.Fornecedor("PAPELARIA DE TESTE")
+                            Dim locDia = New Date(Today.Year, Today.Month, 1)
+                            locDados.Nota(locAlmox, locFornecedor, "123", locDia, locPapel, 2, 1D)
+                            locDados.Nota(locAlmox, locFornecedor, "124", locDia, locPapel, 1, 2D)
+                            locDados.Movimento(locAlmox, locPapel, 15, locDia, 1, 0D, "nrDocumento", "1/" & Today.Year, "nrBaixaInservivel", "1/" & Today.Year)
+                            Dim locMensagem As String = ""
+                            Assert.True(CM.Comum.modRECALC.funRecalculaMovimento(locAlmox, locPapel, locDia, locMensagem), locMensagem)
+
+                            Sessao.NaTela(Of frmConsultaMovimento)(locMdi.mnuConsultaMovimento, locMensagens,
+                                Sub(locForm)
+                                    Sessao.Preenche(locForm, locForm.mskUnidadeGestora, CStr(locDados.UnidadeGestora),
+                                                    locForm.mskCdAlmoxarifado, CStr(locAlmox), locForm.mskPeriodoInicial, locDia.ToString("ddMMyyyy"),
+                                                    locForm.mskPeriodoFinal, Today.ToString("ddMMyyyy"), locForm.chkEntradas)
+                                    locForm.chkEntradas.Value = 0
+                                    locForm.chkBaixaInserviveis.Value = 1
+                                    locForm.chkOriginais.Value = 1
+                                    Sessao.Aperta(locForm.sbbButtonBar, "Consulta")
+                                    locLinhas.AddRange(Sessao.Linhas(locForm.trgMovimentos, 9, 10, 11))
+                                End Sub)
+                        End Sub)
+
+        Assert.Empty(locMensagens)
+        Assert.Equal({"1,0000|1,3333|1,33"}, locLinhas)
+    End Sub
+
 End Class
