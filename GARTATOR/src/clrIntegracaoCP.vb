@@ -38,6 +38,10 @@ Public Class clrIntegracaoCP
         End If
 
         Dim intCont As Short
+        ' The accounting databases opened in this save, keyed by their connect string. Each stays
+        ' open in a transaction of its own until the save ends, so a failure undoes them too.
+        Dim colBancosCP As New Collection
+        Dim objBancoCP As DAODatabase
 
         ' Runs before the transaction opens, so a failed precondition writes nothing. Each enabled
         ' row needs the 8-decimal movement update, and after that no warehouse may still be open
@@ -83,6 +87,16 @@ Public Class clrIntegracaoCP
 
                 If supAbreBancoDadosODBC(tabIntegracao(intCont).dsCaminho & IIf(Right(tabIntegracao(intCont).dsCaminho, 1) = "\", "", "\") & "CPODBC.INI", "ODBC32", glbDataBaseODBCCP) Then
 
+                    ' A database already opened for an earlier row is used again, inside its
+                    ' transaction, so rows of the same unit do not wait on each other.
+                    If colBancosCP.Contains(glbDataBaseODBCCP.Connect) Then
+                        glbDataBaseODBCCP.Close()
+                        glbDataBaseODBCCP = colBancosCP(glbDataBaseODBCCP.Connect)
+                    Else
+                        colBancosCP.Add(glbDataBaseODBCCP, glbDataBaseODBCCP.Connect)
+                        Call supCreateRecordset("BEGIN TRANSACTION", 0, glbDatabaseCP, glbDataBaseODBCCP, adOpenDynamic, glbPlataforma)
+                    End If
+
                     glbSQL = "UPDATE PARAMETROSINTEGRACAOCM SET "
                     glbSQL = glbSQL & "idIntegracao = " & IIf(tabIntegracao(intCont).inAtivado, 2, 1)
                     ' The accounting database is filtered by managing unit only, so every fiscal
@@ -93,20 +107,30 @@ Public Class clrIntegracaoCP
                         ' A failure on either database rolls back every row already updated in
                         ' this save.
                         Call supRollback()
-                        glbDataBaseODBCCP.Close()
                         GoTo Saida
                     End If
+                Else
+                    Call supRollback()
+                    GoTo Saida
                 End If
-                glbDataBaseODBCCP.Close()
             End If
 
         Next
 
         Call supCommitTrans()
 
+        For Each objBancoCP In colBancosCP
+            Call supCreateRecordset("COMMIT TRANSACTION", 0, glbDatabaseCP, objBancoCP, adOpenDynamic, glbPlataforma)
+        Next
+
         supSMsgBox("Dados gravados com sucesso.", vbInformation)
 
 Saida:
+        ' Closing an accounting database whose transaction was not committed undoes its updates.
+        For Each objBancoCP In colBancosCP
+            objBancoCP.Close()
+        Next
+
         Screen6.MousePointer = VBRUN.MousePointerConstants.vbDefault
 
         Call supLimpaForm(Form)
