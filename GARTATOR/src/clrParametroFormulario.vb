@@ -1066,11 +1066,14 @@ Public Class clrParametroFormulario
                     funMontaCampoMultiLinhaWeb(glfPosicaoCampo(parIndex))
                 End If
                 ' On the web, a repetition count set on an ordinary field is copied to every
-                ' position, so all such fields end up with the same count. The free-text field
-                ' 9999 and multi-line fields do not trigger this.
+                ' position except multi-line ones, whose count is their computed line count, so all
+                ' other fields end up with the same count. The free-text field 9999 and
+                ' multi-line fields do not trigger this.
                 If glfPosicaoCampo(parIndex).nrCampoBoletim <> 9999 AndAlso glfPosicaoCampo(parIndex).tpCampo <> "M" Then
                     For Indice As Integer = LBound6(glfPosicaoCampo, 1) To UBound6(glfPosicaoCampo, 1)
-                        glfPosicaoCampo(Indice).nrRepeticoes = glbParametroCampo.nrRepeticoes
+                        If glfPosicaoCampo(Indice).tpCampo <> "M" Then
+                            glfPosicaoCampo(Indice).nrRepeticoes = glbParametroCampo.nrRepeticoes
+                        End If
                     Next
                 End If
             End If
