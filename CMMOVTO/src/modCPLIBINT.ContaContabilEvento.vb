@@ -16,10 +16,10 @@ Partial Module modCPLIBINT
                                                     ByVal parcdFonteRecurso As Short, _
                                                     ByVal paridConta As Short, _
                                                     ByVal parTipoMovimento As Short, _
-                                                    ByRef parNivelContabil As String) As Short                                                 'GlbRotAut_4.03
+                                                    ByRef parNivelContabil As String) As Integer                                               'GlbRotAut_4.03
 
         Dim Contmasc As Short
-        Dim cdContaContabil As Short
+        Dim cdContaContabil As Integer
 
         Dim Nivel As String
         Dim Mascara As String
