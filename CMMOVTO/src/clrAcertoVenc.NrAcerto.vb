@@ -38,7 +38,7 @@ Partial Public Class clrAcertoVenc
         End If
 
         ' Totals restart for each lookup because the loop below adds every matching movement
-        ' row into them.
+        ' row of the material into them.
         glfQtdeMaterial = 0
         glfQtdeMaterialReal = 0
 
@@ -89,6 +89,10 @@ Partial Public Class clrAcertoVenc
                 ' that the reversal uses.
                 mskdtMovimento.Enabled = False
 
+                ' A number that also names another material's adjustment starts the total again
+                ' with each material, so it holds only the rows of the material shown.
+                If Val(mskcdMaterial.Text) <> rsMovimentoVen("cdMaterial").Value Then glfQtdeMaterial = 0
+
                 'motivo
                 mskcdMotivo.Text = rsMovimentoVen("cdMotivo").Value
                 mskcdMotivo.Description = funProcuraDsMotivo(CInt(mskcdMotivo.Text))
@@ -111,9 +115,9 @@ Partial Public Class clrAcertoVenc
 
                 If rsMovimentoVen("cdOperacao").Value = 8 Then
                     mskAlterarSaldo.Text = rsMovimentoVen("qtdeEntrada").Value
-                    ' glfQtdeMaterial sums the quantities of all rows, and glfQtdeMaterialReal
-                    ' takes that sum with the sign of the current row. For example, an entry
-                    ' of 3 followed by an exit of 2 gives 5 and -5.
+                    ' glfQtdeMaterial sums the quantities of the material's rows, and
+                    ' glfQtdeMaterialReal takes that sum with the sign of the current row. For
+                    ' example, an entry of 3 followed by an exit of 2 gives 5 and -5.
                     glfQtdeMaterial = glfQtdeMaterial + CDec(rsMovimentoVen("qtdeEntrada").Value)
                     glfQtdeMaterialReal = glfQtdeMaterial
                     mskAlterarSaldo.Caption = "Quant. de Entrada"

@@ -135,4 +135,62 @@ Public Class AcertoInventarioTests
                               End Sub)
     End Sub
 
+    <Fact>
+    Public Sub ReversesOnlyTheMaterialShownWhenItsNumberAlsoNamesAnotherMaterialsAdjustment()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locMateriais = locCadastros.Materiais(locAlmox, {10, 2.5D}, {4, 1.25D}, {6, 2D})
+                                  Dim locMotivo As Integer = locCadastros.Motivo()
+                                  Dim locInventario As Integer = Telas.Proximo("Inventario", "cdInventario")
+                                  Try
+                                      Using locMensagens As New Mensagens()
+                                          ' An inventory closed today: three more of the first (1/year), one less of the second (2/year).
+                                          Dim locInv = DirectCast(Telas.Abre("mnuInventarioAlmoxarifado"), Torravo.CM.frmInventario)
+                                          Cadastros.Preenche(locInv, locInv.mskcdInventario, CStr(locInventario), locInv.mskcdAlmoxarifado, CStr(locAlmox),
+                                                             locInv.mskdtInicio, Today.ToString("dd/MM/yyyy"), locInv.txtnmResponsavel, "Responsável de teste",
+                                                             locInv.txtdsObservacao)
+                                          locInv.SSTab.SelectedIndex = 1
+                                          Programa.ProcessaEventos()
+                                          For Each locItem In {Tuple.Create(locMateriais(0), 1, "3"), Tuple.Create(locMateriais(1), 2, "1")}
+                                              Cadastros.Digita(locInv, locInv.mskcdMaterial, CStr(locItem.Item1), locInv.cboOperacao)
+                                              locInv.cboOperacao.SelectedIndex = locItem.Item2
+                                              Programa.ProcessaEventos()
+                                              locInv.ActiveControl = locInv.txtqtdeMaterialOperacao
+                                              Programa.ProcessaEventos()
+                                              Cadastros.Digita(locInv, locInv.txtqtdeMaterialOperacao, locItem.Item3, locInv.trgInventarioMaterial)
+                                              locInv.cmdLimpa.PerformClick()
+                                          Next
+                                          locInv.SSTab.SelectedIndex = 2
+                                          Programa.ProcessaEventos()
+                                          Cadastros.Preenche(locInv, locInv.mskdtFinal, Today.ToString("dd/MM/yyyy"), locInv.mskcdMotivo, CStr(locMotivo), locInv.txtobsAcerto)
+                                          Telas.Clica(locInv, "Grava")
+                                          locInv.Close()
+
+                                          ' 8 counted where 6 were of the third: its adjustment takes the number 2/year too.
+                                          Dim locTela = Abre()
+                                          Acerto(locTela, locAlmox, "", locMotivo, locMateriais(2))
+                                          Cadastros.Digita(locTela, locTela.mskAlterarSaldo, "8", locTela.trgMaterial)
+                                          Telas.Clica(locTela, "Grava")
+                                          Assert.Equal({locMateriais(0) & "|8|1/" & Today.Year, locMateriais(1) & "|9|2/" & Today.Year, locMateriais(2) & "|8|2/" & Today.Year},
+                                                       Cadastros.Linhas("SELECT cdMaterial, cdOperacao, nrDocumento FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao <> 0 ORDER BY nrLancamento", locAlmox))
+
+                                          ' Typed again with its number, the screen shows one of the two materials; that one alone is reversed.
+                                          Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox), locTela.mskdtMovimento, Today.ToString("dd/MM/yyyy"),
+                                                             locTela.msknrAcerto, "2/" & Today.Year, locTela.mskcdMotivo)
+                                          Dim locSegundo As Boolean = CInt(locTela.mskcdMaterial.Text) = locMateriais(1)
+                                          Using New DadosEstorno("Estorno de teste")
+                                              Telas.Clica(locTela, "Estorna")
+                                          End Using
+                                          locTela.Close()
+                                          Assert.Equal({locMateriais(0) & "|8|1/" & Today.Year, If(locSegundo, locMateriais(2) & "|8|2/", locMateriais(1) & "|9|2/") & Today.Year},
+                                                       Cadastros.Linhas("SELECT cdMaterial, cdOperacao, nrDocumento FROM Movimento WHERE cdAlmoxarifado = @p0 AND cdOperacao <> 0 ORDER BY nrLancamento", locAlmox))
+                                          Assert.Equal({If(locSegundo, locMateriais(1) & "|9|0|1", locMateriais(2) & "|8|2|0")},
+                                                       Cadastros.Linhas("SELECT cdMaterial, cdOperacao, qtdeEntrada, qtdeSaida FROM MovimentoEstorno WHERE cdAlmoxarifado = @p0", locAlmox))
+                                      End Using
+                                  Finally
+                                      SULibrary.modSUSQL.supExecutaParametros("DELETE FROM Inventario WHERE cdInventario = @p0", locInventario)
+                                  End Try
+                              End Sub)
+    End Sub
+
 End Class
