@@ -619,10 +619,9 @@ Err_Sub:
 
             If supValidaCampo(mskcdProjeto) = False Then Exit Sub
 
-            ' Val keeps only the leading number, so the lookup below uses a numeric code.
-            mskcdProjeto.Text = Val(mskcdProjeto.Text)
-
             If mskcdProjeto.Text <> "" Then
+                ' Val keeps only the leading number, so the lookup below uses a numeric code.
+                mskcdProjeto.Text = Val(mskcdProjeto.Text)
                 mskcdProjeto.Description = funProcuraDsProjeto(mskcdProjeto.Text)
 
                 If mskcdProjeto.Description = "" Then

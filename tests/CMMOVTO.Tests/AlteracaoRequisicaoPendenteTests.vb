@@ -48,6 +48,36 @@ Public Class AlteracaoRequisicaoPendenteTests
     End Sub
 
     ''' <summary>
+    ''' The project is an optional filter: left empty it is not looked up, and the requisition is
+    ''' listed whatever its project.
+    ''' </summary>
+    <Fact>
+    Public Sub ListsTheRequisitionWithTheProjectLeftEmpty()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locAlmox As Integer = locCadastros.Almoxarifado()
+                                  Dim locMateriais = locCadastros.Materiais(locAlmox, {10D, 2.5D})
+                                  locCadastros.Parametro("inRequisicaoPendente", -1)
+                                  Dim locRequisicao As String = RequisicaoTests.DigitaRequisicao(False, locAlmox, locCadastros.Orgao(), locCadastros.Projeto(), locMateriais, {3})
+
+                                  Using locMensagens As New Mensagens()
+                                      Dim locTela = DirectCast(Telas.Abre("mnuAltReqPen"), Torravo.CM.frmAlteraReqPendente)
+                                      Cadastros.Preenche(locTela, locTela.mskcdAlmoxarifado, CStr(locAlmox),
+                                                         locTela.mskdtMovtoIni, Today.ToString("dd/MM/yyyy"),
+                                                         locTela.mskdtMovtoFim, Today.ToString("dd/MM/yyyy"), locTela.mskdtEmissaoIni)
+                                      Cadastros.Preenche(locTela, locTela.mskcdProjeto, "", locTela.mskcdMaterial)
+                                      Dim locProjeto As String = locTela.mskcdProjeto.Text
+                                      locTela.tabPrincipal.Tab = 1
+                                      Programa.ProcessaEventos()
+                                      Dim locListadas = Telas.Grade(locTela, "trgRequisicoesSelecionadas").Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)).ToList()
+                                      locTela.Close()
+                                      Assert.Empty(locMensagens.Textos)
+                                      Assert.Equal("", locProjeto)
+                                      Assert.Equal(locRequisicao, locListadas.First())
+                                  End Using
+                              End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Opens the screen, types the storeroom and today's movement period, lists the pending
     ''' requisitions (second tab) and shows the items of the one listed (third tab).
     ''' </summary>
