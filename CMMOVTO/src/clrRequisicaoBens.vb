@@ -345,7 +345,7 @@ LimpaTela:
 TrataErro:
 
         ' Result 1 re-runs the failing statement. Result 2 rolls back and clears the form. Any other
-        ' result falls through to the message below.
+        ' result rolls back and falls through to the message below.
         Select Case supVerificaErro(Err)
             Case MSGError.Tratada
                 Resume
@@ -354,6 +354,7 @@ TrataErro:
                 supLimpaForm(Me.Form)
                 Exit Sub
         End Select
+        supRollback()
 
 MostraErro:
 
