@@ -321,15 +321,17 @@ Partial Public Class clrAlteraReqPendente
 Exit_AtualizaRequisicao:
         Exit Sub
 RollBack:
-        ' A result of 1 retries the failing statement, and 2 clears the form and exits. Any other
-        ' value falls through to the message handler below.
+        ' A result of 1 retries the failing statement, and 2 rolls back, clears the form and exits.
+        ' Any other value rolls back and falls through to the message handler below.
         Select Case supVerificaErro(Err)
             Case 1
                 Resume
             Case 2
+                supRollback()
                 supLimpaForm(Form)
                 Exit Sub
         End Select
+        supRollback()
 AtualizaRequisicao_Err:
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical + vbOKOnly)
         Resume Exit_AtualizaRequisicao
