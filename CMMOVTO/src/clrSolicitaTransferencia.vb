@@ -59,7 +59,7 @@ Public Class clrSolicitaTransferencia
 
         Try
 
-            If Not supCreateRecordset("SELECT nrDocumento, dtDocumento FROM Movimento WHERE cdOperacao = 14 and cdAlmoxarifado = " & funCodigoNumerico(mskSolicitante.Text), 512, glbDatabase, glbDataBaseODBC, TipoRecordset.ForwardOnly, glbPlataforma, rst) Then Exit Function
+            If Not supCreateRecordset("SELECT MAX(CONVERT(NUMERIC, LEFT(nrDocumento, CHARINDEX('/', nrDocumento + '/') - 1))) AS Proxima FROM Movimento WHERE cdOperacao = 14 and cdAlmoxarifado = " & funCodigoNumerico(mskSolicitante.Text), 512, glbDatabase, glbDataBaseODBC, TipoRecordset.ForwardOnly, glbPlataforma, rst) Then Exit Function
 
             If Not IsNull(rst.Item("Proxima")) Then
                 If glbinTransferenciaGeral = 0 Then

@@ -43,6 +43,32 @@ Public Class SolicitacaoTransferenciaTests
                               End Sub)
     End Sub
 
+    ''' <summary>After a request numbered 1 of this year, the next number built for the same requesting storeroom is 2 of this year.</summary>
+    <Fact>
+    Public Sub BuildsTheNextRequestNumberAfterTheLastOne()
+        Programa.ComCadastros(Sub(locCadastros)
+                                  Dim locSolicitante As Integer = locCadastros.Almoxarifado()
+                                  Dim locSolicitado As Integer = locCadastros.Almoxarifado()
+                                  Dim locMaterial As Integer = locCadastros.Materiais(locSolicitado, {10D, 2.5D})(0)
+
+                                  Using locMensagens As New Mensagens(DialogResult.No)
+                                      Dim locTela = AbreSolicitacao(locSolicitante, locSolicitado)
+                                      Dim locGrade = Telas.Grade(locTela, "trgMaterial")
+                                      Telas.Tecla(locGrade, Keys.Insert)
+                                      Telas.DigitaCelula(locGrade, 1, 1, CStr(locMaterial))
+                                      Telas.DigitaCelula(locGrade, 1, 4, "3")
+                                      Telas.Clica(locTela, "Grava")
+                                      locTela.Close()
+                                      locMensagens.Textos.Clear()
+
+                                      locTela = AbreSolicitacao(locSolicitante, locSolicitado)
+                                      Assert.Equal("2/" & Today.Year, locTela.Controlador.funProximoNrSolicitacao())
+                                      Assert.Empty(locMensagens.Textos)
+                                      locTela.Close()
+                                  End Using
+                              End Sub)
+    End Sub
+
     ''' <summary>A material already on the request, typed again with a leading zero, is refused.</summary>
     <Fact>
     Public Sub RefusesAMaterialTypedAgainWithALeadingZero()
