@@ -1118,11 +1118,11 @@ Public Class clrParametroFormulario
         Try
             cnvWParametros.Clear()
             ' Slot 0 of glfPosicaoCampo is never a field, hence Skip(1). Labels are added in
-            ' position order so that label i - 1 matches position i when saving. A position needs
-            ' exactly one matching TabBoletim entry to keep that pairing.
+            ' position order so that label i - 1 matches position i when saving. A position whose
+            ' field is not in TabBoletim still gets its label, shown as X's, to keep that pairing.
             For Each posicaoCampo In glfPosicaoCampo.Skip(1)
 
-                For Each TodosCampos In TabBoletim.Skip(1).Where(Function(x) x.nrCampoBoletim = posicaoCampo.nrCampoBoletim)
+                For Each TodosCampos In TabBoletim.Skip(1).Where(Function(x) x.nrCampoBoletim = posicaoCampo.nrCampoBoletim).DefaultIfEmpty()
                     Dim locLabel As New CanvasLabelModel
                     locLabel.FontSize = FONTE_PADRAO
                     locLabel.LabelDescription = posicaoCampo.dsLabelRelatorio
