@@ -534,10 +534,10 @@ Partial Public Module modCMMOVTO
                         ' Analisa o saldo vencimento
                         If clsMaterialVencimentoAS.ID > 0 Then
 
-                            ' On the origin, each earlier row's sldQuantidade is added back to the
+                            ' On the origin, each earlier row's qtdeMovimentada is added back to the
                             ' lot balance. On the destination, the same field is subtracted (see
                             ' below). Lots whose Inicializa yields ID 0 are left untouched.
-                            clsMaterialVencimentoAS.sldQuantidade = clsMaterialVencimentoAS.sldQuantidade + rmMovtoVencimento("sldQuantidade").Value
+                            clsMaterialVencimentoAS.sldQuantidade = clsMaterialVencimentoAS.sldQuantidade + rmMovtoVencimento("qtdeMovimentada").Value
 
                             ' Grava o saldo deste item vencimento.
                             If Not clsMaterialVencimentoAS.Grava() Then
@@ -1035,9 +1035,9 @@ Partial Public Module modCMMOVTO
                         ' Analisa o saldo vencimento
                         If clsMaterialVencimentoAS.ID > 0 Then
 
-                            ' On the destination, the earlier rows' sldQuantidade is taken back
+                            ' On the destination, the earlier rows' qtdeMovimentada is taken back
                             ' out of the lot balance before they are deleted.
-                            clsMaterialVencimentoAS.sldQuantidade = clsMaterialVencimentoAS.sldQuantidade - rmMovtoVencimento("sldQuantidade").Value
+                            clsMaterialVencimentoAS.sldQuantidade = clsMaterialVencimentoAS.sldQuantidade - rmMovtoVencimento("qtdeMovimentada").Value
 
                             ' Grava o saldo deste item vencimento.
                             If Not clsMaterialVencimentoAS.Grava() Then
