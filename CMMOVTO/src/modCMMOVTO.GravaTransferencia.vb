@@ -624,6 +624,7 @@ Partial Public Module modCMMOVTO
                                 Else
                                     ' A lot with no MaterialVencimento row at the origin stops the
                                     ' transfer with this message.
+                                    supRollback()
                                     parMensagem = "Erro de Leitura na Tabela Material Vencimento."
                                     Exit Function
                                 End If
