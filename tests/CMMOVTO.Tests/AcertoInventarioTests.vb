@@ -145,21 +145,10 @@ Public Class AcertoInventarioTests
                                   Try
                                       Using locMensagens As New Mensagens()
                                           ' An inventory closed today: three more of the first (1/year), one less of the second (2/year).
-                                          Dim locInv = DirectCast(Telas.Abre("mnuInventarioAlmoxarifado"), Torravo.CM.frmInventario)
-                                          Cadastros.Preenche(locInv, locInv.mskcdInventario, CStr(locInventario), locInv.mskcdAlmoxarifado, CStr(locAlmox),
-                                                             locInv.mskdtInicio, Today.ToString("dd/MM/yyyy"), locInv.txtnmResponsavel, "Responsável de teste",
-                                                             locInv.txtdsObservacao)
-                                          locInv.SSTab.SelectedIndex = 1
-                                          Programa.ProcessaEventos()
-                                          For Each locItem In {Tuple.Create(locMateriais(0), 1, "3"), Tuple.Create(locMateriais(1), 2, "1")}
-                                              Cadastros.Digita(locInv, locInv.mskcdMaterial, CStr(locItem.Item1), locInv.cboOperacao)
-                                              locInv.cboOperacao.SelectedIndex = locItem.Item2
-                                              Programa.ProcessaEventos()
-                                              locInv.ActiveControl = locInv.txtqtdeMaterialOperacao
-                                              Programa.ProcessaEventos()
-                                              Cadastros.Digita(locInv, locInv.txtqtdeMaterialOperacao, locItem.Item3, locInv.trgInventarioMaterial)
-                                              locInv.cmdLimpa.PerformClick()
-                                          Next
+                                          Dim locInv = InventarioTests.AbreInventario(locInventario, locAlmox)
+                                          InventarioTests.Acerto(locInv, locMateriais(0), 1, "3")
+                                          locInv.cmdLimpa.PerformClick()
+                                          InventarioTests.Acerto(locInv, locMateriais(1), 2, "1")
                                           locInv.SSTab.SelectedIndex = 2
                                           Programa.ProcessaEventos()
                                           Cadastros.Preenche(locInv, locInv.mskdtFinal, Today.ToString("dd/MM/yyyy"), locInv.mskcdMotivo, CStr(locMotivo), locInv.txtobsAcerto)

@@ -9,7 +9,7 @@ Imports Xunit
 Public Class InventarioTests
 
     ''' <summary>Opens the screen and types the inventory's opening: number, storeroom, start date, person in charge; then shows the Movimentação tab.</summary>
-    Private Shared Function AbreInventario(parInventario As Integer, parAlmox As Integer) As Torravo.CM.frmInventario
+    Friend Shared Function AbreInventario(parInventario As Integer, parAlmox As Integer) As Torravo.CM.frmInventario
         Dim locTela = DirectCast(Telas.Abre("mnuInventarioAlmoxarifado"), Torravo.CM.frmInventario)
         Cadastros.Preenche(locTela, locTela.mskcdInventario, CStr(parInventario), locTela.mskcdAlmoxarifado, CStr(parAlmox),
                            locTela.mskdtInicio, Today.ToString("dd/MM/yyyy"), locTela.txtnmResponsavel, "Responsável de teste",
@@ -20,7 +20,7 @@ Public Class InventarioTests
     End Function
 
     ''' <summary>Types a material, picks the operation (1 Acerto Acrescentar, 2 Acerto Baixar) and types its quantity.</summary>
-    Private Shared Sub Acerto(parTela As Torravo.CM.frmInventario, parMaterial As Integer, parOperacao As Integer, parQtde As String)
+    Friend Shared Sub Acerto(parTela As Torravo.CM.frmInventario, parMaterial As Integer, parOperacao As Integer, parQtde As String)
         Cadastros.Digita(parTela, parTela.mskcdMaterial, CStr(parMaterial), parTela.cboOperacao)
         parTela.cboOperacao.SelectedIndex = parOperacao
         Programa.ProcessaEventos()
