@@ -19,11 +19,13 @@ Partial Public Class clrInventario
 
         Dim rs As DAORecordset
         Dim vldQtd As Decimal, vlsQtd As Decimal
+        Dim loMaterialVencimentoAnterior As Array = VB6Support.CloneArray6(locMaterialVencimento)
+        Dim loLoteLocalAnterior As Array = VB6Support.CloneArray6(locLoteLocal)
 
         glbInInventario = True
 
         If Not funOperacaoMatrizLoteLocal(1, mskcdMaterial.Text, locLoteLocal) Then
-            Exit Sub
+            GoTo Desfaz
         End If
 
         ReDim glbLoteMaterial(0)
@@ -41,7 +43,7 @@ Partial Public Class clrInventario
 
                 ' Matched rows are blanked in place instead of removed, so this loop skips them
                 ' next time. The array only grows, and the lots come back as new entries through
-                ' the append loop at the end.
+                ' the append loop at the end, or as they were at Desfaz when a step fails.
                 locMaterialVencimento(locIndice).cdMaterial = 0
                 locMaterialVencimento(locIndice).cdLocalFisico = 0
                 locMaterialVencimento(locIndice).lote = ""
@@ -64,16 +66,13 @@ Partial Public Class clrInventario
             If loccdOperacao = 3 Then
                 glbInControleVenc = 0
                 If Not funChamaJanelaVencimento("INVENTARIO ALMOXARIFADO", "SAIDA", mskdtInicio.FormattedText, txtqtdeMaterialOperacao.Text, funProcurainLocalFisico(mskcdMaterial.Text), False) Then
-                    ' From here on, an early exit leaves the matched rows blank in
-                    ' locMaterialVencimento, and the second funOperacaoMatrizLoteLocal call is
-                    ' skipped.
-                    Exit Sub
+                    GoTo Desfaz
                 End If
             ElseIf loccdOperacao = 5 Then
                 glbSQL = "SELECT * FROM MaterialVencimento WHERE cdAlmoxarifado = " & Val(mskcdAlmox.Text)
                 glbSQL = glbSQL & " AND cdMaterial = " & Val(mskcdMaterial.Text)
 
-                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.TRDynaset, glbPlataforma, rs) Then Exit Sub
+                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.TRDynaset, glbPlataforma, rs) Then GoTo Desfaz
                 If Not rs.EOF Then
                     ReDim glbLoteMaterial(0)
                     vldQtd = 0
@@ -106,7 +105,7 @@ Partial Public Class clrInventario
                 glbSQL = glbSQL & "     AND MVI.CDMATERIAL = " & Val(mskcdMaterial.Text)
                 glbSQL = glbSQL & "     AND MVI.CDINVENTARIO = " & Val(mskcdInventario.Text)
 
-                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.TRDynaset, glbPlataforma, rs) Then Exit Sub
+                If Not supCreateRecordset(glbSQL, 0, glbDatabase, glbDataBaseODBC, TipoRecordset.TRDynaset, glbPlataforma, rs) Then GoTo Desfaz
 
                 ' When this inventory already has lot movements, they replace the balances loaded
                 ' above. If neither query returns rows, glbLoteMaterial keeps the lots taken from
@@ -137,20 +136,20 @@ Partial Public Class clrInventario
                         , txtqtdeMaterialOperacao.Text _
                         , funProcurainLocalFisico(mskcdMaterial.Text) _
                         , False) Then
-                    Exit Sub
+                    GoTo Desfaz
                 End If
 
             Else
                 glbInControleVenc = 0
                 If Not funChamaJanelaVencimento("INVENTARIO ALMOXARIFADO", "ENTRADA", mskdtInicio.FormattedText, txtqtdeMaterialOperacao.Text, funProcurainLocalFisico(mskcdMaterial.Text), False) Then
-                    Exit Sub
+                    GoTo Desfaz
                 End If
             End If
         End If
 
         ' Second half of the pair started with mode 1 before the expiry window opened.
         If Not funOperacaoMatrizLoteLocal(0, mskcdMaterial.Text, locLoteLocal) Then
-            Exit Sub
+            GoTo Desfaz
         End If
 
 
@@ -173,9 +172,16 @@ Partial Public Class clrInventario
 
         Exit Sub
 
+Desfaz:
+        ' A refused or failed step gives back the lots and locations taken out above.
+        locMaterialVencimento = loMaterialVencimentoAnterior
+        locLoteLocal = loLoteLocalAnterior
+        Exit Sub
+
 L0:
         If rs IsNot Nothing Then rs.Close()
         supSMsgBox(supRetornaErroTraduzido(Err, True), vbCritical)
+        Resume Desfaz
     End Sub
 
     '****************************************************************************************
