@@ -727,11 +727,7 @@ Public Class clrRelHistoricoRequisicao
         subMontaRelatorioRecibo(snpRecibo)
 
         ' Devolve os parâmetros originais ao relatório que estava no banco
-        glbSQL = "UPDATE ParametrosRelatorio SET dsCabecalho1=" & Chr(34) & locDsCabecalho & Chr(34)
-        glbSQL &= ", dsNomeArquivo=" & Chr(34) & locNome & Chr(34)
-        glbSQL &= " WHERE cdRelatorio=26"
-
-        If Not supCreateRecordset(glbSQL, 128, glbDatabase, glbDataBaseODBC, TipoRecordset.Acao, glbPlataforma) Then Exit Sub
+        If Not supCreateRecordsetParametros("UPDATE ParametrosRelatorio SET dsCabecalho1=@p0, dsNomeArquivo=@p1 WHERE cdRelatorio=26", Nothing, locDsCabecalho, locNome) Then Exit Sub
 
         VisualBasic6_Support.Screen6.MousePointer = VBLibrary.VBRUN.MousePointerConstants.vbDefault
 
