@@ -103,10 +103,10 @@ funCalcPendente_Fim:
 
     End Function
 
-    Public Function funQtdeRecebida(parNrTransferencia As String, parAlmoxarifadoOrigem As Short, parAlmoxaridadoDestino As Short, parcdMaterial As Integer) As Integer
+    Public Function funQtdeRecebida(parNrTransferencia As String, parAlmoxarifadoOrigem As Short, parAlmoxaridadoDestino As Short, parcdMaterial As Integer) As Decimal
 
         Dim snpItemTransf As VBLibrary.DAORecordset
-        Dim intResultado As Integer
+        Dim intResultado As Decimal
 
         On Error GoTo funQtdeRecebida_Erro
 
@@ -137,10 +137,10 @@ funQtdeRecebida_Fim:
 
     End Function
 
-    Public Function funSaldoAlmox(parcdMaterial As Integer) As Integer
+    Public Function funSaldoAlmox(parcdMaterial As Integer) As Decimal
 
         Dim snpSaldoAlmox As VBLibrary.DAORecordset
-        Dim intResultado As Integer
+        Dim intResultado As Decimal
 
         On Error GoTo funSaldoAlmox_Erro
 

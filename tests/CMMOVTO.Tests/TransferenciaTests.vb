@@ -143,6 +143,28 @@ Public Class TransferenciaTests
                 End Sub)
     End Sub
 
+    ''' <summary>After a transfer of part of a unit (2,5), the quantity sent and the origin's balance (7,5) are read back as they are.</summary>
+    <Fact>
+    Public Sub ReadsBackAFractionalQuantitySent()
+        Executa(Sub(locOrigem, locDestino, locTransito, locMateriais)
+                    Using New Mensagens(DialogResult.No)
+                        Dim locTela = AbreTransferencia(False, locOrigem, locDestino)
+                        Dim locGrade = Telas.Grade(locTela, "trgMaterial")
+                        Telas.Tecla(locGrade, Keys.Insert)
+                        Telas.DigitaCelula(locGrade, 1, 1, CStr(locMateriais(0)))
+                        Telas.DigitaCelula(locGrade, 1, 6, "2,5")
+                        Telas.Clica(locTela, "Grava")
+                        Dim locQtde = locTela.Controlador.funQtdeRecebida("1/" & Today.Year, CShort(locOrigem), CShort(locDestino), locMateriais(0))
+                        locTela.Close()
+                        locTela = AbreTransferencia(False, locOrigem, locDestino)
+                        Dim locSaldo = locTela.Controlador.funSaldoAlmox(locMateriais(0))
+                        locTela.Close()
+                        Assert.Equal(2.5D, CDec(locQtde))
+                        Assert.Equal(7.5D, CDec(locSaldo))
+                    End Using
+                End Sub)
+    End Sub
+
     ''' <summary>A material already on the transfer, typed again with a leading zero, is refused.</summary>
     <Fact>
     Public Sub RefusesAMaterialTypedAgainWithALeadingZero()
