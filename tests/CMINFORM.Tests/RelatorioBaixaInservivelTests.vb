@@ -15,10 +15,7 @@ Public Class RelatorioBaixaInservivelTests
                             Dim locCaneta = locDados.Material("CANETA AZUL DE TESTE")
                             Dim locInicial = New Date(Today.Year, Today.Month, 1).ToString("dd/MM/yyyy")
                             Dim locFinal = Today.ToString("dd/MM/yyyy")
-                            Dim locMotivo = locDados.Tabela("Motivo", "cdMotivo", "dsMotivo", "MATERIAL DANIFICADO DE TESTE")
-                            Cadastros.Executa("INSERT INTO BaixaInservivel (cdAlmoxarifado, nrBaixaInservivel, dtMovimento, cdMotivo) VALUES (@p0, @p1, @p2, @p3)", locAlmoxarifado, "1/" & Today.Year, Today, locMotivo)
-                            locDados.Movimento(locAlmoxarifado, locCaneta, 15, Today, 3, 1.5D, "nrDocumento", "1/" & Today.Year, "nrBaixaInservivel", "1/" & Today.Year, "dsJustificativaBaixa", "QUEBRADA")
-                            locDados.Movimento(locAlmoxarifado, locPapel, 15, Today, 2, 2.5D, "nrDocumento", "1/" & Today.Year, "nrBaixaInservivel", "1/" & Today.Year, "dsJustificativaBaixa", "MOLHADO")
+                            LancaBaixas(locDados, locAlmoxarifado, locPapel, locCaneta)
                             ' 3 pens at 1,50 and 2 sheets at 2,50 written off.
                             locEsperado = {locAlmoxarifado & " - ALMOXARIFADO DE TESTE | 5,00 | 9,50",
                                            "Valor Total das Baixas | 9,50"}
@@ -48,10 +45,7 @@ Public Class RelatorioBaixaInservivelTests
                             Cadastros.Executa("UPDATE Produto SET cdClasseReduzido = @p1 WHERE cdMaterial = @p0", locCaneta, locGrupo + 1)
                             Dim locInicial = New Date(Today.Year, Today.Month, 1).ToString("dd/MM/yyyy")
                             Dim locFinal = Today.ToString("dd/MM/yyyy")
-                            Dim locMotivo = locDados.Tabela("Motivo", "cdMotivo", "dsMotivo", "MATERIAL DANIFICADO DE TESTE")
-                            Cadastros.Executa("INSERT INTO BaixaInservivel (cdAlmoxarifado, nrBaixaInservivel, dtMovimento, cdMotivo) VALUES (@p0, @p1, @p2, @p3)", locAlmoxarifado, "1/" & Today.Year, Today, locMotivo)
-                            locDados.Movimento(locAlmoxarifado, locCaneta, 15, Today, 3, 1.5D, "nrDocumento", "1/" & Today.Year, "nrBaixaInservivel", "1/" & Today.Year, "dsJustificativaBaixa", "QUEBRADA")
-                            locDados.Movimento(locAlmoxarifado, locPapel, 15, Today, 2, 2.5D, "nrDocumento", "1/" & Today.Year, "nrBaixaInservivel", "1/" & Today.Year, "dsJustificativaBaixa", "MOLHADO")
+                            LancaBaixas(locDados, locAlmoxarifado, locPapel, locCaneta)
                             ' Only the 3 pens at 1,50, of the group's class, are written off under the group.
                             locEsperado = {locAlmoxarifado & " - ALMOXARIFADO DE TESTE | 3,00 | 4,50",
                                            "Valor Total das Baixas | 4,50"}
@@ -63,6 +57,14 @@ Public Class RelatorioBaixaInservivelTests
                         End Sub)
 
         Sessao.ConfereImpressao(locEsperado, locLinhas, locMensagens)
+    End Sub
+
+    ''' <summary>Write-off 1 of today in the warehouse: 3 pens at 1,50 and 2 sheets at 2,50.</summary>
+    Private Shared Sub LancaBaixas(locDados As Cadastros, locAlmoxarifado As Integer, locPapel As Integer, locCaneta As Integer)
+        Dim locMotivo = locDados.Tabela("Motivo", "cdMotivo", "dsMotivo", "MATERIAL DANIFICADO DE TESTE")
+        Cadastros.Executa("INSERT INTO BaixaInservivel (cdAlmoxarifado, nrBaixaInservivel, dtMovimento, cdMotivo) VALUES (@p0, @p1, @p2, @p3)", locAlmoxarifado, "1/" & Today.Year, Today, locMotivo)
+        locDados.Movimento(locAlmoxarifado, locCaneta, 15, Today, 3, 1.5D, "nrDocumento", "1/" & Today.Year, "nrBaixaInservivel", "1/" & Today.Year, "dsJustificativaBaixa", "QUEBRADA")
+        locDados.Movimento(locAlmoxarifado, locPapel, 15, Today, 2, 2.5D, "nrDocumento", "1/" & Today.Year, "nrBaixaInservivel", "1/" & Today.Year, "dsJustificativaBaixa", "MOLHADO")
     End Sub
 
 End Class
